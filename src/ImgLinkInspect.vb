@@ -1,0 +1,49 @@
+Imports Teigha.DatabaseServices
+Imports Teigha.Runtime
+Imports Teigha.Geometry
+Imports Teigha.Colors
+Imports Teigha.GraphicsSystem
+
+Imports IntelliCAD
+Imports IntelliCAD.ApplicationServices
+Imports IntelliCAD.DatabaseServices
+Imports IntelliCAD.Runtime
+Imports IntelliCAD.EditorInput
+Imports IntelliCAD.Geometry
+Imports IntelliCAD.Colors
+
+Imports DotNetSupp
+
+Public Class ImgLinkInspect
+
+    Private ObjKey As String = "ImgLnkIns" 'General Editor Handle - do not translate
+
+    Private ExtLst As New List(Of String)(New String() {"BMP", "EMF", "GIF", "JPG", "PNG", "TIF", "TIFF", "WMF"})
+
+    Private Sub DocCreated(ByVal sender As Object, ByVal e As DocumentCollectionEventArgs)
+
+    End Sub
+
+    Private Sub ImgClr_Click(sender As Object, e As EventArgs) Handles ImgClr.Click
+        ' Disposing before clearing frees the bitmap's GDI resources now rather than at garbage
+        ' collection.
+        If PicBox.Image Is Nothing = False Then PicBox.Image.Dispose() : PicBox.Image = Nothing
+    End Sub
+
+    Private Sub HoverCallBack(ByVal sender As System.Object, ByVal e As PointMonitorEventArgs)
+
+    End Sub
+
+    Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles Me.Load
+        If DarkTheme(ActEdt) Then SetDark(Me, AppUseBlu)
+        ' Calling DocCreated once by hand covers the drawing already open at load; it passes
+        ' Nothing, so DocCreated must not read its arguments.
+        AddHandler IntelliCAD.ApplicationServices.Core.Application.DocumentManager.DocumentCreated, New DocumentCollectionEventHandler(AddressOf DocCreated) : DocCreated(Nothing, Nothing)
+    End Sub
+
+    Private Sub ShoHlp_Click(sender As Object, e As EventArgs) Handles ShoHlp.Click
+        ' Help needs an active editor, so nothing happens with no drawing open.
+        If IntelliCAD.ApplicationServices.Core.Application.DocumentManager.Count > 0 Then ShowHelp(ActEdt, ObjKey)
+    End Sub
+
+End Class

@@ -1,0 +1,220 @@
+Option Explicit On
+Imports System.IO
+Imports DotNetSupp
+Imports DotNetSupp.GenForms
+Imports DotNetSupp.GenRegistry
+Imports DotNetSupp.GenSystem
+
+''' <summary>
+''' This dialog converts every listed file to the chosen export format, one after another. The
+''' format index is saved under ObjKey when the form closes and restored when it loads.
+''' </summary>
+Public Class PntFileConvert
+
+#Region " Global Declarations "
+
+    'Class identifier used for saving settings into registry
+    Dim ObjKey As String = "PntFilCnv"
+
+#End Region
+
+#Region " Event Procedures "
+
+    'Subroutine that provides initial form setup
+    Private Sub MainForm_Load(ByVal sender As Object,
+                              ByVal e As System.EventArgs) Handles MyBase.Load
+
+        'Set the forms backcolor
+        If SupExtEditor.DarkTheme(SupExtEditor.ActEdt()) Then SetDark(Me, AppSupport.AppUseBlu)
+
+        'Set the forms application title
+        If Not System.Diagnostics.Debugger.IsAttached Then Me.Text = "MapWorks " & Text
+
+        'Add all output formats to the combo list
+        '-------------------------------------------------------------------------------------
+        ExpFmt.Items.AddRange(PointSupport.PntExportFilters().ToArray())
+
+        'Get the previous index, default = 0
+        '-------------------------------------------------------------------------------------
+        ExpFmt.SelectedIndex = RegGetValue("MapWorks", ObjKey, "FmtIdx", 0)
+
+        'Move the focus to the cancel button
+        '-------------------------------------------------------------------------------------
+        Cancel.Focus()
+    End Sub
+
+    'Subroutine that writes changes back to the registry
+    Private Sub MainForm_FormClosing(ByVal sender As Object,
+                            ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+
+        'Remember current selected items within all comboboxes
+        '-------------------------------------------------------------------------------------
+        RegPutValue("MapWorks", ObjKey, "FmtIdx", ExpFmt.SelectedIndex)
+
+    End Sub
+
+    'Closes the form immediately
+    Private Sub Cancel_Click(ByVal sender As System.Object,
+                              ByVal e As System.EventArgs) Handles Cancel.Click
+
+        'Close the form
+        '-------------------------------------------------------------------------------------
+        Close()
+    End Sub
+
+    'Allows user to select files to add to the list
+    Private Sub PrcAdd_Click(ByVal sender As System.Object,
+                              ByVal e As System.EventArgs) Handles PrcAdd.Click
+
+        ' This is stored with a trailing "\" so that Accept can rebuild the full name by plain
+        ' concatenation.
+        Dim NFlPat As String
+        Dim NFlNam As String
+
+        'Instantiate a new openfile dialog
+        '-------------------------------------------------------------------------------------
+        Dim FlgFile As New OpenFileDialog
+
+        'List the acceptable point file types
+        '-------------------------------------------------------------------------------------
+        FlgFile.Filter = ExtFilters(PointSupport.PntImportFilters())
+        FlgFile.Title = "Select Data Files"
+        ' Each chosen file becomes its own row. Rows are not checked for duplicates, so a file
+        ' picked twice is converted twice.
+        FlgFile.Multiselect = True
+
+        'Load the files into the dialog then decided what to do
+        '-------------------------------------------------------------------------------------
+        If FlgFile.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+
+            'Load each file into the grid
+            '-------------------------------------------------------------------------------------
+            For Each NamStr As String In FlgFile.FileNames
+
+                'Get the directory name
+                '----------------------------------------------------------------------------------------
+                NFlPat = Path.GetDirectoryName(NamStr) & "\"
+
+                'Get the file name
+                '----------------------------------------------------------------------------------------
+                NFlNam = Path.GetFileName(NamStr)
+
+                'Add the files to the grid 
+                '----------------------------------------------------------------------------------------
+                PrcGrd.Rows.Add(NFlNam, NFlPat)
+            Next
+
+        End If
+
+        'Move the focus to the OK button
+        '-------------------------------------------------------------------------------------
+        Accept.Focus()
+    End Sub
+
+    'Clears the list of selected files
+    Private Sub PrcClear_Click(ByVal sender As System.Object,
+                               ByVal e As System.EventArgs) Handles PrcClear.Click
+
+        PrcGrd.Rows.Clear()
+    End Sub
+
+    'Accepts all options and proceeds with the file conversion
+    Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
+
+        ' This is joined as Path & File, which depends on the Path cell already ending in "\".
+        Dim PntFleLod As String
+        ' The output keeps the source folder and base name and only swaps the extension. SavFlr is
+        ' the three characters before the last one in the format text, so a text ending "(*.XYZ)"
+        ' gives "xyz".
+        Dim P3dFleSav As String
+
+        'Make sure an export format has been selected
+        '-------------------------------------------------------------------------------------
+        If ExpFmt.Text.Length > 0 Then
+
+            'Make sure at least one file has been selected
+            '-------------------------------------------------------------------------------------
+            If PrcGrd.RowCount > 0 Then
+
+                'Get the file extension being converted to
+                Dim SavFlr As String = ExpFmt.Text.Substring(ExpFmt.Text.Length - 4, 3).ToLower
+
+                'Begin looping thru each file
+                '-------------------------------------------------------------------------------------
+                For idx As Integer = 0 To PrcGrd.Rows.Count - 1 Step 1
+
+                    'Set to the current item for visual feed back purposes
+                    '---------------------------------------------------------------------------------------
+                    PrcGrd.FirstDisplayedScrollingRowIndex = idx
+                    ' The grid disallows multi-select, so selecting this row clears the previous
+                    ' selection.
+                    PrcGrd.Rows(idx).Selected = True
+
+                    'Create the source point file path and name
+                    '-------------------------------------------------------------------------------------
+                    PntFleLod = PrcGrd(1, idx).Value & PrcGrd(0, idx).Value
+
+                    'Create the output point file path and name
+                    '-------------------------------------------------------------------------------------
+                    P3dFleSav = Path.GetDirectoryName(PntFleLod) & "\" & Path.GetFileNameWithoutExtension(PntFleLod) & "." & SavFlr
+
+                    'Start the import process
+                    '-------------------------------------------------------------------------------------
+                    Dim PntLst As List(Of SurveyPoint)
+
+                    ' The group box caption serves as the status line for the file being read.
+                    StaFrm.Text = "Reading File [" & PntFleLod & "]"
+
+                    PntLst = PointSupport.PntFileRead(PntFleLod)
+
+                    ' A file that yields no points produces no output file, and the loop moves on
+                    ' to the next row.
+                    If PntLst.Count > 0 Then
+
+                        StaFrm.Text = "Writing File [" & P3dFleSav & "]"
+
+                        ' The output is written into the source file's own folder.
+                        PointSupport.PntFileWrite(P3dFleSav, PntLst)
+
+                    End If
+
+                    ' VB's / divides as floating point before the result is rounded, so the bar
+                    ' tracks rows finished before this one. With 4 rows it shows 0, 25, 50 and 75;
+                    ' with 3 rows it shows 0, 33 and 67.
+                    GenForms.SetValue(OvrPro, CInt(idx / PrcGrd.Rows.Count * 100))
+
+                    ' The loop runs on the UI thread, so this pass lets the selected row, the
+                    ' group caption and the bar repaint between files.
+                    GenSystem.DoEvents()
+
+                Next
+
+                'All files have been processed so tie up loose ends and exit
+                '-------------------------------------------------------------------------------------
+                Close()
+
+            Else
+                'Give a warning if no files selected for processing
+                '-------------------------------------------------------------------------------------
+                MsgBox("No Files Selected", MsgBoxStyle.Exclamation, Text)
+            End If
+
+        Else
+            'Give a warning if no output format selected
+            '-------------------------------------------------------------------------------------
+            MsgBox("No Output Format Specified", MsgBoxStyle.Exclamation, Text)
+        End If
+
+    End Sub
+
+    'Shows the help form
+    Private Sub ShoHlp_Click(sender As Object, e As EventArgs) Handles ShoHlp.Click
+
+        'Display the help form
+        '-------------------------------------------------------------------------------------
+        SupExtEditor.ShowHelp(SupExtEditor.ActEdt(), ObjKey)
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,330 @@
+' Stand-in for the CAD host (not the real host API): CadHost.exe, the host's start.
+' It loads a plug-in DLL, calls Initialize of each IExtensionApplication in it, then reads lines
+' from standard input: host commands, the plug-in's commands and LISP calls, and prompt answers.
+Imports System.Reflection
+Imports Teigha.DatabaseServices
+Imports Teigha.Geometry
+Imports Teigha.Runtime
+Imports IntelliCAD.ApplicationServices
+Imports IntelliCAD.EditorInput
+
+Namespace CadHost
+
+    ''' <summary>
+    ''' The command line's input and output. Queued lines are taken first (tests queue the answers a
+    ''' command will ask for); then, when the host runs interactively, standard input.
+    ''' </summary>
+    Public Module HostIO
+        Public ReadOnly Input As New Queue(Of String)
+        ''' <summary>True when CadHost.exe reads standard input after the queue.</summary>
+        Public Property UseConsole As Boolean
+
+        Public Sub Write(text As String)
+            Console.Write(text)
+        End Sub
+
+        ''' <summary>The next input line, or Nothing at the end of input.</summary>
+        Public Function ReadLine() As String
+            If Input.Count > 0 Then Return Input.Dequeue()
+            If Not UseConsole Then Return Nothing
+            Return Console.ReadLine()
+        End Function
+
+        ''' <summary>Echoes a prompt and reads its answer: Nothing stands for Cancel.</summary>
+        Public Function Prompt(message As String) As String
+            Console.Write(vbLf & message.TrimStart(ChrW(10), ChrW(13)))
+            Dim Inp As String = ReadLine()
+            If Inp Is Nothing Then Console.WriteLine() : Return Nothing
+            Inp = Inp.Trim()
+            If Not UseConsole OrElse Console.IsInputRedirected Then Console.WriteLine(Inp)
+            If Inp.Equals("*Cancel*", StringComparison.OrdinalIgnoreCase) Then Return Nothing
+            Return Inp
+        End Function
+
+        ''' <summary>Reads x,y or x,y,z.</summary>
+        Public Function TryParsePoint(text As String, ByRef pnt As Point3d) As Boolean
+            Dim Parts As String() = text.Split(","c)
+            If Parts.Length < 2 OrElse Parts.Length > 3 Then Return False
+            Dim Vals(2) As Double
+            For I As Integer = 0 To Parts.Length - 1
+                If Not Double.TryParse(Parts(I).Trim(), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Vals(I)) Then Return False
+            Next
+            pnt = New Point3d(Vals(0), Vals(1), Vals(2))
+            Return True
+        End Function
+
+        Public Function Fmt(value As Double) As String
+            Return value.ToString("0.####", Globalization.CultureInfo.InvariantCulture)
+        End Function
+    End Module
+
+    ''' <summary>The commands the host itself offers, for making input and reading results.</summary>
+    Public Module HostCommands
+
+        Private ReadOnly Property Doc As Document
+            Get
+                Return Application.DocumentManager.MdiActiveDocument
+            End Get
+        End Property
+
+        ''' <summary>Runs a host command; False when the name is not one.</summary>
+        Public Function Run(name As String) As Boolean
+            Select Case name.ToUpperInvariant()
+                Case "LINE" : DrawLine()
+                Case "LIST" : ListAll()
+                Case "NEW" : NewDrawing()
+                Case Else : Return False
+            End Select
+            Return True
+        End Function
+
+        ''' <summary>Replaces the drawing with a new empty one.</summary>
+        Public Sub NewDrawing()
+            Application.DocumentManager.NewDrawing()
+        End Sub
+
+        ''' <summary>Appends an entity to model space in its own transaction.</summary>
+        Public Function AddToModelSpace(ent As Entity) As ObjectId
+            Dim Db As Database = Doc.Database
+            Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+                Dim Ms As BlockTableRecord = Trn.GetObject(Db.ModelSpaceId, OpenMode.ForWrite)
+                Dim Id As ObjectId = Ms.AppendEntity(ent)
+                Trn.AddNewlyCreatedDBObject(ent, True)
+                Trn.Commit()
+                Return Id
+            End Using
+        End Function
+
+        Private Sub DrawLine()
+            Dim Ed As Editor = Doc.Editor
+            Dim P1 As PromptPointResult = Ed.GetPoint("Specify first point: ")
+            If P1.Status <> PromptStatus.OK Then Return
+            Do
+                Dim P2 As PromptPointResult = Ed.GetPoint("Specify next point: ")
+                If P2.Status <> PromptStatus.OK Then Return
+                AddToModelSpace(New Line(P1.Value, P2.Value))
+                P1 = P2
+            Loop
+        End Sub
+
+        ''' <summary>Prints each model-space entity: handle, type, layer, geometry, xdata applications.</summary>
+        Private Sub ListAll()
+            Dim Db As Database = Doc.Database
+            Dim Cnt As Integer = 0
+            Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+                Dim Ms As BlockTableRecord = Trn.GetObject(Db.ModelSpaceId, OpenMode.ForRead)
+                For Each Id As ObjectId In Ms
+                    Dim Ent As Entity = Trn.GetObject(Id, OpenMode.ForRead)
+                    Dim Txt As String = Id.Handle.ToString() & " " & Ent.GetType().Name & " layer " & Ent.Layer & " " & Ent.Describe()
+                    Dim Xd As ResultBuffer = Ent.XData
+                    If Xd IsNot Nothing Then
+                        Dim Apps = Xd.AsArray().Where(Function(Tv) Tv.TypeCode = DxfCode.ExtendedDataRegAppName).Select(Function(Tv) CStr(Tv.Value))
+                        Txt &= " xdata " & String.Join(",", Apps)
+                    End If
+                    Console.WriteLine(Txt.TrimEnd())
+                    Cnt += 1
+                Next
+                Trn.Commit()
+            End Using
+            Console.WriteLine(Cnt.ToString() & " entities.")
+        End Sub
+    End Module
+
+    ''' <summary>The plug-in's commands and LISP functions, found by their attributes.</summary>
+    Public Class PlugIn
+        Public ReadOnly Commands As New Dictionary(Of String, MethodInfo)(StringComparer.OrdinalIgnoreCase)
+        Public ReadOnly LispFunctions As New Dictionary(Of String, MethodInfo)(StringComparer.OrdinalIgnoreCase)
+        Private ReadOnly Instances As New Dictionary(Of Type, Object)
+
+        ''' <summary>Loads the DLL, registers its commands and calls each Initialize.</summary>
+        Public Sub New(path As String)
+            Dim Asm As Assembly = Assembly.LoadFrom(path)
+            Dim Types As Type()
+            Try
+                Types = Asm.GetTypes()
+            Catch Ex As ReflectionTypeLoadException
+                Types = Ex.Types.Where(Function(T) T IsNot Nothing).ToArray()
+            End Try
+            For Each T As Type In Types
+                For Each M As MethodInfo In T.GetMethods(BindingFlags.Public Or BindingFlags.Static Or BindingFlags.Instance)
+                    For Each A As CommandMethodAttribute In M.GetCustomAttributes(GetType(CommandMethodAttribute), False)
+                        Commands(A.GlobalName) = M
+                    Next
+                    For Each A As LispFunctionAttribute In M.GetCustomAttributes(GetType(LispFunctionAttribute), False)
+                        LispFunctions(A.GlobalName) = M
+                    Next
+                Next
+            Next
+            For Each T As Type In Types
+                If GetType(IExtensionApplication).IsAssignableFrom(T) AndAlso Not T.IsAbstract AndAlso Not T.IsInterface Then
+                    DirectCast(Activator.CreateInstance(T), IExtensionApplication).Initialize()
+                End If
+            Next
+        End Sub
+
+        Private Function Target(m As MethodInfo) As Object
+            If m.IsStatic Then Return Nothing
+            Dim Obj As Object = Nothing
+            If Not Instances.TryGetValue(m.DeclaringType, Obj) Then
+                Obj = Activator.CreateInstance(m.DeclaringType)
+                Instances(m.DeclaringType) = Obj
+            End If
+            Return Obj
+        End Function
+
+        ''' <summary>Runs a command between the document's CommandWillStart and CommandEnded events.</summary>
+        Public Function RunCommand(name As String) As Boolean
+            Dim M As MethodInfo = Nothing
+            If Not Commands.TryGetValue(name, M) Then Return False
+            Dim Doc As Document = Application.DocumentManager.MdiActiveDocument
+            Dim Gname As String = CType(M.GetCustomAttributes(GetType(CommandMethodAttribute), False).First(Function(A) CType(A, CommandMethodAttribute).GlobalName.Equals(name, StringComparison.OrdinalIgnoreCase)), CommandMethodAttribute).GlobalName
+            Doc.OnCommandWillStart(Gname.ToUpperInvariant())
+            Try
+                M.Invoke(Target(M), Nothing)
+            Catch Ex As TargetInvocationException
+                Console.WriteLine(vbLf & "Error in " & Gname & ": " & Ex.InnerException.Message)
+            End Try
+            Doc.OnCommandEnded(Gname.ToUpperInvariant())
+            Return True
+        End Function
+
+        ''' <summary>Calls a LISP function with the atoms of the line, and prints what it returns.</summary>
+        Public Function RunLisp(line As String) As Boolean
+            Dim Atoms As List(Of Object) = LispReader.Parse(line)
+            If Atoms.Count = 0 OrElse Not TypeOf Atoms(0) Is String Then Return False
+            Dim M As MethodInfo = Nothing
+            If Not LispFunctions.TryGetValue(CStr(Atoms(0)), M) Then Return False
+            Dim Args As New ResultBuffer()
+            For Each A As Object In Atoms.Skip(1) : LispReader.AddAtom(Args, A) : Next
+            Dim Ret As Object = Nothing
+            Try
+                Ret = M.Invoke(Target(M), New Object() {Args})
+            Catch Ex As TargetInvocationException
+                Console.WriteLine("; error: " & Ex.InnerException.Message)
+                Return True
+            End Try
+            Console.WriteLine(LispReader.Show(Ret))
+            Return True
+        End Function
+    End Class
+
+    ''' <summary>Reads LISP atoms (strings, numbers, symbols, lists) and shows results.</summary>
+    Public Module LispReader
+        Public Function Parse(line As String) As List(Of Object)
+            Dim Pos As Integer = 0
+            Dim Res As Object = ReadItem(line, Pos)
+            Return If(TypeOf Res Is List(Of Object), DirectCast(Res, List(Of Object)), New List(Of Object))
+        End Function
+
+        Private Function ReadItem(s As String, ByRef pos As Integer) As Object
+            While pos < s.Length AndAlso Char.IsWhiteSpace(s(pos)) : pos += 1 : End While
+            If pos >= s.Length Then Return Nothing
+            If s(pos) = "("c Then
+                pos += 1
+                Dim Lst As New List(Of Object)
+                Do
+                    While pos < s.Length AndAlso Char.IsWhiteSpace(s(pos)) : pos += 1 : End While
+                    If pos >= s.Length Then Exit Do
+                    If s(pos) = ")"c Then pos += 1 : Exit Do
+                    Lst.Add(ReadItem(s, pos))
+                Loop
+                Return Lst
+            ElseIf s(pos) = """"c Then
+                Dim Sb As New Text.StringBuilder()
+                pos += 1
+                While pos < s.Length AndAlso s(pos) <> """"c
+                    If s(pos) = "\"c AndAlso pos + 1 < s.Length Then pos += 1
+                    Sb.Append(s(pos)) : pos += 1
+                End While
+                pos += 1
+                Return New LispString(Sb.ToString())
+            Else
+                Dim St As Integer = pos
+                While pos < s.Length AndAlso Not Char.IsWhiteSpace(s(pos)) AndAlso s(pos) <> "("c AndAlso s(pos) <> ")"c : pos += 1 : End While
+                Dim Tok As String = s.Substring(St, pos - St)
+                Dim I As Integer, D As Double
+                If Integer.TryParse(Tok, Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, I) Then Return I
+                If Double.TryParse(Tok, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, D) Then Return D
+                Return Tok
+            End If
+        End Function
+
+        Public Class LispString
+            Public ReadOnly Text As String
+            Public Sub New(t As String)
+                Text = t
+            End Sub
+        End Class
+
+        Friend Sub AddAtom(rb As ResultBuffer, atom As Object)
+            If TypeOf atom Is LispString Then
+                rb.Add(New TypedValue(LispDataType.Text, DirectCast(atom, LispString).Text))
+            ElseIf TypeOf atom Is Integer Then
+                rb.Add(New TypedValue(LispDataType.Int32, atom))
+            ElseIf TypeOf atom Is Double Then
+                rb.Add(New TypedValue(LispDataType.[Double], atom))
+            ElseIf TypeOf atom Is List(Of Object) Then
+                Dim Lst As List(Of Object) = DirectCast(atom, List(Of Object))
+                If Lst.Count >= 2 AndAlso Lst.Count <= 3 AndAlso Lst.All(Function(A) TypeOf A Is Integer OrElse TypeOf A Is Double) Then
+                    Dim V = Lst.Select(Function(A) CDbl(A)).ToList()
+                    rb.Add(New TypedValue(LispDataType.Point3d, New Point3d(V(0), V(1), If(V.Count > 2, V(2), 0))))
+                Else
+                    rb.Add(New TypedValue(LispDataType.ListBegin))
+                    For Each A In Lst : AddAtom(rb, A) : Next
+                    rb.Add(New TypedValue(LispDataType.ListEnd))
+                End If
+            ElseIf CStr(atom).Equals("nil", StringComparison.OrdinalIgnoreCase) Then
+                rb.Add(New TypedValue(LispDataType.Nil))
+            ElseIf CStr(atom).Equals("T", StringComparison.OrdinalIgnoreCase) Then
+                rb.Add(New TypedValue(LispDataType.T_atom))
+            Else
+                rb.Add(New TypedValue(LispDataType.Text, CStr(atom)))
+            End If
+        End Sub
+
+        Friend Function Show(value As Object) As String
+            If value Is Nothing Then Return "nil"
+            If TypeOf value Is Boolean Then Return If(CBool(value), "T", "nil")
+            If TypeOf value Is String Then Return """" & CStr(value) & """"
+            If TypeOf value Is Double Then Return Fmt(CDbl(value))
+            If TypeOf value Is ResultBuffer Then
+                Return "(" & String.Join(" ", DirectCast(value, ResultBuffer).AsArray().Select(Function(Tv) Show(Tv.Value))) & ")"
+            End If
+            If TypeOf value Is Point3d Then
+                Dim P As Point3d = DirectCast(value, Point3d)
+                Return "(" & Fmt(P.X) & " " & Fmt(P.Y) & " " & Fmt(P.Z) & ")"
+            End If
+            Return Convert.ToString(value, Globalization.CultureInfo.InvariantCulture)
+        End Function
+    End Module
+
+    Public Module Program
+        Public Function Main(args As String()) As Integer
+            If args.Length < 1 Then
+                Console.WriteLine("Usage: CadHost.exe path/to/PlugIn.dll")
+                Return 2
+            End If
+            HostIO.UseConsole = True
+            Dim Plg As New PlugIn(IO.Path.GetFullPath(args(0)))
+            Do
+                Console.Write(vbLf & "Command: ")
+                Dim Inp As String = HostIO.ReadLine()
+                If Inp Is Nothing Then Console.WriteLine() : Exit Do
+                Inp = Inp.Trim()
+                If Console.IsInputRedirected Then Console.WriteLine(Inp)
+                If Inp = "" Then Continue Do
+                If Inp.StartsWith("(") Then
+                    If Not Plg.RunLisp(Inp) Then Console.WriteLine("; error: no function definition: " & Inp.Trim("("c, ")"c).Split(" "c)(0).ToUpperInvariant())
+                    Continue Do
+                End If
+                Dim Nam As String = Inp.Split(" "c)(0)
+                If Nam.Equals("QUIT", StringComparison.OrdinalIgnoreCase) OrElse Nam.Equals("EXIT", StringComparison.OrdinalIgnoreCase) Then Exit Do
+                If HostCommands.Run(Nam) Then Continue Do
+                If Plg.RunCommand(Nam) Then Continue Do
+                Console.WriteLine("Unknown command """ & Nam.ToUpperInvariant() & """.")
+            Loop
+            Return 0
+        End Function
+    End Module
+
+End Namespace

@@ -4,7 +4,7 @@ Imports IntelliCAD.EditorInput
 
 Namespace IntelliCAD.ApplicationServices
 
-    Public Class CommandEventArgs
+    Partial Public Class CommandEventArgs
         Inherits EventArgs
         Public ReadOnly Property GlobalCommandName As String
         Public Sub New(name As String)
@@ -14,7 +14,7 @@ Namespace IntelliCAD.ApplicationServices
 
     Public Delegate Sub CommandEventHandler(sender As Object, e As CommandEventArgs)
 
-    Public Class DocumentCollectionEventArgs
+    Partial Public Class DocumentCollectionEventArgs
         Inherits EventArgs
         Public ReadOnly Property Document As Document
         Public Sub New(doc As Document)
@@ -25,7 +25,7 @@ Namespace IntelliCAD.ApplicationServices
     Public Delegate Sub DocumentCollectionEventHandler(sender As Object, e As DocumentCollectionEventArgs)
 
     ''' <summary>An open drawing: its database and its command line.</summary>
-    Public Class Document
+    Partial Public Class Document
         Public ReadOnly Property Database As Database
         Public ReadOnly Property Editor As Editor
         Public Property Name As String = "Drawing1.dwg"
@@ -55,7 +55,7 @@ Namespace IntelliCAD.ApplicationServices
     End Class
 
     ''' <summary>The open documents: one drawing here.</summary>
-    Public Class DocumentCollection
+    Partial Public Class DocumentCollection
         Implements IEnumerable
 
         Private ReadOnly Docs As New List(Of Document)
@@ -95,7 +95,7 @@ Namespace IntelliCAD.ApplicationServices
     End Class
 
     ''' <summary>The host application, as the files that import IntelliCAD.ApplicationServices see it.</summary>
-    Public NotInheritable Class Application
+    Partial Public NotInheritable Class Application
         Private Sub New()
         End Sub
 
@@ -119,7 +119,7 @@ End Namespace
 Namespace IntelliCAD.ApplicationServices.Core
 
     ''' <summary>The host application: documents and system variables.</summary>
-    Public NotInheritable Class Application
+    Partial Public NotInheritable Class Application
         Private Sub New()
         End Sub
 

@@ -2,7 +2,7 @@
 Namespace Teigha.DatabaseServices
 
     ''' <summary>An object of a drawing: identity, owner, erased flag and extended data.</summary>
-    Public Class DBObject
+    Partial Public Class DBObject
         Implements IDisposable
 
         Private Id As ObjectId
@@ -14,6 +14,13 @@ Namespace Teigha.DatabaseServices
 
         Protected Sub New()
         End Sub
+
+        ''' <summary>The DXF name of the object's class (RXClass.DxfName).</summary>
+        Friend Overridable ReadOnly Property DxfName As String
+            Get
+                Return Me.GetType().Name.ToUpperInvariant()
+            End Get
+        End Property
 
         Friend Sub SetIdentity(id As ObjectId, owner As ObjectId)
             Me.Id = id : Me.Owner = owner

@@ -3,7 +3,7 @@ Imports Teigha.Geometry
 
 Namespace Teigha.DatabaseServices
 
-    Public Class ObjectEventArgs
+    Partial Public Class ObjectEventArgs
         Inherits EventArgs
         Public ReadOnly Property DBObject As DBObject
         Public Sub New(obj As DBObject)

@@ -4,7 +4,7 @@ Imports Teigha.Geometry
 Namespace Teigha.DatabaseServices
 
     ''' <summary>An object drawn in a block: layer and the common display properties.</summary>
-    Public Class Entity
+    Partial Public Class Entity
         Inherits DBObject
 
         Public Property Layer As String = "0"
@@ -19,6 +19,11 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
+        ''' <summary>The group codes and values a SelectionFilter tests (0 type name, 8 layer, ...).</summary>
+        Friend Overridable Function DxfValues() As List(Of TypedValue)
+            Return New List(Of TypedValue) From {New TypedValue(DxfCode.Start, DxfName), New TypedValue(DxfCode.LayerName, Layer)}
+        End Function
+
         ''' <summary>The entity's key geometry, as the host's LIST command prints it.</summary>
         Public Overridable Function Describe() As String
             Return ""
@@ -26,14 +31,14 @@ Namespace Teigha.DatabaseServices
     End Class
 
     ''' <summary>An entity with a start and an end.</summary>
-    Public MustInherit Class Curve
+    Partial Public MustInherit Class Curve
         Inherits Entity
 
         Public MustOverride Property StartPoint As Point3d
         Public MustOverride Property EndPoint As Point3d
     End Class
 
-    Public Class Line
+    Partial Public Class Line
         Inherits Curve
 
         Private Sp As Point3d
@@ -67,6 +72,12 @@ Namespace Teigha.DatabaseServices
         Public ReadOnly Property Length As Double
             Get
                 Return Sp.DistanceTo(Ep)
+            End Get
+        End Property
+
+        Friend Overrides ReadOnly Property DxfName As String
+            Get
+                Return "LINE"
             End Get
         End Property
 

@@ -8,7 +8,7 @@ Namespace Teigha.DatabaseServices
     End Enum
 
     ''' <summary>The persistent handle of an object: a number shown in hexadecimal.</summary>
-    Public Structure Handle
+    Partial Public Structure Handle
         Public ReadOnly Value As Long
 
         Public Sub New(value As Long)
@@ -29,7 +29,7 @@ Namespace Teigha.DatabaseServices
     End Structure
 
     ''' <summary>The id of an object in a Database: its database and handle.</summary>
-    Public Structure ObjectId
+    Partial Public Structure ObjectId
         Implements IComparable(Of ObjectId)
 
         Friend ReadOnly Db As Database

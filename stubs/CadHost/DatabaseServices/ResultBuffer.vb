@@ -21,7 +21,7 @@ Namespace Teigha.DatabaseServices
     End Enum
 
     ''' <summary>A group code with its value.</summary>
-    Public Structure TypedValue
+    Partial Public Structure TypedValue
         Public ReadOnly TypeCode As Short
         Public ReadOnly Value As Object
 
@@ -39,7 +39,7 @@ Namespace Teigha.DatabaseServices
     End Structure
 
     ''' <summary>A list of typed values.</summary>
-    Public Class ResultBuffer
+    Partial Public Class ResultBuffer
         Implements IEnumerable, IDisposable
 
         Private ReadOnly Vals As New List(Of TypedValue)

@@ -2,7 +2,7 @@
 Namespace Teigha.DatabaseServices
 
     ''' <summary>A named record of a symbol table.</summary>
-    Public Class SymbolTableRecord
+    Partial Public Class SymbolTableRecord
         Inherits DBObject
 
         Public Property Name As String = ""
@@ -12,7 +12,7 @@ Namespace Teigha.DatabaseServices
     End Class
 
     ''' <summary>A table of named records, looked up by name without regard to case.</summary>
-    Public Class SymbolTable
+    Partial Public Class SymbolTable
         Inherits DBObject
         Implements IEnumerable
 
@@ -68,20 +68,20 @@ Namespace Teigha.DatabaseServices
         End Function
     End Class
 
-    Public Class BlockTable
+    Partial Public Class BlockTable
         Inherits SymbolTable
     End Class
 
-    Public Class LayerTable
+    Partial Public Class LayerTable
         Inherits SymbolTable
     End Class
 
-    Public Class LayerTableRecord
+    Partial Public Class LayerTableRecord
         Inherits SymbolTableRecord
     End Class
 
     ''' <summary>A block definition; model space and paper space are blocks too. It owns its entities.</summary>
-    Public Class BlockTableRecord
+    Partial Public Class BlockTableRecord
         Inherits SymbolTableRecord
         Implements IEnumerable
 

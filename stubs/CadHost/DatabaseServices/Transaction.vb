@@ -6,7 +6,7 @@ Namespace Teigha.DatabaseServices
     ''' Commit keeps the changes (an inner transaction hands its records to the outer one);
     ''' Abort, or Dispose without Commit, puts everything back.
     ''' </summary>
-    Public Class Transaction
+    Partial Public Class Transaction
         Implements IDisposable
 
         Private ReadOnly Mgr As TransactionManager
@@ -82,7 +82,7 @@ Namespace Teigha.DatabaseServices
     End Class
 
     ''' <summary>The stack of open transactions of one database.</summary>
-    Public Class TransactionManager
+    Partial Public Class TransactionManager
         Private ReadOnly Stack As New List(Of Transaction)
         Friend ReadOnly Database As Database
 

@@ -14,7 +14,7 @@ Namespace IntelliCAD.EditorInput
         OK = 5100
     End Enum
 
-    Public Class PromptOptions
+    Partial Public Class PromptOptions
         Public Property Message As String = ""
 
         Public Sub New(message As String)
@@ -22,7 +22,7 @@ Namespace IntelliCAD.EditorInput
         End Sub
     End Class
 
-    Public Class PromptPointOptions
+    Partial Public Class PromptPointOptions
         Inherits PromptOptions
 
         Public Sub New(message As String)
@@ -30,7 +30,7 @@ Namespace IntelliCAD.EditorInput
         End Sub
     End Class
 
-    Public Class PromptResult
+    Partial Public Class PromptResult
         Public ReadOnly Property Status As PromptStatus
         Public ReadOnly Property StringResult As String
 
@@ -39,7 +39,7 @@ Namespace IntelliCAD.EditorInput
         End Sub
     End Class
 
-    Public Class PromptPointResult
+    Partial Public Class PromptPointResult
         Inherits PromptResult
 
         Public ReadOnly Property Value As Point3d
@@ -54,7 +54,7 @@ Namespace IntelliCAD.EditorInput
     ''' The command line of a document. Each prompt echoes its message and takes the next input
     ''' line (see CadHost.HostIO): an empty line is None, *Cancel* (or no more input) is Cancel.
     ''' </summary>
-    Public Class Editor
+    Partial Public Class Editor
         Public ReadOnly Property Document As Document
 
         Friend Sub New(doc As Document)

@@ -2,7 +2,7 @@
 Namespace Teigha.Geometry
 
     ''' <summary>A point in 3D space.</summary>
-    Public Structure Point3d
+    Partial Public Structure Point3d
         Public ReadOnly X As Double
         Public ReadOnly Y As Double
         Public ReadOnly Z As Double
@@ -65,7 +65,7 @@ Namespace Teigha.Geometry
     End Structure
 
     ''' <summary>A point in the plane.</summary>
-    Public Structure Point2d
+    Partial Public Structure Point2d
         Public ReadOnly X As Double
         Public ReadOnly Y As Double
 
@@ -80,7 +80,7 @@ Namespace Teigha.Geometry
     End Structure
 
     ''' <summary>A direction and length in 3D space.</summary>
-    Public Structure Vector3d
+    Partial Public Structure Vector3d
         Public ReadOnly X As Double
         Public ReadOnly Y As Double
         Public ReadOnly Z As Double
@@ -103,7 +103,7 @@ Namespace Teigha.Geometry
     End Structure
 
     ''' <summary>A 4x4 transformation matrix, row major.</summary>
-    Public Structure Matrix3d
+    Partial Public Structure Matrix3d
         Private M As Double()
 
         Public Sub New(values As Double())

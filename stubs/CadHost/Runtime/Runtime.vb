@@ -34,7 +34,7 @@ Namespace Teigha.Runtime
 
     ''' <summary>Marks a method as a command typed at the host's command line.</summary>
     <AttributeUsage(AttributeTargets.Method, AllowMultiple:=True)>
-    Public NotInheritable Class CommandMethodAttribute
+    Partial Public NotInheritable Class CommandMethodAttribute
         Inherits Attribute
 
         Public ReadOnly Property GlobalName As String
@@ -51,7 +51,7 @@ Namespace Teigha.Runtime
 
     ''' <summary>Marks a method as a LISP function: it takes a ResultBuffer of the arguments.</summary>
     <AttributeUsage(AttributeTargets.Method, AllowMultiple:=True)>
-    Public NotInheritable Class LispFunctionAttribute
+    Partial Public NotInheritable Class LispFunctionAttribute
         Inherits Attribute
 
         Public ReadOnly Property GlobalName As String
@@ -77,7 +77,7 @@ Namespace Teigha.Runtime
     End Enum
 
     ''' <summary>The host's error, carrying an ErrorStatus.</summary>
-    Public Class Exception
+    Partial Public Class Exception
         Inherits System.Exception
 
         Public ReadOnly Property ErrorStatus As ErrorStatus

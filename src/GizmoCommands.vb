@@ -243,6 +243,10 @@ Public Module AppLicense
   Public Const ModSec = &H20 'Cross-Section
   Public Const ModGeo = &H40 'GeoPic
   Public Const ModMin = &H80 'Mining Extensions
+  Public Const SurveyRoads = ModSur 'Surface commands (the Sur* commands elsewhere pass ModSur)
+  Public Const Terrain = ModBas     'Projection commands (the other coordinate commands pass ModBas)
+  Public Const Catalyst = ModSec    'Section and profile commands (the other Pro* commands pass ModSec)
+  Public Const Freeview = ModAny    'Free tier: a valid licence, no module bit
 
   Private SysChk As Boolean = False 'Has system Code been checked
   Private ChkRes As Boolean = False 'Result of code check

@@ -13,21 +13,7 @@ Imports System.Windows.Forms
 Partial Public Class MapShapeMan
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents RevGrd As System.Windows.Forms.DataGridView
-    Friend WithEvents DwgVue As System.Windows.Forms.Panel
-    Friend WithEvents RevFil As System.Windows.Forms.ToolStripComboBox
-    Friend WithEvents ExpFol As System.Windows.Forms.TextBox
-    Friend WithEvents TrnGrd As System.Windows.Forms.DataGridView
-    Friend WithEvents ExpTre As System.Windows.Forms.TreeView
-    Friend WithEvents ConMnu As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents ExpChd As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ExpChp As System.Windows.Forms.ToolStripButton
 
-    Private ExpDic As Dictionary(Of String, List(Of Teigha.DatabaseServices.ObjectId))
-    Private ExpDat As DataSet
-    Private ExpNod As TreeNode
-    Private RevDir As String
-    Private TrnSmt As String 'Translation Script
     Private Sub ExpCol_Click(sender As Object, e As EventArgs) Handles ExpCol.Click
         If ExpDic.Count > 0 Then
             Using Trn As Teigha.DatabaseServices.Transaction = ActDbs.TransactionManager.StartTransaction

@@ -12,7 +12,7 @@ Imports DotNetSupp
 ''' Command bodies for the point tools. Each one reads drawing data inside its own transaction and
 ''' reports through the active editor.
 ''' </summary>
-Public Module PntCmdUtils
+Partial Public Module PntCmdUtils
 
    ''' <summary>
    ''' Prints used and free point numbers. If the drawing has no points, the defaults below are

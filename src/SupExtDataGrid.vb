@@ -275,6 +275,7 @@ Public Module SupExtDataGrid
     ' ------------------------------------------------------------------------------------
     ' Prompt the user for the desired output mode
     ' ------------------------------------------------------------------------------------
+    <Extension()>
     Public Sub PromptOutput(ByVal PrcGrd As DataGridView)
 
         ' Initialize the keyword options
@@ -330,6 +331,7 @@ Public Module SupExtDataGrid
     ' ------------------------------------------------------------------------------------
     ' Send the grid to the browser
     ' ------------------------------------------------------------------------------------
+    <Extension()>
     Public Sub SendToBrowser(ByVal WrkGrd As DataGridView)
 
         ' If the grid is nonempty
@@ -571,6 +573,7 @@ Public Module SupExtDataGrid
     ' ------------------------------------------------------------------------------------
     ' Send the grid to the drawing
     ' ------------------------------------------------------------------------------------
+    <Extension()>
     Public Function SendToTable(ByVal WrkGrd As DataGridView) As ObjectId
 
         ' Initialize ObjectId

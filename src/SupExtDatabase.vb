@@ -86,6 +86,7 @@ Public Module SupExtDatabase
 		Next BlkFb
 	End Function
 
+	<Extension()>
 	Public Function BlockList(ByRef DatBas As Database, IncXrf As Boolean, Optional AttReq As Boolean = False) As List(Of String)
 		BlockList = New List(Of String)
 		' Candidates come from ValidBlocks, which reads ActDbs rather than DatBas.
@@ -247,6 +248,7 @@ Public Module SupExtDatabase
 		End Using
 	End Function
 
+	<Extension()>
 	Public Function LayerAdd(ByRef DatBas As Database, LayNam As String, Optional LayCol As Integer = -1) As ObjectId
 		LayerAdd = DatBas.LayerZero
 		If String.IsNullOrEmpty(LayNam) Then Exit Function
@@ -302,6 +304,7 @@ Public Module SupExtDatabase
 		End If
 	End Sub
 
+	<Extension()>
 	Public Function LayerList(ByRef DatBas As Database, IncXrf As Boolean) As List(Of String)
 		Dim OutStr As Boolean = False
 		LayerList = New List(Of String)
@@ -516,6 +519,7 @@ Public Module SupExtDatabase
 		If DelOid.IsErased = False Then DelOid.GetObject(OpenMode.ForWrite).Erase()
 	End Sub
 
+	<Extension()>
 	Public Sub ObjectErase(DatBas As Database, DelLst As List(Of ObjectId))
 		For Each TmpOid As ObjectId In DelLst
 			If TmpOid.IsErased = False Then TmpOid.GetObject(OpenMode.ForWrite).Erase()
@@ -583,10 +587,12 @@ Public Module SupExtDatabase
 		Return SymbolUtilityServices.GetBlockModelSpaceId(DatBas)
 	End Function
 
+	<Extension()>
 	Public Function ModelSpace(DatBas As Database, OpnMod As OpenMode) As BlockTableRecord
 		Return DirectCast(SymbolUtilityServices.GetBlockModelSpaceId(DatBas).GetObject(OpnMod), BlockTableRecord)
 	End Function
 
+	<Extension()>
 	Public Function RegAppAdd(ByRef DatBas As Database, AppNam As String) As ObjectId
 		RegAppAdd = ObjectId.Null
 		Dim TrnMgr As Transaction = DatBas.TransactionManager.TopTransaction

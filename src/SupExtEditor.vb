@@ -166,6 +166,7 @@ Public Module SupExtEditor
     ''' <param name="CurEdt">The Active Editor Object</param>
     ''' <returns>String where the current Dwg originated</returns>
     ''' <remarks>Returns between Quotes</remarks>
+    <Extension()>
     Public Function DwgPath(ByVal CurEdt As Editor) As String
         Return Application.GetSystemVariable("DWGPREFIX")
     End Function
@@ -317,6 +318,7 @@ Public Module SupExtEditor
     ''' <param name="CurEdt">The Active Editor Object</param>
     ''' <returns>Array of Points describing the current window extents of the active window</returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function CurrWindow(ByVal CurEdt As Editor) As List(Of Point3d)
 
         Dim RetPnts As New List(Of Point3d) 'Corners of Current Window
@@ -342,6 +344,7 @@ Public Module SupExtEditor
     ''' <summary> Returns if the screen background is with a darker color </summary>
     ''' <param name="CurEdt">The Active Editor Object</param>
     ''' <returns>Boolean True indicates a dark background screen color</returns>
+    <Extension()>
     Public Function DarkTheme(ByVal CurEdt As Editor) As Boolean
 
         'Numbers are subjective
@@ -364,6 +367,7 @@ Public Module SupExtEditor
     ''' Unit measurement with the current drawing template </summary>
     ''' <param name="CurEdt">The Active Editor Object</param>
     ''' <returns>Integer the number of decimals in the Units display of the Icad</returns>
+    <Extension()>
     Public Function Decimals(ByVal CurEdt As Editor) As Integer
 
         Return Application.GetSystemVariable("LUPREC")
@@ -489,6 +493,7 @@ Public Module SupExtEditor
     ''' <param name="MrkPnt">Location the arrow marker will be drawn</param>
     ''' <param name="ForAzi">Azimuth the arrow will be pointed toward</param>
     ''' <param name="NumPix">The number of pixels for the marker to be drawn</param>
+    <Extension()>
     Public Sub DrawArrow(ByVal CurEdt As Editor,
                          ByVal MrkPnt As Point3d, ByVal ForAzi As Double, ByVal NumPix As Integer)
 
@@ -534,6 +539,7 @@ Public Module SupExtEditor
 
     ''' <summary> Clears all objects in the draw Markers Collection </summary>
     ''' <param name="CurEdt">The Active Editor Object</param>
+    <Extension()>
     Public Sub DrawClear(ByVal CurEdt As Editor)
 
         ' With no markers, the existing collection is kept as it is.
@@ -567,6 +573,7 @@ Public Module SupExtEditor
     ''' <param name="MrkPnt">Location the dot marker will be drawn</param>
     ''' <param name="NumPix">The number of pixels for the marker to be drawn</param>
     ''' <remarks></remarks>
+    <Extension()>
     Public Sub DrawDot(ByVal CurEdt As Editor,
                        ByVal MrkPnt As Point3d, ByVal NumPix As Integer)
 
@@ -594,6 +601,7 @@ Public Module SupExtEditor
     ''' <param name="BegPnt">The begin point for the line segment</param>
     ''' <param name="EndPnt">The end point for the line segment</param>
     ''' <param name="DrwCol">Draw Color for the Line</param>
+    <Extension()>
     Public Sub DrawLine(ByVal CurEdt As Editor,
                          ByVal BegPnt As Point3d, ByVal EndPnt As Point3d,
                          Optional ByVal DrwCol As Integer = 7)
@@ -651,6 +659,7 @@ Public Module SupExtEditor
     ''' <param name="MrkPnt">Location the arrow marker will be drawn</param>
     ''' <param name="ForAzi">Azimuth the arrow will be pointed toward</param>
     ''' <param name="NumPix">The number of pixels for the marker to be drawn</param>
+    <Extension()>
     Public Sub DrawPointer(ByVal CurEdt As Editor,
                            ByVal MrkPnt As Point3d, ByVal ForAzi As Double, ByVal NumPix As Integer)
 
@@ -1412,6 +1421,7 @@ Public Module SupExtEditor
     ''' <param name="CurEdt">The Active Editor Object</param>
     ''' <param name="Prompt">The string to be sent to the screen </param>
     ''' <param name="EndRet">Boolean assigned if a Return [Enter] should be sent at the end of the string </param>
+    <Extension()>
     Public Sub EchoString(ByVal CurEdt As Editor, ByVal Prompt As String, Optional ByVal EndRet As Boolean = True)
 
         ' WriteMessage needs an open document's editor, so with no drawing open the text is
@@ -1451,6 +1461,7 @@ Public Module SupExtEditor
 
     ''' <summary> Returns the extents for the Current View Extents </summary>
     ''' <param name="CurEdt">The Active Editor Object</param>
+    <Extension()>
     Public Function Extents(ByVal CurEdt As Editor) As Extents3d
 
         Return SupExtPoint3d.Extents(CurrWindow(ActEdt))
@@ -1464,6 +1475,7 @@ Public Module SupExtEditor
     ''' <param name="FltStr">String that provides filter capability</param>
     ''' <returns>Dictionary of Objects List Along Fence</returns>
     ''' <remarks>Filter expression is upper case with wildcard capability provided by Icad SDK</remarks>
+    <Extension()>
     Public Function FencePoints(ByVal CurEdt As Editor, ByVal BegPnt As Point3d, ByVal EndPnt As Point3d, Optional ByVal FltStr As String = "*") As Dictionary(Of Point3d, ObjectId)
 
         Dim FndDic As New Dictionary(Of Point3d, ObjectId)
@@ -1664,6 +1676,7 @@ Public Module SupExtEditor
     ''' <param name="CurEdt">The Active Editor Object</param>
     ''' <param name="FrmObj">The form to be hidden</param>
     ''' <param name="UseInt">Boolean value to use user interaction object</param>
+    <Extension()>
     Public Sub FormHide(ByVal CurEdt As Editor, ByVal FrmObj As Windows.Forms.Form, Optional ByVal UseInt As Boolean = False)
 
         FrmObj.Visible = False
@@ -1679,6 +1692,7 @@ Public Module SupExtEditor
     ''' <param name="CurEdt">The Active Editor Object</param>
     ''' <param name="FrmObj">The form to be shown</param>
     ''' <param name="UseInt">Boolean value to use user interaction object</param>
+    <Extension()>
     Public Sub FormShow(ByVal CurEdt As Editor, ByVal FrmObj As Windows.Forms.Form, Optional ByVal UseInt As Boolean = False)
 
         FrmObj.Visible = True
@@ -1693,6 +1707,7 @@ Public Module SupExtEditor
     ''' <param name="CurEdt">The Active Editor Object</param>
     ''' <returns>String of the path and name</returns>
     ''' <remarks>Returns between Quotes</remarks>
+    <Extension()>
     Public Function FullName(ByVal CurEdt As Editor) As String
 
         Return Application.GetSystemVariable("DWGPREFIX") & Application.GetSystemVariable("DWGNAME")
@@ -2061,6 +2076,7 @@ Public Module SupExtEditor
 
     ''' <summary> Sets the command help system when new items are installed for each command or topic key </summary>
     ''' <param name="CurEdt">The Active Editor Object</param>
+    <Extension()>
     Public Sub SetCommandHelp(ByVal CurEdt As Editor, Optional ByVal TopStr As String = "")
 
         ' With no topic, CMDNAMES supplies the running command's name, which then serves as both
@@ -2077,6 +2093,7 @@ Public Module SupExtEditor
     ''' <param name="CurEdt">The Active Editor Object</param>
     ''' <param name="Topic">The Html Page that should be displayed in the ActiveX control</param>
     ''' <remarks></remarks>
+    <Extension()>
     Public Sub ShowHelp(ByVal CurEdt As Editor, ByVal Topic As String)
 
         ' Page names lose ".htm" and any folder, so "intro.htm" opens topic "intro"; ".html" is
@@ -2529,6 +2546,7 @@ Public Module SupExtEditor
 
     End Function
 
+    <Extension()>
     Public Sub ProgressInit(ByVal CurEdt As Editor, ByVal Prompt As String, ByVal CtrQty As Long)
 
         ' One meter is shared module-wide. ProgressInit replaces any earlier meter without
@@ -2541,12 +2559,14 @@ Public Module SupExtEditor
 
     End Sub
 
+    <Extension()>
     Public Sub ProgressBump(ByVal CurEdt As Editor)
 
         AcdPrg.MeterProgress()
 
     End Sub
 
+    <Extension()>
     Public Sub ProgressStop(ByVal CurEdt As Editor)
 
         AcdPrg.Stop()
@@ -2605,6 +2625,7 @@ Public Module SupExtEditor
     ''' <summary> Initiates a command in the Icad drawing surface regeneration </summary>
     ''' <param name="CurEdt">The Active Editor Object</param>
     ''' <remarks></remarks>
+    <Extension()>
     Public Sub Redraw(ByVal CurEdt As Editor, Optional ByVal Name() As Long = Nothing, Optional ByVal Mode As Integer = 1)
 
         IntelliCAD.Internal.Enviroments.ExecuteLISPExpression("(redraw)")
@@ -2792,6 +2813,7 @@ Public Module SupExtEditor
     ''' <summary> Used to set a a status bar based on any string value that is provided in this method </summary>
     ''' <param name="CurEdt">The Active Editor Object</param>
     ''' <param name="StrVal">The string value to be sent</param>
+    <Extension()>
     Public Sub SetStatus(ByVal CurEdt As Editor, Optional ByVal StrVal As String = "")
 
         ' The MODEMACRO text shows in the status bar, and an empty string clears it.
@@ -3090,6 +3112,7 @@ Public Module SupExtEditor
     ''' <param name="CurEdt">The Active Editor Object</param>
     ''' <param name="CenPnt">The Center point for the window to be zoomed to</param>
     ''' <param name="SclFac">The scale factor to be used for re-centering the view window</param>
+    <Extension()>
     Public Sub ZoomCenter(ByVal CurEdt As Editor, ByVal CenPnt As Point3d, Optional ByVal SclFac As Double = 0)
 
         If SclFac = 0 Then SclFac = Application.GetSystemVariable("VIEWSIZE")
@@ -3127,6 +3150,7 @@ Public Module SupExtEditor
     ''' <param name="CorPt1">The first corner point of the new view window</param>
     ''' <param name="CorPt2">The second corner point of the new view window</param>
     ''' <param name="PadPer">The padding percentage for the window</param>
+    <Extension()>
     Public Sub ZoomWindow(ByVal CurEdt As Editor, ByVal CorPt1 As Point3d, ByVal CorPt2 As Point3d, Optional ByVal PadPer As Single = 0)
 
         Dim MovExt As New Extents3d

@@ -102,6 +102,7 @@ Public Module SupExtHatch
 	''' </summary>
 	''' <param name="HatObj">Tratteggio da analizzare</param>
 	''' <returns>Lista delle coppie di Polilinee con codice di </returns>
+	<Extension()>
 	Public Function ToPolylines(HatObj As Hatch) As List(Of KeyValuePair(Of String, Polyline))
         ' These polylines are not added to the database; the caller owns them. Key "O" marks loops
         ' whose type includes External, and "I" marks all others.
@@ -180,6 +181,7 @@ Public Module SupExtHatch
 	''' </summary>
 	''' <param name="HatObj">Tratteggio da analizzare</param>
 	''' <returns>Lista delle coppie di Polilinee con codice di </returns>
+	<Extension()>
 	Public Function ToSegments(HatObj As Hatch) As List(Of Segment)
 		Dim HatSegLst As New List(Of Segment)
 

@@ -35,6 +35,7 @@ Public Module SupExtMath
         AngleInt = ArcCosine(CosVal).ToDegrees
     End Function
     '------------------------------------------------------------------
+    <Extension()>
     Public Function AngleMath(BegPnt As Point3d, EndPnt As Point3d) As Double
         Dim Angle As Double
 
@@ -79,6 +80,7 @@ Public Module SupExtMath
         AngleMath = Angle
     End Function
     '------------------------------------------------------------------
+    <Extension()>
     Public Function Azimuth(Point1 As Point3d, Point2 As Point3d) As Double
         Dim Dx, Dy As Double
         Dim Azi As Double = 0.0
@@ -119,6 +121,7 @@ Public Module SupExtMath
         AzimuthMiddle = MidAzi
     End Function
     '------------------------------------------------------------------
+    <Extension()>
     Public Function Distance(Point1 As Point3d, Point2 As Point3d, Optional Use3D As Boolean = False) As Double
         Dim Dx, Dy As Double
 
@@ -264,6 +267,7 @@ Public Module SupExtMath
         Return PolFlg
     End Function
     '------------------------------------------------------------------
+    <Extension()>
     Public Function PntIntDirDir(BasPt1 As Point3d, PrjPt1 As Point3d, BasPt2 As Point3d, PrjPt2 As Point3d, ByRef RetPnt As Point3d) As Integer
 
         Dim IntTyp As Integer = 0
@@ -399,6 +403,7 @@ Public Module SupExtMath
 
     End Function
     '------------------------------------------------------------------
+    <Extension()>
     Public Function PntPolar(BegPnt As Point3d, UseAzi As Double, UseDis As Double, Optional SetElv As Double = -Double.MaxValue) As Point3d
         Dim PntX As Double
         Dim PntY As Double

@@ -6,6 +6,7 @@ Public Module SupExtObjectId
   ''' <summary>
   ''' Strips the parentheses from the id text, so only the number remains.
   ''' </summary>
+  <Extension()>
   Public Function AsString(ByVal PrcOid As ObjectId) As String
     Return PrcOid.ToString.Replace("(", "").Replace(")", "")
   End Function
@@ -32,6 +33,7 @@ Public Module SupExtObjectId
     Return New ObjectId() {PrcOid}
   End Function
 
+  <Extension()>
   Public Function ToCollection(ByVal PrcOid As ObjectId) As ObjectIdCollection
     Return New ObjectIdCollection(New ObjectId() {PrcOid})
   End Function
@@ -91,6 +93,7 @@ Public Module SupExtObjectId
   ''' <summary>
   ''' Contains is a linear search, so building a list this way grows quadratically.
   ''' </summary>
+  <Extension()>
   Public Sub CheckAdd(ByVal ChkLst As List(Of ObjectId), ByVal AddOid As ObjectId)
     If Not ChkLst.Contains(AddOid) Then
       ChkLst.Add(AddOid)
@@ -197,6 +200,7 @@ Public Module SupExtObjectId
     End If
   End Function
 
+  <Extension()>
   Public Function ToCollection(ByVal ChkLst As List(Of ObjectId)) As ObjectIdCollection
     If ChkLst.Count > 0 Then
       Return New ObjectIdCollection(ChkLst.ToArray)

@@ -6,6 +6,7 @@ Public Module SupExtPntCollection
   ''' <summary>
   ''' An empty list gives an empty collection from the parameterless constructor.
   ''' </summary>
+  <Extension()>
   Public Function ToCollection(ByVal ChkLst As List(Of Point3d)) As Point3dCollection
     If ChkLst.Count > 0 Then
       Return New Point3dCollection(ChkLst.ToArray)
@@ -29,6 +30,7 @@ Public Module SupExtPntCollection
     Return New List(Of Point2d)(ChkCol.ToArray)
   End Function
 
+  <Extension()>
   Public Function ToList3D(ByVal ChkCol As Point3dCollection) As List(Of Point3d)
     Dim RetLst As New List(Of Point3d)
     For Each ChkPnt As Point3d In ChkCol

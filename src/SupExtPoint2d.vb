@@ -18,6 +18,7 @@ Public Module SupExtPoint2d
         Rounded = New Point2d(TmpX, TmpY) 'fix for reported values in _E notation, esp. from Intersections
     End Function
 
+    <Extension()>
     Public Function To3D(ByVal CnvPnt As Point2d) As Point3d
 		Return New Point3d(CnvPnt.X, CnvPnt.Y, 0.0)
 	End Function

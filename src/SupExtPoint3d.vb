@@ -65,6 +65,7 @@ Public Module SupExtPoint3d
     ''' <param name="Use3D"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function DistanceTo(ByVal PriPnt As Point3d, ByVal SecPnt As Point3d, ByVal Use3D As Boolean) As Double
 
         Dim rntVal As Double = 0.0
@@ -121,6 +122,7 @@ Public Module SupExtPoint3d
     ''' <param name="NewElv"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function Flattened(ByVal OrgPnt As Point3d, Optional ByVal NewElv As Double = 0) As Point3d
 
         Return New Point3d(OrgPnt.X, OrgPnt.Y, NewElv)
@@ -150,6 +152,7 @@ Public Module SupExtPoint3d
     ''' <param name="SecPnt"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function HalfWayTo(ByVal PriPnt As Point3d, ByVal SecPnt As Point3d) As Point3d
 
         'Calculate the distance between the points and not use the 3rd dimension.
@@ -166,6 +169,7 @@ Public Module SupExtPoint3d
     ''' <param name="WrkPnt"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function IsValid(ByVal WrkPnt As Point3d) As Boolean
 
         IsValid = False
@@ -340,6 +344,7 @@ Public Module SupExtPoint3d
     ''' <param name="SclFac"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function ScaleBy(ByVal PrcPnt As Point3d, ByVal BasPnt As Point3d, ByVal SclFac As Scale3d) As Point3d
 
         'Get the distance away from the base point
@@ -379,6 +384,7 @@ Public Module SupExtPoint3d
     ''' <param name="WrkPnt"></param>
     ''' <param name="NewElv"></param>
     ''' <remarks></remarks>
+    <Extension()>
     Public Sub SetElevAbsolute(ByRef WrkPnt As Point3d, ByVal NewElv As Double)
 
         WrkPnt = New Point3d(WrkPnt.X, WrkPnt.Y, NewElv)
@@ -392,6 +398,7 @@ Public Module SupExtPoint3d
     ''' <param name="PriPnt"></param>
     ''' <param name="SecPnt"></param>
     ''' <remarks></remarks>
+    <Extension()>
     Public Sub SetElevOnGrade(ByRef WrkPnt As Point3d, ByVal PriPnt As Point3d, ByVal SecPnt As Point3d)
 
         Dim chgElv As Double = SecPnt.Z - PriPnt.Z
@@ -478,6 +485,7 @@ Public Module SupExtPoint3d
     ''' <param name="OfsDis"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function West(ByVal PriPnt As Point3d, ByVal OfsDis As Double) As Point3d
 
         Return New Point3d(PriPnt.X - OfsDis, PriPnt.Y, PriPnt.Z)
@@ -491,6 +499,7 @@ Public Module SupExtPoint3d
     ''' <param name="OfsDis"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function East(ByVal PriPnt As Point3d, ByVal OfsDis As Double) As Point3d
 
         Return New Point3d(PriPnt.X + OfsDis, PriPnt.Y, PriPnt.Z)
@@ -504,6 +513,7 @@ Public Module SupExtPoint3d
     ''' <param name="OfsDis"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function North(ByVal PriPnt As Point3d, ByVal OfsDis As Double) As Point3d
 
         Return New Point3d(PriPnt.X, PriPnt.Y + OfsDis, PriPnt.Z)
@@ -517,6 +527,7 @@ Public Module SupExtPoint3d
     ''' <param name="OfsDis"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function South(ByVal PriPnt As Point3d, ByVal OfsDis As Double) As Point3d
 
         Return New Point3d(PriPnt.X, PriPnt.Y - OfsDis, PriPnt.Z)
@@ -530,6 +541,7 @@ Public Module SupExtPoint3d
     ''' <param name="OfsDis"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function Up(ByVal PriPnt As Point3d, ByVal OfsDis As Double) As Point3d
 
         Return New Point3d(PriPnt.X, PriPnt.Y, PriPnt.Z + OfsDis)
@@ -543,6 +555,7 @@ Public Module SupExtPoint3d
     ''' <param name="OfsDis"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function Down(ByVal PriPnt As Point3d, ByVal OfsDis As Double) As Point3d
 
         Return New Point3d(PriPnt.X, PriPnt.Y, PriPnt.Z - OfsDis)
@@ -556,6 +569,7 @@ Public Module SupExtPoint3d
     ''' <param name="SecPnt"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function SlopeTo(ByVal PriPnt As Point3d, ByVal SecPnt As Point3d) As Double
 
         'Set the initial value to zero
@@ -579,6 +593,7 @@ Public Module SupExtPoint3d
     ''' <param name="CnvPnt"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function To2D(ByVal CnvPnt As Point3d) As Point2d
 
         Return New Point2d(CnvPnt.X, CnvPnt.Y)
@@ -592,6 +607,7 @@ Public Module SupExtPoint3d
     ''' <param name="FmtStr"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function ToStringXY(ByVal CnvPnt As Point3d, Optional FmtStr As String = "") As String
 
         ' An empty FmtStr gives default formatting. Output follows the current culture, so a
@@ -607,6 +623,7 @@ Public Module SupExtPoint3d
     ''' <param name="FmtStr"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function ToStringXYZ(ByVal CnvPnt As Point3d, Optional FmtStr As String = "") As String
 
         Return CnvPnt.X.ToString(FmtStr) & "," & CnvPnt.Y.ToString(FmtStr) & "," & CnvPnt.Z.ToString(FmtStr)
@@ -619,6 +636,7 @@ Public Module SupExtPoint3d
     ''' <param name="CnvPnt"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function ToStringYX(ByVal CnvPnt As Point3d) As String
 
         ' Y comes first in the output.
@@ -994,6 +1012,7 @@ Public Module SupExtPoint3d
     ''' <param name="ErrDis"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function Closed(ByVal ChkLst As List(Of Point3d), ByVal SetCls As Boolean, Optional ByVal ErrDis As Double = 0.00000001) As List(Of Point3d)
 
         Dim useLst As New List(Of Point3d)(ChkLst.ToArray)
@@ -1058,6 +1077,7 @@ Public Module SupExtPoint3d
     ''' <param name="WrkLst"></param>
     ''' <param name="ChkPnt"></param>
     ''' <remarks></remarks>
+    <Extension()>
     Public Sub CheckAdd(ByRef WrkLst As List(Of Point3d), ByVal ChkPnt As Point3d)
 
         ' The duplicate test is Point3d equality, with no fuzz value of its own.
@@ -1073,6 +1093,7 @@ Public Module SupExtPoint3d
     ''' <param name="PntLst"></param>
     ''' <returns>Returns true if the points are clockwise and false if counterclockwise</returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function Clockwise(ByVal PntLst As List(Of Point3d)) As Boolean
 
         'Initialize return value
@@ -1191,6 +1212,7 @@ Public Module SupExtPoint3d
     ''' <param name="PntLst"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function Distances(ByRef PntLst As List(Of Point3d)) As List(Of Double)
 
         Dim useVal As Double = 0.0
@@ -1246,6 +1268,7 @@ Public Module SupExtPoint3d
     ''' crosses only the left edge once, so the point is enclosed. Works for open or closed rings,
     ''' since lstVer starts at the last vertex.
     ''' </summary>
+    <Extension()>
     Public Function Encloses(ByVal BndPts As List(Of Point3d), ByVal ChkPnt As Point3d) As Boolean
 
         Encloses = False
@@ -1374,6 +1397,7 @@ Public Module SupExtPoint3d
     ''' <param name="ChkLst"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function Extents(ByVal ChkLst As List(Of Point3d)) As Extents3d
 
         Extents = New Extents3d
@@ -1402,6 +1426,7 @@ Public Module SupExtPoint3d
     ''' <param name="ChkPts"></param>
     ''' <param name="NewElv"></param>
     ''' <remarks></remarks>
+    <Extension()>
     Public Sub Flatten(ByRef ChkPts As List(Of Point3d), Optional NewElv As Double = 0)
 
         Dim useLst As New List(Of Point3d)
@@ -1813,6 +1838,7 @@ Public Module SupExtPoint3d
     ''' <param name="ChkLst"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function IsClosed(ByVal ChkLst As List(Of Point3d)) As Boolean
 
         ' Compared in plan within 1e-8. An empty list throws.
@@ -1827,6 +1853,7 @@ Public Module SupExtPoint3d
     ''' <param name="RndDec"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function IsFlat(ByVal ChkLst As List(Of Point3d), Optional ByVal RndDec As Integer = -1) As Boolean
 
         IsFlat = True
@@ -1919,6 +1946,7 @@ Public Module SupExtPoint3d
     ''' <param name="SlpDis"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function Length(ByVal ChkLst As List(Of Point3d), Optional ByVal SlpDis As Boolean = False) As Double
 
         Dim totVal As Double = 0
@@ -2394,6 +2422,7 @@ Public Module SupExtPoint3d
     ''' <param name="OrgPts"></param>
     ''' <param name="NeaOrg"></param>
     ''' <remarks></remarks>
+    <Extension()>
     Public Sub SortByDist(ByRef OrgPts As List(Of Point3d), ByVal NeaOrg As Point3d)
 
         Dim calLst As New List(Of Point3d)
@@ -2550,6 +2579,7 @@ Public Module SupExtPoint3d
     ''' <param name="PntLst"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
+    <Extension()>
     Public Function ToPolyline(ByVal PntLst As List(Of Point3d)) As Entity
 
         Dim retPln As Entity

@@ -48,6 +48,7 @@ Public Module SupExtPolyline
         Return 0
     End Function
 
+    <Extension()>
     Public Sub GetData(PlnObj As Polyline, ByRef PntLst As List(Of Point3d),
                        ByRef BulLst As List(Of Double))
         PntLst = New List(Of Point3d)

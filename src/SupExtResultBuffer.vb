@@ -32,6 +32,7 @@ Public Module SupExtResultBuffer
         Next
     End Function
 
+    <Extension()>
     Public Function HandleEquals(ByVal TypVal As TypedValue, ByVal CmpOid As ObjectId) As Boolean
         ' Any type code other than a handle gives False.
         HandleEquals = If(TypVal.TypeCode = DxfCode.ExtendedDataHandle, IIf(CType(TypVal.Value, Handle) = CmpOid.Handle, True, False), False)

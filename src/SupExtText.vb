@@ -140,6 +140,7 @@ Public Module SupExtText
       Next
     End If
   End Function
+  <Extension()>
   Public Function ToPolylines(ByVal MtxObj As Teigha.DatabaseServices.MText) As List(Of Teigha.DatabaseServices.Polyline)
     'Purpose : Convert MTEXT to POLYLINE's
     ToPolylines = New List(Of Teigha.DatabaseServices.Polyline)
@@ -202,6 +203,7 @@ Public Module SupExtText
     ' The boundary comes from a temporary MText that is never added to the database.
     Return Boundary(ToMtext(TxtObj))
   End Function
+  <Extension()>
   Public Function ToMtext(ByVal TxtObj As Teigha.DatabaseServices.DBText) As Teigha.DatabaseServices.MText
     'Purpose : Convert TEXT to MTEXT
     ToMtext = New Teigha.DatabaseServices.MText

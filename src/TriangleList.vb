@@ -142,6 +142,7 @@ Public Module TriangleList
     ''' <summary>
     ''' Uses the same shared-segment test as FindAllNeighbors, for a single triangle.
     ''' </summary>
+    <Extension()>
     Public Function FindNeighbors(TriLst As List(Of Triangle), PriInd As Integer) As List(Of Integer)
         FindNeighbors = New List(Of Integer)
         Dim PriSgs As List(Of Segment) = TriLst(PriInd).Segments
@@ -168,6 +169,7 @@ Public Module TriangleList
     ''' Returns -1 when no triangle encloses the point, otherwise the first enclosing index in list
     ''' order.
     ''' </summary>
+    <Extension()>
     Public Function FindTriangleAt(TriLst As List(Of Triangle), EncPnt As Point3d) As Integer
         FindTriangleAt = -1
         For I As Integer = 0 To TriLst.Count - 1

@@ -8,6 +8,7 @@ Public Module Vertex3dList
 	''' removing its circular segment area. Needs at least one vertex, because the unsigned loop
 	''' bound cannot hold -1.
 	''' </summary>
+	<Extension()>
 	Public Function Area(VtxLst As List(Of Vertex3d)) As Double
 		Dim Result As Double = 0
 
@@ -74,6 +75,7 @@ Public Module Vertex3dList
 		Return SupExtMath.PntEqual(VtxLst(VtxLst.Count - 1).Point, VtxLst(0).Point, True, 0.00000001)
 	End Function
 
+	<Extension()>
 	Public Function Elevations(VtxLst As List(Of Vertex3d)) As List(Of Double)
 		Dim Result As New List(Of Double)
 		For Each VtxVal As Vertex3d In VtxLst
@@ -172,6 +174,7 @@ Public Module Vertex3dList
 	''' <summary>
 	''' Open length only. There is no closing segment, and the last vertex's bulge is unused.
 	''' </summary>
+	<Extension()>
 	Public Function Length(VtxLst As List(Of Vertex3d)) As Double
 		Dim Result As Double = 0
 		For VtxIdx As UInteger = 0 To VtxLst.Count - 2
@@ -190,6 +193,7 @@ Public Module Vertex3dList
 		Return (Result)
 	End Function
 
+	<Extension()>
 	Public Function Points(VtxLst As List(Of Vertex3d)) As List(Of Point3d)
 		Dim Result As New List(Of Point3d)
 		For Each VtxVal As Vertex3d In VtxLst

@@ -16,6 +16,15 @@ Module ComPipes
   ''' This is the registered app name on every 3D pipe and structure. Remove3D selects by it.
   ''' </summary>
   Const PipThrSig = "DSMW_PIPE3D"
+  ''' <summary>
+  ''' How PipeAdd3D and StructureAdd3D draw the 3D object: an extruded solid, or a circle with
+  ''' thickness (the "Thickness" answer of PipCmdUtils).
+  ''' </summary>
+  Public Enum Draw3dMode
+    UseSol
+    UseCir
+    UseThk = UseCir
+  End Enum
 
   Function NetworkAdd(ByVal NetNam As String) As TD.ObjectId
 

@@ -7,6 +7,8 @@ Imports System.Windows.Forms
 
 Partial Module FigCmdUtils
 
+    Private Const MDS As String = "DS> " 'Prompt prefix
+
 #Region "Vertex Commands"
 
     ' Version.Build = 126 Za Vertex Insert

@@ -23,6 +23,7 @@ Imports Autodesk.AutoCAD.BoundaryRepresentation
 
 Partial Module FigCmdUtils
 
+    Private Const nl As String = vbLf 'Prompt line start
 
     Public Sub VertexFillet()
 

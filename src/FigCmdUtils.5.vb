@@ -16,6 +16,15 @@ Imports TorneTix.SupExtPoint3d
 
 Partial Friend Module FigCmdUtils
 
+    ''' <summary>
+    ''' Columns of the grade report grid (Grade, Report method).
+    ''' </summary>
+    Private Enum ColIndex
+        Station = 0
+        Elevation = 1
+        Comment = 8
+    End Enum
+
     Sub Grade()
         SetCommandHelp(ActEdt(), "")
         Dim FigPrompt As New PromptEntityOptions(vbLf & "DS> Select Figure: ")

@@ -143,3 +143,28 @@ Friend Class DesSrcCls
     Return True
   End Function
 End Class
+
+''' <summary>
+''' DesSrc is stored as its index in this list, so Full is 0 and Raw is 1.
+''' </summary>
+Friend Enum DesSource
+  Full = 0
+  Raw = 1
+End Enum
+
+''' <summary>
+''' The same pattern for RawStr, whose index is stored as RawOpt: 1 copies to the clipboard, 2 saves a file.
+''' </summary>
+Friend Class RawOptCls
+  Inherits System.ComponentModel.StringConverter
+  Private _RawOptArr() As String = New String() {"Nothing", "Clipboard", "Save File"}
+  Public Overloads Overrides Function GetStandardValues(ByVal context As ITypeDescriptorContext) As TypeConverter.StandardValuesCollection
+    Return New TypeConverter.StandardValuesCollection(_RawOptArr)
+  End Function
+  Public Overloads Overrides Function GetStandardValuesSupported(ByVal context As ITypeDescriptorContext) As Boolean
+    Return True
+  End Function
+  Public Overloads Overrides Function GetStandardValuesExclusive(ByVal context As ITypeDescriptorContext) As Boolean
+    Return True
+  End Function
+End Class

@@ -15,6 +15,10 @@ Imports System.Drawing.Drawing2D
 
 Partial Public Class MapFile
 
+    Private Enum ColorIdxNumEnum
+        ByLayer = 256
+    End Enum
+
     Public Structure WorldFile
         Dim HorSiz As Double
         Dim VerRot As Double

@@ -959,6 +959,33 @@ Public Module SupExtEntity
         Return False 'if you didn't return yet then no text found!
     End Function
 
+    ''' <summary>
+    ''' The plain text of an annotation entity (the types HasText accepts), "" for any other. With
+    ''' OneLin True the line breaks become spaces, for a one-line value.
+    ''' </summary>
+    Public Function GetText(ByVal AnnEnt As Entity, ByVal OneLin As Boolean) As String
+        Dim RetStr As String = ""
+        If TypeOf (AnnEnt) Is DBText Then
+            RetStr = CType(AnnEnt, DBText).TextString 'AttributeReference inherits FROM DBText
+        ElseIf TypeOf (AnnEnt) Is Dimension Then
+            RetStr = CType(AnnEnt, Dimension).DimensionText
+        ElseIf TypeOf (AnnEnt) Is Leader Then
+            Dim AnnOid As ObjectId = CType(AnnEnt, Leader).Annotation
+            If Not AnnOid.IsNull AndAlso TypeOf (AnnOid.GetObject(OpenMode.ForRead)) Is MText Then
+                RetStr = CType(AnnOid.GetObject(OpenMode.ForRead), MText).Text
+            End If
+        ElseIf TypeOf (AnnEnt) Is MText Then
+            RetStr = CType(AnnEnt, MText).Text
+        ElseIf TypeOf (AnnEnt) Is FeatureControlFrame Then
+            RetStr = CType(AnnEnt, FeatureControlFrame).Text
+        ElseIf TypeOf (AnnEnt) Is MLeader Then
+            If CType(AnnEnt, MLeader).ContentType = ContentType.MTextContent Then RetStr = CType(AnnEnt, MLeader).MText.Text
+        End If
+        If RetStr Is Nothing Then RetStr = ""
+        If OneLin Then RetStr = RetStr.Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ")
+        Return RetStr
+    End Function
+
     <Runtime.CompilerServices.Extension> _
     Public Sub Update(ByVal ChkEnt As Entity)
         'just displace no transform as it maybe faster

@@ -267,6 +267,13 @@ Public Module SupExtMath
         Return PolFlg
     End Function
     '------------------------------------------------------------------
+    ''' <summary>
+    ''' PntIntDirDir result: True (1) when the two segments cross between their end points.
+    ''' </summary>
+    Public Enum IntersectType
+        [True] = 1
+    End Enum
+    '------------------------------------------------------------------
     <Extension()>
     Public Function PntIntDirDir(BasPt1 As Point3d, PrjPt1 As Point3d, BasPt2 As Point3d, PrjPt2 As Point3d, ByRef RetPnt As Point3d) As Integer
 

@@ -401,17 +401,17 @@ Public Class ShapeFile
         ' Measure is reset on every read; only the Z and M point types set it.
         _MeaVal = 0
         _ShpRed.BaseStream.Seek(_PosLst(PntInd), SeekOrigin.Begin)
-        If _ShpTyp = ShapeSupport.ShapeType.PointFile Then
+        If _ShpTyp = ShapeSupport.ShapeType.Point Then
             Dim dblX As Double = _ShpRed.ReadDouble
             Dim dblY As Double = _ShpRed.ReadDouble
             Return New Point3d(dblX, dblY, 0)
-        ElseIf _ShpTyp = ShapeSupport.ShapeType.PointFileZ Then
+        ElseIf _ShpTyp = ShapeSupport.ShapeType.PointZ Then
             Dim dblX As Double = _ShpRed.ReadDouble
             Dim dblY As Double = _ShpRed.ReadDouble
             Dim dblZ As Double = _ShpRed.ReadDouble
             _MeaVal = _ShpRed.ReadDouble()
             Return New Point3d(dblX, dblY, dblZ)
-        ElseIf _ShpTyp = ShapeSupport.ShapeType.PointFileM Then
+        ElseIf _ShpTyp = ShapeSupport.ShapeType.PointM Then
             Dim dblX As Double = _ShpRed.ReadDouble
             Dim dblY As Double = _ShpRed.ReadDouble
             _MeaVal = _ShpRed.ReadDouble()
@@ -455,7 +455,7 @@ Public Class ShapeFile
             Next
 
             'Get Z
-            If _ShpTyp = ShapeSupport.ShapeType.PolyLineFileZ Or _ShpTyp = ShapeSupport.ShapeType.PolygonFileZ Then '13-15
+            If _ShpTyp = ShapeSupport.ShapeType.PolylineZ Or _ShpTyp = ShapeSupport.ShapeType.PolygonZ Then '13-15
                 ' Skips the 16-byte Z range; the M range is skipped the same way before the M
                 ' values.
                 _ShpRed.BaseStream.Seek(16, SeekOrigin.Current)
@@ -498,13 +498,13 @@ Public Class ShapeFile
                     ' Closed gets False for the polyline types and True for the polygon types,
                     ' with _ErrDis as tolerance.
                     Select Case _ShpTyp
-                        Case ShapeSupport.ShapeType.PolyLine3DFile,
-                             ShapeSupport.ShapeType.PolyLineFileZ,
-                             ShapeSupport.ShapeType.PolyLineFileM
+                        Case ShapeSupport.ShapeType.Polyline,
+                             ShapeSupport.ShapeType.PolylineZ,
+                             ShapeSupport.ShapeType.PolylineM
                             newPnts = SupExtPoint3d.Closed(newPnts, False, _ErrDis)
-                        Case ShapeSupport.ShapeType.Polygon3DFile,
-                             ShapeSupport.ShapeType.PolygonFileZ,
-                             ShapeSupport.ShapeType.PolygonFileM
+                        Case ShapeSupport.ShapeType.Polygon,
+                             ShapeSupport.ShapeType.PolygonZ,
+                             ShapeSupport.ShapeType.PolygonM
                             newPnts = SupExtPoint3d.Closed(newPnts, True, _ErrDis)
                     End Select
                     If ptsMLst.Count < newPnts.Count Then
@@ -630,14 +630,14 @@ Public Class ShapeFile
         ' Position of the record header, unlike Open, which stores the geometry start.
         _PosLst.Add(_ShpStr.Position)
         GenBinary.WriteInt32(_ShpWrt, _CurInd, GenBinary.EndianEnum.VB6_Big)
-        If _ShpTyp = ShapeSupport.ShapeType.PointFile Then
+        If _ShpTyp = ShapeSupport.ShapeType.Point Then
             ' 10 words is 20 bytes: shape type plus X and Y.
             GenBinary.WriteInt32(_ShpWrt, 10, GenBinary.EndianEnum.VB6_Big)
             GenBinary.WriteInt32(_ShpWrt, _ShpTyp, 1)
             GenBinary.WriteDouble(_ShpWrt, PntLoc.X, 1)
             GenBinary.WriteDouble(_ShpWrt, PntLoc.Y, 1)
             _ConLst.Add(10)
-        ElseIf _ShpTyp = ShapeSupport.ShapeType.PointFileZ Then
+        ElseIf _ShpTyp = ShapeSupport.ShapeType.PointZ Then
             GenBinary.WriteInt32(_ShpWrt, 14, GenBinary.EndianEnum.VB6_Big)
             GenBinary.WriteInt32(_ShpWrt, _ShpTyp, 1)
             GenBinary.WriteDouble(_ShpWrt, PntLoc.X, 1)
@@ -645,7 +645,7 @@ Public Class ShapeFile
             GenBinary.WriteDouble(_ShpWrt, PntLoc.Z, 1)
             GenBinary.WriteDouble(_ShpWrt, _MeaVal, 1)
             _ConLst.Add(14)
-        ElseIf _ShpTyp = ShapeSupport.ShapeType.PointFileM Then '21
+        ElseIf _ShpTyp = ShapeSupport.ShapeType.PointM Then '21
             GenBinary.WriteInt32(_ShpWrt, 12, GenBinary.EndianEnum.VB6_Big)
             GenBinary.WriteInt32(_ShpWrt, _ShpTyp, 1)
             GenBinary.WriteDouble(_ShpWrt, PntLoc.X, 1)
@@ -736,9 +736,9 @@ Public Class ShapeFile
     End Sub
 
     Private Function FlatTypes() As List(Of Integer)
-        Return New List(Of Integer)({ShapeSupport.ShapeType.PointFile,
-                                     ShapeSupport.ShapeType.PolyLine3DFile,
-                                     ShapeSupport.ShapeType.Polygon3DFile})
+        Return New List(Of Integer)({ShapeSupport.ShapeType.Point,
+                                     ShapeSupport.ShapeType.Polyline,
+                                     ShapeSupport.ShapeType.Polygon})
     End Function
 
     ''' <summary>

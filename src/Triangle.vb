@@ -3,6 +3,13 @@ Imports Teigha.DatabaseServices
 Imports DotNetSupp
 
 ''' <summary>
+''' Rounding decimals for a Triangle's centroid: None skips rounding.
+''' </summary>
+Public Enum Rounding
+    None = -1
+End Enum
+
+''' <summary>
 ''' One ground triangle with vertices A, B and C. The indices _I1 to _I3 are -1 unless given.
 ''' </summary>
 Public Class Triangle
@@ -154,6 +161,14 @@ Public Class Triangle
             _ID = -1
         End If
     End Sub
+    ''' <summary>
+    ''' The default property is the centroid: Tri(2) rounds it to 2 decimals, Tri(Rounding.None) does not round.
+    ''' </summary>
+    Default Public ReadOnly Property Item(ByVal RndDec As Integer) As Point3d
+        Get
+            Return Centroid(RndDec)
+        End Get
+    End Property
     Public ReadOnly Property Centroid(Optional ByVal RndDec As Integer = -1) As Point3d
         Get
             ' (0,0,0), (3,0,3) and (0,3,6) give (1,1,3). A RndDec of -1 skips rounding.

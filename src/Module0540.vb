@@ -20,6 +20,30 @@ Imports PolyType = Teigha.DatabaseServices.SpatialFilterPolygonType
 ''' </summary>
 Module Module0540
 
+  Private AppStrTim As Date 'Start of the timed run
+
+  ''' <summary>
+  ''' Notes the start of a timed run; AppStopTime echoes the seconds since.
+  ''' </summary>
+  Private Sub AppStartTime()
+    AppStrTim = Now
+  End Sub
+
+  Private Sub AppStopTime()
+    SupExtEditor.EchoString(ActEdt(), "DS> Done ... " & Now.Subtract(AppStrTim).TotalSeconds.ToString("0.0000 Seconds"), True)
+  End Sub
+
+  ''' <summary>
+  ''' True when the drawing holds a point group, which the point group difference needs. The group
+  ''' names fill GrpCtl when one is given.
+  ''' </summary>
+  Private Function CtlPointGroupReq(ByVal GrpCtl As System.Windows.Forms.ComboBox) As Boolean
+    Dim GrpNam As List(Of String) = Points.GroupNames()
+    If GrpCtl IsNot Nothing Then GrpCtl.Items.AddRange(GrpNam.ToArray)
+    If GrpNam.Count = 0 Then SupExtEditor.EchoString(ActEdt(), "DS> No Point Groups Found!", True)
+    Return GrpNam.Count > 0
+  End Function
+
   '''<summary>
   '''  Begin Point Group Difference
   '''</summary>

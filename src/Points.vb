@@ -660,7 +660,7 @@ Public Module Points
   ''' Typed text is treated as a point name, ignoring case, and resolves to the first matching
   ''' block. A click snaps to the nearest point inside the pick-box square around it.
   ''' </summary>
-  Public Function SelectPoint(ByVal PmtStr As String, ByVal BasPnt As Point3d) As PickPoint
+  Public Function SelectPoint(ByVal PmtStr As String, Optional ByVal BasPnt As Point3d = Nothing) As PickPoint
     Dim RetPnt As New PickPoint
     Dim PntReq As New PromptPointOptions(vbCrLf & PmtStr)
     PntReq.AllowNone = False : PntReq.AllowArbitraryInput = True

@@ -246,7 +246,7 @@ Public Module SupExtBlockRec
 
     <Runtime.CompilerServices.Extension>
     Public Function AddImage(BlkRec As BlockTableRecord, ImgDef As RasterImageDef,
-                             InsPnt As Point3d, SclFac As Double) As RasterImage
+                             Optional InsPnt As Point3d = Nothing, Optional SclFac As Double = 1.0) As RasterImage
         Dim ActTrn As Transaction = SupExtDatabase.ActDbs.TransactionManager.TopTransaction
         Dim UseImg As New RasterImage()
         UseImg.SetDatabaseDefaults(SupExtDatabase.ActDbs)
@@ -333,7 +333,7 @@ Public Module SupExtBlockRec
 
     <Runtime.CompilerServices.Extension>
     Public Function AddInsert(SpcRec As BlockTableRecord, InsRec As BlockTableRecord,
-                              InsPnt As Point3d, SclFac As Double, RotAng As Double,
+                              InsPnt As Point3d, SclFac As Double, Optional RotAng As Double = 0.0,
                               Optional AttDic As Dictionary(Of String, String) = Nothing) As BlockReference
         Dim ActTrn As Transaction = SupExtDatabase.ActDbs.TransactionManager.TopTransaction
         Dim UseBlk As New BlockReference(InsPnt, InsRec.ObjectId)

@@ -329,6 +329,29 @@ Public Module SupExtDataGrid
     End Sub
 
     ' ------------------------------------------------------------------------------------
+    ' Send the grid to the clipboard, Excel, a file or Word, as PromptOutput does
+    ' ------------------------------------------------------------------------------------
+    <Extension()>
+    Public Sub SendToClipboard(ByVal WrkGrd As DataGridView)
+        DotNetSupp.GenDataGrid.SendToClipboard(WrkGrd)
+    End Sub
+
+    <Extension()>
+    Public Sub SendToExcel(ByVal WrkGrd As DataGridView, ByVal BlnMla As Boolean)
+        DotNetSupp.GenDataGrid.SendToExcel(WrkGrd, BlnMla)
+    End Sub
+
+    <Extension()>
+    Public Sub SendToFile(ByVal WrkGrd As DataGridView)
+        DotNetSupp.GenDataGrid.SendToFile(WrkGrd)
+    End Sub
+
+    <Extension()>
+    Public Sub SendToWord(ByVal WrkGrd As DataGridView, ByVal BlnMla As Boolean)
+        DotNetSupp.GenDataGrid.SendToWord(WrkGrd, BlnMla)
+    End Sub
+
+    ' ------------------------------------------------------------------------------------
     ' Send the grid to the browser
     ' ------------------------------------------------------------------------------------
     <Extension()>

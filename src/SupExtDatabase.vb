@@ -87,7 +87,7 @@ Public Module SupExtDatabase
 	End Function
 
 	<Extension()>
-	Public Function BlockList(ByRef DatBas As Database, IncXrf As Boolean, Optional AttReq As Boolean = False) As List(Of String)
+	Public Function BlockList(ByRef DatBas As Database, Optional IncXrf As Boolean = False, Optional AttReq As Boolean = False) As List(Of String)
 		BlockList = New List(Of String)
 		' Candidates come from ValidBlocks, which reads ActDbs rather than DatBas.
 		Dim BlkLst As List(Of ObjectId) = ValidBlocks(IncXrf, AttReq)
@@ -146,7 +146,7 @@ Public Module SupExtDatabase
 		End Using
 	End Function
 
-	Public Function BlockRecByName(ByRef DatBas As Database, BlkNam As String, OpnMod As OpenMode) As BlockTableRecord
+	Public Function BlockRecByName(ByRef DatBas As Database, BlkNam As String, Optional OpnMod As OpenMode = OpenMode.ForRead) As BlockTableRecord
 		Dim BlkId As ObjectId = DatBas.BlockTableId
 		Dim BlkTbl As BlockTable = BlkId.GetObject(OpenMode.ForRead)
 		Using BlkTbl
@@ -305,7 +305,7 @@ Public Module SupExtDatabase
 	End Sub
 
 	<Extension()>
-	Public Function LayerList(ByRef DatBas As Database, IncXrf As Boolean) As List(Of String)
+	Public Function LayerList(ByRef DatBas As Database, Optional IncXrf As Boolean = False) As List(Of String)
 		Dim OutStr As Boolean = False
 		LayerList = New List(Of String)
 		Dim LayTbl As LayerTable = DatBas.LayerTableId.GetObject(OpenMode.ForRead)
@@ -588,7 +588,7 @@ Public Module SupExtDatabase
 	End Function
 
 	<Extension()>
-	Public Function ModelSpace(DatBas As Database, OpnMod As OpenMode) As BlockTableRecord
+	Public Function ModelSpace(DatBas As Database, Optional OpnMod As OpenMode = OpenMode.ForWrite) As BlockTableRecord
 		Return DirectCast(SymbolUtilityServices.GetBlockModelSpaceId(DatBas).GetObject(OpnMod), BlockTableRecord)
 	End Function
 

@@ -9,7 +9,7 @@ Imports Teigha.DatabaseServices
 ''' </summary>
 Public Module SupExtMath
     '------------------------------------------------------------------
-    Public Function Angle3P(HubPnt As Point3d, AngPt1 As Point3d, AngPt2 As Point3d, ClkWis As Boolean) As Double
+    Public Function Angle3P(HubPnt As Point3d, AngPt1 As Point3d, AngPt2 As Point3d, Optional ClkWis As Boolean = True) As Double
         Dim Azi1 As Double = Azimuth(HubPnt, AngPt1)
         Dim Azi2 As Double = Azimuth(HubPnt, AngPt2)
 
@@ -411,7 +411,7 @@ Public Module SupExtMath
     End Function
     '------------------------------------------------------------------
     <Extension()>
-    Public Function PntPolar(BegPnt As Point3d, UseAzi As Double, UseDis As Double, Optional SetElv As Double = -Double.MaxValue) As Point3d
+    Public Function PntPolar(BegPnt As Point3d, UseAzi As Double, Optional UseDis As Double = 1.0, Optional SetElv As Double = -Double.MaxValue) As Point3d
         Dim PntX As Double
         Dim PntY As Double
         Dim PntZ As Double

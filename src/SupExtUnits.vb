@@ -31,7 +31,7 @@ Public Module SupExtUnits
         Rods = -5
         Links = -4
         Chains = -3
-        Default = -1 'The drawing's INSUNITS
+        [Default] = -1 'The drawing's INSUNITS
         Unspecified = 0
         Output = 2
         Inches = 1

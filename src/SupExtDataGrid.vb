@@ -275,6 +275,7 @@ Public Module SupExtDataGrid
     ' ------------------------------------------------------------------------------------
     ' Prompt the user for the desired output mode
     ' ------------------------------------------------------------------------------------
+    <Extension()>
     Public Sub PromptOutput(ByVal PrcGrd As DataGridView)
 
         ' Initialize the keyword options
@@ -328,8 +329,32 @@ Public Module SupExtDataGrid
     End Sub
 
     ' ------------------------------------------------------------------------------------
+    ' Send the grid to the clipboard, Excel, a file or Word, as PromptOutput does
+    ' ------------------------------------------------------------------------------------
+    <Extension()>
+    Public Sub SendToClipboard(ByVal WrkGrd As DataGridView)
+        DotNetSupp.GenDataGrid.SendToClipboard(WrkGrd)
+    End Sub
+
+    <Extension()>
+    Public Sub SendToExcel(ByVal WrkGrd As DataGridView, ByVal BlnMla As Boolean)
+        DotNetSupp.GenDataGrid.SendToExcel(WrkGrd, BlnMla)
+    End Sub
+
+    <Extension()>
+    Public Sub SendToFile(ByVal WrkGrd As DataGridView)
+        DotNetSupp.GenDataGrid.SendToFile(WrkGrd)
+    End Sub
+
+    <Extension()>
+    Public Sub SendToWord(ByVal WrkGrd As DataGridView, ByVal BlnMla As Boolean)
+        DotNetSupp.GenDataGrid.SendToWord(WrkGrd, BlnMla)
+    End Sub
+
+    ' ------------------------------------------------------------------------------------
     ' Send the grid to the browser
     ' ------------------------------------------------------------------------------------
+    <Extension()>
     Public Sub SendToBrowser(ByVal WrkGrd As DataGridView)
 
         ' If the grid is nonempty
@@ -571,6 +596,7 @@ Public Module SupExtDataGrid
     ' ------------------------------------------------------------------------------------
     ' Send the grid to the drawing
     ' ------------------------------------------------------------------------------------
+    <Extension()>
     Public Function SendToTable(ByVal WrkGrd As DataGridView) As ObjectId
 
         ' Initialize ObjectId

@@ -86,7 +86,8 @@ Public Module SupExtDatabase
 		Next BlkFb
 	End Function
 
-	Public Function BlockList(ByRef DatBas As Database, IncXrf As Boolean, Optional AttReq As Boolean = False) As List(Of String)
+	<Extension()>
+	Public Function BlockList(ByRef DatBas As Database, Optional IncXrf As Boolean = False, Optional AttReq As Boolean = False) As List(Of String)
 		BlockList = New List(Of String)
 		' Candidates come from ValidBlocks, which reads ActDbs rather than DatBas.
 		Dim BlkLst As List(Of ObjectId) = ValidBlocks(IncXrf, AttReq)
@@ -145,7 +146,7 @@ Public Module SupExtDatabase
 		End Using
 	End Function
 
-	Public Function BlockRecByName(ByRef DatBas As Database, BlkNam As String, OpnMod As OpenMode) As BlockTableRecord
+	Public Function BlockRecByName(ByRef DatBas As Database, BlkNam As String, Optional OpnMod As OpenMode = OpenMode.ForRead) As BlockTableRecord
 		Dim BlkId As ObjectId = DatBas.BlockTableId
 		Dim BlkTbl As BlockTable = BlkId.GetObject(OpenMode.ForRead)
 		Using BlkTbl
@@ -247,6 +248,7 @@ Public Module SupExtDatabase
 		End Using
 	End Function
 
+	<Extension()>
 	Public Function LayerAdd(ByRef DatBas As Database, LayNam As String, Optional LayCol As Integer = -1) As ObjectId
 		LayerAdd = DatBas.LayerZero
 		If String.IsNullOrEmpty(LayNam) Then Exit Function
@@ -302,7 +304,8 @@ Public Module SupExtDatabase
 		End If
 	End Sub
 
-	Public Function LayerList(ByRef DatBas As Database, IncXrf As Boolean) As List(Of String)
+	<Extension()>
+	Public Function LayerList(ByRef DatBas As Database, Optional IncXrf As Boolean = False) As List(Of String)
 		Dim OutStr As Boolean = False
 		LayerList = New List(Of String)
 		Dim LayTbl As LayerTable = DatBas.LayerTableId.GetObject(OpenMode.ForRead)
@@ -516,6 +519,7 @@ Public Module SupExtDatabase
 		If DelOid.IsErased = False Then DelOid.GetObject(OpenMode.ForWrite).Erase()
 	End Sub
 
+	<Extension()>
 	Public Sub ObjectErase(DatBas As Database, DelLst As List(Of ObjectId))
 		For Each TmpOid As ObjectId In DelLst
 			If TmpOid.IsErased = False Then TmpOid.GetObject(OpenMode.ForWrite).Erase()
@@ -583,10 +587,12 @@ Public Module SupExtDatabase
 		Return SymbolUtilityServices.GetBlockModelSpaceId(DatBas)
 	End Function
 
-	Public Function ModelSpace(DatBas As Database, OpnMod As OpenMode) As BlockTableRecord
+	<Extension()>
+	Public Function ModelSpace(DatBas As Database, Optional OpnMod As OpenMode = OpenMode.ForWrite) As BlockTableRecord
 		Return DirectCast(SymbolUtilityServices.GetBlockModelSpaceId(DatBas).GetObject(OpnMod), BlockTableRecord)
 	End Function
 
+	<Extension()>
 	Public Function RegAppAdd(ByRef DatBas As Database, AppNam As String) As ObjectId
 		RegAppAdd = ObjectId.Null
 		Dim TrnMgr As Transaction = DatBas.TransactionManager.TopTransaction

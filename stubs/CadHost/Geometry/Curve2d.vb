@@ -37,11 +37,11 @@ Namespace Teigha.Geometry
             Dim Pts As New List(Of Point2d)
             Dim Crv3A As Curve3d = To3d(), Crv3B As Curve3d = other.To3d()
             If Crv3A IsNot Nothing AndAlso Crv3B IsNot Nothing Then
-                For Each P As Point3d In CurveMath.GeoIntersect(Crv3A, Crv3B)
+                For Each P As Point3d In GeoCurveMath.GeoIntersect(Crv3A, Crv3B)
                     Pts.Add(New Point2d(P.X, P.Y))
                 Next
             Else
-                Pts = Curve2dMath.NumericIntersect(Me, other)
+                Pts = GeoCurve2dMath.NumericIntersect(Me, other)
             End If
             If Pts.Count = 0 Then Return Nothing
             Return Pts.OrderBy(Function(P) GetParameterOf(P)).ToArray()
@@ -447,7 +447,7 @@ Namespace Teigha.Geometry
     End Class
 
     ''' <summary>Intersections of 2D curves that have no 3D twin (elliptical arcs).</summary>
-    Friend Module Curve2dMath
+    Friend Module GeoCurve2dMath
 
         ''' <summary>
         ''' The crossings of two curves: both are cut into short chords, chord crossings are found,
@@ -460,7 +460,7 @@ Namespace Teigha.Geometry
             Dim PtsA As Point2d() = PrmA.Select(Function(P) crvA.EvaluatePoint(P)).ToArray()
             Dim PtsB As Point2d() = PrmB.Select(Function(P) crvB.EvaluatePoint(P)).ToArray()
             Dim Big As Double = PtsA.Concat(PtsB).Max(Function(P) Math.Max(Math.Abs(P.X), Math.Abs(P.Y)))
-            Dim Tol As Double = CurveMath.GeoTol(Big)
+            Dim Tol As Double = GeoCurveMath.GeoTol(Big)
             For I As Integer = 0 To Smp - 1
                 For J As Integer = 0 To Smp - 1
                     Dim D1 As Vector2d = PtsA(I).GetVectorTo(PtsA(I + 1)), D2 As Vector2d = PtsB(J).GetVectorTo(PtsB(J + 1))

@@ -41,7 +41,7 @@ Namespace Teigha.Geometry
         ''' Nothing when there are none (overlapping pieces give no points).
         ''' </summary>
         Public Function IntersectWith(other As Curve3d) As Point3d()
-            Dim Pts As List(Of Point3d) = CurveMath.GeoIntersect(Me, other)
+            Dim Pts As List(Of Point3d) = GeoCurveMath.GeoIntersect(Me, other)
             If Pts.Count = 0 Then Return Nothing
             Return Pts.OrderBy(Function(P) GetParameterOf(P)).ToArray()
         End Function
@@ -271,7 +271,7 @@ Namespace Teigha.Geometry
         Public Overrides Function GetParameterOf(point As Point3d) As Double
             Dim Rel As Double = AngleAbout(ArcCen.GetVectorTo(point)) - ArcBeg
             Rel -= 2 * Math.PI * Math.Floor(Rel / (2 * Math.PI))
-            Dim AngTol As Double = CurveMath.GeoTol(CurveMath.GeoSize(Me)) / Math.Max(ArcRad, 1.0E-300)
+            Dim AngTol As Double = GeoCurveMath.GeoTol(GeoCurveMath.GeoSize(Me)) / Math.Max(ArcRad, 1.0E-300)
             If Rel > ArcEnd - ArcBeg + AngTol AndAlso 2 * Math.PI - Rel <= AngTol Then Rel -= 2 * Math.PI
             Return ArcBeg + Rel
         End Function
@@ -285,7 +285,7 @@ Namespace Teigha.Geometry
         Public Overrides Function GetClosestPointTo(point As Point3d) As PointOnCurve3d
             Dim Vec As Vector3d = ArcCen.GetVectorTo(point)
             Vec -= ArcNrm * Vec.DotProduct(ArcNrm)
-            If Vec.Length <= CurveMath.GeoTol(CurveMath.GeoSize(Me)) Then Return New PointOnCurve3d(Me, ArcBeg)
+            If Vec.Length <= GeoCurveMath.GeoTol(GeoCurveMath.GeoSize(Me)) Then Return New PointOnCurve3d(Me, ArcBeg)
             Dim Prm As Double = GetParameterOf(ArcCen + Vec)
             If Prm >= ArcBeg AndAlso Prm <= ArcEnd Then Return New PointOnCurve3d(Me, Prm)
             If point.DistanceTo(StartPoint) <= point.DistanceTo(EndPoint) Then Return New PointOnCurve3d(Me, ArcBeg)
@@ -298,7 +298,7 @@ Namespace Teigha.Geometry
     End Class
 
     ''' <summary>Intersections and tolerances of the line and arc curves.</summary>
-    Friend Module CurveMath
+    Friend Module GeoCurveMath
 
         ''' <summary>The distance within which computed points count as equal, for coordinates of the given size.</summary>
         Friend Function GeoTol(size As Double) As Double

@@ -26,12 +26,6 @@ Namespace Teigha.Geometry
             End Get
         End Property
 
-        ''' <summary>The 16 values, row by row.</summary>
-        Public Function ToArray() As Double()
-            If M Is Nothing Then Return Identity.ToArray()
-            Return CType(M.Clone(), Double())
-        End Function
-
         ''' <summary>The matrix whose columns are the three axes and the origin.</summary>
         Private Shared Function FromAxes(org As Point3d, axsX As Vector3d, axsY As Vector3d, axsZ As Vector3d) As Matrix3d
             Return New Matrix3d(New Double() {axsX.X, axsY.X, axsZ.X, org.X,
@@ -177,13 +171,6 @@ Namespace Teigha.Geometry
             End Get
         End Property
 
-        ''' <summary>The translation part (last column).</summary>
-        Public ReadOnly Property Translation As Vector3d
-            Get
-                Return New Vector3d(Me(0, 3), Me(1, 3), Me(2, 3))
-            End Get
-        End Property
-
         Public Function IsEqualTo(other As Matrix3d) As Boolean
             For I As Integer = 0 To 15
                 If Math.Abs(Me(I \ 4, I Mod 4) - other(I \ 4, I Mod 4)) > Tolerance.Global.EqualVector Then Return False
@@ -246,7 +233,7 @@ Namespace Teigha.Geometry
         End Function
     End Structure
 
-    ''' <summary>An origin and three axes (Zaxis = Xaxis x Yaxis when not given).</summary>
+    ''' <summary>An origin and three axes; built from an origin and two axes, Zaxis is the unit vector of Xaxis x Yaxis.</summary>
     Partial Public Structure CoordinateSystem3d
         Private ReadOnly CsOrg As Point3d
         Private ReadOnly CsX As Vector3d
@@ -254,7 +241,7 @@ Namespace Teigha.Geometry
         Private ReadOnly CsZ As Vector3d
 
         Public Sub New(origin As Point3d, xAxis As Vector3d, yAxis As Vector3d)
-            Me.New(origin, xAxis, yAxis, xAxis.CrossProduct(yAxis))
+            Me.New(origin, xAxis, yAxis, xAxis.CrossProduct(yAxis).GetNormal())
         End Sub
 
         Friend Sub New(origin As Point3d, xAxis As Vector3d, yAxis As Vector3d, zAxis As Vector3d)

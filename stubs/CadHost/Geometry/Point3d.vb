@@ -13,11 +13,6 @@ Namespace Teigha.Geometry
             PntX = x : PntY = y : PntZ = z
         End Sub
 
-        ''' <summary>Builds a point from an array of three coordinates.</summary>
-        Public Sub New(xyz As Double())
-            PntX = xyz(0) : PntY = xyz(1) : PntZ = xyz(2)
-        End Sub
-
         Public ReadOnly Property X As Double
             Get
                 Return PntX

@@ -159,12 +159,6 @@ Namespace Teigha.Geometry
             Return A.CrossProduct(B).Length <= tol.EqualVector
         End Function
 
-        Public Function IsPerpendicularTo(v As Vector3d) As Boolean
-            Dim A As Vector3d = GetNormal(), B As Vector3d = v.GetNormal()
-            If A.IsZeroLength() OrElse B.IsZeroLength() Then Return False
-            Return Math.Abs(A.DotProduct(B)) <= Tolerance.Global.EqualVector
-        End Function
-
         Public Function IsEqualTo(v As Vector3d) As Boolean
             Return IsEqualTo(v, Tolerance.Global)
         End Function

@@ -46,6 +46,7 @@ Public Module GenDouble
         Return ValOne - ValTwo
     End Function
 
+    <Extension()>
     Public Function MultiplyBy(ByVal ValOne As Double, ByVal ValTwo As Double) As Double
         Return ValOne * ValTwo
     End Function

@@ -18,7 +18,7 @@ Partial Public Class ParLegWriter
       Try                                                        'collect active instance
         wrdObj = Marshal.GetActiveObject("Word.Application")
       Catch etxt
-        wrdObj = Activator.CreateInstance(Type.GetTypeFromProgID("Word.Application"))
+        wrdObj = CreateObject("Word.Application")
         wrdObj.Application.Visible = True
         wrdObj.Documents.Add
       End Try

@@ -1,0 +1,279 @@
+' Stand-in for the CAD host (not the real host API): the entity, base of everything drawn in a block.
+Imports Teigha.Geometry
+
+Namespace Teigha.DatabaseServices
+
+    ''' <summary>
+    ''' An object drawn in a block: layer, colour, linetype and the other display properties, and the
+    ''' geometric operations each kind of entity answers for itself (extents, transformation,
+    ''' explode, intersections).
+    ''' </summary>
+    Partial Public Class Entity
+        Inherits DBObject
+
+        Private LayNam As String = "0"
+        Private LtpNam As String = "ByLayer"
+        Private ClrIdx As Integer = 256
+        Private Links As New List(Of HyperLink)
+        Private Reactors As New List(Of ObjectId)
+        Private Lit As Boolean
+
+        Protected Sub New()
+        End Sub
+
+        ''' <summary>The owning block's id.</summary>
+        Public ReadOnly Property BlockId As ObjectId
+            Get
+                Return OwnerId
+            End Get
+        End Property
+
+        ''' <summary>The layer's name.</summary>
+        Public Property Layer As String
+            Get
+                Return LayNam
+            End Get
+            Set(value As String)
+                LayNam = value
+            End Set
+        End Property
+
+        ''' <summary>The layer's record id, looked up by name in the entity's (or the working) database.</summary>
+        Public Property LayerId As ObjectId
+            Get
+                Return FindRecord(LayTblId(), LayNam)
+            End Get
+            Set(value As ObjectId)
+                LayNam = RecordName(value)
+            End Set
+        End Property
+
+        ''' <summary>The linetype's name ("ByLayer", "ByBlock", "Continuous", ...).</summary>
+        Public Property Linetype As String
+            Get
+                Return LtpNam
+            End Get
+            Set(value As String)
+                LtpNam = value
+            End Set
+        End Property
+
+        ''' <summary>The colour index: 0 ByBlock, 1-255 a colour, 256 ByLayer.</summary>
+        Public Property ColorIndex As Integer
+            Get
+                Return ClrIdx
+            End Get
+            Set(value As Integer)
+                ClrIdx = value
+            End Set
+        End Property
+
+        Public Property LinetypeScale As Double = 1.0
+        Public Property LineWeight As LineWeight = LineWeight.ByLayer
+        Public Property Visible As Boolean = True
+
+        ''' <summary>The name of the symbol table record an id names.</summary>
+        Private Shared Function RecordName(id As ObjectId) As String
+            If id.IsNull Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NullObjectId)
+            Dim Rec As SymbolTableRecord = TryCast(id.Database.Lookup(id.Handle.Value), SymbolTableRecord)
+            If Rec Is Nothing Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.InvalidInput)
+            Return Rec.Name
+        End Function
+
+        ''' <summary>The id of the record of this name in a table, or Null.</summary>
+        Private Shared Function FindRecord(tableId As ObjectId, name As String) As ObjectId
+            If tableId.IsNull Then Return ObjectId.Null
+            Dim Tbl As SymbolTable = TryCast(tableId.Database.Lookup(tableId.Handle.Value), SymbolTable)
+            If Tbl Is Nothing OrElse Not Tbl.Has(name) Then Return ObjectId.Null
+            Return Tbl.Item(name)
+        End Function
+
+        ''' <summary>The database the entity's records are looked up in: its own, else the working one.</summary>
+        Friend Function HomeDb() As Database
+            If Database IsNot Nothing Then Return Database
+            Return IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument?.Database
+        End Function
+
+        Private Function LayTblId() As ObjectId
+            Dim Db As Database = HomeDb()
+            Return If(Db Is Nothing, ObjectId.Null, Db.LayerTableId)
+        End Function
+
+        ''' <summary>Takes the current layer (and the other current properties) of the database.</summary>
+        Public Sub SetDatabaseDefaults()
+            SetDatabaseDefaults(HomeDb())
+        End Sub
+
+        Public Sub SetDatabaseDefaults(db As Database)
+            If db Is Nothing Then Return
+            If Not db.Clayer.IsNull Then LayNam = RecordName(db.Clayer)
+            ClrIdx = 256
+            LtpNam = "ByLayer"
+            LinetypeScale = 1.0
+            LineWeight = LineWeight.ByLayer
+        End Sub
+
+        ''' <summary>Copies layer, colour, linetype, linetype scale, lineweight and visibility from another entity.</summary>
+        Public Sub SetPropertiesFrom(entity As Entity)
+            LayNam = entity.LayNam
+            ClrIdx = entity.ClrIdx
+            LtpNam = entity.LtpNam
+            LinetypeScale = entity.LinetypeScale
+            LineWeight = entity.LineWeight
+            Visible = entity.Visible
+        End Sub
+
+        ''' <summary>Shows the entity highlighted (a display state only).</summary>
+        Public Sub Highlight()
+            Lit = True
+        End Sub
+
+        Public Sub Unhighlight()
+            Lit = False
+        End Sub
+
+        ''' <summary>The entity's hyperlinks; adding to or removing from the collection changes the entity.</summary>
+        Public ReadOnly Property Hyperlinks As HyperLinkCollection
+            Get
+                Return New HyperLinkCollection(Links)
+            End Get
+        End Property
+
+        ''' <summary>True when the object (a group, ...) is registered as a persistent reactor of this entity.</summary>
+        Public Function HasPersistentReactor(objId As ObjectId) As Boolean
+            Return Reactors.Contains(objId)
+        End Function
+
+        Public Sub AddPersistentReactor(objId As ObjectId)
+            If Not Reactors.Contains(objId) Then Reactors.Add(objId)
+        End Sub
+
+        Public Sub RemovePersistentReactor(objId As ObjectId)
+            Reactors.Remove(objId)
+        End Sub
+
+        ''' <summary>True when the entity holds fields (kinds with text override this).</summary>
+        Public Overridable ReadOnly Property HasFields As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Exchanges identity with another object of the same database: each takes the other's id,
+        ''' handle and owner, so what pointed at the other now finds this one.
+        ''' </summary>
+        Public Sub SwapIdWith(otherId As ObjectId, swapXdata As Boolean, swapExtDict As Boolean)
+            Dim Db As Database = If(Database, otherId.Database)
+            If Db Is Nothing OrElse otherId.IsNull Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NullObjectId)
+            Dim Other As DBObject = Db.Lookup(otherId.Handle.Value)
+            If Other Is Nothing Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.UnknownHandle)
+            Dim MyId As ObjectId = ObjectId, MyOwner As ObjectId = OwnerId
+            Dim OtherOwner As ObjectId = Other.OwnerId
+            Db.TransactionManager.TopTransaction?.RecordModified(Other)
+            If Not MyId.IsNull Then Db.TransactionManager.TopTransaction?.RecordModified(Me)
+            SetIdentity(otherId, OtherOwner)
+            Db.Restore(otherId.Handle.Value, Me)
+            If MyId.IsNull Then
+                Other.SetIdentity(ObjectId.Null, ObjectId.Null)
+            Else
+                Other.SetIdentity(MyId, MyOwner)
+                Db.Restore(MyId.Handle.Value, Other)
+            End If
+            If swapXdata Then
+                Dim MyX As ResultBuffer = XData, OtherX As ResultBuffer = Other.XData
+                ClearXData(Me) : ClearXData(Other)
+                If OtherX IsNot Nothing Then XData = OtherX
+                If MyX IsNot Nothing Then Other.XData = MyX
+            End If
+        End Sub
+
+        ''' <summary>Removes every application's extended data from an object.</summary>
+        Private Shared Sub ClearXData(obj As DBObject)
+            Dim Cur As ResultBuffer = obj.XData
+            If Cur Is Nothing Then Return
+            Dim Rb As New ResultBuffer()
+            For Each Tv As TypedValue In Cur
+                If Tv.TypeCode = DxfCode.ExtendedDataRegAppName Then Rb.Add(Tv)
+            Next
+            obj.XData = Rb
+        End Sub
+
+        ''' <summary>Moves, turns, scales or mirrors the entity. Each kind of entity does its own.</summary>
+        Public Overridable Sub TransformBy(transform As Matrix3d)
+            Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NotApplicable, "eNotApplicable")
+        End Sub
+
+        ''' <summary>A new entity (not in any database) like this one, transformed.</summary>
+        Public Function GetTransformedCopy(transform As Matrix3d) As Entity
+            Dim Copy As Entity = DirectCast(CloneForUndo(), Entity)
+            Copy.SetIdentity(ObjectId.Null, ObjectId.Null)
+            Copy.TransformBy(transform)
+            Return Copy
+        End Function
+
+        ''' <summary>
+        ''' The pieces (straight and circular) the entity is drawn with in the plane math of
+        ''' IntersectWith, or Nothing when the entity has none.
+        ''' </summary>
+        Friend Overridable Function CrvSegs() As List(Of CrvSeg)
+            Return Nothing
+        End Function
+
+        ''' <summary>False for a closed outline: extending it then adds nothing.</summary>
+        Friend Overridable ReadOnly Property SegsOpen As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+
+        ''' <summary>The points where the pieces of two entities meet, each extended as the mode says.</summary>
+        Friend Function MeetPoints(other As Entity, mode As Intersect) As List(Of Point3d)
+            Dim Res As New List(Of Point3d)
+            Dim Mine As List(Of CrvSeg) = CrvSegs(), Theirs As List(Of CrvSeg) = other.CrvSegs()
+            If Mine Is Nothing OrElse Theirs Is Nothing Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NotApplicable, "eNotApplicable")
+            Dim ExtMe As Boolean = (mode = Intersect.ExtendThis OrElse mode = Intersect.ExtendBoth) AndAlso SegsOpen
+            Dim ExtOther As Boolean = (mode = Intersect.ExtendArgument OrElse mode = Intersect.ExtendBoth) AndAlso other.SegsOpen
+            For I As Integer = 0 To Mine.Count - 1
+                For J As Integer = 0 To Theirs.Count - 1
+                    Dim Pts As List(Of Point3d) = CrvSeg.Meet(Mine(I), Theirs(J),
+                        ExtMe AndAlso I = 0, ExtMe AndAlso I = Mine.Count - 1,
+                        ExtOther AndAlso J = 0, ExtOther AndAlso J = Theirs.Count - 1)
+                    For Each P In Pts
+                        If Not Res.Any(Function(Q) Q.DistanceTo(P) < CrvMath.PntTol) Then Res.Add(P)
+                    Next
+                Next
+            Next
+            Return Res
+        End Function
+
+        ''' <summary>The group codes and values a SelectionFilter tests (0 type, 8 layer, 62 colour, 410 layout).</summary>
+        Friend Overridable Function DxfValues() As List(Of TypedValue)
+            Dim Lst As New List(Of TypedValue) From {New TypedValue(DxfCode.Start, DxfName), New TypedValue(DxfCode.LayerName, LayNam),
+                New TypedValue(62, CShort(ClrIdx))}
+            Dim Db As Database = Database
+            If Db IsNot Nothing AndAlso Not OwnerId.IsNull Then
+                Dim Blk As BlockTableRecord = TryCast(Db.Lookup(OwnerId.Handle.Value), BlockTableRecord)
+                If Blk IsNot Nothing AndAlso String.Equals(Blk.Name, BlockTableRecord.ModelSpace, StringComparison.OrdinalIgnoreCase) Then
+                    Lst.Add(New TypedValue(410, "Model"))
+                ElseIf Blk IsNot Nothing AndAlso Blk.Name.StartsWith("*Paper_Space", StringComparison.OrdinalIgnoreCase) Then
+                    Lst.Add(New TypedValue(410, "Layout1"))
+                End If
+            End If
+            Return Lst
+        End Function
+
+        ''' <summary>The entity's key geometry, as the host's LIST command prints it.</summary>
+        Public Overridable Function Describe() As String
+            Return ""
+        End Function
+
+        Protected Friend Overrides Function CloneForUndo() As DBObject
+            Dim Copy As Entity = DirectCast(MyBase.CloneForUndo(), Entity)
+            Copy.Links = Links.Select(Function(L) L.Copy()).ToList()
+            Copy.Reactors = New List(Of ObjectId)(Reactors)
+            Return Copy
+        End Function
+    End Class
+
+End Namespace

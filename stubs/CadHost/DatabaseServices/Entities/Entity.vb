@@ -159,46 +159,6 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
-        ''' <summary>
-        ''' Exchanges identity with another object of the same database: each takes the other's id,
-        ''' handle and owner, so what pointed at the other now finds this one.
-        ''' </summary>
-        Public Sub SwapIdWith(otherId As ObjectId, swapXdata As Boolean, swapExtDict As Boolean)
-            Dim Db As Database = If(Database, otherId.Database)
-            If Db Is Nothing OrElse otherId.IsNull Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NullObjectId)
-            Dim Other As DBObject = Db.Lookup(otherId.Handle.Value)
-            If Other Is Nothing Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.UnknownHandle)
-            Dim MyId As ObjectId = ObjectId, MyOwner As ObjectId = OwnerId
-            Dim OtherOwner As ObjectId = Other.OwnerId
-            Db.TransactionManager.TopTransaction?.RecordModified(Other)
-            If Not MyId.IsNull Then Db.TransactionManager.TopTransaction?.RecordModified(Me)
-            SetIdentity(otherId, OtherOwner)
-            Db.Restore(otherId.Handle.Value, Me)
-            If MyId.IsNull Then
-                Other.SetIdentity(ObjectId.Null, ObjectId.Null)
-            Else
-                Other.SetIdentity(MyId, MyOwner)
-                Db.Restore(MyId.Handle.Value, Other)
-            End If
-            If swapXdata Then
-                Dim MyX As ResultBuffer = XData, OtherX As ResultBuffer = Other.XData
-                ClearXData(Me) : ClearXData(Other)
-                If OtherX IsNot Nothing Then XData = OtherX
-                If MyX IsNot Nothing Then Other.XData = MyX
-            End If
-        End Sub
-
-        ''' <summary>Removes every application's extended data from an object.</summary>
-        Private Shared Sub ClearXData(obj As DBObject)
-            Dim Cur As ResultBuffer = obj.XData
-            If Cur Is Nothing Then Return
-            Dim Rb As New ResultBuffer()
-            For Each Tv As TypedValue In Cur
-                If Tv.TypeCode = DxfCode.ExtendedDataRegAppName Then Rb.Add(Tv)
-            Next
-            obj.XData = Rb
-        End Sub
-
         ''' <summary>Moves, turns, scales or mirrors the entity. Each kind of entity does its own.</summary>
         Public Overridable Sub TransformBy(transform As Matrix3d)
             Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NotApplicable, "eNotApplicable")
@@ -208,9 +168,17 @@ Namespace Teigha.DatabaseServices
         Public Function GetTransformedCopy(transform As Matrix3d) As Entity
             Dim Copy As Entity = DirectCast(CloneForUndo(), Entity)
             Copy.SetIdentity(ObjectId.Null, ObjectId.Null)
+            Copy.DetachParts(Me)
             Copy.TransformBy(transform)
             Return Copy
         End Function
+
+        ''' <summary>
+        ''' Called on a copy made outside any database: a kind whose parts are objects of the database
+        ''' (the vertices of a 2D or 3D polyline) takes copies of the source's parts for its own.
+        ''' </summary>
+        Friend Overridable Sub DetachParts(source As Entity)
+        End Sub
 
         ''' <summary>
         ''' The pieces (straight and circular) the entity is drawn with in the plane math of

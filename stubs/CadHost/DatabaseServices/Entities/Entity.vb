@@ -195,6 +195,22 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
+        ''' <summary>The world box around the entity. Each kind of entity works out its own.</summary>
+        Public Overridable ReadOnly Property GeometricExtents As Extents3d
+            Get
+                Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NotApplicable, "eNotApplicable")
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Adds to points where this entity and another meet: on both as they are, or with this one,
+        ''' the other or both extended (a line or an open polyline's end segments run on, an arc
+        ''' becomes its circle). Closed outlines are not extended.
+        ''' </summary>
+        Public Sub IntersectWith(entityPointer As Entity, intersectType As Intersect, points As Point3dCollection, thisGraphicSystemMarker As IntPtr, otherGraphicSystemMarker As IntPtr)
+            For Each P In MeetPoints(entityPointer, intersectType) : points.Add(P) : Next
+        End Sub
+
         ''' <summary>The points where the pieces of two entities meet, each extended as the mode says.</summary>
         Friend Function MeetPoints(other As Entity, mode As Intersect) As List(Of Point3d)
             Dim Res As New List(Of Point3d)

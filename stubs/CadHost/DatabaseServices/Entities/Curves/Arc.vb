@@ -135,6 +135,11 @@ Namespace Teigha.DatabaseServices
             StartAngle = AngleOf(Ep) : EndAngle = AngleOf(Sp)
         End Sub
 
+        Public Overrides Function GetProjectedCurve(planeToProjectOn As Plane, projectionDirection As Vector3d) As Curve
+            If Not SamePlaneDir(planeToProjectOn, Normal) Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NotApplicable, "eNotApplicable")
+            Return MovedOnto(planeToProjectOn, projectionDirection)
+        End Function
+
         Friend Overrides ReadOnly Property DxfName As String
             Get
                 Return "ARC"
@@ -230,6 +235,11 @@ Namespace Teigha.DatabaseServices
         Public Overrides Sub ReverseCurve()
             Normal = VMul(NormalOrZ(Normal), -1)
         End Sub
+
+        Public Overrides Function GetProjectedCurve(planeToProjectOn As Plane, projectionDirection As Vector3d) As Curve
+            If Not SamePlaneDir(planeToProjectOn, Normal) Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NotApplicable, "eNotApplicable")
+            Return MovedOnto(planeToProjectOn, projectionDirection)
+        End Function
 
         Friend Overrides ReadOnly Property DxfName As String
             Get

@@ -226,6 +226,42 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
+        Public Overrides ReadOnly Property GeometricExtents As Extents3d
+            Get
+                Dim B As CrvBox = Box()
+                If B.IsEmpty OrElse Double.IsInfinity(B.MinX + B.MinY + B.MinZ + B.MaxX + B.MaxY + B.MaxZ) Then
+                    Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NotApplicable, "eNotApplicable")
+                End If
+                Return New Extents3d(B.MinPnt, B.MaxPnt)
+            End Get
+        End Property
+
+        ''' <summary>A point carried along a direction onto a plane.</summary>
+        Friend Shared Function ProjPnt(p As Point3d, pln As Plane, dir As Vector3d) As Point3d
+            Dim Den As Double = VDot(dir, pln.Normal)
+            If Math.Abs(Den) < 1.0E-12 Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.InvalidInput, "eInvalidInput")
+            Return p - VMul(dir, pln.SignedDistanceTo(p) / Den)
+        End Function
+
+        ''' <summary>True when the plane's normal is parallel to the curve's plane normal n: projecting is then a move.</summary>
+        Friend Shared Function SamePlaneDir(pln As Plane, n As Vector3d) As Boolean
+            Return VLen(VCross(NormalOrZ(n), pln.Normal)) < 1.0E-10
+        End Function
+
+        ''' <summary>
+        ''' A new curve: this one carried along a direction onto a plane. A planar curve onto a plane
+        ''' parallel to its own is moved; each kind says what else it can do.
+        ''' </summary>
+        Public Overridable Function GetProjectedCurve(planeToProjectOn As Plane, projectionDirection As Vector3d) As Curve
+            Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NotApplicable, "eNotApplicable")
+        End Function
+
+        ''' <summary>A copy of this curve moved as projecting its start point along the direction onto the plane moves it.</summary>
+        Friend Function MovedOnto(pln As Plane, dir As Vector3d) As Curve
+            Dim Sp As Point3d = StartPoint
+            Return DirectCast(GetTransformedCopy(Matrix3d.Displacement(Sp.GetVectorTo(ProjPnt(Sp, pln, dir)))), Curve)
+        End Function
+
         ''' <summary>The world box around the curve.</summary>
         Friend Function Box() As CrvBox
             Dim B As New CrvBox()

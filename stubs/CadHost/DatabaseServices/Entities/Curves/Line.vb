@@ -113,6 +113,12 @@ Namespace Teigha.DatabaseServices
             Dim Tmp As Point3d = Sp : Sp = Ep : Ep = Tmp
         End Sub
 
+        Public Overrides Function GetProjectedCurve(planeToProjectOn As Plane, projectionDirection As Vector3d) As Curve
+            Dim Res As New Line(ProjPnt(Sp, planeToProjectOn, projectionDirection), ProjPnt(Ep, planeToProjectOn, projectionDirection)) With {.Normal = planeToProjectOn.Normal}
+            Res.SetPropertiesFrom(Me)
+            Return Res
+        End Function
+
         Friend Overrides ReadOnly Property DxfName As String
             Get
                 Return "LINE"

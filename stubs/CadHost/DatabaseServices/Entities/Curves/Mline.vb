@@ -90,6 +90,14 @@ Namespace Teigha.DatabaseServices
             Return B
         End Function
 
+        Public Overrides ReadOnly Property GeometricExtents As Extents3d
+            Get
+                Dim B As CrvBox = Box()
+                If B.IsEmpty Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NotApplicable, "eNotApplicable")
+                Return New Extents3d(B.MinPnt, B.MaxPnt)
+            End Get
+        End Property
+
         Public Overrides Sub TransformBy(transform As Matrix3d)
             Vtx = Vtx.Select(Function(P) XPnt(transform, P)).ToList()
             Scale *= XScale(transform)

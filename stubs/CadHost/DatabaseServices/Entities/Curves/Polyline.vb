@@ -302,6 +302,23 @@ Namespace Teigha.DatabaseServices
             Vtx = NewLst
         End Sub
 
+        ''' <summary>
+        ''' A new polyline carried along a direction onto a plane: moved when the plane is parallel to
+        ''' its own, else its vertices carried over into the new plane with their bulges.
+        ''' </summary>
+        Public Overrides Function GetProjectedCurve(planeToProjectOn As Plane, projectionDirection As Vector3d) As Curve
+            If SamePlaneDir(planeToProjectOn, Nrm) Then Return MovedOnto(planeToProjectOn, projectionDirection)
+            Dim Res As New Polyline() With {.Nrm = planeToProjectOn.Normal, .Thickness = Thickness, .Plinegen = Plinegen}
+            Res.SetPropertiesFrom(Me)
+            Res.IsClosed = IsClosed
+            For I As Integer = 0 To Vtx.Count - 1
+                Dim P As Point3d = WcsToOcs(ProjPnt(GetPoint3dAt(I), planeToProjectOn, projectionDirection), Res.Nrm)
+                Res.Elevation = P.Z
+                Res.Vtx.Add(New PlVtx() With {.X = P.X, .Y = P.Y, .Bulge = Vtx(I).Bulge, .SWid = Vtx(I).SWid, .EWid = Vtx(I).EWid})
+            Next
+            Return Res
+        End Function
+
         Friend Overrides ReadOnly Property DxfName As String
             Get
                 Return "LWPOLYLINE"

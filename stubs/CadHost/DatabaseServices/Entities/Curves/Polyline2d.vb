@@ -27,6 +27,17 @@ Namespace Teigha.DatabaseServices
         Public Sub New()
         End Sub
 
+        ''' <summary>A polyline through the points (their X and Y in its plane) at an elevation, with widths and bulges (Nothing for none).</summary>
+        Public Sub New(polyType As Poly2dType, vertices As Point3dCollection, elevation As Double, closed As Boolean, startWidth As Double, endWidth As Double, bulges As IEnumerable(Of Double))
+            Me.PolyType = polyType : Me.Elevation = elevation : IsClosed = closed
+            DefaultStartWidth = startWidth : DefaultEndWidth = endWidth
+            Dim Blg As List(Of Double) = If(bulges Is Nothing, New List(Of Double), bulges.ToList())
+            For I As Integer = 0 To vertices.Count - 1
+                Vts.Append(Me, New Vertex2d() With {.Position = New Point3d(vertices(I).X, vertices(I).Y, elevation),
+                    .Bulge = If(I < Blg.Count, Blg(I), 0.0), .StartWidth = startWidth, .EndWidth = endWidth})
+            Next
+        End Sub
+
         Public Property Normal As Vector3d
             Get
                 Return Nrm
@@ -171,6 +182,19 @@ Namespace Teigha.DatabaseServices
             Next
             Vts.Reverse(Me, IsClosed)
         End Sub
+
+        ''' <summary>A new 2D polyline carried along a direction onto a plane: moved when the plane is parallel to its own, else its vertices carried over with their bulges.</summary>
+        Public Overrides Function GetProjectedCurve(planeToProjectOn As Plane, projectionDirection As Vector3d) As Curve
+            If SamePlaneDir(planeToProjectOn, Nrm) Then Return MovedOnto(planeToProjectOn, projectionDirection)
+            Dim Res As New Polyline2d() With {.Nrm = planeToProjectOn.Normal, .PolyType = PolyType, .Thickness = Thickness, .IsClosed = IsClosed}
+            Res.SetPropertiesFrom(Me)
+            For Each V In Vertices()
+                Dim P As Point3d = WcsToOcs(ProjPnt(World(V), planeToProjectOn, projectionDirection), Res.Nrm)
+                Res.Elevation = P.Z
+                Res.Vts.Append(Res, New Vertex2d() With {.Position = P, .Bulge = V.Bulge, .StartWidth = V.StartWidth, .EndWidth = V.EndWidth})
+            Next
+            Return Res
+        End Function
 
         Friend Overrides ReadOnly Property DxfName As String
             Get

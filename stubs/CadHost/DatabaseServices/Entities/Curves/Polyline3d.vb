@@ -24,6 +24,11 @@ Namespace Teigha.DatabaseServices
         Public Sub New()
         End Sub
 
+        ''' <summary>A polyline through the points; a spline type takes them as control vertices.</summary>
+        Public Sub New(polyType As Poly3dType, vertices As Point3dCollection, closed As Boolean)
+            Init(polyType, vertices, closed)
+        End Sub
+
         ''' <summary>Sets type, vertices and closure (the constructors' work).</summary>
         Friend Sub Init(polyType As Poly3dType, vertices As IEnumerable(Of Point3d), closed As Boolean)
             PlyTyp = polyType : IsClosed = closed
@@ -170,6 +175,14 @@ Namespace Teigha.DatabaseServices
         Public Overrides Sub ReverseCurve()
             Vts.Reverse(Me, IsClosed)
         End Sub
+
+        ''' <summary>A new (simple) 3D polyline through the points of this one carried along a direction onto a plane.</summary>
+        Public Overrides Function GetProjectedCurve(planeToProjectOn As Plane, projectionDirection As Vector3d) As Curve
+            Dim Res As New Polyline3d()
+            Res.Init(Poly3dType.SimplePoly, PathPoints().Select(Function(P) ProjPnt(P, planeToProjectOn, projectionDirection)), IsClosed)
+            Res.SetPropertiesFrom(Me)
+            Return Res
+        End Function
 
         Friend Overrides ReadOnly Property DxfName As String
             Get

@@ -38,6 +38,15 @@ Namespace Teigha.DatabaseServices
         Public Sub New()
         End Sub
 
+        Public Sub New(fitPoints As Point3dCollection, order As Integer, fitTolerance As Double)
+            Init(fitPoints, New Vector3d(0, 0, 0), New Vector3d(0, 0, 0), order, fitTolerance)
+        End Sub
+
+        ''' <summary>A spline through the fit points with the given end tangents (zero vectors: worked out).</summary>
+        Public Sub New(fitPoints As Point3dCollection, startTangent As Vector3d, endTangent As Vector3d, order As Integer, fitTolerance As Double)
+            Init(fitPoints, startTangent, endTangent, order, fitTolerance)
+        End Sub
+
         ''' <summary>Sets fit points, order (degree + 1), tangents and tolerance (the constructors' work).</summary>
         Friend Sub Init(fitPoints As IEnumerable(Of Point3d), startTangent As Vector3d, endTangent As Vector3d, order As Integer, fitTolerance As Double)
             Fits = fitPoints.ToList()
@@ -280,6 +289,14 @@ Namespace Teigha.DatabaseServices
             StaTan = VMul(EndTan, -1) : EndTan = VMul(Tmp, -1)
             Build()
         End Sub
+
+        ''' <summary>A new spline through the fit points carried along a direction onto a plane.</summary>
+        Public Overrides Function GetProjectedCurve(planeToProjectOn As Plane, projectionDirection As Vector3d) As Curve
+            Dim Res As New Spline()
+            Res.Init(Fits.Select(Function(P) ProjPnt(P, planeToProjectOn, projectionDirection)), New Vector3d(0, 0, 0), New Vector3d(0, 0, 0), Deg + 1, FitTolerance)
+            Res.SetPropertiesFrom(Me)
+            Return Res
+        End Function
 
         Friend Overrides ReadOnly Property DxfName As String
             Get

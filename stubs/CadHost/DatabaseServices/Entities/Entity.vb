@@ -195,6 +195,11 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
+        ''' <summary>The simpler entities this one breaks into (with its properties), or Nothing when it does not break up.</summary>
+        Friend Overridable Function ExplodeParts() As List(Of Entity)
+            Return Nothing
+        End Function
+
         ''' <summary>The world box around the entity. Each kind of entity works out its own.</summary>
         Public Overridable ReadOnly Property GeometricExtents As Extents3d
             Get

@@ -140,6 +140,16 @@ Namespace Teigha.DatabaseServices
             Return MovedOnto(planeToProjectOn, projectionDirection)
         End Function
 
+        ''' <summary>The arc of the same centre and angles, its radius grown by the distance (shrunk for a negative one); none when it would vanish.</summary>
+        Friend Overrides Function OffsetParts(offsetDist As Double) As List(Of Entity)
+            Dim Res As New List(Of Entity)
+            If Radius + offsetDist <= 1.0E-12 Then Return Res
+            Dim Part As New Arc(Center, Normal, Radius + offsetDist, StaAng, EndAng) With {.Thickness = Thickness}
+            Part.SetPropertiesFrom(Me)
+            Res.Add(Part)
+            Return Res
+        End Function
+
         Friend Overrides ReadOnly Property DxfName As String
             Get
                 Return "ARC"
@@ -239,6 +249,16 @@ Namespace Teigha.DatabaseServices
         Public Overrides Function GetProjectedCurve(planeToProjectOn As Plane, projectionDirection As Vector3d) As Curve
             If Not SamePlaneDir(planeToProjectOn, Normal) Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NotApplicable, "eNotApplicable")
             Return MovedOnto(planeToProjectOn, projectionDirection)
+        End Function
+
+        ''' <summary>The circle of the same centre, its radius grown by the distance (shrunk for a negative one); none when it would vanish.</summary>
+        Friend Overrides Function OffsetParts(offsetDist As Double) As List(Of Entity)
+            Dim Res As New List(Of Entity)
+            If Radius + offsetDist <= 1.0E-12 Then Return Res
+            Dim Part As New Circle(Center, Normal, Radius + offsetDist) With {.Thickness = Thickness}
+            Part.SetPropertiesFrom(Me)
+            Res.Add(Part)
+            Return Res
         End Function
 
         Friend Overrides ReadOnly Property DxfName As String

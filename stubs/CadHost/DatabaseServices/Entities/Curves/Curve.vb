@@ -334,6 +334,11 @@ Namespace Teigha.DatabaseServices
             Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NotApplicable, "eNotApplicable")
         End Function
 
+        ''' <summary>The curves at a distance to the right of this one (left for a negative distance); each kind that can be offset says how.</summary>
+        Friend Overridable Function OffsetParts(offsetDist As Double) As List(Of Entity)
+            Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NotApplicable, "eNotApplicable")
+        End Function
+
         ''' <summary>Runs the curve the other way.</summary>
         Public Overridable Sub ReverseCurve()
             Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NotApplicable, "eNotApplicable")

@@ -89,6 +89,11 @@ Namespace Teigha.DatabaseServices
             Normal = XNormal(transform, Normal)
         End Sub
 
+        ''' <summary>A line for each segment, with the leader's properties.</summary>
+        Friend Overrides Function ExplodeParts() As List(Of Entity)
+            Return Pieces().Where(Function(S) S.Length > 1.0E-12).Select(Function(S) DirectCast(SegEntity(S, Normal, Me), Entity)).ToList()
+        End Function
+
         Friend Overrides ReadOnly Property DxfName As String
             Get
                 Return "LEADER"

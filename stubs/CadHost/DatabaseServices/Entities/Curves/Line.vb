@@ -119,6 +119,13 @@ Namespace Teigha.DatabaseServices
             Return Res
         End Function
 
+        Friend Overrides Function OffsetParts(offsetDist As Double) As List(Of Entity)
+            Dim S As CrvSeg = CrvSeg.Lin(Sp, Ep).Offset(offsetDist, Normal)
+            Dim Res As New Line(S.StartPnt, S.EndPnt) With {.Normal = Normal, .Thickness = Thickness}
+            Res.SetPropertiesFrom(Me)
+            Return New List(Of Entity) From {Res}
+        End Function
+
         Friend Overrides ReadOnly Property DxfName As String
             Get
                 Return "LINE"

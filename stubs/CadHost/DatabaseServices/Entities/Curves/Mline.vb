@@ -104,6 +104,17 @@ Namespace Teigha.DatabaseServices
             Normal = XNormal(transform, Normal)
         End Sub
 
+        ''' <summary>The style's two outer lines as lines: each segment's offsets, joined at the corners.</summary>
+        Friend Overrides Function ExplodeParts() As List(Of Entity)
+            Dim Res As New List(Of Entity)
+            For Each D In LineOffsets()
+                For Each S In OffsetChain(CrvSegs(), IsClosed, -D, Normal)
+                    Res.Add(SegEntity(S, Normal, Me))
+                Next
+            Next
+            Return Res
+        End Function
+
         Friend Overrides ReadOnly Property DxfName As String
             Get
                 Return "MLINE"

@@ -319,6 +319,25 @@ Namespace Teigha.DatabaseServices
             Return Res
         End Function
 
+        ''' <summary>One polyline: each segment offset to its right (left for a negative distance) and the neighbours joined.</summary>
+        Friend Overrides Function OffsetParts(offsetDist As Double) As List(Of Entity)
+            Dim Res As New List(Of Entity)
+            Dim Pcs As List(Of CrvSeg) = OffsetChain(Pieces(), IsClosed, offsetDist, Nrm)
+            If Pcs.Count = 0 Then Return Res
+            Dim Part As New Polyline() With {.Nrm = Nrm, .Elevation = Elevation, .Thickness = Thickness, .Plinegen = Plinegen}
+            Part.SetPropertiesFrom(Me)
+            Part.SetFromPieces(Pcs, IsClosed)
+            Dim W As Double = ConstantWidth
+            If W <> 0 Then Part.ConstantWidth = W
+            Res.Add(Part)
+            Return Res
+        End Function
+
+        ''' <summary>A line or an arc for each segment (zero-length ones left out), with the polyline's properties.</summary>
+        Friend Overrides Function ExplodeParts() As List(Of Entity)
+            Return Pieces().Where(Function(S) S.Length > 1.0E-12).Select(Function(S) DirectCast(SegEntity(S, Nrm, Me), Entity)).ToList()
+        End Function
+
         Friend Overrides ReadOnly Property DxfName As String
             Get
                 Return "LWPOLYLINE"

@@ -184,6 +184,11 @@ Namespace Teigha.DatabaseServices
             Return Res
         End Function
 
+        ''' <summary>A line for each segment (zero-length ones left out), with the polyline's properties.</summary>
+        Friend Overrides Function ExplodeParts() As List(Of Entity)
+            Return Pieces().Where(Function(S) S.Length > 1.0E-12).Select(Function(S) DirectCast(SegEntity(S, Vector3d.ZAxis, Me), Entity)).ToList()
+        End Function
+
         Friend Overrides ReadOnly Property DxfName As String
             Get
                 Return "POLYLINE"

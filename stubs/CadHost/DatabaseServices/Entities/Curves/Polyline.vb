@@ -338,6 +338,26 @@ Namespace Teigha.DatabaseServices
             Return Pieces().Where(Function(S) S.Length > 1.0E-12).Select(Function(S) DirectCast(SegEntity(S, Nrm, Me), Entity)).ToList()
         End Function
 
+        ''' <summary>
+        ''' A 2D polyline of the same vertices, bulges, widths, plane and properties. With transferId the
+        ''' new polyline takes this one's place (id, handle, owner) in the database and this one leaves it.
+        ''' </summary>
+        Public Function ConvertTo(transferId As Boolean) As Polyline2d
+            Dim Res As New Polyline2d() With {.Normal = Nrm, .Elevation = Elevation, .Thickness = Thickness, .Closed = IsClosed}
+            Res.SetPropertiesFrom(Me)
+            For Each V In Vtx
+                Res.AppendVertex(New Vertex2d() With {.Position = New Point3d(V.X, V.Y, Elevation), .Bulge = V.Bulge, .StartWidth = V.SWid, .EndWidth = V.EWid})
+            Next
+            If transferId AndAlso Not ObjectId.IsNull Then
+                Dim Db As Database = Database, MyId As ObjectId = ObjectId
+                Db.TransactionManager.TopTransaction?.RecordModified(Me)
+                Res.SetIdentity(MyId, OwnerId)
+                Db.Restore(MyId.Handle.Value, Res)
+                SetIdentity(ObjectId.Null, ObjectId.Null)
+            End If
+            Return Res
+        End Function
+
         Friend Overrides ReadOnly Property DxfName As String
             Get
                 Return "LWPOLYLINE"

@@ -15,7 +15,6 @@ Namespace Teigha.DatabaseServices
         Private LtpNam As String = "ByLayer"
         Private ClrIdx As Integer = 256
         Private Links As New List(Of HyperLink)
-        Private Reactors As New List(Of ObjectId)
         Private Lit As Boolean
 
         Protected Sub New()
@@ -139,19 +138,6 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
-        ''' <summary>True when the object (a group, ...) is registered as a persistent reactor of this entity.</summary>
-        Public Function HasPersistentReactor(objId As ObjectId) As Boolean
-            Return Reactors.Contains(objId)
-        End Function
-
-        Public Sub AddPersistentReactor(objId As ObjectId)
-            If Not Reactors.Contains(objId) Then Reactors.Add(objId)
-        End Sub
-
-        Public Sub RemovePersistentReactor(objId As ObjectId)
-            Reactors.Remove(objId)
-        End Sub
-
         ''' <summary>True when the entity holds fields (kinds with text override this).</summary>
         Public Overridable ReadOnly Property HasFields As Boolean
             Get
@@ -260,7 +246,6 @@ Namespace Teigha.DatabaseServices
         Protected Friend Overrides Function CloneForUndo() As DBObject
             Dim Copy As Entity = DirectCast(MyBase.CloneForUndo(), Entity)
             Copy.Links = Links.Select(Function(L) L.Copy()).ToList()
-            Copy.Reactors = New List(Of ObjectId)(Reactors)
             Return Copy
         End Function
     End Class

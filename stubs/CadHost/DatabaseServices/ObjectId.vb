@@ -26,6 +26,14 @@ Namespace Teigha.DatabaseServices
         Public Overrides Function ToString() As String
             Return Value.ToString("X")
         End Function
+
+        Public Overrides Function Equals(obj As Object) As Boolean
+            Return TypeOf obj Is Handle AndAlso DirectCast(obj, Handle).Value = Value
+        End Function
+
+        Public Overrides Function GetHashCode() As Integer
+            Return Value.GetHashCode()
+        End Function
     End Structure
 
     ''' <summary>The id of an object in a Database: its database and handle.</summary>
@@ -37,6 +45,11 @@ Namespace Teigha.DatabaseServices
 
         Friend Sub New(db As Database, handle As Long)
             Me.Db = db : Me.H = handle
+        End Sub
+
+        ''' <summary>An id from its raw value (the number ToString shows), in the working database.</summary>
+        Public Sub New(oldId As IntPtr)
+            Me.Db = HostApplicationServices.WorkingDatabase : Me.H = oldId.ToInt64()
         End Sub
 
         Public Shared ReadOnly Property Null As ObjectId
@@ -66,6 +79,39 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
+        ''' <summary>True when the object is erased, or its owner is.</summary>
+        Public ReadOnly Property IsEffectivelyErased As Boolean
+            Get
+                If IsErased Then Return True
+                Dim Obj As DBObject = Db.Lookup(H)
+                Return Obj IsNot Nothing AndAlso Not Obj.OwnerId.IsNull AndAlso Obj.OwnerId.IsEffectivelyErased
+            End Get
+        End Property
+
+        ''' <summary>True when the object is in memory (every object of this in-memory drawing is).</summary>
+        Public ReadOnly Property IsResident As Boolean
+            Get
+                Return IsValid
+            End Get
+        End Property
+
+        ''' <summary>The runtime class of the object (Name AcDbLine, DxfName LINE).</summary>
+        Public ReadOnly Property ObjectClass As Teigha.Runtime.RXClass
+            Get
+                If IsNull Then Return Nothing
+                Dim Obj As DBObject = Db.Lookup(H)
+                If Obj Is Nothing Then Return Nothing
+                Return Obj.ObjectClass
+            End Get
+        End Property
+
+        ''' <summary>The raw value of the id (the number ToString shows).</summary>
+        Public ReadOnly Property OldIdPtr As IntPtr
+            Get
+                Return New IntPtr(H)
+            End Get
+        End Property
+
         Public ReadOnly Property Handle As Handle
             Get
                 Return New Handle(H)
@@ -88,6 +134,10 @@ Namespace Teigha.DatabaseServices
             Dim Trn As Transaction = Db.TransactionManager.TopTransaction
             If Trn IsNot Nothing Then Return Trn.GetObject(Me, mode, openErased)
             Return Db.OpenObject(Me, mode, openErased, Nothing)
+        End Function
+
+        Public Function GetObject(mode As OpenMode, openErased As Boolean, forceOpenOnLockedLayer As Boolean) As DBObject
+            Return GetObject(mode, openErased)
         End Function
 
         Public Shared Operator =(a As ObjectId, b As ObjectId) As Boolean

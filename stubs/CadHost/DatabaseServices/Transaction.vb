@@ -57,6 +57,11 @@ Namespace Teigha.DatabaseServices
             Originals(H) = obj.CloneForUndo()
         End Sub
 
+        ''' <summary>True when this transaction opened the object for write or added it.</summary>
+        Friend Function Holds(handle As Long) As Boolean
+            Return Added.Contains(handle) OrElse Originals.ContainsKey(handle)
+        End Function
+
         Public Sub Commit()
             If Ended Then Return
             Ended = True
@@ -123,6 +128,11 @@ Namespace Teigha.DatabaseServices
         Public Sub AddNewlyCreatedDBObject(obj As DBObject, add As Boolean)
             TopTransaction?.AddNewlyCreatedDBObject(obj, add)
         End Sub
+
+        ''' <summary>True when a live transaction opened the object for write or added it.</summary>
+        Friend Function HoldsForWrite(handle As Long) As Boolean
+            Return Stack.Any(Function(Trn) Trn.Holds(handle))
+        End Function
 
         ''' <summary>Takes the transaction off the stack and returns the one under it.</summary>
         Friend Function PopTransaction(trn As Transaction) As Transaction

@@ -74,6 +74,14 @@ Namespace Teigha.Runtime
         NotApplicable = 3
         InvalidIndex = 33
         NotOpenForWrite = 114
+        FileNotFound = 21
+        InvalidKey = 56
+        DuplicateKey = 57
+        InvalidSymbolTableName = 72
+        NotInDatabase = 120
+        RegisteredApplicationIdNotFound = 160
+        BadDwgFile = 212
+        UndefinedLineType = 230
     End Enum
 
     ''' <summary>The host's error, carrying an ErrorStatus.</summary>

@@ -14,6 +14,8 @@ Namespace Teigha.DatabaseServices
         Private LayNam As String = "0"
         Private LtpNam As String = "ByLayer"
         Private ClrIdx As Integer = 256
+        ''' <summary>A true colour, when the colour is one (ClrIdx then holds its nearest index).</summary>
+        Private TruClr As Teigha.Colors.Color
         Private Links As New List(Of HyperLink)
         Private Lit As Boolean
 
@@ -57,13 +59,40 @@ Namespace Teigha.DatabaseServices
             End Set
         End Property
 
-        ''' <summary>The colour index: 0 ByBlock, 1-255 a colour, 256 ByLayer.</summary>
+        ''' <summary>The colour index: 0 ByBlock, 1-255 a colour, 256 ByLayer (the nearest index for a true colour).</summary>
         Public Property ColorIndex As Integer
             Get
                 Return ClrIdx
             End Get
             Set(value As Integer)
-                ClrIdx = value
+                ClrIdx = value : TruClr = Nothing
+            End Set
+        End Property
+
+        ''' <summary>The colour: ByLayer, ByBlock, an index or a true colour.</summary>
+        Public Property Color As Teigha.Colors.Color
+            Get
+                If TruClr IsNot Nothing Then Return TruClr
+                Dim Mth As Teigha.Colors.ColorMethod = If(ClrIdx = 256, Teigha.Colors.ColorMethod.ByLayer, If(ClrIdx = 0, Teigha.Colors.ColorMethod.ByBlock, Teigha.Colors.ColorMethod.ByAci))
+                Return Teigha.Colors.Color.FromColorIndex(Mth, CShort(ClrIdx))
+            End Get
+            Set(value As Teigha.Colors.Color)
+                If value Is Nothing Then Return
+                ClrIdx = value.ColorIndex
+                TruClr = If(value.ColorMethod = Teigha.Colors.ColorMethod.ByColor, value, Nothing)
+            End Set
+        End Property
+
+        Public Property Transparency As Teigha.Colors.Transparency = New Teigha.Colors.Transparency(Teigha.Colors.TransparencyMethod.ByLayer)
+
+        ''' <summary>The linetype's record id, looked up by name in the entity's (or the working) database.</summary>
+        Public Property LinetypeId As ObjectId
+            Get
+                Dim Db As Database = HomeDb()
+                Return If(Db Is Nothing, ObjectId.Null, FindRecord(Db.LinetypeTableId, LtpNam))
+            End Get
+            Set(value As ObjectId)
+                LtpNam = RecordName(value)
             End Set
         End Property
 
@@ -90,7 +119,7 @@ Namespace Teigha.DatabaseServices
         ''' <summary>The database the entity's records are looked up in: its own, else the working one.</summary>
         Friend Function HomeDb() As Database
             If Database IsNot Nothing Then Return Database
-            Return IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument?.Database
+            Return HostApplicationServices.WorkingDatabase
         End Function
 
         Private Function LayTblId() As ObjectId
@@ -106,16 +135,18 @@ Namespace Teigha.DatabaseServices
         Public Sub SetDatabaseDefaults(db As Database)
             If db Is Nothing Then Return
             If Not db.Clayer.IsNull Then LayNam = RecordName(db.Clayer)
-            ClrIdx = 256
-            LtpNam = "ByLayer"
+            Color = db.Cecolor
+            LtpNam = If(db.Celtype.IsNull, "ByLayer", RecordName(db.Celtype))
             LinetypeScale = 1.0
             LineWeight = LineWeight.ByLayer
         End Sub
 
-        ''' <summary>Copies layer, colour, linetype, linetype scale, lineweight and visibility from another entity.</summary>
+        ''' <summary>Copies layer, colour, linetype, linetype scale, lineweight, visibility and transparency from another entity.</summary>
         Public Sub SetPropertiesFrom(entity As Entity)
             LayNam = entity.LayNam
             ClrIdx = entity.ClrIdx
+            TruClr = entity.TruClr
+            Transparency = entity.Transparency
             LtpNam = entity.LtpNam
             LinetypeScale = entity.LinetypeScale
             LineWeight = entity.LineWeight
@@ -152,9 +183,7 @@ Namespace Teigha.DatabaseServices
 
         ''' <summary>A new entity (not in any database) like this one, transformed.</summary>
         Public Function GetTransformedCopy(transform As Matrix3d) As Entity
-            Dim Copy As Entity = DirectCast(CloneForUndo(), Entity)
-            Copy.SetIdentity(ObjectId.Null, ObjectId.Null)
-            Copy.DetachParts(Me)
+            Dim Copy As Entity = DirectCast(Clone(), Entity)
             Copy.TransformBy(transform)
             Return Copy
         End Function
@@ -185,6 +214,13 @@ Namespace Teigha.DatabaseServices
         Friend Overridable Function ExplodeParts() As List(Of Entity)
             Return Nothing
         End Function
+
+        ''' <summary>Adds to the collection the simpler entities (outside any database) this one breaks into.</summary>
+        Public Overridable Sub Explode(entitySet As DBObjectCollection)
+            Dim Parts As List(Of Entity) = ExplodeParts()
+            If Parts Is Nothing Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NotApplicable, "eNotApplicable")
+            For Each P In Parts : entitySet.Add(P) : Next
+        End Sub
 
         ''' <summary>The world box around the entity. Each kind of entity works out its own.</summary>
         Public Overridable ReadOnly Property GeometricExtents As Extents3d
@@ -241,6 +277,13 @@ Namespace Teigha.DatabaseServices
         ''' <summary>The entity's key geometry, as the host's LIST command prints it.</summary>
         Public Overridable Function Describe() As String
             Return ""
+        End Function
+
+        ''' <summary>A copy outside any database, with copies of its own parts (the vertices of a 2D or 3D polyline).</summary>
+        Public Overrides Function Clone() As Object
+            Dim Copy As Entity = DirectCast(MyBase.Clone(), Entity)
+            Copy.DetachParts(Me)
+            Return Copy
         End Function
 
         Protected Friend Overrides Function CloneForUndo() As DBObject

@@ -329,6 +329,26 @@ Namespace Teigha.DatabaseServices
             Return Res
         End Function
 
+        ''' <summary>Splits the curve at the points (each taken to its nearest place on it) into new curves.</summary>
+        Public Overridable Function GetSplitCurves(points As Point3dCollection) As DBObjectCollection
+            Dim Pts As New List(Of Point3d)
+            For Each P As Point3d In points : Pts.Add(P) : Next
+            Dim Res As New DBObjectCollection()
+            For Each Rng In SplitRanges(SplitParams(Pts))
+                Dim Part As Curve = MakePart(Rng(0), Rng(1))
+                Part.SetPropertiesFrom(Me)
+                Res.Add(Part)
+            Next
+            Return Res
+        End Function
+
+        ''' <summary>The curves at a distance to the right of this one (left for a negative distance), outside any database.</summary>
+        Public Function GetOffsetCurves(offsetDist As Double) As DBObjectCollection
+            Dim Res As New DBObjectCollection()
+            For Each E In OffsetParts(offsetDist) : Res.Add(E) : Next
+            Return Res
+        End Function
+
         ''' <summary>A new curve of this kind covering the parameters from pa to pb.</summary>
         Friend Overridable Function MakePart(pa As Double, pb As Double) As Curve
             Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NotApplicable, "eNotApplicable")

@@ -121,6 +121,24 @@ Namespace Teigha.DatabaseServices
             Return StartParam + (idx + If(S.T1 > S.T0, (t - S.T0) / (S.T1 - S.T0), 0.0)) * H
         End Function
 
+        ''' <summary>The box of the ends and of the points farthest along each world axis that lie on the ellipse's run.</summary>
+        Public Overrides ReadOnly Property GeometricExtents As Extents3d
+            Get
+                Dim S As Double = StartParam, E As Double = EndParam
+                Dim Ext As New Extents3d(PointAtT(S), PointAtT(S))
+                Ext.AddPoint(PointAtT(E))
+                Dim Mn As Vector3d = MinorAxis
+                For Each Ax In {New Double() {Maj.X, Mn.X}, New Double() {Maj.Y, Mn.Y}, New Double() {Maj.Z, Mn.Z}}
+                    Dim Th As Double = Math.Atan2(Ax(1), Ax(0))
+                    For Each T In {Th, Th + Math.PI}
+                        Dim Rel As Double = NormAng(T - S)
+                        If S + Rel <= E Then Ext.AddPoint(PointAtT(S + Rel))
+                    Next
+                Next
+                Return Ext
+            End Get
+        End Property
+
         Public Overrides Property Closed As Boolean
             Get
                 Return NormAng(EndAng - StaAng) < 1.0E-12

@@ -54,6 +54,7 @@ Namespace Teigha.DatabaseServices
         Private NextLeader As Integer
         Private NextLine As Integer
         Private AttTypes As New Dictionary(Of LeaderDirectionType, TextAttachmentType)
+        Private TxtObj As MText
 
         Public Property ContentType As ContentType = ContentType.MTextContent
         Public Property TextLocation As Point3d
@@ -135,6 +136,30 @@ Namespace Teigha.DatabaseServices
             Doglegs(leaderIndex) = VUnit(vector)
         End Sub
 
+        ''' <summary>
+        ''' The text content: a copy of the text, placed at TextLocation. Setting it keeps a copy; with
+        ''' a leader line, the text goes to the landing: the last vertex of the first line, along its
+        ''' leader's dogleg by the dogleg length and the landing gap.
+        ''' </summary>
+        Public Property MText As MText
+            Get
+                If TxtObj Is Nothing Then Return Nothing
+                Dim Copy As MText = DirectCast(TxtObj.Clone(), MText)
+                Copy.Location = TextLocation
+                Return Copy
+            End Get
+            Set(value As MText)
+                If value Is Nothing Then TxtObj = Nothing : Return
+                TxtObj = DirectCast(value.Clone(), MText)
+                Dim Ln As LdrLine = Lines.OrderBy(Function(Kv) Kv.Key).Select(Function(Kv) Kv.Value).FirstOrDefault(Function(L) L.Pts.Count > 0)
+                If Ln Is Nothing Then
+                    TextLocation = value.Location
+                Else
+                    TextLocation = Ln.Pts(Ln.Pts.Count - 1) + VMul(Doglegs(Ln.Leader), DoglegLength + LandingGap)
+                End If
+            End Set
+        End Property
+
         Public Sub SetTextAttachmentType(textAttachmentType As TextAttachmentType, leaderDirection As LeaderDirectionType)
             AttTypes(leaderDirection) = textAttachmentType
         End Sub
@@ -191,6 +216,7 @@ Namespace Teigha.DatabaseServices
             Next
             Sb.Append(" content ").Append(ContentType.ToString())
             If ContentType = ContentType.MTextContent Then Sb.Append(" at ").Append(FmtPt(TextLocation))
+            If ContentType = ContentType.MTextContent AndAlso TxtObj IsNot Nothing Then Sb.Append(" text ").Append(TxtObj.Text)
             Return Sb.ToString()
         End Function
 
@@ -199,6 +225,7 @@ Namespace Teigha.DatabaseServices
             Copy.Doglegs = New Dictionary(Of Integer, Vector3d)(Doglegs)
             Copy.Lines = Lines.ToDictionary(Function(Kv) Kv.Key, Function(Kv) New LdrLine() With {.Leader = Kv.Value.Leader, .Pts = New List(Of Point3d)(Kv.Value.Pts)})
             Copy.AttTypes = New Dictionary(Of LeaderDirectionType, TextAttachmentType)(AttTypes)
+            If TxtObj IsNot Nothing Then Copy.TxtObj = DirectCast(TxtObj.Clone(), MText)
             Return Copy
         End Function
     End Class

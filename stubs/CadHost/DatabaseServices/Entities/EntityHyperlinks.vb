@@ -40,12 +40,6 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
-        Default Public ReadOnly Property Item(index As Integer) As HyperLink
-            Get
-                Return Lst(index)
-            End Get
-        End Property
-
         Public Sub Add(value As HyperLink)
             Lst.Add(value.Copy())
         End Sub
@@ -54,10 +48,6 @@ Namespace Teigha.DatabaseServices
         Public Sub Remove(value As HyperLink)
             Dim Idx As Integer = Lst.FindIndex(Function(L) L Is value OrElse (L.Name = value.Name AndAlso L.Description = value.Description AndAlso L.SubLocation = value.SubLocation))
             If Idx >= 0 Then Lst.RemoveAt(Idx)
-        End Sub
-
-        Public Sub RemoveAt(index As Integer)
-            Lst.RemoveAt(index)
         End Sub
 
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator

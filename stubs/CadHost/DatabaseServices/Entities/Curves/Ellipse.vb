@@ -56,24 +56,6 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
-        Public ReadOnly Property RadiusRatio As Double
-            Get
-                Return Ratio
-            End Get
-        End Property
-
-        Public ReadOnly Property StartAngle As Double
-            Get
-                Return StaAng
-            End Get
-        End Property
-
-        Public ReadOnly Property EndAngle As Double
-            Get
-                Return EndAng
-            End Get
-        End Property
-
         ''' <summary>The parameter of an angle from the major axis (tan angle = ratio · tan t).</summary>
         Private Function ParamOfAngle(a As Double) As Double
             Return NormAng(Math.Atan2(Math.Sin(a), Ratio * Math.Cos(a)))

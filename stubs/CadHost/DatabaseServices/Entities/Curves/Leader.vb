@@ -25,22 +25,6 @@ Namespace Teigha.DatabaseServices
             Vtx.Add(vertex)
         End Sub
 
-        Public ReadOnly Property NumVertices As Integer
-            Get
-                Return Vtx.Count
-            End Get
-        End Property
-
-        Public Function VertexAt(index As Integer) As Point3d
-            If index < 0 OrElse index >= Vtx.Count Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.InvalidIndex, "eInvalidIndex")
-            Return Vtx(index)
-        End Function
-
-        Public Sub SetVertexAt(index As Integer, vertex As Point3d)
-            If index < 0 OrElse index >= Vtx.Count Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.InvalidIndex, "eInvalidIndex")
-            Vtx(index) = vertex
-        End Sub
-
         ''' <summary>Brings the leader's display up to date with its annotation; the stand-in draws nothing, so its geometry stays as given.</summary>
         Public Sub EvaluateLeader()
         End Sub

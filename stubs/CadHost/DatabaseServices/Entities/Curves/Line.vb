@@ -52,12 +52,6 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
-        Public ReadOnly Property Delta As Vector3d
-            Get
-                Return Sp.GetVectorTo(Ep)
-            End Get
-        End Property
-
         Friend Overrides Function Pieces() As List(Of CrvSeg)
             Return New List(Of CrvSeg) From {CrvSeg.Lin(Sp, Ep)}
         End Function

@@ -161,33 +161,11 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
-        Public ReadOnly Property HasWidth As Boolean
-            Get
-                Return Vtx.Any(Function(V) V.SWid <> 0 OrElse V.EWid <> 0)
-            End Get
-        End Property
-
-        Public ReadOnly Property IsOnlyLines As Boolean
-            Get
-                Return Not HasBulges
-            End Get
-        End Property
-
         Public ReadOnly Property Length As Double
             Get
                 Return CurveLength
             End Get
         End Property
-
-        ''' <summary>The kind of the segment starting at a vertex.</summary>
-        Public Function GetSegmentType(index As Integer) As SegmentType
-            CheckIndex(index)
-            If Vtx.Count = 1 Then Return SegmentType.Point
-            If index = Vtx.Count - 1 AndAlso Not IsClosed Then Return SegmentType.Empty
-            Dim Nx As PlVtx = Vtx((index + 1) Mod Vtx.Count)
-            If Math.Abs(Nx.X - Vtx(index).X) < 1.0E-12 AndAlso Math.Abs(Nx.Y - Vtx(index).Y) < 1.0E-12 Then Return SegmentType.Coincident
-            Return If(Vtx(index).Bulge <> 0, SegmentType.Arc, SegmentType.Line)
-        End Function
 
         ''' <summary>One piece per segment, the closing one included, zero-length ones kept so piece i is segment i.</summary>
         Friend Overrides Function Pieces() As List(Of CrvSeg)

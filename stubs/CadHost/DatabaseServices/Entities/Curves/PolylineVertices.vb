@@ -34,10 +34,6 @@ Namespace Teigha.DatabaseServices
         Public Sub New()
         End Sub
 
-        Public Sub New(position As Point3d, bulge As Double, startWidth As Double, endWidth As Double, tangent As Double)
-            Me.Position = position : Me.Bulge = bulge : Me.StartWidth = startWidth : Me.EndWidth = endWidth
-        End Sub
-
         Public Overrides Sub TransformBy(transform As Matrix3d)
             Position = XPnt(transform, Position)
         End Sub

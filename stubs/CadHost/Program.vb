@@ -56,6 +56,54 @@ Namespace CadHost
         Public Function Fmt(value As Double) As String
             Return value.ToString("0.####", Globalization.CultureInfo.InvariantCulture)
         End Function
+
+        ''' <summary>Answers queued by Document.SendStringToExecute: they run once the command has ended.</summary>
+        Public ReadOnly Pending As New Queue(Of String)
+
+        ''' <summary>Puts lines ahead of the queued input.</summary>
+        Public Sub PushFront(lines As IEnumerable(Of String))
+            Dim Rest As String() = Input.ToArray()
+            Input.Clear()
+            For Each L As String In lines : Input.Enqueue(L) : Next
+            For Each L As String In Rest : Input.Enqueue(L) : Next
+        End Sub
+
+        ''' <summary>
+        ''' Splits text as the command line takes typed keys: a space, return or line feed ends an
+        ''' answer, except inside a LISP expression or a quoted string.
+        ''' </summary>
+        Public Function SplitTyped(text As String) As List(Of String)
+            Dim Res As New List(Of String)
+            Dim Sb As New Text.StringBuilder()
+            Dim Depth As Integer = 0
+            Dim InStr As Boolean = False
+            For Each C As Char In text
+                If InStr Then
+                    Sb.Append(C)
+                    If C = """"c Then InStr = False
+                ElseIf C = """"c Then
+                    Sb.Append(C) : InStr = True
+                ElseIf C = "("c Then
+                    Sb.Append(C) : Depth += 1
+                ElseIf C = ")"c Then
+                    Sb.Append(C) : If Depth > 0 Then Depth -= 1
+                ElseIf Depth = 0 AndAlso (C = " "c OrElse C = vbCr(0) OrElse C = vbLf(0)) Then
+                    Res.Add(Sb.ToString()) : Sb.Clear()
+                Else
+                    Sb.Append(C)
+                End If
+            Next
+            If Sb.Length > 0 Then Res.Add(Sb.ToString())
+            Return Res
+        End Function
+
+        ''' <summary>Moves the answers SendStringToExecute queued ahead of the input: the command line reads them next.</summary>
+        Public Sub RunPending()
+            If Pending.Count = 0 Then Return
+            Dim Lst As String() = Pending.ToArray()
+            Pending.Clear()
+            PushFront(Lst)
+        End Sub
     End Module
 
     ''' <summary>The commands the host itself offers, for making input and reading results.</summary>
@@ -67,16 +115,89 @@ Namespace CadHost
             End Get
         End Property
 
-        ''' <summary>Runs a host command; False when the name is not one.</summary>
+        Private ReadOnly Names As String() = {"LINE", "LIST", "NEW", "SETVAR"}
+
+        ''' <summary>Runs a host command between the document's command events; False when the name is not one.</summary>
         Public Function Run(name As String) As Boolean
-            Select Case name.ToUpperInvariant()
-                Case "LINE" : DrawLine()
-                Case "LIST" : ListAll()
-                Case "NEW" : NewDrawing()
-                Case Else : Return False
-            End Select
+            Dim Nam As String = name.ToUpperInvariant()
+            If Not Names.Contains(Nam) Then Return False
+            If Nam = "NEW" Then NewDrawing() : Return True
+            Dim CurDoc As Document = Doc
+            CurDoc.OnCommandWillStart(Nam)
+            Try
+                Select Case Nam
+                    Case "LINE" : DrawLine()
+                    Case "LIST" : ListAll()
+                    Case "SETVAR" : SetVar()
+                End Select
+            Finally
+                CurDoc.OnCommandEnded(Nam)
+            End Try
             Return True
         End Function
+
+        ''' <summary>
+        ''' Runs a command with its answers, as a plug-in's command call does: the leading _ . - of
+        ''' the name are dropped; answers not taken are dropped too.
+        ''' </summary>
+        Public Sub Execute(name As String, answers As String())
+            Dim Nam As String = name.TrimStart("_"c, "."c, "-"c, "'"c)
+            Dim Bef As Integer = HostIO.Input.Count
+            HostIO.PushFront(If(answers, New String() {}))
+            Try
+                If Not Run(Nam) AndAlso (PlugIn.Current Is Nothing OrElse Not PlugIn.Current.RunCommand(Nam)) Then
+                    Throw New Teigha.Runtime.Exception(ErrorStatus.InvalidInput, "Unknown command """ & Nam.ToUpperInvariant() & """.")
+                End If
+            Finally
+                While HostIO.Input.Count > Bef : HostIO.Input.Dequeue() : End While
+            End Try
+        End Sub
+
+        ''' <summary>Evaluates a LISP expression: (redraw), or a LISP function of the plug-in.</summary>
+        Public Function EvalLisp(line As String) As Object
+            Dim Atoms As List(Of Object) = LispReader.Parse(line)
+            If Atoms.Count = 0 OrElse Not TypeOf Atoms(0) Is String Then Throw New Teigha.Runtime.Exception(ErrorStatus.InvalidInput, "Bad LISP expression " & line)
+            Dim Fun As String = CStr(Atoms(0))
+            If Fun.Equals("redraw", StringComparison.OrdinalIgnoreCase) Then
+                Application.UpdateScreen()
+                Return Nothing
+            End If
+            If PlugIn.Current IsNot Nothing Then
+                Dim Ret As Object = Nothing
+                If PlugIn.Current.CallLisp(Atoms, Ret) Then Return Ret
+            End If
+            Throw New Teigha.Runtime.Exception(ErrorStatus.InvalidInput, "no function definition: " & Fun.ToUpperInvariant())
+        End Function
+
+        ''' <summary>SETVAR: a system variable's name, then its new value (empty keeps it).</summary>
+        Private Sub SetVar()
+            Dim Ed As Editor = Doc.Editor
+            Dim NamRes As PromptResult = Ed.GetString(New PromptStringOptions(vbLf & "Enter variable name: "))
+            If NamRes.Status <> PromptStatus.OK OrElse NamRes.StringResult = "" Then Return
+            Dim Cur As Object
+            Try
+                Cur = Application.GetSystemVariable(NamRes.StringResult)
+            Catch Ex As Teigha.Runtime.Exception
+                Console.WriteLine(vbLf & "Unknown variable name.") : Return
+            End Try
+            Dim ValRes As PromptResult = Ed.GetString(New PromptStringOptions(vbLf & "Enter new value for " & NamRes.StringResult.ToUpperInvariant() & " <" & Convert.ToString(Cur, Globalization.CultureInfo.InvariantCulture) & ">: ") With {.AllowSpaces = True})
+            If ValRes.Status <> PromptStatus.OK OrElse ValRes.StringResult = "" Then Return
+            Dim Txt As String = ValRes.StringResult
+            Dim NewVal As Object = Txt
+            Dim Pnt As Point3d
+            If TypeOf Cur Is Point3d Then
+                If Not HostIO.TryParsePoint(Txt, Pnt) Then Console.WriteLine(vbLf & "Requires a point.") : Return
+                NewVal = Pnt
+            ElseIf TypeOf Cur Is Point2d Then
+                If Not HostIO.TryParsePoint(Txt, Pnt) Then Console.WriteLine(vbLf & "Requires a point.") : Return
+                NewVal = New Point2d(Pnt.X, Pnt.Y)
+            ElseIf Not TypeOf Cur Is String Then
+                Dim D As Double
+                If Not Double.TryParse(Txt, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, D) Then Console.WriteLine(vbLf & "Requires a number.") : Return
+                NewVal = D
+            End If
+            Application.SetSystemVariable(NamRes.StringResult, NewVal)
+        End Sub
 
         ''' <summary>Replaces the drawing with a new empty one.</summary>
         Public Sub NewDrawing()
@@ -136,8 +257,12 @@ Namespace CadHost
         Public ReadOnly LispFunctions As New Dictionary(Of String, MethodInfo)(StringComparer.OrdinalIgnoreCase)
         Private ReadOnly Instances As New Dictionary(Of Type, Object)
 
+        ''' <summary>The plug-in CadHost.exe loaded, for commands run from code.</summary>
+        Public Shared Property Current As PlugIn
+
         ''' <summary>Loads the DLL, registers its commands and calls each Initialize.</summary>
         Public Sub New(path As String)
+            Current = Me
             Dim Asm As Assembly = Assembly.LoadFrom(path)
             Dim Types As Type()
             Try
@@ -192,18 +317,24 @@ Namespace CadHost
         Public Function RunLisp(line As String) As Boolean
             Dim Atoms As List(Of Object) = LispReader.Parse(line)
             If Atoms.Count = 0 OrElse Not TypeOf Atoms(0) Is String Then Return False
-            Dim M As MethodInfo = Nothing
-            If Not LispFunctions.TryGetValue(CStr(Atoms(0)), M) Then Return False
-            Dim Args As New ResultBuffer()
-            For Each A As Object In Atoms.Skip(1) : LispReader.AddAtom(Args, A) : Next
             Dim Ret As Object = Nothing
             Try
-                Ret = M.Invoke(Target(M), New Object() {Args})
+                If Not CallLisp(Atoms, Ret) Then Return False
             Catch Ex As TargetInvocationException
                 Console.WriteLine("; error: " & Ex.InnerException.Message)
                 Return True
             End Try
             Console.WriteLine(LispReader.Show(Ret))
+            Return True
+        End Function
+
+        ''' <summary>Calls the LISP function the first atom names with the other atoms; False when it is none.</summary>
+        Public Function CallLisp(atoms As List(Of Object), ByRef result As Object) As Boolean
+            Dim M As MethodInfo = Nothing
+            If Not LispFunctions.TryGetValue(CStr(atoms(0)), M) Then Return False
+            Dim Args As New ResultBuffer()
+            For Each A As Object In atoms.Skip(1) : LispReader.AddAtom(Args, A) : Next
+            result = M.Invoke(Target(M), New Object() {Args})
             Return True
         End Function
     End Class
@@ -307,6 +438,7 @@ Namespace CadHost
             HostIO.UseConsole = True
             Dim Plg As New PlugIn(IO.Path.GetFullPath(args(0)))
             Do
+                HostIO.RunPending()
                 Console.Write(vbLf & "Command: ")
                 Dim Inp As String = HostIO.ReadLine()
                 If Inp Is Nothing Then Console.WriteLine() : Exit Do

@@ -1,0 +1,59 @@
+' Stand-in for the CAD host (not the real host API): Teigha.GraphicsInterface, what drawables draw with.
+Imports Teigha.Geometry
+
+Namespace Teigha.GraphicsInterface
+
+    ''' <summary>The traits the next primitives are drawn with.</summary>
+    Partial Public Class SubEntityTraits
+        Public Property Color As Short = 256
+        Public Property LineWeight As Integer = -1
+    End Class
+
+    ''' <summary>The primitives drawn, kept as lines (from, to, color); nothing is on a screen here.</summary>
+    Partial Public Class WorldGeometry
+        Private ReadOnly Traits As SubEntityTraits
+        Friend ReadOnly Lines As New List(Of Tuple(Of Point3d, Point3d, Short))
+
+        Friend Sub New(traits As SubEntityTraits)
+            Me.Traits = traits
+        End Sub
+
+        Public Function WorldLine(startPoint As Point3d, endPoint As Point3d) As Boolean
+            Lines.Add(Tuple.Create(startPoint, endPoint, Traits.Color))
+            Return True
+        End Function
+    End Class
+
+    ''' <summary>The context a drawable or a DrawJig draws itself into.</summary>
+    Partial Public Class WorldDraw
+        Public ReadOnly Property SubEntityTraits As New SubEntityTraits()
+        Public ReadOnly Property Geometry As WorldGeometry
+
+        Friend Sub New()
+            Geometry = New WorldGeometry(SubEntityTraits)
+        End Sub
+    End Class
+
+    Public Enum TransientDrawingMode
+        DirectShortTerm = 0
+        Highlight = 1
+        DirectTopmost = 2
+        Main = 3
+        Contrast = 4
+    End Enum
+
+    ''' <summary>A font by its typeface and style, as a text style names it.</summary>
+    Partial Public Structure FontDescriptor
+        Public ReadOnly Property TypeFace As String
+        Public ReadOnly Property Bold As Boolean
+        Public ReadOnly Property Italic As Boolean
+        Public ReadOnly Property CharacterSet As Integer
+        Public ReadOnly Property PitchAndFamily As Integer
+
+        Public Sub New(typeFace As String, bold As Boolean, italic As Boolean, characterSet As Integer, pitchAndFamily As Integer)
+            Me.TypeFace = typeFace : Me.Bold = bold : Me.Italic = italic
+            Me.CharacterSet = characterSet : Me.PitchAndFamily = pitchAndFamily
+        End Sub
+    End Structure
+
+End Namespace

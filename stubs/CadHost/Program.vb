@@ -115,7 +115,7 @@ Namespace CadHost
             End Get
         End Property
 
-        Private ReadOnly Names As String() = {"LINE", "LIST", "NEW", "SETVAR"}
+        Private ReadOnly Names As String() = {"LINE", "PLINE", "3DPOLY", "CIRCLE", "LIST", "NEW", "SETVAR"}
 
         ''' <summary>Runs a host command between the document's command events; False when the name is not one.</summary>
         Public Function Run(name As String) As Boolean
@@ -127,6 +127,9 @@ Namespace CadHost
             Try
                 Select Case Nam
                     Case "LINE" : DrawLine()
+                    Case "PLINE" : DrawPline(False)
+                    Case "3DPOLY" : DrawPline(True)
+                    Case "CIRCLE" : DrawCircle()
                     Case "LIST" : ListAll()
                     Case "SETVAR" : SetVar()
                 End Select
@@ -223,9 +226,61 @@ Namespace CadHost
             Do
                 Dim P2 As PromptPointResult = Ed.GetPoint("Specify next point: ")
                 If P2.Status <> PromptStatus.OK Then Return
-                AddToModelSpace(New Line(P1.Value, P2.Value))
+                AddToModelSpace(New Line(Wcs(P1.Value), Wcs(P2.Value)))
                 P1 = P2
             Loop
+        End Sub
+
+        ''' <summary>A typed point (user coordinates) in world coordinates.</summary>
+        Private Function Wcs(p As Point3d) As Point3d
+            Return p.TransformBy(Doc.Editor.CurrentUserCoordinateSystem)
+        End Function
+
+        ''' <summary>
+        ''' PLINE (a polyline at the first point's elevation) or 3DPOLY: points until an empty
+        ''' answer; C closes it, U takes back the last point.
+        ''' </summary>
+        Private Sub DrawPline(in3d As Boolean)
+            Dim Ed As Editor = Doc.Editor
+            Dim P1 As PromptPointResult = Ed.GetPoint(New PromptPointOptions(vbLf & "Specify start point: "))
+            If P1.Status <> PromptStatus.OK Then Return
+            Dim Pts As New List(Of Point3d) From {Wcs(P1.Value)}
+            Dim Cls As Boolean = False
+            Do
+                Dim Opt As New PromptPointOptions(vbLf & "Specify next point: ")
+                If Pts.Count >= 3 Then Opt.Keywords.Add("Close")
+                If Pts.Count >= 2 Then Opt.Keywords.Add("Undo")
+                Opt.UseBasePoint = True : Opt.BasePoint = Pts(Pts.Count - 1)
+                Dim Res As PromptPointResult = Ed.GetPoint(Opt)
+                If Res.Status = PromptStatus.Keyword AndAlso Res.StringResult = "Close" Then Cls = True : Exit Do
+                If Res.Status = PromptStatus.Keyword AndAlso Res.StringResult = "Undo" Then Pts.RemoveAt(Pts.Count - 1) : Continue Do
+                If Res.Status = PromptStatus.Cancel Then Return
+                If Res.Status <> PromptStatus.OK Then Exit Do
+                Pts.Add(Wcs(Res.Value))
+            Loop
+            If Pts.Count < 2 Then Return
+            If in3d Then
+                AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection(Pts.ToArray()), Cls))
+            Else
+                Dim Pln As New Polyline()
+                For I As Integer = 0 To Pts.Count - 1
+                    Pln.AddVertexAt(I, New Point2d(Pts(I).X, Pts(I).Y), 0, 0, 0)
+                Next
+                Pln.Elevation = Pts(0).Z
+                Pln.Closed = Cls
+                AddToModelSpace(Pln)
+            End If
+        End Sub
+
+        ''' <summary>CIRCLE: the centre, then the radius (a number or a point on the circle).</summary>
+        Private Sub DrawCircle()
+            Dim Ed As Editor = Doc.Editor
+            Dim Cen As PromptPointResult = Ed.GetPoint(New PromptPointOptions(vbLf & "Specify center point for circle: "))
+            If Cen.Status <> PromptStatus.OK Then Return
+            Dim Opt As New PromptDistanceOptions(vbLf & "Specify radius of circle: ") With {.AllowZero = False, .AllowNegative = False, .UseBasePoint = True, .BasePoint = Cen.Value}
+            Dim Rad As PromptDoubleResult = Ed.GetDistance(Opt)
+            If Rad.Status <> PromptStatus.OK Then Return
+            AddToModelSpace(New Circle(Wcs(Cen.Value), Vector3d.ZAxis.TransformBy(Ed.CurrentUserCoordinateSystem), Rad.Value))
         End Sub
 
         ''' <summary>Prints each model-space entity: handle, type, layer, geometry, xdata applications.</summary>

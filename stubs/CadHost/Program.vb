@@ -162,7 +162,7 @@ Namespace CadHost
             If Atoms.Count = 0 OrElse Not TypeOf Atoms(0) Is String Then Throw New Teigha.Runtime.Exception(ErrorStatus.InvalidInput, "Bad LISP expression " & line)
             Dim Fun As String = CStr(Atoms(0))
             If Fun.Equals("redraw", StringComparison.OrdinalIgnoreCase) Then
-                Application.UpdateScreen()
+                IntelliCAD.ApplicationServices.Core.Application.UpdateScreen()
                 Return Nothing
             End If
             If PlugIn.Current IsNot Nothing Then

@@ -36,16 +36,6 @@ Namespace IntelliCAD.ApplicationServices
 
     Public Delegate Sub SystemVariableChangedEventHandler(sender As Object, e As SystemVariableChangedEventArgs)
 
-    Public Enum DocumentLockMode
-        NotLocked = 0
-        AutoWrite = 1
-        NotLockedAutoWrite = 2
-        Read = 4
-        ProtectedAutoWrite = 8
-        Write = 16
-        ExclusiveWrite = 32
-    End Enum
-
     ''' <summary>A lock on a document, released by Dispose.</summary>
     Partial Public Class DocumentLock
         Implements IDisposable
@@ -69,14 +59,11 @@ Namespace IntelliCAD.ApplicationServices
         Public ReadOnly Property Database As Database
         Public ReadOnly Property Editor As Editor
         Public Property Name As String = "Drawing1.dwg"
-        ''' <summary>Data plug-ins keep with the document.</summary>
-        Public ReadOnly Property UserData As New Hashtable()
 
         Friend LockCount As Integer
 
         Public Event CommandWillStart As CommandEventHandler
         Public Event CommandEnded As CommandEventHandler
-        Public Event CommandCancelled As CommandEventHandler
         Public Event ImpliedSelectionChanged As EventHandler
 
         Friend Sub New(db As Database, name As String)
@@ -94,17 +81,6 @@ Namespace IntelliCAD.ApplicationServices
         Public Function LockDocument() As DocumentLock
             Return New DocumentLock(Me)
         End Function
-
-        Public Function LockDocument(lockMode As DocumentLockMode, globalCommandName As String, localCommandName As String, promptIfFails As Boolean) As DocumentLock
-            Return New DocumentLock(Me)
-        End Function
-
-        ''' <summary>The lock mode in force: Write while a lock is held.</summary>
-        Public ReadOnly Property LockMode As DocumentLockMode
-            Get
-                Return If(LockCount > 0, DocumentLockMode.Write, DocumentLockMode.NotLocked)
-            End Get
-        End Property
 
         ''' <summary>
         ''' Queues the text to run at the command line once the running command has ended, as if
@@ -155,8 +131,6 @@ Namespace IntelliCAD.ApplicationServices
         Public Event DocumentCreated As DocumentCollectionEventHandler
         Public Event DocumentBecameCurrent As DocumentCollectionEventHandler
         Public Event DocumentToBeDestroyed As DocumentCollectionEventHandler
-        Public Event DocumentDestroyed As EventHandler
-        Public Event DocumentActivated As DocumentCollectionEventHandler
 
         Friend Sub New()
             ActDoc = New Document(New Database(True, False), "Drawing1.dwg")
@@ -178,7 +152,6 @@ Namespace IntelliCAD.ApplicationServices
             If Not Docs.Contains(doc) Then Return
             RaiseEvent DocumentToBeDestroyed(Me, New DocumentCollectionEventArgs(doc))
             Docs.Remove(doc)
-            RaiseEvent DocumentDestroyed(Me, EventArgs.Empty)
             If ActDoc Is doc Then
                 ActDoc = Nothing
                 If Docs.Count > 0 Then MdiActiveDocument = Docs(Docs.Count - 1)
@@ -199,7 +172,6 @@ Namespace IntelliCAD.ApplicationServices
                 If value Is ActDoc Then Return
                 ActDoc = value
                 If value IsNot Nothing Then
-                    RaiseEvent DocumentActivated(Me, New DocumentCollectionEventArgs(value))
                     RaiseEvent DocumentBecameCurrent(Me, New DocumentCollectionEventArgs(value))
                 End If
             End Set
@@ -216,8 +188,13 @@ Namespace IntelliCAD.ApplicationServices
         End Function
     End Class
 
-    ''' <summary>The host application, as the files that import IntelliCAD.ApplicationServices see it.</summary>
+    ''' <summary>
+    ''' The host application, as the files that import IntelliCAD.ApplicationServices see it: the
+    ''' documents and system variables of Core.Application, dialogs, partial menus and help.
+    ''' </summary>
     Partial Public NotInheritable Class Application
+        Private Shared ReadOnly Menus As New List(Of String)
+
         Private Sub New()
         End Sub
 
@@ -235,80 +212,59 @@ Namespace IntelliCAD.ApplicationServices
             Core.Application.SetSystemVariable(name, value)
         End Sub
 
-        Public Shared Custom Event SystemVariableChanged As SystemVariableChangedEventHandler
-            AddHandler(value As SystemVariableChangedEventHandler)
-                AddHandler Core.Application.SystemVariableChanged, value
-            End AddHandler
-            RemoveHandler(value As SystemVariableChangedEventHandler)
-                RemoveHandler Core.Application.SystemVariableChanged, value
-            End RemoveHandler
-            RaiseEvent(sender As Object, e As SystemVariableChangedEventArgs)
-            End RaiseEvent
-        End Event
-
+        ''' <summary>Shows the form as a modal window and returns how it was closed.</summary>
         Public Shared Function ShowModalDialog(formToShow As System.Windows.Forms.Form) As System.Windows.Forms.DialogResult
-            Return Core.Application.ShowModalDialog(formToShow)
+            Return formToShow.ShowDialog()
         End Function
 
-        Public Shared Function ShowModalDialog(owner As System.Windows.Forms.IWin32Window, formToShow As System.Windows.Forms.Form) As System.Windows.Forms.DialogResult
-            Return Core.Application.ShowModalDialog(owner, formToShow)
-        End Function
-
-        Public Shared Function ShowModalDialog(owner As System.Windows.Forms.IWin32Window, formToShow As System.Windows.Forms.Form, persist As Boolean) As System.Windows.Forms.DialogResult
-            Return Core.Application.ShowModalDialog(owner, formToShow, persist)
-        End Function
-
+        ''' <summary>Shows the form as a window that stays open while the host goes on.</summary>
         Public Shared Sub ShowModelessDialog(formToShow As System.Windows.Forms.Form)
-            Core.Application.ShowModelessDialog(formToShow)
+            formToShow.Show()
         End Sub
 
-        Public Shared Sub ShowModelessDialog(owner As System.Windows.Forms.IWin32Window, formToShow As System.Windows.Forms.Form)
-            Core.Application.ShowModelessDialog(owner, formToShow)
-        End Sub
-
-        Public Shared Sub ShowModelessDialog(owner As System.Windows.Forms.IWin32Window, formToShow As System.Windows.Forms.Form, persist As Boolean)
-            Core.Application.ShowModelessDialog(owner, formToShow, persist)
-        End Sub
-
-        Public Shared Sub UpdateScreen()
-            Core.Application.UpdateScreen()
-        End Sub
-
+        ''' <summary>
+        ''' Loads a partial menu file: its group is the file's name without extension. A missing
+        ''' file is reported on the command line and not loaded.
+        ''' </summary>
         Public Shared Function LoadPartialMenu(fileName As String) As Boolean
-            Return Core.Application.LoadPartialMenu(fileName)
+            If Not IO.File.Exists(fileName) Then
+                CadHost.HostIO.Write(vbLf & "Unable to load menu file " & fileName & "." & vbLf)
+                Return False
+            End If
+            Dim Grp As String = IO.Path.GetFileNameWithoutExtension(fileName)
+            If Not IsPartialMenuLoaded(Grp) Then Menus.Add(Grp)
+            Return True
         End Function
 
         Public Shared Function UnloadPartialMenu(menuGroupName As String) As Boolean
-            Return Core.Application.UnloadPartialMenu(menuGroupName)
+            Return Menus.RemoveAll(Function(M) String.Equals(M, menuGroupName, StringComparison.OrdinalIgnoreCase)) > 0
         End Function
 
         Public Shared Function IsPartialMenuLoaded(menuGroupName As String) As Boolean
-            Return Core.Application.IsPartialMenuLoaded(menuGroupName)
+            Return Menus.Any(Function(M) String.Equals(M, menuGroupName, StringComparison.OrdinalIgnoreCase))
         End Function
 
+        ''' <summary>Shows a help topic: the host names it on the command line.</summary>
         Public Shared Sub InvokeHelp(helpFile As String, helpTopic As String)
-            Core.Application.InvokeHelp(helpFile, helpTopic)
+            If Not IO.File.Exists(helpFile) Then
+                CadHost.HostIO.Write(vbLf & "Help file " & helpFile & " not found." & vbLf)
+                Return
+            End If
+            CadHost.HostIO.Write(vbLf & "Help: " & helpTopic & " (" & helpFile & ")" & vbLf)
         End Sub
-
-        Public Shared ReadOnly Property Version As Version
-            Get
-                Return Core.Application.Version
-            End Get
-        End Property
     End Class
 
 End Namespace
 
 Namespace IntelliCAD.ApplicationServices.Core
 
-    ''' <summary>The host application: documents, system variables, dialogs and menus.</summary>
+    ''' <summary>The host application: documents and system variables.</summary>
     Partial Public NotInheritable Class Application
         Private Sub New()
         End Sub
 
         Private Shared Docs As DocumentCollection
         Private Shared ReadOnly SysVars As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
-        Private Shared ReadOnly Menus As New List(Of String)
         ''' <summary>The commands running, outermost first (CMDNAMES).</summary>
         Friend Shared ReadOnly CommandNames As New List(Of String)
 
@@ -455,67 +411,13 @@ Namespace IntelliCAD.ApplicationServices.Core
             Return CTypeDynamic(value, target)
         End Function
 
-        ''' <summary>Shows the form as a modal window and returns how it was closed.</summary>
-        Public Shared Function ShowModalDialog(formToShow As System.Windows.Forms.Form) As System.Windows.Forms.DialogResult
-            Return formToShow.ShowDialog()
-        End Function
-
-        Public Shared Function ShowModalDialog(owner As System.Windows.Forms.IWin32Window, formToShow As System.Windows.Forms.Form) As System.Windows.Forms.DialogResult
-            Return formToShow.ShowDialog(owner)
-        End Function
-
-        Public Shared Function ShowModalDialog(owner As System.Windows.Forms.IWin32Window, formToShow As System.Windows.Forms.Form, persist As Boolean) As System.Windows.Forms.DialogResult
-            Return formToShow.ShowDialog(owner)
-        End Function
-
-        ''' <summary>Shows the form as a window that stays open while the host goes on.</summary>
-        Public Shared Sub ShowModelessDialog(formToShow As System.Windows.Forms.Form)
-            formToShow.Show()
-        End Sub
-
-        Public Shared Sub ShowModelessDialog(owner As System.Windows.Forms.IWin32Window, formToShow As System.Windows.Forms.Form)
-            formToShow.Show(owner)
-        End Sub
-
-        Public Shared Sub ShowModelessDialog(owner As System.Windows.Forms.IWin32Window, formToShow As System.Windows.Forms.Form, persist As Boolean)
-            formToShow.Show(owner)
-        End Sub
-
         ''' <summary>Lets the open windows repaint.</summary>
         Public Shared Sub UpdateScreen()
             System.Windows.Forms.Application.DoEvents()
         End Sub
 
-        ''' <summary>Loads a partial menu file: its group is the file's name without extension.</summary>
-        Public Shared Function LoadPartialMenu(fileName As String) As Boolean
-            If Not IO.File.Exists(fileName) Then
-                CadHost.HostIO.Write(vbLf & "Unable to load menu file " & fileName & "." & vbLf)
-                Return False
-            End If
-            Dim Grp As String = IO.Path.GetFileNameWithoutExtension(fileName)
-            If Not IsPartialMenuLoaded(Grp) Then Menus.Add(Grp)
-            Return True
-        End Function
-
-        Public Shared Function UnloadPartialMenu(menuGroupName As String) As Boolean
-            Return Menus.RemoveAll(Function(M) String.Equals(M, menuGroupName, StringComparison.OrdinalIgnoreCase)) > 0
-        End Function
-
-        Public Shared Function IsPartialMenuLoaded(menuGroupName As String) As Boolean
-            Return Menus.Any(Function(M) String.Equals(M, menuGroupName, StringComparison.OrdinalIgnoreCase))
-        End Function
-
-        ''' <summary>Shows a help topic: the host names it on the command line.</summary>
-        Public Shared Sub InvokeHelp(helpFile As String, helpTopic As String)
-            If Not IO.File.Exists(helpFile) Then
-                CadHost.HostIO.Write(vbLf & "Help file " & helpFile & " not found." & vbLf)
-                Return
-            End If
-            CadHost.HostIO.Write(vbLf & "Help: " & helpTopic & " (" & helpFile & ")" & vbLf)
-        End Sub
-
         ''' <summary>The host's version (ICADVER).</summary>
-        Public Shared ReadOnly Property Version As Version
+        Friend Shared ReadOnly Property Version As Version
             Get
                 Return New Version(CStr(SysVars("ICADVER")))
             End Get

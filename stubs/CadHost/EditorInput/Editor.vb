@@ -17,7 +17,6 @@ Namespace IntelliCAD.EditorInput
         Public ReadOnly Property Document As Document
 
         Private Implied As New List(Of ObjectId)
-        Private LastSel As New List(Of ObjectId)
 
         ''' <summary>The temporary vectors drawn since the last regen: from, to, color.</summary>
         Friend ReadOnly Vectors As New List(Of Tuple(Of Point3d, Point3d, Integer))
@@ -113,10 +112,6 @@ Namespace IntelliCAD.EditorInput
             Return AskPoint(options, options.AllowArbitraryInput)
         End Function
 
-        Public Function GetCorner(message As String, basePoint As Point3d) As PromptPointResult
-            Return GetCorner(New PromptCornerOptions(message, basePoint))
-        End Function
-
         Public Function GetCorner(options As PromptCornerOptions) As PromptPointResult
             Return AskPoint(options, options.AllowArbitraryInput)
         End Function
@@ -149,10 +144,6 @@ Namespace IntelliCAD.EditorInput
             Return True
         End Function
 
-        Public Function GetDouble(message As String) As PromptDoubleResult
-            Return GetDouble(New PromptDoubleOptions(message))
-        End Function
-
         Public Function GetDouble(options As PromptDoubleOptions) As PromptDoubleResult
             Do
                 Dim Inp As String = Ask(options)
@@ -169,13 +160,8 @@ Namespace IntelliCAD.EditorInput
                 End If
                 Dim Kw As String = options.ActiveKeywords().Match(Inp)
                 If Kw IsNot Nothing Then Return New PromptDoubleResult(PromptStatus.Keyword, Kw, 0)
-                If options.AllowArbitraryInput Then Return New PromptDoubleResult(PromptStatus.Keyword, Inp, 0)
                 WriteMessage(vbLf & "Requires numeric value.")
             Loop
-        End Function
-
-        Public Function GetInteger(message As String) As PromptIntegerResult
-            Return GetInteger(New PromptIntegerOptions(message))
         End Function
 
         Public Function GetInteger(options As PromptIntegerOptions) As PromptIntegerResult
@@ -198,13 +184,8 @@ Namespace IntelliCAD.EditorInput
                 End If
                 Dim Kw As String = options.ActiveKeywords().Match(Inp)
                 If Kw IsNot Nothing Then Return New PromptIntegerResult(PromptStatus.Keyword, Kw, 0)
-                If options.AllowArbitraryInput Then Return New PromptIntegerResult(PromptStatus.Keyword, Inp, 0)
                 WriteMessage(vbLf & "Requires an integer value.")
             Loop
-        End Function
-
-        Public Function GetDistance(message As String) As PromptDoubleResult
-            Return GetDistance(New PromptDistanceOptions(message))
         End Function
 
         ''' <summary>A number, or a point: its distance from BasePoint, or from a second point asked for.</summary>
@@ -239,28 +220,25 @@ Namespace IntelliCAD.EditorInput
                 End If
                 Dim Kw As String = options.ActiveKeywords().Match(Inp)
                 If Kw IsNot Nothing Then Return New PromptDoubleResult(PromptStatus.Keyword, Kw, 0)
-                If options.AllowArbitraryInput Then Return New PromptDoubleResult(PromptStatus.Keyword, Inp, 0)
                 WriteMessage(vbLf & "Requires numeric distance or two points.")
             Loop
         End Function
 
-        Public Function GetAngle(message As String) As PromptDoubleResult
-            Return GetAngle(New PromptAngleOptions(message))
-        End Function
-
-        ''' <summary>Degrees typed (counterclockwise from east) or a point seen from the base point; radians returned.</summary>
+        ''' <summary>
+        ''' Degrees typed (counterclockwise, from ANGBASE) or a point seen from the base point (or
+        ''' from a first point typed); radians returned, from east or, with UseAngleBase, from ANGBASE.
+        ''' </summary>
         Public Function GetAngle(options As PromptAngleOptions) As PromptDoubleResult
             Do
                 Dim Inp As String = Ask(options)
                 If Inp Is Nothing Then Return New PromptDoubleResult(PromptStatus.Cancel, "", 0)
                 If Inp = "" Then
-                    If options.UseDefaultValue Then Return New PromptDoubleResult(PromptStatus.OK, "", options.DefaultValue)
                     If options.Keywords.Default <> "" Then Return New PromptDoubleResult(PromptStatus.Keyword, options.Keywords.Default, 0)
                     Return New PromptDoubleResult(PromptStatus.None, "", 0)
                 End If
                 Dim Val As Double
                 Dim Pnt As Point3d
-                Dim AngBas As Double = If(options.UseAngleBase, 0.0, CDbl(Core.Application.GetSystemVariable("ANGBASE")))
+                Dim AngBas As Double = CDbl(Core.Application.GetSystemVariable("ANGBASE"))
                 If ParseDouble(Inp, Val) Then
                     Val = Val * Math.PI / 180.0 + AngBas
                 ElseIf ParsePoint(Inp, Pnt) Then
@@ -276,19 +254,14 @@ Namespace IntelliCAD.EditorInput
                 Else
                     Dim Kw As String = options.ActiveKeywords().Match(Inp)
                     If Kw IsNot Nothing Then Return New PromptDoubleResult(PromptStatus.Keyword, Kw, 0)
-                    If options.AllowArbitraryInput Then Return New PromptDoubleResult(PromptStatus.Keyword, Inp, 0)
                     WriteMessage(vbLf & "Requires valid numeric angle or second point.")
                     Continue Do
                 End If
+                If options.UseAngleBase Then Val -= AngBas
                 Val = Val Mod (2 * Math.PI)
                 If Val < 0 Then Val += 2 * Math.PI
-                If Not options.AllowZero AndAlso Val = 0 Then WriteMessage(vbLf & "Value must be nonzero.") : Continue Do
                 Return New PromptDoubleResult(PromptStatus.OK, "", Val)
             Loop
-        End Function
-
-        Public Function GetString(message As String) As PromptResult
-            Return GetString(New PromptStringOptions(message))
         End Function
 
         ''' <summary>The line typed (up to its first space unless AllowSpaces); empty is OK with "" or the default.</summary>
@@ -298,12 +271,6 @@ Namespace IntelliCAD.EditorInput
             If Inp = "" AndAlso options.UseDefaultValue Then Return New PromptResult(PromptStatus.OK, options.DefaultValue)
             If Not options.AllowSpaces AndAlso Inp.Contains(" ") Then Inp = Inp.Substring(0, Inp.IndexOf(" "c))
             Return New PromptResult(PromptStatus.OK, Inp)
-        End Function
-
-        Public Function GetKeywords(message As String, ParamArray globalKeywords As String()) As PromptResult
-            Dim Opt As New PromptKeywordOptions(message)
-            For Each K As String In globalKeywords : Opt.Keywords.Add(K) : Next
-            Return GetKeywords(Opt)
         End Function
 
         ''' <summary>One of the keywords (its global name); empty is the default keyword, or None.</summary>
@@ -319,7 +286,6 @@ Namespace IntelliCAD.EditorInput
                 End If
                 Dim Kw As String = options.ActiveKeywords().Match(Inp)
                 If Kw IsNot Nothing Then Return New PromptResult(PromptStatus.OK, Kw)
-                If options.AllowArbitraryInput Then Return New PromptResult(PromptStatus.OK, Inp)
                 WriteMessage(vbLf & "Invalid option keyword.")
             Loop
         End Function
@@ -355,10 +321,6 @@ Namespace IntelliCAD.EditorInput
                 End If
                 Return New PromptEntityResult(PromptStatus.OK, "", Ent.ObjectId, Pik)
             Loop
-        End Function
-
-        Public Function GetNestedEntity(message As String) As PromptNestedEntityResult
-            Return GetNestedEntity(New PromptNestedEntityOptions(message))
         End Function
 
         ''' <summary>
@@ -406,7 +368,6 @@ Namespace IntelliCAD.EditorInput
         Private Function SelectionOf(ents As IEnumerable(Of Entity), filter As SelectionFilter) As PromptSelectionResult
             Dim Ids As List(Of ObjectId) = ents.Where(Function(E) filter Is Nothing OrElse filter.Matches(E)).Select(Function(E) E.ObjectId).ToList()
             If Ids.Count = 0 Then Return New PromptSelectionResult(PromptStatus.Error, Nothing)
-            LastSel = Ids
             Return New PromptSelectionResult(PromptStatus.OK, New SelectionSet(Ids))
         End Function
 
@@ -418,12 +379,8 @@ Namespace IntelliCAD.EditorInput
             Return GetSelection(New PromptSelectionOptions(), filter)
         End Function
 
-        Public Function GetSelection(options As PromptSelectionOptions) As PromptSelectionResult
-            Return GetSelection(options, Nothing)
-        End Function
-
         ''' <summary>
-        ''' ALL (every entity of the layouts), P (the previous selection) or entity handles separated by
+        ''' ALL (every entity of the layouts) or entity handles separated by
         ''' spaces or commas; the filter then keeps the matching ones. An empty answer is None.
         ''' </summary>
         Public Function GetSelection(options As PromptSelectionOptions, filter As SelectionFilter) As PromptSelectionResult
@@ -435,14 +392,12 @@ Namespace IntelliCAD.EditorInput
                 Dim Ents As New List(Of Entity)
                 If Inp.Equals("ALL", StringComparison.OrdinalIgnoreCase) Then
                     Ents = LayoutEntities()
-                ElseIf Inp.Equals("P", StringComparison.OrdinalIgnoreCase) Then
-                    Ents = LastSel.Select(Function(Id) EntityOfHandle(Id.Handle.Value.ToString("X"))).Where(Function(E) E IsNot Nothing).ToList()
                 Else
                     Dim Bad As String = Nothing
                     For Each Tok As String In Inp.Split(New Char() {" "c, ","c, vbTab(0)}, StringSplitOptions.RemoveEmptyEntries)
                         Dim Ent As Entity = EntityOfHandle(Tok)
                         If Ent Is Nothing OrElse Not IsInLayout(Ent) Then Bad = Tok : Exit For
-                        If options.AllowDuplicates OrElse Not Ents.Contains(Ent) Then Ents.Add(Ent)
+                        If Not Ents.Contains(Ent) Then Ents.Add(Ent)
                     Next
                     If Bad IsNot Nothing Then
                         WriteMessage(vbLf & "*Invalid selection*" & vbLf & "Expects ALL or entity handles; " & Bad & " is none.")
@@ -454,10 +409,6 @@ Namespace IntelliCAD.EditorInput
                 WriteMessage(vbLf & If(Res.Value Is Nothing, 0, Res.Value.Count).ToString() & " found")
                 Return Res
             Loop
-        End Function
-
-        Public Function SelectAll() As PromptSelectionResult
-            Return SelectAll(Nothing)
         End Function
 
         ''' <summary>Every entity of model space and the layouts that passes the filter.</summary>
@@ -475,7 +426,7 @@ Namespace IntelliCAD.EditorInput
             SetImpliedSelection(If(selectionSet Is Nothing, New ObjectId() {}, selectionSet.GetObjectIds()))
         End Sub
 
-        Public Sub SetImpliedSelection(selectedObjects As ObjectId())
+        Friend Sub SetImpliedSelection(selectedObjects As ObjectId())
             Implied = New List(Of ObjectId)(If(selectedObjects, New ObjectId() {}))
             Document.OnImpliedSelectionChanged()
         End Sub

@@ -124,17 +124,9 @@ Namespace IntelliCAD.EditorInput
 
 #Region "Geometric selections"
 
-        Public Function SelectWindow(pt1 As Point3d, pt2 As Point3d) As PromptSelectionResult
-            Return SelectWindow(pt1, pt2, Nothing)
-        End Function
-
         ''' <summary>The entities lying wholly inside the window (plan view).</summary>
         Public Function SelectWindow(pt1 As Point3d, pt2 As Point3d, filter As SelectionFilter) As PromptSelectionResult
             Return InArea(Rect(pt1, pt2), False, filter)
-        End Function
-
-        Public Function SelectCrossingWindow(pt1 As Point3d, pt2 As Point3d) As PromptSelectionResult
-            Return SelectCrossingWindow(pt1, pt2, Nothing)
         End Function
 
         ''' <summary>The entities inside the window or crossing its edges (plan view).</summary>
@@ -142,30 +134,14 @@ Namespace IntelliCAD.EditorInput
             Return InArea(Rect(pt1, pt2), True, filter)
         End Function
 
-        Public Function SelectCrossingWindow(pt1 As Point3d, pt2 As Point3d, filter As SelectionFilter, forceSubEntitySelection As Boolean) As PromptSelectionResult
-            Return InArea(Rect(pt1, pt2), True, filter)
-        End Function
-
-        Public Function SelectWindowPolygon(polygon As Point3dCollection) As PromptSelectionResult
-            Return SelectWindowPolygon(polygon, Nothing)
-        End Function
-
         ''' <summary>The entities lying wholly inside the polygon (plan view).</summary>
         Public Function SelectWindowPolygon(polygon As Point3dCollection, filter As SelectionFilter) As PromptSelectionResult
             Return InArea(Plan(polygon), False, filter)
         End Function
 
-        Public Function SelectCrossingPolygon(polygon As Point3dCollection) As PromptSelectionResult
-            Return SelectCrossingPolygon(polygon, Nothing)
-        End Function
-
         ''' <summary>The entities inside the polygon or crossing its edges (plan view).</summary>
         Public Function SelectCrossingPolygon(polygon As Point3dCollection, filter As SelectionFilter) As PromptSelectionResult
             Return InArea(Plan(polygon), True, filter)
-        End Function
-
-        Public Function SelectFence(fence As Point3dCollection) As PromptSelectionResult
-            Return SelectFence(fence, Nothing)
         End Function
 
         ''' <summary>The entities the fence line crosses or touches (plan view).</summary>

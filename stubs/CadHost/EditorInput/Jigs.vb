@@ -32,20 +32,11 @@ Namespace IntelliCAD.EditorInput
         DisableDirectDistanceInput = 65536
     End Enum
 
-    Public Enum CursorType
-        NotSet = 0
-        Crosshair = 1
-        RectangularCursor = 2
-        RubberBand = 3
-        NoRubberBand = 6
-    End Enum
-
     ''' <summary>What a jig's Sampler asks: message, keywords and input controls.</summary>
     Partial Public Class JigPromptOptions
         Public Property Message As String = ""
         Public ReadOnly Property Keywords As New Keywords()
         Public Property UserInputControls As UserInputControls
-        Public Property Cursor As CursorType
 
         Protected Sub New()
         End Sub
@@ -89,9 +80,6 @@ Namespace IntelliCAD.EditorInput
     Partial Public Class JigPromptDistanceOptions
         Inherits JigPromptGeometryOptions
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(message As String)
             MyBase.New(message)
         End Sub
@@ -123,14 +111,6 @@ Namespace IntelliCAD.EditorInput
             Return Res
         End Function
 
-        Public Function AcquirePoint() As PromptPointResult
-            Return AcquirePoint(New JigPromptPointOptions())
-        End Function
-
-        Public Function AcquirePoint(message As String) As PromptPointResult
-            Return AcquirePoint(New JigPromptPointOptions(message))
-        End Function
-
         Public Function AcquireDistance(options As JigPromptDistanceOptions) As PromptDoubleResult
             Dim Opt As New PromptDistanceOptions(options.Message)
             options.CopyTo(Opt)
@@ -145,9 +125,6 @@ Namespace IntelliCAD.EditorInput
             Return Res
         End Function
 
-        Public Function AcquireDistance(message As String) As PromptDoubleResult
-            Return AcquireDistance(New JigPromptDistanceOptions(message))
-        End Function
     End Class
 
     ''' <summary>A drag: Sampler reads the input, then the jig shows the result.</summary>
@@ -180,10 +157,6 @@ Namespace IntelliCAD.EditorInput
                 Return Ent
             End Get
         End Property
-
-        Public Function GetEntity() As Entity
-            Return Ent
-        End Function
 
         Protected MustOverride Function Update() As Boolean
 
@@ -252,11 +225,10 @@ Namespace IntelliCAD.EditorInput
         Private ReadOnly Ed As Editor
 
         Public ReadOnly Property RawPoint As Point3d
-        Public ReadOnly Property ComputedPoint As Point3d
 
         Friend Sub New(ed As Editor, pnt As Point3d)
             Me.Ed = ed
-            RawPoint = pnt : ComputedPoint = pnt
+            RawPoint = pnt
         End Sub
     End Class
 

@@ -19,8 +19,6 @@ Namespace IntelliCAD.EditorInput
         Public Property GlobalName As String
         Public Property LocalName As String
         Public Property DisplayName As String
-        Public Property Visible As Boolean = True
-        Public Property Enabled As Boolean = True
 
         Friend Sub New(globalName As String, localName As String, displayName As String)
             Me.GlobalName = globalName : Me.LocalName = localName : Me.DisplayName = displayName
@@ -48,25 +46,15 @@ Namespace IntelliCAD.EditorInput
             Lst.Add(New Keyword(globalName, localName, displayName))
         End Sub
 
-        Public Sub Clear()
-            Lst.Clear()
-        End Sub
-
         Public ReadOnly Property Count As Integer
             Get
                 Return Lst.Count
             End Get
         End Property
 
-        Default Public ReadOnly Property Item(index As Integer) As Keyword
-            Get
-                Return Lst(index)
-            End Get
-        End Property
-
         ''' <summary>The keywords as the prompt shows them: "[A/B/C]".</summary>
-        Public Function GetDisplayString(showNoDefault As Boolean) As String
-            Dim Vis = Lst.Where(Function(K) K.Visible AndAlso K.Enabled).Select(Function(K) K.DisplayName).ToList()
+        Friend Function GetDisplayString(showNoDefault As Boolean) As String
+            Dim Vis = Lst.Select(Function(K) K.DisplayName).ToList()
             If Vis.Count = 0 Then Return ""
             Dim Txt As String = "[" & String.Join("/", Vis) & "]"
             If Not showNoDefault AndAlso Me.Default <> "" Then Txt &= " <" & Me.Default & ">"
@@ -84,7 +72,7 @@ Namespace IntelliCAD.EditorInput
         Friend Function Match(input As String) As String
             Dim Inp As String = input.Trim()
             If Inp = "" Then Return Nothing
-            Dim Act = Lst.Where(Function(K) K.Enabled).ToList()
+            Dim Act = Lst
             For Each K In Act
                 If String.Equals(K.LocalName, Inp, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(K.GlobalName, Inp, StringComparison.OrdinalIgnoreCase) Then Return K.GlobalName
             Next
@@ -102,29 +90,9 @@ Namespace IntelliCAD.EditorInput
     Partial Public Class PromptOptions
         Public Property Message As String = ""
         Public ReadOnly Property Keywords As New Keywords()
-        Public Property AppendKeywordsToMessage As Boolean = True
 
         Public Sub New(message As String)
             Me.Message = message
-        End Sub
-
-        ''' <summary>
-        ''' Sets the message and the keywords from the "Message [A/B] &lt;A&gt;:" form, with the
-        ''' global names given in the same order.
-        ''' </summary>
-        Public Sub New(messageAndKeywords As String, globalKeywords As String)
-            SetMessageAndKeywords(messageAndKeywords, globalKeywords)
-        End Sub
-
-        Public Sub SetMessageAndKeywords(messageAndKeywords As String, globalKeywords As String)
-            Message = messageAndKeywords
-            Keywords.Clear()
-            Dim Locs As List(Of String) = KeywordsInMessage(messageAndKeywords)
-            Dim Globs As String() = If(globalKeywords, "").Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
-            For I As Integer = 0 To Locs.Count - 1
-                Keywords.Add(If(I < Globs.Length, Globs(I), Locs(I)), Locs(I))
-            Next
-            AppendKeywordsToMessage = False
         End Sub
 
         ''' <summary>The keywords written in the message as "[Yes/No]".</summary>
@@ -156,7 +124,7 @@ Namespace IntelliCAD.EditorInput
         Friend Function PromptText() As String
             Dim Msg As String = Message
             Dim Extra As String = ""
-            If AppendKeywordsToMessage AndAlso Keywords.Count > 0 AndAlso Not Msg.Contains("[") Then Extra = " " & Keywords.GetDisplayString(True)
+            If Keywords.Count > 0 AndAlso Not Msg.Contains("[") Then Extra = " " & Keywords.GetDisplayString(True)
             Dim Def As String = DefaultText()
             If Def Is Nothing AndAlso Keywords.Default <> "" Then Def = Keywords.Default
             If Def IsNot Nothing AndAlso Not Msg.Contains("<") Then Extra &= " <" & Def & ">"
@@ -175,9 +143,6 @@ Namespace IntelliCAD.EditorInput
             MyBase.New(message)
         End Sub
 
-        Protected Sub New(messageAndKeywords As String, globalKeywords As String)
-            MyBase.New(messageAndKeywords, globalKeywords)
-        End Sub
     End Class
 
     ''' <summary>Options of GetCorner: the first corner is the base point.</summary>
@@ -187,8 +152,6 @@ Namespace IntelliCAD.EditorInput
         Public Property BasePoint As Point3d
         Public Property AllowNone As Boolean
         Public Property AllowArbitraryInput As Boolean
-        Public Property UseDashedLine As Boolean
-        Public Property LimitsChecked As Boolean
 
         Public Sub New(message As String, basePoint As Point3d)
             MyBase.New(message)
@@ -199,9 +162,6 @@ Namespace IntelliCAD.EditorInput
             MyBase.New(message)
         End Sub
 
-        Protected Sub New(messageAndKeywords As String, globalKeywords As String)
-            MyBase.New(messageAndKeywords, globalKeywords)
-        End Sub
     End Class
 
     ''' <summary>Options of GetPoint; with UseBasePoint, @dx,dy is taken from BasePoint.</summary>
@@ -214,9 +174,6 @@ Namespace IntelliCAD.EditorInput
             MyBase.New(message)
         End Sub
 
-        Public Sub New(messageAndKeywords As String, globalKeywords As String)
-            MyBase.New(messageAndKeywords, globalKeywords)
-        End Sub
     End Class
 
     ''' <summary>What GetDouble, GetInteger and GetDistance check on a typed number.</summary>
@@ -226,16 +183,12 @@ Namespace IntelliCAD.EditorInput
         Public Property AllowNone As Boolean
         Public Property AllowZero As Boolean = True
         Public Property AllowNegative As Boolean = True
-        Public Property AllowArbitraryInput As Boolean
         Public Property UseDefaultValue As Boolean
 
         Protected Sub New(message As String)
             MyBase.New(message)
         End Sub
 
-        Protected Sub New(messageAndKeywords As String, globalKeywords As String)
-            MyBase.New(messageAndKeywords, globalKeywords)
-        End Sub
     End Class
 
     Partial Public Class PromptDoubleOptions
@@ -245,10 +198,6 @@ Namespace IntelliCAD.EditorInput
 
         Public Sub New(message As String)
             MyBase.New(message)
-        End Sub
-
-        Public Sub New(messageAndKeywords As String, globalKeywords As String)
-            MyBase.New(messageAndKeywords, globalKeywords)
         End Sub
 
         ''' <summary>The value of an empty answer; setting it also sets UseDefaultValue.</summary>
@@ -274,15 +223,11 @@ Namespace IntelliCAD.EditorInput
         Public Property BasePoint As Point3d
         Public Property UseBasePoint As Boolean
         Public Property Only2d As Boolean
-        Public Property UseDashedLine As Boolean
 
         Public Sub New(message As String)
             MyBase.New(message)
         End Sub
 
-        Public Sub New(messageAndKeywords As String, globalKeywords As String)
-            MyBase.New(messageAndKeywords, globalKeywords)
-        End Sub
     End Class
 
     Partial Public Class PromptIntegerOptions
@@ -295,15 +240,6 @@ Namespace IntelliCAD.EditorInput
 
         Public Sub New(message As String)
             MyBase.New(message)
-        End Sub
-
-        Public Sub New(messageAndKeywords As String, globalKeywords As String)
-            MyBase.New(messageAndKeywords, globalKeywords)
-        End Sub
-
-        Public Sub New(message As String, lowerLimit As Integer, upperLimit As Integer)
-            MyBase.New(message)
-            Me.LowerLimit = lowerLimit : Me.UpperLimit = upperLimit
         End Sub
 
         ''' <summary>The value of an empty answer; setting it also sets UseDefaultValue.</summary>
@@ -326,39 +262,14 @@ Namespace IntelliCAD.EditorInput
     Partial Public Class PromptAngleOptions
         Inherits PromptEditorOptions
 
-        Private DefVal As Double
-
-        Public Property AllowNone As Boolean
-        Public Property AllowZero As Boolean = True
-        Public Property AllowArbitraryInput As Boolean
         Public Property BasePoint As Point3d
         Public Property UseBasePoint As Boolean
+        ''' <summary>When True, the angle returned is measured from ANGBASE, else from east.</summary>
         Public Property UseAngleBase As Boolean
-        Public Property UseDashedLine As Boolean
-        Public Property UseDefaultValue As Boolean
 
         Public Sub New(message As String)
             MyBase.New(message)
         End Sub
-
-        Public Sub New(messageAndKeywords As String, globalKeywords As String)
-            MyBase.New(messageAndKeywords, globalKeywords)
-        End Sub
-
-        ''' <summary>The angle (radians) of an empty answer; setting it also sets UseDefaultValue.</summary>
-        Public Property DefaultValue As Double
-            Get
-                Return DefVal
-            End Get
-            Set(value As Double)
-                DefVal = value : UseDefaultValue = True
-            End Set
-        End Property
-
-        Friend Overrides Function DefaultText() As String
-            If Not UseDefaultValue Then Return Nothing
-            Return CadHost.HostIO.Fmt(DefVal * 180.0 / Math.PI)
-        End Function
     End Class
 
     Partial Public Class PromptStringOptions
@@ -372,10 +283,6 @@ Namespace IntelliCAD.EditorInput
 
         Public Sub New(message As String)
             MyBase.New(message)
-        End Sub
-
-        Public Sub New(messageAndKeywords As String, globalKeywords As String)
-            MyBase.New(messageAndKeywords, globalKeywords)
         End Sub
 
         ''' <summary>The text of an empty answer; setting it also sets UseDefaultValue.</summary>
@@ -398,15 +305,11 @@ Namespace IntelliCAD.EditorInput
         Inherits PromptOptions
 
         Public Property AllowNone As Boolean
-        Public Property AllowArbitraryInput As Boolean
 
         Public Sub New(message As String)
             MyBase.New(message)
         End Sub
 
-        Public Sub New(messageAndKeywords As String, globalKeywords As String)
-            MyBase.New(messageAndKeywords, globalKeywords)
-        End Sub
     End Class
 
     ''' <summary>Options of GetEntity: the entity is named by its handle.</summary>
@@ -423,10 +326,6 @@ Namespace IntelliCAD.EditorInput
             MyBase.New(message)
         End Sub
 
-        Public Sub New(messageAndKeywords As String, globalKeywords As String)
-            MyBase.New(messageAndKeywords, globalKeywords)
-        End Sub
-
         ''' <summary>The message shown when the entity is not of an allowed class.</summary>
         Public Sub SetRejectMessage(message As String)
             RejectMessage = message
@@ -435,10 +334,6 @@ Namespace IntelliCAD.EditorInput
         ''' <summary>Allows entities of this class (exactMatch) or of it and its subclasses.</summary>
         Public Sub AddAllowedClass(type As Type, exactMatch As Boolean)
             AllowedClasses.Add(New KeyValuePair(Of Type, Boolean)(type, exactMatch))
-        End Sub
-
-        Public Sub RemoveAllowedClass(type As Type)
-            AllowedClasses.RemoveAll(Function(Kv) Kv.Key Is type)
         End Sub
 
         Friend Function IsAllowed(ent As DBObject) As Boolean
@@ -453,25 +348,17 @@ Namespace IntelliCAD.EditorInput
         Inherits PromptOptions
 
         Public Property AllowNone As Boolean
-        Public Property NonInterruptible As Boolean
 
         Public Sub New(message As String)
             MyBase.New(message)
         End Sub
 
-        Public Sub New(messageAndKeywords As String, globalKeywords As String)
-            MyBase.New(messageAndKeywords, globalKeywords)
-        End Sub
     End Class
 
     ''' <summary>Options of GetSelection.</summary>
     Partial Public Class PromptSelectionOptions
         Public Property MessageForAdding As String = ""
-        Public Property MessageForRemoval As String = ""
         Public Property SingleOnly As Boolean
-        Public Property AllowDuplicates As Boolean
-        Public Property RejectObjectsOnLockedLayers As Boolean
-        Public ReadOnly Property Keywords As New Keywords()
 
         Public Sub New()
         End Sub

@@ -279,6 +279,22 @@ Namespace IntelliCAD.EditorInput
             Return Res
         End Function
 
+        ''' <summary>The view shown: centre, height and width (the screen's proportions), twist.</summary>
+        Public Function GetCurrentView() As ViewTableRecord
+            Dim Scr As Point2d = CType(ApplicationServices.Core.Application.GetSystemVariable("SCREENSIZE"), Point2d)
+            Return New ViewTableRecord() With {.CenterPoint = New Point2d(ViewCenter.X, ViewCenter.Y), .Height = ViewHeight, .Width = ViewHeight * Scr.X / Math.Max(1, Scr.Y), .ViewTwist = ViewTwist}
+        End Function
+
+        ''' <summary>Shows the view: its centre, and a height that fits both its height and its width on the screen.</summary>
+        Public Sub SetCurrentView(value As ViewTableRecord)
+            Dim Scr As Point2d = CType(ApplicationServices.Core.Application.GetSystemVariable("SCREENSIZE"), Point2d)
+            Dim Asp As Double = Scr.X / Math.Max(1, Scr.Y)
+            Dim Hgt As Double = Math.Max(value.Height, value.Width / Asp)
+            If Hgt > 0 Then ViewHeight = Hgt
+            ViewCenter = New Point3d(value.CenterPoint.X, value.CenterPoint.Y, 0)
+            ViewTwist = value.ViewTwist
+        End Sub
+
         ''' <summary>The block references that show the block the entity lies in, innermost first.</summary>
         Friend Function Containers(ent As Entity) As List(Of ObjectId)
             Return New List(Of ObjectId)

@@ -230,6 +230,11 @@ Namespace IntelliCAD.EditorInput
             Me.Ed = ed
             RawPoint = pnt
         End Sub
+
+        ''' <summary>The entities within the pick box of the point, nearest first, each as its path.</summary>
+        Public Function GetPickedEntities() As FullSubentityPath()
+            Return Ed.EntitiesAt(RawPoint).Select(Function(E) New FullSubentityPath(New ObjectId() {E.ObjectId}, New SubentityId(SubentityType.Null, IntPtr.Zero))).ToArray()
+        End Function
     End Class
 
     Partial Public Class PointMonitorEventArgs

@@ -55,12 +55,3 @@ Namespace Teigha.GraphicsInterface
     End Class
 
 End Namespace
-
-Namespace Teigha.DatabaseServices
-
-    ''' <summary>Every object of a drawing is a drawable (Teigha.GraphicsInterface.Drawable).</summary>
-    Partial Public Class DBObject
-        Inherits Teigha.GraphicsInterface.Drawable
-    End Class
-
-End Namespace

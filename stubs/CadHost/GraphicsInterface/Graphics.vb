@@ -42,18 +42,4 @@ Namespace Teigha.GraphicsInterface
         Contrast = 4
     End Enum
 
-    ''' <summary>A font by its typeface and style, as a text style names it.</summary>
-    Partial Public Structure FontDescriptor
-        Public ReadOnly Property TypeFace As String
-        Public ReadOnly Property Bold As Boolean
-        Public ReadOnly Property Italic As Boolean
-        Public ReadOnly Property CharacterSet As Integer
-        Public ReadOnly Property PitchAndFamily As Integer
-
-        Public Sub New(typeFace As String, bold As Boolean, italic As Boolean, characterSet As Integer, pitchAndFamily As Integer)
-            Me.TypeFace = typeFace : Me.Bold = bold : Me.Italic = italic
-            Me.CharacterSet = characterSet : Me.PitchAndFamily = pitchAndFamily
-        End Sub
-    End Structure
-
 End Namespace

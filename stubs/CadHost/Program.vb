@@ -115,7 +115,7 @@ Namespace CadHost
             End Get
         End Property
 
-        Private ReadOnly Names As String() = {"LINE", "PLINE", "3DPOLY", "CIRCLE", "LIST", "NEW", "SETVAR"}
+        Private ReadOnly Names As String() = {"LINE", "PLINE", "3DPOLY", "CIRCLE", "POINT", "TEXT", "BLOCK", "INSERT", "LIST", "NEW", "SETVAR"}
 
         ''' <summary>Runs a host command between the document's command events; False when the name is not one.</summary>
         Public Function Run(name As String) As Boolean
@@ -130,6 +130,10 @@ Namespace CadHost
                     Case "PLINE" : DrawPline(False)
                     Case "3DPOLY" : DrawPline(True)
                     Case "CIRCLE" : DrawCircle()
+                    Case "POINT" : DrawPoint()
+                    Case "TEXT" : DrawText()
+                    Case "BLOCK" : MakeBlock()
+                    Case "INSERT" : InsertBlock()
                     Case "LIST" : ListAll()
                     Case "SETVAR" : SetVar()
                 End Select
@@ -281,6 +285,119 @@ Namespace CadHost
             Dim Rad As PromptDoubleResult = Ed.GetDistance(Opt)
             If Rad.Status <> PromptStatus.OK Then Return
             AddToModelSpace(New Circle(Wcs(Cen.Value), Vector3d.ZAxis.TransformBy(Ed.CurrentUserCoordinateSystem), Rad.Value))
+        End Sub
+
+        ''' <summary>POINT: one point.</summary>
+        Private Sub DrawPoint()
+            Dim Pnt As PromptPointResult = Doc.Editor.GetPoint(New PromptPointOptions(vbLf & "Specify a point: "))
+            If Pnt.Status <> PromptStatus.OK Then Return
+            AddToModelSpace(New DBPoint(Wcs(Pnt.Value)))
+        End Sub
+
+        ''' <summary>TEXT: start point, height (TEXTSIZE by default, which it then becomes), rotation in degrees, the text.</summary>
+        Private Sub DrawText()
+            Dim Ed As Editor = Doc.Editor
+            Dim Db As Database = Doc.Database
+            Dim Pos As PromptPointResult = Ed.GetPoint(New PromptPointOptions(vbLf & "Specify start point of text: "))
+            If Pos.Status <> PromptStatus.OK Then Return
+            Dim HgtOpt As New PromptDistanceOptions(vbLf & "Specify height: ") With {.AllowZero = False, .AllowNegative = False, .UseBasePoint = True, .BasePoint = Pos.Value}
+            HgtOpt.DefaultValue = Db.Textsize
+            Dim Hgt As PromptDoubleResult = Ed.GetDistance(HgtOpt)
+            If Hgt.Status <> PromptStatus.OK Then Return
+            Dim Rot As PromptDoubleResult = Ed.GetAngle(New PromptAngleOptions(vbLf & "Specify rotation angle of text <0>: ") With {.UseBasePoint = True, .BasePoint = Pos.Value})
+            If Rot.Status = PromptStatus.Cancel Then Return
+            Dim Txt As PromptResult = Ed.GetString(New PromptStringOptions(vbLf & "Enter text: ") With {.AllowSpaces = True})
+            If Txt.Status <> PromptStatus.OK OrElse Txt.StringResult = "" Then Return
+            Db.Textsize = Hgt.Value
+            AddToModelSpace(New DBText() With {.Position = Wcs(Pos.Value), .Height = Hgt.Value, .Rotation = If(Rot.Status = PromptStatus.OK, Rot.Value, 0), .TextString = Txt.StringResult, .TextStyleId = Db.Textstyle})
+        End Sub
+
+        ''' <summary>
+        ''' BLOCK: a new block's name, its base point, the tags of its attributes (an empty tag ends
+        ''' them; each is defined below the base point, its prompt the tag), then the entities it is
+        ''' made of (ALL or handles; they move from model space into the block).
+        ''' </summary>
+        Private Sub MakeBlock()
+            Dim Ed As Editor = Doc.Editor
+            Dim Db As Database = Doc.Database
+            Dim Nam As PromptResult = Ed.GetString(New PromptStringOptions(vbLf & "Enter block name: "))
+            If Nam.Status <> PromptStatus.OK OrElse Nam.StringResult = "" Then Return
+            Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+                Dim Bt As BlockTable = Trn.GetObject(Db.BlockTableId, OpenMode.ForRead)
+                If Bt.Has(Nam.StringResult) Then Console.WriteLine(vbLf & "Block " & Nam.StringResult & " already exists.") : Return
+                Dim Bas As PromptPointResult = Ed.GetPoint(New PromptPointOptions(vbLf & "Specify insertion base point: "))
+                If Bas.Status <> PromptStatus.OK Then Return
+                Dim BasPnt As Point3d = Wcs(Bas.Value)
+                Dim Tags As New List(Of String)
+                Do
+                    Dim Tag As PromptResult = Ed.GetString(New PromptStringOptions(vbLf & "Enter attribute tag (empty to end): "))
+                    If Tag.Status = PromptStatus.Cancel Then Return
+                    If Tag.StringResult = "" Then Exit Do
+                    Tags.Add(Tag.StringResult.ToUpperInvariant())
+                Loop
+                Dim Sel As PromptSelectionResult = Ed.GetSelection()
+                If Sel.Status = PromptStatus.Cancel Then Return
+                Dim Btr As New BlockTableRecord() With {.Name = Nam.StringResult, .Origin = BasPnt}
+                Bt.UpgradeOpen()
+                Bt.Add(Btr)
+                Trn.AddNewlyCreatedDBObject(Btr, True)
+                For I As Integer = 0 To Tags.Count - 1
+                    Dim Def As New AttributeDefinition(New Point3d(BasPnt.X, BasPnt.Y - (I + 1) * 1.5 * Db.Textsize, BasPnt.Z), "", Tags(I), Tags(I), Db.Textstyle) With {.Height = Db.Textsize}
+                    Btr.AppendEntity(Def)
+                    Trn.AddNewlyCreatedDBObject(Def, True)
+                Next
+                If Sel.Status = PromptStatus.OK Then
+                    For Each Id As ObjectId In Sel.Value.GetObjectIds()
+                        Dim Ent As Entity = Trn.GetObject(Id, OpenMode.ForWrite)
+                        Dim Copy As Entity = DirectCast(Ent.Clone(), Entity)
+                        Btr.AppendEntity(Copy)
+                        Trn.AddNewlyCreatedDBObject(Copy, True)
+                        Ent.Erase()
+                    Next
+                End If
+                Trn.Commit()
+            End Using
+        End Sub
+
+        ''' <summary>INSERT: the block's name, insertion point, scale, rotation in degrees, then each attribute's value.</summary>
+        Private Sub InsertBlock()
+            Dim Ed As Editor = Doc.Editor
+            Dim Db As Database = Doc.Database
+            Dim Nam As PromptResult = Ed.GetString(New PromptStringOptions(vbLf & "Enter block name: "))
+            If Nam.Status <> PromptStatus.OK OrElse Nam.StringResult = "" Then Return
+            Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+                Dim Bt As BlockTable = Trn.GetObject(Db.BlockTableId, OpenMode.ForRead)
+                If Not Bt.Has(Nam.StringResult) Then Console.WriteLine(vbLf & "Block " & Nam.StringResult & " not found.") : Return
+                Dim Btr As BlockTableRecord = Trn.GetObject(Bt(Nam.StringResult), OpenMode.ForRead)
+                Dim Pos As PromptPointResult = Ed.GetPoint(New PromptPointOptions(vbLf & "Specify insertion point: "))
+                If Pos.Status <> PromptStatus.OK Then Return
+                Dim SclOpt As New PromptDoubleOptions(vbLf & "Specify scale factor: ") With {.AllowZero = False}
+                SclOpt.DefaultValue = 1
+                Dim Scl As PromptDoubleResult = Ed.GetDouble(SclOpt)
+                If Scl.Status <> PromptStatus.OK Then Return
+                Dim Rot As PromptDoubleResult = Ed.GetAngle(New PromptAngleOptions(vbLf & "Specify rotation angle <0>: ") With {.UseBasePoint = True, .BasePoint = Pos.Value})
+                If Rot.Status = PromptStatus.Cancel Then Return
+                Dim Ref As New BlockReference(Wcs(Pos.Value), Btr.ObjectId) With {.ScaleFactors = New Scale3d(Scl.Value), .Rotation = If(Rot.Status = PromptStatus.OK, Rot.Value, 0)}
+                Dim Ms As BlockTableRecord = Trn.GetObject(Db.ModelSpaceId, OpenMode.ForWrite)
+                Ms.AppendEntity(Ref)
+                Trn.AddNewlyCreatedDBObject(Ref, True)
+                For Each Id As ObjectId In Btr
+                    Dim Def As AttributeDefinition = TryCast(Trn.GetObject(Id, OpenMode.ForRead), AttributeDefinition)
+                    If Def Is Nothing Then Continue For
+                    Dim Att As New AttributeReference()
+                    Att.SetAttributeFromBlock(Def, Ref.BlockTransform)
+                    If Not Def.Constant Then
+                        Dim Opt As New PromptStringOptions(vbLf & "Enter " & If(Def.Prompt = "", Def.Tag, Def.Prompt) & ": ") With {.AllowSpaces = True}
+                        If Def.TextString <> "" Then Opt.DefaultValue = Def.TextString
+                        Dim Val As PromptResult = Ed.GetString(Opt)
+                        If Val.Status <> PromptStatus.OK Then Return
+                        Att.TextString = Val.StringResult
+                    End If
+                    Ref.AttributeCollection.AppendAttribute(Att)
+                    Trn.AddNewlyCreatedDBObject(Att, True)
+                Next
+                Trn.Commit()
+            End Using
         End Sub
 
         ''' <summary>Prints each model-space entity: handle, type, layer, geometry, xdata applications.</summary>

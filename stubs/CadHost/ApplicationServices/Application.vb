@@ -160,7 +160,8 @@ Namespace IntelliCAD.ApplicationServices
 
         ''' <summary>Writes the drawing to the file and takes the file's name.</summary>
         Friend Sub SaveDocument(doc As Document, fileName As String)
-'PENDING            doc.Database.SaveAs(fileName, DwgVersion.Current) 
+            ' Database.SaveAs is bound when the call runs: the database part of the stand-in writes the file.
+            CObj(doc.Database).SaveAs(fileName, DwgVersion.Current)
             doc.Name = IO.Path.GetFileName(fileName)
         End Sub
 
@@ -272,7 +273,7 @@ Namespace IntelliCAD.ApplicationServices.Core
 
         Shared Sub New()
             Dim Defs As Object(,) = {
-                {"ACADPREFIX", ""}, {"ANGBASE", 0.0}, {"ANGDIR", CShort(0)}, {"APERTURE", CShort(10)},
+                {"ACADPREFIX", ""}, {"ANGBASE", 0.0}, {"BKGCOLOR", Teigha.Colors.Color.FromRgb(0, 0, 0)}, {"ANGDIR", CShort(0)}, {"APERTURE", CShort(10)},
                 {"AUNITS", CShort(0)}, {"AUPREC", CShort(0)}, {"AUTOSNAP", CShort(63)}, {"CECOLOR", "BYLAYER"},
                 {"CGEOCS", ""}, {"CMDECHO", CShort(1)}, {"CMLSCALE", 1.0}, {"CVPORT", CShort(2)},
                 {"DELOBJ", CShort(1)}, {"DIMBLK", ""}, {"DIMBLK1", ""}, {"DIMBLK2", ""}, {"DIMLDRBLK", ""},

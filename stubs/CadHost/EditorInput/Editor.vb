@@ -343,7 +343,14 @@ Namespace IntelliCAD.EditorInput
                     WriteMessage(vbLf & "*Invalid selection*" & vbLf & "Expects an entity handle, optionally followed by the picked point.")
                     Continue Do
                 End If
-                Return New PromptNestedEntityResult(PromptStatus.OK, "", Ent.ObjectId, Pik, Containers(Ent).ToArray())
+                Dim Cont As List(Of ObjectId)
+                If Inp.Trim().Contains(" ") Then
+                    Dim Dummy As Point3d
+                    Cont = Containers(Ent, Dummy)
+                Else
+                    Cont = Containers(Ent, Pik)
+                End If
+                Return New PromptNestedEntityResult(PromptStatus.OK, "", Ent.ObjectId, Pik, Cont.ToArray())
             Loop
         End Function
 

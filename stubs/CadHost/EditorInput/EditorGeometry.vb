@@ -295,9 +295,31 @@ Namespace IntelliCAD.EditorInput
             ViewTwist = value.ViewTwist
         End Sub
 
-        ''' <summary>The block references that show the block the entity lies in, innermost first.</summary>
-        Friend Function Containers(ent As Entity) As List(Of ObjectId)
-            Return New List(Of ObjectId)
+        ''' <summary>
+        ''' The block references the entity is seen through, innermost first: an attribute's own
+        ''' reference; for an entity of a block definition, a reference to that block (itself seen
+        ''' through the references of the blocks holding it, up to a layout). The point, in the
+        ''' entity's block, is carried into the world on the way.
+        ''' </summary>
+        Friend Function Containers(ent As Entity, ByRef pnt As Point3d) As List(Of ObjectId)
+            Dim Res As New List(Of ObjectId)
+            Dim Db As Database = Document.Database
+            Dim Cur As DBObject = ent
+            Do
+                If Cur.OwnerId.IsNull Then Exit Do
+                Dim Own As DBObject = Db.Lookup(Cur.OwnerId.H)
+                If TypeOf Own Is BlockReference Then
+                    Res.Add(Own.ObjectId) : Cur = Own : Continue Do
+                End If
+                Dim Btr As BlockTableRecord = TryCast(Own, BlockTableRecord)
+                If Btr Is Nothing OrElse IsInLayout(DirectCast(Cur, Entity)) Then Exit Do
+                Dim Ref As BlockReference = Db.AllObjects().OfType(Of BlockReference)().FirstOrDefault(Function(R) Not R.IsErased AndAlso R.BlockTableRecord = Btr.ObjectId AndAlso Not Res.Contains(R.ObjectId))
+                If Ref Is Nothing Then Exit Do
+                Res.Add(Ref.ObjectId)
+                pnt = pnt.TransformBy(Ref.BlockTransform)
+                Cur = Ref
+            Loop
+            Return Res
         End Function
 
 #End Region

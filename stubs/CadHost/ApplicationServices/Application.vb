@@ -412,9 +412,9 @@ Namespace IntelliCAD.ApplicationServices.Core
             Return CTypeDynamic(value, target)
         End Function
 
-        ''' <summary>Lets the open windows repaint.</summary>
+        ''' <summary>Lets the open windows (forms, palettes) repaint; with none open there is nothing to do.</summary>
         Public Shared Sub UpdateScreen()
-            System.Windows.Forms.Application.DoEvents()
+            If System.Windows.Forms.Application.OpenForms.Count > 0 Then System.Windows.Forms.Application.DoEvents()
         End Sub
 
         ''' <summary>The host's version (ICADVER).</summary>

@@ -226,6 +226,11 @@ Namespace Teigha.DatabaseServices
             Return New ObjectIdCollection(Reacts.ToArray())
         End Function
 
+        ''' <summary>Forgets the persistent reactors (a copy is in no group).</summary>
+        Friend Sub ClearReactors()
+            Reacts.Clear()
+        End Sub
+
         ''' <summary>
         ''' Adds a persistent reactor through late binding, so a derived type that declares its own
         ''' AddPersistentReactor (hiding this one) gets the call.

@@ -112,6 +112,11 @@ Namespace Teigha.DatabaseServices
             Return Id
         End Function
 
+        ''' <summary>Files a record already in the drawing (a copy made by a clone) in this table.</summary>
+        Friend Sub TakeRecord(id As ObjectId)
+            If Not Recs.Contains(id) Then Recs.Add(id)
+        End Sub
+
         Public Function Has(name As String) As Boolean
             Return Not Find(name).IsNull
         End Function
@@ -360,13 +365,13 @@ Namespace Teigha.DatabaseServices
             Dash(index).UcsOriented = value
         End Sub
 
-        Friend Sub SetShapeOffset(index As Integer, x As Double, y As Double)
-            Dash(index).ShapeOffX = x : Dash(index).ShapeOffY = y
-        End Sub
-
-        Friend Function ShapeOffset(index As Integer) As Double()
-            Return {Dash(index).ShapeOffX, Dash(index).ShapeOffY}
+        Public Function ShapeOffsetAt(index As Integer) As Vector2d
+            Return New Vector2d(Dash(index).ShapeOffX, Dash(index).ShapeOffY)
         End Function
+
+        Public Sub SetShapeOffsetAt(index As Integer, value As Vector2d)
+            Dash(index).ShapeOffX = value.X : Dash(index).ShapeOffY = value.Y
+        End Sub
 
         Friend Overrides ReadOnly Property DxfName As String
             Get

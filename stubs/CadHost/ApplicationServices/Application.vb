@@ -160,8 +160,7 @@ Namespace IntelliCAD.ApplicationServices
 
         ''' <summary>Writes the drawing to the file and takes the file's name.</summary>
         Friend Sub SaveDocument(doc As Document, fileName As String)
-            ' Database.SaveAs is bound when the call runs: the database part of the stand-in writes the file.
-            CObj(doc.Database).SaveAs(fileName, DwgVersion.Current)
+            doc.Database.SaveAs(fileName, DwgVersion.Current)
             doc.Name = IO.Path.GetFileName(fileName)
         End Sub
 

@@ -206,6 +206,10 @@ Namespace Teigha.DatabaseServices
             ExtDic = ObjOid.Db.AddObject(New DBDictionary(), ObjOid)
         End Sub
 
+        ''' <summary>Called once the object is in a database (AppendEntity, SetAt, Add); kinds that need their own sub-objects override it.</summary>
+        Friend Overridable Sub AddedToDatabase()
+        End Sub
+
         ''' <summary>Whether the object scales with annotation scales.</summary>
         Public Overridable Property Annotative As AnnotativeStates = AnnotativeStates.NotApplicable
 

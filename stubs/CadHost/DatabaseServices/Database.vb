@@ -35,6 +35,7 @@ Namespace Teigha.DatabaseServices
         Friend FingerprintGuid As String = "{" & Guid.NewGuid().ToString().ToUpperInvariant() & "}"
         Friend SummaryInfo As New DatabaseSummaryInfo()
         Friend Thumbnail As System.Drawing.Bitmap
+        Friend LayerFilters As Teigha.LayerManager.LayerFilterTree
         Friend NextHandle As Long = 1
     End Class
 
@@ -440,6 +441,7 @@ Namespace Teigha.DatabaseServices
             obj.SetIdentity(Id, owner)
             obj.OpenedAs = OpenMode.ForWrite
             TransactionManager.TopTransaction?.RecordAdded(Id)
+            obj.AddedToDatabase()
             RaiseEvent ObjectAppended(Me, New ObjectEventArgs(obj))
             Return Id
         End Function

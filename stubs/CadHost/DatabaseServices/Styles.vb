@@ -256,3 +256,127 @@ Namespace Teigha.DatabaseServices
     End Class
 
 End Namespace
+
+Namespace Teigha.DatabaseServices
+
+    ''' <summary>The layouts of the working drawing: Model and the paper space layouts.</summary>
+    Partial Public NotInheritable Class LayoutManager
+        Private Shared ReadOnly Inst As New LayoutManager()
+
+        Private Sub New()
+        End Sub
+
+        Public Shared ReadOnly Property Current As LayoutManager
+            Get
+                Return Inst
+            End Get
+        End Property
+
+        Private Shared Function Db() As Database
+            Return HostApplicationServices.WorkingDatabase
+        End Function
+
+        Private Shared Function LayoutDictionary(forWrite As Boolean) As DBDictionary
+            Dim Wdb As Database = Db()
+            If forWrite Then Return DirectCast(Wdb.OpenObject(Wdb.LayoutDictionaryId, OpenMode.ForWrite, False, Wdb.TransactionManager.TopTransaction), DBDictionary)
+            Return DirectCast(Wdb.Lookup(Wdb.LayoutDictionaryId.H), DBDictionary)
+        End Function
+
+        Public ReadOnly Property LayoutCount As Integer
+            Get
+                Return LayoutDictionary(False).Count
+            End Get
+        End Property
+
+        Public Function LayoutExists(name As String) As Boolean
+            Return LayoutDictionary(False).Contains(name)
+        End Function
+
+        ''' <summary>The layout's id, or Null.</summary>
+        Public Function GetLayoutId(name As String) As ObjectId
+            Dim Dic As DBDictionary = LayoutDictionary(False)
+            Return If(Dic.Contains(name), Dic.GetAt(name), ObjectId.Null)
+        End Function
+
+        Private Function LayoutOf(name As String) As Layout
+            Dim Id As ObjectId = GetLayoutId(name)
+            If Id.IsNull Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.KeyNotFound, "Layout " & name & " not found.")
+            Dim Wdb As Database = Db()
+            Return DirectCast(Wdb.OpenObject(Id, OpenMode.ForWrite, False, Wdb.TransactionManager.TopTransaction), Layout)
+        End Function
+
+        ''' <summary>The layout whose block is the current space; setting it makes that layout's block current.</summary>
+        Public Property CurrentLayout As String
+            Get
+                Dim Wdb As Database = Db()
+                For Each Ent As DBDictionaryEntry In LayoutDictionary(False)
+                    Dim Lay As Layout = TryCast(Wdb.Lookup(Ent.Value.H), Layout)
+                    If Lay IsNot Nothing AndAlso Lay.BlockTableRecordId = Wdb.CurrentSpaceId Then Return Lay.LayoutName
+                Next
+                Return "Model"
+            End Get
+            Set(value As String)
+                Db().CurrentSpaceId = LayoutOf(value).BlockTableRecordId
+            End Set
+        End Property
+
+        ''' <summary>A new empty paper space layout with its own block.</summary>
+        Public Function CreateLayout(newName As String) As ObjectId
+            Return AddLayout(newName, Nothing)
+        End Function
+
+        ''' <summary>A new layout holding a copy of another's entities.</summary>
+        Public Sub CopyLayout(copyName As String, newName As String)
+            AddLayout(newName, LayoutOf(copyName))
+        End Sub
+
+        Private Function AddLayout(newName As String, src As Layout) As ObjectId
+            SymbolUtilityServices.ValidateSymbolName(newName, False)
+            If LayoutExists(newName) Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.DuplicateRecordName)
+            Dim Wdb As Database = Db()
+            Dim Trn As Transaction = Wdb.TransactionManager.TopTransaction
+            Dim Bt As BlockTable = DirectCast(Wdb.OpenObject(Wdb.BlockTableId, OpenMode.ForWrite, False, Trn), BlockTable)
+            Dim N As Integer = 0
+            While Bt.Has(BlockTableRecord.PaperSpace & N) : N += 1 : End While
+            Dim Blk As New BlockTableRecord() With {.Name = BlockTableRecord.PaperSpace & N}
+            Dim BlkId As ObjectId = Bt.AddRecord(Blk)
+            Dim Dic As DBDictionary = LayoutDictionary(True)
+            Dim MaxTab As Integer = 0
+            For Each Ent As DBDictionaryEntry In Dic
+                Dim Lay As Layout = TryCast(Wdb.Lookup(Ent.Value.H), Layout)
+                If Lay IsNot Nothing Then MaxTab = Math.Max(MaxTab, Lay.TabOrder)
+            Next
+            Dim NewLay As New Layout() With {.LayoutName = newName, .TabOrder = MaxTab + 1, .BlockTableRecordId = BlkId}
+            Dim LayId As ObjectId = Dic.SetAt(newName, NewLay)
+            Blk.LayoutId = LayId
+            If src IsNot Nothing Then
+                Dim SrcBlk As BlockTableRecord = DirectCast(Wdb.Lookup(src.BlockTableRecordId.H), BlockTableRecord)
+                Dim Copies As List(Of ObjectId) = Wdb.CloneInto(SrcBlk.AllEntityIds.Where(Function(Id) Not Id.IsErased), Wdb, BlkId, Nothing)
+                For Each Id In Copies : Blk.TakeEntity(Id) : Next
+            End If
+            Return LayId
+        End Function
+
+        ''' <summary>Erases a paper space layout and its block; Model cannot go.</summary>
+        Public Sub DeleteLayout(delName As String)
+            If String.Equals(delName, "Model", StringComparison.OrdinalIgnoreCase) Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.InvalidInput, "The Model layout cannot be deleted.")
+            Dim Lay As Layout = LayoutOf(delName)
+            Dim Wdb As Database = Db()
+            Dim Trn As Transaction = Wdb.TransactionManager.TopTransaction
+            Dim Blk As DBObject = Wdb.OpenObject(Lay.BlockTableRecordId, OpenMode.ForWrite, False, Trn)
+            If Wdb.CurrentSpaceId = Blk.ObjectId Then Wdb.CurrentSpaceId = Wdb.ModelSpaceId
+            Blk.Erase()
+            Lay.Erase()
+        End Sub
+
+        ''' <summary>Gives a paper space layout a new name; Model keeps its name.</summary>
+        Public Sub RenameLayout(oldName As String, newName As String)
+            If String.Equals(oldName, "Model", StringComparison.OrdinalIgnoreCase) Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.InvalidInput, "The Model layout cannot be renamed.")
+            SymbolUtilityServices.ValidateSymbolName(newName, False)
+            Dim Lay As Layout = LayoutOf(oldName)
+            LayoutDictionary(True).SetName(oldName, newName)
+            Lay.LayoutName = newName
+        End Sub
+    End Class
+
+End Namespace

@@ -1,0 +1,85 @@
+' Stand-in for the CAD host (not the real host API): image definitions (the image files raster images show),
+' filed in the ACAD_IMAGE_DICT dictionary.
+Imports Teigha.Geometry
+
+Namespace Teigha.DatabaseServices
+
+    ''' <summary>An image file: its name, where it was found, and its size in pixels once loaded.</summary>
+    Partial Public Class RasterImageDef
+        Inherits DBObject
+
+        Private Found As String = ""
+        Private Pixels As Vector2d
+        Private Loaded As Boolean
+
+        Public Sub New()
+        End Sub
+
+        ''' <summary>The file as given.</summary>
+        Public Property SourceFileName As String = ""
+
+        ''' <summary>The file as found by Load (the source name before that).</summary>
+        Public ReadOnly Property ActiveFileName As String
+            Get
+                Return If(Found = "", SourceFileName, Found)
+            End Get
+        End Property
+
+        ''' <summary>Width and height in pixels (zero until loaded).</summary>
+        Public ReadOnly Property Size As Vector2d
+            Get
+                Return Pixels
+            End Get
+        End Property
+
+        Public ReadOnly Property IsLoaded As Boolean
+            Get
+                Return Loaded
+            End Get
+        End Property
+
+        ''' <summary>The file's format, from its extension (PNG, JPG, TIF ...).</summary>
+        Public ReadOnly Property FileType As String
+            Get
+                Return IO.Path.GetExtension(ActiveFileName).TrimStart("."c).ToUpperInvariant()
+            End Get
+        End Property
+
+        ''' <summary>Finds the file (as given, beside the drawing, in the current folder) and reads its size; throws eFileNotFound.</summary>
+        Public Sub Load()
+            Dim Pth As String = HostApplicationServices.Current.FindFile(SourceFileName, Database, FindFileHint.EmbeddedImageFile)
+            Using Fs As New IO.FileStream(Pth, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
+                Using Img As System.Drawing.Image = System.Drawing.Image.FromStream(Fs, False, False)
+                    Pixels = New Vector2d(Img.Width, Img.Height)
+                End Using
+            End Using
+            Found = Pth : Loaded = True
+        End Sub
+
+        Public Sub Unload(modifyDatabase As Boolean)
+            Loaded = False
+        End Sub
+
+        Friend Overrides ReadOnly Property DxfName As String
+            Get
+                Return "IMAGEDEF"
+            End Get
+        End Property
+
+        ''' <summary>The ACAD_IMAGE_DICT dictionary of the drawing, or Null when it has none yet.</summary>
+        Public Shared Function GetImageDictionary(database As Database) As ObjectId
+            Dim Nod As DBDictionary = TryCast(database.Lookup(database.NamedObjectsDictionaryId.H), DBDictionary)
+            If Nod Is Nothing OrElse Not Nod.Contains("ACAD_IMAGE_DICT") Then Return ObjectId.Null
+            Return Nod.GetAt("ACAD_IMAGE_DICT")
+        End Function
+
+        ''' <summary>Makes the ACAD_IMAGE_DICT dictionary if the drawing lacks it, and returns its id.</summary>
+        Public Shared Function CreateImageDictionary(database As Database) As ObjectId
+            Dim Id As ObjectId = GetImageDictionary(database)
+            If Not Id.IsNull Then Return Id
+            Dim Nod As DBDictionary = DirectCast(database.OpenObject(database.NamedObjectsDictionaryId, OpenMode.ForWrite, False, database.TransactionManager.TopTransaction), DBDictionary)
+            Return Nod.SetAt("ACAD_IMAGE_DICT", New DBDictionary())
+        End Function
+    End Class
+
+End Namespace

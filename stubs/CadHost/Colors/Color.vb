@@ -81,6 +81,33 @@ Namespace Teigha.Colors
             End Get
         End Property
 
+        Public ReadOnly Property R As Byte
+            Get
+                Return Rv
+            End Get
+        End Property
+
+        Public ReadOnly Property G As Byte
+            Get
+                Return Gv
+            End Get
+        End Property
+
+        Public ReadOnly Property B As Byte
+            Get
+                Return Bv
+            End Get
+        End Property
+
+        ''' <summary>A .NET colour taken as a true colour.</summary>
+        Public Shared Widening Operator CType(value As System.Drawing.Color) As Color
+            Return FromColor(value)
+        End Operator
+
+        Public Shared Widening Operator CType(value As Color) As System.Drawing.Color
+            Return If(value Is Nothing, System.Drawing.Color.Empty, value.ColorValue)
+        End Operator
+
         ''' <summary>The colour as a .NET colour (ByLayer and ByBlock show white).</summary>
         Public ReadOnly Property ColorValue As System.Drawing.Color
             Get

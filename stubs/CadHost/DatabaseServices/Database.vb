@@ -35,7 +35,6 @@ Namespace Teigha.DatabaseServices
         Friend FingerprintGuid As String = "{" & Guid.NewGuid().ToString().ToUpperInvariant() & "}"
         Friend SummaryInfo As New DatabaseSummaryInfo()
         Friend Thumbnail As System.Drawing.Bitmap
-        Friend LayerFilters As Teigha.LayerManager.LayerFilterTree
         Friend NextHandle As Long = 1
     End Class
 

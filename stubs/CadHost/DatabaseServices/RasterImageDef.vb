@@ -56,6 +56,24 @@ Namespace Teigha.DatabaseServices
             Found = Pth : Loaded = True
         End Sub
 
+        ''' <summary>How many live objects (raster images) use this definition.</summary>
+        Public Function GetEntityCount() As Integer
+            Dim Locked As Boolean
+            Return GetEntityCount(Locked)
+        End Function
+
+        Public Function GetEntityCount(ByRef locked As Boolean) As Integer
+            locked = False
+            If ObjectId.IsNull Then Return 0
+            Dim Cnt As Integer = 0
+            For Each Obj In Database.AllObjects()
+                If Obj.IsErased Then Continue For
+                Dim Prp = Obj.GetType().GetProperty("ImageDefId", GetType(ObjectId))
+                If Prp IsNot Nothing AndAlso DirectCast(Prp.GetValue(Obj), ObjectId) = ObjectId Then Cnt += 1
+            Next
+            Return Cnt
+        End Function
+
         Public Sub Unload(modifyDatabase As Boolean)
             Loaded = False
         End Sub

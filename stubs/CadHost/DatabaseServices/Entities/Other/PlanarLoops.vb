@@ -71,16 +71,9 @@ Namespace Teigha.DatabaseServices
                 Dim B As Double = Bulges(I)
                 If Math.Abs(B) < 1.0E-12 Then Continue For
                 Dim P As P2 = Pts(I), Q As P2 = Pts((I + 1) Mod N)
-                Dim Theta As Double = 4 * Math.Atan(B)
-                Dim Chord As Double = P.DistTo(Q)
-                If Chord < 1.0E-300 Then Continue For
-                Dim R As Double = Chord / (2 * Math.Sin(Math.Abs(Theta) / 2))
-                ' Centre: from the chord's middle, to the left for a counter-clockwise arc.
-                Dim Mx As Double = (P.X + Q.X) / 2, My As Double = (P.Y + Q.Y) / 2
-                Dim Ux As Double = (Q.X - P.X) / Chord, Uy As Double = (Q.Y - P.Y) / Chord
-                Dim H As Double = (Chord / 2) * (1 - B * B) / (2 * B)
-                Dim Cx As Double = Mx - Uy * H, Cy As Double = My + Ux * H
-                Dim A0 As Double = Math.Atan2(P.Y - Cy, P.X - Cx)
+                If P.DistTo(Q) < 1.0E-300 Then Continue For
+                Dim Cx, Cy, R, A0, Theta As Double
+                ArcOf(P, Q, B, Cx, Cy, R, A0, Theta)
                 Dim Steps As Integer = Math.Max(2, CInt(Math.Ceiling(Math.Abs(Theta) / (5 * Math.PI / 180))))
                 For K As Integer = 1 To Steps - 1
                     Dim A As Double = A0 + Theta * K / Steps
@@ -215,6 +208,17 @@ Namespace Teigha.DatabaseServices
             If closed Then Res(Res.Count - 1).Q = Res(0).P
             Return Res
         End Function
+
+        ''' <summary>The circle of an edge with a bulge: centre, radius, the angle of the start point and the signed included angle.</summary>
+        Friend Sub ArcOf(p As P2, q As P2, bulge As Double, ByRef cx As Double, ByRef cy As Double, ByRef r As Double, ByRef a0 As Double, ByRef theta As Double)
+            Dim Chord As Double = p.DistTo(q)
+            theta = 4 * Math.Atan(bulge)
+            r = Chord / (2 * Math.Sin(Math.Abs(theta) / 2))
+            Dim Ux As Double = (q.X - p.X) / Chord, Uy As Double = (q.Y - p.Y) / Chord
+            Dim H As Double = (Chord / 2) * (1 - bulge * bulge) / (2 * bulge)
+            cx = (p.X + q.X) / 2 - Uy * H : cy = (p.Y + q.Y) / 2 + Ux * H
+            a0 = Math.Atan2(p.Y - cy, p.X - cx)
+        End Sub
 
         ''' <summary>A closed run of edges as an outline.</summary>
         Friend Function LoopOf(edges As List(Of PEdge)) As PLoop

@@ -206,6 +206,10 @@ Namespace Teigha.DatabaseServices
             ExtDic = ObjOid.Db.AddObject(New DBDictionary(), ObjOid)
         End Sub
 
+        ''' <summary>Called once the object is in a database (AppendEntity, SetAt, Add); kinds that need their own sub-objects override it.</summary>
+        Friend Overridable Sub AddedToDatabase()
+        End Sub
+
         ''' <summary>Whether the object scales with annotation scales.</summary>
         Public Overridable Property Annotative As AnnotativeStates = AnnotativeStates.NotApplicable
 
@@ -225,6 +229,11 @@ Namespace Teigha.DatabaseServices
         Public Function GetPersistentReactorIds() As ObjectIdCollection
             Return New ObjectIdCollection(Reacts.ToArray())
         End Function
+
+        ''' <summary>Forgets the persistent reactors (a copy is in no group).</summary>
+        Friend Sub ClearReactors()
+            Reacts.Clear()
+        End Sub
 
         ''' <summary>
         ''' Adds a persistent reactor through late binding, so a derived type that declares its own

@@ -244,6 +244,11 @@ Namespace Teigha.DatabaseServices
             Return S
         End Function
 
+        ''' <summary>A copy outside the database owns no attributes (they stay with the original).</summary>
+        Friend Overrides Sub DetachParts(source As Entity)
+            AttIds = New List(Of ObjectId)
+        End Sub
+
         Protected Friend Overrides Function CloneForUndo() As DBObject
             Dim Copy As BlockReference = DirectCast(MyBase.CloneForUndo(), BlockReference)
             Copy.AttIds = New List(Of ObjectId)(AttIds)

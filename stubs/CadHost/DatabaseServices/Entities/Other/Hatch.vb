@@ -1,4 +1,4 @@
-' Stand-in for the CAD host (not the real host API): the hatch (HATCH), its loops, and bulge vertices.
+' Stand-in for the CAD host (not the real host API): the hatch (HATCH) and its loops.
 Imports Teigha.Geometry
 
 Namespace Teigha.DatabaseServices
@@ -27,24 +27,6 @@ Namespace Teigha.DatabaseServices
         PreDefined = 1
         CustomDefined = 2
     End Enum
-
-    ''' <summary>A vertex of a plane outline with the bulge of the edge that starts at it.</summary>
-    Partial Public Class BulgeVertex
-        Public Property Vertex As Point2d
-        Public Property Bulge As Double
-
-        Public Sub New(vertex As Point2d, bulge As Double)
-            Me.Vertex = vertex : Me.Bulge = bulge
-        End Sub
-    End Class
-
-    ''' <summary>A list of bulge vertices.</summary>
-    Partial Public Class BulgeVertexCollection
-        Inherits List(Of BulgeVertex)
-
-        Public Sub New()
-        End Sub
-    End Class
 
     ''' <summary>
     ''' One loop of a hatch as handed out by GetLoopAt: a copy, either bulge vertices (a polyline

@@ -338,7 +338,7 @@ Namespace Teigha.DatabaseServices
         Public Function GetSubentColor(id As SubentityId) As Teigha.Colors.Color
             Dim Idx As Long = id.IndexPtr.ToInt64()
             If id.Type <> SubentityType.Face OrElse Idx < 0 OrElse Idx >= NumberOfFaces Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.InvalidInput, "eInvalidInput")
-            Return Teigha.Colors.Color.FromColorIndex(Teigha.Colors.ColorMethod.ByAci, CShort(ColorIndex))
+            Return Color
         End Function
 
         Public Overrides Sub TransformBy(transform As Matrix3d)

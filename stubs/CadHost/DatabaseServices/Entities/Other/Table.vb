@@ -324,9 +324,85 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
-        ''' <summary>A table draws its own grid; it does not explode into a block's entities here.</summary>
+        ''' <summary>The index of the merged range holding a cell, or -1.</summary>
+        Private Function MergeOf(row As Integer, col As Integer) As Integer
+            For I As Integer = 0 To Merges.Count - 1
+                Dim M As Integer() = Merges(I)
+                If row >= M(0) AndAlso row <= M(2) AndAlso col >= M(1) AndAlso col <= M(3) Then Return I
+            Next
+            Return -1
+        End Function
+
+        ''' <summary>
+        ''' The grid lines (runs between cells of different merged ranges), an MText for each cell
+        ''' with text (placed by its alignment inside the cell margins) and a block reference for
+        ''' each cell holding a block.
+        ''' </summary>
         Friend Overrides Function ExplodeParts() As List(Of Entity)
-            Return Nothing
+            Dim Res As New List(Of Entity)
+            Dim D As Vector3d = DirInPlane(Normal, Rotation)
+            Dim Dn As Vector3d = Scale3(Cross3(Normal, D), -1)
+            Dim Xs As New List(Of Double) From {0}, Ys As New List(Of Double) From {0}
+            For Each W In ColWids : Xs.Add(Xs(Xs.Count - 1) + W) : Next
+            For Each H In RowHgts : Ys.Add(Ys(Ys.Count - 1) + H) : Next
+            Dim At = Function(X As Double, Y As Double) PntAdd(PntAdd(Position, Scale3(D, X)), Scale3(Dn, Y))
+            Dim AddLine = Sub(A As Point3d, B As Point3d)
+                              Dim Ln As New Line(A, B)
+                              Ln.SetPropertiesFrom(Me)
+                              Res.Add(Ln)
+                          End Sub
+            ' A boundary between two cells is drawn unless both lie in one merged range.
+            Dim Split = Function(r0 As Integer, c0 As Integer, r1 As Integer, c1 As Integer) As Boolean
+                            If r0 < 0 OrElse c0 < 0 OrElse r1 >= Cls.Count OrElse c1 >= ColWids.Count Then Return True
+                            Dim M As Integer = MergeOf(r0, c0)
+                            Return M < 0 OrElse M <> MergeOf(r1, c1)
+                        End Function
+            For R As Integer = 0 To Cls.Count
+                Dim RunStart As Integer = -1
+                For C As Integer = 0 To ColWids.Count
+                    Dim Drawn As Boolean = C < ColWids.Count AndAlso Split(R - 1, C, R, C)
+                    If Drawn AndAlso RunStart < 0 Then RunStart = C
+                    If Not Drawn AndAlso RunStart >= 0 Then AddLine(At(Xs(RunStart), Ys(R)), At(Xs(C), Ys(R))) : RunStart = -1
+                Next
+            Next
+            For C As Integer = 0 To ColWids.Count
+                Dim RunStart As Integer = -1
+                For R As Integer = 0 To Cls.Count
+                    Dim Drawn As Boolean = R < Cls.Count AndAlso Split(R, C - 1, R, C)
+                    If Drawn AndAlso RunStart < 0 Then RunStart = R
+                    If Not Drawn AndAlso RunStart >= 0 Then AddLine(At(Xs(C), Ys(RunStart)), At(Xs(C), Ys(R))) : RunStart = -1
+                Next
+            Next
+            Dim Hm As Double = 0.06, Vm As Double = 0.06
+            Dim Stl As TableStyle = StyleObj()
+            If Stl IsNot Nothing Then Hm = Stl.HorizontalCellMargin : Vm = Stl.VerticalCellMargin
+            For R As Integer = 0 To Cls.Count - 1
+                For C As Integer = 0 To ColWids.Count - 1
+                    Dim M As Integer = MergeOf(R, C)
+                    If M >= 0 AndAlso (Merges(M)(0) <> R OrElse Merges(M)(1) <> C) Then Continue For
+                    Dim R1 As Integer = If(M >= 0, Merges(M)(2), R), C1 As Integer = If(M >= 0, Merges(M)(3), C)
+                    Dim Dat As TableCellData = Cls(R)(C)
+                    Dim X0 As Double = Xs(C), X1 As Double = Xs(C1 + 1), Y0 As Double = Ys(R), Y1 As Double = Ys(R1 + 1)
+                    If Not Dat.BlockId.IsNull Then
+                        Dim Br As New BlockReference(At((X0 + X1) / 2, (Y0 + Y1) / 2), Dat.BlockId) With {.Rotation = Rotation, .Normal = Normal}
+                        Br.ScaleFactors = New Scale3d(Dat.BlockScale, Dat.BlockScale, Dat.BlockScale)
+                        Br.SetPropertiesFrom(Me)
+                        Res.Add(Br)
+                        Continue For
+                    End If
+                    Dim Txt As String = CellText(R, C, False)
+                    If Txt.Length = 0 Then Continue For
+                    Dim Aln As Integer = CInt(If(Dat.Alignment, CellAlignment.TopLeft))
+                    Dim Hx As Double = {X0 + Hm, (X0 + X1) / 2, X1 - Hm}((Aln - 1) Mod 3)
+                    Dim Vy As Double = {Y0 + Vm, (Y0 + Y1) / 2, Y1 - Vm}((Aln - 1) \ 3)
+                    Dim Mt As New MText() With {.Contents = Txt, .TextHeight = CellTextHeight(R, C), .Attachment = CType(Aln, AttachmentPoint), .Normal = Normal}
+                    Mt.Rotation = Rotation
+                    Mt.Location = At(Hx, Vy)
+                    Mt.SetPropertiesFrom(Me)
+                    Res.Add(Mt)
+                Next
+            Next
+            Return Res
         End Function
 
         Friend Overrides ReadOnly Property DxfName As String

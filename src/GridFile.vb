@@ -218,7 +218,7 @@ Public Class GridFile
       _HorUni = value
     End Set
   End Property
-  Default Public ReadOnly Property Points(ByVal LimExt As Extents3d) As List(Of Point3d)
+  Public ReadOnly Property Points(ByVal LimExt As Extents3d) As List(Of Point3d)
     Get
       If _ValSur = True Then
         Dim PntLst As New List(Of Point3d)
@@ -241,7 +241,7 @@ Public Class GridFile
       End If
     End Get
   End Property
-  Default Public ReadOnly Property Points(Optional ByVal StpVal As Integer = 1) As List(Of Point3d)
+  Public ReadOnly Property Points(Optional ByVal StpVal As Integer = 1) As List(Of Point3d)
     Get
       If _ValSur = True Then
         Dim PntLst As New List(Of Point3d)

@@ -68,7 +68,7 @@ Public Class TinFile
             Return _ValSur
         End Get
     End Property
-    Default Public ReadOnly Property Points(LimExt As Extents3d) As List(Of Point3d)
+    Public ReadOnly Property Points(LimExt As Extents3d) As List(Of Point3d)
         Get
             Dim TmpPnts As New List(Of Point3d)
             For Each Pnt In _PntLst

@@ -34,6 +34,11 @@ Namespace Teigha.GraphicsInterface
         End Sub
     End Class
 
+    ''' <summary>A text style as the graphics system measures text with it.</summary>
+    Partial Public Class TextStyle
+        Public Property TextSize As Double = 1.0
+    End Class
+
     Public Enum TransientDrawingMode
         DirectShortTerm = 0
         Highlight = 1

@@ -233,7 +233,7 @@ Public Class AliBlkPlace
         ' When nothing is stored yet, old placements are deleted by default.
         DelOld.Checked = CBool(GenRegistry.RegGetValue("MapWorks", ObjKey, "DelOld", True))
         Using CurTrn As Transaction = ActDbs.TransactionManager.StartTransaction()   ' ........................................................ Fill Alignment List
-            Dim AliLst As List(Of String) = GetList()
+            Dim AliLst As List(Of String) = Alignments.GetList()
             If AliLst.Count > 0 Then
                 Me.AliLst.Items.AddRange(AliLst.ToArray())
                 Me.AliLst.SelectedIndex = 0
@@ -268,7 +268,7 @@ Public Class AliBlkPlace
         ShowHelp(ActEdt, ObjKey)
     End Sub
     Private Sub TbrBro_Click(sender As Object, e As EventArgs) Handles TbrBro.Click
-        SendToBrowser(WrkGrd)
+        SupExtDataGrid.SendToBrowser(WrkGrd)
     End Sub
     Private Sub TbrCpy_Click(sender As Object, e As EventArgs) Handles TbrCpy.Click
         GenDataGrid.Copy(WrkGrd)

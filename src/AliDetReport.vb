@@ -38,7 +38,7 @@ Public Class AliDetReport
         ' The transaction is disposed without Commit; it is only used for reading drawing objects.
         Using MyTrans As Transaction = ActDbs.TransactionManager.StartTransaction()
             AliInf = GetInfo(AliLst.Text)
-            WrkDat = GetData(GetPolyLine(AliInf.HorOid))
+            WrkDat = GenFigures.GetData(GetPolyLine(AliInf.HorOid))
             ' A vertex that matches a collected survey point takes that point's elevation, and
             ' unmatched vertices keep the polyline Z.
             For I = 0 To WrkDat.Count - 1
@@ -159,7 +159,7 @@ Public Class AliDetReport
             ' later are not seen until the form is opened again.
             WrkPts = GetAll()
             ActEdt.EchoString("DS> Collecting Points ... Done.", True)
-            Dim AliLst As List(Of String) = GetList()
+            Dim AliLst As List(Of String) = Alignments.GetList()
             If AliLst.Count > 0 Then Me.AliLst.Items.AddRange(AliLst.ToArray)
         End Using
         ' KeyPreview lets the form see Escape before the focused control does.
@@ -171,11 +171,11 @@ Public Class AliDetReport
     End Sub
 
     Private Sub TbrCpy_Click(sender As System.Object, e As System.EventArgs) Handles TbrCpy.Click
-        SendToClipboard(WebWin)
+        SupExtWebBrowser.SendToClipboard(WebWin)
     End Sub
 
     Private Sub TbrExl_Click(sender As System.Object, e As System.EventArgs) Handles TbrExl.Click
-        SendToExcel(WebWin)
+        SupExtWebBrowser.SendToExcel(WebWin)
     End Sub
 
     Private Sub TbrHlp_Click(sender As System.Object, e As System.EventArgs) Handles TbrHlp.Click
@@ -183,7 +183,7 @@ Public Class AliDetReport
     End Sub
 
     Private Sub TbrPrt_Click(sender As System.Object, e As System.EventArgs) Handles TbrPrt.Click
-        SendToBrowser(WebWin)
+        SupExtWebBrowser.SendToBrowser(WebWin)
     End Sub
 
     Private Sub TbrSav_Click(sender As System.Object, e As System.EventArgs) Handles TbrSav.Click
@@ -191,7 +191,7 @@ Public Class AliDetReport
     End Sub
 
     Private Sub TbrWrd_Click(sender As System.Object, e As System.EventArgs) Handles TbrWrd.Click
-        SendToWord(WebWin)
+        SupExtWebBrowser.SendToWord(WebWin)
     End Sub
 
     ''' <summary>
@@ -225,7 +225,7 @@ Public Class AliDetReport
                 ' When every vertex is flat, the Elev column and all rise, run and grade data are
                 ' left out. The header, vertex rows and filler cells below must test FltPts the
                 ' same way, or the columns shift.
-                Dim FltPts As Boolean = IsFlat(Vertex3dList.Points(WrkDat), -1)
+                Dim FltPts As Boolean = SupExtPoint3d.IsFlat(Vertex3dList.Points(WrkDat), -1)
                 Dim FmtStr As String = GenFormat.FormatStr(CInt(NumDec.Text), UseCom.Checked)
                 Dim AngStr As String = IIf(MapDefault.GenUseAzi, "Azi", "Brg")
                 ' The first character of an item such as "3 (12 pt)" is the HTML font size, 1 to

@@ -17,12 +17,12 @@ Public Class AliProperties
 
   Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
 
-    If IsValid(AliNam.Text) Then ' text has characters
+    If GenStrings.IsValid(AliNam.Text) Then ' text has characters
       Dim ObjAli = AliInf
       Using Tx = ActDbs.TransactionManager.StartTransaction
         ModelSpace(ActDbs, OpenMode.ForWrite)
         Dim ErrMsg As String = ""
-        Dim Names As List(Of String) = GetList()
+        Dim Names As List(Of String) = Alignments.GetList()
         ' With no existing info, any case-insensitive match in the name list counts as a
         ' duplicate.
         If Not AliInf.ValAli And GenStrings.Contains(Names, AliNam.Text, True) Then

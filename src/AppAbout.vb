@@ -48,7 +48,7 @@ Public NotInheritable Class AppAbout
                                         "was supplied enclosed in them." + vbNewLine,
                                            Me.Text).Trim
 
-        If (IsValid(LicCod)) Then
+        If (GenStrings.IsValid(LicCod)) Then
 
             ' The length is counted after trimming, so spaces around the code are ignored but
             ' quotation marks are counted.

@@ -88,7 +88,7 @@ Public Class AppStartup : Implements Teigha.Runtime.IExtensionApplication
         AddHandler UseDoc.Editor.PointMonitor, AddressOf HovCallBack                '*** Monitoring Cursor Position ***
 
         Dim BasPnt As Point3d = Application.GetSystemVariable("INSBASE")
-        If IsValid(BasPnt) AndAlso DisDwgWrn Then
+        If SupExtPoint3d.IsValid(BasPnt) AndAlso DisDwgWrn Then
             EchoString(ActEdt, "DS> WARNING: Drawing Base Point has NonZero Values !!!", True)
             EchoString(ActEdt, "DS> Base Point Value: " & UseDoc.Database.Insbase.ToString, True)
         End If                                                                      '*** Check and Warn if Drawing has a Base Point ***

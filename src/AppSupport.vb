@@ -130,7 +130,7 @@ Public Module AppSupport
     ' child fills the pipe buffer.
     Dim CltTxt As String = Exe.StandardOutput.ReadToEnd()
     Exe.WaitForExit()
-    If IsValid(CltTxt) Then
+    If GenStrings.IsValid(CltTxt) Then
       ' This assumes every line, including the last, ends in CR LF. Dropping the final pair stops
       ' the split from yielding an empty last item. For example, "A\r\nB\r\n" becomes "A\r\nB",
       ' which splits into "A" and "\nB", and those become "A" and "B".
@@ -158,7 +158,7 @@ Public Module AppSupport
     ' This is read before waiting for the same reason as in DbGetFieldList.
     Dim CltTxt As String = Exe.StandardOutput.ReadToEnd()
     Exe.WaitForExit()
-    If IsValid(CltTxt) Then
+    If GenStrings.IsValid(CltTxt) Then
       ' The trailing CR LF is trimmed and lines are split as in DbGetFieldList.
       CltTxt = CltTxt.Substring(0, CltTxt.Length - 2)
       For Each CltLin As String In CltTxt.Split(Chr(13))
@@ -202,7 +202,7 @@ Public Module AppSupport
           For Each StrVal As String In .LstBox.SelectedItems
             ' The separator is added only when text is already present, so two picks give "A¦B"
             ' with no leading separator.
-            SelectItem &= IIf(IsValid(SelectItem), "¦", "") : SelectItem &= StrVal
+            SelectItem &= IIf(GenStrings.IsValid(SelectItem), "¦", "") : SelectItem &= StrVal
           Next
         End If
       End If
@@ -237,7 +237,7 @@ Public Module AppSupport
           SelectItem = .LstBox.Text
         Else
           For Each StrVal As String In .LstBox.SelectedItems
-            SelectItem &= IIf(IsValid(SelectItem), "¦", "") : SelectItem &= StrVal
+            SelectItem &= IIf(GenStrings.IsValid(SelectItem), "¦", "") : SelectItem &= StrVal
           Next
         End If
       End If

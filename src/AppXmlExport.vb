@@ -28,7 +28,7 @@ Public Class AppXmlExport
     ''' the dialog stays open.
     ''' </summary>
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
-        If IsValid(FilNam.Text) Then
+        If GenStrings.IsValid(FilNam.Text) Then
             Dim Beg As Date = Now
 
             EchoString(ActEdt, "DS> Creating Output File ... ", False)
@@ -79,7 +79,7 @@ Public Class AppXmlExport
                             ' A closed alignment gets its first vertex appended again, so the
                             ' segment loop below also writes the closing segment. For example, a
                             ' closed 4-vertex polyline becomes 5 points and gives 4 segments.
-                            If IsClosed(MyPly) Then
+                            If SupExtEntity.IsClosed(MyPly) Then
                                 Pts.Add(Pts.Item(0))
                             End If
 
@@ -112,7 +112,7 @@ Public Class AppXmlExport
                                         ' and the bulge sign gives its direction. It is disposed
                                         ' after each segment.
                                         Using Arc = CircularArcBy.ChordBulge(pt0, pt1, Pts(Pt).Bulge, ArcDirFromBulge(Pts(Pt).Bulge))
-                                            fw.WriteLine($"{StrDup(8, " ")}<Curve rot='{IIf(Clockwise(Arc), "cw", "ccw")}' radius='{Arc.Radius.ToString}' crvType='arc'>")
+                                            fw.WriteLine($"{StrDup(8, " ")}<Curve rot='{IIf(ExtCircularArc.Clockwise(Arc), "cw", "ccw")}' radius='{Arc.Radius.ToString}' crvType='arc'>")
                                             fw.WriteLine($"{StrDup(10, " ")}<Start>{pt0.Y.ToString("F8")} {pt0.X.ToString("F8")}</Start>")
                                             fw.WriteLine($"{StrDup(10, " ")}<Center>{Arc.Center.Y.ToString("F8")} {Arc.Center.X.ToString("F8")}</Center>")
                                             fw.WriteLine($"{StrDup(10, " ")}<End>{pt1.Y.ToString("F8")} {pt1.X.ToString("F8")}</End>")
@@ -156,7 +156,7 @@ Public Class AppXmlExport
 
                                     Case False
                                         Using Arc = CircularArcBy.ChordBulge(pt0, pt1, Pts(Pt).Bulge, ArcDirFromBulge(Pts(Pt).Bulge))
-                                            fw.WriteLine($"{StrDup(8, " ")}<Curve rot='{IIf(Clockwise(Arc), "cw", "ccw")}' radius='{Arc.Radius.ToString}' crvType='arc'>")
+                                            fw.WriteLine($"{StrDup(8, " ")}<Curve rot='{IIf(ExtCircularArc.Clockwise(Arc), "cw", "ccw")}' radius='{Arc.Radius.ToString}' crvType='arc'>")
                                             fw.WriteLine($"{StrDup(10, " ")}<Start>{pt0.Y.ToString("F8")} {pt0.X.ToString("F8")}</Start>")
                                             fw.WriteLine($"{StrDup(10, " ")}<Center>{Arc.Center.Y.ToString("F8")} {Arc.Center.X.ToString("F8")}</Center>")
                                             fw.WriteLine($"{StrDup(10, " ")}<End>{pt1.Y.ToString("F8")} {pt1.X.ToString("F8")}</End>")

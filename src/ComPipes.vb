@@ -30,7 +30,7 @@ Module ComPipes
 
     Dim NetGrp As TD.Group
     If Not GroupList().Contains(NetNam) Then
-      NetGrp = GroupAdd(NetPre & NetNam, "Added " & Now.ToString)
+      NetGrp = SupExtGroup.GroupAdd(NetPre & NetNam, "Added " & Now.ToString)
     Else
       NetGrp = GroupByName(NetNam)
     End If
@@ -205,7 +205,7 @@ Module ComPipes
     DatDic.Add("PIPMAT", PipDat.PipMat)
     DatDic.Add("PIPTHK", PipDat.PipThk)
     DatDic.Add("TYPNAM", PipDat.TypNam)
-    SetExtended(Pip2d, DatDic, "DSMW_XDATA")
+    SupExtEntity.SetExtended(Pip2d, DatDic, "DSMW_XDATA")
     Dim NetGrp As TD.Group = NetOid.GetObject(TD.OpenMode.ForRead)
     NetGrp.Append(Pip2d.ObjectId)
 
@@ -271,15 +271,15 @@ Module ComPipes
     Dim XdaArr As Array = MleObj.GetXDataForApplication("DSMW_UPDATE").AsArray
     If CStr(CType(XdaArr(1), TD.TypedValue).Value) = Pip2Ds Then
       PipeGetInfo.PipOid = MleObj.ObjectId
-      PipeGetInfo.BegPnt = To2D(MleObj.VertexAt(0))
-      PipeGetInfo.EndPnt = To2D(MleObj.VertexAt(1))
+      PipeGetInfo.BegPnt = SupExtPoint3d.To2D(MleObj.VertexAt(0))
+      PipeGetInfo.EndPnt = SupExtPoint3d.To2D(MleObj.VertexAt(1))
       PipeGetInfo.BegOid = ObjMix2Oid(CType(XdaArr(2), TD.TypedValue).Value.ToString)
       PipeGetInfo.EndOid = ObjMix2Oid(CType(XdaArr(3), TD.TypedValue).Value.ToString)
       Dim BegDic As Generic.Dictionary(Of String, String) = SupExtBlockRef.GetAttributes(PipeGetInfo.BegOid.GetObject(TD.OpenMode.ForRead))
       If BegDic.ContainsKey("NAME") Then PipeGetInfo.BegStr = BegDic("NAME")
       Dim EndDic As Generic.Dictionary(Of String, String) = SupExtBlockRef.GetAttributes(PipeGetInfo.EndOid.GetObject(TD.OpenMode.ForRead))
       If EndDic.ContainsKey("NAME") Then PipeGetInfo.EndStr = EndDic("NAME")
-      Dim XdaDic As Generic.Dictionary(Of String, String) = GetExtended(MleObj, "DSMW_XDATA")
+      Dim XdaDic As Generic.Dictionary(Of String, String) = SupExtEntity.GetExtended(MleObj, "DSMW_XDATA")
       If XdaDic.ContainsKey("NAME") Then PipeGetInfo.PipNam = XdaDic("NAME")
       If XdaDic.ContainsKey("DESC") Then PipeGetInfo.PipDes = XdaDic("DESC")
       If XdaDic.ContainsKey("BEGELV") Then PipeGetInfo.BegElv = XdaDic("BEGELV")
@@ -356,7 +356,7 @@ Module ComPipes
     DatDic.Add("RIMELV", StrDat.RimElv)
     DatDic.Add("SMPELV", StrDat.SmpElv)
     DatDic.Add("TYPNAM", StrDat.TypNam)
-    SetExtended(Insert, DatDic, "DSMW_XDATA")
+    SupExtEntity.SetExtended(Insert, DatDic, "DSMW_XDATA")
     Dim NetGrp As TD.Group = NetOid.GetObject(TD.OpenMode.ForRead)
     NetGrp.Append(Insert.ObjectId)
 
@@ -408,10 +408,10 @@ Module ComPipes
     ' Block rotation is in radians and is converted so StrAng holds degrees, as passed in when
     ' inserting.
     StructureGetInfo.StrAng = DotNetSupp.GenDouble.ToDegrees(BlkRef.Rotation)
-    StructureGetInfo.RimLoc = To2D(BlkRef.Position)
+    StructureGetInfo.RimLoc = SupExtPoint3d.To2D(BlkRef.Position)
     ' The insert Z is only a fallback; a stored RIMELV value overrides it.
     StructureGetInfo.RimElv = BlkRef.Position.Z
-    Dim BrfDic As Generic.Dictionary(Of String, String) = GetExtended(BlkRef, "DSMW_XDATA")
+    Dim BrfDic As Generic.Dictionary(Of String, String) = SupExtEntity.GetExtended(BlkRef, "DSMW_XDATA")
     If BrfDic.ContainsKey("NAME") Then StructureGetInfo.StrNam = BrfDic("NAME")
     If BrfDic.ContainsKey("DESC") Then StructureGetInfo.StrDes = BrfDic("DESC")
     If BrfDic.ContainsKey("INVINN") Then StructureGetInfo.InvInn = BrfDic("INVINN")

@@ -71,7 +71,7 @@ Module ComSupport
       ' text together without a usable name.
       CurGrp.SetAt(GenDateTime.DateTimeKey(Nothing), TilGrp)
       CurTrn.AddNewlyCreatedDBObject(TilGrp, True)
-      TilGrp.Append(ToCollection(ObjLst))
+      TilGrp.Append(SupExtObjectId.ToCollection(ObjLst))
       TilGrp.SetAnonymous()
     End Using
 
@@ -126,7 +126,7 @@ Module ComSupport
               For Each LocRow As DataRow In LocTbl.Rows
                 Dim CrdInx As Integer = LocRow("_CRDBEG_")
                 Dim TmpLoc As Point3d = AllLst.Item(CrdInx)
-                Dim PntObj As ObjectId = AddPoint(ActSpc, TmpLoc)
+                Dim PntObj As ObjectId = SupExtBlockRec.AddPoint(ActSpc, TmpLoc)
                 Dim TmpPnt As DBPoint = PntObj.GetObject(OpenMode.ForWrite)
                 TmpPnt.LayerId = LayObj
                 If ImpExt Then
@@ -143,7 +143,7 @@ Module ComSupport
                       FldLst.Add(FldNam, LocRow(FldNam))
                     End If
                   Next
-                  SetExtended(TmpPnt, FldLst, "DSMW_XDATA")
+                  SupExtEntity.SetExtended(TmpPnt, FldLst, "DSMW_XDATA")
                 End If
                 TotExt.AddPoint(TmpLoc)
                 AddLst.Add(TmpPnt.ObjectId)
@@ -188,7 +188,7 @@ Module ComSupport
                         FldLst.Add(FldLin, FldVal)
                       End If
                     Next
-                    SetExtended(PlyObj, FldLst, "DSMW_XDATA")
+                    SupExtEntity.SetExtended(PlyObj, FldLst, "DSMW_XDATA")
                   End If
                   '==========================================================
                   TotExt.AddExtents(PlyObj.GeometricExtents)

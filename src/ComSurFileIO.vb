@@ -115,7 +115,7 @@ Public Module ComSurFileIO
             GrdHed.NulVal = GrdFil.NullValue
             GrdHed.NumCol = GrdFil.ColumnCount
             GrdHed.NumRow = GrdFil.RowCount
-            GrdHed.PrjCod = ToInteger(GrdFil.ProjectCode)
+            GrdHed.PrjCod = GenStrings.ToInteger(GrdFil.ProjectCode)
             GrdHed.Rotate = GrdFil.Rotation
             GrdArr = GrdFil.Elevations
             ' Header version and header string are always cleared, not read from the file.
@@ -145,7 +145,7 @@ Public Module ComSurFileIO
             TinEdg = TinFil.Edges.ToArray
             TinTri = TinFil.Triangles.ToArray
             TinHed.CreNam = TinFil.Creator
-            TinHed.PrjCod = ToInteger(TinFil.ProjectCode)
+            TinHed.PrjCod = GenStrings.ToInteger(TinFil.ProjectCode)
             TinHed.DesStr = TinFil.Description
             TinHed.EasMin = TinFil.Extents.MinPoint.X
             TinHed.EasMax = TinFil.Extents.MaxPoint.X
@@ -205,7 +205,7 @@ Public Module ComSurFileIO
                          ) As Boolean
         Dim StrDat As Date = Now
         ' A description failing IsValid is written as an empty string.
-        If Not IsValid(TinHed.DesStr) Then TinHed.DesStr = ""
+        If Not GenStrings.IsValid(TinHed.DesStr) Then TinHed.DesStr = ""
         EchoString(ActEdt, "DS> Writing Triangulation File ... ", False)
         DoEvents()
         Dim TinFil As New TinFile

@@ -114,7 +114,7 @@ Public Module DrwTxtAlong
                     ' The style is stored by handle and is read back through ObjMix2Oid; the
                     ' dialog text must be a key of the style dictionary.
                     ResBuf.Add(New TypedValue(1005, Dct(Dlg.TxtSty.Text).Handle))
-                    ResBuf.Add(New TypedValue(1070, ToInteger(Dlg.TxtRev.Checked)))
+                    ResBuf.Add(New TypedValue(1070, GenStrings.ToInteger(Dlg.TxtRev.Checked)))
                     ResBuf.Add(New TypedValue(1040, Dlg.VerOfs.Value))
                     ' Assigning XData replaces this application's earlier values on the block.
                     Br.XData = ResBuf
@@ -184,9 +184,9 @@ Public Module DrwTxtAlong
                 ' Drawing stops within the last 1% of the 2D length, or the first 1% when
                 ' reversed, and the remaining characters are dropped. For example, with length 100
                 ' the forward loop stops past 99.
-                ChrInv = (ChrBeg > Length2D(CrvObj) * 0.99)
+                ChrInv = (ChrBeg > SupExtCurve.Length2D(CrvObj) * 0.99)
             ElseIf TxtPrm.TxtRev = 1 Then
-                ChrInv = (ChrBeg < Length2D(CrvObj) * 0.01)
+                ChrInv = (ChrBeg < SupExtCurve.Length2D(CrvObj) * 0.01)
             End If
             If ChrInv Then Exit For
             ChrLoc = CrvObj.GetPointAtDist(ChrBeg)

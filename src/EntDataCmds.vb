@@ -157,7 +157,7 @@ Public Module EntDataCmds
                 ' not counted.
                 If DataD1.ContainsKey(sKey) Then
                     Dim dElev As Double = GenStrings.ToDouble(DataD1(sKey))
-                    SetElevation(Entity1, dElev)
+                    SupExtEntity.SetElevation(Entity1, dElev)
                     iElevCnt += 1
                 End If
             Next ObjId

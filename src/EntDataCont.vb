@@ -57,7 +57,7 @@ Public Class EntDataCont
                         Dim FltTxt As New SelectionFilter(FltLst.ToArray)
                         ' Only objects inside the boundary's polygon are returned. That is why the
                         ' prompts ask the user to zoom to the full extents first.
-                        Dim SldRes As PromptSelectionResult = ActEdt().SelectWindowPolygon(ToCollection(BndPts), FltTxt)
+                        Dim SldRes As PromptSelectionResult = ActEdt().SelectWindowPolygon(SupExtPntCollection.ToCollection(BndPts), FltTxt)
                         If SldRes.Status = PromptStatus.OK Then
                             SupExtEditor.EchoString(SupExtEditor.ActEdt(), "DS> Processing [" & BndNam & "], (" & SldRes.Value.GetObjectIds.Length & ") Objects.", True)
                             For Each SelId As ObjectId In SldRes.Value.GetObjectIds
@@ -327,7 +327,7 @@ Public Class EntDataCont
     Private Sub TblNam_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles TblNam.SelectedIndexChanged
         FldLst.Items.Clear()
         Using AcTrn As Transaction = ActDbs().TransactionManager.StartTransaction()
-            Dim FldCol As List(Of System.Data.DataColumn) = FieldList(TblNam.Text)
+            Dim FldCol As List(Of System.Data.DataColumn) = EntityData.FieldList(TblNam.Text)
             Dim FldNam As List(Of String) = SupExt.GenDataTable.Names(FldCol)
             FldLst.Items.AddRange(FldNam.ToArray)
             FldLst.Enabled = True

@@ -171,11 +171,11 @@ Public Class EntDataDraw
                         Dim PrcLay As String = PrcGrd.Item(6, GrdRow).Value
                         Dim PrcCol As String = PrcGrd.Item(7, GrdRow).Value
                         Dim PrcLtp As String = PrcGrd.Item(8, GrdRow).Value
-                        Dim PrcPts As List(Of Point3d) = Points(AftEnt, 0)
+                        Dim PrcPts As List(Of Point3d) = SupExtEntity.Points(AftEnt, 0)
                         If GenStrings.IsValid(PrcVal) Then
                            Select Case PrcTyp.ToUpper
                               Case "HATCH"
-                                 If Area(PrcPts) > 0 Then
+                                 If SupExtPoint3d.Area(PrcPts) > 0 Then
                                     ' Allows only one hatch per polygon. The first ticked hatch
                                     ' row that matches wins, and later hatch rows for the same
                                     ' polygon are ignored.
@@ -184,7 +184,7 @@ Public Class EntDataDraw
                                        If HatIdNew.IsValid Then
                                           Dim HatNew As Hatch = HatIdNew.GetObject(OpenMode.ForWrite)
                                           HatNew.LayerId = LayerAdd(ActDbs, PrcLay, -1)
-                                          If GenStrings.IsValid(PrcCol) Then HatNew.ColorIndex = ToInteger(PrcCol)
+                                          If GenStrings.IsValid(PrcCol) Then HatNew.ColorIndex = GenStrings.ToInteger(PrcCol)
                                           AftIds.Add(HatNew.ObjectId)
                                           HatIds.Add(AftIdData)
                                        End If
@@ -194,7 +194,7 @@ Public Class EntDataDraw
                                  Dim SymTbl As BlockTable = CType(ActDbs.BlockTableId.GetObject(OpenMode.ForRead), BlockTable)
                                  ' The block named in Option must already be defined in the
                                  ' drawing.
-                                 Using BlkRefNew As New BlockReference(Centroid(PrcPts, SupExtPoint3d.CentroidMethod.Standard), SymTbl(PrcVal))
+                                 Using BlkRefNew As New BlockReference(SupExtPoint3d.Centroid(PrcPts, SupExtPoint3d.CentroidMethod.Standard), SymTbl(PrcVal))
                                     BlkRefNew.SetDatabaseDefaults()
                                     Dim SclFac As Double = 1
                                     If GenStrings.IsValid(PrcSiz) Then
@@ -242,7 +242,7 @@ Public Class EntDataDraw
                                  MtxNew.Attachment = CType((MtxAli.SelectedIndex + 1), AttachmentPoint)
                                  ' AlwaysInside keeps the text inside the polygon. Inserts use the
                                  ' standard centroid.
-                                 MtxNew.Location = Centroid(PrcPts, SupExtPoint3d.CentroidMethod.AlwaysInside)
+                                 MtxNew.Location = SupExtPoint3d.Centroid(PrcPts, SupExtPoint3d.CentroidMethod.AlwaysInside)
                                  MtxNew.TextHeight = 1
                                  If GenStrings.IsValid(PrcSiz) Then
                                     If PrcSiz.Length > 2 And PrcSiz.StartsWith("[") And PrcSiz.EndsWith("]") Then
@@ -321,7 +321,7 @@ Public Class EntDataDraw
             GenSystem.DoEvents()
             ' 127 sets every SORTENTS bit.
             IntelliCAD.ApplicationServices.Core.Application.SetSystemVariable("SORTENTS", 127I)
-            PurgeDups(HatIds)
+            SupExtObjectId.PurgeDups(HatIds)
             ModelFloat(ActDbs, HatIds)
             EchoString(ActEdt, "DS> Floating Appropriate Objects ... " & (Now.Subtract(TicMrk3).TotalSeconds).ToString("0.0000 Seconds"), True)
             GenSystem.DoEvents()
@@ -408,7 +408,7 @@ Public Class EntDataDraw
    End Sub
 
    Private Sub PrtDat_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrtDat.Click
-      SendToBrowser(PrcGrd)
+      SupExtDataGrid.SendToBrowser(PrcGrd)
    End Sub
 
    Private Sub PrcGrd_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrcGrd.CurrentCellDirtyStateChanged

@@ -50,7 +50,7 @@ Public Class EntDataGrid
     ''' empty string.
     ''' </summary>
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
-        If IsValid(TblNam.Text) Then
+        If GenStrings.IsValid(TblNam.Text) Then
             For RowNdx As Integer = 0 To WrkGrd.RowCount - 1
                 If WrkGrd(0, RowNdx).Tag = "*" AndAlso WrkGrd.Rows(RowNdx).Visible Then
                     Dim ObjId As ObjectId = ObjMix2Oid(WrkGrd.Item(HndStr, RowNdx).Value)
@@ -278,7 +278,7 @@ Public Class EntDataGrid
                         SelLst.Add(ObjMix2Oid(Item))
                     Next
                     SetSelection(ActEdt, SelLst)
-                    Highlight(ActEdt, SelLst)
+                    SupExtEditor.Highlight(ActEdt, SelLst)
                 End If
 
             ElseIf ActLst.Text.Equals("Select Range") Then
@@ -341,7 +341,7 @@ Public Class EntDataGrid
                 ' ignores ValOne.
                 Dim CmeTyp As String = SplitFirst(ActLst.Text, "").ToUpper
                 Dim CmeVal As Double = ToDouble(ValOne.Text)
-                Dim RndDig As Double = ToInteger(ValTwo.Text)
+                Dim RndDig As Double = GenStrings.ToInteger(ValTwo.Text)
                 Dim OldVal, NewVal As Double
 
                 For Ndx As Integer = 0 To CelCnt - 1
@@ -664,7 +664,7 @@ Public Class EntDataGrid
             For RowNdx As Integer = 0 To WrkGrd.RowCount - 1
                 Dim ObjId As ObjectId
                 ObjId = ObjMix2Oid(CStr(WrkGrd.Item(HndStr, RowNdx).Value))
-                CheckAdd(DxfLst, ObjId.ObjectClass.DxfName)
+                GenStrings.CheckAdd(DxfLst, ObjId.ObjectClass.DxfName)
             Next
 
             ' IsInit is held True while DatTyp is refilled. Setting DatTyp.Text below fires the
@@ -727,9 +727,9 @@ Public Class EntDataGrid
     End Sub
 
     Private Sub ColAdd_Click(sender As Object, e As EventArgs) Handles ColAdd.Click
-        If IsValid(SngNam.Text) Then
+        If GenStrings.IsValid(SngNam.Text) Then
             If Not FldLst.Items.Contains(SngNam.Text) Then
-                If IsValid(WrkTbl.TableName) AndAlso Not WrkTbl.Columns.Contains(SngNam.Text) Then
+                If GenStrings.IsValid(WrkTbl.TableName) AndAlso Not WrkTbl.Columns.Contains(SngNam.Text) Then
                     Select Case ColTyp.Text.ToUpper
                         Case "INTEGER" : WrkTbl.Columns.Add(SngNam.Text, GetType(Integer))
                         Case "DOUBLE" : WrkTbl.Columns.Add(SngNam.Text, GetType(Double))
@@ -774,7 +774,7 @@ Public Class EntDataGrid
             Dim NewNam As String = InputBox("Enter the new name to use for this column." & vbCrLf, Me.Text, OldNam).Trim
             ' The new name must be non-blank and not already in the field list. The rename is
             ' applied to all collected objects straight away.
-            If IsValid(NewNam) AndAlso Not FldLst.Items.Contains(NewNam) Then
+            If GenStrings.IsValid(NewNam) AndAlso Not FldLst.Items.Contains(NewNam) Then
                 EntityData.FieldRename(TblNam.Text, OldNam, NewNam, OidLst)
                 FldLst.Items(FldLst.FindStringExact(OldNam)) = NewNam
                 ColTbl.ColumnName = NewNam
@@ -789,7 +789,7 @@ Public Class EntDataGrid
     ''' </summary>
     Private Sub PrpAdd_Click(sender As Object, e As EventArgs) Handles PrpAdd.Click
         If PrpLst.SelectedItems.Count > 0 Then
-            If IsValid(WrkTbl.TableName) Then
+            If GenStrings.IsValid(WrkTbl.TableName) Then
 
                 Dim TimBeg As Date = Now
                 Dim SmmErr As Boolean = False
@@ -841,7 +841,7 @@ Public Class EntDataGrid
                                 WrkGrd.Item(ColNam, RowNdx).Style.ForeColor = Color.Red
                                 WrkGrd.Item(0, RowNdx).Tag = "*"
                             Catch ex As Exception
-                                CheckAdd(ErrLst, ColNam)
+                                GenStrings.CheckAdd(ErrLst, ColNam)
                                 SmmErr = True
                             End Try
                         Next
@@ -909,7 +909,7 @@ Public Class EntDataGrid
     End Sub
 
     Private Sub TbrPrt_Click(sender As Object, e As EventArgs) Handles TbrPrt.Click
-        SendToBrowser(WrkGrd)
+        SupExtDataGrid.SendToBrowser(WrkGrd)
     End Sub
 
     Private Sub TbrSav_Click(sender As Object, e As EventArgs) Handles TbrSav.Click

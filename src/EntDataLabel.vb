@@ -52,14 +52,14 @@ Public Class EntDataLabel
                 ProgressInit(ActEdt, "Processing:", 100)
                 For Each ObjId As ObjectId In ObjIdL
                     Dim ObjCvt As Entity = ObjId.GetObject(OpenMode.ForRead)
-                    Dim PntL As List(Of Point3d) = Points(ObjCvt, 0)
+                    Dim PntL As List(Of Point3d) = SupExtEntity.Points(ObjCvt, 0)
                     Dim PntI As Point3d = Nothing
                     If PntL.Count = 1 Then
                         PntI = PntL(0)
                     ElseIf PntL.Count > 1 Then
-                        PntI = Centroid(PntL, SupExtPoint3d.CentroidMethod.AlwaysInside)
+                        PntI = SupExtPoint3d.Centroid(PntL, SupExtPoint3d.CentroidMethod.AlwaysInside)
                     End If
-                    If IsValid(PntI) Then
+                    If SupExtPoint3d.IsValid(PntI) Then
                         Dim CurTpl As String = Tpl
                         Dim DatDic As Dictionary(Of String, String) = EntityData.GetDataDict(ObjId, TblNam.Text)
                         For Each DatVal As KeyValuePair(Of String, String) In DatDic
@@ -69,7 +69,7 @@ Public Class EntDataLabel
                         Next
                         Using MTextI As MText = New MText
                             MTextI.SetDatabaseDefaults()
-                            MTextI.Location = Flattened(PntI, 0)
+                            MTextI.Location = SupExtPoint3d.Flattened(PntI, 0)
                             MTextI.Attachment = AttachmentPoint.MiddleCenter
                             MTextI.Contents = CurTpl
                             BlkRcd.AppendEntity(MTextI)
@@ -115,7 +115,7 @@ Public Class EntDataLabel
             ' Checked gives "A: [A]" for each field; unchecked gives " [A]".
             AddTxt &= IIf(LstFld.Checked, FldNam & ": ", " ") & SubTxt
         Next
-        AddTxt &= IIf(IsValid(DatTpl.Text), Chr(13) & Chr(10), "")
+        AddTxt &= IIf(GenStrings.IsValid(DatTpl.Text), Chr(13) & Chr(10), "")
         ' The text goes in at the caret, replacing any selected text.
         DatTpl.Paste(AddTxt)
     End Sub

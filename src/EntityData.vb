@@ -110,7 +110,7 @@ Public Module EntityData
                 For Each EntOid In OidLst
                     Dim HdlStr As String = EntOid.Handle.Value.ToString("X")
                     Dim XdaEnt As Entity = EntOid.GetObject(OpenMode.ForWrite)
-                    Dim XdaDic As Dictionary(Of String, String) = GetExtended(XdaEnt, "DSMW_XDATA")
+                    Dim XdaDic As Dictionary(Of String, String) = SupExtEntity.GetExtended(XdaEnt, "DSMW_XDATA")
 
                     Dim RowAry() As DataRow = DatTbl.Select("Handle = '" & HdlStr & "'")
 
@@ -136,7 +136,7 @@ Public Module EntityData
                             End If
                         Next
                     End If
-                    SetExtended(XdaEnt, XdaDic, "DSMW_XDATA")
+                    SupExtEntity.SetExtended(XdaEnt, XdaDic, "DSMW_XDATA")
                 Next
                 SetDataTable = True
             End If
@@ -166,12 +166,12 @@ Public Module EntityData
             If OidLst IsNot Nothing Then
                 For Each EntOid In OidLst
                     Dim XdaEnt As Entity = EntOid.GetObject(OpenMode.ForWrite)
-                    Dim XdaDic As Dictionary(Of String, String) = GetExtended(XdaEnt, "DSMW_XDATA")
+                    Dim XdaDic As Dictionary(Of String, String) = SupExtEntity.GetExtended(XdaEnt, "DSMW_XDATA")
                     ' Only a missing field is added, so existing values are never blanked. With no
                     ' object list nothing changes.
                     If Not XdaDic.ContainsKey(ColNam) Then
                         XdaDic.Add(ColNam, "")
-                        SetExtended(XdaEnt, XdaDic, "DSMW_XDATA")
+                        SupExtEntity.SetExtended(XdaEnt, XdaDic, "DSMW_XDATA")
                     End If
                 Next
             End If
@@ -186,10 +186,10 @@ Public Module EntityData
             If OidLst IsNot Nothing Then
                 For Each EntOid In OidLst
                     Dim XdaEnt As Entity = EntOid.GetObject(OpenMode.ForWrite)
-                    Dim XdaDic As Dictionary(Of String, String) = GetExtended(XdaEnt, "DSMW_XDATA")
+                    Dim XdaDic As Dictionary(Of String, String) = SupExtEntity.GetExtended(XdaEnt, "DSMW_XDATA")
                     If XdaDic.ContainsKey(ColNam) Then
                         XdaDic.Remove(ColNam)
-                        SetExtended(XdaEnt, XdaDic, "DSMW_XDATA")
+                        SupExtEntity.SetExtended(XdaEnt, XdaDic, "DSMW_XDATA")
                     End If
                 Next
             End If
@@ -241,11 +241,11 @@ Public Module EntityData
             If OidLst IsNot Nothing Then
                 For Each EntOid In OidLst
                     Dim XdaEnt As Entity = EntOid.GetObject(OpenMode.ForWrite)
-                    Dim XdaDic As Dictionary(Of String, String) = GetExtended(XdaEnt, "DSMW_XDATA")
+                    Dim XdaDic As Dictionary(Of String, String) = SupExtEntity.GetExtended(XdaEnt, "DSMW_XDATA")
                     ' Objects without the old field are left as they are.
                     If XdaDic.ContainsKey(OldNam) Then
-                        Rename(XdaDic, OldNam, NewNam)
-                        SetExtended(XdaEnt, XdaDic, "DSMW_XDATA")
+                        SupExtDictionary.Rename(XdaDic, OldNam, NewNam)
+                        SupExtEntity.SetExtended(XdaEnt, XdaDic, "DSMW_XDATA")
                     End If
                 Next
             End If
@@ -262,7 +262,7 @@ Public Module EntityData
         If TblFix = "XD" Then
             ' The case-insensitive dictionary above is replaced by GetExtended's result for "XD"
             ' keys; other prefixes return it empty.
-            GetDataDict = GetExtended(XdaEnt, "DSMW_XDATA")
+            GetDataDict = SupExtEntity.GetExtended(XdaEnt, "DSMW_XDATA")
         End If
 #End If
     End Function
@@ -349,7 +349,7 @@ Public Module EntityData
         Dim TblNam As String = DatKey.Substring(3)
         Dim XdaEnt As Entity = EntOid.GetObject(OpenMode.ForWrite)
         If TblFix = "XD" Then
-            Dim XdaDic As Dictionary(Of String, String) = GetExtended(XdaEnt, "DSMW_XDATA")
+            Dim XdaDic As Dictionary(Of String, String) = SupExtEntity.GetExtended(XdaEnt, "DSMW_XDATA")
             ' Fields not present in DatDic stay on the object; matching fields are overwritten.
             For Each FldVal As KeyValuePair(Of String, String) In DatDic
                 If Not XdaDic.ContainsKey(FldVal.Key) Then
@@ -358,7 +358,7 @@ Public Module EntityData
                     XdaDic(FldVal.Key) = DatDic.Item(FldVal.Key)
                 End If
             Next
-            SetExtended(XdaEnt, XdaDic, "DSMW_XDATA")
+            SupExtEntity.SetExtended(XdaEnt, XdaDic, "DSMW_XDATA")
         End If
 #End If
     End Function

@@ -303,7 +303,7 @@ Module EpaSwmmCmdUtils
 
         Dim NewStr As String = ""
         For Each TmpStr As String In SplitStrs
-            NewStr &= IIf(IsValid(NewStr), vbCrLf, "")
+            NewStr &= IIf(GenStrings.IsValid(NewStr), vbCrLf, "")
             NewStr &= ToDouble(TmpStr).ToString(FmtStr)
         Next
 

@@ -449,7 +449,7 @@ Public Class EpaSwmmImport
 
 	Private Sub TbrBro_Click(ByVal sender As Object, ByVal e As EventArgs) _
 	Handles TbrBro.Click
-		SendToBrowser(CatGrd)
+		SupExtDataGrid.SendToBrowser(CatGrd)
 	End Sub
 
 	Private Sub TbrCpy_Click(ByVal sender As Object, ByVal e As EventArgs) _

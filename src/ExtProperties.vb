@@ -183,7 +183,7 @@ Public Module ExtProperties
                                                         ' ChangeDict collects the ids that are selected at
                                                         ' the end, and Change counts individual property
                                                         ' changes, not objects.
-                                                        CheckAdd(ChangeDict, Oid)
+                                                        SupExtObjectId.CheckAdd(ChangeDict, Oid)
                                                         Change += 1
                                                     End If
                                                 Case "Point2d"
@@ -202,7 +202,7 @@ Public Module ExtProperties
                                                         'do nothng
                                                     Else
                                                         CallByName(Ent, Prop, CallType.Set, RV)
-                                                        CheckAdd(ChangeDict, Oid)
+                                                        SupExtObjectId.CheckAdd(ChangeDict, Oid)
                                                         Change += 1
                                                     End If
                                                 Case "Point3d"
@@ -220,7 +220,7 @@ Public Module ExtProperties
                                                         'do nothng
                                                     Else
                                                         CallByName(Ent, Prop, CallType.Set, RV)
-                                                        CheckAdd(ChangeDict, Oid)
+                                                        SupExtObjectId.CheckAdd(ChangeDict, Oid)
                                                         Change += 1
                                                     End If
                                                 Case "String" 'String
@@ -230,7 +230,7 @@ Public Module ExtProperties
                                                         'equal - do nothing
                                                     Else
                                                         CallByName(Ent, Prop, CallType.Set, RV)
-                                                        CheckAdd(ChangeDict, Oid)
+                                                        SupExtObjectId.CheckAdd(ChangeDict, Oid)
                                                         Change += 1
                                                     End If
                                             End Select
@@ -426,7 +426,7 @@ Public Module ExtProperties
             Case "AcDb3dPolyline"
                 Using Plyln As Polyline3d = OidVal.GetObject(OpenMode.ForRead)
                     ' Open 3D polylines report an area of 0. Only closed ones are measured.
-                    PropertyDetails.Add("Area|D|RO", IIf(Plyln.Closed, SupExtPoint3d.Area(Points(Plyln, -1)), 0.0))
+                    PropertyDetails.Add("Area|D|RO", IIf(Plyln.Closed, SupExtPoint3d.Area(SupExtEntity.Points(Plyln, -1)), 0.0))
                     PropertyDetails.Add("Length|D|RO", Plyln.Length)
                 End Using
 

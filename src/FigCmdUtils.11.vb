@@ -56,7 +56,7 @@ Partial Module FigCmdUtils
                 ' *** BEGIN Transaction *** 
                 ' ***
                 oFig = oEntRslt.ObjectId.GetObject(OpenMode.ForRead)
-                oPts = Vertex3dList.Points(GetData(oFig))
+                oPts = Vertex3dList.Points(GenFigures.GetData(oFig))
                 ' The pointer needs at least two vertices, because it aims from the first vertex
                 ' toward the second.
                 oEd.DrawPointer(oPts(0), Azimuth(oPts(0), oPts(1)))
@@ -96,7 +96,7 @@ Partial Module FigCmdUtils
                                 ' The figure is opened again on each pass so the range and the
                                 ' order include the vertices added on earlier passes.
                                 Dim Fig As Entity = oEntRslt.ObjectId.GetObject(OpenMode.ForWrite)
-                                Dim pd As List(Of Vertex3d) = GetData(Fig)
+                                Dim pd As List(Of Vertex3d) = GenFigures.GetData(Fig)
 
                                 Dim crv As Teigha.DatabaseServices.Curve = DirectCast(Fig, Teigha.DatabaseServices.Curve)
                                 Dim flat As Teigha.DatabaseServices.Curve = SupExtCurve.Flattened(crv)
@@ -174,7 +174,7 @@ Partial Module FigCmdUtils
                                     Using oTrans As Transaction = ActDbs().TransactionManager.StartTransaction()
                                         '
                                         Dim Fig As Entity = oEntRslt.ObjectId.GetObject(OpenMode.ForWrite)
-                                        Dim pd As List(Of Vertex3d) = GetData(Fig)
+                                        Dim pd As List(Of Vertex3d) = GenFigures.GetData(Fig)
                                         ' The new point goes right after the picked vertex; if -1
                                         ' is returned, index + 1 is 0 and the point goes first.
                                         Dim index As Integer = Vertex3dList.IndexOf(pd, oBefore.Value)
@@ -219,7 +219,7 @@ Partial Module FigCmdUtils
                                     Using oTrans As Transaction = ActDbs().TransactionManager.StartTransaction()
                                         '
                                         Dim Fig As Entity = oEntRslt.ObjectId.GetObject(OpenMode.ForWrite)
-                                        Dim pd As List(Of Vertex3d) = GetData(Fig)
+                                        Dim pd As List(Of Vertex3d) = GenFigures.GetData(Fig)
                                         '
                                         ' *** 
                                         Dim crv As Teigha.DatabaseServices.Curve = DirectCast(Fig, Teigha.DatabaseServices.Curve)
@@ -322,7 +322,7 @@ Partial Module FigCmdUtils
                         '
                         Dim Fig As Entity = tm.GetObject(id, OpenMode.ForRead)
                         ' *** 
-                        Dim pd As List(Of Vertex3d) = GetData(Fig)
+                        Dim pd As List(Of Vertex3d) = GenFigures.GetData(Fig)
                         '
                         Dim ptPrev As Point3d
                         Dim ptFrom As Point3d
@@ -424,7 +424,7 @@ Partial Module FigCmdUtils
                 ' ***
                 For Each idFig As ObjectId In oSetRslt.Value.GetObjectIds
                     ' ***
-                    Dim pd As List(Of Point3d) = Vertex3dList.Points(GetData(idFig.GetObject(OpenMode.ForRead)))
+                    Dim pd As List(Of Point3d) = Vertex3dList.Points(GenFigures.GetData(idFig.GetObject(OpenMode.ForRead)))
                     '
                     For i As Integer = 0 To pd.Count - 1
                         '
@@ -503,7 +503,7 @@ Partial Module FigCmdUtils
                         oFig = SupExtObjectId.ObjMix2Oid(cdaList(1))
                         Dim oFigEnt As Entity = oFig.GetObject(OpenMode.ForRead)
                         ' ***
-                        Dim padList As List(Of Double) = Vertex3dList.Elevations(GetData(oFigEnt))
+                        Dim padList As List(Of Double) = Vertex3dList.Elevations(GenFigures.GetData(oFigEnt))
                         ' ***
                         Dim indx As Integer = cdaList(2)
                         Dim prmOptn As PromptDoubleOptions

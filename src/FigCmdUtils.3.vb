@@ -54,7 +54,7 @@ Partial Module FigCmdUtils
                     '-----------------------
                     For Each drwOid As ObjectId In objLas.Value.GetObjectIds()
                         Dim edtDrwFig As Entity = drwOid.GetObject(OpenMode.ForRead)
-                        Dim figPnt3dAry As List(Of Point3d) = GetPoints(edtDrwFig.ObjectId)
+                        Dim figPnt3dAry As List(Of Point3d) = SupExtTransform.GetPoints(edtDrwFig.ObjectId)
                         For Each drwPt3d As Point3d In figPnt3dAry
                             figPnt3dLst.CheckAdd(drwPt3d)
                         Next
@@ -273,7 +273,7 @@ Partial Module FigCmdUtils
                         Dim edtFigPntLst As List(Of Point3d) = SupExtEntity.Points(edtFigEnl, 0)
                         ' Target area of each piece. For example, a 1000 sq unit figure with a
                         ' count of 5 gives 200.
-                        Dim subFigAre As Double = GenDouble.DivideBy(Area2D(edtFigEnl), GenInteger.ToDouble(edtAreInt.Value))
+                        Dim subFigAre As Double = GenDouble.DivideBy(SupExtEntity.Area2D(edtFigEnl), GenInteger.ToDouble(edtAreInt.Value))
                         Dim edtLinObj As Line = edtLinOid.GetObject(OpenMode.ForWrite)
                         Dim azmStr As Double = Azimuth(edtLinObj.StartPoint, edtLinObj.EndPoint)
                         ' Directions perpendicular to the picked line. For example, azimuth 45
@@ -329,7 +329,7 @@ Partial Module FigCmdUtils
                             For Each drwOid As ObjectId In objLas.Value.GetObjectIds()
                                 Dim pntFnd As Boolean = False
                                 Dim edtDrwFig As Entity = dbsTrns.GetObject(drwOid, OpenMode.ForWrite)
-                                Dim fndVerLst As List(Of Vertex3d) = GetData(edtDrwFig)
+                                Dim fndVerLst As List(Of Vertex3d) = GenFigures.GetData(edtDrwFig)
                                 For Each fndVer As Vertex3d In fndVerLst
                                     For Each drwSpt As SurveyPoint In sptLst
                                         ' A vertex takes a point's elevation when both Easting and
@@ -364,7 +364,7 @@ Partial Module FigCmdUtils
                                     GenRegistry.RegPutValue("MapWorks", "FigElvOpt", "SurOpt", keyResInn.StringResult)
                                     For Each drwOid As ObjectId In objLas.Value.GetObjectIds()
                                         Dim edtDrwFig As Entity = dbsTrns.GetObject(drwOid, OpenMode.ForWrite)
-                                        Dim fndVerLst As List(Of Vertex3d) = GetData(edtDrwFig)
+                                        Dim fndVerLst As List(Of Vertex3d) = GenFigures.GetData(edtDrwFig)
                                         Dim appElv As Double = 0
                                         Select Case keyResInn.StringResult
                                             Case "Average"
@@ -373,7 +373,7 @@ Partial Module FigCmdUtils
                                                 Dim surPnt3dLst As List(Of Point3d) = Surfaces.GetPoints(actSurInf.SurNam, edtDrwFig.GeometricExtents)
 
                                                 For Each surPnt3d As Point3d In surPnt3dLst
-                                                    If Encloses(edtDrwPnt3dLst, surPnt3d) Then
+                                                    If SupExtPoint3d.Encloses(edtDrwPnt3dLst, surPnt3d) Then
                                                         drwElvLst.Add(surPnt3d.Z)
                                                     End If
                                                 Next
@@ -384,7 +384,7 @@ Partial Module FigCmdUtils
                                                 ' AlwaysInside keeps the sample point inside the
                                                 ' figure, so concave shapes are sampled on their own
                                                 ' area.
-                                                appElv = Surfaces.ElevAtPoint(Centroid(Vertex3dList.Points(fndVerLst), CentroidMethod.AlwaysInside), actSurInf.SurNam)
+                                                appElv = Surfaces.ElevAtPoint(SupExtPoint3d.Centroid(Vertex3dList.Points(fndVerLst), CentroidMethod.AlwaysInside), actSurInf.SurNam)
                                             Case "Vertices"
                                                 Dim drwElvLst As New List(Of Double)
                                                 For Each fndVer As Vertex3d In fndVerLst
@@ -423,7 +423,7 @@ Partial Module FigCmdUtils
                             Using dbsTrns As Transaction = ActDbs.TransactionManager.StartTransaction
                                 For Each drwOid As ObjectId In objLas.Value.GetObjectIds()
                                     Dim edtDrwFig As Entity = dbsTrns.GetObject(drwOid, OpenMode.ForWrite)
-                                    Dim fndVerLst As List(Of Vertex3d) = GetData(edtDrwFig)
+                                    Dim fndVerLst As List(Of Vertex3d) = GenFigures.GetData(edtDrwFig)
 
                                     For Each fndVer As Vertex3d In fndVerLst
                                         Dim elvDbl As Double = fndVer.Point.Z

@@ -101,10 +101,10 @@ Partial Module FigCmdUtils
 
                     Using acTrn As Transaction = ActDbs.TransactionManager.StartTransaction
                         Dim plEnt As Entity = kvp.Key.GetObject(OpenMode.ForRead)
-                        Dim pnts As List(Of Point3d) = Points(plEnt, 0)
+                        Dim pnts As List(Of Point3d) = SupExtEntity.Points(plEnt, 0)
                         ' On a closed figure the first point is repeated, so the closing segment
                         ' also gets a temporary line.
-                        If IsClosed(plEnt) = True Then pnts.Add(pnts(0))
+                        If SupExtEntity.IsClosed(plEnt) = True Then pnts.Add(pnts(0))
                         For pi As Integer = 0 To pnts.Count - 2
                             Dim lne As Line = AddLine(ActSpc, pnts(pi + 0), pnts(pi + 1)).GetObject(OpenMode.ForWrite)
                             ent0s.Add(lne)
@@ -155,17 +155,17 @@ Partial Module FigCmdUtils
                             vtxs.Add(New Vertex3d(ent0.EndPoint))
                             For Each arc In ents
                                 If FuzzEquals(arc.StartPoint, ent0.EndPoint, True) Then
-                                    Dim ca3d As New CircularArc3d(arc.StartPoint, MidPoint(arc), arc.EndPoint)
+                                    Dim ca3d As New CircularArc3d(arc.StartPoint, SupExtArc.MidPoint(arc), arc.EndPoint)
                                     ' The middle ordinate is the chord tolerance, so a smaller
                                     ' value gives more points on each arc.
-                                    For Each p In Points(ca3d, rm.Value)
+                                    For Each p In ExtCircularArc.Points(ca3d, rm.Value)
                                         vtxs.Add(New Vertex3d(p))
                                     Next
                                     oids_OLD.Add(arc.ObjectId)
                                     Exit For
                                 ElseIf FuzzEquals(arc.EndPoint, ent0.EndPoint, True) Then
-                                    Dim ca3d As New CircularArc3d(arc.StartPoint, MidPoint(arc), arc.EndPoint)
-                                    For Each p In Reversed(Points(ca3d, rm.Value))
+                                    Dim ca3d As New CircularArc3d(arc.StartPoint, SupExtArc.MidPoint(arc), arc.EndPoint)
+                                    For Each p In Reversed(ExtCircularArc.Points(ca3d, rm.Value))
                                         vtxs.Add(New Vertex3d(p))
                                     Next
                                     oids_OLD.Add(arc.ObjectId)
@@ -221,16 +221,16 @@ Partial Module FigCmdUtils
 
                     ' Picks and vertices go through the same rounding and To2D, so matches ignore
                     ' Z and small float noise.
-                    Dim Entry As Point2d = To2D(Rounded(enpt_res.Value, 4))
-                    Dim Leave As Point2d = To2D(Rounded(expt_res.Value, 4))
+                    Dim Entry As Point2d = SupExtPoint3d.To2D(SupExtPoint3d.Rounded(enpt_res.Value, 4))
+                    Dim Leave As Point2d = SupExtPoint3d.To2D(SupExtPoint3d.Rounded(expt_res.Value, 4))
                     Dim i_Entry As Integer = -1
                     Dim i_Leave As Integer = -1
 
                     Using ent As Entity = ed_res.ObjectId.GetObject(OpenMode.ForRead)
-                        Dim nList As List(Of Point3d) = GetPoints(ed_res.ObjectId)
+                        Dim nList As List(Of Point3d) = SupExtTransform.GetPoints(ed_res.ObjectId)
                         If nList.Count > 0 Then
                             For i As Integer = 0 To nList.Count - 1
-                                Dim qntPt As Point2d = To2D(Rounded(nList(i), 4))
+                                Dim qntPt As Point2d = SupExtPoint3d.To2D(SupExtPoint3d.Rounded(nList(i), 4))
                                 ' A vertex that matches Entry is never taken as Leave. When
                                 ' several vertices match, the last index wins.
                                 If qntPt.Equals(Entry) Then

@@ -228,7 +228,7 @@ Partial Module FigCmdUtils
                                         Dim FigNam As String = GenFigures.GetNameDesc(FigEnt).Item1
                                         ' A figure whose name is not valid is left out of the
                                         ' report entirely, including its points.
-                                        If IsValid(FigNam) Then
+                                        If GenStrings.IsValid(FigNam) Then
                                             ResTbl.Rows.Add(FigNam, "", "", "", "", "", "", "", "", "", "")
                                             Dim FigCrv As Curve = CType(FigEnt, Curve)
                                             For Each SrvPnt As SurveyPoint In PntLst
@@ -237,7 +237,7 @@ Partial Module FigCmdUtils
                                                     ' itself rather than on its extension.
                                                     Dim FigPnt As Point3d = FigCrv.GetClosestPointTo(SrvPnt.Location, False)
                                                     Dim DisPnt As Double = SupExtPoint3d.DistanceTo(SrvPnt.Location, FigPnt, False)
-                                                    If Between(DisPnt, MinRes.Value, MaxRes.Value) Then
+                                                    If GenDouble.Between(DisPnt, MinRes.Value, MaxRes.Value) Then
                                                         Try
                                                             ' Going round through the parameter puts the point
                                                             ' exactly on the curve before GetDistAtPoint is
@@ -312,7 +312,7 @@ Partial Module FigCmdUtils
                             PrjJig.PrjCrvObj = BasEntCrv
                             ' A new flattened copy is made for every pass and disposed of at the
                             ' end of that pass.
-                            PrjJig.PrjCrvFlt = Flattened(BasEntCrv)
+                            PrjJig.PrjCrvFlt = SupExtCurve.Flattened(BasEntCrv)
                             PrjJig.PrjSurNam = PrjInf.SurNam
                             PrjJig.PrjUseSlp = PrjRes.Value
                             If PrjJig.Run = PromptStatus.OK Then
@@ -321,7 +321,7 @@ Partial Module FigCmdUtils
                                 LinPnt.Add(PrjJig.PrjUsePnt)
                                 ' The polyline runs from the reference point on the curve to the
                                 ' point found at the given percent slope.
-                                Using LinPlo As New Polyline3d(Poly3dType.SimplePoly, ToCollection(LinPnt), False)
+                                Using LinPlo As New Polyline3d(Poly3dType.SimplePoly, SupExtPntCollection.ToCollection(LinPnt), False)
                                     LinPlo.SetDatabaseDefaults()
                                     BasRec.AppendEntity(LinPlo)
                                     BasTrn.AddNewlyCreatedDBObject(LinPlo, True)

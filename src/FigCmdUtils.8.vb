@@ -306,7 +306,7 @@ Partial Module FigCmdUtils
             Dim ID As ObjectId = FigRes.ObjectId
             Dim Fig As Entity = Trans.GetObject(ID, OpenMode.ForWrite)
 
-            Dim Vtcs As List(Of Vertex3d) = GetData(Fig)
+            Dim Vtcs As List(Of Vertex3d) = GenFigures.GetData(Fig)
 
             Dim KeyOpts As New PromptKeywordOptions("" & vbCrLf & "DS> Method:")
 
@@ -466,7 +466,7 @@ Partial Module FigCmdUtils
 
             Else
 
-                Dim Vtcs As List(Of Vertex3d) = GetData(Fig)
+                Dim Vtcs As List(Of Vertex3d) = GenFigures.GetData(Fig)
 
                 If Vertex3dList.ClosesBad(Vtcs) Then
 

@@ -139,7 +139,7 @@ Public Class FigContentCount
 					For Each ConId As B.ObjectId In ConCol
 						Dim ConKey As String = ConId.Handle.Value.ToString("X")
 						Dim ConCen As G.Point3d = Points(ConId.GetObject(B.OpenMode.ForRead), 0)(0)
-						If Encloses(FigExt, ConCen, True) Then
+						If SupExtPoint3d.Encloses(FigExt, ConCen, True) Then
 							Dim Rows As Data.DataRow() = ConTab.Select("Handle = '" & ConKey & "'")
 							' Contents with no row, or with more than one row, are skipped without
 							' being counted.
@@ -240,7 +240,7 @@ Public Class FigContentCount
 	End Sub
 
 	Private Sub TbrPrt_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TbrPrt.Click
-		SendToBrowser(WrkGrd)
+		SupExtDataGrid.SendToBrowser(WrkGrd)
 	End Sub
 
 	Private Sub TbrSav_Click(sender As Object, e As EventArgs) Handles TbrSav.Click

@@ -102,7 +102,7 @@ Public Class FigLinkOffsets
 
             Using ObjTrn As Transaction = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database.TransactionManager.StartTransaction
                 Dim FigCrv As Curve = FigOid.GetObject(OpenMode.ForRead)
-                FigPts = Points(FigCrv, 0)
+                FigPts = SupExtEntity.Points(FigCrv, 0)
 
                 ' The bearing from the start to a point one unit along shows which way the figure
                 ' runs. The pointer drawn here helps when choosing Normal or Reversed.
@@ -181,7 +181,7 @@ Public Class FigLinkOffsets
                         ObjectErase(FigDb, BrkOid)
                     End If
 
-                    Dim DirOfs As List(Of ObjectId) = Offsets(ThisFig, FloDir.Text, HorOfs, VerOfs)
+                    Dim DirOfs As List(Of ObjectId) = SupExtCurve.Offsets(ThisFig, FloDir.Text, HorOfs, VerOfs)
 
                     If DirOfs.Count = 1 Then UpdLst.Add(DirOfs(0))
                 Next

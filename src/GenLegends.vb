@@ -193,7 +193,7 @@ Public Module GenLegends
                         '
                         Table0.Position = PromptPointResult0.Value
                         '
-                        Initialize(Table0, "Linetype Table", TableColumns0)
+                        SupExtTable.Initialize(Table0, "Linetype Table", TableColumns0)
                         '
                         'add to current model
                         BlockTableRecord0.AppendEntity(Table0)
@@ -544,7 +544,7 @@ Public Module GenLegends
                                 '
                                 Table0.Position = PromptPointResult0.Value
                                 '
-                                Initialize(Table0, "Symbol Table", TableColumns0)
+                                SupExtTable.Initialize(Table0, "Symbol Table", TableColumns0)
                                 '
                                 'add to current model
                                 BlockTableRecord0.AppendEntity(Table0)

@@ -59,7 +59,7 @@ Public Class GeoBoreColumns
 
                     'Fetch Labels ...
                     Dim Lab As New List(Of String)
-                    If IsValid(Fld) Then
+                    If GenStrings.IsValid(Fld) Then
                         ' Fields are split on commas, and their order here sets the label order.
                         Lab.AddRange(Fld.Split(","))
                     End If
@@ -141,7 +141,7 @@ Public Class GeoBoreColumns
                                 ' The table holds the angle in degrees and the hatch takes
                                 ' radians. A null or blank angle keeps 0.
                                 If Not IsDBNull(TblCst.Rows(SltInd).Item("Angle")) AndAlso _
-                                    IsValid(TblCst.Rows(SltInd).Item("Angle").ToString) Then _
+                                    GenStrings.IsValid(TblCst.Rows(SltInd).Item("Angle").ToString) Then _
                                     BrnRot = CSng(Deg2Rad(CDbl(TblCst.Rows(SltInd).Item("Angle"))))
                                 BrnCol = SupExtColor.String2Index(CStr(TblCst.Rows(SltInd).Item("Color")))
                                 If Not IsDBNull(TblCst.Rows(SltInd).Item("Layer")) Then _
@@ -153,7 +153,7 @@ Public Class GeoBoreColumns
                         'Do Fill
                         '-------------------------------------------------------------------
                         Dim CorThk As Double = DatRow.Item("Thick")
-                        If IsValid(BrnPat) Then
+                        If GenStrings.IsValid(BrnPat) Then
 
                             Dim VtxLst As New List(Of Point3d)
                             VtxLst.Add(New Point3d(HorMin, VerTmp, 0))

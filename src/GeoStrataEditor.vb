@@ -88,7 +88,7 @@ Public Class GeoStrataEditor
     End Sub
 
     Private Sub TblPrt_Click(sender As Object, e As EventArgs) Handles TblPrt.Click
-        SendToBrowser(PrcGrd)
+        SupExtDataGrid.SendToBrowser(PrcGrd)
     End Sub
 
     Private Sub TbrTbl_Click(sender As Object, e As EventArgs) Handles TbrTbl.Click

@@ -773,7 +773,7 @@ Public Class GridSurface
             ' attached.
             RegAppAdd(ActDbs, GrdHdrAid)
             Dim GrdKey As String = "GRD[" & SurNam & "]EMB"
-            Dim NewIdn As ObjectId = XRecordSet(ActDbs, "MapWorks", GrdKey, New ResultBuffer(TypVal.ToArray))
+            Dim NewIdn As ObjectId = SupExtDatabase.XRecordSet(ActDbs, "MapWorks", GrdKey, New ResultBuffer(TypVal.ToArray))
             Dim ObjGrd As Xrecord = NewIdn.GetObject(OpenMode.ForWrite)
             ObjGrd.Data = New ResultBuffer(TypVal.ToArray)
             ObjGrd.XData = DatInf
@@ -793,7 +793,7 @@ Public Class GridSurface
         Dim DatLnk As New ResultBuffer
         DatLnk.Add(New TypedValue(1000, "GRDLNK1"))
         DatLnk.Add(New TypedValue(1000, FilNam))
-        XRecordSet(ActDbs, "MapWorks", "GRD[" & NamOnl & "]LNK", DatLnk)
+        SupExtDatabase.XRecordSet(ActDbs, "MapWorks", "GRD[" & NamOnl & "]LNK", DatLnk)
         DatLnk.Dispose()
         Return True
     End Function

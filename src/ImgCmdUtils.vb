@@ -241,7 +241,7 @@ Public Module ImgCmdUtils
                   'Reload new image into the original environment, it's magic!!!
                   .SourceFileName = ImgInf : .Load()
                   'And Scale-up image to original extents for nice clean new world building.
-                  CurXyz = Corners(rTo)(0)
+                  CurXyz = SupExtRasterRef.Corners(rTo)(0)
                   ' Scaling is about the first corner returned by Corners, which stays fixed.
                   rTo.TransformBy(Matrix3d.Scaling(ResFac, CurXyz))
               End Select
@@ -416,14 +416,14 @@ Public Module ImgCmdUtils
                 'Insert a dummy image to get projected world corners.
                 Dim IDfTmp = ImageLoad(ActDbs, ImgFil)
                 Dim INewTmp = AddImage(MS, IDfTmp, WldPrm)
-                BndPly = Corners(INewTmp)
+                BndPly = SupExtRasterRef.Corners(INewTmp)
                 INewTmp.Erase() : IDfTmp.Erase()
               End If
               Dim Ply2d As Polyline = AddLwPolyline(MS, BndPly)
               Ply2d.Closed = True
               Ply2d.ColorIndex = 1
               Dim TxtNam As String = Path.GetFileNameWithoutExtension(ImgFil)
-              AddMtext(MS, Centroid(BndPly, CentroidMethod.Standard), 0, AttachmentPoint.MiddleCenter, TxtNam)
+              AddMtext(MS, SupExtPoint3d.Centroid(BndPly, CentroidMethod.Standard), 0, AttachmentPoint.MiddleCenter, TxtNam)
               ImgCnt += 1
             Else
               EchoString(ActEdt, "DS> [" & Path.GetFileNameWithoutExtension(ImgFil) & "] Unable to determine world extents !!!")

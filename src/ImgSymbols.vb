@@ -45,7 +45,7 @@ Public Class ImgSymbols
                             End Using
                             Using BlkRef As New BlockReference(PntLoc, BlkDef.ObjectId)
                                 BlkRef.SetDatabaseDefaults(ActDbs)
-                                BlkRef.ScaleFactors = New Scale3d(Convert.ToDouble(BlkScl.Value), Convert.ToDouble(BlkScl.Value), Convert.ToDouble(BlkScl.Value))
+                                BlkRef.ScaleFactors = New Scale3d(System.Convert.ToDouble(BlkScl.Value), System.Convert.ToDouble(BlkScl.Value), System.Convert.ToDouble(BlkScl.Value))
                                 If GenStrings.IsValid(BlkLay.Text) Then
                                     Dim LayNam As String = BlkLay.Text
                                     If LayNam.Contains("[FOLDER]") Then

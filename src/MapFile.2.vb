@@ -109,7 +109,7 @@ Partial Public Class MapFile
 							DbPnt.SetDatabaseDefaults()
 							DbPnt.LayerId = _CurLay
 							DbPnt.ColorIndex = 256
-							SetExtended(DbPnt, XDataLst, "DSMW_XDATA")
+							SupExtEntity.SetExtended(DbPnt, XDataLst, "DSMW_XDATA")
 							_EntLst.Add(DbPnt)
 						Loop
 						RdSt.Close()
@@ -214,7 +214,7 @@ Partial Public Class MapFile
 				If MapFl.Item(0).StartsWith("#") Then
 					MapFl.RemoveAt(0)
 				End If
-				While Not IsValid(MapFl.Item(MapFl.Count - 1).Trim)
+				While Not GenStrings.IsValid(MapFl.Item(MapFl.Count - 1).Trim)
 					MapFl.RemoveAt(MapFl.Count - 1)
 				End While
 				MapFl.Add("END")
@@ -227,11 +227,11 @@ Partial Public Class MapFile
 						Plin3d.SetDatabaseDefaults()
 						Plin3d.LayerId = _CurLay
 						Plin3d.ColorIndex = 256
-						If IsValid(Descript) Then
+						If GenStrings.IsValid(Descript) Then
 							Dim XDataLst As New Dictionary(Of String, String) From {
 								{"DESCRIPTION", Descript}
 							}
-							SetExtended(Plin3d, XDataLst, "DSMW_XDATA")
+							SupExtEntity.SetExtended(Plin3d, XDataLst, "DSMW_XDATA")
 						End If
 						_EntLst.Add(Plin3d)
 						PntStr.Clear()
@@ -338,7 +338,7 @@ Partial Public Class MapFile
 								Dim SpltStr() As String = Buffer.Split(CChar(","))
 								Dim Delim As String = SpltStr(2)
 								For i As Int32 = 3 To UBound(SpltStr)
-									If IsValid(SpltStr(i)) Then
+									If GenStrings.IsValid(SpltStr(i)) Then
 										OrdrLst &= IIf(OrdrLst.Length > 0, ",", "")
 										OrdrLst &= Trim(CStr(ToInteger(SpltStr(i))))
 									End If
@@ -373,7 +373,7 @@ Partial Public Class MapFile
 													_EntLst.Add(DbPnt)
 													PntLst.Clear()
 												ElseIf PntLst.Count > 1 Then
-													If IsFlat(PntLst, -1) Then
+													If SupExtPoint3d.IsFlat(PntLst, -1) Then
 														Dim Polyln As New Polyline(PntLst.Count)
 														Polyln.SetDatabaseDefaults()
 														For i As Int32 = 0 To PntLst.Count - 1
@@ -386,7 +386,7 @@ Partial Public Class MapFile
 														Dim XtdDat As New Dictionary(Of String, String) From {
 															{"NAME", CordLst(1)}
 														}
-														SetExtended(Polyln, XtdDat, "DSMW_XDATA")
+														SupExtEntity.SetExtended(Polyln, XtdDat, "DSMW_XDATA")
 														_EntLst.Add(Polyln)
 													Else
 														Dim Plin3d As New Polyline3d(Poly3dType.SimplePoly, SupExtPntCollection.ToCollection(PntLst), False)
@@ -396,7 +396,7 @@ Partial Public Class MapFile
 														Dim XtdDat As New Dictionary(Of String, String) From {
 															{"NAME", CordLst(1)}
 														}
-														SetExtended(Plin3d, XtdDat, "DSMW_XDATA")
+														SupExtEntity.SetExtended(Plin3d, XtdDat, "DSMW_XDATA")
 														_EntLst.Add(Plin3d)
 													End If
 													PntLst.Clear()
@@ -444,7 +444,7 @@ Partial Public Class MapFile
 				Dim EndPrps As Int32
 				Dim CordSrtx As Int32
 
-				If IsValid(Project.DwgCodeGet) Then
+				If GenStrings.IsValid(Project.DwgCodeGet) Then
 
 					EchoString(ActEdt, "DS> Evaluating File Content ... ", False)
 					GenSystem.DoEvents()
@@ -512,7 +512,7 @@ Partial Public Class MapFile
 							DbPnt.LayerId = _CurLay
 							DbPnt.ColorIndex = 256
 							If XtdDat.Count > 0 Then
-								SetExtended(DbPnt, XtdDat, "DSMW_XDATA")
+								SupExtEntity.SetExtended(DbPnt, XtdDat, "DSMW_XDATA")
 							End If
 							_EntLst.Add(DbPnt)
 
@@ -534,7 +534,7 @@ Partial Public Class MapFile
 							GjsnGeom.LayerId = _CurLay
 							GjsnGeom.ColorIndex = 256
 							If XtdDat.Count > 0 Then
-								SetExtended(GjsnGeom, XtdDat, "DSMW_XDATA")
+								SupExtEntity.SetExtended(GjsnGeom, XtdDat, "DSMW_XDATA")
 							End If
 							_EntLst.Add(GjsnGeom)
 						Else
@@ -588,7 +588,7 @@ Partial Public Class MapFile
 										Dim Plline As New Polyline(Geom3d.Count)
 										Plline.SetDatabaseDefaults()
 										For i As Int32 = 0 To Geom3d.Count - 1
-											Plline.AddVertexAt(i, To2D(Geom3d(i)), 0, 0, 0)
+											Plline.AddVertexAt(i, SupExtPoint3d.To2D(Geom3d(i)), 0, 0, 0)
 										Next
 										Plline.Elevation = Geom3d(0).Z
 										Plline.LayerId = Lid01
@@ -597,7 +597,7 @@ Partial Public Class MapFile
 										If _ExtDat Then
 											_XmlDic.Clear()
 											BuildXmlList(Node.ParentNode.ParentNode)
-											SetExtended(Plline, _XmlDic, "DSMW_XDATA")
+											SupExtEntity.SetExtended(Plline, _XmlDic, "DSMW_XDATA")
 										End If
 										_EntLst.Add(Plline)
 									End If
@@ -615,7 +615,7 @@ Partial Public Class MapFile
 							Dim Plline As New Polyline(Geom3d.Count)
 							Plline.SetDatabaseDefaults()
 							For i As Int32 = 0 To Geom3d.Count - 1
-								Plline.AddVertexAt(i, To2D(Geom3d(i)), 0, 0, 0)
+								Plline.AddVertexAt(i, SupExtPoint3d.To2D(Geom3d(i)), 0, 0, 0)
 							Next
 							Plline.Elevation = Geom3d(0).Z
 							Plline.LayerId = Lid02
@@ -623,7 +623,7 @@ Partial Public Class MapFile
 							If _ExtDat Then
 								_XmlDic.Clear()
 								BuildXmlList(Node.ParentNode.ParentNode)
-								SetExtended(Plline, _XmlDic, "DSMW_XDATA")
+								SupExtEntity.SetExtended(Plline, _XmlDic, "DSMW_XDATA")
 							End If
 							_EntLst.Add(Plline)
 						End If
@@ -640,7 +640,7 @@ Partial Public Class MapFile
 					If _ExtDat Then
 						_XmlDic.Clear()
 						BuildXmlList(Node.ParentNode.ParentNode)
-						SetExtended(DbPnt, _XmlDic, "DSMW_XDATA")
+						SupExtEntity.SetExtended(DbPnt, _XmlDic, "DSMW_XDATA")
 					End If
 					_EntLst.Add(DbPnt)
 				Next
@@ -801,11 +801,11 @@ Partial Public Class MapFile
 									Gface.SetVertexAt(j, _PntLst(j))
 								Next
 								_EntLst.Add(Gface)
-							ElseIf IsFlat(_PntLst, -1) Then
+							ElseIf SupExtPoint3d.IsFlat(_PntLst, -1) Then
 								Dim Plline As New Polyline(_PntLst.Count)
 								Plline.SetDatabaseDefaults()
 								For i As Int32 = 0 To _PntLst.Count - 1
-									Plline.AddVertexAt(i, To2D(_PntLst(i)), 0, 0, 0)
+									Plline.AddVertexAt(i, SupExtPoint3d.To2D(_PntLst(i)), 0, 0, 0)
 								Next
 								Plline.Elevation = _PntLst(0).Z
 								Plline.LayerId = _CurLay
@@ -831,12 +831,12 @@ Partial Public Class MapFile
 					If _XmlPram.Count > 0 Then
 						For Each KvpXmlPram As KeyValuePair(Of String, Dictionary(Of String, String)) In _XmlPram
 							If _GmlPnts.ContainsKey(KvpXmlPram.Key) Then
-								Dim XYZ As Point3d = Centroid(_GmlPnts(KvpXmlPram.Key), CentroidMethod.AlwaysInside)
+								Dim XYZ As Point3d = SupExtPoint3d.Centroid(_GmlPnts(KvpXmlPram.Key), CentroidMethod.AlwaysInside)
 								Dim DbPnt As New DBPoint(XYZ)
 								DbPnt.SetDatabaseDefaults()
 								DbPnt.LayerId = _CurLay
 								DbPnt.ColorIndex = 1
-								SetExtended(DbPnt, KvpXmlPram.Value, "DSMW_XDATA")
+								SupExtEntity.SetExtended(DbPnt, KvpXmlPram.Value, "DSMW_XDATA")
 								_EntLst.Add(DbPnt)
 							End If
 						Next
@@ -891,7 +891,7 @@ Partial Public Class MapFile
 							For Each ChldNod As Xml.XmlNode In ChldNods
 								If ChldNod.InnerText.Length < 256 Then XDataAry.Add(ChldNod.Name, ChldNod.InnerText)
 							Next
-							SetExtended(Plline, XDataAry, "DSMW_XDATA")
+							SupExtEntity.SetExtended(Plline, XDataAry, "DSMW_XDATA")
 						End If
 						_EntLst.Add(Plline)
 						PntLst.Clear()
@@ -914,7 +914,7 @@ Partial Public Class MapFile
 							PntLst.Add(New Point3d(X, Y, Z))
 						Next
 						If PntLst.Count > 1 Then
-							If IsFlat(PntLst, -1) Then
+							If SupExtPoint3d.IsFlat(PntLst, -1) Then
 								Dim Plline As New Polyline(PntLst.Count)
 								Plline.SetDatabaseDefaults()
 								For i As Int32 = 0 To PntLst.Count - 1
@@ -935,7 +935,7 @@ Partial Public Class MapFile
 									For Each ChldNod As Xml.XmlNode In ChldNods
 										If ChldNod.InnerText.Length < 256 Then XDataAry.Add(ChldNod.Name, ChldNod.InnerText)
 									Next
-									SetExtended(Plline, XDataAry, "DSMW_XDATA")
+									SupExtEntity.SetExtended(Plline, XDataAry, "DSMW_XDATA")
 								End If
 								_EntLst.Add(Plline)
 							End If
@@ -968,7 +968,7 @@ Partial Public Class MapFile
 								If ChldNod.InnerText.Length < 256 Then XDataAry.Add(ChldNod.Name, ChldNod.InnerText)
 							End If
 						Next
-						SetExtended(DbPnt, XDataAry, "DSMW_XDATA")
+						SupExtEntity.SetExtended(DbPnt, XDataAry, "DSMW_XDATA")
 					End If
 					_EntLst.Add(DbPnt)
 				Next
@@ -1036,7 +1036,7 @@ Partial Public Class MapFile
 						End Select
 					Next
 
-					If IsValid(HrefStr) Then
+					If GenStrings.IsValid(HrefStr) Then
 
 						If Path.GetExtension(FilNam).ToUpper = ".KMZ" Then
 							Dim KmzStr As String = Path.GetFullPath(Tmpfif + "\" + HrefStr.Replace("/", "\"))
@@ -1051,7 +1051,7 @@ Partial Public Class MapFile
 								HrefStr = String.Empty
 							End If
 						Else
-							If IsValid(System.IO.Path.GetDirectoryName(HrefStr)) = False Then
+							If GenStrings.IsValid(System.IO.Path.GetDirectoryName(HrefStr)) = False Then
 								HrefStr = System.IO.Path.GetDirectoryName(FilNam) + "\" + HrefStr
 							End If
 						End If
@@ -1081,7 +1081,7 @@ Partial Public Class MapFile
 									   {"LONMAX", EastSet},
 									   {"TRANSFORM", "NO"}
 								   }
-									SetExtended(RimPnt, ImgDic, "DSMW_XDATA")
+									SupExtEntity.SetExtended(RimPnt, ImgDic, "DSMW_XDATA")
 								End If
 								RimPnt.ImageTransparency = True
 								_EntLst.Add(RimPnt)
@@ -1161,7 +1161,7 @@ Partial Public Class MapFile
 											Next
 										End If
 									Next
-									SetExtended(KmlGeom, XDataAry, "DSMW_XDATA")
+									SupExtEntity.SetExtended(KmlGeom, XDataAry, "DSMW_XDATA")
 								End If
 
 							Case "STYLEURL"
@@ -1179,13 +1179,13 @@ Partial Public Class MapFile
 													End If
 												End If
 												If _ExtDat Then
-													SetExtended(KmlGeom, XDataAry, "DSMW_XDATA")
+													SupExtEntity.SetExtended(KmlGeom, XDataAry, "DSMW_XDATA")
 												End If
 											End If
 										Case "POINT"
 											Dim KogPnt As DBPoint = KmlPoint(Elnd1, _CurLay)
 											If _ExtDat Then
-												SetExtended(KogPnt, XDataAry, "DSMW_XDATA")
+												SupExtEntity.SetExtended(KogPnt, XDataAry, "DSMW_XDATA")
 											End If
 											_EntLst.Add(KogPnt)
 									End Select
@@ -1194,7 +1194,7 @@ Partial Public Class MapFile
 							Case "POINT"
 								KmlGeom = KmlPoint(PlacChldNd, _CurLay)
 								If _ExtDat Then
-									SetExtended(KmlGeom, XDataAry, "DSMW_XDATA")
+									SupExtEntity.SetExtended(KmlGeom, XDataAry, "DSMW_XDATA")
 								End If
 
 							Case "POLYGON", "LINESTRING"
@@ -1206,7 +1206,7 @@ Partial Public Class MapFile
 										End If
 									End If
 									If _ExtDat Then
-										SetExtended(KmlGeom, XDataAry, "DSMW_XDATA")
+										SupExtEntity.SetExtended(KmlGeom, XDataAry, "DSMW_XDATA")
 									End If
 								End If
 
@@ -1260,7 +1260,7 @@ Partial Public Class MapFile
 									SurPnt.RawDescription = "C:" + StrDt + " S:" + Splitter(1)
 								End If
 								SurVey.Add(SurPnt)
-								If IsValid(StrDt) Then
+								If GenStrings.IsValid(StrDt) Then
 									Dim Point3d As New Point3d(SurPnt.Easting, SurPnt.Northing, SurPnt.Elevation)
 									If PntStr.ContainsKey(StrDt) = False Then
 										PntStr.Add(StrDt, New List(Of Point3d) From {Point3d})
@@ -1293,7 +1293,7 @@ Partial Public Class MapFile
 
 				If PntStr.Count > 0 Then
 					For Each KVP As KeyValuePair(Of String, List(Of Point3d)) In PntStr
-						If IsFlat(KVP.Value, -1) Then
+						If SupExtPoint3d.IsFlat(KVP.Value, -1) Then
 							Dim Plline As New Polyline(KVP.Value.Count)
 							Plline.SetDatabaseDefaults()
 							For i As Int32 = 0 To KVP.Value.Count - 1
@@ -1424,7 +1424,7 @@ Partial Public Class MapFile
 								FlDxDat.Add(Key, Val)
 							Next
 							Dim DbEntDxDt As Entity = _EntLst(RowCnt)
-							SetExtended(DbEntDxDt, FlDxDat, "DSMW_XDATA")
+							SupExtEntity.SetExtended(DbEntDxDt, FlDxDat, "DSMW_XDATA")
 							XDatAry.Add(DbEntDxDt)
 							RowCnt += 1
 						End While
@@ -1486,7 +1486,7 @@ Partial Public Class MapFile
 						Plline.Elevation = PntLst(0).Z
 						Plline.LayerId = _CurLay
 						Plline.ColorIndex = 256
-						SetExtended(Plline, ChldTags, "DSMW_XDATA")
+						SupExtEntity.SetExtended(Plline, ChldTags, "DSMW_XDATA")
 						_EntLst.Add(Plline)
 						PntLst.Clear()
 					End If
@@ -1519,7 +1519,7 @@ Partial Public Class MapFile
 
 							If BrkFun Then
 								If PntStr.Count > 1 Then
-									If IsFlat(PntStr, -1) Then
+									If SupExtPoint3d.IsFlat(PntStr, -1) Then
 										Dim Polyln As New Polyline(PntStr.Count)
 										Polyln.SetDatabaseDefaults()
 										For j As Int32 = 0 To PntStr.Count - 1 ' adds vertices
@@ -1578,7 +1578,7 @@ Partial Public Class MapFile
 							DbPnt.SetDatabaseDefaults()
 							DbPnt.LayerId = _CurLay
 							DbPnt.ColorIndex = 256
-							If _ExtDat Then SetExtended(DbPnt, ShapeFile.ReadData(i), "DSMW_XDATA")
+							If _ExtDat Then SupExtEntity.SetExtended(DbPnt, ShapeFile.ReadData(i), "DSMW_XDATA")
 							_EntLst.Add(DbPnt)
 						Next
 
@@ -1601,19 +1601,19 @@ Partial Public Class MapFile
 											Plin3d.SetDatabaseDefaults()
 											Plin3d.LayerId = _CurLay
 											Plin3d.ColorIndex = 256
-											If _ExtDat Then SetExtended(Plin3d, ShapeFile.ReadData(i), "DSMW_XDATA")
+											If _ExtDat Then SupExtEntity.SetExtended(Plin3d, ShapeFile.ReadData(i), "DSMW_XDATA")
 											_EntLst.Add(Plin3d)
 										Else
 											Dim Plline As New Polyline(AliPnt.Count)
 											Plline.SetDatabaseDefaults()
 											For j As Int32 = 0 To AliPnt.Count - 1
-												Plline.AddVertexAt(j, To2D(AliPnt(j)), 0, 0, 0)
+												Plline.AddVertexAt(j, SupExtPoint3d.To2D(AliPnt(j)), 0, 0, 0)
 											Next
 											Plline.Elevation = AliPnt(0).Z
 											Plline.LayerId = _CurLay
 											Plline.ColorIndex = 256
 											Plline.Closed = IsClosed
-											If _ExtDat Then SetExtended(Plline, ShapeFile.ReadData(i), "DSMW_XDATA")
+											If _ExtDat Then SupExtEntity.SetExtended(Plline, ShapeFile.ReadData(i), "DSMW_XDATA")
 											_EntLst.Add(Plline)
 										End If
 									End If
@@ -1650,7 +1650,7 @@ Partial Public Class MapFile
 						Dim Parts As String = LinStr.Trim
 						If Parts.StartsWith(".") Then
 							If FramArr.Count > 1 Then
-								If IsFlat(FramArr, -1) Then
+								If SupExtPoint3d.IsFlat(FramArr, -1) Then
 									Dim Plline As New Polyline(FramArr.Count)
 									Plline.SetDatabaseDefaults()
 									For i As Int32 = 0 To FramArr.Count - 1

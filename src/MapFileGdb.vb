@@ -52,7 +52,7 @@ Public Class MapFileGdb
                 End If
             Case "ExpPag"
                 If ExpGrd.RowCount > 0 Then
-                    If IsValid(FilFol.Text) Then
+                    If GenStrings.IsValid(FilFol.Text) Then
                         Dim StrTim As Date = Now
                         Dim TmpDat As New DataSet
                         ' The data set is named after the output folder, e.g. a folder
@@ -168,7 +168,7 @@ Public Class MapFileGdb
                                                         .Item("Z") = WkwPnt.Z
                                                     End With
                                                 Case "PL", "PG"
-                                                    Dim GeoPts As List(Of Point3d) = Points(WkwEnt, -1)
+                                                    Dim GeoPts As List(Of Point3d) = SupExtEntity.Points(WkwEnt, -1)
                                                     ' Closed polylines are stored as an open ring, so
                                                     ' _CRDEND_ below counts only distinct vertices.
                                                     If TbLyr = "PG" Then GeoPts.RemoveAt(GeoPts.Count - 1)                  'Remove Duplicate Ending Point
@@ -193,7 +193,7 @@ Public Class MapFileGdb
                                             ' Attribute values are read from the same DSMW_XDATA
                                             ' application that ExtendedFields used to build the
                                             ' columns.
-                                            Dim ObjExt As Dictionary(Of String, String) = GetExtended(WkwEnt, "DSMW_XDATA")
+                                            Dim ObjExt As Dictionary(Of String, String) = SupExtEntity.GetExtended(WkwEnt, "DSMW_XDATA")
                                             For Each ObjKvp As KeyValuePair(Of String, String) In ObjExt
                                                 .Item(ObjKvp.Key) = ObjKvp.Value
                                             Next
@@ -285,7 +285,7 @@ Public Class MapFileGdb
                     ' "Roads" gives "ROADS_PL" for an open polyline and "ROADS_PG" for a closed
                     ' one. Types not listed below keep the bare layer name.
                     Dim AppNam As String = ObjEnt.Layer.ToUpper
-                    Dim BakIsC As Boolean = IsClosed(ObjEnt)
+                    Dim BakIsC As Boolean = SupExtEntity.IsClosed(ObjEnt)
                     Select Case SplitLast(ObjEnt.GetType.ToString, "")
                         Case "BlockREeference"
                             Dim BakRod As ObjectId = DirectCast(ObjEnt, BlockReference).BlockTableRecord
@@ -481,7 +481,7 @@ Public Class MapFileGdb
             DwgCod = Project.DwgCodeGet()
             ' Without a drawing code there is no system to assign, so the CrdSys column is hidden
             ' and ImpSys is disabled.
-            If IsValid(DwgCod) Then
+            If GenStrings.IsValid(DwgCod) Then
                 Dim DwgRec As Project.PrjDatRec = SystemDetails(DwgCod)
                 Me.Text &= " - " & DisplayDescription(DwgRec)
             Else
@@ -522,7 +522,7 @@ Public Class MapFileGdb
         Dim WkwEnt As Entity
         For Each ObjRod As ObjectId In OidLst                                       'Load Extended Data into Dictionary
             WkwEnt = ObjRod.GetObject(OpenMode.ForRead)
-            Dim ExtDat As Dictionary(Of String, String) = GetExtended(WkwEnt, "DSMW_XDATA")
+            Dim ExtDat As Dictionary(Of String, String) = SupExtEntity.GetExtended(WkwEnt, "DSMW_XDATA")
             For Each KvpExt As KeyValuePair(Of String, String) In ExtDat
                 If ExtDic.ContainsKey(KvpExt.Key) = True Then                       'Append Value to List
                     Dim RowLst As List(Of String) = ExtDic(KvpExt.Key.ToUpper)

@@ -79,7 +79,7 @@ Public Class MapImport
                                 AppUpdAct = False
                             Else
                                 Dim ExtCkx As Extents3d = New Extents3d(ExtLim.MinPoint, ExtLim.MaxPoint)
-                                If IsValid(SrcSys) AndAlso IsValid(TrgSys) Then
+                                If GenStrings.IsValid(SrcSys) AndAlso GenStrings.IsValid(TrgSys) Then
                                     If SrcSys.ToUpper <> TrgSys.ToUpper Then
                                         ' Limits are entered in drawing coordinates, but entities
                                         ' stay in the file's system until they are reprojected
@@ -111,7 +111,7 @@ Public Class MapImport
                             ' Reprojection runs on the appended objects by id, and only when both
                             ' codes are set and differ regardless of case. ExtLay is converted
                             ' too, so the zoom box uses drawing coordinates.
-                            If IsValid(SrcSys) AndAlso IsValid(TrgSys) Then
+                            If GenStrings.IsValid(SrcSys) AndAlso GenStrings.IsValid(TrgSys) Then
                                 If SrcSys.ToUpper <> TrgSys.ToUpper Then
                                     Using PrjTrn As ProjectX = New ProjectX(SrcSys, TrgSys)
                                         PrjTrn.TransformObjects(ObjIds)
@@ -142,7 +142,7 @@ Public Class MapImport
                                     Next
                                     ' Points without both a name key and a value stay in the
                                     ' drawing as plain points.
-                                    If IsValid(PntFd) AndAlso IsValid(PntVa) Then
+                                    If GenStrings.IsValid(PntFd) AndAlso GenStrings.IsValid(PntVa) Then
                                         Dim SurPnt As SurveyPoint = New SurveyPoint
                                         Using DbPnt As DBPoint = Ent
                                             SurPnt.Point = PntVa
@@ -264,7 +264,7 @@ Public Class MapImport
         TbrZom.Checked = CBool(RegGetValue("MapWorks", ObjKey, "TbrZom", False))
         Using ActTrs As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
             Dim CodStr As String = Project.DwgCodeGet()
-            If IsValid(CodStr) Then
+            If GenStrings.IsValid(CodStr) Then
                 Dim PrjDat As Project.PrjDatRec = Project.SystemDetails(CodStr)
                 Me.Text = Me.Text & " - " & Project.DisplayDescription(PrjDat)
             Else

@@ -91,7 +91,7 @@ Public Module MapLabels
                 ' lands on the far end of the arc. Clockwise decides which way that is. Example:
                 ' midpoint at azimuth 90 and near end at 130 give EndAng 40, so the far end is at
                 ' 50.
-                If Clockwise(New List(Of Teigha.Geometry.Point3d)({MidPnt, EndPnt, CntPnt})) Then
+                If SupExtPoint3d.Clockwise(New List(Of Teigha.Geometry.Point3d)({MidPnt, EndPnt, CntPnt})) Then
                     LabPnt = PntPolar(CntPnt, BegAzm - EndAng, Distance(CntPnt, MidPnt, False), Double.MinValue)
                 Else
                     LabPnt = PntPolar(CntPnt, BegAzm + EndAng, Distance(CntPnt, MidPnt, False), Double.MinValue)
@@ -102,7 +102,7 @@ Public Module MapLabels
                     LabOid = AddCrvSeg(ActDbs.Textsize, LabPnt, EndPnt, BegPnt)
                     actTrans.Commit()
                 End Using
-                AppCommand.ObjectUpdate(ToList(LabOid))
+                AppCommand.ObjectUpdate(SupExtObjectId.ToList(LabOid))
             Loop
         End If
     End Sub
@@ -131,7 +131,7 @@ Public Module MapLabels
                     LabOid = AddCrvSeg(ActDbs.Textsize, Ppr.Value, Epr.Value, Lpr.Value)
                     actTrans.Commit()
                 End Using
-                AppCommand.ObjectUpdate(ToList(LabOid))
+                AppCommand.ObjectUpdate(SupExtObjectId.ToList(LabOid))
             Loop
             IntelliCAD.ApplicationServices.Core.Application.SetSystemVariable("OSMODE", OsmVar)
         End If
@@ -180,8 +180,8 @@ Public Module MapLabels
                 If DimTbl.Has("MapFigDis") Then DimTxt = CType(Tr.GetObject(DimTbl("MapFigDis"), Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.DimStyleTableRecord).ObjectId
                 Dim ActSpc As Teigha.DatabaseServices.BlockTableRecord = CType(Tr.GetObject(ActDbs.CurrentSpaceId, Teigha.DatabaseServices.OpenMode.ForWrite), Teigha.DatabaseServices.BlockTableRecord)
                 For Each Oid As Teigha.DatabaseServices.ObjectId In sst.Value.GetObjectIds
-                    Dim VrtLst As List(Of Teigha.Geometry.Point3d) = Points(CType(Oid.GetObject(Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.Entity), -1)
-                    Clockwise(VrtLst)
+                    Dim VrtLst As List(Of Teigha.Geometry.Point3d) = SupExtEntity.Points(CType(Oid.GetObject(Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.Entity), -1)
+                    SupExtPoint3d.Clockwise(VrtLst)
                     ' A figure with a single vertex produces no dimensions.
                     If VrtLst.Count > 1 Then
                         For m As Integer = 0 To VrtLst.Count - 2
@@ -239,7 +239,7 @@ Public Module MapLabels
             Using Tr As Teigha.DatabaseServices.Transaction = ActDbs.TransactionManager.StartTransaction()
                 Dim ActSpc As Teigha.DatabaseServices.BlockTableRecord = ModelSpace(ActDbs, Teigha.DatabaseServices.OpenMode.ForWrite)
                 Dim TrgOid As Teigha.DatabaseServices.ObjectId = Per.ObjectId
-                Dim TrgLst As List(Of Teigha.Geometry.Point3d) = Points(CType(TrgOid.GetObject(Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.Entity), -1)
+                Dim TrgLst As List(Of Teigha.Geometry.Point3d) = SupExtEntity.Points(CType(TrgOid.GetObject(Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.Entity), -1)
                 ' The target needs at least two vertices to form a segment.
                 If TrgLst.Count > 1 Then
                     ActEdt.WriteMessage(vbLf & "DS> Select Objects to Project ...")
@@ -249,7 +249,7 @@ Public Module MapLabels
                     Dim sst As IntelliCAD.EditorInput.PromptSelectionResult = ActEdt.GetSelection(ssf)
                     If sst.Status = IntelliCAD.EditorInput.PromptStatus.OK Then
                         For Each Oid As Teigha.DatabaseServices.ObjectId In sst.Value.GetObjectIds
-                            Dim VrtLst As List(Of Teigha.Geometry.Point3d) = Points(CType(Oid.GetObject(Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.Entity), -1)
+                            Dim VrtLst As List(Of Teigha.Geometry.Point3d) = SupExtEntity.Points(CType(Oid.GetObject(Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.Entity), -1)
                             For m As Integer = 0 To (TrgLst.Count - 2)
                                 Dim BegTrg As Teigha.Geometry.Point3d = TrgLst(m + 0)
                                 Dim EndTrg As Teigha.Geometry.Point3d = TrgLst(m + 1)
@@ -319,7 +319,7 @@ Public Module MapLabels
                     LabOid = AddLinSeg(ActDbs.Textsize, LabPnt, EndPnt, LblTxtOri)
                     actTrans.Commit()
                 End Using
-                AppCommand.ObjectUpdate(ToList(LabOid))
+                AppCommand.ObjectUpdate(SupExtObjectId.ToList(LabOid))
             Loop
         End If
     End Sub
@@ -345,7 +345,7 @@ Public Module MapLabels
                     LabOid = AddLinSeg(ActDbs.Textsize, Ppr.Value, Epr.Value, LblTxtOri)
                     actTrans.Commit()
                 End Using
-                AppCommand.ObjectUpdate(ToList(LabOid))
+                AppCommand.ObjectUpdate(SupExtObjectId.ToList(LabOid))
             Loop
             IntelliCAD.ApplicationServices.Core.Application.SetSystemVariable("OSMODE", OsmVar)
         End If
@@ -426,7 +426,7 @@ Public Module MapLabels
                     LdrObj.XData = rbf
                     TRA.Commit()
                 End Using
-                AppCommand.ObjectUpdate(ToList(LidOid))
+                AppCommand.ObjectUpdate(SupExtObjectId.ToList(LidOid))
             End If
         End If
         IntelliCAD.ApplicationServices.Core.Application.SetSystemVariable("OSMODE", OsmVar)
@@ -485,7 +485,7 @@ Public Module MapLabels
                                     ' point.
                                     TagAng = AngleMath(Obj_Arc.StartPoint, Obj_Arc.EndPoint)
                                 Case "Polyline"
-                                    Dim VrtLst As List(Of Teigha.Geometry.Point3d) = Points(Obj, 0)
+                                    Dim VrtLst As List(Of Teigha.Geometry.Point3d) = SupExtEntity.Points(Obj, 0)
                                     ' Segment returns a fractional vertex index, and Floor and
                                     ' Ceiling pick the vertices on either side. Example: 2.4
                                     ' selects vertices 2 and 3.
@@ -689,7 +689,7 @@ Public Module MapLabels
                                     actTrans.Commit()
                                 End Using
                                 If TblOid.IsValid Then
-                                    AppCommand.ObjectUpdate(ToList(TblOid))
+                                    AppCommand.ObjectUpdate(SupExtObjectId.ToList(TblOid))
                                 End If
                             End If
                         End If
@@ -728,7 +728,7 @@ Public Module MapLabels
                                 Dim VrtLst As List(Of Vertex3d) = GenFigures.GetData(ObjEnt)
                                 ' Repeating the first vertex lets the loop below include the
                                 ' closing segment.
-                                If IsClosed(ObjEnt) Then VrtLst.Add(VrtLst(0))
+                                If SupExtEntity.IsClosed(ObjEnt) Then VrtLst.Add(VrtLst(0))
                                 For m As Integer = 0 To VrtLst.Count - 2
                                     Dim CrvBlg As Double = VrtLst(m).Bulge
                                     Dim BegPnt As Teigha.Geometry.Point3d = VrtLst(m + 0).Point
@@ -778,9 +778,9 @@ Public Module MapLabels
                                         End If
                                     End If
                                 Next
-                                If IsClosed(ObjEnt) Then
+                                If SupExtEntity.IsClosed(ObjEnt) Then
                                     ' The area label sits at the centroid of the vertex list.
-                                    Dim FigCnt As Teigha.Geometry.Point3d = Centroid(Points(ObjEnt, 0), SupExtPoint3d.CentroidMethod.Standard)
+                                    Dim FigCnt As Teigha.Geometry.Point3d = SupExtPoint3d.Centroid(SupExtEntity.Points(ObjEnt, 0), SupExtPoint3d.CentroidMethod.Standard)
                                     AddFigLab(ActDbs.Textsize, FigCnt, ObjOid, LblAreTpl)
                                 End If
                             Next
@@ -810,8 +810,8 @@ Public Module MapLabels
                 Dim NotClo As Boolean = False
                 For Each Oid As Teigha.DatabaseServices.ObjectId In sst.Value.GetObjectIds
                     Dim Ent As Teigha.DatabaseServices.Entity = DirectCast(Oid.GetObject(Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.Entity)
-                    If IsClosed(Ent) Then
-                        Dim FigCnt As Teigha.Geometry.Point3d = Centroid(Points(Ent, 0), SupExtPoint3d.CentroidMethod.Standard)
+                    If SupExtEntity.IsClosed(Ent) Then
+                        Dim FigCnt As Teigha.Geometry.Point3d = SupExtPoint3d.Centroid(SupExtEntity.Points(Ent, 0), SupExtPoint3d.CentroidMethod.Standard)
                         AddFigLab(ActDbs.Textsize, FigCnt, Oid, LblAreTpl)
                     Else
                         NotClo = True
@@ -848,7 +848,7 @@ Public Module MapLabels
                                 Dim VrtLst As List(Of Vertex3d) = GenFigures.GetData(SldEnt)
                                 ' Repeating the first vertex includes the closing segment of a
                                 ' closed figure.
-                                If IsClosed(SldEnt) Then VrtLst.Add(VrtLst(0))
+                                If SupExtEntity.IsClosed(SldEnt) Then VrtLst.Add(VrtLst(0))
                                 For m As Integer = 0 To VrtLst.Count - 2
                                     Dim BegPnt As Teigha.Geometry.Point3d = VrtLst(m + 0).Point
                                     Dim EndPnt As Teigha.Geometry.Point3d = VrtLst(m + 1).Point
@@ -928,7 +928,7 @@ Public Module MapLabels
             ' Lab (103,204) give X 3 and Y 4.
             PrpLst.Add("LabPnt X", (LabPnt.X - BegPnt.X).ToString)
             PrpLst.Add("LabPnt Y", (LabPnt.Y - BegPnt.Y).ToString)
-            SetProperties(BlkRef, PrpLst)
+            SupExtBlockRef.SetProperties(BlkRef, PrpLst)
             ' Only the dynamic form receives the CL1 mark.
             ActDbs.RegAppAdd("DSMW_UPDATE")
             Dim rbf As New Teigha.DatabaseServices.ResultBuffer
@@ -985,7 +985,7 @@ Public Module MapLabels
             PrpLst.Add("Angle", AngleMath(BegPnt, EndPnt).ToString)
             PrpLst.Add("Distance", Distance(BegPnt, EndPnt, False).ToString)
             PrpLst.Add("Visibility", LblLinVis)
-            SetProperties(BlkRef, PrpLst)
+            SupExtBlockRef.SetProperties(BlkRef, PrpLst)
         Else
             Dim AtrVal As New Dictionary(Of String, String)
             Dim AtrTop As String = LblLinTop

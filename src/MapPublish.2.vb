@@ -187,7 +187,7 @@ Partial Public Class MapPublish
         ' ---
         ' Perform Function
         ' ---
-        SendToBrowser(KmlGrd)
+        SupExtDataGrid.SendToBrowser(KmlGrd)
 
     End Sub
 

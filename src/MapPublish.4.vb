@@ -63,7 +63,7 @@ Partial Public Class MapPublish
                             ' on layers that were not selected.
                             If FltLays.Contains(EntEnt.LayerId) Then
                                 Dim strLay As String = EntEnt.Layer
-                                If IsValid(strLay) Then
+                                If GenStrings.IsValid(strLay) Then
                                     If Not FltLst.ContainsKey(strLay) Then
                                         ' A SortedDictionary is used so the layer folders come out
                                         ' ordered by layer name.
@@ -220,7 +220,7 @@ Partial Public Class MapPublish
                             ' Name starts as the entity handle. An XDATA key called Name replaces
                             ' it in the branch below.
                             dicTop.Add("Name", Ent.ObjectId.Handle.ToString)
-                            Dim dicExt As Dictionary(Of String, String) = GetExtended(Ent, "DSMW_XDATA")
+                            Dim dicExt As Dictionary(Of String, String) = SupExtEntity.GetExtended(Ent, "DSMW_XDATA")
                             If dicExt.Count > 0 Then
                                 For Each kvp As KeyValuePair(Of String, String) In dicExt
                                     ' New keys get & replaced with "-", while a key that already

@@ -19,13 +19,13 @@ Partial Public Class MapPublish
             ' The tabs are turned off while the export runs and turned back on after the file is
             ' written.
             TabCon.Enabled = False : GenSystem.DoEvents()
-            Dim InvSca As Single = Convert.ToDouble(GeoFpv.Value) / 100
+            Dim InvSca As Single = System.Convert.ToDouble(GeoFpv.Value) / 100
             Using Trm As New ProjectX(DwgCod, "LL84")
                 Dim Db As Database = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
                 Using Tx As Transaction = Db.TransactionManager.StartTransaction
                     ' The result holds longitude in X and latitude in Y, so the LatLng below takes
                     ' Y first.
-                    Dim Ctr As Point3d = Trm.ToLatLon(Center(ActEdt))
+                    Dim Ctr As Point3d = Trm.ToLatLon(SupExtEditor.Center(ActEdt))
                     Dim Stb As New Text.StringBuilder(100000)
                     EchoString(ActEdt, "DS> Evaluating Geometry ... ", False) : GenSystem.DoEvents()
                     Dim LayLst As New List(Of ObjectId)
@@ -55,7 +55,7 @@ Partial Public Class MapPublish
                                 ' page.
                                 If GenStrings.IsValid(LayNam) Then
                                     If Not LayEnt.ContainsKey(LayNam) Then
-                                        LayEnt.Add(LayNam, ToList(Ent.ObjectId))
+                                        LayEnt.Add(LayNam, SupExtObjectId.ToList(Ent.ObjectId))
                                     Else
                                         ' This local shadows the field of the same name only
                                         ' inside this block.
@@ -111,7 +111,7 @@ Partial Public Class MapPublish
                                                 ' Extended data entries come first. A hyperlink
                                                 ' whose display string matches an existing key is
                                                 ' skipped, not overwritten.
-                                                Dim DatTbl As Dictionary(Of String, String) = GetExtended(Bkr, "DSMW_XDATA")
+                                                Dim DatTbl As Dictionary(Of String, String) = SupExtEntity.GetExtended(Bkr, "DSMW_XDATA")
                                                 For Each HypLnk As HyperLink In Bkr.Hyperlinks
                                                     If Not DatTbl.ContainsKey(HypLnk.DisplayString) Then DatTbl.Add(HypLnk.DisplayString, HypLnk.Name)
                                                 Next
@@ -133,7 +133,7 @@ Partial Public Class MapPublish
                                                 ' with the entity colour. KML expects the colour in
                                                 ' ABGR order.
                                                 If ImgMap Then
-                                                    Stb.AppendLine(StrDup(6, vbTab) & "<color>" & GenColor.ToEarthABGR(GenColor.Adjust(SupExtEntity.TrueColor(Ent), Convert.ToSingle(ColAdj.Value))) & "</color>")
+                                                    Stb.AppendLine(StrDup(6, vbTab) & "<color>" & GenColor.ToEarthABGR(GenColor.Adjust(SupExtEntity.TrueColor(Ent), System.Convert.ToSingle(ColAdj.Value))) & "</color>")
                                                     Stb.AppendLine(StrDup(6, vbTab) & "<colorMode>normal</colorMode>")
                                                 End If
                                                 ' Converts the counter-clockwise radians to a
@@ -181,7 +181,7 @@ Partial Public Class MapPublish
                                             TxtPlw = Mte.ToPolylines
                                         End Using
                                     End If
-                                    Dim TxtCol As Color = GenColor.Adjust(SupExtEntity.TrueColor(Ent), Convert.ToSingle(ColAdj.Value))
+                                    Dim TxtCol As Color = GenColor.Adjust(SupExtEntity.TrueColor(Ent), System.Convert.ToSingle(ColAdj.Value))
                                     Stb.Append(MultiPoly(Trm, Ent.Handle.ToString, TxtCol, TxtPlw))
                                     ' The text outlines live only in memory and are released once
                                     ' written.
@@ -197,7 +197,7 @@ Partial Public Class MapPublish
                                         ' Non-solid patterns are written as separate line
                                         ' segments.
                                         Dim SegLst As List(Of Segment) = Htc.ToSegments
-                                        Dim LinCol As Color = GenColor.Adjust(SupExtEntity.TrueColor(Ent), Convert.ToSingle(ColAdj.Value))
+                                        Dim LinCol As Color = GenColor.Adjust(SupExtEntity.TrueColor(Ent), System.Convert.ToSingle(ColAdj.Value))
                                         Stb.Append(MultiLines(Trm, Ent.Handle.ToString, LinCol, SegLst))
                                     End If
                                 Case "Parcel"
@@ -217,7 +217,7 @@ Partial Public Class MapPublish
                                                     Stb.AppendLine(StrDup(4, vbTab) & "[" & GmpLst.Item(VtxPtr).ToStringYX & "]" & IIf(VtxPtr < GmpLst.Count - 1, ",", ""))
                                                 Next
                                                 Stb.AppendLine(StrDup(4, vbTab) & "],{")
-                                                Stb.AppendLine(StrDup(5, vbTab) & "color: '" & GenColor.ToJavaRGB(GenColor.Adjust(SupExtEntity.TrueColor(Ent), Convert.ToSingle(ColAdj.Value))) & "',")
+                                                Stb.AppendLine(StrDup(5, vbTab) & "color: '" & GenColor.ToJavaRGB(GenColor.Adjust(SupExtEntity.TrueColor(Ent), System.Convert.ToSingle(ColAdj.Value))) & "',")
                                                 Stb.AppendLine(StrDup(5, vbTab) & "weight: " & LinWid.Value.ToString & ",")
                                                 Stb.AppendLine(StrDup(5, vbTab) & "opacity: 1.0")
                                                 Stb.AppendLine(StrDup(3, vbTab) & "}).addTo(map);")
@@ -231,7 +231,7 @@ Partial Public Class MapPublish
                                                     Stb.AppendLine(StrDup(6, vbTab) & "new google.maps.LatLng(" & GmpLst.Item(VtxPtr).ToStringYX & ")" & IIf(VtxPtr < GmpLst.Count - 1, ",", ""))
                                                 Next
                                                 Stb.AppendLine(StrDup(5, vbTab) & "],")
-                                                Stb.AppendLine(StrDup(5, vbTab) & "strokeColor: '" & GenColor.ToHtmlRGB(GenColor.Adjust(SupExtEntity.TrueColor(Ent), Convert.ToSingle(ColAdj.Value))) & "',")
+                                                Stb.AppendLine(StrDup(5, vbTab) & "strokeColor: '" & GenColor.ToHtmlRGB(GenColor.Adjust(SupExtEntity.TrueColor(Ent), System.Convert.ToSingle(ColAdj.Value))) & "',")
                                                 Stb.AppendLine(StrDup(5, vbTab) & "strokeOpacity: 1.0,")
                                                 Stb.AppendLine(StrDup(5, vbTab) & "strokeWeight: " & LinWid.Value.ToString)
                                                 Stb.AppendLine(StrDup(4, vbTab) & "});")

@@ -30,7 +30,7 @@ Partial Public Class MapPublish
             TabCon.Enabled = False
             GenSystem.DoEvents()
 
-            Dim fpvZom As Single = Convert.ToDouble(GeoFpv.Value) / 100.0
+            Dim fpvZom As Single = System.Convert.ToDouble(GeoFpv.Value) / 100.0
 
             ' pz converts drawing coordinates in the DwgCod system to LL84 latitude and longitude
             ' for every point written to the page.

@@ -110,7 +110,7 @@ Partial Public Class MapShapeMan
 
 #Region "Import"
     Private Sub ImpExl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        SendToExcel(ImpGrd, True)
+        SupExtDataGrid.SendToExcel(ImpGrd, True)
     End Sub
     Private Sub ImpGrd_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Commits each edit immediately so a combo or checkbox change takes effect and shows
@@ -131,7 +131,7 @@ Partial Public Class MapShapeMan
         End Using
     End Sub
     Private Sub ImpPrt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        SendToBrowser(ImpGrd)
+        SupExtDataGrid.SendToBrowser(ImpGrd)
     End Sub
     Private Sub ImpSav_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Using Dialog As New SaveFileDialog
@@ -155,12 +155,12 @@ Partial Public Class MapShapeMan
         SendToTable(ImpGrd)
     End Sub
     Private Sub ImpWrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        SendToWord(ImpGrd, True)
+        SupExtDataGrid.SendToWord(ImpGrd, True)
     End Sub
 
 #Region "Properties"
     Private Sub PrpAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If IsValid(PrpNam.Text) AndAlso IsValid(PrpVal.Text) Then
+        If GenStrings.IsValid(PrpNam.Text) AndAlso GenStrings.IsValid(PrpVal.Text) Then
             ' With a row selected, Add overwrites that row rather than adding a duplicate.
             If PrpGrd.CurrentCell IsNot Nothing Then
                 PrpGrd(0, PrpGrd.CurrentCell.RowIndex).Value = PrpNam.Text
@@ -199,7 +199,7 @@ Partial Public Class MapShapeMan
             ' separator; this also removes the trailing colon shown in the grid.
             Dim NamStr As String = PrpGrd(0, J).Value.ToString.Replace(":", "")
             Dim ValStr As String = PrpGrd(1, J).Value.ToString.Replace(":", "")
-            PrpStr += IIf(IsValid(PrpStr), Environment.NewLine, "")
+            PrpStr += IIf(GenStrings.IsValid(PrpStr), Environment.NewLine, "")
             PrpStr += NamStr + ":" + ValStr
         Next
         ImpGrd(PrpCol.Index, ImpGrd.CurrentCell.RowIndex).Value = PrpStr
@@ -213,7 +213,7 @@ Partial Public Class MapShapeMan
     ''' </summary>
     Public Sub ImportHyperCheck(ByRef AddEnt As Teigha.DatabaseServices.Entity, ByVal SrcDic As Dictionary(Of String, String))
         If ImpHyp.Checked Then ' Try to apply hyperlinks
-            If SrcDic.ContainsKey("Photo") AndAlso IsValid(SrcDic("Photo")) Then
+            If SrcDic.ContainsKey("Photo") AndAlso GenStrings.IsValid(SrcDic("Photo")) Then
                 Dim PhoNam As String = Path.GetFileName(SrcDic("Photo")).Replace("/", "\")
                 Dim PhoMat As New List(Of String)(Directory.GetFiles(DwgFol.Text, PhoNam, SearchOption.AllDirectories))
                 If PhoMat.Count = 1 Then
@@ -261,7 +261,7 @@ Partial Public Class MapShapeMan
             PrpGrd.Rows.Clear()
 
             Dim PrpStr As String = ImpGrd(PrpCol.Index, ImpGrd.CurrentCell.RowIndex).FormattedValue.Trim()
-            If IsValid(PrpStr) Then
+            If GenStrings.IsValid(PrpStr) Then
                 Dim PrpDic As Dictionary(Of String, String) = ImportPropToDict(PrpStr)
                 For Each PrpEnt As KeyValuePair(Of String, String) In PrpDic
                     ' The colon is added for display only; ImportGridToMain removes it again.

@@ -43,7 +43,7 @@ Partial Public Class MapShapeMan
                     Dim ExpTreDat As TreeNode = ExpTreCod.Nodes.Add(CodNam & "_DATA", "Object Data")
                     HideCheckBox(ExpTreDat)
                     Dim TblNam As String = GroupToTable(CodNam)
-                    If IsValid(TblNam) Then
+                    If GenStrings.IsValid(TblNam) Then
                         TblLst.Remove(TblNam)
                         Dim ObjDatTbl As DataTable = GetDataTable(TblNam, FilObjIds, False)
                         For Each ObjDatCol As DataColumn In ObjDatTbl.Columns
@@ -151,7 +151,7 @@ Partial Public Class MapShapeMan
         '
         ' Copy Grid to Clipboard
         '
-        SendToClipboard(RevGrd)
+        SupExtDataGrid.SendToClipboard(RevGrd)
     End Sub
     Private Sub RevFol_Click(sender As Object, e As EventArgs) Handles RevFol.Click
         Using DiaBox As New FolderBrowserDialog
@@ -188,7 +188,7 @@ Partial Public Class MapShapeMan
         '
         ' Send to Browser
         '
-        SendToBrowser(RevGrd)
+        SupExtDataGrid.SendToBrowser(RevGrd)
     End Sub
     Private Sub RevTbl_Click(sender As Object, e As EventArgs) Handles RevTbl.Click
         '
@@ -200,13 +200,13 @@ Partial Public Class MapShapeMan
         '
         ' Send to excel
         '
-        SendToExcel(RevGrd, True)
+        SupExtDataGrid.SendToExcel(RevGrd, True)
     End Sub
     Private Sub RevWrd_Click(sender As Object, e As EventArgs) Handles RevWrd.Click
         '
         ' Send to word
         '
-        SendToWord(RevGrd, True)
+        SupExtDataGrid.SendToWord(RevGrd, True)
     End Sub
     Private Sub VueReg_Click(sender As Object, e As EventArgs)
         RedrawAll(DwgVue)

@@ -176,7 +176,7 @@ Partial Public Class ParDetReport
                             ' Station, offset and alignment name are filled only when the vertex
                             ' lies within the tolerance on either side of the alignment. Otherwise
                             ' those cells stay empty.
-                            If Math.Abs(BasOfs) <= Convert.ToDouble(TolVal.Value) Then
+                            If Math.Abs(BasOfs) <= System.Convert.ToDouble(TolVal.Value) Then
                                 FndChk = True
                             End If
                         End If
@@ -474,21 +474,21 @@ Partial Public Class ParDetReport
     Private Sub TbrBro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrBro.Click
 
         ' Display in Browser
-        SendToBrowser(WebWin)
+        SupExtWebBrowser.SendToBrowser(WebWin)
 
     End Sub
 
     Private Sub TbrCpy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrCpy.Click
 
         ' Copy to Clipboard
-        SendToClipboard(WebWin)
+        SupExtWebBrowser.SendToClipboard(WebWin)
 
     End Sub
 
     Private Sub TbrExl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrExl.Click
 
         ' Excel
-        SendToExcel(WebWin)
+        SupExtWebBrowser.SendToExcel(WebWin)
 
     End Sub
 
@@ -502,14 +502,14 @@ Partial Public Class ParDetReport
     Private Sub TbrMtx_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrMtx.Click
 
         ' CAD (Mtext)
-        SendToMtext(WebWin)
+        SupExtWebBrowser.SendToMtext(WebWin)
 
     End Sub
 
     Private Sub TbrWrd_Click(sender As Object, e As EventArgs) Handles TbrWrd.Click
 
         ' Word
-        SendToWord(WebWin)
+        SupExtWebBrowser.SendToWord(WebWin)
 
     End Sub
 

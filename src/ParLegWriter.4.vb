@@ -377,7 +377,7 @@ Partial Public Class ParLegWriter
             ' The closing edge ends at the point of beginning, so it takes EndStr instead of
             ' coordinates, a looked-up description or station and offset.
             If SegNum = VerTot - 1 And PrcPln.Closed Then
-                If IsValid(VarDic("EndStr").ToString) Then
+                If GenStrings.IsValid(VarDic("EndStr").ToString) Then
                     ' EndStr replaces [PntDesc] with "to a" shortened to "to"; otherwise it
                     ' replaces a trailing ";" or is appended, adding " to " unless EndStr already
                     ' starts with TO in any case.

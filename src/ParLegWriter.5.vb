@@ -569,7 +569,7 @@ Partial Public Class ParLegWriter
 
             Dim ImgFil As String : ImgFil = TmpDlg.FileName
 
-            If IsValid(ImgFil) Then
+            If GenStrings.IsValid(ImgFil) Then
 
                 Try
                     ' The image travels through the clipboard, which replaces whatever the user
@@ -694,7 +694,7 @@ Partial Public Class ParLegWriter
 
         Dim SpkStr As String = RtfBox.Text
 
-        If IsValid(SpkStr) = True Then
+        If GenStrings.IsValid(SpkStr) = True Then
 
             Using SavDlg As New SaveFileDialog
 

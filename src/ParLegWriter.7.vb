@@ -137,7 +137,7 @@ Partial Public Class ParLegWriter
           VarDic.Add(KvpBlk.Key, ToDouble(RegVal.Trim))
 
         Case "Int32"
-          VarDic.Add(KvpBlk.Key, ToInteger(RegVal.Trim))
+          VarDic.Add(KvpBlk.Key, GenStrings.ToInteger(RegVal.Trim))
 
         Case "String"
           ' Line breaks become spaces so each string exports as a single line. Unlike the other
@@ -191,7 +191,7 @@ Partial Public Class ParLegWriter
           VarDic.Item(VarKey) = ToDouble(VarVal.Trim)
 
         Case "Int32"
-          VarDic.Item(VarKey) = ToInteger(VarVal.Trim)
+          VarDic.Item(VarKey) = GenStrings.ToInteger(VarVal.Trim)
 
         Case "String"
           ' Line breaks are removed so this string cannot break the key and value line pairing on

@@ -273,7 +273,7 @@ Public Class ParManager
 
         Nam = InputBox("Enter a name for the new parcel.", "Create Parcel", Nam)
 
-        If IsValid(Nam) Then
+        If GenStrings.IsValid(Nam) Then
             Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction()
                 ' A name already in the list is rejected before creation, so no existing parcel is
                 ' overwritten.
@@ -386,7 +386,7 @@ Public Class ParManager
                 Dim NamOld As String = CType(ParGrd.Item(0, i).Value, String)
                 Dim NamNew As String = InputBox("Enter a new name for this parcel.", "Rename Parcel", NamOld)
 
-                If IsValid(NamNew) Then
+                If GenStrings.IsValid(NamNew) Then
                     Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction()
                         ' The new name is checked against existing parcels inside the transaction,
                         ' so two parcels never share a name through this dialog.
@@ -493,7 +493,7 @@ Public Class ParManager
                         End If
                     End If
 
-                    If IsValid(LblTxt) Then
+                    If GenStrings.IsValid(LblTxt) Then
                         ' The prefix is applied in both modes; prefix "LOT-" with number 7 and
                         ' padding gives "LOT-0007".
                         LblTxt = PlnPre.Text & LblTxt

@@ -124,7 +124,7 @@ Public Class PlcVolumes
          Using ActTrn As Transaction = ActDbs.TransactionManager.StartTransaction
             ' A temporary group with a time-based name lets ProcessSet take a single ObjectId, and
             ' it is erased before the transaction commits.
-            SetGrp = GroupAdd(GenDateTime.DateTimeKey(Nothing), "")
+            SetGrp = SupExtGroup.GroupAdd(GenDateTime.DateTimeKey(Nothing), "")
             SetGrp.AddObjectIds(PrmRes.Value.GetObjectIds)
             ProcessSet(SetGrp.ObjectId)
             SetGrp.Erase()

@@ -117,7 +117,7 @@ Public Class PntAddDiff
 
     If Not (IsInit) Then
       ' "(none)" or an invalid name hides the station and offset columns.
-      If IsValid(AliLst.Text) And AliLst.Text <> "(none)" Then
+      If GenStrings.IsValid(AliLst.Text) And AliLst.Text <> "(none)" Then
         Using ActDbs.TransactionManager.StartTransaction()
           AliInf = GetInfo(AliLst.Text)
           WrkGrd.Columns("ColSta").DefaultCellStyle.Format = StationFormat(AliInf.HorOid)
@@ -243,7 +243,7 @@ Public Class PntAddDiff
     SupExtEditor.FormHide(ActEdt, Me, False)
     Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
       If Points.GroupMakeTemp() Then
-        CheckAdd(GrpLst, "TempPointGroup") : GrpLst.Text = "TempPointGroup"
+        GenForms.CheckAdd(GrpLst, "TempPointGroup") : GrpLst.Text = "TempPointGroup"
       End If
       Trans.Commit()
     End Using
@@ -286,7 +286,7 @@ Public Class PntAddDiff
     ColSta.DefaultCellStyle.Format = AliStaFmt
 
     Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction()
-      Dim AliNam As List(Of String) = GetList()
+      Dim AliNam As List(Of String) = Alignments.GetList()
       ' "(none)" lets the user turn the station and offset columns off.
       AliNam.Add("(none)")
       If AliNam.Count > 0 Then
@@ -349,21 +349,21 @@ Public Class PntAddDiff
   Private Sub TbrBro_Click(sender As Object, e As EventArgs) _
       Handles TbrBro.Click
 
-    SendToBrowser(WrkGrd)
+    SupExtDataGrid.SendToBrowser(WrkGrd)
 
   End Sub
 
   Private Sub TbrCpy_Click(sender As Object, e As EventArgs) _
       Handles TbrCpy.Click
 
-    SendToClipboard(WrkGrd)
+    SupExtDataGrid.SendToClipboard(WrkGrd)
 
   End Sub
 
   Private Sub TbrExl_Click(sender As Object, e As EventArgs) _
       Handles TbrExl.Click
 
-    SendToExcel(WrkGrd, False)
+    SupExtDataGrid.SendToExcel(WrkGrd, False)
 
   End Sub
 
@@ -419,7 +419,7 @@ Public Class PntAddDiff
   Private Sub TbrWrd_Click(sender As Object, e As EventArgs) _
       Handles TbrWrd.Click
 
-    SendToWord(WrkGrd, False)
+    SupExtDataGrid.SendToWord(WrkGrd, False)
 
   End Sub
 

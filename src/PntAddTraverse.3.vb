@@ -372,7 +372,7 @@ Partial Public Class PntAddTraverse
                             Sur.Easting = CDbl(WrkGrd.Item("RawEas", Z).Value)
                             ' Elevation is set only when the cell is valid, so a blank elevation
                             ' keeps the default value of a new SurveyPoint.
-                            If IsValid(Trim(WrkGrd.Item("RawElv", Z).Value)) Then
+                            If GenStrings.IsValid(Trim(WrkGrd.Item("RawElv", Z).Value)) Then
                                 Sur.Elevation = CDbl(WrkGrd.Item("RawElv", Z).Value)
                             End If
                             TrvPts.Add(Sur)

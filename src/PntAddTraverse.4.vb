@@ -65,7 +65,7 @@ Partial Public Class PntAddTraverse
 										WrkGrd.Item(J, I).Value = CBool(DatVal)
 									End If
 								ElseIf FltCols.Contains(J) Then
-									If IsValid(RowDat(J)) Then
+									If GenStrings.IsValid(RowDat(J)) Then
 										WrkGrd.Item(J, I).Value = CDbl(RowDat(J))
 									End If
 								Else
@@ -191,14 +191,14 @@ Partial Public Class PntAddTraverse
 					' A word starting with "11" begins a new observation, and the following lines
 					' are appended to it until the next one.
 					If GsiRec.StartsWith("11") Then
-						If IsValid(GsiSni) Then
+						If GenStrings.IsValid(GsiSni) Then
 							GsiObs.Add(GsiSni)
 						End If
 						GsiSni = ""
 					End If
 					GsiSni += GsiRec
 				Next
-				If IsValid(GsiSni) Then
+				If GenStrings.IsValid(GsiSni) Then
 					GsiObs.Add(GsiSni)
 				End If
 
@@ -212,7 +212,7 @@ Partial Public Class PntAddTraverse
 					A_BkPInW = ""
 					Dim GenLst = SplitLength(GsiItm, GsiWid, True)
 					For Each GenItm As String In GenLst
-						If IsValid(GenItm.Trim) Then
+						If GenStrings.IsValid(GenItm.Trim) Then
 							GenItm = GenItm.Trim
 							Dim Fld_Wrd As String = GenItm.Substring(0, 2)
 							Dim Fld_Lin As String = GenItm.Substring(2, 4)
@@ -255,7 +255,7 @@ Partial Public Class PntAddTraverse
 										A_BkPElv = "0." & Fld_Val
 									End If
 								Case "87"
-									If IsValid(Fld_Val.Trim) Then
+									If GenStrings.IsValid(Fld_Val.Trim) Then
 										A_BakInc = IIf(NotZero, _
 											Mid(Fld_Val, 1, Len(Fld_Val) - 3) & "." & Strings.Right(Fld_Val, 3), _
 											"0.000")
@@ -269,7 +269,7 @@ Partial Public Class PntAddTraverse
 							End Select
 						End If
 					Next
-					If IsValid(A_StnNam) Then
+					If GenStrings.IsValid(A_StnNam) Then
 						AddRecord("T", A_StnNam, A_SigTyp, A_ShoTyp, A_BkPNam, _
 								  A_BakNth, A_BakEst, A_BakElv, _
 								  A_BkPInc, A_BakInc, A_TrgPnt, A_BkPNth, _
@@ -536,7 +536,7 @@ Partial Public Class PntAddTraverse
 						Case "AC"
 							' A record is written only when the next AC line starts another block.
 							' Each AC flushes the values gathered since the previous AC.
-							If IsValid(Lin_) Then
+							If GenStrings.IsValid(Lin_) Then
 								If Lin_ = "OS" OrElse
 									Lin_ = "SS" OrElse
 									Lin_ = "BS" Then
@@ -610,7 +610,7 @@ Partial Public Class PntAddTraverse
 				Using File As New StreamReader(FilNam, Encoding.Default)
 					While File.Peek >= 0
 						Dim Ln As String = File.ReadLine.Trim
-						If IsValid(Ln) Then
+						If GenStrings.IsValid(Ln) Then
 							Dim Flds As New List(Of String)(Ln.Split(","))
 							If RecTyp.Contains(Flds(0)) Or (Ln.StartsWith("--") AndAlso Ln.Contains(",OP") AndAlso Ln.Contains(",FP")) Then
 								For J As Integer = 1 To Flds.Count - 1

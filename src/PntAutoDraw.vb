@@ -96,7 +96,7 @@ Public Class PntAutoDraw
             ' "No Points Defined".
             If OptGrp.Checked Then
                 CvsLst = Points.GetGroup(GrpLst.Text)
-            ElseIf (OptFil.Checked And IsValid(SvyFil.Text)) Then
+            ElseIf (OptFil.Checked And GenStrings.IsValid(SvyFil.Text)) Then
                 CvsLst = PointSupport.PntFileRead(SvyFil.Text)
             End If
             If CvsLst.Count > 0 Then
@@ -108,7 +108,7 @@ Public Class PntAutoDraw
                 Select Case PrcMth.Text
                     Case "CS Style Coding"
                         For CurRow = 0 To CvsLst.Count - 1
-                            If IsValid(CvsLst(CurRow).RawDescription) Then
+                            If GenStrings.IsValid(CvsLst(CurRow).RawDescription) Then
                                 ' NE as a token zeroes that point's elevation before any string is
                                 ' built, so the change reaches both linework and symbols.
                                 If New List(Of String)(CvsLst(CurRow).RawDescription.Trim.ToUpper.Split(Chr(32))).Contains("NE") Then
@@ -129,10 +129,10 @@ Public Class PntAutoDraw
                                 ' The zero-padded counter keeps keys unique, so two rows with the
                                 ' same code still give separate strings.
                                 GrpCle = IndPnt.ToString("00000") + "¦" + PntCle
-                                If IsValid(WrkGrd("ColDrw", CurRow).Value.ToString) Then
+                                If GenStrings.IsValid(WrkGrd("ColDrw", CurRow).Value.ToString) Then
                                     For RowCnt = 0 To CvsLst.Count - 1
                                         CurPnt = CvsLst(RowCnt)
-                                        If IsValid(CurPnt.RawDescription) Then
+                                        If GenStrings.IsValid(CurPnt.RawDescription) Then
                                             DatLst = New List(Of String)(CurPnt.RawDescription.Trim.ToUpper.Split(Chr(32)))
                                             If DatLst.Contains(PntCle) Then
                                                 LinStr = CurPnt.Point
@@ -164,12 +164,12 @@ Public Class PntAutoDraw
                                                         EmtBul = True
                                                     End If
                                                 End If
-                                                GrpVls += IIf(IsValid(GrpVls), ",", "")
+                                                GrpVls += IIf(GenStrings.IsValid(GrpVls), ",", "")
                                                 GrpVls += LinStr
                                             End If
                                         End If
                                     Next RowCnt
-                                    If IsValid(GrpVls) Then
+                                    If GenStrings.IsValid(GrpVls) Then
                                         ' The flag is the first letter of the Close column: Open
                                         ' gives O, Close gives C, BClose gives B. Only C and B
                                         ' change the drawing.
@@ -188,12 +188,12 @@ Public Class PntAutoDraw
                         TblSqs = New List(Of String)
                         For CurRow = 0 To WrkGrd.Rows.Count - 2
                             If WrkGrd("ColTog", CurRow).Value = True Then
-                                If IsValid(WrkGrd("ColDrw", CurRow).Value.ToString) Then
+                                If GenStrings.IsValid(WrkGrd("ColDrw", CurRow).Value.ToString) Then
                                     GrpNam = WrkGrd("ColCls", CurRow).Value.ToString.Substring(0, 1)
                                     PntCle = WrkGrd("ColCod", CurRow).Value.ToString.ToUpper.Replace(".", "")
                                     For Each CurPnt In CvsLst
                                         LinStr = CurPnt.RawDescription
-                                        If IsValid(LinStr) Then
+                                        If GenStrings.IsValid(LinStr) Then
                                             ' EP descriptions look like CODE.N.N with an optional
                                             ' trailing marker. The markers are stripped before
                                             ' splitting on "." but are read from the raw
@@ -276,7 +276,7 @@ Public Class PntAutoDraw
                         EmtBul = False
                         For RowCnt = 0 To CvsLst.Count - 1
                             CurPnt = CvsLst(RowCnt)
-                            If IsValid(CurPnt.RawDescription) Then
+                            If GenStrings.IsValid(CurPnt.RawDescription) Then
                                 PnaLst = New List(Of String)(CurPnt.RawDescription.Replace("  ", " ").Split(" "))
                                 ' C3 starts a three-point arc at this point. MCS starts an arc
                                 ' that runs to the next point carrying MCE, counting both ends.
@@ -299,7 +299,7 @@ Public Class PntAutoDraw
                                     If WrkGrd("ColTog", CurRow).Value = True Then
                                         GrpNam = WrkGrd("ColCls", CurRow).Value
                                         PntCle = WrkGrd("ColCod", CurRow).Value.ToString.ToUpper
-                                        If IsValid(WrkGrd("ColDrw", CurRow).Value.ToString.ToUpper) Then
+                                        If GenStrings.IsValid(WrkGrd("ColDrw", CurRow).Value.ToString.ToUpper) Then
                                             For Each SymNam In PnaLst
                                                 ' Like lets the Code column hold wildcard patterns.
                                                 ' The key is the matched token itself, so a pattern
@@ -341,7 +341,7 @@ Public Class PntAutoDraw
 ParHit:                         Next CurRow
                                 ' A C token closes the string last touched, by rewriting its flag.
                                 If PnaLst.Contains("C") Then
-                                    If IsValid(TagStr) Then
+                                    If GenStrings.IsValid(TagStr) Then
                                         TmpStr = ExaDex.Item(TagStr)
                                         ExaDex.Remove(TagStr)
                                         LinTmp = TmpStr.Replace("¦" + GrpNam + "¦", "¦C¦")
@@ -359,22 +359,22 @@ ParHit:                         Next CurRow
                                 PntCle = WrkGrd("ColCod", CurRow).Value.ToString.ToUpper
                                 GrpNam = WrkGrd("ColCls", CurRow).Value.ToString.ToUpper
                                 GrpCle = IndPnt.ToString("00000") + "¦" + PntCle
-                                If IsValid(WrkGrd("ColDrw", CurRow).Value.ToString) Then
+                                If GenStrings.IsValid(WrkGrd("ColDrw", CurRow).Value.ToString) Then
                                     For RowCnt = 0 To CvsLst.Count - 1
                                         CurPnt = CvsLst(RowCnt)
-                                        If IsValid(CurPnt.RawDescription) Then
+                                        If GenStrings.IsValid(CurPnt.RawDescription) Then
                                             ' Generic Connect joins every point whose description
                                             ' has the code as a space-separated token, in
                                             ' point-list order. Closure comes only from the Close
                                             ' column, with no arcs.
                                             If New List(Of String)(CurPnt.RawDescription.Trim.ToUpper.Split(Chr(32))).Contains(PntCle) Then
                                                 LinStr = CurPnt.Point
-                                                GrpVls += IIf(IsValid(GrpVls), ",", "")
+                                                GrpVls += IIf(GenStrings.IsValid(GrpVls), ",", "")
                                                 GrpVls += LinStr
                                             End If
                                         End If
                                     Next RowCnt
-                                    If IsValid(GrpVls) Then
+                                    If GenStrings.IsValid(GrpVls) Then
                                         ExaDex.Add(GrpCle, CurRow.ToString + "¦" + GrpNam.Substring(0, 1) + "¦" + GrpVls)
                                         IndPnt += 1
                                     End If
@@ -384,7 +384,7 @@ ParHit:                         Next CurRow
 
                     Case "SDMS Figure Code"
                         ' SDMS reads SvyFil directly, even when points come from a group.
-                        If IsValid(SvyFil.Text) Then
+                        If GenStrings.IsValid(SvyFil.Text) Then
                             TagStr = ""
                             Points.Add(CvsLst, True, "")
                             FigDex = New Generic.Dictionary(Of String, String)
@@ -400,7 +400,7 @@ ParHit:                         Next CurRow
                                         End If
                                         If ExtDex.ContainsKey("FG") Then
                                             TagStr = ExtDex.Item("FG")
-                                            If IsValid(TagStr) Then
+                                            If GenStrings.IsValid(TagStr) Then
                                                 If Not FigDex.ContainsKey(TagStr) Then
                                                     FigDex.Add(TagStr, CurPnt.Point)
                                                 Else
@@ -472,10 +472,10 @@ ParHit:                         Next CurRow
                             If WrkGrd("ColTog", CurRow).Value = True Then
                                 PntCle = WrkGrd("ColCod", CurRow).Value.ToString.ToUpper
                                 GrpNam = WrkGrd("ColCls", CurRow).Value.ToString.ToUpper
-                                If IsValid(WrkGrd("ColDrw", CurRow).Value.ToString) Then
+                                If GenStrings.IsValid(WrkGrd("ColDrw", CurRow).Value.ToString) Then
                                     For RowCnt = 0 To CvsLst.Count - 1
                                         CurPnt = CvsLst(RowCnt)
-                                        If IsValid(CurPnt.RawDescription) Then
+                                        If GenStrings.IsValid(CurPnt.RawDescription) Then
                                             PnaLst = New List(Of String)(CurPnt.RawDescription.Trim.ToUpper.Split(Chr(32)))
                                             If PnaLst.Contains(PntCle) Then
                                                 ' In TGO, S directly after the code, inside an open
@@ -487,7 +487,7 @@ ParHit:                         Next CurRow
                                                         If EmtBul And Not TagStr.EndsWith("}") Then
                                                             TagStr += "}"
                                                         End If
-                                                        If IsValid(TagStr) Then
+                                                        If GenStrings.IsValid(TagStr) Then
                                                             ExaDex.Add(ExaKey, CurRow.ToString + "¦" + GrpNam.Substring(0, 1) + "¦" + TagStr)
                                                         End If
                                                     End If
@@ -515,8 +515,8 @@ ParHit:                         Next CurRow
                                                             If EmtBul Or PnaLst.Contains("FC") Then
                                                                 TagStr += "," + TmpStr + "}"
                                                             End If
-                                                            If IsValid(TagStr) Then
-                                                                TagStr += IIf(IsValid(TagStr), ",", "")
+                                                            If GenStrings.IsValid(TagStr) Then
+                                                                TagStr += IIf(GenStrings.IsValid(TagStr), ",", "")
                                                             End If
                                                             TagStr += "{"
                                                             EmtBul = True
@@ -525,7 +525,7 @@ ParHit:                         Next CurRow
                                                     ' Avoids a doubled comma after a separator or an
                                                     ' opening brace.
                                                     If Not TagStr.EndsWith("¦") AndAlso Not TagStr.EndsWith(",") AndAlso Not TagStr.EndsWith("{") Then
-                                                        TagStr += IIf(IsValid(TagStr), ",", "")
+                                                        TagStr += IIf(GenStrings.IsValid(TagStr), ",", "")
                                                     End If
                                                     TagStr += TmpStr
                                                     If PnaLst.Contains("FC") Then
@@ -535,13 +535,13 @@ ParHit:                         Next CurRow
                                                     ' C ends the string as closed, CR as building close,
                                                     ' and F directly after the code ends it open.
                                                     If PnaLst.Contains("C") Then
-                                                        If IsValid(TagStr) Then
+                                                        If GenStrings.IsValid(TagStr) Then
                                                             ExaDex.Add(ExaKey, CurRow.ToString + "¦C¦" + TagStr)
                                                         End If
                                                         FilBul = False
                                                     End If
                                                     If PnaLst.Contains("CR") Then
-                                                        If IsValid(TagStr) Then
+                                                        If GenStrings.IsValid(TagStr) Then
                                                             ExaDex.Add(ExaKey, CurRow.ToString + "¦B¦" + TagStr)
                                                         End If
                                                         FilBul = False
@@ -551,7 +551,7 @@ ParHit:                         Next CurRow
                                                             If EmtBul And Not TagStr.EndsWith("}") Then
                                                                 TagStr += "}"
                                                             End If
-                                                            If IsValid(TagStr) Then
+                                                            If GenStrings.IsValid(TagStr) Then
                                                                 ExaDex.Add(ExaKey, CurRow.ToString + "¦" + GrpNam.Substring(0, 1) + "¦" + TagStr)
                                                             End If
                                                             FilBul = False
@@ -568,7 +568,7 @@ ParHit:                         Next CurRow
                                     If EmtBul And Not TagStr.EndsWith("}") Then
                                         TagStr += "}"
                                     End If
-                                    If IsValid(TagStr) Then
+                                    If GenStrings.IsValid(TagStr) Then
                                         ExaDex.Add(ExaKey, CurRow.ToString + "¦" + GrpNam.Substring(0, 1) + "¦" + TagStr)
                                     End If
                                 End If
@@ -820,13 +820,13 @@ ParHit:                         Next CurRow
                                 ' block is named after the file. Otherwise it is a block name
                                 ' looked up with FindDrawing.
                                 SymNam = WrkGrd("ColSym", RowCnt).Value.ToString.Replace("/", "\")
-                                If IsValid(SymNam) Then
+                                If GenStrings.IsValid(SymNam) Then
                                     ColFlg = IIf(FltAll.Checked, "Y", IIf(WrkGrd("ColFlt", RowCnt).Value = True, "Y", "N"))
                                     SymLay = WrkGrd("ColLay", RowCnt).Value
                                     SymCol = WrkGrd("ColCol", RowCnt).Value
                                     SclStr = WrkGrd("ColScl", RowCnt).Value
                                     ' An empty Scale falls back to the LTSCALE system variable.
-                                    SymScl = IIf(IsValid(SclStr), ToDouble(SclStr), IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("LTSCALE"))
+                                    SymScl = IIf(GenStrings.IsValid(SclStr), ToDouble(SclStr), IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("LTSCALE"))
                                     SymPnt = IIf(ColFlg = "Y", New Point3d(CurPnt.Easting, CurPnt.Northing, 0.0), CurPnt.Location)
                                     BlkNam = ""
                                     SymFil = ""
@@ -839,10 +839,10 @@ ParHit:                         Next CurRow
                                         BlkNam = SymNam
                                         SymFil = FindDrawing(ActEdt, BlkNam, "")
                                     End If
-                                    If IsValid(BlkNam) Then
+                                    If GenStrings.IsValid(BlkNam) Then
                                         FilBul = BlkLst.Contains(BlkNam)
                                         If Not FilBul Then
-                                            If IsValid(SymFil) Then
+                                            If GenStrings.IsValid(SymFil) Then
                                                 FilBul = BlockLoad(ActDbs, SymFil, BlkNam)
                                                 BlkLst.Add(BlkNam)
                                             End If
@@ -1039,7 +1039,7 @@ ParHit:                         Next CurRow
     End Sub
 
     Private Sub TbrCpy_Click(sender As System.Object, e As System.EventArgs) Handles TbrCpy.Click
-        Copy(WrkGrd)
+        GenDataGrid.Copy(WrkGrd)
     End Sub
 
     Private Sub TbrCut_Click(sender As System.Object, e As System.EventArgs) Handles TbrCut.Click
@@ -1051,7 +1051,7 @@ ParHit:                         Next CurRow
     End Sub
 
     Private Sub TbrExl_Click(sender As System.Object, e As System.EventArgs) Handles TbrExl.Click
-        SendToExcel(WrkGrd, False)
+        SupExtDataGrid.SendToExcel(WrkGrd, False)
     End Sub
 
     Private Sub TbrIns_Click(sender As System.Object, e As System.EventArgs) Handles TbrIns.Click
@@ -1089,7 +1089,7 @@ ParHit:                         Next CurRow
     End Sub
 
     Private Sub TbrPrt_Click(sender As System.Object, e As System.EventArgs) Handles TbrPrt.Click
-        SendToBrowser(WrkGrd)
+        SupExtDataGrid.SendToBrowser(WrkGrd)
     End Sub
 
     Private Sub TbrPst_Click(sender As System.Object, e As System.EventArgs) Handles TbrPst.Click
@@ -1147,9 +1147,9 @@ ParHit:                         Next CurRow
     ''' </summary>
     Private Function CompNumb(ByVal PntOne As String, ByVal PntTwo As String) As Integer
         If IsNumeric(PntOne) And IsNumeric(PntTwo) Then
-            If ToInteger(PntOne) > ToInteger(PntTwo) Then
+            If GenStrings.ToInteger(PntOne) > GenStrings.ToInteger(PntTwo) Then
                 Return 1
-            ElseIf ToInteger(PntOne) < ToInteger(PntTwo) Then
+            ElseIf GenStrings.ToInteger(PntOne) < GenStrings.ToInteger(PntTwo) Then
                 Return -1
             Else
                 Return 0
@@ -1182,7 +1182,7 @@ ParHit:                         Next CurRow
                     WrkGrd.Rows.Clear()
                     ' The count line sets how many data lines are read. Rows are created together
                     ' before filling.
-                    RowNum = ToInteger(InpDat.ReadLine)
+                    RowNum = GenStrings.ToInteger(InpDat.ReadLine)
                     ' Autosizing is off while cells fill and restored after, with the last column
                     ' filling the remaining width.
                     For ColCnt = 0 To WrkGrd.Columns.Count - 1

@@ -235,7 +235,7 @@ Partial Public Module PntCmdUtils
                                 If GrpNam.ToUpper Like SrcNam.ToUpper Then
                                     Dim ObdIds As List(Of ObjectId) = Points.GroupObjectIds(GrpNam)
                                     For Each ObdId As ObjectId In ObdIds
-                                        CheckAdd(IdsLst, ObdId)
+                                        SupExtObjectId.CheckAdd(IdsLst, ObdId)
                                     Next
                                 End If
                             Next

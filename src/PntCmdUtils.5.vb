@@ -90,7 +90,7 @@ Partial Public Module PntCmdUtils
 
                                     ' Add returns the points it created, so a shorter result than
                                     ' the list passed in means at least one point failed.
-                                    If Add(lstPnts, True, "").Count < lstPnts.Count Then
+                                    If Points.Add(lstPnts, True, "").Count < lstPnts.Count Then
                                         EchoString(ActEdt, "DS> Error Creating Point !!!", True)
                                     End If
 
@@ -353,7 +353,7 @@ Partial Public Module PntCmdUtils
                     DrawClear(ActEdt)
 
                     ' The points from all stations go to Add in one call after the loop ends.
-                    If Add(spsNewPnt, True, "").Count < spsNewPnt.Count Then
+                    If Points.Add(spsNewPnt, True, "").Count < spsNewPnt.Count Then
                         EchoString(ActEdt, "DS> Error Creating One or More Points !!!", True)
                     End If
 
@@ -432,7 +432,7 @@ Partial Public Module PntCmdUtils
 
                     ' Points are added only after the loop, so every distance entered is kept even
                     ' when the loop ends on a cancel.
-                    If Add(lstSurPnt, True, "").Count < lstSurPnt.Count Then
+                    If Points.Add(lstSurPnt, True, "").Count < lstSurPnt.Count Then
                         EchoString(ActEdt, "DS> Error Creating One or More Points !!!", True)
                     End If
 
@@ -490,7 +490,7 @@ Partial Public Module PntCmdUtils
                         ' applies.
                         Dim lstSurPnt As New List(Of SurveyPoint)(New SurveyPoint() {spPntEnd})
 
-                        If Add(lstSurPnt, True, "").Count < lstSurPnt.Count Then
+                        If Points.Add(lstSurPnt, True, "").Count < lstSurPnt.Count Then
                             EchoString(ActEdt, "DS> Error Creating One or More Points !!!", True)
                         End If
 

@@ -283,7 +283,7 @@ Partial Public Module PntCmdUtils
           ' The polyline is created closed. A two-point hull therefore gives a closed two-vertex
           ' polyline.
           If PtsHul.Count >= 2 Then
-            Using PL As New Polyline3d(Poly3dType.SimplePoly, ToCollection(PtsHul), True)
+            Using PL As New Polyline3d(Poly3dType.SimplePoly, SupExtPntCollection.ToCollection(PtsHul), True)
               PL.SetDatabaseDefaults()
               MS.AppendEntity(PL)
               T.AddNewlyCreatedDBObject(PL, True)
@@ -370,7 +370,7 @@ Partial Public Module PntCmdUtils
                         Dim SPts As List(Of Point3d) = GetSamplePoints(ST.Value, False)
                         ' Each sample is treated as the straight segment from its first to its
                         ' last sample point. Points between those two points are ignored.
-                        Using L As New LineSegment2d(First(SPts).To2D, Last(SPts).To2D)
+                        Using L As New LineSegment2d(SupExtPoint3d.First(SPts).To2D, SupExtPoint3d.Last(SPts).To2D)
                           ' PList is scanned again for every sample, and locations are updated in
                           ' place. A point within tolerance of several samples is moved by each in
                           ' turn, so the last matching sample in dictionary order decides its

@@ -159,7 +159,7 @@ Public Class PntConvText
                         Dim ActExt As Extents3d = DirectCast(Iteeng.GetObject(OpenMode.ForRead), Entity).GeometricExtents
                         ' A shape counts only when its extents are no wider and no taller than the
                         ' length, e.g. with 5.0 a 4 by 6 box is skipped.
-                        If SupExtExtents3d.Width(ActExt) <= MaxLen AndAlso SupExtExtents3d.Height(ActExt) <= MaxLen Then PntCol.Add(Center(ActExt))
+                        If SupExtExtents3d.Width(ActExt) <= MaxLen AndAlso SupExtExtents3d.Height(ActExt) <= MaxLen Then PntCol.Add(SupExtExtents3d.Center(ActExt))
                     Next
                 End If
 
@@ -167,7 +167,7 @@ Public Class PntConvText
                 ' area, and they are committed with the points.
                 If System.Diagnostics.Debugger.IsAttached = True Then
                     For Each IteTxt As TextBounds In TxtBnd
-                        Dim NewPln As Polyline = CType(ToPolyline(IteTxt.BndPts), Polyline) : NewPln.ColorIndex = 5
+                        Dim NewPln As Polyline = CType(SupExtPoint3d.ToPolyline(IteTxt.BndPts), Polyline) : NewPln.ColorIndex = 5
                         NewPln.Closed = True : MdlSpc.AppendEntity(NewPln) : Trans.AddNewlyCreatedDBObject(NewPln, True)
                     Next
                 End If
@@ -213,7 +213,7 @@ Public Class PntConvText
                                     Next
                                     ' NeaPnt stays the default point when none of this text's
                                     ' boundary points is in range.
-                                    If IsValid(NeaPnt) Then
+                                    If SupExtPoint3d.IsValid(NeaPnt) Then
                                         Dim ActDob As New DoubleData : ActDob.FndPnt = NeaPnt : ActDob.FndStr = IteBnd.TxtStr
                                         ' Equal distances would collide as keys, so a tie is
                                         ' nudged by 0.00000001, e.g. two texts 2.0 away get keys

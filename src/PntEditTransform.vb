@@ -63,7 +63,7 @@ Partial Public Class PntEditTransform
         FormHide(ActEdt, Me)
         Using TR As Transaction = ActDbs.TransactionManager.StartTransaction
             If Points.GroupMakeTemp Then
-                CheckAdd(GrpLst, "TempPointGroup")
+                GenForms.CheckAdd(GrpLst, "TempPointGroup")
                 ' Setting Text selects the item in this DropDownList, which reloads GrpPts through
                 ' SelectedIndexChanged.
                 GrpLst.Text = "TempPointGroup"
@@ -334,11 +334,11 @@ Partial Public Class PntEditTransform
     End Sub
 
     Private Sub TbrCpy_Click(sender As Object, e As EventArgs) Handles TbrCpy.Click
-        Copy(ResGrd)
+        GenDataGrid.Copy(ResGrd)
     End Sub
 
     Private Sub TbrBro_Click(sender As Object, e As EventArgs) Handles TbrBro.Click
-        SendToBrowser(ResGrd)
+        SupExtDataGrid.SendToBrowser(ResGrd)
     End Sub
 
     Private Sub TbrTbl_Click(sender As Object, e As EventArgs) Handles TbrTbl.Click
@@ -346,11 +346,11 @@ Partial Public Class PntEditTransform
     End Sub
 
     Private Sub TbrExl_Click(sender As Object, e As EventArgs) Handles TbrExl.Click
-        SendToExcel(ResGrd)
+        GenDataGrid.SendToExcel(ResGrd)
     End Sub
 
     Private Sub TbrWrd_Click(sender As Object, e As EventArgs) Handles TbrWrd.Click
-        SendToWord(ResGrd)
+        GenDataGrid.SendToWord(ResGrd)
     End Sub
 
     Private Sub CalcGrid()

@@ -23,8 +23,8 @@ Public Class PntFileExport
                     Cursor = Cursors.WaitCursor
                     ' Coordinates are rounded only when the decimals text passes IsValid;
                     ' otherwise the points are written unchanged.
-                    If IsValid(DecLst.Text) Then
-                        Dim Dec As Integer = ToInteger(DecLst.Text)
+                    If GenStrings.IsValid(DecLst.Text) Then
+                        Dim Dec As Integer = GenStrings.ToInteger(DecLst.Text)
                         For Each Pt As SurveyPoint In Grp
                             Pt.Northing = RoundTo(Pt.Northing, Dec)
                             Pt.Easting = RoundTo(Pt.Easting, Dec)
@@ -63,7 +63,7 @@ Public Class PntFileExport
         FormHide(ActEdt, Me, False)
         Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
             If GroupMakeTemp() Then
-                CheckAdd(GrpLst, "TempPointGroup")
+                GenForms.CheckAdd(GrpLst, "TempPointGroup")
                 ' Selecting the new group makes the next OK export it.
                 GrpLst.Text = "TempPointGroup"
             End If

@@ -29,14 +29,14 @@ Public Class PntFileHarvest
 #Region "User Interface"
   Private Sub Accept_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Accept.Click
 
-    If Not IsValid(TarFil.Text) Then MsgBox("No Output File", MsgBoxStyle.Exclamation) : Return
+    If Not GenStrings.IsValid(TarFil.Text) Then MsgBox("No Output File", MsgBoxStyle.Exclamation) : Return
 
     Dim ErrMsg As String = ""
     Dim Lays As New List(Of String)
     Dim Paths As New List(Of String)
     If SrcTab.SelectedIndex = 0 Then
       If ExtLst.CheckedItems.Count > 0 Then
-        If IsValid(TopFol.Text) Then
+        If GenStrings.IsValid(TopFol.Text) Then
           For Each Crit As String In ExtLst.CheckedItems
             ' Takes the wildcard from the trailing "(*.ext)" of the list text, so every entry must
             ' end that way with a three-letter extension. For example, "CAD Drawings (*.dwg)"
@@ -61,7 +61,7 @@ Public Class PntFileHarvest
       End If
     End If
 
-    If IsValid(ErrMsg) Then MsgBox(ErrMsg, MsgBoxStyle.Exclamation, Text) : Return
+    If GenStrings.IsValid(ErrMsg) Then MsgBox(ErrMsg, MsgBoxStyle.Exclamation, Text) : Return
     If Paths.Count = 0 Then MsgBox("No Qualifying Files Found", MsgBoxStyle.Exclamation, Text) : Return
     Dim Survey As New List(Of SurveyPoint)
     For Each FilPth As String In Paths
@@ -71,7 +71,7 @@ Public Class PntFileHarvest
       Dim FileCode As String = ""
       ' Every source file name goes into Lays, even drawings later skipped or files with no
       ' points, so the KML can hold empty folders.
-      CheckAdd(Lays, Path.GetFileNameWithoutExtension(File))
+      GenStrings.CheckAdd(Lays, Path.GetFileNameWithoutExtension(File))
       If Path.GetExtension(FilPth).ToUpper = ".DWG" Then
         Dim Skip As String = ""
         If Not IO.File.Exists(FilPth) Then
@@ -99,7 +99,7 @@ Public Class PntFileHarvest
               ' The first value is a format tag. For "2.0A" the second value is an EPSG number
               ' turned into an alias, and for "7.0" it is the code itself. Any other tag leaves
               ' FileCode empty, and the System box is used later.
-              Dim XRecord As ResultBuffer = XRecordGet(Dwg, "MapWorks", "ProjCode")
+              Dim XRecord As ResultBuffer = SupExtDatabase.XRecordGet(Dwg, "MapWorks", "ProjCode")
               If XRecord IsNot Nothing Then
                 If XRecord.AsArray(0).Value.ToString = "2.0A" Then
                   FileCode = Project.FindAliasFromEpsg(CInt(XRecord.AsArray(1).Value))
@@ -152,7 +152,7 @@ Public Class PntFileHarvest
           SurPnt.Layer = Path.GetFileNameWithoutExtension(File)
           ' The KML output skips any point whose Tag is empty. Files without a stored code
           ' therefore need a system in TarSys.
-          SurPnt.Tag = CStr(IIf(IsValid(FileCode), FileCode, TarSys.Text))
+          SurPnt.Tag = CStr(IIf(GenStrings.IsValid(FileCode), FileCode, TarSys.Text))
           Survey.Add(SurPnt)
         Next SurPnt
       End If
@@ -229,7 +229,7 @@ Public Class PntFileHarvest
         Str.AppendLine(StrDup(3, vbTab) + "<name>" + Lay.Replace("&", "-") + "</name>")
         For Each PntRec As SurveyPoint In Survey
           If PntRec.Layer.ToUpper = Lay.ToUpper Then
-            If IsValid(PntRec.Tag) Then
+            If GenStrings.IsValid(PntRec.Tag) Then
               Dim Loc As Point3d = Project.TransformPoint(PntRec.Tag, SysFrm, PntRec.Location)
               Str.AppendLine(StrDup(3, vbTab) + "<Placemark>")
               Str.AppendLine(StrDup(4, vbTab) + "<name>" + PntRec.Point + "</name>")
@@ -260,7 +260,7 @@ Public Class PntFileHarvest
               Str.AppendLine(StrDup(4, vbTab) + "<Point>")
               Str.AppendLine(StrDup(5, vbTab) + "<coordinates>")
               ' KML expects longitude first, which is Loc.X.
-              Str.AppendLine(StrDup(6, vbTab) + ToStringXY(Loc, ""))
+              Str.AppendLine(StrDup(6, vbTab) + SupExtPoint3d.ToStringXY(Loc, ""))
               Str.AppendLine(StrDup(5, vbTab) + "</coordinates>")
               Str.AppendLine(StrDup(4, vbTab) + "</Point>")
               Str.AppendLine(StrDup(3, vbTab) + "</Placemark>")
@@ -304,7 +304,7 @@ Public Class PntFileHarvest
             For Each Entry In PntRec.Extended
               Dim Key As String = Entry.Key
               Dim Val As String = Entry.Value
-              ExtStr += CStr(IIf(IsValid(ExtStr), vbCrLf, "")) + Key + "=" + Val
+              ExtStr += CStr(IIf(GenStrings.IsValid(ExtStr), vbCrLf, "")) + Key + "=" + Val
             Next Entry
             ColRow(5) = ExtStr
           End If
@@ -347,7 +347,7 @@ Public Class PntFileHarvest
               If SurDir.ToUpper = Direct.ToUpper AndAlso SurFil.ToUpper = File.ToUpper Then
                 UsedLst.Add(SurPnt.Point)
                 ' The first non-empty code found among the file's points is used.
-                If Not IsValid(FileCode) And IsValid(SurCod) Then FileCode = SurCod
+                If Not GenStrings.IsValid(FileCode) And GenStrings.IsValid(SurCod) Then FileCode = SurCod
               End If
             End If
           Next SurPnt
@@ -370,7 +370,7 @@ Public Class PntFileHarvest
             For Each Point As String In UsedLst
               ' Names are compared through their integer value, because FreeArr holds plain digit
               ' strings.
-              FreeArr.Remove(CStr(ToInteger(Point)))
+              FreeArr.Remove(CStr(GenStrings.ToInteger(Point)))
             Next Point
             Used = Points.RangeString(UsedLst)
             If FreeArr.Count > 0 Then Unused = CStr(IIf(FreeArr.Count > 0, Points.RangeString(FreeArr) + ",", "")) + Strings.Format(LastUsd + 1, "") + "-" + Integer.MaxValue.ToString
@@ -503,7 +503,7 @@ Public Class PntFileHarvest
 
   Private Sub TarGet_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TarGet.Click
     Dim Sys As String = Project.SelectSystem(TarSys.Text)
-    If IsValid(Sys) Then TarSys.Text = Sys
+    If GenStrings.IsValid(Sys) Then TarSys.Text = Sys
   End Sub
 
   Private Sub TarSel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TarSel.Click
@@ -528,7 +528,7 @@ Public Class PntFileHarvest
     TarLbl.Enabled = TarKml.Checked
     TarSys.Enabled = TarKml.Checked
     TarGet.Enabled = TarKml.Checked
-    If IsValid(TarFil.Text) Then
+    If GenStrings.IsValid(TarFil.Text) Then
       Dim Ext As String = CStr(IIf(TarKml.Checked, ".kml", ".csv"))
       TarFil.Text = Path.ChangeExtension(TarFil.Text, Ext)
     End If
@@ -538,7 +538,7 @@ Public Class PntFileHarvest
     Using fDlg As New FolderBrowserDialog
       fDlg.Description = "Top Folder"
       fDlg.ShowNewFolderButton = False
-      If IsValid(TopFol.Text) Then
+      If GenStrings.IsValid(TopFol.Text) Then
         fDlg.RootFolder = Environment.SpecialFolder.MyComputer
         fDlg.SelectedPath = TopFol.Text + "\"
       End If

@@ -250,24 +250,24 @@ Public Class PntFileText
 
         Select Case UseFld
             Case "Pnt"
-                Beg = ToInteger(PntBeg.Text)
-                Wid = ToInteger(PntWid.Text)
+                Beg = GenStrings.ToInteger(PntBeg.Text)
+                Wid = GenStrings.ToInteger(PntWid.Text)
                 RuleChr = "P"
             Case "Nor"
-                Beg = ToInteger(NorBeg.Text)
-                Wid = ToInteger(NorWid.Text)
+                Beg = GenStrings.ToInteger(NorBeg.Text)
+                Wid = GenStrings.ToInteger(NorWid.Text)
                 RuleChr = "N"
             Case "Eas"
-                Beg = ToInteger(EasBeg.Text)
-                Wid = ToInteger(EasWid.Text)
+                Beg = GenStrings.ToInteger(EasBeg.Text)
+                Wid = GenStrings.ToInteger(EasWid.Text)
                 RuleChr = "E"
             Case "Elv"
-                Beg = ToInteger(ElvBeg.Text)
-                Wid = ToInteger(ElvWid.Text)
+                Beg = GenStrings.ToInteger(ElvBeg.Text)
+                Wid = GenStrings.ToInteger(ElvWid.Text)
                 RuleChr = "Z"
             Case "Des"
-                Beg = ToInteger(DesBeg.Text)
-                Wid = ToInteger(DesWid.Text)
+                Beg = GenStrings.ToInteger(DesBeg.Text)
+                Wid = GenStrings.ToInteger(DesWid.Text)
                 RuleChr = "D"
         End Select
 

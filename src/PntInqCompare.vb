@@ -83,7 +83,7 @@ Public Class PntInqCompare
 
             ' The match filter applies only when both the pattern and the outer point's
             ' description are set. An outer point without a description accepts every neighbour.
-            If IsValid(FndLik.Text) AndAlso IsValid(Spt1.RawDescription) Then
+            If GenStrings.IsValid(FndLik.Text) AndAlso GenStrings.IsValid(Spt1.RawDescription) Then
               AddPnt = Spt2.RawDescription Like FndLik.Text
             End If
 
@@ -92,7 +92,7 @@ Public Class PntInqCompare
 
               ' A point whose description contains the primary text becomes the base point (Item1)
               ' of the pair.
-              If IsValid(TopDes.Text) Then
+              If GenStrings.IsValid(TopDes.Text) Then
                 If Spt2.RawDescription.Contains(TopDes.Text) Then
                   Npr.Item1 = Spt2.Point
                   Npr.Item2 = Spt1.Point
@@ -230,7 +230,7 @@ Public Class PntInqCompare
 
     Using TRN As Transaction = ActDbs.TransactionManager.StartTransaction
       If GroupMakeTemp() Then
-        CheckAdd(GrpLst, "TempPointGroup")
+        GenForms.CheckAdd(GrpLst, "TempPointGroup")
 
         GrpLst.Text = "TempPointGroup"
       End If
@@ -272,7 +272,7 @@ Public Class PntInqCompare
     TbrOld.Checked = RegGetValue("MapWorks", ObjKey, "TbrOld", True)
 
     Using TRN As Transaction = ActDbs.TransactionManager.StartTransaction
-      Dim FndLst As List(Of String) = GetList()
+      Dim FndLst As List(Of String) = Alignments.GetList()
 
       If FndLst.Count > 0 Then
         AliLst.Items.AddRange(FndLst.ToArray)
@@ -302,11 +302,11 @@ Public Class PntInqCompare
   End Sub
 
   Private Sub TbrCpy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrCpy.Click
-    SendToClipboard(WrkGrd)
+    SupExtDataGrid.SendToClipboard(WrkGrd)
   End Sub
 
   Private Sub TbrExl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrExl.Click
-    SendToExcel(WrkGrd, False)
+    SupExtDataGrid.SendToExcel(WrkGrd, False)
   End Sub
 
   Private Sub TbrLab_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrLab.Click
@@ -397,7 +397,7 @@ Public Class PntInqCompare
   End Sub
 
   Private Sub TbrPrt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrPrt.Click
-    SendToBrowser(WrkGrd)
+    SupExtDataGrid.SendToBrowser(WrkGrd)
   End Sub
 
   Private Sub TbrSav_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrSav.Click
@@ -409,7 +409,7 @@ Public Class PntInqCompare
   End Sub
 
   Private Sub TbrWrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrWrd.Click
-    SendToWord(WrkGrd, False)
+    SupExtDataGrid.SendToWord(WrkGrd, False)
   End Sub
 
   Public Sub AddRow(ByVal RowInd As Integer, ByVal BasPnt As String, ByVal SvyPnt As SurveyPoint, ByVal UseGra As Boolean)

@@ -79,7 +79,7 @@ Public Class PntInqStakeout
     Private Sub GenRep_Click(sender As Object, e As EventArgs) Handles GenRep.Click
         ' Either name is enough to try. Both points are then resolved, and a missing one is
         ' reported below.
-        If IsValid(OccNam.Text) Or IsValid(BakNam.Text) Then
+        If GenStrings.IsValid(OccNam.Text) Or GenStrings.IsValid(BakNam.Text) Then
             Using ThsTrn As Transaction = ActDbs.TransactionManager.StartTransaction()
                 Dim OccPnt As SurveyPoint = GetPoint(OccNam.Text)
                 Dim BakPnt As SurveyPoint = GetPoint(BakNam.Text)
@@ -215,7 +215,7 @@ Public Class PntInqStakeout
 
     Private Sub GrpLst_SelectedIndexChanged(sender As Object, e As EventArgs) Handles GrpLst.SelectedIndexChanged
         ' A group change is ignored during Load and when neither point name has been entered.
-        If Not IsInit AndAlso (IsValid(OccNam.Text) Or IsValid(BakNam.Text)) Then
+        If Not IsInit AndAlso (GenStrings.IsValid(OccNam.Text) Or GenStrings.IsValid(BakNam.Text)) Then
             GenRep_Click(Nothing, Nothing)
         End If
     End Sub
@@ -408,15 +408,15 @@ Public Class PntInqStakeout
     End Sub
 
     Private Sub TbrBro_Click(sender As Object, e As EventArgs) Handles TbrBro.Click
-        SendToBrowser(WebWin)
+        SupExtWebBrowser.SendToBrowser(WebWin)
     End Sub
 
     Private Sub TbrCpy_Click(sender As Object, e As EventArgs) Handles TbrCpy.Click
-        SendToClipboard(WebWin)
+        SupExtWebBrowser.SendToClipboard(WebWin)
     End Sub
 
     Private Sub TbrExl_Click(sender As Object, e As EventArgs) Handles TbrExl.Click
-        SendToExcel(WebWin)
+        SupExtWebBrowser.SendToExcel(WebWin)
     End Sub
 
     Private Sub TbrSav_Click(sender As Object, e As EventArgs) Handles TbrSav.Click
@@ -424,11 +424,11 @@ Public Class PntInqStakeout
     End Sub
 
     Private Sub TbrMtx_Click(sender As Object, e As EventArgs) Handles TbrMtx.Click
-        SendToMtext(WebWin)
+        SupExtWebBrowser.SendToMtext(WebWin)
     End Sub
 
     Private Sub TbrWrd_Click(sender As Object, e As EventArgs) Handles TbrWrd.Click
-        SendToWord(WebWin)
+        SupExtWebBrowser.SendToWord(WebWin)
     End Sub
 
     Private Sub HtmBdr_CheckedChanged(sender As Object, e As EventArgs) Handles HtmBdr.CheckedChanged

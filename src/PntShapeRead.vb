@@ -26,7 +26,7 @@ Public Class PntShapeRead
         Dim ErrMsg As String = ""
 
         ' A blank class name keeps the current one.
-        If IsValid(ClsNam.Text) Then AppSupport.AppUdpCls = ClsNam.Text
+        If GenStrings.IsValid(ClsNam.Text) Then AppSupport.AppUdpCls = ClsNam.Text
 
         Dim PntLst As New List(Of SurveyPoint)
 
@@ -55,7 +55,7 @@ Public Class PntShapeRead
                     If EasFld.Text <> "<ShapeEast>" Then SrvPnt.Easting = CDbl(DatRow.Item(EasFld.Text))
                     If ElvFld.Text <> "<ShapeElev>" Then SrvPnt.Elevation = CDbl(DatRow.Item(ElvFld.Text))
 
-                    If IsValid(DesFld.Text) Then SrvPnt.RawDescription = DatRow.Item(DesFld.Text)
+                    If GenStrings.IsValid(DesFld.Text) Then SrvPnt.RawDescription = DatRow.Item(DesFld.Text)
 
                     ExtRow = New Dictionary(Of String, String)
 
@@ -109,7 +109,7 @@ Public Class PntShapeRead
 
         End If
 
-        If IsValid(ErrMsg) Then
+        If GenStrings.IsValid(ErrMsg) Then
 
             MsgBox(ErrMsg, MsgBoxStyle.Exclamation, Text)
 

@@ -217,7 +217,7 @@ Public Class PntShapeWrite
 
 				Dim WktStr As String = Project.WktInfo(Project.DwgCodeGet())
 				' A .prj file is written only when the drawing's coordinate code yields valid WKT.
-				If IsValid(WktStr) Then
+				If GenStrings.IsValid(WktStr) Then
 					File.WriteAllText(System.IO.Path.ChangeExtension(ShpPth, ".prj"), WktStr)
 				End If
 
@@ -445,7 +445,7 @@ Public Class PntShapeWrite
 	End Sub
 
 	Private Sub TbrPrt_Click(sender As System.Object, e As System.EventArgs) Handles TbrBro.Click
-		SendToBrowser(FldGrd)
+		SupExtDataGrid.SendToBrowser(FldGrd)
 	End Sub
 
 	Private Sub TbrTbl_Click(sender As Object, e As System.EventArgs) Handles TbrTbl.Click

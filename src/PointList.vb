@@ -23,7 +23,7 @@ Public Module PointList
                         ' Keys match regardless of case.
                         If KeyPar.Key.ToUpper = FldStr.ToUpper Then
                             Dim FldVal As String = KeyPar.Value
-                            If IsValid(FldVal) Then
+                            If GenStrings.IsValid(FldVal) Then
                                 NumRcd += 1
                                 If IsNumeric(FldVal) Then
                                     If FldVal.Contains(".") Then IsDbl = True
@@ -88,7 +88,7 @@ Public Module PointList
             If SvyPnt.Extended IsNot Nothing Then
                 For Each KeyPar As KeyValuePair(Of String, String) In SvyPnt.Extended
                     Dim AddFld As String = KeyPar.Key
-                    CheckAdd(FieldList, AddFld)
+                    GenStrings.CheckAdd(FieldList, AddFld)
                 Next
             End If
         Next
@@ -161,7 +161,7 @@ Public Module PointList
         LowNumber = Integer.MaxValue
         For Each SvyPnt In PntLst
             If IsNumeric(SvyPnt.Point) Then
-                LowNumber = Math.Min(LowNumber, ToInteger(SvyPnt.Point))
+                LowNumber = Math.Min(LowNumber, GenStrings.ToInteger(SvyPnt.Point))
             End If
         Next
         If LowNumber < Integer.MaxValue Then
@@ -175,7 +175,7 @@ Public Module PointList
         HighNumber = Integer.MinValue
         For Each SvyPnt In PntLst
             If IsNumeric(SvyPnt.Point) Then
-                HighNumber = Math.Max(HighNumber, ToInteger(SvyPnt.Point))
+                HighNumber = Math.Max(HighNumber, GenStrings.ToInteger(SvyPnt.Point))
             End If
         Next
         If HighNumber > Integer.MinValue Then
@@ -201,7 +201,7 @@ Public Module PointList
         ' text. Equal names never return 0, so their relative order is not fixed.
         If IsNumeric(PntOne.Point) _
         AndAlso IsNumeric(PntTwo.Point) Then
-            If ToInteger(PntOne.Point) < ToInteger(PntTwo.Point) Then
+            If GenStrings.ToInteger(PntOne.Point) < GenStrings.ToInteger(PntTwo.Point) Then
                 Return -1
             Else
                 Return 1

@@ -121,7 +121,7 @@ Public Module Points
               If Not ExiLst.ContainsKey(PntNamVal) Then
                 ExiLst.Add(PntNamVal, MdlOid)
                 If IsNumeric(PntNamVal) Then
-                  NxtNam = Math.Max(NxtNam, ToInteger(PntNamVal))
+                  NxtNam = Math.Max(NxtNam, GenStrings.ToInteger(PntNamVal))
                 End If
               Else
                 Call EchoString(ActEdt(), "DS> Point Number [" & PntNamVal & "] Appears Duplicated !!!", True)
@@ -174,7 +174,7 @@ Public Module Points
             Next AttDfn
           End If
           '
-          If SvyPnt.Extended IsNot Nothing Then Call SetExtended(PntBlkRef, SvyPnt.Extended, "DSMW_XDATA")
+          If SvyPnt.Extended IsNot Nothing Then Call SupExtEntity.SetExtended(PntBlkRef, SvyPnt.Extended, "DSMW_XDATA")
           ' Each new point is tagged "FU1" under DSMW_UPDATE. Moved existing points keep whatever
           ' tag they already had.
           Using RbfView As New ResultBuffer
@@ -831,7 +831,7 @@ Public Module Points
                       Dim AttRef As AttributeReference = AttOid.GetObject(OpenMode.ForRead)
                       If PntAttNam.Contains(AttRef.Tag) Then
                         If IsNumeric(AttRef.TextString) Then
-                          If GenInteger.Between(ToInteger(AttRef.TextString), NumOptBeg.Value, NumOptEnd.Value) Then
+                          If GenInteger.Between(GenStrings.ToInteger(AttRef.TextString), NumOptBeg.Value, NumOptEnd.Value) Then
                             RetLst.Add(Block2Survey(PntBlk)) : Exit For
                           End If
                         End If
@@ -949,7 +949,7 @@ Public Module Points
         AttRef.TextString = SvyPnt.RawDescription
       End If
     Next AttOid
-    If SvyPnt.Extended IsNot Nothing AndAlso SvyPnt.Extended.Count > 0 Then SetExtended(PntBlkRef, SvyPnt.Extended, "DSMW_XDATA")
+    If SvyPnt.Extended IsNot Nothing AndAlso SvyPnt.Extended.Count > 0 Then SupExtEntity.SetExtended(PntBlkRef, SvyPnt.Extended, "DSMW_XDATA")
     Call SupExtEntity.Update(PntBlkRef)
   End Sub
 
@@ -1589,7 +1589,7 @@ Public Module Points
       If GenStrings.IsValid(OldVal) Then
         ' Both are Numeric 
         If IsNumeric(OldVal) AndAlso IsNumeric(Val) Then
-          If ToInteger(Val) = ToInteger(OldVal) + 1 Then
+          If GenStrings.ToInteger(Val) = GenStrings.ToInteger(OldVal) + 1 Then
             Rng = True
           Else
             If Rng Then RetStr &= "-" & OldVal
@@ -1704,7 +1704,7 @@ Public Module Points
         End Using
       Next AttOid
       ' Extended Data 
-      RetPnt.Extended = GetExtended(CType(BlkRef, Entity), "DSMW_XDATA")
+      RetPnt.Extended = SupExtEntity.GetExtended(CType(BlkRef, Entity), "DSMW_XDATA")
       ' Validate 
       RetPnt.IsValid = RetPnt.Point.Length > 0
     End If
@@ -1737,7 +1737,7 @@ Public Module Points
     ' 1, never 0.
     Dim RetVal As Integer
     If IsNumeric(PntOne.Point) AndAlso IsNumeric(PntTwo.Point) Then
-      RetVal = If(ToInteger(PntOne.Point) < ToInteger(PntTwo.Point), -1, 1)
+      RetVal = If(GenStrings.ToInteger(PntOne.Point) < GenStrings.ToInteger(PntTwo.Point), -1, 1)
     Else
       RetVal = If(PntOne.Point < PntTwo.Point, -1, 1)
     End If

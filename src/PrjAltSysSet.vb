@@ -16,7 +16,7 @@ Public Class PrjAltSysSet
     AppSupport.AppAltSys = SysNam.Text
     AppSupport.AppAltSph = SphTpl.Text
     AppSupport.AppAltPln = PlnTpl.Text
-    AppSupport.AppAltDec = Convert.ToInt32(DecFld.Value)
+    AppSupport.AppAltDec = System.Convert.ToInt32(DecFld.Value)
 
     Close()
   End Sub

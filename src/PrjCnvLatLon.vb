@@ -44,7 +44,7 @@ Public Class PrjCnvLatLon
       Me.Cursor = Cursors.Default
       DoEvents()
       ' The form closes only when no error was set; otherwise it stays open with its results.
-      If IsValid(ErrMsg) Then
+      If GenStrings.IsValid(ErrMsg) Then
         MsgBox(ErrMsg, vbExclamation, Me.Text)
       Else
         Me.Close()
@@ -92,7 +92,7 @@ Public Class PrjCnvLatLon
     UseDMS.Checked = CType(RegGetValue("MapWorks", "PrjGenCfg", "UseDms", False), Boolean)
     ' Saved systems are restored only when both are present. The Validated handlers are called to
     ' fill the description labels.
-    If IsValid(SrcSys) And IsValid(TarSys) Then
+    If GenStrings.IsValid(SrcSys) And GenStrings.IsValid(TarSys) Then
       SrcTxt.Text = SrcSys : SrcTxt_Validated(Nothing, Nothing)
       TarTxt.Text = TarSys : TarTxt_Validated(Nothing, Nothing)
     End If
@@ -245,7 +245,7 @@ Public Class PrjCnvLatLon
   End Sub
 
   Private Sub SrcTxt_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles SrcTxt.Validated
-    If IsValid(SrcTxt.Text) Then
+    If GenStrings.IsValid(SrcTxt.Text) Then
       ' A numeric entry is taken as an EPSG code and replaced by its alias.
       If IsNumeric(SrcTxt.Text) Then SrcTxt.Text = Project.FindAliasFromEpsg(CInt(SrcTxt.Text))
       Dim SrcInf As Project.PrjDatRec = Project.SystemDetails(SrcTxt.Text)
@@ -265,7 +265,7 @@ Public Class PrjCnvLatLon
   End Sub
 
   Private Sub TarTxt_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TarTxt.Validated
-    If IsValid(TarTxt.Text) Then
+    If GenStrings.IsValid(TarTxt.Text) Then
       If IsNumeric(TarTxt.Text) Then TarTxt.Text = Project.FindAliasFromEpsg(CInt(TarTxt.Text))
       Dim TarInf As Project.PrjDatRec = Project.SystemDetails(TarTxt.Text)
       TarDes.Text = Project.DisplayDescription(TarInf)
@@ -281,7 +281,7 @@ Public Class PrjCnvLatLon
   End Sub
 
   Private Sub TbrPrt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrPrt.Click
-    SendToBrowser(ResGrd)
+    SupExtDataGrid.SendToBrowser(ResGrd)
   End Sub
 
   Private Sub TbrSav_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrSav.Click

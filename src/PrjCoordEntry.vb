@@ -67,7 +67,7 @@ Public Class PrjCoordEntry
     Private Sub EntOne_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EntOne.GotFocus
         
         ' Selecting all the text lets a new value overwrite the old one when the field is entered.
-        If IsValid(EntOne.Text) Then
+        If GenStrings.IsValid(EntOne.Text) Then
             EntOne.SelectionStart = 0
             EntOne.SelectionLength = Len(EntOne.Text)
         End If
@@ -76,7 +76,7 @@ Public Class PrjCoordEntry
 
     Private Sub EntTwo_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EntTwo.GotFocus
         
-        If IsValid(EntTwo.Text) Then
+        If GenStrings.IsValid(EntTwo.Text) Then
             EntTwo.SelectionStart = 0
             EntTwo.SelectionLength = Len(EntTwo.Text)
         End If
@@ -141,17 +141,17 @@ Public Class PrjCoordEntry
 
         ' A stored system may be a numeric EPSG code. It is turned into its alias before being
         ' shown.
-        If IsValid(ValSrc) Then If IsNumeric(ValSrc) Then ValSrc = Project.FindAliasFromEpsg(CInt(ValSrc))
-        If IsValid(ValTar) Then If IsNumeric(ValTar) Then ValTar = Project.FindAliasFromEpsg(CInt(ValTar))
+        If GenStrings.IsValid(ValSrc) Then If IsNumeric(ValSrc) Then ValSrc = Project.FindAliasFromEpsg(CInt(ValSrc))
+        If GenStrings.IsValid(ValTar) Then If IsNumeric(ValTar) Then ValTar = Project.FindAliasFromEpsg(CInt(ValTar))
         ' Source and target are restored only as a pair. If either is missing, both boxes stay
         ' empty.
-        If IsValid(ValSrc) And IsValid(ValTar) Then
+        If GenStrings.IsValid(ValSrc) And GenStrings.IsValid(ValTar) Then
             SrcTxt.Text = ValSrc
             Call SrcTxt_Validated(Nothing, Nothing)
             TarTxt.Text = ValTar
             Call TarTxt_Validated(Nothing, Nothing)
         End If
-        If IsValid(ValEnt) Then
+        If GenStrings.IsValid(ValEnt) Then
             
             ' A stored value outside 1 to 6 selects no button, but UseEnt keeps it, and ProcessRow
             ' then reports that no method is selected.
@@ -309,13 +309,13 @@ Public Class PrjCoordEntry
     
     Private Sub TbrCpy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrCpy.Click
         
-        SendToClipboard(ResGrd)
+        SupExtDataGrid.SendToClipboard(ResGrd)
         
     End Sub
 
     Private Sub TbrExl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrExl.Click
         
-        SendToExcel(ResGrd, False)
+        SupExtDataGrid.SendToExcel(ResGrd, False)
         
     End Sub
 
@@ -328,7 +328,7 @@ Public Class PrjCoordEntry
     
     Private Sub TbrPrt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrPrt.Click
         
-        SendToBrowser(ResGrd)
+        SupExtDataGrid.SendToBrowser(ResGrd)
         
     End Sub
 
@@ -346,7 +346,7 @@ Public Class PrjCoordEntry
 
     Private Sub TbrWrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrWrd.Click
         
-        SendToWord(ResGrd, False)
+        SupExtDataGrid.SendToWord(ResGrd, False)
         
     End Sub
     
@@ -383,7 +383,7 @@ Public Class PrjCoordEntry
         Dim Result As Point3d                                                                        ' Transformation Result
         Dim Valids As Boolean                                                                        ' Valid Entry
     
-        If IsValid(EntOne.Text) And IsValid(EntTwo.Text) Then
+        If GenStrings.IsValid(EntOne.Text) And GenStrings.IsValid(EntTwo.Text) Then
             Valids = True
             ' The entry method decides which field is which. Methods 1, 3 and 5 take northing or
             ' latitude first; 2, 4 and 6 take easting or longitude first. Methods 5 and 6 read

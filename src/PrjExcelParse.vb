@@ -20,7 +20,7 @@ Public Class PrjExcelParse
     '   Transform the point, then update both coordinates in the row
     '
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
-        If IsValid(RowBeg.Text) AndAlso IsValid(RowEnd.Text) Then
+        If GenStrings.IsValid(RowBeg.Text) AndAlso GenStrings.IsValid(RowEnd.Text) Then
             Dim xObj As Object
             Try
                 Dim ExlRow As New List(Of Object)
@@ -122,7 +122,7 @@ Public Class PrjExcelParse
         Next
 
         ' Both systems must be present, or neither is restored.
-        If IsValid(InpSysSrc) And IsValid(InpSysTar) Then
+        If GenStrings.IsValid(InpSysSrc) And GenStrings.IsValid(InpSysTar) Then
             SrcTxt.Text = InpSysSrc
             TarTxt.Text = InpSysTar
         End If

@@ -172,7 +172,7 @@ Public Class PrjFindSystem
             '
             Dim GeoPnt As Point3d = Project.TransformPoint(FirPnt, "LL84", FrpPnt)
             '
-            If (IsValid(GeoPnt)) Then
+            If (SupExtPoint3d.IsValid(GeoPnt)) Then
               '
               Dim AddObj As SurveyPoint = New SurveyPoint
               '
@@ -211,7 +211,7 @@ Public Class PrjFindSystem
   Private Sub TbrPrt_Click(ByVal sender As System.Object, _
           ByVal e As System.EventArgs) Handles TbrPrt.Click
     '
-    SendToBrowser(ResGrd)
+    SupExtDataGrid.SendToBrowser(ResGrd)
     '
   End Sub
   '

@@ -775,7 +775,7 @@ Public Class PrjGpsTrack
                                                 REM *** add to transaction
                                                 Trn.AddNewlyCreatedDBObject(DbAtr, True)
                                                 REM *** Update Fields
-                                                If DbAtr.HasFields Then FieldUpdate(DbAtr, DbBlkRef.ObjectId)
+                                                If DbAtr.HasFields Then SupExtAttributeRef.FieldUpdate(DbAtr, DbBlkRef.ObjectId)
                                             End Using
                                         End Using
                                     End If
@@ -937,7 +937,7 @@ Public Class PrjGpsTrack
                     DatDct.Add("DESC", TrkDes.Text)
 
                     REM *** Save Information
-                    SetExtended(SvrEnt, DatDct, "DSMW_XDATA")
+                    SupExtEntity.SetExtended(SvrEnt, DatDct, "DSMW_XDATA")
 
                     REM *** Commit Transaction
                     Trn.Commit()

@@ -106,7 +106,7 @@ Public Class ProObjects
         If ProPts.Count > 0 Then
             ' The right edge follows the X of the last profile point, rounded by the interval, so
             ' it only updates once profile points exist.
-            GrdRgt.Text = ProPts(ProPts.Count - 1).X.RoundBy(ToInteger(HorInt.Text)).ToString("0.00")
+            GrdRgt.Text = ProPts(ProPts.Count - 1).X.RoundBy(GenStrings.ToInteger(HorInt.Text)).ToString("0.00")
         End If
 
     End Sub

@@ -99,7 +99,7 @@ Public Class ProSample
         GrdLft.Text = "0.00"
         ' The grid always starts at station 0; its right edge comes from the longest sampled
         ' station.
-        GrdRgt.Text = RoundBy(MaxSta, 0.0 + ToInteger(HorInt.Text)).ToString("0.00")
+        GrdRgt.Text = RoundBy(MaxSta, 0.0 + GenStrings.ToInteger(HorInt.Text)).ToString("0.00")
     End Sub
 
     ''' <summary>
@@ -168,7 +168,7 @@ Public Class ProSample
             Dim PthRes As PromptEntityResult = ActEdt.GetEntity(PthOpt)
             If PthRes.Status = PromptStatus.OK Then
                 Using ActTrn As Transaction = ActDbs.TransactionManager.StartTransaction
-                    Dim PntLst As List(Of Point3d) = Points(CType(PthRes.ObjectId.GetObject(OpenMode.ForRead), Curve), -1.0)
+                    Dim PntLst As List(Of Point3d) = SupExtEntity.Points(CType(PthRes.ObjectId.GetObject(OpenMode.ForRead), Curve), -1.0)
                     PolyPathSample(PntLst)
                     ActTrn.Commit()
                 End Using
@@ -231,8 +231,8 @@ Public Class ProSample
     Private Sub VerInt_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VerInt.Validated
         ' Top passes the interval as positive and bottom as negative, so the two edges are rounded
         ' with opposite signs.
-        GrdTop.Text = RoundBy(ToDouble(ElvMax.Text), 0.0 + ToInteger(VerInt.Text)).ToString("0.00")
-        GrdBot.Text = RoundBy(ToDouble(ElvMin.Text), 0.0 - ToInteger(VerInt.Text)).ToString("0.00")
+        GrdTop.Text = RoundBy(ToDouble(ElvMax.Text), 0.0 + GenStrings.ToInteger(VerInt.Text)).ToString("0.00")
+        GrdBot.Text = RoundBy(ToDouble(ElvMin.Text), 0.0 - GenStrings.ToInteger(VerInt.Text)).ToString("0.00")
     End Sub
 
     ''' <summary>
@@ -254,7 +254,7 @@ Public Class ProSample
         ' ignored.
         Dim ResPoly As New Polyline(PntLst.Count)
         For Indx = 0 To PntLst.Count - 1
-            ResPoly.AddVertexAt(Indx, To2D(PntLst(Indx)), 0, 0, 0)
+            ResPoly.AddVertexAt(Indx, SupExtPoint3d.To2D(PntLst(Indx)), 0, 0, 0)
         Next
 
         SrvInt.Add(0.0#)

@@ -157,7 +157,7 @@ Public Class SecGenerate
                                                           SecInf.MaxElv})
                             '
                             SecGrd.Item(0, SecGrd.RowCount - 1).Tag = SecOid
-                            Call CheckAdd(StaLst, LstSta)
+                            Call GenDouble.CheckAdd(StaLst, LstSta)
                             Call ProgressBump(ActEdt)
                         Next
                         Call ProgressStop(ActEdt)
@@ -239,16 +239,16 @@ Public Class SecGenerate
 
     Private Sub TbrCpy_Click(sender As Object, e As EventArgs) Handles TbrCpy.Click
         Dim DatGrd As DataGridView = SecGrd
-        Call Copy(DatGrd)
+        Call GenDataGrid.Copy(DatGrd)
         SecGrd = DatGrd
     End Sub
 
     Private Sub TbrExl_Click(sender As Object, e As EventArgs) Handles TbrExl.Click
-        Call SendToExcel(SecGrd, False)
+        Call SupExtDataGrid.SendToExcel(SecGrd, False)
     End Sub
 
     Private Sub TbrPrt_Click(sender As Object, e As EventArgs) Handles TbrPrt.Click
-        Call SendToBrowser(SecGrd)
+        Call SupExtDataGrid.SendToBrowser(SecGrd)
     End Sub
 
     Private Sub TbrSav_Click(sender As Object, e As EventArgs) Handles TbrSav.Click
@@ -260,7 +260,7 @@ Public Class SecGenerate
     End Sub
 
     Private Sub TbrWrd_Click(sender As Object, e As EventArgs) Handles TbrWrd.Click
-        Call SendToWord(SecGrd, False)
+        Call SupExtDataGrid.SendToWord(SecGrd, False)
     End Sub
 
     ''' <summary>

@@ -61,7 +61,7 @@ Public Class SecInsert
                     Dim tmpIns As New Point3d(norX, norY, 0)
 
                     Dim tmpBrc As BlockTableRecord = tmpTrx.GetObject(tmpBlk.Item(tmpId), OpenMode.ForRead)
-                    Dim tmpAoE As Extents3d = Extents(tmpBrc)
+                    Dim tmpAoE As Extents3d = SupExtBlockRec.Extents(tmpBrc)
 
                     Using tmpBrf As BlockReference = New BlockReference(tmpIns, tmpBlk.Item(tmpId))
                         tmpBrf.SetDatabaseDefaults()

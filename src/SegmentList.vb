@@ -114,7 +114,7 @@ Public Module SegmentList
             Dim Val As List(Of Point3d) = OneBnd.Value
 
             'Get polyline extents.
-            Dim OneExt = Extents(Val)
+            Dim OneExt = SupExtPoint3d.Extents(Val)
 
             For i = 0 To SegLst.Count - 1
 
@@ -129,7 +129,7 @@ Public Module SegmentList
                     If Not SupExtPoint3d.PntCoincident(Val, OneSegLn.BegPnt, OneSegLn.EndPnt, 0.01) Then
 
                         'One clean up extents.
-                        Dim OneOutExt = Extents(Val)
+                        Dim OneOutExt = SupExtPoint3d.Extents(Val)
 
                         'If not inside a polygon, exclude.
                         Dim BegPntInPoly As Boolean = SupExtMath.PntInPoly(OneSegLn.BegPnt, OneExt, Val, True)
@@ -450,7 +450,7 @@ Public Module SegmentList
         For i = 0 To SegLst.Count - 1
             ' Each vertex is the begin point of one segment and takes that segment's bulge. The
             ' last segment's end point is not added.
-            Returns.AddVertexAt(i, To2D(SegLst(i).BegPnt), SegLst(i).BulFac, 0, 0)
+            Returns.AddVertexAt(i, SupExtPoint3d.To2D(SegLst(i).BegPnt), SegLst(i).BulFac, 0, 0)
         Next
 
         Return Returns

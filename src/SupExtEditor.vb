@@ -516,7 +516,7 @@ Public Module SupExtEditor
         Dim AcdPlL As New Polyline
         AcdPlL.ColorIndex = 7
         For CurCtr As Integer = 0 To BrbLst.Count - 1
-            AcdPlL.AddVertexAt(CurCtr, To2D(BrbLst(CurCtr)), 0, 0, 0)
+            AcdPlL.AddVertexAt(CurCtr, SupExtPoint3d.To2D(BrbLst(CurCtr)), 0, 0, 0)
         Next
         AcdPlL.Closed = True
         DrawAdd(ActEdt, AcdPlL)
@@ -693,11 +693,11 @@ Public Module SupExtEditor
         ' arc end, joining arc and head. Polyline(3) only sets a starting capacity; five vertices
         ' are added.
         Dim AcdPLn As New Polyline(3)
-        AcdPLn.AddVertexAt(0, To2D(AcdArc.StartPoint), 0, 0, 0)
-        AcdPLn.AddVertexAt(1, To2D(ArwLst(2)), 0, 0, 0)
-        AcdPLn.AddVertexAt(2, To2D(ArwLst(0)), 0, 0, 0)
-        AcdPLn.AddVertexAt(3, To2D(ArwLst(1)), 0, 0, 0)
-        AcdPLn.AddVertexAt(4, To2D(AcdArc.EndPoint), 0, 0, 0)
+        AcdPLn.AddVertexAt(0, SupExtPoint3d.To2D(AcdArc.StartPoint), 0, 0, 0)
+        AcdPLn.AddVertexAt(1, SupExtPoint3d.To2D(ArwLst(2)), 0, 0, 0)
+        AcdPLn.AddVertexAt(2, SupExtPoint3d.To2D(ArwLst(0)), 0, 0, 0)
+        AcdPLn.AddVertexAt(3, SupExtPoint3d.To2D(ArwLst(1)), 0, 0, 0)
+        AcdPLn.AddVertexAt(4, SupExtPoint3d.To2D(AcdArc.EndPoint), 0, 0, 0)
         AcdPLn.ColorIndex = 7
         DrawAdd(ActEdt, AcdPLn)
 
@@ -720,9 +720,9 @@ Public Module SupExtEditor
         Dim AcdPlL As New Polyline(4)
         ' Every vertex goes in at index 0, so the final order is the reverse of the listing; the
         ' closed outline is the same rectangle.
-        AcdPlL.AddVertexAt(0, To2D(CorOne), 0, 0, 0)
+        AcdPlL.AddVertexAt(0, SupExtPoint3d.To2D(CorOne), 0, 0, 0)
         AcdPlL.AddVertexAt(0, New Point2d(CorOne.X, CorTwo.Y), 0, 0, 0)
-        AcdPlL.AddVertexAt(0, To2D(CorTwo), 0, 0, 0)
+        AcdPlL.AddVertexAt(0, SupExtPoint3d.To2D(CorTwo), 0, 0, 0)
         AcdPlL.AddVertexAt(0, New Point2d(CorTwo.X, CorOne.Y), 0, 0, 0)
         AcdPlL.ColorIndex = DrwCol
         AcdPlL.Closed = True
@@ -770,7 +770,7 @@ Public Module SupExtEditor
         Dim AcdPlL As New Polyline
         AcdPlL.ColorIndex = 7
         For CurCtr As Integer = 0 To BrbLst.Count - 1
-            AcdPlL.AddVertexAt(CurCtr, To2D(BrbLst(CurCtr)), 0, 0, 0)
+            AcdPlL.AddVertexAt(CurCtr, SupExtPoint3d.To2D(BrbLst(CurCtr)), 0, 0, 0)
         Next
         AcdPlL.Closed = True
         DrawAdd(ActEdt, AcdPlL)
@@ -833,7 +833,7 @@ Public Module SupExtEditor
         Dim AcdPlL As New Polyline
         AcdPlL.ColorIndex = 7
         For CurCtr As Integer = 0 To BrbLst.Count - 1
-            AcdPlL.AddVertexAt(CurCtr, To2D(BrbLst(CurCtr)), 0, 0, 0)
+            AcdPlL.AddVertexAt(CurCtr, SupExtPoint3d.To2D(BrbLst(CurCtr)), 0, 0, 0)
         Next
         AcdPlL.Closed = True
         DrawAdd(ActEdt, AcdPlL)
@@ -1558,7 +1558,7 @@ Public Module SupExtEditor
 
         ' With a start folder, the search runs through all subfolders and returns the first file
         ' GetFiles lists. Otherwise only the top level of each folder is checked.
-        If IsValid(BegFol) Then
+        If GenStrings.IsValid(BegFol) Then
 
             If IO.Directory.Exists(BegFol) Then
                 DwgAry = IO.Directory.GetFiles(BegFol, BasNam & ".dwg", IO.SearchOption.AllDirectories)
@@ -1828,7 +1828,7 @@ Public Module SupExtEditor
         Dim RetPnt As New Point3d
         Dim HasErr As Boolean = False
 
-        If Not IsValid(SnpStr) Then
+        If Not GenStrings.IsValid(SnpStr) Then
 
             ' With no modes given, the running snaps in OSMODE become a comma-separated mode list
             ' in the fixed order below; OSMODE 3 gives "_END,_MID". Bits not listed, such as 1024,
@@ -1851,25 +1851,25 @@ Public Module SupExtEditor
             '8192   Parallel
 
             'OSMODE Sum Settings to Final Precedence String
-            If (CurOsm And 1).Equals(1) Then SnpStr &= IIf(IsValid(SnpStr), ",", "") & "_END"
-            If (CurOsm And 2).Equals(2) Then SnpStr &= IIf(IsValid(SnpStr), ",", "") & "_MID"
-            If (CurOsm And 4).Equals(4) Then SnpStr &= IIf(IsValid(SnpStr), ",", "") & "_CEN"
-            If (CurOsm And 8).Equals(8) Then SnpStr &= IIf(IsValid(SnpStr), ",", "") & "_NOD"
-            If (CurOsm And 16).Equals(16) Then SnpStr &= IIf(IsValid(SnpStr), ",", "") & "_QUA"
-            If (CurOsm And 32).Equals(32) Then SnpStr &= IIf(IsValid(SnpStr), ",", "") & "_INT"
-            If (CurOsm And 64).Equals(64) Then SnpStr &= IIf(IsValid(SnpStr), ",", "") & "_INS"
-            If (CurOsm And 128).Equals(128) Then SnpStr &= IIf(IsValid(SnpStr), ",", "") & "_PER"
-            If (CurOsm And 256).Equals(256) Then SnpStr &= IIf(IsValid(SnpStr), ",", "") & "_TAN"
-            If (CurOsm And 512).Equals(512) Then SnpStr &= IIf(IsValid(SnpStr), ",", "") & "_NEA"
-            If (CurOsm And 2048).Equals(2048) Then SnpStr &= IIf(IsValid(SnpStr), ",", "") & "_APP"
-            If (CurOsm And 4096).Equals(4096) Then SnpStr &= IIf(IsValid(SnpStr), ",", "") & "_EXT"
-            If (CurOsm And 8192).Equals(8192) Then SnpStr &= IIf(IsValid(SnpStr), ",", "") & "_PAR"
+            If (CurOsm And 1).Equals(1) Then SnpStr &= IIf(GenStrings.IsValid(SnpStr), ",", "") & "_END"
+            If (CurOsm And 2).Equals(2) Then SnpStr &= IIf(GenStrings.IsValid(SnpStr), ",", "") & "_MID"
+            If (CurOsm And 4).Equals(4) Then SnpStr &= IIf(GenStrings.IsValid(SnpStr), ",", "") & "_CEN"
+            If (CurOsm And 8).Equals(8) Then SnpStr &= IIf(GenStrings.IsValid(SnpStr), ",", "") & "_NOD"
+            If (CurOsm And 16).Equals(16) Then SnpStr &= IIf(GenStrings.IsValid(SnpStr), ",", "") & "_QUA"
+            If (CurOsm And 32).Equals(32) Then SnpStr &= IIf(GenStrings.IsValid(SnpStr), ",", "") & "_INT"
+            If (CurOsm And 64).Equals(64) Then SnpStr &= IIf(GenStrings.IsValid(SnpStr), ",", "") & "_INS"
+            If (CurOsm And 128).Equals(128) Then SnpStr &= IIf(GenStrings.IsValid(SnpStr), ",", "") & "_PER"
+            If (CurOsm And 256).Equals(256) Then SnpStr &= IIf(GenStrings.IsValid(SnpStr), ",", "") & "_TAN"
+            If (CurOsm And 512).Equals(512) Then SnpStr &= IIf(GenStrings.IsValid(SnpStr), ",", "") & "_NEA"
+            If (CurOsm And 2048).Equals(2048) Then SnpStr &= IIf(GenStrings.IsValid(SnpStr), ",", "") & "_APP"
+            If (CurOsm And 4096).Equals(4096) Then SnpStr &= IIf(GenStrings.IsValid(SnpStr), ",", "") & "_EXT"
+            If (CurOsm And 8192).Equals(8192) Then SnpStr &= IIf(GenStrings.IsValid(SnpStr), ",", "") & "_PAR"
 
         End If
 
         ' Snap failures arrive either as SEHException from native code or as a Teigha exception.
         ' Both are caught and only reported, never rethrown.
-        If IsValid(SnpStr) Then
+        If GenStrings.IsValid(SnpStr) Then
             Try
                 RetPnt = CurEdt.Snap(SnpStr, BegPnt)
             Catch ex As System.Runtime.InteropServices.SEHException
@@ -1947,7 +1947,7 @@ Public Module SupExtEditor
     ''' <param name="UsePnt">Point3d of the X and Y snap spacing</param>
     Public Sub SetSnapUnit(ByVal CurEdt As Editor, ByVal UsePnt As Point3d)
 
-        Application.SetSystemVariable("SNAPUNIT", To2D(UsePnt))
+        Application.SetSystemVariable("SNAPUNIT", SupExtPoint3d.To2D(UsePnt))
 
     End Sub
 
@@ -2114,7 +2114,7 @@ Public Module SupExtEditor
     ''' </summary>
     Private Function HelpFile() As String
         Dim RetStr As String = ""
-        If IsValid(HlpFil) Then
+        If GenStrings.IsValid(HlpFil) Then
             RetStr = My.Application.Info.DirectoryPath & "\" & HlpFil & ".chm"
         Else
             If Not My.Application.Info.DirectoryPath.Contains(".bundle") Then
@@ -2258,7 +2258,7 @@ Public Module SupExtEditor
                             'Add the attributes first
                             For Each CurAid As ObjectId In CurBlk.AttributeCollection
                                 Dim CurAtt As AttributeReference = CurAid.GetObject(OpenMode.ForRead)
-                                If IsValid(CurAtt.TextString) Then
+                                If GenStrings.IsValid(CurAtt.TextString) Then
                                     Dim PrcPnt As New SupExtEditor.PntLabType With {
                                         .LabOid = CurAtt.ObjectId,
                                         .PntLoc = CurAtt.Position,
@@ -2279,7 +2279,7 @@ Public Module SupExtEditor
                         'Never seems to return a TextString type object
                         If CurOid2.IsValid Then
                             Dim CurTxt As MText = CurOid2.GetObject(OpenMode.ForRead)
-                            If IsValid(CurTxt.Text) Then
+                            If GenStrings.IsValid(CurTxt.Text) Then
                                 Dim PrcPnt As New SupExtEditor.PntLabType With {
                                     .LabOid = CurTxt.ObjectId,
                                     .PntLoc = CurLed.StartPoint,
@@ -2295,7 +2295,7 @@ Public Module SupExtEditor
                         If CurMld.GetLeaderIndexes(0) > 0 AndAlso
                             CurMld.ContentType = ContentType.MTextContent Then
                             Using NewMtx As MText = CurMld.MText
-                                If IsValid(NewMtx.Text) Then
+                                If GenStrings.IsValid(NewMtx.Text) Then
                                     ' Multi-line MLeader text is joined with spaces. LabOid is the
                                     ' MLeader itself, not a text object.
                                     Dim PrcPnt As New PntLabType With {
@@ -2316,7 +2316,7 @@ Public Module SupExtEditor
                     Case TypeOf CurEnt Is MText 'NewMtx.TextStyleId
 
                         Dim CurTxt As MText = CurEnt
-                        If IsValid(CurTxt.Text) Then
+                        If GenStrings.IsValid(CurTxt.Text) Then
                             Dim PrcPnt As New PntLabType With {
                                     .LabOid = CurTxt.ObjectId,
                                     .PntLoc = SupExtExtents3d.Center(CurTxt.GeometricExtents),
@@ -2330,7 +2330,7 @@ Public Module SupExtEditor
                         Dim CurDbt As DBText = CurEnt
                         ' DBText is trimmed before the check and when stored, so text made only of
                         ' spaces is dropped.
-                        If IsValid(CurDbt.TextString.Trim) Then
+                        If GenStrings.IsValid(CurDbt.TextString.Trim) Then
                             Dim PrcPnt As New PntLabType With {
                             .LabOid = CurDbt.ObjectId,
                             .PntLoc = SupExtExtents3d.Center(CurDbt.GeometricExtents),
@@ -2605,7 +2605,7 @@ Public Module SupExtEditor
                 ComTxt = SupExtPoint3d.ToStringXY(PrcPnt, "") & vbCr
             End If
 
-            If IsValid(ComTxt) Then
+            If GenStrings.IsValid(ComTxt) Then
                 SendCommand(ActEdt, ComTxt, False, True, True)
                 RetStat = True
             End If
@@ -3161,9 +3161,9 @@ Public Module SupExtEditor
         MovExt = ScaledBy(MovExt, 1 + PadPer)
 
         Dim NewVpr As New ViewTableRecord
-        NewVpr.CenterPoint = To2D(SupExtExtents3d.Center(MovExt))
-        NewVpr.Height = Height(MovExt)
-        NewVpr.Width = Width(MovExt)
+        NewVpr.CenterPoint = SupExtPoint3d.To2D(SupExtExtents3d.Center(MovExt))
+        NewVpr.Height = SupExtExtents3d.Height(MovExt)
+        NewVpr.Width = SupExtExtents3d.Width(MovExt)
         ActEdt.SetCurrentView(NewVpr)
 
     End Sub

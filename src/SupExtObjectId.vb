@@ -43,7 +43,7 @@ Public Module SupExtObjectId
   End Function
   
   Public Function ToInteger(ByVal PrcOid As ObjectId) As Integer
-    Return Convert.ToInt32(PrcOid)
+    Return System.Convert.ToInt32(PrcOid)
   End Function
   
   ''' <summary>

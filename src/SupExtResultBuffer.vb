@@ -5,7 +5,7 @@ Public Module SupExtResultBuffer
 
     Public Function GetObjectId(ByVal ResBuf As ResultBuffer, ByVal RecInd As Integer) As ObjectId
         ' The value is handle text in hex, so "1A3" gives 419. Text that is not hex throws.
-        Dim numVal As Int64 = Convert.ToInt64(ResBuf.AsArray()(RecInd).Value.ToString, 16)
+        Dim numVal As Int64 = System.Convert.ToInt64(ResBuf.AsArray()(RecInd).Value.ToString, 16)
         GetObjectId = SupExtDatabase.ActDbs.GetObjectId(False, New Handle(numVal), 0)
     End Function
 

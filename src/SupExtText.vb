@@ -93,7 +93,7 @@ Public Module SupExtText
   End Function
   Public Sub SetContents(ByVal MtxObj As Teigha.DatabaseServices.MText, ByVal ConStr As String)
     'Purpose : Set MTEXT contents
-    If IsValid(ConStr) = False Then Exit Sub
+    If GenStrings.IsValid(ConStr) = False Then Exit Sub
     'Check for RTF-Contents
     Dim ConRtf As Boolean = False
     ' Only the first five characters are checked, case-insensitive. Strings of five characters or
@@ -337,13 +337,13 @@ Public Module SupExtText
                                 Dim CncTxt As String = ""
                                 Dim CncRet As String = IIf(AddRet = True, vbCrLf, " ")
                                 For Each KvP As KeyValuePair(Of Double, String) In TxtDic
-                                    CncTxt &= IIf(IsValid(CncTxt), CncRet, "")
+                                    CncTxt &= IIf(GenStrings.IsValid(CncTxt), CncRet, "")
                                     CncTxt &= KvP.Value
                                 Next
                                 Array2Table.Item(ColIdx, RowIdx).Value = CncTxt
                                 ' The cell Tag holds the mean rotation in degrees of the texts
                                 ' placed in that cell.
-                                Array2Table.Item(ColIdx, RowIdx).Tag = Average(AngLst)
+                                Array2Table.Item(ColIdx, RowIdx).Tag = GenDouble.Average(AngLst)
                             End If
                         End If
                     Next
@@ -359,8 +359,8 @@ Public Module SupExtText
                     ' digits so that sorting the key strings gives top-to-bottom, then
                     ' left-to-right order. Example: Y 12.3 gives "0999999986.7" and X 5 gives
                     ' "1000000004.0", so the key is "0999999986.7-1000000004.0".
-                    Dim TxtYps As String = Subtract(999999999, TxtEnt.GeometricExtents.MinPoint.Y).ToString("0000000000.0")
-                    Dim TxtXps As String = Add(999999999, TxtEnt.GeometricExtents.MinPoint.X).ToString("0000000000.0")
+                    Dim TxtYps As String = GenDouble.Subtract(999999999, TxtEnt.GeometricExtents.MinPoint.Y).ToString("0000000000.0")
+                    Dim TxtXps As String = GenDouble.Add(999999999, TxtEnt.GeometricExtents.MinPoint.X).ToString("0000000000.0")
                     Dim TxtPos As String = TxtYps & "-" & TxtXps
                     Dim TxtStr As String = GetText(TxtEnt, False)
                     ' Two texts whose keys match after rounding to 0.1 make Add throw, because
@@ -421,12 +421,12 @@ Public Module SupExtText
 
             Next
             'Compute the cluster with non-overlapping texts
-            Dim ClrLen As Double = Average(HgtLst) * OfsScl
+            Dim ClrLen As Double = GenDouble.Average(HgtLst) * OfsScl
             Dim ClrStp As Boolean = False
             Dim ClrLst As List(Of ObjectId) = New List(Of ObjectId)(OidLst.ToArray)
             While ClrStp = False
-                Dim TxtLst As New List(Of ObjectId)(ToList(ClrLst(0)))
-                Dim QryLst As New List(Of ObjectId)(ToList(ClrLst(0)))
+                Dim TxtLst As New List(Of ObjectId)(SupExtObjectId.ToList(ClrLst(0)))
+                Dim QryLst As New List(Of ObjectId)(SupExtObjectId.ToList(ClrLst(0)))
                 Dim FndLst As New List(Of ObjectId)
                 Dim QryStp As Boolean = False
                 ' Flood fill: each pass tests the newly found texts and queues the ones they
@@ -457,8 +457,8 @@ Public Module SupExtText
                     'Add new quadrangles with intersect points
                     For Each AddOid As ObjectId In AddLst
                         If FndLst.Contains(AddOid) = False Then
-                            CheckAdd(TxtLst, AddOid)
-                            CheckAdd(QryLst, AddOid)
+                            SupExtObjectId.CheckAdd(TxtLst, AddOid)
+                            SupExtObjectId.CheckAdd(QryLst, AddOid)
                         End If
                     Next
                     'Remove

@@ -19,7 +19,7 @@ Public Module SupExtViews
         PorDimPnt = HalfWayTo(PntLst(0), PntLst(2))
 
         ' Settings UCS\Ziel\Dimensions\Twist
-        VueRec.CenterPoint = To2D(PorDimPnt)
+        VueRec.CenterPoint = SupExtPoint3d.To2D(PorDimPnt)
         VueRec.Height = Distance(PntLst(0), PntLst(1), False)
         VueRec.Width = Distance(PntLst(0), PntLst(3), False)
         ' Twisting by the direction of edge 0 to 3 lays that edge horizontal in the view.
@@ -37,7 +37,7 @@ Public Module SupExtViews
 
         ' Porters Dimensions to Target
         CenPntTmp = PorDimPnt.TransformBy(UcsToTgt)
-        VueRec.CenterPoint = To2D(CenPntTmp)
+        VueRec.CenterPoint = SupExtPoint3d.To2D(CenPntTmp)
 
     End Sub
 

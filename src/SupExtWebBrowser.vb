@@ -92,7 +92,7 @@ Public Module SupExtWebBrowser
             Dim HtmBld As New StringBuilder(100000)
 
             HtmBld.Append("<html><body>")
-            If IsValid(WrkTit) Then
+            If GenStrings.IsValid(WrkTit) Then
                 HtmBld.Append("<title>" & WrkTit & "</title>")
                 HtmBld.Append(FntTag & "<b>" & WrkTit & "</b>" & FntEnd & "<br><br>")
             End If
@@ -317,7 +317,7 @@ Public Module SupExtWebBrowser
 #Region "Methods"
 
     Public Sub SaveAsFile(ByVal WrkWeb As WIN_Windows.WebBrowser, ByVal FilNam As String)
-        If IsValid(WrkWeb.DocumentText) Then
+        If GenStrings.IsValid(WrkWeb.DocumentText) Then
             Dim OutStr As String = WrkWeb.DocumentText
             File.WriteAllText(FilNam, OutStr, Encoding.UTF8)
         Else
@@ -326,7 +326,7 @@ Public Module SupExtWebBrowser
     End Sub
 
     Public Sub SendToBrowser(ByVal WrkWeb As WIN_Windows.WebBrowser)
-        If IsValid(WrkWeb.DocumentText) Then
+        If GenStrings.IsValid(WrkWeb.DocumentText) Then
             Dim OutStr As String = WrkWeb.DocumentText.Replace("�", "&#176;")
             File.WriteAllText(HtmFil, OutStr, Encoding.UTF8)
             Process.Start(HtmFil)
@@ -336,7 +336,7 @@ Public Module SupExtWebBrowser
     End Sub
 
     Public Sub SendToClipboard(ByVal WrkWeb As WIN_Windows.WebBrowser)
-        If IsValid(WrkWeb.DocumentText) Then
+        If GenStrings.IsValid(WrkWeb.DocumentText) Then
             ' Selecting the whole document and copying puts it on the clipboard as formatted HTML;
             ' the selection is then cleared.
             WrkWeb.Document.ExecCommand("SelectAll", True, Nothing)
@@ -348,7 +348,7 @@ Public Module SupExtWebBrowser
     End Sub
 
     Public Sub SendToExcel(ByVal WrkWeb As WIN_Windows.WebBrowser)
-        If IsValid(WrkWeb.DocumentText) Then
+        If GenStrings.IsValid(WrkWeb.DocumentText) Then
             ExcelKillDead()
             ' Excel and Word both paste whatever the browser put on the clipboard, so the copy has
             ' to come first.
@@ -399,7 +399,7 @@ Public Module SupExtWebBrowser
     End Sub
 
     Public Sub SendToMtext(ByVal WrkWeb As WIN_Windows.WebBrowser)
-        If IsValid(WrkWeb.DocumentText) Then
+        If GenStrings.IsValid(WrkWeb.DocumentText) Then
             Dim OldFrm As Form = Nothing
             If WrkWeb.Parent IsNot Nothing Then
                 OldFrm = WrkWeb.FindForm
@@ -446,7 +446,7 @@ Public Module SupExtWebBrowser
     End Sub
 
     Public Sub SendToWord(ByVal WrkWeb As WIN_Windows.WebBrowser)
-        If IsValid(WrkWeb.DocumentText) Then
+        If GenStrings.IsValid(WrkWeb.DocumentText) Then
             SendToClipboard(WrkWeb)
             Dim WrdApp As Object = Nothing
             Try

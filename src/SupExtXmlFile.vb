@@ -11,7 +11,7 @@ Public Module SupExtXmlFile
 		Dim CrdLst As New List(Of Point3d)
 		Dim ChkLst As New List(Of String)(ChkNod.InnerText.Replace(" ",",").Split(","c))
 		Dim ChrVal As String = TryFetch(ChkNod.Attributes, "srsDimension", "2")
-		Dim SrsDim As Integer = ToInteger(ChrVal)
+		Dim SrsDim As Integer = GenStrings.ToInteger(ChrVal)
 		If SrsDim = 2 Then
 			' An odd trailing value is dropped, so "1 2 3" gives only (1,2,0).
 			For VtxIdx As Integer = 0 To ChkLst.Count - 2 Step 2

@@ -35,8 +35,8 @@ Public Class SurConvert
         ' nothing.
         Select Case TabCon.SelectedTab.Name
             Case "CnvSng"
-                If IsValid(SrcFil.Text) Then
-                    If IsValid(TarFil.Text) Then
+                If GenStrings.IsValid(SrcFil.Text) Then
+                    If GenStrings.IsValid(TarFil.Text) Then
                         Select Case SrcFmt
                             Case "GRD"
                                 'read the grid into memory

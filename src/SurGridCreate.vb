@@ -263,7 +263,7 @@ Public Class SurGridCreate
             e As System.EventArgs) Handles CelSiz.Validated
 
         ' The estimate needs extents, which only a drawing object selection sets.
-        If IsValid(MinPnt) = True AndAlso IsValid(MaxPnt) = True Then
+        If SupExtPoint3d.IsValid(MinPnt) = True AndAlso SupExtPoint3d.IsValid(MaxPnt) = True Then
             Dim CelSizDbl As Double = GenStrings.ToDouble(CelSiz.Text)
 
             If CelSizDbl > 0 Then

@@ -47,7 +47,7 @@ Public Class SurGridRecon
         Dim Num As Integer
         Dim Src As Point3d
 
-        If (IsValid(CelWid.Text) AndAlso IsValid(CelHgt.Text)) Then
+        If (GenStrings.IsValid(CelWid.Text) AndAlso GenStrings.IsValid(CelHgt.Text)) Then
             ' Valid
 
             If (WrkPts.Count > 0) Then
@@ -272,15 +272,15 @@ Public Class SurGridRecon
                     ' Cell size is seeded from a face's extents only while both fields are
                     ' invalid. After the first face fills them, later faces leave them alone.
                     If (Id.ObjectClass.DxfName = "3DFACE") AndAlso (IsInvalid(CelWid.Text) AndAlso IsInvalid(CelHgt.Text)) Then
-                        CelHgt.Text = Height(Ent.GeometricExtents).ToString("F8")
-                        CelWid.Text = Width(Ent.GeometricExtents).ToString("F8")
+                        CelHgt.Text = SupExtExtents3d.Height(Ent.GeometricExtents).ToString("F8")
+                        CelWid.Text = SupExtExtents3d.Width(Ent.GeometricExtents).ToString("F8")
                     End If
 
-                    Pts.AddRange(Points(Ent, -1.0))
+                    Pts.AddRange(SupExtEntity.Points(Ent, -1.0))
                 Next
 
                 ' Develop Extent Data ...
-                Call PurgeDups(Pts, False)
+                Call SupExtPoint3d.PurgeDups(Pts, False)
                 ' Zero elevations are dropped before extents are taken, so they neither widen the
                 ' grid nor set ElvMin.
                 If (IgnZer.Checked) Then Call PurgeZero(Pts)
@@ -290,7 +290,7 @@ Public Class SurGridRecon
                 WrkPts.AddRange(Pts.ToArray)
 
                 ' Set Extents ...
-                Enx = Extents(Pts)
+                Enx = SupExtPoint3d.Extents(Pts)
                 ' These extents drive the row and column counts and the header bounds.
                 MinPnt = Enx.MinPoint : MaxPnt = Enx.MaxPoint
 

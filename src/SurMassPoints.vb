@@ -723,7 +723,7 @@ Public Class SurMassPoints
                 End If
 
                 ' Requiring an interval above zero keeps FilterThrowout from dividing by zero.
-                If Me.IntApp.Checked AndAlso Convert.ToDouble(Me.IntVal.Value) > 0.0 Then
+                If Me.IntApp.Checked AndAlso System.Convert.ToDouble(Me.IntVal.Value) > 0.0 Then
                     FilterThrowout(WrkFil, Cnt)
                 End If
 
@@ -806,7 +806,7 @@ Public Class SurMassPoints
                         If OutFmt = "TIN" Then
                             TinSro.SaveFile(Me.ExtFil.Text, 0)
                         ElseIf OutFmt = "GRD" Then
-                            Dim GrdSro As New GridSurface(GenDateTime.DateTimeKey(Nothing), New Extents3d(TinSro.Extents.MinPoint, TinSro.Extents.MaxPoint), Convert.ToDouble(Me.GrdSiz.Value))
+                            Dim GrdSro As New GridSurface(GenDateTime.DateTimeKey(Nothing), New Extents3d(TinSro.Extents.MinPoint, TinSro.Extents.MaxPoint), System.Convert.ToDouble(Me.GrdSiz.Value))
                             GrdSro.PrjCod = Project.DwgCodeGet()
                             GrdSro.ApplyTriangulation(TinSro)
                             GrdSro.SaveFile(Me.ExtFil.Text, Me.FilOpt)
@@ -853,7 +853,7 @@ Public Class SurMassPoints
                         TinSro.ApplyBoundaries(BndLst)
                     End If
 
-                    Dim GrdSro As New GridSurface(GenDateTime.DateTimeKey(Nothing), New Extents3d(TinSro.Extents.MinPoint, TinSro.Extents.MaxPoint), Convert.ToDouble(Me.GrdSiz.Value))
+                    Dim GrdSro As New GridSurface(GenDateTime.DateTimeKey(Nothing), New Extents3d(TinSro.Extents.MinPoint, TinSro.Extents.MaxPoint), System.Convert.ToDouble(Me.GrdSiz.Value))
 
                     GrdSro.ApplyTriangulation(TinSro)
                     ' The grid goes through a temporary ASCII grid file, which Surfaces.ImportGrid
@@ -1395,7 +1395,7 @@ Public Class SurMassPoints
                     PntY = ColRdr.ReadDouble
                     PntZ = ColRdr.ReadDouble
 
-                    If GenDouble.Between(PntZ, Convert.ToDouble(Me.ElvMin.Value), Convert.ToDouble(Me.ElvMax.Value)) Then
+                    If GenDouble.Between(PntZ, System.Convert.ToDouble(Me.ElvMin.Value), System.Convert.ToDouble(Me.ElvMax.Value)) Then
                         GenBinary.WriteByte(ColWrt, ClaTyp, 1)
                         GenBinary.WriteDouble(ColWrt, PntX, 1)
                         GenBinary.WriteDouble(ColWrt, PntY, 1)
@@ -1433,10 +1433,10 @@ Public Class SurMassPoints
                     ' Invert. Index 0 (None) never reaches here. Only Z changes, and every point
                     ' is kept.
                     Select Case Me.FacOpt.SelectedIndex
-                        Case 1 : PntZ += Convert.ToDouble(Me.FacVal.Value)
-                        Case 2 : PntZ -= Convert.ToDouble(Me.FacVal.Value)
-                        Case 3 : PntZ *= Convert.ToDouble(Me.FacVal.Value)
-                        Case 4 : PntZ /= Convert.ToDouble(Me.FacVal.Value)
+                        Case 1 : PntZ += System.Convert.ToDouble(Me.FacVal.Value)
+                        Case 2 : PntZ -= System.Convert.ToDouble(Me.FacVal.Value)
+                        Case 3 : PntZ *= System.Convert.ToDouble(Me.FacVal.Value)
+                        Case 4 : PntZ /= System.Convert.ToDouble(Me.FacVal.Value)
                         Case 5 : PntZ = GenDouble.Inverted(PntZ)
                     End Select
 
@@ -1479,7 +1479,7 @@ Public Class SurMassPoints
                     PntY = ColRdr.ReadDouble
                     PntZ = ColRdr.ReadDouble
 
-                    If Math.Abs(PntZ - (Int(PntZ / Convert.ToDouble(Me.IntVal.Value)) * Convert.ToDouble(Me.IntVal.Value))) < Convert.ToDouble(Me.IntTol.Value) Then
+                    If Math.Abs(PntZ - (Int(PntZ / System.Convert.ToDouble(Me.IntVal.Value)) * System.Convert.ToDouble(Me.IntVal.Value))) < System.Convert.ToDouble(Me.IntTol.Value) Then
                         GenBinary.WriteByte(ColWrt, ClaTyp, 1)
                         GenBinary.WriteDouble(ColWrt, PntX, 1)
                         GenBinary.WriteDouble(ColWrt, PntY, 1)

@@ -52,7 +52,7 @@ Public Class SurPadDesign
                 Dim VprPnt As New List(Of Geometry.Point3d)
                 Using Trans1 As Transaction = ActDbs().TransactionManager.StartTransaction
                     Dim PadObj As Entity = Prs.ObjectId.GetObject(OpenMode.ForRead)
-                    If IsClosed(PadObj) Then
+                    If SupExtEntity.IsClosed(PadObj) Then
                         VprPnt = Vertex3dList.Points(GenFigures.GetData(PadObj))
                         Dim CurDbs As Database = ActDbs()
                         ' Ground faces go on a layer named after the surface. Finished faces use
@@ -104,9 +104,9 @@ Public Class SurPadDesign
                     End If
                     ' This runs even when the drag was cancelled and nothing was drawn. It reports
                     ' from the builder's current state.
-                    If CalVol.Checked And IsClosed(VprObj) Then
+                    If CalVol.Checked And SupExtPoint3d.IsClosed(VprObj) Then
                         Dim Msg As String = vbCrLf
-                        Dim Ext As Extents3d = Extents(VprObj)
+                        Dim Ext As Extents3d = SupExtPoint3d.Extents(VprObj)
                         Msg &= StrDup(30, "=") & vbCrLf
                         Msg &= "MinElv: " & Ext.MinPoint.Z.ToString("0.0") & vbCrLf
                         Msg &= "MaxElv: " & Ext.MaxPoint.Z.ToString("0.0")

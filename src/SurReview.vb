@@ -445,7 +445,7 @@ End Sub
 Private Sub TbrCpy_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TbrCpy.Click
 'TbrCpy_Click - Copy Data to Clipboard
 
-	SendToClipboard(ResGrd)
+	SupExtDataGrid.SendToClipboard(ResGrd)
 
 End Sub
 
@@ -460,7 +460,7 @@ Private Sub TbrPrt_Click(ByVal sender As Object, ByVal e As EventArgs) Handles T
 'TbrPrt_Click - Save Data to Browser
 
 	'Browse the Data
-	SendToBrowser(ResGrd)
+	SupExtDataGrid.SendToBrowser(ResGrd)
 
 End Sub
 
@@ -482,14 +482,14 @@ End Sub
 Private Sub TbrExl_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TbrExl.Click
 'TbrExl_Click - Save Data to Table Excel
 
-	SendToExcel(ResGrd, False)
+	SupExtDataGrid.SendToExcel(ResGrd, False)
 
 End Sub
 
 Private Sub TbrWrd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TbrWrd.Click
 'TbrWrd_Click - Save Data to Table Word
 
-	SendToWord(ResGrd, False)
+	SupExtDataGrid.SendToWord(ResGrd, False)
 
 End Sub
 

@@ -73,14 +73,14 @@ Public Class SurTinCreate
       Using ActDbs.TransactionManager.StartTransaction()
         For Each ID As ObjectID In OidLst
           Dim Ent As Entity = CType(ID.GetObject(OpenMode.ForRead), Entity)
-          PstLst.AddRange(Points(Ent, -1))
+          PstLst.AddRange(SupExtEntity.Points(Ent, -1))
           ProgressBump(ActEdt())
         Next
       End Using
       ProgressStop(ActEdt())
 
       ' Remove Duplicates
-      PurgeDups(PstLst, False)
+      SupExtPoint3d.PurgeDups(PstLst, False)
       ' Zero elevations are dropped here, at selection time. Changing IgnZer later has no effect
       ' until the objects are selected again.
       If IgnZer.Checked = True Then
@@ -94,7 +94,7 @@ Public Class SurTinCreate
       SrcRes.Text = "(" & PntLst.Count.ToString & ") Points Extracted"
 
       ' Update Variables
-      LenSpc = Extents(PstLst)
+      LenSpc = SupExtPoint3d.Extents(PstLst)
       MinPnt = LenSpc.MinPoint
       MaxPnt = LenSpc.MaxPoint
 

@@ -18,9 +18,9 @@ Public Class SurTinRecon
         '1) Validate Entry
         Dim ErrMsg As String = ""
         ' Only the field of the checked output mode is validated.
-        If OutSur.Checked And Not IsValid(SurNam.Text) Then
+        If OutSur.Checked And Not GenStrings.IsValid(SurNam.Text) Then
             ErrMsg = "No Surface Name Designated"
-        ElseIf OutFil.Checked And Not IsValid(ExtFil.Text) Then
+        ElseIf OutFil.Checked And Not GenStrings.IsValid(ExtFil.Text) Then
             ErrMsg = "No Output File Name Specified"
         End If
         ' Only a message set by one of the checks above stops the handler.
@@ -122,14 +122,14 @@ Public Class SurTinRecon
                         Pts2d = SupExtSolid2d.UniquePoints(Sod)
                     End If
                     ' Every face list is brought to one vertex order before its indices are taken.
-                    If Not Clockwise(Pts2d) Then Pts2d.Reverse()
+                    If Not SupExtPoint3d.Clockwise(Pts2d) Then Pts2d.Reverse()
 
                     Pt3d = New Point3d
                     Dim TriVtxs As New List(Of Point3d)
                     For Each Pt3d In Pts2d
                         ' Corners shared by neighbouring faces must be rounded identically so that
                         ' PurgeDups merges them and the search below finds them.
-                        Pt3d = Rounded(Pt3d, 6)
+                        Pt3d = SupExtPoint3d.Rounded(Pt3d, 6)
                         Call TinVtxLst.Add(Pt3d)
                         Call TriVtxs.Add(Pt3d)
                     Next
@@ -138,7 +138,7 @@ Public Class SurTinRecon
                 Trans.Commit()
             End Using
 
-            Call PurgeDups(TinVtxLst, False)  'Need to Purge Duplicates before making TinTriSets
+            Call SupExtPoint3d.PurgeDups(TinVtxLst, False)  'Need to Purge Duplicates before making TinTriSets
             Dim Cmp3D As Compare3dByXY = New Compare3dByXY
             For Each FacVxLst As List(Of Point3d) In FacVxs
                 Dim VtxIdLst As New List(Of Integer)
@@ -163,7 +163,7 @@ Public Class SurTinRecon
         DoEvents()
         ' A single triangle, or three or fewer vertices, is rejected.
         If TinVtxLst.Count > 3 AndAlso TinTriLst.Count > 1 Then
-            Dim Extnts As Extents3d = Extents(TinVtxLst)
+            Dim Extnts As Extents3d = SupExtPoint3d.Extents(TinVtxLst)
             '2) TinSupport.Header
             Dim Header As New OldHeader
             Header.HdrStr = ""
@@ -183,7 +183,7 @@ Public Class SurTinRecon
 
             Header.NumPts = TinVtxArr.Length
             Header.NumTri = TinTriArr.Length
-            If OutSur.Checked And IsValid(SurNam.Text) Then
+            If OutSur.Checked And GenStrings.IsValid(SurNam.Text) Then
                 Dim StrTim As Date = Now
                 ActEdt.EchoString("DS> Creating TinSurface (" & TinVtxLst.Count.ToString("N0") & ") Points ... ", False)
                 DoEvents()
@@ -201,7 +201,7 @@ Public Class SurTinRecon
                 End Using
                 File.Delete(PrvSur)
                 Call IntelliCAD.ApplicationServices.Core.Application.SetSystemVariable("USERS4", "Surfaces")
-            ElseIf OutFil.Checked And IsValid(ExtFil.Text) Then
+            ElseIf OutFil.Checked And GenStrings.IsValid(ExtFil.Text) Then
                 WriteTinFile(ExtFil.Text, TinOpt, Header, TinEdgArr, TinTriArr, TinVtxArr, Nothing)
             End If
 

@@ -38,11 +38,11 @@ Public Class SurTplDesign
     Private Sub Accept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Accept.Click
 
         'Check Suface Selected
-        If IsValid(SurNam.Text) = False Then
+        If GenStrings.IsValid(SurNam.Text) = False Then
             MsgBox("No Surface Selected", MsgBoxStyle.Exclamation, Me.Text)
 
             'Check Block Selected
-        ElseIf IsValid(BlkLst.Text) = False Then
+        ElseIf GenStrings.IsValid(BlkLst.Text) = False Then
             MsgBox("No Block Selected", MsgBoxStyle.Exclamation, Me.Text)
 
         Else
@@ -74,7 +74,7 @@ Public Class SurTplDesign
                             Dim mtx As MText = CType(ent, MText)
                             ' Two MText with the same text throw here, since Dictionary.Add
                             ' rejects duplicate keys.
-                            BlkLoc.Add(mtx.Text, To2D(mtx.Location))
+                            BlkLoc.Add(mtx.Text, SupExtPoint3d.To2D(mtx.Location))
                         ElseIf TypeOf ent Is Polyline Then
                             ' Points of every polyline in the block go into one list in block
                             ' order, which sets the template's point order.
@@ -83,7 +83,7 @@ Public Class SurTplDesign
                             Next
                         ElseIf TypeOf ent Is Ray Then
                             Dim ray As Ray = CType(ent, Ray)
-                            crays.Add(New KeyValuePair(Of Point2d, Point2d)(To2D(ray.BasePoint), To2D(ray.SecondPoint)))
+                            crays.Add(New KeyValuePair(Of Point2d, Point2d)(SupExtPoint3d.To2D(ray.BasePoint), SupExtPoint3d.To2D(ray.SecondPoint)))
                         End If
                     Next
 
@@ -93,7 +93,7 @@ Public Class SurTplDesign
                         Dim TD_Crv As Curve = CType(Pyo, Curve)
 
                         'Create Temp Curve
-                        Dim TD_TmpCrv As Curve = Flattened(TD_Crv)
+                        Dim TD_TmpCrv As Curve = SupExtCurve.Flattened(TD_Crv)
 
                         'Get Number of Templates
                         Dim LenPyo As Double = TD_TmpCrv.Length2D
@@ -221,7 +221,7 @@ Public Class SurTplDesign
                                 End If
                             Next
 
-                            Call PurgeDups(RevPnts, False)
+                            Call SupExtPoint3d.PurgeDups(RevPnts, False)
 
                             ' A polyline needs at least two points, so stations left with fewer
                             ' are skipped.

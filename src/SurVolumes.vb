@@ -129,7 +129,7 @@ Public Class SurVolumes
                     Dim FilFacAmt As Double = ToDouble(FilFac.Text)
                     ' Net volume is fill minus cut. For example, fill 1200 and cut 900 give 300
                     ' CuFt, which is 11.11 CuYd.
-                    Dim TotVolAmt As Double = Subtract(VolRes.FilVol, VolRes.CutVol)
+                    Dim TotVolAmt As Double = GenDouble.Subtract(VolRes.FilVol, VolRes.CutVol)
                     ' Weight is based on the net volume only. For example, 300 CuFt at 120 gives
                     ' 36000, shown as 18 Tons at 2000 per ton.
                     Dim TotWgtAmt As Double = MultiplyBy(TotVolAmt, ToDouble(WgtFac.Text))
@@ -412,7 +412,7 @@ Public Class SurVolumes
         OpnFil.Filter = ImpStr
         OpnFil.Title = "Select Data Source"
         ' When a current file is set, the dialog opens at that file and its folder.
-        If IsValid(CurFil) Then
+        If GenStrings.IsValid(CurFil) Then
             OpnFil.FileName = CurFil
             OpnFil.InitialDirectory = IO.Path.GetDirectoryName(CurFil)
         End If
@@ -428,7 +428,7 @@ Public Class SurVolumes
         For Each LstItm As String In LstBox.CheckedItems
             ' Layer names are joined with commas, as in "Ground,Spots". Group 8 treats each
             ' comma-separated name as an alternative.
-            LstStr &= IIf(IsValid(LstStr), ",", "")
+            LstStr &= IIf(GenStrings.IsValid(LstStr), ",", "")
             LstStr &= LstItm
         Next
         Return LstStr
@@ -455,13 +455,13 @@ Public Class SurVolumes
                         ' GetObject needs an open transaction. It works here only because this
                         ' runs inside the transaction started by CalVol_Click.
                         Dim CurEnt As Entity = CurIdr.GetObject(OpenMode.ForRead)
-                        Call CurPts.AddRange(Points(CurEnt))
+                        Call CurPts.AddRange(SupExtEntity.Points(CurEnt))
                     End If
                 Next
             Else
                 For Each CurIdr As Teigha.DatabaseServices.ObjectId In PrpVal.Value.GetObjectIds
                     Dim CurEnt As Entity = CurIdr.GetObject(OpenMode.ForRead)
-                    Call CurPts.AddRange(Points(CurEnt))
+                    Call CurPts.AddRange(SupExtEntity.Points(CurEnt))
                 Next
             End If
             ' Zero elevations are dropped before duplicates are purged.
@@ -473,7 +473,7 @@ Public Class SurVolumes
     End Function
 
     Private Sub TbrCpy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrCpy.Click
-        Call Copy(ResGrd)
+        Call GenDataGrid.Copy(ResGrd)
     End Sub
 
     Private Sub TbrTbl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrTbl.Click
@@ -481,11 +481,11 @@ Public Class SurVolumes
     End Sub
 
     Private Sub TbrExl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrExl.Click
-        Call SendToExcel(ResGrd)
+        Call GenDataGrid.SendToExcel(ResGrd)
     End Sub
 
     Private Sub TbrWrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrWrd.Click
-        Call SendToWord(ResGrd)
+        Call GenDataGrid.SendToWord(ResGrd)
     End Sub
 
     Private Sub TbrSav_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrSav.Click
@@ -493,7 +493,7 @@ Public Class SurVolumes
     End Sub
 
     Private Sub TbrPrt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrPrt.Click
-        Call SendToBrowser(ResGrd)
+        Call SupExtDataGrid.SendToBrowser(ResGrd)
     End Sub
 #End Region
 End Class

@@ -237,16 +237,16 @@ Public Module TriangleList
     Public Function GetEdgesAt(TriLst As List(Of Triangle), TriPnt As Point3d) As List(Of Segment)
         GetEdgesAt = New List(Of Segment)
         ' Vertices are matched on X, Y and Z rounded to four decimals.
-        Dim FndPnt As Point3d = Rounded(TriPnt, 4)
+        Dim FndPnt As Point3d = SupExtPoint3d.Rounded(TriPnt, 4)
         For Each ActTri As Triangle In TriLst
             ' ElseIf means a triangle contributes the two edges at only one of its corners.
-            If Rounded(ActTri.PointA, 4).Equals(FndPnt) Then
+            If SupExtPoint3d.Rounded(ActTri.PointA, 4).Equals(FndPnt) Then
                 SegmentList.CheckAdd(GetEdgesAt, New Segment(ActTri.PointA, ActTri.PointB))
                 SegmentList.CheckAdd(GetEdgesAt, New Segment(ActTri.PointA, ActTri.PointC))
-            ElseIf Rounded(ActTri.PointB, 4).Equals(FndPnt) Then
+            ElseIf SupExtPoint3d.Rounded(ActTri.PointB, 4).Equals(FndPnt) Then
                 SegmentList.CheckAdd(GetEdgesAt, New Segment(ActTri.PointB, ActTri.PointA))
                 SegmentList.CheckAdd(GetEdgesAt, New Segment(ActTri.PointB, ActTri.PointC))
-            ElseIf Rounded(ActTri.PointC, 4).Equals(FndPnt) Then
+            ElseIf SupExtPoint3d.Rounded(ActTri.PointC, 4).Equals(FndPnt) Then
                 SegmentList.CheckAdd(GetEdgesAt, New Segment(ActTri.PointC, ActTri.PointA))
                 SegmentList.CheckAdd(GetEdgesAt, New Segment(ActTri.PointC, ActTri.PointB))
             End If
@@ -300,9 +300,9 @@ Public Module TriangleList
         Next
         ' Shared vertices are removed before the point count and the elevation figures, so each
         ' vertex is counted once.
-        PurgeDups(AllPnts, False)
+        SupExtPoint3d.PurgeDups(AllPnts, False)
         Dim AllExt As Extents3d = SupExtPoint3d.Extents(AllPnts)
-        Dim AllElv As List(Of Double) = Elevations(AllPnts)
+        Dim AllElv As List(Of Double) = SupExtPoint3d.Elevations(AllPnts)
         'Join them all together for the final collection ... 
         Dim AllStr As New Dictionary(Of String, String)
         AllStr.Add("Number of Points: ", AllPnts.Count.ToString)
@@ -312,7 +312,7 @@ Public Module TriangleList
         AllStr.Add("Maximum Y Coordinate:", AllExt.MaxPoint.Y.ToString("F4"))
         AllStr.Add("Minimimum Elevation:", AllExt.MinPoint.Z.ToString("F4"))
         AllStr.Add("Maximimum Elevation:", AllExt.MaxPoint.Z.ToString("F4"))
-        AllStr.Add("Average Elevation:", Average(AllElv).ToString("F4"))
+        AllStr.Add("Average Elevation:", GenDouble.Average(AllElv).ToString("F4"))
         AllStr.Add("Median Elevation:", Median(AllElv).ToString("F4"))
         AllStr.Add("Number of Triangles: ", TriLst.Count.ToString)
         AllStr.Add("Surface (Slope) Area:", TotAre3D.ToString("F4"))
@@ -325,11 +325,11 @@ Public Module TriangleList
         AllStr.Add("Minimum Slope Point:", ToStringXYZ(MnPnt, "F2"))
         AllStr.Add("Maximum Slope Value:", Maximum(TriSop).ToString("F4"))
         AllStr.Add("Maximum Slope Point:", ToStringXYZ(MxPnt, "F2"))
-        AllStr.Add("Simple Average Slope:", Average(TriSop).ToString("F4"))
+        AllStr.Add("Simple Average Slope:", GenDouble.Average(TriSop).ToString("F4"))
         ' The two weighted averages differ only in the weight: planar area here, surface area on
         ' the next line.
-        AllStr.Add("Weighted Avg2D Slope:", Average(TriSop, ArePln).ToString("F4"))
-        AllStr.Add("Weighted Avg3D Slope:", Average(TriSop, AreSrf).ToString("F4"))
+        AllStr.Add("Weighted Avg2D Slope:", GenDouble.Average(TriSop, ArePln).ToString("F4"))
+        AllStr.Add("Weighted Avg3D Slope:", GenDouble.Average(TriSop, AreSrf).ToString("F4"))
         AllStr.Add("Median Slope Value:", Median(TriSop).ToString("F4"))
         'Send the data back to the function ... 
         Return AllStr
@@ -346,9 +346,9 @@ Public Module TriangleList
             Dim ElvDifA As Double, ElvDifB As Double, ElvDifC As Double, TriVol As Double
             ' The three vertex pairs must match in X and Y at five decimals, corner for corner,
             ' before a volume is computed.
-            If To2D(Rounded(BasTri.PointA, 5)).IsEqualTo(To2D(Rounded(CmpTri.PointA, 5))) Then
-                If To2D(Rounded(BasTri.PointB, 5)).IsEqualTo(To2D(Rounded(CmpTri.PointB, 5))) Then
-                    If To2D(Rounded(BasTri.PointC, 5)).IsEqualTo(To2D(Rounded(CmpTri.PointC, 5))) Then
+            If SupExtPoint3d.To2D(SupExtPoint3d.Rounded(BasTri.PointA, 5)).IsEqualTo(SupExtPoint3d.To2D(SupExtPoint3d.Rounded(CmpTri.PointA, 5))) Then
+                If SupExtPoint3d.To2D(SupExtPoint3d.Rounded(BasTri.PointB, 5)).IsEqualTo(SupExtPoint3d.To2D(SupExtPoint3d.Rounded(CmpTri.PointB, 5))) Then
+                    If SupExtPoint3d.To2D(SupExtPoint3d.Rounded(BasTri.PointC, 5)).IsEqualTo(SupExtPoint3d.To2D(SupExtPoint3d.Rounded(CmpTri.PointC, 5))) Then
                         ElvDifA = CmpTri.PointA.Z - BasTri.PointA.Z
                         ElvDifB = CmpTri.PointB.Z - BasTri.PointB.Z
                         ElvDifC = CmpTri.PointC.Z - BasTri.PointC.Z
@@ -392,7 +392,7 @@ Public Module TriangleList
         Voronoi = New List(Of Segment)
         ' Only the first chain joined from the boundary edges is used as the clip outline.
         Dim BndPts As List(Of Point3d) = JoinVectors(GetEdges(TriLst, False))(0)
-        If Not Clockwise(BndPts) Then BndPts.Reverse()
+        If Not SupExtPoint3d.Clockwise(BndPts) Then BndPts.Reverse()
         Dim IntPnA As Point3d, IntPnB As Point3d, IntPnC As Point3d
         Dim FndSegs As New List(Of Segment), FndPnts As New List(Of Point3d)
         'Find all the midpoints for each of these guys ... 
@@ -413,7 +413,7 @@ Public Module TriangleList
             PntIntDirDir(IntBC, MidBC, IntCA, MidCA, IntPnB)
             PntIntDirDir(IntCA, MidCA, IntAB, MidAB, IntPnC)
             'Now go ahead and cache the center point for later use ... 
-            If Rounded(IntPnA, TolDec).Equals(Rounded(IntPnB, TolDec)) AndAlso Rounded(IntPnB, TolDec).Equals(Rounded(IntPnC, TolDec)) Then
+            If SupExtPoint3d.Rounded(IntPnA, TolDec).Equals(SupExtPoint3d.Rounded(IntPnB, TolDec)) AndAlso SupExtPoint3d.Rounded(IntPnB, TolDec).Equals(SupExtPoint3d.Rounded(IntPnC, TolDec)) Then
                 SupExtPoint3d.CheckAdd(FndPnts, IntPnA)
                 SegmentList.CheckAdd(FndSegs, New Segment(IntAB, MidAB))
                 SegmentList.CheckAdd(FndSegs, New Segment(IntBC, MidBC))
@@ -452,9 +452,9 @@ Public Module TriangleList
             ElseIf PriLst.Count = 1 And SecLst.Count = 0 Then
                 ' A lone centre yields an open edge out to the midpoint, and only when that centre
                 ' lies inside the surface boundary.
-                If Encloses(BndPts, PriLst(0)) Then Voronoi.Add(New Segment(PriLst(0), MidPnt, 0, -1))
+                If SupExtPoint3d.Encloses(BndPts, PriLst(0)) Then Voronoi.Add(New Segment(PriLst(0), MidPnt, 0, -1))
             ElseIf PriLst.Count = 0 And SecLst.Count = 1 Then
-                If Encloses(BndPts, SecLst(0)) Then Voronoi.Add(New Segment(SecLst(0), MidPnt, 0, -1))
+                If SupExtPoint3d.Encloses(BndPts, SecLst(0)) Then Voronoi.Add(New Segment(SecLst(0), MidPnt, 0, -1))
             End If
         Next
         EchoString(ActEdt(), "DS> Analyzing" & " (" & CStr(TriLst.Count) & ") " & "Triangles ... " & Now.Subtract(StrTim).TotalSeconds.ToString("0.0000 Seconds"), True)
@@ -470,7 +470,7 @@ Public Module TriangleList
         Next
         ' Duplicates are removed so each shared vertex gets one id. The list must be sorted before
         ' the BinarySearch calls below.
-        PurgeDups(IndLst, False)
+        SupExtPoint3d.PurgeDups(IndLst, False)
         IndLst.Sort(AddressOf Point3dByXY)
         'This code is exclusive to MapWorks ... 
         Dim PriInd As Integer, SecInd As Integer, TriInd As Integer, ElvSca As Integer = InsUnits(ActEdt())

@@ -7,7 +7,7 @@ Public Module Triangulation
         ' Work on a copy so the super-triangle points appended below never reach the caller's
         ' list.
         Dim Pnts As New List(Of Point3d)(PntLst.ToArray())
-        PurgeDups(Pnts, False)
+        SupExtPoint3d.PurgeDups(Pnts, False)
 
         Dim I1 As Integer, N As UInteger, J As UInteger, K As UInteger = Nothing
         Dim nv As Integer = PntLst.Count

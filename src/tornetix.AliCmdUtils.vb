@@ -42,7 +42,7 @@ Module AliCmdUtils
             Using tmsTrans As Transaction = ActDbs.TransactionManager.StartTransaction
                 For Each oidTest As ObjectId In prsTester.Value.GetObjectIds
                     Using entTest As Entity = oidTest.GetObject(OpenMode.ForRead)
-                        Dim lstVerts As List(Of Vertex3d) = GetData(entTest)
+                        Dim lstVerts As List(Of Vertex3d) = GenFigures.GetData(entTest)
                         docVerts.Add(strKey, lstVerts)
                         docLayer.Add(strKey, entTest.LayerId)
                         If oidTest.ObjectClass.DxfName.ToUpper = "POLYLINE" Or _

@@ -301,7 +301,7 @@ Public Module ExtProperties
                         Dim AtrRef As AttributeReference = ObjId.GetObject(OpenMode.ForRead)
                         Dim KeyStr As String = AtrRef.Tag.ToUpper & "|S|RW"
                         If PropertyDetails.ContainsKey(KeyStr) Then
-                            PropertyDetails(KeyStr) += " " & AtrRef.TextString
+                            PropertyDetails.Item(KeyStr) += " " & AtrRef.TextString
                         Else
                             PropertyDetails.Add(KeyStr, AtrRef.TextString)
                         End If

@@ -53,7 +53,7 @@ Partial Module FigCmdUtils
         RegPutValue("MapWorks", sCmd, "FilRad", rd.Value)
         RegPutValue("MapWorks", sCmd, "MidOrd", rm.Value)
         ' FILLET takes its radius from FILLETRAD, so this must be set before any fillet runs.
-        Application.SetSystemVariable("FILLETRAD", rd.Value)
+        IntelliCAD.ApplicationServices.Application.SetSystemVariable("FILLETRAD", rd.Value)
 
         Dim dicIdType As New Dictionary(Of ObjectId, String)
 
@@ -80,7 +80,7 @@ Partial Module FigCmdUtils
                 Case "Polyline2D"
                     ' Command echo is off during the scripted FILLET and is set back to 1
                     ' afterwards.
-                    Application.SetSystemVariable("CMDECHO", 0)
+                    IntelliCAD.ApplicationServices.Application.SetSystemVariable("CMDECHO", 0)
                     Using rb As New ResultBuffer
                         ' 5005 passes a string and 5006 passes an entity name to the command.
                         rb.Add(New TypedValue(CInt(5005), "_FILLET"))
@@ -89,7 +89,7 @@ Partial Module FigCmdUtils
                         rb.Add(New TypedValue(CInt(5006), kvp.Key))
                         RunCommand(rb)
                     End Using
-                    Application.SetSystemVariable("CMDECHO", 1)
+                    IntelliCAD.ApplicationServices.Application.SetSystemVariable("CMDECHO", 1)
                     bFil = True
 
                 ' These types do not go through the FILLET Polyline option. Each segment becomes a
@@ -199,11 +199,11 @@ Partial Module FigCmdUtils
         Dim ed_res As PromptEntityResult = ActEdt.GetEntity(ed_opt)
         If ed_res.Status <> PromptStatus.OK Then Exit Sub
 
-        Dim iOsMode As Short = CType(Application.GetSystemVariable("OSMODE"), Short)
+        Dim iOsMode As Short = CType(IntelliCAD.ApplicationServices.Application.GetSystemVariable("OSMODE"), Short)
 
         EchoString(ActEdt, "DS> Osnap set to EndPoint ...", True)
         ' OSMODE 1 is endpoint snap, so picked points land on vertices and can match them.
-        Application.SetSystemVariable("OSMODE", 1)
+        IntelliCAD.ApplicationServices.Application.SetSystemVariable("OSMODE", 1)
 
         Dim enpt_opt As New PromptPointOptions(nl & "DS> Figure Entry Point:")
         Dim enpt_res As PromptPointResult = ActEdt.GetPoint(enpt_opt)

@@ -135,7 +135,7 @@ Partial Module FigCmdUtils
                     AppOvrObj.DrwVtxSta = LabOprOpt.VtxSta.Checked
                     AppOvrObj.DrwVtxElv = LabOprOpt.VtxElv.Checked
                     AppOvrObj.DrwVtxLhl = LabOprOpt.VtxLhl.Checked
-                    AppOvrObj.PrmMinLen = Convert.ToDouble(LabOprOpt.MinLen.Value)
+                    AppOvrObj.PrmMinLen = System.Convert.ToDouble(LabOprOpt.MinLen.Value)
                     AppOvrObj.PrcRefObj = LabOprOpt.RefObj.Checked
                     ' Record the new per-type state only now, after the add/remove calls above
                     ' have compared against the old state.

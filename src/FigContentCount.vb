@@ -129,7 +129,7 @@ Public Class FigContentCount
 					' The key must match the format of the Handle column in the attribute table,
 					' since rows are looked up by string equality.
 					Dim FigKey As String = FigId.Handle.Value.ToString("X")
-					Dim FigExt As List(Of G.Point3d) = Points(FigId.GetObject(B.OpenMode.ForRead), -1)
+					Dim FigExt As List(Of G.Point3d) = SupExtEntity.Points(FigId.GetObject(B.OpenMode.ForRead), -1)
 					' Every figure must have a row in FigTab and a field chosen in FigFld, or this
 					' lookup throws. Field names were uppercased when listed, and DataTable column
 					' lookup falls back to a case-insensitive match.
@@ -138,7 +138,7 @@ Public Class FigContentCount
 					' 5,000 contents make 1,000,000 Encloses calls.
 					For Each ConId As B.ObjectId In ConCol
 						Dim ConKey As String = ConId.Handle.Value.ToString("X")
-						Dim ConCen As G.Point3d = Points(ConId.GetObject(B.OpenMode.ForRead), 0)(0)
+						Dim ConCen As G.Point3d = SupExtEntity.Points(ConId.GetObject(B.OpenMode.ForRead), 0)(0)
 						If SupExtPoint3d.Encloses(FigExt, ConCen, True) Then
 							Dim Rows As Data.DataRow() = ConTab.Select("Handle = '" & ConKey & "'")
 							' Contents with no row, or with more than one row, are skipped without

@@ -395,7 +395,7 @@ Public Module AppLicense
   Private Function StrDecrypt(ByVal EncStr As String, ByVal KeyStr As String) As String
     Try
       Dim EncByt() As Byte = System.Convert.FromBase64String(EncStr)
-      Dim KeyByt() As Byte = Text.Encoding.UTF8.GetBytes(GetHash(KeyStr))
+      Dim KeyByt() As Byte = System.Text.Encoding.UTF8.GetBytes(GetHash(KeyStr))
       Dim IV() As Byte = {&H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0} 'placeholder
       Dim clrByt(EncByt.Length - 1) As Byte
       Dim RcD As New System.Security.Cryptography.RijndaelManaged

@@ -218,7 +218,7 @@ Public Class GridFile
       _HorUni = value
     End Set
   End Property
-  Public ReadOnly Property Points(ByVal LimExt As Extents3d) As List(Of Point3d)
+  Default Public ReadOnly Property Points(ByVal LimExt As Extents3d) As List(Of Point3d)
     Get
       If _ValSur = True Then
         Dim PntLst As New List(Of Point3d)
@@ -241,7 +241,7 @@ Public Class GridFile
       End If
     End Get
   End Property
-  Public ReadOnly Property Points(Optional ByVal StpVal As Integer = 1) As List(Of Point3d)
+  Default Public ReadOnly Property Points(ByVal StpVal As Integer) As List(Of Point3d)
     Get
       If _ValSur = True Then
         Dim PntLst As New List(Of Point3d)
@@ -723,12 +723,12 @@ Public Class GridFile
         '     DSRB Binary Grid file (Z down)
         '     CSAG 6 Ascii grid file (from Genio)
         Dim StrSta As String
-        FileOpen(1, FilNam, OpenMode.Input)
+        FileOpen(1, FilNam, Microsoft.VisualBasic.OpenMode.Input)
         Dim Linln1 As String = LineInput(1).Trim : FileClose(1)  'Reads a line from a file into a string variable
         StrSta = CType(IIf(Mid(Linln1, 1, 2) = "DS", UCase(Mid(Linln1, 1, 4)), "CSAG"), String)
         Select Case StrSta
           Case "DSAA" 'Surfer ASCII grid file (Z up)
-            FileOpen(1, FilNam, OpenMode.Input)
+            FileOpen(1, FilNam, Microsoft.VisualBasic.OpenMode.Input)
             Dim HdrVal As String = ""
             While EOF(1) = False
               Linln1 = LineInput(1).Trim
@@ -933,7 +933,7 @@ Public Class GridFile
         If FileSystem.FileLen(FilNam) <= 200 Then Exit Select
         Dim ImpChn As Integer = FileSystem.FreeFile
         Dim NeoHdr As New GridSupport.GridHeader
-        FileSystem.FileOpen(ImpChn, FilNam, OpenMode.Binary)
+        FileSystem.FileOpen(ImpChn, FilNam, Microsoft.VisualBasic.OpenMode.Binary)
         FileSystem.FileGet(ImpChn, NeoHdr)
         _CelHgt = NeoHdr.CelHgt
         _CelWid = NeoHdr.CelWid

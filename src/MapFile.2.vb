@@ -340,7 +340,7 @@ Partial Public Class MapFile
 								For i As Int32 = 3 To UBound(SpltStr)
 									If GenStrings.IsValid(SpltStr(i)) Then
 										OrdrLst &= IIf(OrdrLst.Length > 0, ",", "")
-										OrdrLst &= Trim(CStr(ToInteger(SpltStr(i))))
+										OrdrLst &= Trim(CStr(GenStrings.ToInteger(SpltStr(i))))
 									End If
 								Next
 							ElseIf Buffer.StartsWith("017") Then
@@ -1541,7 +1541,7 @@ Partial Public Class MapFile
 								End If
 
 								If ExtFil(i).Length > 0 Then ' Color, Plane, Width, Dashes, style, scale factor, rotation angle
-									CurCol = ToInteger(ExtFil(i).Split(","c)(1))
+									CurCol = GenStrings.ToInteger(ExtFil(i).Split(","c)(1))
 									PntStr.Clear()
 								End If
 
@@ -1948,10 +1948,10 @@ Partial Public Class MapFile
 								Gface.LayerId = FacId
 								Gface.ColorIndex = 256
 								Dim Pnts() As String = SubNode.InnerText.Trim.Split(" "c)
-								Gface.SetVertexAt(0, DtaPnts(ToInteger(Pnts(0))))
-								Gface.SetVertexAt(1, DtaPnts(ToInteger(Pnts(1))))
-								Gface.SetVertexAt(2, DtaPnts(ToInteger(Pnts(2))))
-								Gface.SetVertexAt(3, DtaPnts(ToInteger(Pnts(0))))
+								Gface.SetVertexAt(0, DtaPnts(GenStrings.ToInteger(Pnts(0))))
+								Gface.SetVertexAt(1, DtaPnts(GenStrings.ToInteger(Pnts(1))))
+								Gface.SetVertexAt(2, DtaPnts(GenStrings.ToInteger(Pnts(2))))
+								Gface.SetVertexAt(3, DtaPnts(GenStrings.ToInteger(Pnts(0))))
 								_EntLst.Add(Gface)
 							Next
 						End If

@@ -192,7 +192,7 @@ Partial Public Class MapPublish
                                 Case "Hatch"
                                     Dim Htc As Hatch = Ent
                                     If Htc.PatternName.ToUpper = "SOLID" Then
-                                        Dim PolLst As List(Of Polyline) = Htc.ToPolylines
+                                        Dim PolLst As List(Of Polyline) = Htc.ToPolylines.Select(Function(Kv) Kv.Value).ToList()
                                     Else
                                         ' Non-solid patterns are written as separate line
                                         ' segments.

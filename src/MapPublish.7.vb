@@ -300,7 +300,7 @@ Partial Public Class MapPublish
                                 Case "Hatch"
                                     Dim hat As Hatch = TryCast(ent, Hatch)
                                     If hat.PatternName.ToUpper = "SOLID" Then
-                                        Dim plyLst As List(Of Polyline) = SupExtHatch.ToPolylines(hat)
+                                        Dim plyLst As List(Of Polyline) = SupExtHatch.ToPolylines(hat).Select(Function(Kv) Kv.Value).ToList()
                                         Continue For
 
                                     Else

@@ -452,7 +452,7 @@ ParHit:                         Next CurRow
                                         End If
                                     Next
                                     RowCnt = WrkGrd.Rows.Add(True, KvpVal.Key, "", "", "", "Open", False, "", "", "", "")
-                                    WrkGrd("ColDrw", RowCnt).Value = IIf(IsFlat(TmpLst), "2DPoly", "3DPoly")
+                                    WrkGrd("ColDrw", RowCnt).Value = IIf(GenDouble.IsFlat(TmpLst), "2DPoly", "3DPoly")
                                 End If
                                 ' SDMS strings are always flagged O, so they are never closed
                                 ' here.

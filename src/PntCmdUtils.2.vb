@@ -8,7 +8,6 @@ Imports System.Reflection
 Imports System.Runtime.InteropServices
 Imports System.Text.RegularExpressions
 Imports System.Windows.Forms
-Imports Microsoft.VisualBasic
 Imports Microsoft.Win32
 Imports IntelliCAD.ApplicationServices
 Imports IntelliCAD.ApplicationServices.Application

@@ -64,7 +64,7 @@ Public Class PntFileCompare
     '-----------------------------------------------------------------------------------------------------------
     Private Sub Process_Click(sender As Object, e As EventArgs) Handles Process.Click
 
-        Dim R$, S$, T$, V$, F$, C%, B As SurveyPoint, A As SurveyPoint
+        Dim R$, S$, T$, V$, F$, C% : Dim B As SurveyPoint, A As SurveyPoint
 
         ' Builds a fixed-point format from the report decimals; "3" gives "F3", so 12.3456 shows
         ' as 12.346.

@@ -102,7 +102,7 @@ Public Class PntInqCompare
                 End If
               Else
                 'MUST USE ONE WAY TO COMPARE SO WE DO NOT GET EXTRA DUPLICATES !!!
-                If SvyPntComp(Spt1, Spt2) < 0 Then
+                If Points.SvyPntComp(Spt1, Spt2) < 0 Then
                   Npr.Item1 = Spt1.Point
                   Npr.Item2 = Spt2.Point
                 Else

@@ -378,7 +378,7 @@ Public Class PrjDwgHarvest
                                         ' The label lists the drawing's own untransformed
                                         ' coordinates, while the box sits at the transformed
                                         ' position. The text is centred on that box.
-                                        DwgMtx = SupExtBlockRec.AddMtext(DbtBlk, SupExtExtents3d.Center(DwgPoly.GeometricExtents), 0, AttachmentPoint.MiddleCenter, DwgTxt)
+                                        DwgMtx = SupExtBlockRec.AddMtext(DbtBlk, SupExtExtents3d.Center(DwgPoly.GeometricExtents), 0, AttachmentPoint.MiddleCenter, DwgTxt).GetObject(OpenMode.ForRead)
 
                                     End If
 

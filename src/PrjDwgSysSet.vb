@@ -215,11 +215,11 @@ Public Class PrjDwgSysSet
                 End If
                 If PrjDef.SysTyp = "P" Then
                     Select Case PrjDef.UniVal
-                        Case UnitValue.InternationalFeet
+                        Case UnitsValue.Feet
                             SysUni.Text = "INTFT"
-                        Case UnitValue.Meters
+                        Case UnitsValue.Meters
                             SysUni.Text = "METER"
-                        Case UnitValue.UsSurveyFeet
+                        Case UnitsValue.USSurveyFeet
                             SysUni.Text = "SVYFT"
                         Case Else
                             SysUni.Text = "OTHER"

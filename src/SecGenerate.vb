@@ -93,7 +93,7 @@ Public Class SecGenerate
                             ' Each vertex is projected onto the horizontal alignment. Its offset
                             ' becomes X and its Z becomes Y. Vertices that StationOffset rejects
                             ' are dropped.
-                            For Each VecPnt As Point3d In Points(SecPll)
+                            For Each VecPnt As Point3d In SupExtCurve.Points(SecPll)
                                 Dim PntSta As Double
                                 Dim PntOff As Double
                                 If StationOffset(AliInf.HorOid, VecPnt.Y, VecPnt.X, PntSta, PntOff) = True Then

@@ -130,7 +130,7 @@ Public Class SecSampleLidar
                             '
                             ' Draw Sample Lidar Points (Supplemented By Section End Boundary)
                             '
-                            Dim LasFil As laszip = New laszip
+                            Dim LasFil As LASzip.Net.laszip = New LASzip.Net.laszip
                             LasFil.open_reader(FilNam.Text, True)
                             '
                             ' Initialize Point Array

@@ -172,7 +172,7 @@ Public Module SegmentList
 
         'Return only counted line segments.
         Dim Returns As New List(Of Segment)
-        For Each Val In CntLst
+        For Each Val As Integer In CntLst
             Returns.Add(SegLst(Val))
         Next
 

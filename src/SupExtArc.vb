@@ -5,6 +5,7 @@ Public Module SupExtArc
 	''' <summary>
 	''' The point halfway along the arc.
 	''' </summary>
+	<Extension()>
 	Public Function MidPoint(ArcObj As Arc) As Point3d
 		Return ArcObj.GetPointAtDist(ArcObj.Length * 0.5)
 	End Function

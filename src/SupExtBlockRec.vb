@@ -176,7 +176,7 @@ Public Module SupExtBlockRec
     <Runtime.CompilerServices.Extension>
     Public Function AddHatch(SpcRec As BlockTableRecord, PntLst As List(Of Point3d),
                              UsePat As String, UseScl As Double, UseAng As Double,
-                             UseDbl As Boolean,
+                             Optional UseDbl As Boolean = False,
                              Optional RetPln As Boolean = False) As Hatch
 
         Dim ActTrn As Transaction = SupExtDatabase.ActDbs.TransactionManager.TopTransaction

@@ -99,7 +99,7 @@ Public Module SupExtDatabase
 		BlockList.Sort()
 	End Function
 
-	Public Function BlockCommentDict(ByRef DatBas As Database, IncXrf As Boolean, Optional AttReq As Boolean = False) As Dictionary(Of String, String)
+	Public Function BlockCommentDict(ByRef DatBas As Database, Optional IncXrf As Boolean = False, Optional AttReq As Boolean = False) As Dictionary(Of String, String)
 		Dim SrtDic As New SortedDictionary(Of String, String)
 		Dim BlkLst As List(Of ObjectId) = ValidBlocks(IncXrf, AttReq)
 		For Each BlkId As ObjectId In BlkLst

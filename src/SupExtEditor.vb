@@ -575,7 +575,7 @@ Public Module SupExtEditor
     ''' <remarks></remarks>
     <Extension()>
     Public Sub DrawDot(ByVal CurEdt As Editor,
-                       ByVal MrkPnt As Point3d, ByVal NumPix As Integer)
+                       ByVal MrkPnt As Point3d, Optional ByVal NumPix As Integer = 8)
 
         Dim PixUni As Double = PixelUnits(NumPix)
 
@@ -661,7 +661,7 @@ Public Module SupExtEditor
     ''' <param name="NumPix">The number of pixels for the marker to be drawn</param>
     <Extension()>
     Public Sub DrawPointer(ByVal CurEdt As Editor,
-                           ByVal MrkPnt As Point3d, ByVal ForAzi As Double, ByVal NumPix As Integer)
+                           ByVal MrkPnt As Point3d, ByVal ForAzi As Double, Optional ByVal NumPix As Integer = 8)
 
         Dim PixUni As Double = PixelUnits(NumPix)
 
@@ -787,7 +787,7 @@ Public Module SupExtEditor
     ''' <remarks>The DrawCol is an Icad 256 color index not the real color format</remarks>
     Public Sub DrawText(ByVal CurEdt As Editor,
                         ByVal InsPnt As Point3d, ByVal TxtStr As String,
-                        ByVal TxtSiz As Double, ByVal RotAng As Double, Optional ByVal DrwCol As Integer = 7)
+                        ByVal TxtSiz As Double, Optional ByVal RotAng As Double = 0, Optional ByVal DrwCol As Integer = 7)
 
         Dim AcdTxt As New MText()
         ' SetDatabaseDefaults resets color and other properties, so it comes first and the values
@@ -3137,6 +3137,13 @@ Public Module SupExtEditor
             Application.DocumentManager.MdiActiveDocument.Editor.SetCurrentView(NewWin)
         End Using
 
+    End Sub
+
+    ''' <summary> Zoom a drawing that is not open to its extents: the extents saved with it, which
+    ''' frame it when it opens, are brought up to date </summary>
+    ''' <param name="CurDbs">The Database of the drawing</param>
+    Public Sub ZoomExtents(ByVal CurDbs As Database)
+        CurDbs.UpdateExt(True)
     End Sub
 
     ''' <summary> Zoom to a specific view based previous window </summary>

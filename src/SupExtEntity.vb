@@ -591,7 +591,7 @@ Public Module SupExtEntity
                 Dim TmpFac As Face = ChkEnt
                 ' Four corners and the first again make a closed outline of five points.
                 For CurInc As Integer = 0 To 3 : Points.Add(TmpFac.GetVertexAt(CurInc)) : Next CurInc
-                Points.Add(Points(0))
+                Points.Add(Points.Item(0))
             Case "Leader"
                 Dim TmpLed As Leader = CType(ChkEnt, Leader)
                 Points.Add(TmpLed.TipPoint)
@@ -618,7 +618,7 @@ Public Module SupExtEntity
                     'technically a loop can have gaps but our non-region MPolygons will not on add BulgeVertex to list
                     For Each CurBlg As BulgeVertex In TmpMpn.GetMPolygonLoopAt(0) : Points.Add(CurBlg.Vertex.Add(TmpMpn.OffsetVector).To3d) : Next CurBlg
                     'close by copying first to last
-                    Points.Add(Points(0))
+                    Points.Add(Points.Item(0))
                 End If
             Case "MText"
                 Dim TmpTxt As MText = CType(ChkEnt, MText)
@@ -677,7 +677,7 @@ Public Module SupExtEntity
                     If TmpPly.Closed Then
                         'prevent duplicate point when close nearly equals first point
                         If Not SupExtPoint3d.FuzzEquals(SupExtPoint3d.First(Points), SupExtPoint3d.Last(Points), True) Then
-                            Points.Add(Points(0))
+                            Points.Add(Points.Item(0))
                         End If
                     End If
                 Else 'Curve Detail
@@ -697,7 +697,7 @@ Public Module SupExtEntity
                     For Each TarVtx As Vertex2d In TmpPl2 : Points.Add(TarVtx.Position) : Next TarVtx
                 End If
                 'polyline is always close with start point
-                If TmpPl2.Closed Then Points.Add(Points(0))
+                If TmpPl2.Closed Then Points.Add(Points.Item(0))
 
             Case "Polyline3d"
                 Dim TmpPl3 As Polyline3d = ChkEnt
@@ -708,7 +708,7 @@ Public Module SupExtEntity
                     If TmpPl3.Closed Then
                         'even with flag entity doesn't always close
                         If Not SupExtPoint3d.FuzzEquals(SupExtPoint3d.First(Points), SupExtPoint3d.Last(Points), True) Then
-                            Points.Add(Points(0))
+                            Points.Add(Points.Item(0))
                         End If
                     End If
                     If TarSeg > 0 Then 'Approximation
@@ -722,8 +722,8 @@ Public Module SupExtEntity
                         Next CurPnt
                         'insert additional points along path
                         For TarInc As Integer = 0 To Points.Count - 2
-                            Dim BegPnt As Point3d = Points(TarInc + 0)
-                            Dim EndPnt As Point3d = Points(TarInc + 1)
+                            Dim BegPnt As Point3d = Points.Item(TarInc + 0)
+                            Dim EndPnt As Point3d = Points.Item(TarInc + 1)
                             Dim CurLen As Double = CType(TmpPl3, Curve).GetDistAtPoint(BegPnt)
                             Dim SegLen As Double = BegPnt.DistanceTo(EndPnt)
                             ' Same rounding as for lines. A 7-unit span with TarSeg 2 gives
@@ -744,7 +744,7 @@ Public Module SupExtEntity
             Case "RasterImage"
                 Dim TmpRec As RasterImage = CType(ChkEnt, RasterImage)
                 Points = SupExtRasterRef.Corners(TmpRec)
-                Points.Add(Points(0))
+                Points.Add(Points.Item(0))
             Case "Solid"
                 Dim TmpSol As Solid = CType(ChkEnt, Solid)
                 ' A solid stores its third and fourth corners crosswise, so reading 0, 1, 3, 2
@@ -780,7 +780,7 @@ Public Module SupExtEntity
                 End If
                 ' A closed spline repeats its first point even when only key points were asked
                 ' for.
-                If TmpSpl.Closed Then Points.Add(Points(0))
+                If TmpSpl.Closed Then Points.Add(Points.Item(0))
             Case "DBText"
                 Dim TmpTxt As DBText = CType(ChkEnt, DBText)
                 Points.Add(TmpTxt.Position)

@@ -167,7 +167,7 @@ Public Module SupExtMath
         GradePerc = GraPrc
     End Function
     '------------------------------------------------------------------
-    Public Function PntEqual(ChkPt1 As Point3d, ChkPt2 As Point3d, ConElv As Boolean, Optional ErrDis As Double = 0.00000001) As Boolean
+    Public Function PntEqual(ChkPt1 As Point3d, ChkPt2 As Point3d, Optional ConElv As Boolean = False, Optional ErrDis As Double = 0.00000001) As Boolean
         Dim PntEql As Boolean
 
         If Math.Abs(ChkPt1.X - ChkPt2.X) < ErrDis AndAlso

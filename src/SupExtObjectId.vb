@@ -38,6 +38,7 @@ Public Module SupExtObjectId
     Return New ObjectIdCollection(New ObjectId() {PrcOid})
   End Function
 
+  <Extension()>
   Public Function ToList(ByVal PrcOid As ObjectId) As List(Of ObjectId)
     Return New List(Of ObjectId)(New ObjectId() {PrcOid})
   End Function

@@ -28,6 +28,7 @@ Public Module SupExtVector3d
     ''' <summary>
     ''' Mirror of IsNormal for straight down: only (0,0,-1) within rounding passes.
     ''' </summary>
+    <Extension()>
     Public Function IsInverted(ByVal ChkVec As Vector3d) As Boolean
         Dim RtnVal As Boolean
 

@@ -302,7 +302,7 @@ Public Class SurLidarEdit
             EchoString(ActEdt(), "DS> Loading Lidar File ... ", False)
             GenSystem.DoEvents()
 
-            Dim LAS As New laszip
+            Dim LAS As New LASzip.Net.laszip
             Dim MIN, MAX As Point3d
 
             With LAS

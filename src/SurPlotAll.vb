@@ -676,7 +676,7 @@ Public Class SurPlotAll
         End If
         Select Case ProCmd
             Case "D"
-                Using DntTrn As Transaction = DotNetSupp.SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+                Using DntTrn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                     Dim BtrRcd As BlockTableRecord = SupExtDatabase.ModelSpace(SupExtDatabase.ActDbs, OpenMode.ForWrite)
                     Dim NewPly As New Polyline(4)
                     NewPly.SetDatabaseDefaults()

@@ -985,7 +985,7 @@ Public Module Surfaces
                 ElseIf SYSTEMAPI.ExtContains(GridSupport.GrdImportFilters, Path.GetExtension(FilNam)) Then
                     Dim GrdFil As GridFile = New GridFile
                     GrdFil.Import(FilNam)
-                    QuickCollect.AddRange(GrdFil.Points.ToArray)
+                    QuickCollect.AddRange(GrdFil.Points(1).ToArray)
                     GrdFil = Nothing
                 ElseIf SYSTEMAPI.ExtContains(TinSupport.TinImportFilters, Path.GetExtension(FilNam)) Then
                     Dim TinFil As TinFile = New TinFile

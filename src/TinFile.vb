@@ -371,7 +371,7 @@ Public Class TinFile
                     Dim FilNum As Integer = FreeFile()
 
                     'Open Binary File
-                    FileOpen(FilNum, FilNam, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
+                    FileOpen(FilNum, FilNam, Microsoft.VisualBasic.OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
 
                     'Load TmpHdr from Beginning of File ...
                     FileGet(FilNum, TmpHdr)
@@ -487,7 +487,7 @@ Public Class TinFile
                     Dim Point As Integer, Code As Short, FileId As Integer = FreeFile()
 
                     'Open Binary File
-                    FileOpen(FileId, SvyFil, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
+                    FileOpen(FileId, SvyFil, Microsoft.VisualBasic.OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
                     InputString(FileId, 30)
                     For LopInd = 0 To NumPnt - 1
                         FileGet(FileId, Easting)
@@ -526,7 +526,7 @@ Public Class TinFile
                     Dim FilId As Integer = FreeFile()
 
                     ' Open existing file
-                    FileOpen(FilId, FilNam, OpenMode.Binary)
+                    FileOpen(FilId, FilNam, Microsoft.VisualBasic.OpenMode.Binary)
                     'Bypass First Byte, then Read Version of File
                     Seek(FilId, 1)
                     FileGet(FilId, Ver0)
@@ -619,7 +619,7 @@ Public Class TinFile
             Case ".TN3"
                 'Check the Header of the ASCII File
                 Dim FilId As Integer = FreeFile()
-                FileOpen(FilId, FilNam, OpenMode.Binary, OpenAccess.Read, OpenShare.Default, -1)
+                FileOpen(FilId, FilNam, Microsoft.VisualBasic.OpenMode.Binary, OpenAccess.Read, OpenShare.Default, -1)
                 Dim HdrStr As String = InputString(FilId, 256)
                 FileClose(FilId)
                 If HdrStr.ToUpper.StartsWith("TIN TRIANGLES") Then

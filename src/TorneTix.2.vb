@@ -374,8 +374,8 @@ Friend Module MapCommon
     End Function
 
     Public Function TextRadial(ByVal TxtStr As String, ByVal CenPnt As Point3d, ByVal InsPnt As Point3d,
-                               ByVal TxtSty As String, ByVal TxtSiz As Double, ByVal LinNum As Integer,
-                               ByVal RevRes As Boolean) As List(Of DBText)
+                               Optional ByVal TxtSty As String = "", Optional ByVal TxtSiz As Double = 1, Optional ByVal LinNum As Integer = 1,
+                               Optional ByVal RevRes As Boolean = False) As List(Of DBText)
         Dim RetVal As New List(Of DBText)
 
         'Text Spacing

@@ -228,11 +228,11 @@ Public Class MeshFile
                             InpCnt = IIf(InpCnt = 0, 1, InpCnt + 1)
                             For Each ValTxt As String In TriLst
                                 Dim AddMes As New MeshSupport.MesTriangle
-                                AddMes.Id1 = ToInteger(TriLst.Item(LinIdx)) + PntIdx
+                                AddMes.Id1 = GenStrings.ToInteger(TriLst.Item(LinIdx)) + PntIdx
                                 LinIdx = LinIdx + InpCnt
-                                AddMes.Id2 = ToInteger(TriLst.Item(LinIdx)) + PntIdx
+                                AddMes.Id2 = GenStrings.ToInteger(TriLst.Item(LinIdx)) + PntIdx
                                 LinIdx = LinIdx + InpCnt
-                                AddMes.Id3 = ToInteger(TriLst.Item(LinIdx)) + PntIdx
+                                AddMes.Id3 = GenStrings.ToInteger(TriLst.Item(LinIdx)) + PntIdx
                                 AddMes.Mat = ColNam
                                 _TriLst.Add(AddMes)
                                 LinIdx = LinIdx + InpCnt
@@ -268,9 +268,9 @@ Public Class MeshFile
                             Dim AddMes As New MeshSupport.MesTriangle
                             ' OBJ vertex indices start at 1 and the point list starts at 0,
                             ' hence the - 1.
-                            AddMes.Id1 = ToInteger(LinArr(1)) - 1
-                            AddMes.Id2 = ToInteger(LinArr(2)) - 1
-                            AddMes.Id3 = ToInteger(LinArr(3)) - 1
+                            AddMes.Id1 = GenStrings.ToInteger(LinArr(1)) - 1
+                            AddMes.Id2 = GenStrings.ToInteger(LinArr(2)) - 1
+                            AddMes.Id3 = GenStrings.ToInteger(LinArr(3)) - 1
                             AddMes.Mat = ColNam
                             _TriLst.Add(AddMes)
                             If LinArr.Count > 4 Then
@@ -278,9 +278,9 @@ Public Class MeshFile
                                 ' around its first corner. Example: "f 1 2 3 4 5" gives
                                 ' (1,2,3), (3,4,1) and (4,5,1).
                                 For FacAdd As Integer = 1 To LinArr.Count - 4
-                                    AddMes.Id1 = ToInteger(LinArr(2 + FacAdd)) - 1
-                                    AddMes.Id2 = ToInteger(LinArr(3 + FacAdd)) - 1
-                                    AddMes.Id3 = ToInteger(LinArr(1)) - 1
+                                    AddMes.Id1 = GenStrings.ToInteger(LinArr(2 + FacAdd)) - 1
+                                    AddMes.Id2 = GenStrings.ToInteger(LinArr(3 + FacAdd)) - 1
+                                    AddMes.Id3 = GenStrings.ToInteger(LinArr(1)) - 1
                                     _TriLst.Add(AddMes)
                                 Next
                             End If
@@ -331,27 +331,27 @@ Public Class MeshFile
                                     ' they are.
                                     Select Case LinArr(0)
                                         Case "3"
-                                            AddMes.Id1 = ToInteger(LinArr(1))
-                                            AddMes.Id2 = ToInteger(LinArr(2))
-                                            AddMes.Id3 = ToInteger(LinArr(3))
+                                            AddMes.Id1 = GenStrings.ToInteger(LinArr(1))
+                                            AddMes.Id2 = GenStrings.ToInteger(LinArr(2))
+                                            AddMes.Id3 = GenStrings.ToInteger(LinArr(3))
                                             _TriLst.Add(AddMes)
                                         Case "4"
-                                            AddMes.Id1 = ToInteger(LinArr(1))
-                                            AddMes.Id2 = ToInteger(LinArr(2))
-                                            AddMes.Id3 = ToInteger(LinArr(3))
+                                            AddMes.Id1 = GenStrings.ToInteger(LinArr(1))
+                                            AddMes.Id2 = GenStrings.ToInteger(LinArr(2))
+                                            AddMes.Id3 = GenStrings.ToInteger(LinArr(3))
                                             _TriLst.Add(AddMes)
-                                            AddMes.Id1 = ToInteger(LinArr(3))
-                                            AddMes.Id2 = ToInteger(LinArr(4))
-                                            AddMes.Id3 = ToInteger(LinArr(1))
+                                            AddMes.Id1 = GenStrings.ToInteger(LinArr(3))
+                                            AddMes.Id2 = GenStrings.ToInteger(LinArr(4))
+                                            AddMes.Id3 = GenStrings.ToInteger(LinArr(1))
                                             _TriLst.Add(AddMes)
                                     End Select
                                     FacCnt += 1
                                 End If
                             Else
                                 If ActLin.StartsWith("ELEMENT FACE") Then
-                                    FacNum = ToInteger(LinArr.Item(2))
+                                    FacNum = GenStrings.ToInteger(LinArr.Item(2))
                                 ElseIf ActLin.StartsWith("ELEMENT VERTEX") Then
-                                    VerNum = ToInteger(LinArr.Item(2))
+                                    VerNum = GenStrings.ToInteger(LinArr.Item(2))
                                 ElseIf ActLin.EndsWith("RED") Then
                                     VerStr &= "R"
                                 ElseIf ActLin.EndsWith("GREEN") Then
@@ -369,7 +369,7 @@ Public Class MeshFile
                 _ValMes = _PntLst.Count > 0 AndAlso _TriLst.Count > 0
             Case ".STL"
                 Dim FilHdl As Integer = FreeFile()
-                FileOpen(FilHdl, FilNam, OpenMode.Binary, OpenAccess.Read, OpenShare.Default, -1)
+                FileOpen(FilHdl, FilNam, Microsoft.VisualBasic.OpenMode.Binary, OpenAccess.Read, OpenShare.Default, -1)
                 Dim ActStr As String = InputString(FilHdl, 6)
                 FileClose(FilHdl)
                 ' An ASCII STL starts with "solid", so the first six characters decide which
@@ -606,7 +606,7 @@ Public Class MeshFile
                         Dim ObjFac As Int32 = _TriLst.Count
 
                         Dim FilHdl As Integer = FreeFile()
-                        FileOpen(FilHdl, FilNam, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
+                        FileOpen(FilHdl, FilNam, Microsoft.VisualBasic.OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
                         FilePut(FilHdl, ObjHdr, -1, False)
                         FilePut(FilHdl, ObjFac, -1)
                         For TriIdx As UInteger = 0 To _TriLst.Count - 1

@@ -54,12 +54,13 @@ Public Module GenColor
     End Function
 
     ''' <summary>
-    ''' An opaque colour from a CAD entity colour value, packed with red in the low byte
-    ''' (0x00BBGGRR, as the host's EntityColor.LookUpRgb gives it).
+    ''' A colour in the VB RGB() packing (red in the low byte, 0x00BBGGRR) from a CAD entity colour
+    ''' value, which packs red in the high byte (0x00RRGGBB, as the host's EntityColor.LookUpRgb
+    ''' gives it).
     ''' </summary>
-    Public Function ECL2RGB(ByVal EclVal As Object) As Color
+    Public Function ECL2RGB(ByVal EclVal As Object) As Long
         Dim IntVal As Long = Convert.ToInt64(EclVal, CultureInfo.InvariantCulture)
-        Return Color.FromArgb(255, CInt(IntVal And &HFF), CInt((IntVal >> 8) And &HFF), CInt((IntVal >> 16) And &HFF))
+        Return ((IntVal >> 16) And &HFF) Or (IntVal And &HFF00) Or ((IntVal And &HFF) << 16)
     End Function
 
     ''' <summary>

@@ -208,6 +208,13 @@ Public Module GenDouble
     End Function
 
     ''' <summary>
+    ''' True when every value equals the first (an empty list is flat).
+    ''' </summary>
+    Public Function IsFlat(ByVal ValLst As List(Of Double)) As Boolean
+        Return ValLst.All(Function(Val) Val = ValLst(0))
+    End Function
+
+    ''' <summary>
     ''' The smallest value; an empty list gives 0.
     ''' </summary>
     <Extension()>

@@ -234,6 +234,7 @@ Namespace IntelliCAD.EditorInput
                 If Inp Is Nothing Then Return New PromptDoubleResult(PromptStatus.Cancel, "", 0)
                 If Inp = "" Then
                     If options.Keywords.Default <> "" Then Return New PromptDoubleResult(PromptStatus.Keyword, options.Keywords.Default, 0)
+                    If options.UseDefaultValue Then Return New PromptDoubleResult(PromptStatus.OK, "", options.DefaultValue)
                     Return New PromptDoubleResult(PromptStatus.None, "", 0)
                 End If
                 Dim Val As Double

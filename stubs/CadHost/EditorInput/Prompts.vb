@@ -260,7 +260,24 @@ Namespace IntelliCAD.EditorInput
 
     ''' <summary>Options of GetAngle: degrees typed, radians returned; or a point seen from BasePoint.</summary>
     Partial Public Class PromptAngleOptions
-        Inherits PromptEditorOptions
+        Inherits PromptNumericalOptions
+
+        Private DefVal As Double
+
+        ''' <summary>The angle (radians) of an empty answer; setting it also sets UseDefaultValue.</summary>
+        Public Property DefaultValue As Double
+            Get
+                Return DefVal
+            End Get
+            Set(value As Double)
+                DefVal = value : UseDefaultValue = True
+            End Set
+        End Property
+
+        Friend Overrides Function DefaultText() As String
+            If Not UseDefaultValue Then Return Nothing
+            Return CadHost.HostIO.Fmt(DefVal * 180.0 / Math.PI)
+        End Function
 
         Public Property BasePoint As Point3d
         Public Property UseBasePoint As Boolean

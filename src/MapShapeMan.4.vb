@@ -7,7 +7,7 @@ Imports DotNetSupp
 Partial Public Class MapShapeMan
     Inherits Form
 
-    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         If DarkTheme(ActEdt) Then SetDark(Me, AppUseBlu)
         If Not Debugger.IsAttached Then Me.Text = "MapWorks " & Me.Text
 
@@ -51,17 +51,26 @@ Partial Public Class MapShapeMan
         IsInit = False
     End Sub
 
-    Private Sub MainForm_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MainForm_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' The review drawing is redrawn only while its tab is visible.
         If TabCon.SelectedTab.Name = "TabRev" Then
             RedrawAll(DwgVue)
         End If
     End Sub
 
-    Private Sub ShoHlp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    ''' <summary>
+    ''' Once the form is on screen, the import list is filled from the import folder when that
+    ''' folder exists, and the export list from the first grouping when none is chosen yet.
+    ''' </summary>
+    Private Sub MainForm_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
+        If Directory.Exists(ImpFol.Text) Then ImpFil_Click(Nothing, Nothing)
+        If ExpCbo.SelectedIndex < 0 Then ExpCbo.SelectedIndex = 0
+    End Sub
+
+    Private Sub ShoHlp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShoHlp.Click
         ShowHelp(ActEdt, ObjKey)
     End Sub
-    Private Sub TabCon_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TabCon_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabCon.SelectedIndexChanged
         If TabCon.SelectedTab.Name = "TabRev" Then
             ' The folder frame is not shown on the review tab.
             FolFrm.Visible = False
@@ -70,12 +79,12 @@ Partial Public Class MapShapeMan
         End If
     End Sub
 
-    Private Sub FldAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FldAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FldAll.Click
         For J As Integer = 0 To FldGrd.RowCount - 1
             FldGrd(0, J).Value = True
         Next
     End Sub
-    Private Sub FldGrd_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FldGrd_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles FldGrd.CurrentCellDirtyStateChanged
         ' A checkbox cell otherwise keeps its edit uncommitted until focus leaves it. Committing
         ' at once lets ImpGrd redraw with the new state.
         If FldGrd.IsCurrentCellDirty AndAlso (FldGrd.Columns(FldGrd.CurrentCell.ColumnIndex).CellType.Equals(GetType(DataGridViewCheckBoxCell))) Then
@@ -83,12 +92,12 @@ Partial Public Class MapShapeMan
             ImpGrd.Refresh()
         End If
     End Sub
-    Private Sub FldInv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FldInv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FldInv.Click
         For J As Integer = 0 To FldGrd.RowCount - 1
             FldGrd(0, J).Value = Not FldGrd(0, J).Value
         Next
     End Sub
-    Private Sub FldNon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FldNon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FldNon.Click
         For J As Integer = 0 To FldGrd.RowCount - 1
             FldGrd(0, J).Value = False
         Next
@@ -109,10 +118,10 @@ Partial Public Class MapShapeMan
     End Function
 
 #Region "Import"
-    Private Sub ImpExl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ImpExl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImpExl.Click
         SendToExcel(ImpGrd, True)
     End Sub
-    Private Sub ImpGrd_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ImpGrd_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ImpGrd.CurrentCellDirtyStateChanged
         ' Commits each edit immediately so a combo or checkbox change takes effect and shows
         ' without leaving the cell.
         If ImpGrd.IsCurrentCellDirty Then ImpGrd.CommitEdit(DataGridViewDataErrorContexts.Commit) : ImpGrd.Refresh()
@@ -121,26 +130,26 @@ Partial Public Class MapShapeMan
     ''' Handling DataError, even with an empty body, stops the grid showing its default error
     ''' dialog, for example when a loaded value is not in a combo column's list.
     ''' </summary>
-    Private Sub ImpGrd_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs)
+    Private Sub ImpGrd_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles ImpGrd.DataError
     End Sub
-    Private Sub ImpLod_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ImpLod_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImpImp.Click
         Using Dialog As New OpenFileDialog
             Dialog.Filter = "Shapefile Import Settings (*.smi)|*.smi"
             Dialog.Title = "Select Load File"
             If Dialog.ShowDialog = DialogResult.OK Then ImportLoadSet(Dialog.FileName)
         End Using
     End Sub
-    Private Sub ImpPrt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ImpPrt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImpPrt.Click
         SendToBrowser(ImpGrd)
     End Sub
-    Private Sub ImpSav_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ImpSav_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImpExp.Click
         Using Dialog As New SaveFileDialog
             Dialog.Filter = "Shapefile Import Settings (*.smi)|*.smi"
             Dialog.Title = "Specify Save File"
             If Dialog.ShowDialog = DialogResult.OK Then ImportSaveSet(Dialog.FileName)
         End Using
     End Sub
-    Private Sub ImpSel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ImpSel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImpSel.Click
         Using Browse As New FolderBrowserDialog
             Browse.Description = "Select Folder"
             Browse.ShowNewFolderButton = False
@@ -151,15 +160,15 @@ Partial Public Class MapShapeMan
             If Browse.ShowDialog(Me) = DialogResult.OK Then ImpFol.Text = Browse.SelectedPath
         End Using
     End Sub
-    Private Sub ImpTbl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ImpTbl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImpTbl.Click
         SendToTable(ImpGrd)
     End Sub
-    Private Sub ImpWrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ImpWrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImpWrd.Click
         SendToWord(ImpGrd, True)
     End Sub
 
 #Region "Properties"
-    Private Sub PrpAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PrpAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrpAdd.Click
         If IsValid(PrpNam.Text) AndAlso IsValid(PrpVal.Text) Then
             ' With a row selected, Add overwrites that row rather than adding a duplicate.
             If PrpGrd.CurrentCell IsNot Nothing Then
@@ -176,15 +185,15 @@ Partial Public Class MapShapeMan
             PrpVal.SelectedIndex = -1
         End If
     End Sub
-    Private Sub PrpDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PrpDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrpDel.Click
         If PrpGrd.SelectedRows.Count = 1 Then RowDelete(PrpGrd) : ImportGridToMain()
     End Sub
-    Private Sub PrpGrd_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs)
+    Private Sub PrpGrd_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles PrpGrd.DataError
     End Sub
-    Private Sub PrpGrd_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PrpGrd_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrpGrd.CurrentCellDirtyStateChanged
         If PrpGrd.IsCurrentCellDirty Then PrpGrd.CommitEdit(DataGridViewDataErrorContexts.Commit)
     End Sub
-    Private Sub PrpUpd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PrpUpd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrpUpd.Click
         ImportGridToMain()
     End Sub
     ''' <summary>
@@ -306,12 +315,12 @@ Partial Public Class MapShapeMan
 #End Region
 
 #End Region
-    Private Sub ConAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ConAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConAll.Click
         For Each WrkNod As TreeNode In ExpNod.Nodes
             WrkNod.Checked = True
         Next
     End Sub
-    Private Sub ConNon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ConNon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConNon.Click
         For Each WrkNod As TreeNode In ExpNod.Nodes
             WrkNod.Checked = False
         Next
@@ -320,7 +329,7 @@ Partial Public Class MapShapeMan
     ''' Rebuilds the export list and ExpDic, which maps each group name to its object ids, for the
     ''' chosen grouping mode.
     ''' </summary>
-    Private Sub ExpCbo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExpCbo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExpCbo.SelectedIndexChanged
         ExpLst.Items.Clear()
         Select Case ExpCbo.Text
             Case "Group Name"

@@ -22,6 +22,10 @@ Namespace Teigha.DatabaseServices
 
         Public Property RecordHistory As Boolean = True
 
+        Friend Sub SetTriangles(triangles As List(Of Point3d()))
+            Tris = triangles
+        End Sub
+
         ''' <summary>
         ''' A frustum about the Z axis, centred on the origin: its base at -height/2 is an ellipse of
         ''' the X and Y radii, its top at +height/2 has topXRadius (Y scaled alike); 0 makes a cone.

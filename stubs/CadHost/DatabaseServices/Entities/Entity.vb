@@ -169,13 +169,6 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
-        ''' <summary>True when the entity holds fields (kinds with text override this).</summary>
-        Public Overridable ReadOnly Property HasFields As Boolean
-            Get
-                Return False
-            End Get
-        End Property
-
         ''' <summary>Moves, turns, scales or mirrors the entity. Each kind of entity does its own.</summary>
         Public Overridable Sub TransformBy(transform As Matrix3d)
             Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.NotApplicable, "eNotApplicable")

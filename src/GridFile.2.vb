@@ -110,6 +110,7 @@ Partial Public Class GridFile
           ExpRes = True
         Case ".DXF"  'A 3DFACE for every cell whose four nodes have elevations
           Using StrWri As New System.IO.StreamWriter(FilNam, False, System.Text.Encoding.ASCII)
+            StrWri.NewLine = vbCrLf
             StrWri.WriteLine("  0" & vbCrLf & "SECTION" & vbCrLf & "  2" & vbCrLf & "HEADER" & vbCrLf & "  0" & vbCrLf & "ENDSEC")
             StrWri.WriteLine("  0" & vbCrLf & "SECTION" & vbCrLf & "  2" & vbCrLf & "ENTITIES")
             For i As Integer = 0 To _NumRow - 2
@@ -197,6 +198,7 @@ Partial Public Class GridFile
           ExpRes = True
         Case ".GXF"  'Grid Exchange File, one line a row, south to north
           Using StrWri As New System.IO.StreamWriter(FilNam, False, System.Text.Encoding.ASCII)
+            StrWri.NewLine = vbCrLf
             StrWri.WriteLine("#TITLE" & vbCrLf & _DesStr.Trim)
             StrWri.WriteLine("#POINTS" & vbCrLf & _NumCol)
             StrWri.WriteLine("#ROWS" & vbCrLf & _NumRow)

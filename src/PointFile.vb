@@ -105,6 +105,7 @@ Public Class PointFile
         Return True
       Case ".DXF"  'A POINT and a TEXT of its number for each point, on the point's layer
         Using StrWri As New StreamWriter(FilNam, False, Encoding.Default)
+          StrWri.NewLine = vbCrLf
           StrWri.WriteLine("  0" & vbCrLf & "SECTION" & vbCrLf & "  2" & vbCrLf & "ENTITIES")
           For Each SvyPnt As SurveyPoint In _PntLst
             Dim LayNam As String = If(GenStrings.IsValid(SvyPnt.Layer), SvyPnt.Layer, "0")

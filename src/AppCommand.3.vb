@@ -170,7 +170,7 @@ Partial Public Class AppCommand
     <CommandMethod("AppShoHlp")> _
  Public Shared Sub AppShoHlp()
 
-        Dim CurEdt As IEditor
+        Dim CurEdt As Editor
         CurEdt = SupExtEditor.ActEdt()
 
         SupExtEditor.ShowHelp(CurEdt, "@support")
@@ -180,7 +180,7 @@ Partial Public Class AppCommand
     <CommandMethod("GMCLEAR")> _
  Public Shared Sub GMCLEAR()
 
-        Dim CurEdt As IEditor
+        Dim CurEdt As Editor
         CurEdt = SupExtEditor.ActEdt()
 
         SupExtEditor.DrawClear(CurEdt)

@@ -124,7 +124,7 @@ Public Class AppStartup : Implements Teigha.Runtime.IExtensionApplication
     Private Sub CmdEnded(ByVal sender As Object, ByVal e As CommandEventArgs)
         ' ObjectUpdate runs once per command, after it ends, and only if objects were queued.
         If AppDynUpd AndAlso Not AppUpdAct AndAlso AppUpdLst.Count > 0 Then
-            ObjectUpdate(AppUpdLst)
+            AppCommand.ObjectUpdate(AppUpdLst)
         End If
     End Sub
 

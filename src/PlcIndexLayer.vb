@@ -44,7 +44,7 @@ Partial Public Class PlcIndexLayer
     End Sub
 
     Private Sub HelpShow_Click(sender As System.Object, e As System.EventArgs) Handles ShoHlp.Click
-        SupportEditor.SupExtEditor.ShowHelp(SupExtEditor.ActEdt, ObjKey)
+        SupExtEditor.ShowHelp(SupExtEditor.ActEdt, ObjKey)
     End Sub
 
     Private Sub MainForm_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing

@@ -56,6 +56,54 @@ Namespace CadHost
         Public Function Fmt(value As Double) As String
             Return value.ToString("0.####", Globalization.CultureInfo.InvariantCulture)
         End Function
+
+        ''' <summary>Answers queued by Document.SendStringToExecute: they run once the command has ended.</summary>
+        Public ReadOnly Pending As New Queue(Of String)
+
+        ''' <summary>Puts lines ahead of the queued input.</summary>
+        Public Sub PushFront(lines As IEnumerable(Of String))
+            Dim Rest As String() = Input.ToArray()
+            Input.Clear()
+            For Each L As String In lines : Input.Enqueue(L) : Next
+            For Each L As String In Rest : Input.Enqueue(L) : Next
+        End Sub
+
+        ''' <summary>
+        ''' Splits text as the command line takes typed keys: a space, return or line feed ends an
+        ''' answer, except inside a LISP expression or a quoted string.
+        ''' </summary>
+        Public Function SplitTyped(text As String) As List(Of String)
+            Dim Res As New List(Of String)
+            Dim Sb As New Text.StringBuilder()
+            Dim Depth As Integer = 0
+            Dim InStr As Boolean = False
+            For Each C As Char In text
+                If InStr Then
+                    Sb.Append(C)
+                    If C = """"c Then InStr = False
+                ElseIf C = """"c Then
+                    Sb.Append(C) : InStr = True
+                ElseIf C = "("c Then
+                    Sb.Append(C) : Depth += 1
+                ElseIf C = ")"c Then
+                    Sb.Append(C) : If Depth > 0 Then Depth -= 1
+                ElseIf Depth = 0 AndAlso (C = " "c OrElse C = vbCr(0) OrElse C = vbLf(0)) Then
+                    Res.Add(Sb.ToString()) : Sb.Clear()
+                Else
+                    Sb.Append(C)
+                End If
+            Next
+            If Sb.Length > 0 Then Res.Add(Sb.ToString())
+            Return Res
+        End Function
+
+        ''' <summary>Moves the answers SendStringToExecute queued ahead of the input: the command line reads them next.</summary>
+        Public Sub RunPending()
+            If Pending.Count = 0 Then Return
+            Dim Lst As String() = Pending.ToArray()
+            Pending.Clear()
+            PushFront(Lst)
+        End Sub
     End Module
 
     ''' <summary>The commands the host itself offers, for making input and reading results.</summary>
@@ -67,16 +115,96 @@ Namespace CadHost
             End Get
         End Property
 
-        ''' <summary>Runs a host command; False when the name is not one.</summary>
+        Private ReadOnly Names As String() = {"LINE", "PLINE", "3DPOLY", "CIRCLE", "POINT", "TEXT", "BLOCK", "INSERT", "LIST", "NEW", "SETVAR"}
+
+        ''' <summary>Runs a host command between the document's command events; False when the name is not one.</summary>
         Public Function Run(name As String) As Boolean
-            Select Case name.ToUpperInvariant()
-                Case "LINE" : DrawLine()
-                Case "LIST" : ListAll()
-                Case "NEW" : NewDrawing()
-                Case Else : Return False
-            End Select
+            Dim Nam As String = name.ToUpperInvariant()
+            If Not Names.Contains(Nam) Then Return False
+            If Nam = "NEW" Then NewDrawing() : Return True
+            Dim CurDoc As Document = Doc
+            CurDoc.OnCommandWillStart(Nam)
+            Try
+                Select Case Nam
+                    Case "LINE" : DrawLine()
+                    Case "PLINE" : DrawPline(False)
+                    Case "3DPOLY" : DrawPline(True)
+                    Case "CIRCLE" : DrawCircle()
+                    Case "POINT" : DrawPoint()
+                    Case "TEXT" : DrawText()
+                    Case "BLOCK" : MakeBlock()
+                    Case "INSERT" : InsertBlock()
+                    Case "LIST" : ListAll()
+                    Case "SETVAR" : SetVar()
+                End Select
+            Finally
+                CurDoc.OnCommandEnded(Nam)
+            End Try
             Return True
         End Function
+
+        ''' <summary>
+        ''' Runs a command with its answers, as a plug-in's command call does: the leading _ . - of
+        ''' the name are dropped; answers not taken are dropped too.
+        ''' </summary>
+        Public Sub Execute(name As String, answers As String())
+            Dim Nam As String = name.TrimStart("_"c, "."c, "-"c, "'"c)
+            Dim Bef As Integer = HostIO.Input.Count
+            HostIO.PushFront(If(answers, New String() {}))
+            Try
+                If Not Run(Nam) AndAlso (PlugIn.Current Is Nothing OrElse Not PlugIn.Current.RunCommand(Nam)) Then
+                    Throw New Teigha.Runtime.Exception(ErrorStatus.InvalidInput, "Unknown command """ & Nam.ToUpperInvariant() & """.")
+                End If
+            Finally
+                While HostIO.Input.Count > Bef : HostIO.Input.Dequeue() : End While
+            End Try
+        End Sub
+
+        ''' <summary>Evaluates a LISP expression: (redraw), or a LISP function of the plug-in.</summary>
+        Public Function EvalLisp(line As String) As Object
+            Dim Atoms As List(Of Object) = LispReader.Parse(line)
+            If Atoms.Count = 0 OrElse Not TypeOf Atoms(0) Is String Then Throw New Teigha.Runtime.Exception(ErrorStatus.InvalidInput, "Bad LISP expression " & line)
+            Dim Fun As String = CStr(Atoms(0))
+            If Fun.Equals("redraw", StringComparison.OrdinalIgnoreCase) Then
+                IntelliCAD.ApplicationServices.Core.Application.UpdateScreen()
+                Return Nothing
+            End If
+            If PlugIn.Current IsNot Nothing Then
+                Dim Ret As Object = Nothing
+                If PlugIn.Current.CallLisp(Atoms, Ret) Then Return Ret
+            End If
+            Throw New Teigha.Runtime.Exception(ErrorStatus.InvalidInput, "no function definition: " & Fun.ToUpperInvariant())
+        End Function
+
+        ''' <summary>SETVAR: a system variable's name, then its new value (empty keeps it).</summary>
+        Private Sub SetVar()
+            Dim Ed As Editor = Doc.Editor
+            Dim NamRes As PromptResult = Ed.GetString(New PromptStringOptions(vbLf & "Enter variable name: "))
+            If NamRes.Status <> PromptStatus.OK OrElse NamRes.StringResult = "" Then Return
+            Dim Cur As Object
+            Try
+                Cur = Application.GetSystemVariable(NamRes.StringResult)
+            Catch Ex As Teigha.Runtime.Exception
+                Console.WriteLine(vbLf & "Unknown variable name.") : Return
+            End Try
+            Dim ValRes As PromptResult = Ed.GetString(New PromptStringOptions(vbLf & "Enter new value for " & NamRes.StringResult.ToUpperInvariant() & " <" & Convert.ToString(Cur, Globalization.CultureInfo.InvariantCulture) & ">: ") With {.AllowSpaces = True})
+            If ValRes.Status <> PromptStatus.OK OrElse ValRes.StringResult = "" Then Return
+            Dim Txt As String = ValRes.StringResult
+            Dim NewVal As Object = Txt
+            Dim Pnt As Point3d
+            If TypeOf Cur Is Point3d Then
+                If Not HostIO.TryParsePoint(Txt, Pnt) Then Console.WriteLine(vbLf & "Requires a point.") : Return
+                NewVal = Pnt
+            ElseIf TypeOf Cur Is Point2d Then
+                If Not HostIO.TryParsePoint(Txt, Pnt) Then Console.WriteLine(vbLf & "Requires a point.") : Return
+                NewVal = New Point2d(Pnt.X, Pnt.Y)
+            ElseIf Not TypeOf Cur Is String Then
+                Dim D As Double
+                If Not Double.TryParse(Txt, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, D) Then Console.WriteLine(vbLf & "Requires a number.") : Return
+                NewVal = D
+            End If
+            Application.SetSystemVariable(NamRes.StringResult, NewVal)
+        End Sub
 
         ''' <summary>Replaces the drawing with a new empty one.</summary>
         Public Sub NewDrawing()
@@ -102,9 +230,174 @@ Namespace CadHost
             Do
                 Dim P2 As PromptPointResult = Ed.GetPoint("Specify next point: ")
                 If P2.Status <> PromptStatus.OK Then Return
-                AddToModelSpace(New Line(P1.Value, P2.Value))
+                AddToModelSpace(New Line(Wcs(P1.Value), Wcs(P2.Value)))
                 P1 = P2
             Loop
+        End Sub
+
+        ''' <summary>A typed point (user coordinates) in world coordinates.</summary>
+        Private Function Wcs(p As Point3d) As Point3d
+            Return p.TransformBy(Doc.Editor.CurrentUserCoordinateSystem)
+        End Function
+
+        ''' <summary>
+        ''' PLINE (a polyline at the first point's elevation) or 3DPOLY: points until an empty
+        ''' answer; C closes it, U takes back the last point.
+        ''' </summary>
+        Private Sub DrawPline(in3d As Boolean)
+            Dim Ed As Editor = Doc.Editor
+            Dim P1 As PromptPointResult = Ed.GetPoint(New PromptPointOptions(vbLf & "Specify start point: "))
+            If P1.Status <> PromptStatus.OK Then Return
+            Dim Pts As New List(Of Point3d) From {Wcs(P1.Value)}
+            Dim Cls As Boolean = False
+            Do
+                Dim Opt As New PromptPointOptions(vbLf & "Specify next point: ")
+                If Pts.Count >= 3 Then Opt.Keywords.Add("Close")
+                If Pts.Count >= 2 Then Opt.Keywords.Add("Undo")
+                Opt.UseBasePoint = True : Opt.BasePoint = Pts(Pts.Count - 1)
+                Dim Res As PromptPointResult = Ed.GetPoint(Opt)
+                If Res.Status = PromptStatus.Keyword AndAlso Res.StringResult = "Close" Then Cls = True : Exit Do
+                If Res.Status = PromptStatus.Keyword AndAlso Res.StringResult = "Undo" Then Pts.RemoveAt(Pts.Count - 1) : Continue Do
+                If Res.Status = PromptStatus.Cancel Then Return
+                If Res.Status <> PromptStatus.OK Then Exit Do
+                Pts.Add(Wcs(Res.Value))
+            Loop
+            If Pts.Count < 2 Then Return
+            If in3d Then
+                AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection(Pts.ToArray()), Cls))
+            Else
+                Dim Pln As New Polyline()
+                For I As Integer = 0 To Pts.Count - 1
+                    Pln.AddVertexAt(I, New Point2d(Pts(I).X, Pts(I).Y), 0, 0, 0)
+                Next
+                Pln.Elevation = Pts(0).Z
+                Pln.Closed = Cls
+                AddToModelSpace(Pln)
+            End If
+        End Sub
+
+        ''' <summary>CIRCLE: the centre, then the radius (a number or a point on the circle).</summary>
+        Private Sub DrawCircle()
+            Dim Ed As Editor = Doc.Editor
+            Dim Cen As PromptPointResult = Ed.GetPoint(New PromptPointOptions(vbLf & "Specify center point for circle: "))
+            If Cen.Status <> PromptStatus.OK Then Return
+            Dim Opt As New PromptDistanceOptions(vbLf & "Specify radius of circle: ") With {.AllowZero = False, .AllowNegative = False, .UseBasePoint = True, .BasePoint = Cen.Value}
+            Dim Rad As PromptDoubleResult = Ed.GetDistance(Opt)
+            If Rad.Status <> PromptStatus.OK Then Return
+            AddToModelSpace(New Circle(Wcs(Cen.Value), Vector3d.ZAxis.TransformBy(Ed.CurrentUserCoordinateSystem), Rad.Value))
+        End Sub
+
+        ''' <summary>POINT: one point.</summary>
+        Private Sub DrawPoint()
+            Dim Pnt As PromptPointResult = Doc.Editor.GetPoint(New PromptPointOptions(vbLf & "Specify a point: "))
+            If Pnt.Status <> PromptStatus.OK Then Return
+            AddToModelSpace(New DBPoint(Wcs(Pnt.Value)))
+        End Sub
+
+        ''' <summary>TEXT: start point, height (TEXTSIZE by default, which it then becomes), rotation in degrees, the text.</summary>
+        Private Sub DrawText()
+            Dim Ed As Editor = Doc.Editor
+            Dim Db As Database = Doc.Database
+            Dim Pos As PromptPointResult = Ed.GetPoint(New PromptPointOptions(vbLf & "Specify start point of text: "))
+            If Pos.Status <> PromptStatus.OK Then Return
+            Dim HgtOpt As New PromptDistanceOptions(vbLf & "Specify height: ") With {.AllowZero = False, .AllowNegative = False, .UseBasePoint = True, .BasePoint = Pos.Value}
+            HgtOpt.DefaultValue = Db.Textsize
+            Dim Hgt As PromptDoubleResult = Ed.GetDistance(HgtOpt)
+            If Hgt.Status <> PromptStatus.OK Then Return
+            Dim Rot As PromptDoubleResult = Ed.GetAngle(New PromptAngleOptions(vbLf & "Specify rotation angle of text <0>: ") With {.UseBasePoint = True, .BasePoint = Pos.Value})
+            If Rot.Status = PromptStatus.Cancel Then Return
+            Dim Txt As PromptResult = Ed.GetString(New PromptStringOptions(vbLf & "Enter text: ") With {.AllowSpaces = True})
+            If Txt.Status <> PromptStatus.OK OrElse Txt.StringResult = "" Then Return
+            Db.Textsize = Hgt.Value
+            AddToModelSpace(New DBText() With {.Position = Wcs(Pos.Value), .Height = Hgt.Value, .Rotation = If(Rot.Status = PromptStatus.OK, Rot.Value, 0), .TextString = Txt.StringResult, .TextStyleId = Db.Textstyle})
+        End Sub
+
+        ''' <summary>
+        ''' BLOCK: a new block's name, its base point, the tags of its attributes (an empty tag ends
+        ''' them; each is defined below the base point, its prompt the tag), then the entities it is
+        ''' made of (ALL or handles; they move from model space into the block).
+        ''' </summary>
+        Private Sub MakeBlock()
+            Dim Ed As Editor = Doc.Editor
+            Dim Db As Database = Doc.Database
+            Dim Nam As PromptResult = Ed.GetString(New PromptStringOptions(vbLf & "Enter block name: "))
+            If Nam.Status <> PromptStatus.OK OrElse Nam.StringResult = "" Then Return
+            Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+                Dim Bt As BlockTable = Trn.GetObject(Db.BlockTableId, OpenMode.ForRead)
+                If Bt.Has(Nam.StringResult) Then Console.WriteLine(vbLf & "Block " & Nam.StringResult & " already exists.") : Return
+                Dim Bas As PromptPointResult = Ed.GetPoint(New PromptPointOptions(vbLf & "Specify insertion base point: "))
+                If Bas.Status <> PromptStatus.OK Then Return
+                Dim BasPnt As Point3d = Wcs(Bas.Value)
+                Dim Tags As New List(Of String)
+                Do
+                    Dim Tag As PromptResult = Ed.GetString(New PromptStringOptions(vbLf & "Enter attribute tag (empty to end): "))
+                    If Tag.Status = PromptStatus.Cancel Then Return
+                    If Tag.StringResult = "" Then Exit Do
+                    Tags.Add(Tag.StringResult.ToUpperInvariant())
+                Loop
+                Dim Sel As PromptSelectionResult = Ed.GetSelection()
+                If Sel.Status = PromptStatus.Cancel Then Return
+                Dim Btr As New BlockTableRecord() With {.Name = Nam.StringResult, .Origin = BasPnt}
+                Bt.UpgradeOpen()
+                Bt.Add(Btr)
+                Trn.AddNewlyCreatedDBObject(Btr, True)
+                For I As Integer = 0 To Tags.Count - 1
+                    Dim Def As New AttributeDefinition(New Point3d(BasPnt.X, BasPnt.Y - (I + 1) * 1.5 * Db.Textsize, BasPnt.Z), "", Tags(I), Tags(I), Db.Textstyle) With {.Height = Db.Textsize}
+                    Btr.AppendEntity(Def)
+                    Trn.AddNewlyCreatedDBObject(Def, True)
+                Next
+                If Sel.Status = PromptStatus.OK Then
+                    For Each Id As ObjectId In Sel.Value.GetObjectIds()
+                        Dim Ent As Entity = Trn.GetObject(Id, OpenMode.ForWrite)
+                        Dim Copy As Entity = DirectCast(Ent.Clone(), Entity)
+                        Btr.AppendEntity(Copy)
+                        Trn.AddNewlyCreatedDBObject(Copy, True)
+                        Ent.Erase()
+                    Next
+                End If
+                Trn.Commit()
+            End Using
+        End Sub
+
+        ''' <summary>INSERT: the block's name, insertion point, scale, rotation in degrees, then each attribute's value.</summary>
+        Private Sub InsertBlock()
+            Dim Ed As Editor = Doc.Editor
+            Dim Db As Database = Doc.Database
+            Dim Nam As PromptResult = Ed.GetString(New PromptStringOptions(vbLf & "Enter block name: "))
+            If Nam.Status <> PromptStatus.OK OrElse Nam.StringResult = "" Then Return
+            Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+                Dim Bt As BlockTable = Trn.GetObject(Db.BlockTableId, OpenMode.ForRead)
+                If Not Bt.Has(Nam.StringResult) Then Console.WriteLine(vbLf & "Block " & Nam.StringResult & " not found.") : Return
+                Dim Btr As BlockTableRecord = Trn.GetObject(Bt(Nam.StringResult), OpenMode.ForRead)
+                Dim Pos As PromptPointResult = Ed.GetPoint(New PromptPointOptions(vbLf & "Specify insertion point: "))
+                If Pos.Status <> PromptStatus.OK Then Return
+                Dim SclOpt As New PromptDoubleOptions(vbLf & "Specify scale factor: ") With {.AllowZero = False}
+                SclOpt.DefaultValue = 1
+                Dim Scl As PromptDoubleResult = Ed.GetDouble(SclOpt)
+                If Scl.Status <> PromptStatus.OK Then Return
+                Dim Rot As PromptDoubleResult = Ed.GetAngle(New PromptAngleOptions(vbLf & "Specify rotation angle <0>: ") With {.UseBasePoint = True, .BasePoint = Pos.Value})
+                If Rot.Status = PromptStatus.Cancel Then Return
+                Dim Ref As New BlockReference(Wcs(Pos.Value), Btr.ObjectId) With {.ScaleFactors = New Scale3d(Scl.Value), .Rotation = If(Rot.Status = PromptStatus.OK, Rot.Value, 0)}
+                Dim Ms As BlockTableRecord = Trn.GetObject(Db.ModelSpaceId, OpenMode.ForWrite)
+                Ms.AppendEntity(Ref)
+                Trn.AddNewlyCreatedDBObject(Ref, True)
+                For Each Id As ObjectId In Btr
+                    Dim Def As AttributeDefinition = TryCast(Trn.GetObject(Id, OpenMode.ForRead), AttributeDefinition)
+                    If Def Is Nothing Then Continue For
+                    Dim Att As New AttributeReference()
+                    Att.SetAttributeFromBlock(Def, Ref.BlockTransform)
+                    If Not Def.Constant Then
+                        Dim Opt As New PromptStringOptions(vbLf & "Enter " & If(Def.Prompt = "", Def.Tag, Def.Prompt) & ": ") With {.AllowSpaces = True}
+                        If Def.TextString <> "" Then Opt.DefaultValue = Def.TextString
+                        Dim Val As PromptResult = Ed.GetString(Opt)
+                        If Val.Status <> PromptStatus.OK Then Return
+                        Att.TextString = Val.StringResult
+                    End If
+                    Ref.AttributeCollection.AppendAttribute(Att)
+                    Trn.AddNewlyCreatedDBObject(Att, True)
+                Next
+                Trn.Commit()
+            End Using
         End Sub
 
         ''' <summary>Prints each model-space entity: handle, type, layer, geometry, xdata applications.</summary>
@@ -136,8 +429,12 @@ Namespace CadHost
         Public ReadOnly LispFunctions As New Dictionary(Of String, MethodInfo)(StringComparer.OrdinalIgnoreCase)
         Private ReadOnly Instances As New Dictionary(Of Type, Object)
 
+        ''' <summary>The plug-in CadHost.exe loaded, for commands run from code.</summary>
+        Public Shared Property Current As PlugIn
+
         ''' <summary>Loads the DLL, registers its commands and calls each Initialize.</summary>
         Public Sub New(path As String)
+            Current = Me
             Dim Asm As Assembly = Assembly.LoadFrom(path)
             Dim Types As Type()
             Try
@@ -192,18 +489,24 @@ Namespace CadHost
         Public Function RunLisp(line As String) As Boolean
             Dim Atoms As List(Of Object) = LispReader.Parse(line)
             If Atoms.Count = 0 OrElse Not TypeOf Atoms(0) Is String Then Return False
-            Dim M As MethodInfo = Nothing
-            If Not LispFunctions.TryGetValue(CStr(Atoms(0)), M) Then Return False
-            Dim Args As New ResultBuffer()
-            For Each A As Object In Atoms.Skip(1) : LispReader.AddAtom(Args, A) : Next
             Dim Ret As Object = Nothing
             Try
-                Ret = M.Invoke(Target(M), New Object() {Args})
+                If Not CallLisp(Atoms, Ret) Then Return False
             Catch Ex As TargetInvocationException
                 Console.WriteLine("; error: " & Ex.InnerException.Message)
                 Return True
             End Try
             Console.WriteLine(LispReader.Show(Ret))
+            Return True
+        End Function
+
+        ''' <summary>Calls the LISP function the first atom names with the other atoms; False when it is none.</summary>
+        Public Function CallLisp(atoms As List(Of Object), ByRef result As Object) As Boolean
+            Dim M As MethodInfo = Nothing
+            If Not LispFunctions.TryGetValue(CStr(atoms(0)), M) Then Return False
+            Dim Args As New ResultBuffer()
+            For Each A As Object In atoms.Skip(1) : LispReader.AddAtom(Args, A) : Next
+            result = M.Invoke(Target(M), New Object() {Args})
             Return True
         End Function
     End Class
@@ -307,6 +610,7 @@ Namespace CadHost
             HostIO.UseConsole = True
             Dim Plg As New PlugIn(IO.Path.GetFullPath(args(0)))
             Do
+                HostIO.RunPending()
                 Console.Write(vbLf & "Command: ")
                 Dim Inp As String = HostIO.ReadLine()
                 If Inp Is Nothing Then Console.WriteLine() : Exit Do

@@ -440,6 +440,7 @@ Namespace Teigha.DatabaseServices
             obj.SetIdentity(Id, owner)
             obj.OpenedAs = OpenMode.ForWrite
             TransactionManager.TopTransaction?.RecordAdded(Id)
+            obj.AddedToDatabase()
             RaiseEvent ObjectAppended(Me, New ObjectEventArgs(obj))
             Return Id
         End Function

@@ -88,7 +88,7 @@ Public Class AppStartup : Implements Teigha.Runtime.IExtensionApplication
         AddHandler UseDoc.Editor.PointMonitor, AddressOf HovCallBack                '*** Monitoring Cursor Position ***
 
         Dim BasPnt As Point3d = Application.GetSystemVariable("INSBASE")
-        If IsValid(BasPnt) AndAlso DisDwgWrn Then
+        If SupExtPoint3d.IsValid(BasPnt) AndAlso DisDwgWrn Then
             EchoString(ActEdt, "DS> WARNING: Drawing Base Point has NonZero Values !!!", True)
             EchoString(ActEdt, "DS> Base Point Value: " & UseDoc.Database.Insbase.ToString, True)
         End If                                                                      '*** Check and Warn if Drawing has a Base Point ***
@@ -124,7 +124,7 @@ Public Class AppStartup : Implements Teigha.Runtime.IExtensionApplication
     Private Sub CmdEnded(ByVal sender As Object, ByVal e As CommandEventArgs)
         ' ObjectUpdate runs once per command, after it ends, and only if objects were queued.
         If AppDynUpd AndAlso Not AppUpdAct AndAlso AppUpdLst.Count > 0 Then
-            ObjectUpdate(AppUpdLst)
+            AppCommand.ObjectUpdate(AppUpdLst)
         End If
     End Sub
 

@@ -53,7 +53,7 @@ Partial Module FigCmdUtils
         RegPutValue("MapWorks", sCmd, "FilRad", rd.Value)
         RegPutValue("MapWorks", sCmd, "MidOrd", rm.Value)
         ' FILLET takes its radius from FILLETRAD, so this must be set before any fillet runs.
-        Application.SetSystemVariable("FILLETRAD", rd.Value)
+        IntelliCAD.ApplicationServices.Application.SetSystemVariable("FILLETRAD", rd.Value)
 
         Dim dicIdType As New Dictionary(Of ObjectId, String)
 
@@ -80,7 +80,7 @@ Partial Module FigCmdUtils
                 Case "Polyline2D"
                     ' Command echo is off during the scripted FILLET and is set back to 1
                     ' afterwards.
-                    Application.SetSystemVariable("CMDECHO", 0)
+                    IntelliCAD.ApplicationServices.Application.SetSystemVariable("CMDECHO", 0)
                     Using rb As New ResultBuffer
                         ' 5005 passes a string and 5006 passes an entity name to the command.
                         rb.Add(New TypedValue(CInt(5005), "_FILLET"))
@@ -89,7 +89,7 @@ Partial Module FigCmdUtils
                         rb.Add(New TypedValue(CInt(5006), kvp.Key))
                         RunCommand(rb)
                     End Using
-                    Application.SetSystemVariable("CMDECHO", 1)
+                    IntelliCAD.ApplicationServices.Application.SetSystemVariable("CMDECHO", 1)
                     bFil = True
 
                 ' These types do not go through the FILLET Polyline option. Each segment becomes a
@@ -101,10 +101,10 @@ Partial Module FigCmdUtils
 
                     Using acTrn As Transaction = ActDbs.TransactionManager.StartTransaction
                         Dim plEnt As Entity = kvp.Key.GetObject(OpenMode.ForRead)
-                        Dim pnts As List(Of Point3d) = Points(plEnt, 0)
+                        Dim pnts As List(Of Point3d) = SupExtEntity.Points(plEnt, 0)
                         ' On a closed figure the first point is repeated, so the closing segment
                         ' also gets a temporary line.
-                        If IsClosed(plEnt) = True Then pnts.Add(pnts(0))
+                        If SupExtEntity.IsClosed(plEnt) = True Then pnts.Add(pnts(0))
                         For pi As Integer = 0 To pnts.Count - 2
                             Dim lne As Line = AddLine(ActSpc, pnts(pi + 0), pnts(pi + 1)).GetObject(OpenMode.ForWrite)
                             ent0s.Add(lne)
@@ -155,17 +155,17 @@ Partial Module FigCmdUtils
                             vtxs.Add(New Vertex3d(ent0.EndPoint))
                             For Each arc In ents
                                 If FuzzEquals(arc.StartPoint, ent0.EndPoint, True) Then
-                                    Dim ca3d As New CircularArc3d(arc.StartPoint, MidPoint(arc), arc.EndPoint)
+                                    Dim ca3d As New CircularArc3d(arc.StartPoint, SupExtArc.MidPoint(arc), arc.EndPoint)
                                     ' The middle ordinate is the chord tolerance, so a smaller
                                     ' value gives more points on each arc.
-                                    For Each p In Points(ca3d, rm.Value)
+                                    For Each p In ExtCircularArc.Points(ca3d, rm.Value)
                                         vtxs.Add(New Vertex3d(p))
                                     Next
                                     oids_OLD.Add(arc.ObjectId)
                                     Exit For
                                 ElseIf FuzzEquals(arc.EndPoint, ent0.EndPoint, True) Then
-                                    Dim ca3d As New CircularArc3d(arc.StartPoint, MidPoint(arc), arc.EndPoint)
-                                    For Each p In Reversed(Points(ca3d, rm.Value))
+                                    Dim ca3d As New CircularArc3d(arc.StartPoint, SupExtArc.MidPoint(arc), arc.EndPoint)
+                                    For Each p In Reversed(ExtCircularArc.Points(ca3d, rm.Value))
                                         vtxs.Add(New Vertex3d(p))
                                     Next
                                     oids_OLD.Add(arc.ObjectId)
@@ -199,11 +199,11 @@ Partial Module FigCmdUtils
         Dim ed_res As PromptEntityResult = ActEdt.GetEntity(ed_opt)
         If ed_res.Status <> PromptStatus.OK Then Exit Sub
 
-        Dim iOsMode As Short = CType(Application.GetSystemVariable("OSMODE"), Short)
+        Dim iOsMode As Short = CType(IntelliCAD.ApplicationServices.Application.GetSystemVariable("OSMODE"), Short)
 
         EchoString(ActEdt, "DS> Osnap set to EndPoint ...", True)
         ' OSMODE 1 is endpoint snap, so picked points land on vertices and can match them.
-        Application.SetSystemVariable("OSMODE", 1)
+        IntelliCAD.ApplicationServices.Application.SetSystemVariable("OSMODE", 1)
 
         Dim enpt_opt As New PromptPointOptions(nl & "DS> Figure Entry Point:")
         Dim enpt_res As PromptPointResult = ActEdt.GetPoint(enpt_opt)
@@ -221,16 +221,16 @@ Partial Module FigCmdUtils
 
                     ' Picks and vertices go through the same rounding and To2D, so matches ignore
                     ' Z and small float noise.
-                    Dim Entry As Point2d = To2D(Rounded(enpt_res.Value, 4))
-                    Dim Leave As Point2d = To2D(Rounded(expt_res.Value, 4))
+                    Dim Entry As Point2d = SupExtPoint3d.To2D(SupExtPoint3d.Rounded(enpt_res.Value, 4))
+                    Dim Leave As Point2d = SupExtPoint3d.To2D(SupExtPoint3d.Rounded(expt_res.Value, 4))
                     Dim i_Entry As Integer = -1
                     Dim i_Leave As Integer = -1
 
                     Using ent As Entity = ed_res.ObjectId.GetObject(OpenMode.ForRead)
-                        Dim nList As List(Of Point3d) = GetPoints(ed_res.ObjectId)
+                        Dim nList As List(Of Point3d) = SupExtTransform.GetPoints(ed_res.ObjectId)
                         If nList.Count > 0 Then
                             For i As Integer = 0 To nList.Count - 1
-                                Dim qntPt As Point2d = To2D(Rounded(nList(i), 4))
+                                Dim qntPt As Point2d = SupExtPoint3d.To2D(SupExtPoint3d.Rounded(nList(i), 4))
                                 ' A vertex that matches Entry is never taken as Leave. When
                                 ' several vertices match, the last index wins.
                                 If qntPt.Equals(Entry) Then

@@ -30,7 +30,7 @@ Partial Public Class MapPublish
             TabCon.Enabled = False
             GenSystem.DoEvents()
 
-            Dim fpvZom As Single = Convert.ToDouble(GeoFpv.Value) / 100.0
+            Dim fpvZom As Single = System.Convert.ToDouble(GeoFpv.Value) / 100.0
 
             ' pz converts drawing coordinates in the DwgCod system to LL84 latitude and longitude
             ' for every point written to the page.
@@ -300,7 +300,7 @@ Partial Public Class MapPublish
                                 Case "Hatch"
                                     Dim hat As Hatch = TryCast(ent, Hatch)
                                     If hat.PatternName.ToUpper = "SOLID" Then
-                                        Dim plyLst As List(Of Polyline) = SupExtHatch.ToPolylines(hat)
+                                        Dim plyLst As List(Of Polyline) = SupExtHatch.ToPolylines(hat).Select(Function(Kv) Kv.Value).ToList()
                                         Continue For
 
                                     Else

@@ -38,12 +38,13 @@ Public Module SupExtObjectId
     Return New ObjectIdCollection(New ObjectId() {PrcOid})
   End Function
 
+  <Extension()>
   Public Function ToList(ByVal PrcOid As ObjectId) As List(Of ObjectId)
     Return New List(Of ObjectId)(New ObjectId() {PrcOid})
   End Function
   
   Public Function ToInteger(ByVal PrcOid As ObjectId) As Integer
-    Return Convert.ToInt32(PrcOid)
+    Return System.Convert.ToInt32(PrcOid)
   End Function
   
   ''' <summary>

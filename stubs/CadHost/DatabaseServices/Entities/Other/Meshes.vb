@@ -308,6 +308,22 @@ Namespace Teigha.DatabaseServices
 
         Public Property SmoothLevel As Integer
 
+        ''' <summary>A solid bounded by the mesh's faces, each face fanned into triangles (the mesh is taken as closed).</summary>
+        Public Function ConvertToSolid(convertAsSmooth As Boolean, optimize As Boolean) As Solid3d
+            Dim Res As New List(Of Point3d())
+            Dim K As Integer = 0
+            While K < Fcs.Count
+                Dim Cnt As Integer = Fcs(K)
+                For J As Integer = 2 To Cnt - 1
+                    Res.Add({Vtx(Fcs(K + 1)), Vtx(Fcs(K + J)), Vtx(Fcs(K + J + 1))})
+                Next
+                K += Cnt + 1
+            End While
+            Dim Sol As New Solid3d()
+            Sol.SetTriangles(Res)
+            Return Sol
+        End Function
+
         Public ReadOnly Property Vertices As Point3dCollection
             Get
                 Return New Point3dCollection(Vtx.ToArray())

@@ -277,7 +277,7 @@ Namespace IntelliCAD.ApplicationServices.Core
                 {"CGEOCS", ""}, {"CMDECHO", CShort(1)}, {"CMLSCALE", 1.0}, {"CVPORT", CShort(2)},
                 {"DELOBJ", CShort(1)}, {"DIMBLK", ""}, {"DIMBLK1", ""}, {"DIMBLK2", ""}, {"DIMLDRBLK", ""},
                 {"DIMSCALE", 1.0}, {"DRAWORDERCTL", CShort(3)}, {"ELEVATION", 0.0}, {"FIELDDISPLAY", CShort(1)},
-                {"FILLETRAD", 0.0}, {"GEOMARKERVISIBILITY", CShort(1)}, {"ICADVER", "21.0"}, {"INSUNITS", CShort(1)},
+                {"FILLETRAD", 0.0}, {"GEOMARKERVISIBILITY", CShort(1)}, {"ICADVER", "11.1"}, {"INSUNITS", CShort(1)},
                 {"LASTPOINT", Point3d.Origin}, {"LTSCALE", 1.0}, {"LUNITS", CShort(2)}, {"LUPREC", CShort(4)},
                 {"MLEADERSCALE", 1.0}, {"MODEMACRO", ""}, {"MSLTSCALE", CShort(1)}, {"NOMUTT", CShort(0)},
                 {"ORTHOMODE", CShort(0)}, {"OSMODE", CShort(4133)}, {"OSNAPZ", CShort(0)}, {"PICKSTYLE", CShort(1)},

@@ -167,7 +167,8 @@ Namespace Teigha.DatabaseServices
             For I As Integer = 0 To Kids.Count - 1
                 Txt = Txt.Replace("%<\_FldIdx " & I & ">%", Kids(I).Val)
             Next
-            Val = EvalText(Txt, db)
+            ' A field that is not a text field is one expression, its %< >% given or left off.
+            Val = If(Not IsText AndAlso Not Txt.TrimStart().StartsWith("%<"), EvalCode(Txt, db), EvalText(Txt, db))
             PushToHolder()
             Return 0
         End Function
@@ -232,10 +233,10 @@ Namespace Teigha.DatabaseServices
             Return "####"
         End Function
 
-        ''' <summary>\AcObjProp Object(id).Property \f "format": the property of the object, formatted.</summary>
+        ''' <summary>\AcObjProp Object(id[,n]).Property \f "format": the property of the object, formatted.</summary>
         Private Shared Function ObjProp(code As String, db As Database) As String
             Dim M As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(code,
-                "Object\(\s*(?<id>-?\d+)\s*\)\.(?<prop>[A-Za-z_][A-Za-z0-9_]*)(\s*\\f\s*""(?<fmt>[^""]*)"")?", Text.RegularExpressions.RegexOptions.IgnoreCase)
+                "Object\(\s*(?<id>-?\d+)\s*(,\s*\d+\s*)?\)\.(?<prop>[A-Za-z_][A-Za-z0-9_]*)(\s*\\f\s*""(?<fmt>[^""]*)"")?", Text.RegularExpressions.RegexOptions.IgnoreCase)
             If Not M.Success OrElse db Is Nothing Then Return "####"
             Dim Obj As DBObject = db.Lookup(Long.Parse(M.Groups("id").Value))
             If Obj Is Nothing OrElse Obj.IsErased Then Return "####"

@@ -364,6 +364,8 @@ Namespace Teigha.DatabaseServices
         End Property
 
         Private ConstFlag As Boolean
+        ''' <summary>The code of the definition's field, filed for this attribute when it enters the drawing.</summary>
+        Private FldCod As String
 
         ''' <summary>
         ''' Takes the definition's tag, default text, text properties, flags and display properties,
@@ -389,6 +391,17 @@ Namespace Teigha.DatabaseServices
             LockPositionInBlock = attDef.LockPositionInBlock
             IsMTextAttribute = attDef.IsMTextAttributeDefinition
             TransformBy(blockTransform)
+            ' As in the host, the definition's field comes along (a ?BlockRefId in it still to be replaced).
+            FldCod = Nothing
+            Dim FldId As ObjectId = If(attDef.ObjectId.IsNull, ObjectId.Null, attDef.GetField("TEXT"))
+            If Not FldId.IsNull Then FldCod = DirectCast(attDef.Database.Lookup(FldId.Handle.Value), Field).GetFieldCode()
+        End Sub
+
+        Friend Overrides Sub AddedToDatabase()
+            MyBase.AddedToDatabase()
+            If FldCod Is Nothing Then Return
+            SetField("TEXT", New Field(FldCod))
+            FldCod = Nothing
         End Sub
 
         Friend Overrides ReadOnly Property DxfName As String

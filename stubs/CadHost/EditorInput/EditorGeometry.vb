@@ -203,24 +203,34 @@ Namespace IntelliCAD.EditorInput
 
         ''' <summary>
         ''' The object snap of the modes (comma list of _END, _MID, _CEN, _NOD, _QUA, _INS, _INT, _NEA)
-        ''' nearest the point among the entities in the pick box; the point itself when none applies.
+        ''' nearest the point among the entities in the pick box; the origin when none applies (the
+        ''' add-in's callers take a zero point for no snap). As in the host, the entity (for a
+        ''' polyline, the piece) under the pick box gives the snap wherever its end, middle or centre
+        ''' lies; only an intersection must lie inside the box.
         ''' </summary>
         Public Function Snap(snapMode As String, input As Point3d) As Point3d
             Dim Modes As List(Of String) = snapMode.Split(","c).Select(Function(M) M.Trim().TrimStart("_"c).ToUpperInvariant()).Where(Function(M) M.Length >= 3).Select(Function(M) M.Substring(0, 3)).ToList()
             Dim Ents As List(Of Entity) = EntitiesAt(input)
+            Dim Tol As Double = Aperture() * Math.Sqrt(2)
             Dim Cands As New List(Of Point3d)
             For Each Ent As Entity In Ents
                 Dim Crv As Curve = TryCast(Ent, Curve)
+                Dim Pce As CrvSeg = NearPiece(Crv, input)
                 For Each M As String In Modes
                     Try
                         Select Case M
                             Case "END"
-                                If Crv IsNot Nothing Then Cands.AddRange(EndPoints(Crv))
+                                If Pce IsNot Nothing Then Cands.Add(Pce.PointAt(If(Pce.IsArc, 0.0, Pce.T0))) : Cands.Add(Pce.PointAt(If(Pce.IsArc, Pce.Sw, Pce.T1)))
                             Case "MID"
-                                If Crv IsNot Nothing Then Cands.AddRange(MidPoints(Crv))
+                                If Pce IsNot Nothing Then Cands.Add(Pce.PointAt(If(Pce.IsArc, Pce.Sw / 2, (Pce.T0 + Pce.T1) / 2)))
                             Case "CEN"
-                                If TypeOf Ent Is Arc Then Cands.Add(DirectCast(Ent, Arc).Center)
-                                If TypeOf Ent Is Circle Then Cands.Add(DirectCast(Ent, Circle).Center)
+                                If TypeOf Ent Is Arc Then
+                                    Cands.Add(DirectCast(Ent, Arc).Center)
+                                ElseIf TypeOf Ent Is Circle Then
+                                    Cands.Add(DirectCast(Ent, Circle).Center)
+                                ElseIf Pce IsNot Nothing AndAlso Pce.IsArc Then
+                                    Cands.Add(Pce.C)
+                                End If
                             Case "QUA"
                                 If TypeOf Ent Is Circle Then
                                     Dim Cir As Circle = DirectCast(Ent, Circle)
@@ -236,7 +246,9 @@ Namespace IntelliCAD.EditorInput
                                     If Oth Is Ent Then Continue For
                                     Dim Pts As New Point3dCollection()
                                     Ent.IntersectWith(Oth, Intersect.OnBothOperands, Pts, IntPtr.Zero, IntPtr.Zero)
-                                    For Each P As Point3d In Pts : Cands.Add(P) : Next
+                                    For Each P As Point3d In Pts
+                                        If Math.Sqrt((P.X - input.X) ^ 2 + (P.Y - input.Y) ^ 2) <= Tol Then Cands.Add(P)
+                                    Next
                                 Next
                             Case "NEA"
                                 If Crv IsNot Nothing Then Cands.Add(Crv.GetClosestPointTo(input, False))
@@ -245,38 +257,36 @@ Namespace IntelliCAD.EditorInput
                     End Try
                 Next
             Next
-            Dim Tol As Double = Aperture() * Math.Sqrt(2)
-            Dim Best As Point3d = input
+            Dim Best As Point3d = Point3d.Origin
             Dim BestDis As Double = Double.MaxValue
             For Each C As Point3d In Cands
                 Dim Dis As Double = Math.Sqrt((C.X - input.X) ^ 2 + (C.Y - input.Y) ^ 2)
-                If Dis <= Tol AndAlso Dis < BestDis Then Best = C : BestDis = Dis
+                If Dis < BestDis Then Best = C : BestDis = Dis
             Next
             Return Best
         End Function
 
-        ''' <summary>The ends of a curve and of each of its pieces.</summary>
-        Private Shared Function EndPoints(crv As Curve) As List(Of Point3d)
-            Dim Res As New List(Of Point3d) From {crv.StartPoint, crv.EndPoint}
+        ''' <summary>The finite piece of a curve nearest the point in plan, or Nothing.</summary>
+        Private Shared Function NearPiece(crv As Curve, pnt As Point3d) As CrvSeg
+            If crv Is Nothing Then Return Nothing
             Dim Segs As List(Of CrvSeg) = crv.CrvSegs()
-            If Segs IsNot Nothing Then
-                For Each Sg In Segs
-                    If Sg.IsFinite Then Res.Add(Sg.PointAt(If(Sg.IsArc, 0.0, Sg.T0))) : Res.Add(Sg.PointAt(If(Sg.IsArc, Sg.Sw, Sg.T1)))
-                Next
-            End If
-            Return Res
+            If Segs Is Nothing Then Return Nothing
+            Return Segs.Where(Function(Sg) Sg.IsFinite).OrderBy(Function(Sg) PlanDist(Sg, pnt)).FirstOrDefault()
         End Function
 
-        ''' <summary>The middle of each piece of a curve.</summary>
-        Private Shared Function MidPoints(crv As Curve) As List(Of Point3d)
-            Dim Res As New List(Of Point3d)
-            Dim Segs As List(Of CrvSeg) = crv.CrvSegs()
-            If Segs IsNot Nothing Then
-                For Each Sg In Segs
-                    If Sg.IsFinite Then Res.Add(Sg.PointAt(If(Sg.IsArc, Sg.Sw / 2, (Sg.T0 + Sg.T1) / 2)))
-                Next
+        ''' <summary>The plan distance from a point to a piece (a line's nearest point in plan; an arc's at the point's height moved to its plane).</summary>
+        Private Shared Function PlanDist(sg As CrvSeg, pnt As Point3d) As Double
+            Dim Q As Point3d
+            If sg.IsArc Then
+                Q = sg.PointAt(sg.ClosestT(New Point3d(pnt.X, pnt.Y, sg.C.Z), False))
+            Else
+                Dim A As Point3d = sg.StartPnt, B As Point3d = sg.EndPnt
+                Dim Dx As Double = B.X - A.X, Dy As Double = B.Y - A.Y
+                Dim L2 As Double = Dx * Dx + Dy * Dy
+                Dim T As Double = If(L2 = 0, 0, Math.Max(0, Math.Min(1, ((pnt.X - A.X) * Dx + (pnt.Y - A.Y) * Dy) / L2)))
+                Q = New Point3d(A.X + T * Dx, A.Y + T * Dy, 0)
             End If
-            Return Res
+            Return Math.Sqrt((Q.X - pnt.X) ^ 2 + (Q.Y - pnt.Y) ^ 2)
         End Function
 
         ''' <summary>The view shown: centre, height and width (the screen's proportions), twist.</summary>

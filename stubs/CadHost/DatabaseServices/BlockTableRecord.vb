@@ -112,10 +112,13 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
-        ''' <summary>Dynamic blocks are not made here, so no block is one.</summary>
+        ''' <summary>The parameters of a dynamic block, with their default values (none for a plain block).</summary>
+        Friend DynDefs As New List(Of DynamicBlockReferenceProperty)
+
+        ''' <summary>True for a block with dynamic parameters.</summary>
         Public ReadOnly Property IsDynamicBlock As Boolean
             Get
-                Return False
+                Return DynDefs.Count > 0
             End Get
         End Property
 
@@ -221,6 +224,7 @@ Namespace Teigha.DatabaseServices
         Protected Friend Overrides Function CloneForUndo() As DBObject
             Dim Copy As BlockTableRecord = DirectCast(MyBase.CloneForUndo(), BlockTableRecord)
             Copy.Ents = New List(Of ObjectId)(Ents)
+            Copy.DynDefs = DynDefs.Select(Function(P) P.Copy()).ToList()
             Return Copy
         End Function
     End Class

@@ -326,6 +326,8 @@ Namespace Teigha.DatabaseServices
                 Next
             End If
             Blk.Origin = src.Insbase
+            ' A block drawing keeps a dynamic block's parameters with its model space.
+            Blk.DynDefs = DirectCast(src.Lookup(src.ModelSpaceId.H), BlockTableRecord).DynDefs.Select(Function(P) P.Copy()).ToList()
             Blk.IsFromExternalReference = asXref
             If asXref Then Blk.PathName = xrefPath
             Dim SrcMs As BlockTableRecord = DirectCast(src.Lookup(src.ModelSpaceId.H), BlockTableRecord)

@@ -18,6 +18,8 @@ Namespace Teigha.DatabaseServices
         ''' <summary>The attribute references this reference owns, in the order appended.</summary>
         Friend AttIds As New List(Of ObjectId)
         Private DynPrps As New List(Of DynamicBlockReferenceProperty)
+        ''' <summary>The dynamic block's definition once the reference shows an anonymous copy of it; Null before.</summary>
+        Private DynBlkId As ObjectId
 
         Public Sub New()
         End Sub
@@ -90,24 +92,55 @@ Namespace Teigha.DatabaseServices
 
         Public ReadOnly Property IsDynamicBlock As Boolean
             Get
-                Dim Rec As BlockTableRecord = BlockRec()
+                Dim Id As ObjectId = DynamicBlockTableRecord
+                If Id.IsNull Then Return False
+                Dim Rec As BlockTableRecord = TryCast(Id.Database.Lookup(Id.Handle.Value), BlockTableRecord)
                 Return Rec IsNot Nothing AndAlso Rec.IsDynamicBlock
             End Get
         End Property
 
-        ''' <summary>The dynamic block's definition: the inserted block itself, since no anonymous copies are made here.</summary>
+        ''' <summary>The dynamic block's definition: the inserted block, or the one it is an anonymous copy of.</summary>
         Public ReadOnly Property DynamicBlockTableRecord As ObjectId
             Get
-                Return BlkId
+                Return If(DynBlkId.IsNull, BlkId, DynBlkId)
             End Get
         End Property
 
-        ''' <summary>The dynamic properties of the reference (none: blocks here carry no dynamic parameters).</summary>
+        ''' <summary>The dynamic properties of the reference, at first the definition's parameters with their defaults.</summary>
         Public ReadOnly Property DynamicBlockReferencePropertyCollection As DynamicBlockReferencePropertyCollection
             Get
+                If DynPrps.Count = 0 AndAlso IsDynamicBlock Then
+                    Dim Id As ObjectId = DynamicBlockTableRecord
+                    Dim Rec As BlockTableRecord = DirectCast(Id.Database.Lookup(Id.Handle.Value), BlockTableRecord)
+                    For Each Def In Rec.DynDefs
+                        Dim Prp As DynamicBlockReferenceProperty = Def.Copy()
+                        Prp.RefId = ObjectId
+                        DynPrps.Add(Prp)
+                    Next
+                End If
                 Return New DynamicBlockReferencePropertyCollection(DynPrps)
             End Get
         End Property
+
+        ''' <summary>
+        ''' A dynamic property changed: as in the host, the reference then shows an anonymous block
+        ''' (*U), a copy of the dynamic block's entities made once, which the add-in may change alone.
+        ''' </summary>
+        Friend Sub DynamicValueChanged()
+            If Not DynBlkId.IsNull OrElse BlkId.IsNull OrElse ObjectId.IsNull Then Return
+            Dim Db As Database = Database
+            Dim Trn As Transaction = Db.TransactionManager.TopTransaction
+            Dim Def As BlockTableRecord = DirectCast(Db.Lookup(BlkId.Handle.Value), BlockTableRecord)
+            Dim Bt As BlockTable = DirectCast(Db.Lookup(Db.BlockTableId.Handle.Value), BlockTable)
+            Trn?.RecordModified(Bt)
+            Trn?.RecordModified(Me)
+            Dim Anon As New BlockTableRecord() With {.Name = "*U", .Origin = Def.Origin}
+            Dim AnonId As ObjectId = Bt.AddRecord(Anon)
+            Dim Ents As List(Of ObjectId) = Def.AllEntityIds.Where(Function(EntId) Not EntId.IsErased).ToList()
+            For Each NewId As ObjectId In Db.CloneInto(Ents, Db, AnonId, Nothing) : Anon.TakeEntity(NewId) : Next
+            DynBlkId = BlkId
+            BlkId = AnonId
+        End Sub
 
         Public ReadOnly Property AttributeCollection As AttributeCollection
             Get
@@ -253,6 +286,7 @@ Namespace Teigha.DatabaseServices
             Dim Copy As BlockReference = DirectCast(MyBase.CloneForUndo(), BlockReference)
             Copy.AttIds = New List(Of ObjectId)(AttIds)
             Copy.DynPrps = DynPrps.Select(Function(P) P.Copy()).ToList()
+            For Each Prp In Copy.DynPrps : Prp.RefId = ObjectId : Next
             Return Copy
         End Function
     End Class
@@ -301,7 +335,21 @@ Namespace Teigha.DatabaseServices
     ''' <summary>One dynamic property of a block reference (a parameter of a dynamic block).</summary>
     Partial Public Class DynamicBlockReferenceProperty
         Public ReadOnly Property PropertyName As String
+        ''' <summary>The block reference the property belongs to (Null for a definition's parameter).</summary>
+        Friend RefId As ObjectId
+        Private Val As Object
+
+        ''' <summary>The value; a new one makes the reference show its own anonymous block.</summary>
         Public Property Value As Object
+            Get
+                Return Val
+            End Get
+            Set(value As Object)
+                Val = value
+                If RefId.IsNull OrElse RefId.IsErased Then Return
+                TryCast(RefId.Database.Lookup(RefId.Handle.Value), BlockReference)?.DynamicValueChanged()
+            End Set
+        End Property
         Public ReadOnly Property [ReadOnly] As Boolean
         ''' <summary>The DXF group code of the value's kind (1 text, 40 real, 11 point, 70 integer).</summary>
         Public ReadOnly Property PropertyTypeCode As Short

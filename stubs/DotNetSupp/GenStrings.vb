@@ -316,14 +316,15 @@ Public Module GenStrings
 
     ''' <summary>
     ''' The text after the last delimiter (all of it when there is none). An empty delimiter means
-    ''' a space.
+    ''' a space or a period, so a type's full name gives its own name: SplitLast("Teigha.Arc", "")
+    ''' gives "Arc".
     ''' </summary>
     <Extension()>
     Public Function SplitLast(ByVal WrkStr As String, ByVal DelStr As String) As String
         If WrkStr Is Nothing Then Return ""
-        Dim DelUse As String = DelimOf(DelStr)
-        Dim PosVal As Integer = WrkStr.LastIndexOf(DelUse, StringComparison.Ordinal)
-        Return If(PosVal < 0, WrkStr, WrkStr.Substring(PosVal + DelUse.Length))
+        If String.IsNullOrEmpty(DelStr) Then Return WrkStr.Substring(WrkStr.LastIndexOfAny(New Char() {" "c, "."c}) + 1)
+        Dim PosVal As Integer = WrkStr.LastIndexOf(DelStr, StringComparison.Ordinal)
+        Return If(PosVal < 0, WrkStr, WrkStr.Substring(PosVal + DelStr.Length))
     End Function
 
     ''' <summary>

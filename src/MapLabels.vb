@@ -892,8 +892,9 @@ Public Module MapLabels
                         Dim MidPnt As Teigha.Geometry.Point3d = GetOsnap(ActEdt, BegPnt, "_mid", True)
                         Dim EndPnt As Teigha.Geometry.Point3d = GetOsnap(ActEdt, BegPnt, "_end", True)
                         ' Same far-end construction as in DirDisOne: the slope is measured from
-                        ' the far end toward the end nearest the pick.
-                        Dim LabPnt As Teigha.Geometry.Point3d = PntPolar(EndPnt, Azimuth(EndPnt, MidPnt), Distance(EndPnt, MidPnt, False) * 2, Double.MinValue)
+                        ' the far end toward the end nearest the pick. The far end's elevation is
+                        ' the end's mirrored through the midpoint's, or every slope would read 0.
+                        Dim LabPnt As Teigha.Geometry.Point3d = PntPolar(EndPnt, Azimuth(EndPnt, MidPnt), Distance(EndPnt, MidPnt, False) * 2, 2 * MidPnt.Z - EndPnt.Z)
                         Using actTrans As Teigha.DatabaseServices.Transaction = ActDbs.TransactionManager.StartTransaction
                             AddSlpLab(LabPnt, EndPnt, LblSlpTpl)
                             actTrans.Commit()

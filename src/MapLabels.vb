@@ -605,6 +605,7 @@ Public Module MapLabels
                                 TagNum += 1
                             End If
                         Next
+                        actTrans.Commit()
                     End Using
                 Case "STATUS"
                     EchoString(ActEdt, "DS> Highest Tag: " & TagVal.ToString, True)

@@ -24,9 +24,15 @@ Public Module GenCmdUtils
 
     SupExtEditor.SetCommandHelp(SupExtEditor.ActEdt, "")
     Dim RegKey As String = "MapFilExt"
-    Dim FilLst As List(Of String) = FileSelect("Select Map Files", GenSystem.ExtFilters(MapSupport.MapImportFilters()), False,
-                                               CStr(SupExt.RegGetValue("MapWorks", RegKey, "LstFil", "")), True)
-    If FilLst.Count = 0 Then Exit Sub
+    Dim FilLst As New List(Of String)
+    Using OpnDlg As New OpenFileDialog
+      OpnDlg.Title = "Select Map Files"
+      OpnDlg.Filter = GenSystem.ExtFilters(MapSupport.MapImportFilters())
+      OpnDlg.FileName = CStr(SupExt.RegGetValue("MapWorks", RegKey, "LstFil", ""))
+      OpnDlg.Multiselect = True
+      If OpnDlg.ShowDialog <> DialogResult.OK Then Exit Sub
+      FilLst.AddRange(OpnDlg.FileNames)
+    End Using
     SupExt.RegPutValue("MapWorks", RegKey, "LstFil", FilLst(0))
 
     Dim ExtCnt As Integer = 0
@@ -90,9 +96,14 @@ Public Module GenCmdUtils
     ' The default is the last file written, else the drawing's path with a .csv extension.
     Dim DefFil As String = CStr(SupExt.RegGetValue("MapWorks", RegKey, "LstFil", ""))
     If DefFil.Length = 0 Then DefFil = IO.Path.ChangeExtension(SupExtEditor.DwgFull(SupExtEditor.ActEdt), ".csv")
-    Dim FilLst As List(Of String) = FileSelect("Specify Point File", "Comma Separated X,Y,Z File (*.csv)|*.csv|Space Separated X Y Z File (*.txt)|*.txt", True, DefFil)
-    If FilLst.Count = 0 Then Exit Sub
-    Dim FilNam As String = FilLst(0)
+    Dim FilNam As String
+    Using SavDlg As New SaveFileDialog
+      SavDlg.Title = "Specify Point File"
+      SavDlg.Filter = "Comma Separated X,Y,Z File (*.csv)|*.csv|Space Separated X Y Z File (*.txt)|*.txt"
+      SavDlg.FileName = DefFil
+      If SavDlg.ShowDialog <> DialogResult.OK Then Exit Sub
+      FilNam = SavDlg.FileName
+    End Using
     SupExt.RegPutValue("MapWorks", RegKey, "LstFil", FilNam)
 
     Dim SepStr As String = IIf(IO.Path.GetExtension(FilNam).ToUpper = ".TXT", " ", ",")
@@ -123,10 +134,14 @@ Public Module GenCmdUtils
 
     SupExtEditor.SetCommandHelp(SupExtEditor.ActEdt, "")
     Dim RegKey As String = "GenPntImp"
-    Dim FilLst As List(Of String) = FileSelect("Select Point File", "All Supported Formats|*.csv;*.txt|Comma Separated X,Y,Z File (*.csv)|*.csv|Space Separated X Y Z File (*.txt)|*.txt", False,
-                                               CStr(SupExt.RegGetValue("MapWorks", RegKey, "LstFil", "")))
-    If FilLst.Count = 0 Then Exit Sub
-    Dim FilNam As String = FilLst(0)
+    Dim FilNam As String
+    Using OpnDlg As New OpenFileDialog
+      OpnDlg.Title = "Select Point File"
+      OpnDlg.Filter = "All Supported Formats|*.csv;*.txt|Comma Separated X,Y,Z File (*.csv)|*.csv|Space Separated X Y Z File (*.txt)|*.txt"
+      OpnDlg.FileName = CStr(SupExt.RegGetValue("MapWorks", RegKey, "LstFil", ""))
+      If OpnDlg.ShowDialog <> DialogResult.OK Then Exit Sub
+      FilNam = OpnDlg.FileName
+    End Using
     SupExt.RegPutValue("MapWorks", RegKey, "LstFil", FilNam)
 
     Dim PntCnt As Integer = 0
@@ -460,10 +475,14 @@ Public Module GenCmdUtils
 
     SupExtEditor.SetCommandHelp(SupExtEditor.ActEdt, "")
     Dim RegKey As String = "TrmFxlCmd"
-    Dim FilLst As List(Of String) = FileSelect("Select Feature Library", "Trimble Feature Library (*.fxl)|*.fxl", False,
-                                               CStr(SupExt.RegGetValue("MapWorks", RegKey, "LstFil", "")))
-    If FilLst.Count = 0 Then Exit Sub
-    Dim FilNam As String = FilLst(0)
+    Dim FilNam As String
+    Using OpnDlg As New OpenFileDialog
+      OpnDlg.Title = "Select Feature Library"
+      OpnDlg.Filter = "Trimble Feature Library (*.fxl)|*.fxl"
+      OpnDlg.FileName = CStr(SupExt.RegGetValue("MapWorks", RegKey, "LstFil", ""))
+      If OpnDlg.ShowDialog <> DialogResult.OK Then Exit Sub
+      FilNam = OpnDlg.FileName
+    End Using
     SupExt.RegPutValue("MapWorks", RegKey, "LstFil", FilNam)
 
     Dim FxlDoc As New Xml.XmlDocument
@@ -523,9 +542,9 @@ Public Module GenCmdUtils
 #Region "Support"
 
   ''' <summary>
-  ''' The file names for a command: the file dialog, or, with the host's FILEDIA at 0 (its
-  ''' convention for scripts), one name typed at the command line, which must exist when opening.
-  ''' An empty list means cancelled.
+  ''' The file names for the pipe network import (NetCmdUtils.Import): the file dialog, or, with
+  ''' the host's FILEDIA at 0 (its convention for scripts), one name typed at the command line,
+  ''' which must exist when opening. An empty list means cancelled.
   ''' </summary>
   Friend Function FileSelect(ByVal TitStr As String, ByVal FltStr As String, ByVal ForSav As Boolean,
                              Optional ByVal DefFil As String = "", Optional ByVal MulSel As Boolean = False) As List(Of String)

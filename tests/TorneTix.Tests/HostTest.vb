@@ -129,4 +129,19 @@ Public Module HostTest
         Return Ids
     End Function
 
+#Region "File dialogs (added by part-app)"
+
+    ''' <summary>
+    ''' Answers an open or save file dialog (Mono's, found by WhileShown(Of Form)) as a user does:
+    ''' types the file name in its File name box and clicks Open or Save.
+    ''' </summary>
+    Public Sub FileDialogAnswer(dlg As Form, fileName As String)
+        Dim NamLbl As Label = dlg.Controls.OfType(Of Label)().First(Function(L) L.Text = "File name:")
+        Dim NamBox As ComboBox = dlg.Controls.OfType(Of ComboBox)().OrderBy(Function(C) Math.Abs(C.Top - NamLbl.Top)).First()
+        NamBox.Text = fileName
+        dlg.Controls.OfType(Of Button)().First(Function(B) B.Text = "Open" OrElse B.Text = "Save").PerformClick()
+    End Sub
+
+#End Region
+
 End Module

@@ -1,0 +1,97 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>The drawing's LandXML exchange and project tree, run as their commands call them after the licence check.</summary>
+Public Class DwgTests
+
+    Private Shared Function TempFile(name As String) As String
+        Dim Fil As String = IO.Path.Combine(IO.Path.GetTempPath(), "DwgTests_" & name)
+        IO.File.Delete(Fil)
+        Return Fil
+    End Function
+
+    ''' <summary>A LandXML file of three points, two of them in group "Fence".</summary>
+    Private Shared Function PointsXml() As String
+        Dim Fil As String = TempFile("pnts.xml")
+        IO.File.WriteAllText(Fil,
+            "<?xml version='1.0'?>" & vbLf &
+            "<LandXML xmlns='http://www.landxml.org/schema/LandXML-1.2' version='1.2'>" & vbLf &
+            "<Units><Metric linearUnit='meter' areaUnit='squareMeter' volumeUnit='cubicMeter'/></Units>" & vbLf &
+            "<Application name='Test' version='1'/>" & vbLf &
+            "<CgPoints>" & vbLf &
+            "<CgPoint name='1' code='IP'>5000.5 2000.25 100.125</CgPoint>" & vbLf &
+            "<CgPoint name='2' code='TREE'>5010 2020 101</CgPoint>" & vbLf &
+            "<CgPoint name='3'>5030 2005 99.5</CgPoint>" & vbLf &
+            "</CgPoints>" & vbLf &
+            "<CgPoints name='Fence'><CgPoint pntRef='1'></CgPoint><CgPoint pntRef='3'></CgPoint></CgPoints>" & vbLf &
+            "</LandXML>")
+        Return Fil
+    End Function
+
+    ''' <summary>Imports the file's points only, through the import dialog as DwgXmlImp shows it.</summary>
+    Private Shared Function ImportPoints(fil As String) As List(Of String)
+        Return HostTest.WhileShown(Of AppXmlImport)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AppXmlImport),
+            Sub(Frm)
+                Frm.FilNam.Text = fil
+                For Each Tog As CheckBox In {Frm.AliTog, Frm.FeaTog, Frm.ParTog, Frm.PipTog, Frm.SurTog}
+                    Tog.Checked = False
+                Next
+                Frm.PntTog.Checked = True
+                Frm.PntLay.Text = "Survey"
+                Frm.Accept.PerformClick()
+            End Sub)
+    End Function
+
+    ''' <summary>The point names of a point group (read inside a transaction, as its callers do).</summary>
+    Private Shared Function GroupPoints(grpNam As String) As String()
+        Using Trn = SupExtDatabase.ActDbs().TransactionManager.StartTransaction()
+            Return Points.RangeList(Points.GroupRange(grpNam)).ToArray()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub DwgXmlImpAddsTheFilesPointsAndGroups()
+        HostTest.NewDrawing()
+        Dim Msgs As List(Of String) = ImportPoints(PointsXml())
+        Assert.Empty(Msgs)
+        Dim Pnts As List(Of SurveyPoint) = Points.GetAll().OrderBy(Function(P) P.Point).ToList()
+        Assert.Equal({"1", "2", "3"}, Pnts.Select(Function(P) P.Point).ToArray())
+        Assert.Equal(2000.25, Pnts(0).Easting, 6)
+        Assert.Equal(5000.5, Pnts(0).Northing, 6)
+        Assert.Equal(100.125, Pnts(0).Elevation, 6)
+        Assert.Equal("TREE", Pnts(1).RawDescription)
+        Assert.Contains("Fence", Points.GroupNames())
+        Assert.Equal({"1", "3"}, GroupPoints("Fence"))
+    End Sub
+
+    <Fact>
+    Public Sub DwgXmlExpWritesThePointGroupsThatImportReadsBack()
+        HostTest.NewDrawing()
+        ' A drawing in metres: the file's Units name them.
+        Project.DwgCodeSet("UTM84-11N")
+        ImportPoints(PointsXml())
+        Dim OutFil As String = TempFile("out.xml")
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of AppXmlExport)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AppXmlExport),
+            Sub(Frm)
+                Frm.FilNam.Text = OutFil
+                Frm.AliNon.PerformClick() : Frm.ParNon.PerformClick() : Frm.SurNon.PerformClick()
+                Frm.PntAll.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Xml As String = IO.File.ReadAllText(OutFil)
+        Assert.Contains("<CgPoint name='1' code='IP'>5000.50000000 2000.25000000 100.125000</CgPoint>", Xml)
+        Assert.Contains("<CgPoints name='Fence'>", Xml)
+
+        HostTest.NewDrawing()
+        ImportPoints(OutFil)
+        Dim Pnts As List(Of SurveyPoint) = Points.GetAll().OrderBy(Function(P) P.Point).ToList()
+        Assert.Equal({"1", "2", "3"}, Pnts.Select(Function(P) P.Point).ToArray())
+        Assert.Equal(2005.0, Pnts(2).Easting, 6)
+        Assert.Equal(5030.0, Pnts(2).Northing, 6)
+        Assert.Equal({"1", "3"}, GroupPoints("Fence"))
+    End Sub
+
+End Class

@@ -5,9 +5,11 @@ Public Module SupExtAttributeRef
 	''' Updates the field an attribute reference took from its definition against the insert that
 	''' holds it. A definition's field names its insert by the placeholder ?BlockRefId; the copy in
 	''' the reference gets the insert's id in the %&lt;\_ObjId n&gt;% form the field codes here use.
-	''' The field and its children are then evaluated, as SupExtText.FieldUpdate does.
+	''' The field and its children are then evaluated, as SupExtText.FieldUpdate does. A reference
+	''' with no field (plain text) is left as it is.
 	''' </summary>
 	Public Sub FieldUpdate(ByVal AttRef As AttributeReference, ByVal BlkOid As ObjectId)
+		If Not AttRef.HasFields Then Return
 		Dim OidStr As String = "%<\_ObjId " & BlkOid.ToString.Replace("(", "").Replace(")", "") & ">%"
 		Using XtdDic As DBDictionary = AttRef.ExtensionDictionary.GetObject(OpenMode.ForRead)
 			Dim DicOid As ObjectId = XtdDic.GetAt("ACAD_FIELD")

@@ -168,8 +168,9 @@ Public Class ProjectX : Implements IDisposable
         PntX(0) = IIf(SrcCRS.IsLatLong = True, PntX(0) * Proj4CSharp.Proj4CSharp.DEG_TO_RAD, PntX(0))
         PntY(0) = IIf(SrcCRS.IsLatLong = True, PntY(0) * Proj4CSharp.Proj4CSharp.DEG_TO_RAD, PntY(0))
         SrcCRS.Transform(TarCRS, 1, 1, PntX, PntY, PntZ)
-        HorVal = PntX(0)
-        VerVal = PntY(0)
+        ' A geographic target gives radians, returned in degrees as TransformList does.
+        HorVal = IIf(TarCRS.IsLatLong = True, PntX(0) * Proj4CSharp.Proj4CSharp.RAD_TO_DEG, PntX(0))
+        VerVal = IIf(TarCRS.IsLatLong = True, PntY(0) * Proj4CSharp.Proj4CSharp.RAD_TO_DEG, PntY(0))
         ElvVal = ElvVal * ElvScl
     End Sub
 

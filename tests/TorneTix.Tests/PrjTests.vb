@@ -1,0 +1,135 @@
+Imports Teigha.DatabaseServices
+Imports Teigha.Geometry
+Imports Xunit
+
+''' <summary>Projections and coordinate systems (Prj jobs), run behind the licence check.</summary>
+Public Class PrjTests
+
+    <Fact>
+    Public Sub PrjDwgSysAssignsUtmSystemByEpsgNumber()
+        HostTest.NewDrawing()
+        Dim Msgs = HostTest.WhileShown(Of PrjDwgSysSet)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New PrjDwgSysSet()),
+            Sub(Frm)
+                Frm.SysNam.Text = "32610"
+                Frm.ValidateChildren()
+                Frm.SetUni.Checked = True
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("UTM84-10N", Project.DwgCodeGet())
+        Assert.True(Project.SystemAssigned())
+        Assert.Equal(6, CInt(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("INSUNITS")))
+    End Sub
+
+    ''' <summary>A new drawing assigned a system, as PrjDwgSys leaves it.</summary>
+    Private Shared Sub NewDrawingIn(SysCod As String)
+        HostTest.NewDrawing()
+        Assert.True(Project.DwgCodeSet(SysCod))
+    End Sub
+
+    <Fact>
+    Public Sub AcSendsTheAlternatePointConvertedToTheDrawingSystem()
+        NewDrawingIn("UTM84-10N")
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "PrjAltCrd", "AltSys", "LL84")
+        CadHost.HostIO.Pending.Clear()
+        HostTest.Answer("45", "-123")
+        PrjCmdUtils.AltCrdEntry()
+        Dim Sent As String() = CadHost.HostIO.Pending.ToArray()
+        CadHost.HostIO.Pending.Clear()
+        Assert.Single(Sent)
+        Dim XyVal As Double() = Sent(0).Split(","c).Select(Function(V) Double.Parse(V)).ToArray()
+        ' Latitude 45 on the zone's central meridian: easting 500000, northing 4982950.4.
+        Assert.Equal(500000.0, XyVal(0), 3)
+        Assert.Equal(4982950.4, XyVal(1), 1)
+    End Sub
+
+    <Fact>
+    Public Sub PrjGeoInvEchoesSphericalAndPlanarDistances()
+        NewDrawingIn("UTM84-10N")
+        Dim OutTxt As String = HostTest.Echoed(Sub()
+                                                   HostTest.Answer("500000,4982950", "500000,4983950")
+                                                   PrjCmdUtils.GeoInverse()
+                                               End Sub)
+        Assert.Contains("Planar Coordinate Data:", OutTxt)
+        Assert.Contains("distance of 1000.000", OutTxt)
+        ' 1000 m of grid northing on the central meridian is 1000.4 m on the sphere (scale 0.9996).
+        AssertHas("Spherical Approximation: \w+ .* distance of 100[01]\.\d", OutTxt)
+    End Sub
+
+    ''' <summary>The model-space entities of a type, opened for read in a transaction the caller commits.</summary>
+    Private Shared Function Entities(Of T As Entity)(Trn As Transaction) As List(Of T)
+        Return HostTest.ModelSpaceIds().Select(Function(Id) Trn.GetObject(Id, OpenMode.ForRead)).OfType(Of T)().ToList()
+    End Function
+
+    ''' <summary>Asserts the pattern is found in the text, showing the whole text when it is not.</summary>
+    Friend Shared Sub AssertHas(Pat As String, Txt As String)
+        Assert.True(System.Text.RegularExpressions.Regex.IsMatch(Txt, Pat), "Pattern " & Pat & " not in:" & vbLf & Txt)
+    End Sub
+
+    Private Shared Function Db() As Database
+        Return IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+    End Function
+
+    <Fact>
+    Public Sub PrjAltLblPlacesAMarkerStampedWithTheAlternateSystem()
+        NewDrawingIn("UTM84-10N")
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "PrjAltCrd", "AltSys", "LL84")
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "PrjAltCrd", "SphTpl", "<Y>\P<X>")
+        AppSupport.AppAltDec = 2
+        HostTest.Answer("500000,4982950.4", "")
+        PrjCmdUtils.AltLabels()
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Mrk = Entities(Of BlockReference)(Trn).Single()
+            Dim XdtVal = Mrk.GetXDataForApplication("DSMW_UPDATE").AsArray().Select(Function(V) CStr(V.Value)).ToArray()
+            Assert.Equal({"DSMW_UPDATE", "AC1", "LL84", "<Y>\P<X>"}, XdtVal)
+            Assert.Equal(500000.0, Mrk.Position.X, 3)
+            ' The label shows the marker's latitude and longitude by the template, to AltDec (2) decimals.
+            Assert.Equal("45°00'00.00"" N\P123°00'00.00"" W", SupExtBlockRef.GetAttributes(Mrk)("TEXT"))
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrjMrkCmdAddsAMarkerAtEachVertexAndListsThemInLatitudeLongitude()
+        NewDrawingIn("UTM84-10N")
+        Dim OutTxt As String = HostTest.Echoed(
+            Sub()
+                HostTest.Answer("500000,4982950.4", "510000,4982950.4", "")
+                CadHost.HostCommands.Run("PLINE")
+                HostTest.Answer("Add", "ALL")
+                PrjCmdUtils.GeoMrkCmds()
+                HostTest.Answer("List", "ALL", "List")
+                PrjCmdUtils.GeoMrkCmds()
+            End Sub)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Assert.Equal(2, Entities(Of BlockReference)(Trn).Count)
+            Trn.Commit()
+        End Using
+        ' The marker on the central meridian at latitude 45.
+        ' The report lists each marker's northing, easting, latitude and longitude in degrees.
+        AssertHas("4982950\.4 +500000 +44\.99999999\d* +-123 ", OutTxt)
+        AssertHas("4982950\.4 +510000 +44\.99992\d* +-122\.87312\d* ", OutTxt)
+    End Sub
+
+    <Fact>
+    Public Sub PrjSlpTilDrawsOneOutlineAndLabelPerTile()
+        NewDrawingIn("UTM84-10N")
+        ' A 2 km square near latitude 45 on the central meridian, at zoom 10 (tiles about 28 km wide).
+        HostTest.Answer("499000,4982000", "501000,4984000", "10")
+        PrjCmdUtils.SlippyTiles()
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim PlnLst = Entities(Of Polyline)(Trn)
+            Dim TxtLst = Entities(Of MText)(Trn)
+            Dim TilCnt As Integer = PlnLst.Count
+            Assert.InRange(TilCnt, 1, 4)
+            Assert.Equal(TilCnt, TxtLst.Count)
+            ' Column 162 of 1024 at zoom 10 holds longitude -123; each outline holds the picked square's corner.
+            Assert.Contains(TxtLst, Function(M) M.Contents.Contains("COL: 162") AndAlso M.Contents.Contains("LEV: 10"))
+            Assert.Contains(PlnLst, Function(P) P.GeometricExtents.MinPoint.X <= 499000 AndAlso P.GeometricExtents.MaxPoint.X >= 499000 AndAlso
+                                                P.GeometricExtents.MinPoint.Y <= 4982000 AndAlso P.GeometricExtents.MaxPoint.Y >= 4982000)
+            Trn.Commit()
+        End Using
+    End Sub
+
+End Class

@@ -132,4 +132,16 @@ Public Class PrjTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub PrjGooMapEchoesTheMapAddressOfThePickedPoint()
+        NewDrawingIn("UTM84-10N")
+        Dim OutTxt As String = HostTest.Echoed(
+            Sub()
+                HostTest.Answer("Point", "500000,4982950.4")
+                ' No web browser here: Process.Start fails once the address is echoed.
+                Assert.IsType(Of ComponentModel.Win32Exception)(Xunit.Record.Exception(Sub() PrjCmdUtils.GooMapCmds()))
+            End Sub)
+        AssertHas("http://maps.google.com/maps\?q=loc:44\.99999\d*,-123\s", OutTxt)
+    End Sub
+
 End Class

@@ -1,0 +1,162 @@
+Imports Teigha.DatabaseServices
+Imports Teigha.Geometry
+Imports Xunit
+Imports IcApp = IntelliCAD.ApplicationServices.Application
+
+''' <summary>
+''' What the point tests share: the point symbol file the commands load, small input files, points
+''' posted through the project's own add path, and the drawing's points read back.
+''' </summary>
+Public Module PntTest
+
+    ''' <summary>
+    ''' Writes the point symbol drawing the point commands load (SurveyPoint.dwg: a node and the POINT,
+    ''' ELEVATION and DESCRIPTION attributes) into a temp folder and makes that folder the point folder.
+    ''' </summary>
+    Public Sub SymbolFolder()
+        Dim SymFol As String = IO.Path.Combine(IO.Path.GetTempPath(), "TorneTixPntSym")
+        IO.Directory.CreateDirectory(SymFol)
+        Dim SymFil As String = IO.Path.Combine(SymFol, "SurveyPoint.dwg")
+        If Not IO.File.Exists(SymFil) Then
+            Using SymDbs As New Database(True, True)
+                Using Trn As Transaction = SymDbs.TransactionManager.StartTransaction()
+                    Dim Ms As BlockTableRecord = CType(Trn.GetObject(SymDbs.ModelSpaceId, OpenMode.ForWrite), BlockTableRecord)
+                    Ms.AppendEntity(New DBPoint(Point3d.Origin))
+                    Ms.AppendEntity(New AttributeDefinition(New Point3d(0.6, 0.6, 0), "", "POINT", "Point", ObjectId.Null) With {.Height = 1})
+                    Ms.AppendEntity(New AttributeDefinition(New Point3d(0.6, -0.6, 0), "", "ELEVATION", "Elevation", ObjectId.Null) With {.Height = 1})
+                    Ms.AppendEntity(New AttributeDefinition(New Point3d(0.6, -1.8, 0), "", "DESCRIPTION", "Description", ObjectId.Null) With {.Height = 1})
+                    Trn.Commit()
+                End Using
+                SymDbs.SaveAs(SymFil, DwgVersion.Current)
+            End Using
+        End If
+        TorneTix.MapDefault.GenPntFol = SymFol
+    End Sub
+
+    ''' <summary>Writes the lines to a file of that name in a fresh temp folder; returns its full name.</summary>
+    Public Function TempFile(name As String, ParamArray lines As String()) As String
+        Dim Fol As String = IO.Path.Combine(IO.Path.GetTempPath(), "TorneTixPnt" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(Fol)
+        Dim FilNam As String = IO.Path.Combine(Fol, name)
+        IO.File.WriteAllLines(FilNam, lines)
+        Return FilNam
+    End Function
+
+    ''' <summary>A new drawing with the symbol file set, holding the points "P,N,E,Z,D" posted by Points.Add.</summary>
+    Public Sub DrawingWith(ParamArray rows As String())
+        HostTest.NewDrawing()
+        SymbolFolder()
+        Dim PntLst As New List(Of TorneTix.SurveyPoint)
+        For Each Row As String In rows
+            Dim Fld As String() = Row.Split(","c)
+            PntLst.Add(New TorneTix.SurveyPoint With {.Point = Fld(0), .Northing = CDbl(Fld(1)), .Easting = CDbl(Fld(2)),
+                                                     .Elevation = CDbl(Fld(3)), .RawDescription = If(Fld.Length > 4, Fld(4), "")})
+        Next
+        Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
+        Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+            TorneTix.Points.Add(PntLst, False)
+            Trn.Commit()
+        End Using
+    End Sub
+
+    ''' <summary>The drawing's points (Points.GetAll), sorted by number.</summary>
+    Public Function DrawingPoints() As List(Of TorneTix.SurveyPoint)
+        Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
+        Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+            Dim PntLst As List(Of TorneTix.SurveyPoint) = TorneTix.Points.GetAll()
+            Trn.Commit()
+            Return PntLst
+        End Using
+    End Function
+
+    ''' <summary>The drawing's points as "P,N,E,Z,D" rows (coordinates to three decimals).</summary>
+    Public Function Rows() As List(Of String)
+        Return DrawingPoints().Select(Function(P) String.Join(",", P.Point, P.Northing.ToString("0.###"), P.Easting.ToString("0.###"),
+                                                               P.Elevation.ToString("0.###"), P.RawDescription)).ToList()
+    End Function
+
+End Module
+
+''' <summary>Survey point jobs, run as their commands run them after the licence check.</summary>
+Public Class PntTests
+
+    <Fact>
+    Public Sub PntFilImpPostsThePointsOfAFile()
+        HostTest.NewDrawing()
+        PntTest.SymbolFolder()
+        Dim FilNam As String = PntTest.TempFile("survey.csv", "1,100,200,10.5,IP", "2,110.25,205,11,TREE OAK", "# comment")
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileImport)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileImport),
+            Sub(Frm)
+                Frm.PrcGrd.Rows.Add(New Object() {IO.Path.GetFileName(FilNam), IO.Path.GetDirectoryName(FilNam) & "\"})
+                Frm.Accept.Enabled = True
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1,100,200,10.5,IP", "2,110.25,205,11,TREE OAK"}, PntTest.Rows())
+    End Sub
+
+    <Fact>
+    Public Sub PntInqLstListsTheChosenPoints()
+        PntTest.DrawingWith("1,100,200,10.5,IP", "2,110.25,205,11,TREE", "3,120,210,12,FENCE")
+        HostTest.Answer("Numbers", "2", "3")
+        Dim Echo As String = HostTest.Echoed(Sub() TorneTix.PntCmdUtils.List())
+        Assert.Contains("2  110.2500  205.0000  11.0000  TREE", Echo)
+        Assert.Contains("3  120.0000  210.0000  12.0000  FENCE", Echo)
+        Assert.DoesNotContain("IP", Echo)
+    End Sub
+
+    <Fact>
+    Public Sub PntInqInvInversesTwoPointsTypedByNumber()
+        PntTest.DrawingWith("1,100,200,10,IP", "2,130,240,12,TREE")
+        HostTest.Answer("Normal", "1", "2", "*Cancel*")
+        Dim Echo As String = HostTest.Echoed(Sub() TorneTix.PntCmdUtils.Inverse())
+        Assert.Contains("BR:N 53°07'48"" E  HD:50.0000", Echo)
+        Assert.Contains("DX:40.0000  DY:30.0000  DZ:2.0000", Echo)
+    End Sub
+
+    <Fact>
+    Public Sub PntEdtRenRenumbersTheDrawingFromAStart()
+        PntTest.DrawingWith("7,100,200,10,A", "3,110,205,11,B", "12,120,210,12,C")
+        HostTest.Answer("Database", "100")
+        TorneTix.PntCmdUtils.Renumber()
+        Assert.Equal({"100,110,205,11,B", "101,100,200,10,A", "102,120,210,12,C"}, PntTest.Rows())
+    End Sub
+
+    <Fact>
+    Public Sub PntFilExpWritesTheGroupRoundedToTheDecimals()
+        PntTest.DrawingWith("1,100.123,200.456,10.789,IP", "2,110,205,11,TREE")
+        Dim OutNam As String = PntTest.TempFile("out.txt")
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileExport)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileExport),
+            Sub(Frm)
+                Assert.Equal("_All Points", Frm.GrpLst.Text)
+                Frm.DecLst.Text = "2"
+                Frm.OutFil.Text = OutNam
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1,100.12,200.46,10.79,IP", "2,110,205,11,TREE"}, IO.File.ReadAllLines(OutNam))
+    End Sub
+
+    <Fact>
+    Public Sub PntFilVueShowsThePointsOfAFile()
+        HostTest.NewDrawing()
+        Dim FilNam As String = PntTest.TempFile("view.txt", "Point Northing Easting Elevation", "10 5000.5 3000.25 101.5 CURB", "11 5010 3010 102")
+        Dim Cells As New List(Of String)
+        Dim CntTxt As String = ""
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileView)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileView),
+            Sub(Frm)
+                Frm.FilNam.Text = FilNam
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.WrkGrd.Rows
+                    Cells.Add(String.Join("|", Row.Cells.Cast(Of Windows.Forms.DataGridViewCell).Select(Function(C) CStr(C.Value))))
+                Next
+                CntTxt = Frm.CntLab.Text
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("Points: 2", CntTxt)
+        Assert.Equal({"10|5000.5|3000.25|101.5|CURB", "11|5010|3010|102|"}, Cells)
+    End Sub
+
+End Class

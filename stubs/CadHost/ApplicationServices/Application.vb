@@ -143,8 +143,10 @@ Namespace IntelliCAD.ApplicationServices
             DocNum += 1
             Dim Doc As New Document(New Database(True, False), "Drawing" & DocNum.ToString() & ".dwg")
             Docs.Add(Doc)
+            ' The new drawing is current while its DocumentCreated handlers run (they read its variables).
+            ActDoc = Doc
             RaiseEvent DocumentCreated(Me, New DocumentCollectionEventArgs(Doc))
-            MdiActiveDocument = Doc
+            RaiseEvent DocumentBecameCurrent(Me, New DocumentCollectionEventArgs(Doc))
         End Sub
 
         ''' <summary>Takes the document away; the active one becomes the last left, or none.</summary>

@@ -75,6 +75,26 @@ Public Module PntTest
                                                                P.Elevation.ToString("0.###"), P.RawDescription)).ToList()
     End Function
 
+    ''' <summary>The handle (as typed at a prompt) of the point of that number.</summary>
+    Public Function Hnd(num As String) As String
+        Return DrawingPoints().First(Function(P) P.Point = num).ObjectId.Handle.Value.ToString("X")
+    End Function
+
+    ''' <summary>Adds the entity to model space; returns its handle as typed at a prompt.</summary>
+    Public Function AddEnt(ent As Entity) As String
+        Return CadHost.HostCommands.AddToModelSpace(ent).Handle.Value.ToString("X")
+    End Function
+
+    ''' <summary>The model-space entities of type T (read after their transaction ends).</summary>
+    Public Function Ents(Of T As Entity)() As List(Of T)
+        Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
+        Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+            Dim Lst As List(Of T) = HostTest.ModelSpaceIds().Select(Function(Id) Trn.GetObject(Id, OpenMode.ForRead)).OfType(Of T)().ToList()
+            Trn.Commit()
+            Return Lst
+        End Using
+    End Function
+
 End Module
 
 ''' <summary>Survey point jobs, run as their commands run them after the licence check.</summary>

@@ -1,0 +1,66 @@
+Imports Teigha.DatabaseServices
+Imports Teigha.Geometry
+Imports Xunit
+
+''' <summary>Point jobs that convert drawing objects to points or draw through points.</summary>
+Public Class PntCnvTests
+
+    <Fact>
+    Public Sub PntCnvNodTurnsCirclesAndNodesIntoPointsAndErasesThem()
+        PntTest.DrawingWith()
+        Dim CirHnd As String = PntTest.AddEnt(New Circle(New Point3d(50, 60, 0), Vector3d.ZAxis, 1))
+        Dim NodHnd As String = PntTest.AddEnt(New DBPoint(New Point3d(70, 80, 5)))
+        Dim LinHnd As String = PntTest.AddEnt(New Line(New Point3d(0, 0, 0), New Point3d(1, 1, 0)))
+        HostTest.Answer(CirHnd & " " & NodHnd & " " & LinHnd)
+        TorneTix.PntCmdUtils.ConvertNodes()
+        Assert.Equal({"1,60,50,0,", "2,80,70,5,"}, PntTest.Rows())
+        Assert.Empty(PntTest.Ents(Of Circle)())
+        Assert.Single(PntTest.Ents(Of Line)())
+    End Sub
+
+    <Fact>
+    Public Sub PntCnvLeaTakesNumberElevationAndDescriptionFromTheTextAtTheLeadersTip()
+        PntTest.DrawingWith()
+        Dim Ldr As New Leader()
+        Ldr.AppendVertex(New Point3d(10, 10, 0))
+        Ldr.AppendVertex(New Point3d(20, 20, 0))
+        Dim Hnds As New List(Of String) From {PntTest.AddEnt(Ldr)}
+        Hnds.Add(PntTest.AddEnt(New DBText() With {.Position = New Point3d(21, 20.5, 0), .Height = 1, .TextString = "101"}))
+        Hnds.Add(PntTest.AddEnt(New DBText() With {.Position = New Point3d(21, 19, 0), .Height = 1, .TextString = "123.45"}))
+        Hnds.Add(PntTest.AddEnt(New DBText() With {.Position = New Point3d(21, 17.5, 0), .Height = 1, .TextString = "IP FND"}))
+        HostTest.Answer(String.Join(" ", Hnds), "0.75")
+        TorneTix.PntCmdUtils.ConvertLeaders()
+        Assert.Equal({"101,10,10,123.45,IP FND"}, PntTest.Rows())
+    End Sub
+
+    <Fact>
+    Public Sub PntDrwLinDrawsAPolylineThroughPoints()
+        PntTest.DrawingWith("1,0,0,5,A", "2,0,10,5,B", "3,10,10,5,C")
+        HostTest.Answer("Polyline", "1", "2", "3", "")
+        TorneTix.PntCmdUtils.DrawLinear()
+        Dim Pln As Polyline = Assert.Single(PntTest.Ents(Of Polyline)())
+        Assert.Equal(3, Pln.NumberOfVertices)
+        Assert.Equal(New Point2d(10, 10), Pln.GetPoint2dAt(2))
+        Assert.Equal(5.0, Pln.Elevation)
+    End Sub
+
+    <Fact>
+    Public Sub PntDrwLinDrawsALineBetweenTwoPoints()
+        PntTest.DrawingWith("1,0,0,5,A", "2,30,40,8,B")
+        HostTest.Answer("Line", "1", "2")
+        TorneTix.PntCmdUtils.DrawLinear()
+        Dim Lin As Line = Assert.Single(PntTest.Ents(Of Line)())
+        Assert.Equal(New Point3d(0, 0, 5), Lin.StartPoint)
+        Assert.Equal(New Point3d(40, 30, 8), Lin.EndPoint)
+    End Sub
+
+    <Fact>
+    Public Sub PntEdtDupErasesPointsMatchingAnEarlierOne()
+        PntTest.DrawingWith("1,100,200,10,IP", "2,100,200,10,IP", "3,100,200,10,TREE", "4,100,200,11,IP")
+        HostTest.Answer("All", "Yes", "No")
+        Dim Echo As String = HostTest.Echoed(Sub() TorneTix.PntCmdUtils.Duplicates())
+        Assert.Contains("DS> Removing Duplicates: ", Echo)
+        Assert.Equal({"1", "3"}, PntTest.DrawingPoints().Select(Function(P) P.Point))
+    End Sub
+
+End Class

@@ -130,3 +130,55 @@ Public Module HostTest
     End Function
 
 End Module
+
+''' <summary>
+''' Surface tests' helper (part-sur): file dialogs answered as a user answers them.
+''' </summary>
+Public Module HostFileDialog
+
+    ''' <summary>
+    ''' Runs the action, which opens file dialogs (OpenFileDialog, SaveFileDialog). Each one that opens
+    ''' gets the next of the names typed in its file-name box and its Open/Save button clicked (several
+    ''' files in one answer: "a" "b"); a dialog beyond the names is cancelled. Message boxes shown
+    ''' meanwhile are answered with their first button. Returns the titles of the dialogs answered.
+    ''' </summary>
+    Public Function FileDialogAnswered(act As Action, ParamArray names As String()) As List(Of String)
+        Dim Titles As New List(Of String)
+        Dim Nxt As Integer = 0
+        Dim Tmr As New Timer With {.Interval = 50}
+        AddHandler Tmr.Tick,
+            Sub()
+                For Each Frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(F) F.Visible).ToList()
+                    If Frm.GetType().Name = "MessageBoxForm" Then
+                        Dim Btn As Button = Frm.Controls.OfType(Of Button)().FirstOrDefault()
+                        If Btn IsNot Nothing Then Btn.PerformClick() Else Frm.Close()
+                        Return
+                    End If
+                    If Frm.GetType().Name <> "DialogForm" Then Continue For
+                    Dim Dlg As Object = Frm.GetType().GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Frm)
+                    If Not TypeOf Dlg Is FileDialog Then Continue For
+                    Titles.Add(DirectCast(Dlg, FileDialog).Title)
+                    If Nxt >= names.Length Then
+                        Field(Of Button)(Dlg, "cancelButton").PerformClick()
+                    Else
+                        Field(Of ComboBox)(Dlg, "fileNameComboBox").Text = names(Nxt)
+                        Nxt += 1
+                        Field(Of Button)(Dlg, "openSaveButton").PerformClick()
+                    End If
+                    Return
+                Next
+            End Sub
+        Tmr.Start()
+        Try
+            act()
+        Finally
+            Tmr.Stop() : Tmr.Dispose()
+        End Try
+        Return Titles
+    End Function
+
+    Private Function Field(Of T)(obj As Object, name As String) As T
+        Return DirectCast(GetType(FileDialog).GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(obj), T)
+    End Function
+
+End Module

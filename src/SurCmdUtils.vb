@@ -964,7 +964,7 @@ Public Module SurCmdUtils
                   ' The next default station moves on by the current interval and the elevation
                   ' default keeps the last value. With interval 100 and a first station of 1000,
                   ' the next prompt offers 1100.
-                  CurElv = PR4.Value : CurStn += DefInterval
+                  CurElv = PR4.Value : CurStn = PR3.Value + DefInterval
                Loop
          End Select
       End If

@@ -40,14 +40,14 @@ Public Class SurTests
         Dim FilNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "dsmw_maketin.xyz")
         IO.File.WriteAllText(FilNam, "0 0 10" & vbLf & "10 0 12" & vbLf & "10 10 14" & vbLf & "0 10 12" & vbLf & "5 5 20" & vbLf & "50 50 30" & vbLf)
         ' Item 0 and the item before the name are not file names.
-        Dim Ret As ResultBuffer = CadHost.HostCommands.EvalLisp("(dsmw_maketin ""x"" """ & FilNam & """ ""y"" ""EG"" (-1 -1 0) (11 11 0))")
+        Dim Ret As ResultBuffer = AppCommand.dsmw_makesurface(LispArgs("x", FilNam, "y", "EG", New Point3d(-1, -1, 0), New Point3d(11, 11, 0)))
         Assert.Equal(CInt(LispDataType.T_atom), CInt(Ret.AsArray(0).TypeCode))
         Dim Tin As New TinSurface("TIN[EG]EMB")
         Assert.True(Tin.IsValid)
         Assert.Equal(5, Tin.Points.Count)
         Assert.Equal(4, Tin.GetTriangleIds().Count)
         ' No named file exists: nil.
-        Ret = CadHost.HostCommands.EvalLisp("(dsmw_maketin ""x"" ""/no/such.xyz"" ""y"" ""EG2"" (0 0 0) (1 1 0))")
+        Ret = AppCommand.dsmw_makesurface(LispArgs("x", "/no/such.xyz", "y", "EG2", New Point3d(0, 0, 0), New Point3d(1, 1, 0)))
         Assert.Equal(CInt(LispDataType.Nil), CInt(Ret.AsArray(0).TypeCode))
     End Sub
 
@@ -76,6 +76,144 @@ Public Class SurTests
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FilNam))
         If IO.File.Exists(FilNam) Then IO.File.Delete(FilNam)
         Return FilNam
+    End Function
+
+    <Fact>
+    Public Sub SurDrwBndDrawsTheOutlineOfTheSurface()
+        HostTest.NewDrawing()
+        MakeTin("EG", "0,0,10", "10,0,12", "10,10,14", "0,10,12", "5,5,20")
+        SurCmdUtils.DrawBoundary()
+        Dim Bnd As Polyline = Assert.Single(Ents(Of Polyline)())
+        Assert.True(Bnd.Closed)
+        Assert.Equal(100.0, Bnd.Area, 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurQuiMakMakesATinFromTheSelectedObjects()
+        HostTest.NewDrawing()
+        AddPoints("0,0,10", "10,0,12", "10,10,14", "0,10,12", "5,5,20")
+        HostTest.Answer("ALL", "Standard")
+        SurCmdUtils.QuickMake()
+        Dim Nams = Surfaces.GetNameDict()
+        Dim Tin As New TinSurface(Surfaces.KeyName(Assert.Single(Nams.Keys)))
+        Assert.Equal(5, Tin.Points.Count)
+        Assert.Equal(4, Tin.GetTriangleIds().Count)
+    End Sub
+
+    <Fact>
+    Public Sub SurQuiMakDensityAddsTheNeighbourCountToEachElevation()
+        HostTest.NewDrawing()
+        AddPoints("0,0,10", "10,0,10", "10,10,10", "0,10,10", "5,5,10")
+        ' Radius 8: each corner has the centre only; the centre has the four corners.
+        HostTest.Answer("ALL", "Density", "8", "Add")
+        SurCmdUtils.QuickMake()
+        Dim Tin As New TinSurface(Surfaces.KeyName(Assert.Single(Surfaces.GetNameDict().Keys)))
+        Assert.Equal(14.0, Tin.Points.Max(Function(P) P.Z))
+        Assert.Equal(11.0, Tin.Points.Min(Function(P) P.Z))
+    End Sub
+
+    <Fact>
+    Public Sub SurFacCmdExplodeTurnsFacesIntoTheirDistinctEdges()
+        HostTest.NewDrawing()
+        Dim Tri1 As New Face(New Point3d(0, 0, 1), New Point3d(10, 0, 2), New Point3d(10, 10, 3), New Point3d(0, 0, 1), True, True, True, True)
+        Dim Tri2 As New Face(New Point3d(0, 0, 1), New Point3d(10, 10, 3), New Point3d(0, 10, 2), New Point3d(0, 0, 1), True, True, True, True)
+        CadHost.HostCommands.AddToModelSpace(Tri1)
+        CadHost.HostCommands.AddToModelSpace(Tri2)
+        HostTest.Answer("eXplode", "ALL")
+        SurCmdUtils.FaceCmds()
+        Assert.Empty(Ents(Of Face)())
+        Assert.Equal(5, Ents(Of Line)().Count)
+    End Sub
+
+    <Fact>
+    Public Sub SurConLabLabelsTheContoursAFenceCrossesAtTheInterval()
+        HostTest.NewDrawing()
+        For Each Elv In {100.0, 105.0}
+            Dim Pln As New Polyline()
+            Pln.AddVertexAt(0, New Point2d(0, Elv - 100), 0, 0, 0)
+            Pln.AddVertexAt(1, New Point2d(20, Elv - 100), 0, 0, 0)
+            Pln.Elevation = Elv
+            CadHost.HostCommands.AddToModelSpace(Pln)
+        Next
+        HostTest.Answer("Multiple", "10,-1", "10,10", "10")
+        SurCmdUtils.ContourLabels()
+        Dim Lab As MText = Assert.Single(Ents(Of MText)())
+        Assert.Equal(100.0, Lab.Location.Z)
+        Assert.Equal(New Point2d(10, 0), New Point2d(Lab.Location.X, Lab.Location.Y))
+    End Sub
+
+    <Theory>
+    <InlineData("BND", "Interior", "DSMW_BOUNDTAG", 2)>
+    <InlineData("BRK", "Hard", "DSMW_BREAKTAG", 1)>
+    Public Sub SurTagBndAndSurTagBrkTagTheSelectedLines(prcOpt As String, tagAs As String, appNam As String, tagVal As Integer)
+        HostTest.NewDrawing()
+        Dim LinId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(0, 0, 0), New Point3d(5, 5, 5)))
+        HostTest.Answer("Assign", tagAs, "ALL", "eXit")
+        SurCmdUtils.TagFigures(prcOpt)
+        Using Trn = LinId.Database.TransactionManager.StartTransaction()
+            Dim Xd = DirectCast(Trn.GetObject(LinId, OpenMode.ForRead), Entity).GetXDataForApplication(appNam).AsArray()
+            Assert.Equal(tagVal, CInt(Xd(1).Value))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SurPntEdtSetsTheTinPointsInsideTheBoundaryToTheElevation()
+        HostTest.NewDrawing()
+        MakeTin("EG", "0,0,10", "10,0,12", "10,10,14", "0,10,12", "5,5,20")
+        Dim Pln As New Polyline()
+        For Each P In {New Point2d(3, 3), New Point2d(7, 3), New Point2d(7, 7), New Point2d(3, 7)}
+            Pln.AddVertexAt(Pln.NumberOfVertices, P, 0, 0, 0)
+        Next
+        Pln.Closed = True
+        Dim PlnId As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        HostTest.Answer("Boundary", PlnId.Handle.ToString(), "Absolute", "50")
+        SurCmdUtils.PointEdit()
+        Dim Tin As New TinSurface("TIN[EG]EMB")
+        Assert.Equal({10.0, 12.0, 12.0, 14.0, 50.0}, Tin.Points.Select(Function(P) P.Z).OrderBy(Function(Z) Z).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub SurCnvSecTagWritesStationAndElevationMarks()
+        HostTest.NewDrawing()
+        HostTest.Answer("Tag", "5,5", "1000", "100", "5,9", "", "")
+        SurCmdUtils.SectToPlan()
+        Dim Tags = Ents(Of MText)()
+        Assert.Equal(2, Tags.Count)
+        Assert.Equal("1000\P100", Tags(0).Contents)
+        ' The next station defaults to the last plus the interval (100); the elevation to the last.
+        Assert.Equal("1100\P100", Tags(1).Contents)
+    End Sub
+
+    ''' <summary>Makes a TIN stored in the drawing under the name, from the points x,y,z.</summary>
+    Private Shared Sub MakeTin(name As String, ParamArray xyz As String())
+        Dim Pts As New List(Of Point3d)
+        For Each P In xyz
+            Dim Pnt As Point3d
+            CadHost.HostIO.TryParsePoint(P, Pnt)
+            Pts.Add(Pnt)
+        Next
+        Surfaces.QuickMakeTin(Pts, name)
+    End Sub
+
+    ''' <summary>The model-space entities of the type.</summary>
+    Private Shared Function Ents(Of T As Entity)() As List(Of T)
+        Dim Res As New List(Of T)
+        For Each Id In HostTest.ModelSpaceIds()
+            Using Trn = Id.Database.TransactionManager.StartTransaction()
+                Dim Ent = TryCast(Trn.GetObject(Id, OpenMode.ForRead), T)
+                If Ent IsNot Nothing Then Res.Add(Ent)
+            End Using
+        Next
+        Return Res
+    End Function
+
+    ''' <summary>The arguments of a LISP call: strings and points.</summary>
+    Private Shared Function LispArgs(ParamArray atoms As Object()) As ResultBuffer
+        Dim Args As New ResultBuffer()
+        For Each A In atoms
+            If TypeOf A Is Point3d Then Args.Add(New TypedValue(LispDataType.Point3d, A)) Else Args.Add(New TypedValue(LispDataType.Text, A))
+        Next
+        Return Args
     End Function
 
 End Class

@@ -739,6 +739,7 @@ Public Class GridSurface
     Public Function SaveGrid(SurNam As String) As Boolean
         Dim ValFlg As Boolean = False
         If _ValSur And GenStrings.IsValid(SurNam) Then
+            _CurNam = SurNam
             Dim BegDat As Date = Now
             EchoString(ActEdt, "DS> Saving GRID in Drawing ... ", False) : GenSystem.DoEvents()
             Dim DatInf As New ResultBuffer

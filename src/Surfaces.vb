@@ -1056,7 +1056,7 @@ Public Module Surfaces
 		'' create the point list from the triangle points
 		Dim TinPnts As List(Of Point3d) = New List(Of Point3d)
 		For Each TriObj As Triangle In TriLst
-			TinPnts.AddRange(TriObj.Points.ToArray)
+			TinPnts.AddRange(SupExtPoint3d.Rounded(TriObj.Points, 6).ToArray)
 		Next
 		' Shared corners appear once per triangle in TinPnts until the duplicates are purged here.
 		SupExtPoint3d.PurgeDups(TinPnts, False)
@@ -1066,8 +1066,7 @@ Public Module Surfaces
 		' Triangles keep the order of TriLst, so the saved surface follows the input sequence.
 		For Each TriObj As Triangle In TriLst
             Dim SetTri As TinSupport.TinTriangle = New TinSupport.TinTriangle
-            ' Corners are rounded to six decimals before IndexOf. A corner not found in TinPnts in
-            ' exactly that form gets -1 as its index.
+            ' Corners are rounded to six decimals before IndexOf, as the points in TinPnts are.
             SetTri.Id1 = TinPnts.IndexOf(SupExtPoint3d.Rounded(TriObj.PointA, 6))
             SetTri.Id2 = TinPnts.IndexOf(SupExtPoint3d.Rounded(TriObj.PointB, 6))
             SetTri.Id3 = TinPnts.IndexOf(SupExtPoint3d.Rounded(TriObj.PointC, 6))
@@ -1085,6 +1084,8 @@ Public Module Surfaces
             TinSur.ShowPrompt(False)
 			TinSur.SaveTin(SurNam)
 			TinSur.DoDrawables()
+
+			ActTrn.Commit()
 
 		End Using
 

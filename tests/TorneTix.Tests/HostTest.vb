@@ -138,8 +138,9 @@ Public Module HostFileDialog
 
     ''' <summary>
     ''' Runs the action, which opens file dialogs (OpenFileDialog, SaveFileDialog). Each one that opens
-    ''' gets the next of the names typed in its file-name box and its Open/Save button clicked (several
-    ''' files in one answer: "a" "b"); a dialog beyond the names is cancelled. Message boxes shown
+    ''' gets the first file type that lists the name's extension, the next of the names typed in its
+    ''' file-name box and its Open/Save button clicked (several files in one answer: "a" "b"); a dialog
+    ''' beyond the names is cancelled. Message boxes shown
     ''' meanwhile are answered with their first button. Returns the titles of the dialogs answered.
     ''' </summary>
     Public Function FileDialogAnswered(act As Action, ParamArray names As String()) As List(Of String)
@@ -161,6 +162,12 @@ Public Module HostFileDialog
                     If Nxt >= names.Length Then
                         Field(Of Button)(Dlg, "cancelButton").PerformClick()
                     Else
+                        ' The first file type listing the name's extension is picked, as a user picks it.
+                        Dim Ext As String = "*" & IO.Path.GetExtension(names(Nxt).Split(""""c).Where(Function(N) N.Trim() <> "").First()).ToLowerInvariant()
+                        Dim Typ As ComboBox = Field(Of ComboBox)(Dlg, "fileTypeComboBox")
+                        For I As Integer = 0 To Typ.Items.Count - 1
+                            If Typ.Items(I).ToString().ToLowerInvariant().Contains(Ext) Then Typ.SelectedIndex = I : Exit For
+                        Next
                         Field(Of ComboBox)(Dlg, "fileNameComboBox").Text = names(Nxt)
                         Nxt += 1
                         Field(Of Button)(Dlg, "openSaveButton").PerformClick()

@@ -216,4 +216,53 @@ Public Class SurTests
         Return Args
     End Function
 
+    <Fact>
+    Public Sub SurFilImpImportsTinAndGridFilesAsSurfacesNamedForTheFiles()
+        HostTest.NewDrawing()
+        Dim TinNam As String = TempFile("ImpTin.ts")
+        IO.File.WriteAllLines(TinNam, {"GOCAD TSurf 1", "VRTX 1 0 0 10", "VRTX 2 10 0 10", "VRTX 3 10 10 20", "VRTX 4 0 10 20", "TRGL 1 2 3", "TRGL 1 3 4", "END"})
+        Dim GrdNam As String = TempFile("ImpGrd.asc")
+        IO.File.WriteAllLines(GrdNam, {"ncols 3", "nrows 2", "xllcorner 100", "yllcorner 200", "cellsize 10", "NODATA_value -9999", "1 2 3", "4 5 6"})
+        HostFileDialog.FileDialogAnswered(Sub() SurCmdUtils.Import(), """" & TinNam & """ """ & GrdNam & """")
+        Dim Nams = Surfaces.GetNameDict()
+        Assert.Equal("TIN", Nams("ImpTin"))
+        Assert.Equal("GRID", Nams("ImpGrd"))
+        Assert.Equal(15.0, Surfaces.ElevAtPoint(New Point3d(5, 5, 0), "ImpTin"), 6)
+        ' The bottom row is the last line of the file.
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadGrid("GRD[ImpGrd]EMB"))
+        Assert.Equal(4.0, Grd.ElevationAt(New Point3d(105, 205, 0)), 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurTinGrdSamplesTheTinIntoAGridFile()
+        HostTest.NewDrawing()
+        MakeTin("EG", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        Dim FilNam As String = TempFile("SurTinGrd.asc")
+        HostTest.Answer("5", "0,0", "10,10")
+        HostFileDialog.FileDialogAnswered(Sub() SurCmdUtils.TinToGrid(), FilNam)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadFile(FilNam))
+        Assert.Equal(3, Grd.NumCol)
+        Assert.Equal(3, Grd.NumRow)
+        ' The TIN rises 1 a unit northward.
+        Assert.Equal(15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurSolSplSplitsASolidIntoTopAndBottomSurfaces()
+        HostTest.NewDrawing()
+        Dim Sol As New Solid3d()
+        Sol.CreateFrustum(10, 5, 5, 5)
+        Dim SolId As ObjectId = CadHost.HostCommands.AddToModelSpace(Sol)
+        HostTest.Answer(SolId.Handle.ToString(), "0")
+        SurCmdUtils.SplitSolid()
+        Dim Nams = Surfaces.GetNameDict().Keys.ToList()
+        Assert.Equal(2, Nams.Count)
+        Dim Top As New TinSurface(Surfaces.KeyName(Nams.Single(Function(N) N.EndsWith("-TOP"))))
+        Dim Bot As New TinSurface(Surfaces.KeyName(Nams.Single(Function(N) N.EndsWith("-BOT"))))
+        Assert.True(Top.Points.All(Function(P) Math.Abs(P.Z - 5) < 0.000001))
+        Assert.True(Bot.Points.All(Function(P) Math.Abs(P.Z + 5) < 0.000001))
+    End Sub
+
 End Class

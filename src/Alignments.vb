@@ -188,12 +188,14 @@ Module Alignments
     End Function
 
     ''' <summary>
-    ''' Returns Nothing for an invalid id. Any entity other than a Polyline fails the implicit cast.
+    ''' Returns Nothing for an invalid id, else an untagged copy of the alignment's polyline, not in
+    ''' the drawing. Any entity other than a Polyline fails the implicit cast.
     ''' </summary>
     Public Function GetPolyLine(AliOid As ObjectId) As Polyline
         GetPolyLine = Nothing
         If AliOid.IsValid Then
-            GetPolyLine = AliOid.GetObject(OpenMode.ForRead)
+            GetPolyLine = AliOid.GetObject(OpenMode.ForRead).Clone()
+            GetPolyLine.XData = New ResultBuffer(New TypedValue(DxfCode.ExtendedDataRegAppName, "DSMW_CENTAG"))
             If GetPolyLine.Elevation.Equals(0) = False Then GetPolyLine.Elevation = 0
         End If
     End Function

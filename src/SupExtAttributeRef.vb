@@ -8,6 +8,7 @@ Public Module SupExtAttributeRef
 	''' The field and its children are then evaluated, as SupExtText.FieldUpdate does.
 	''' </summary>
 	Public Sub FieldUpdate(ByVal AttRef As AttributeReference, ByVal BlkOid As ObjectId)
+		If Not AttRef.HasFields Then Exit Sub
 		Dim OidStr As String = "%<\_ObjId " & BlkOid.ToString.Replace("(", "").Replace(")", "") & ">%"
 		Using XtdDic As DBDictionary = AttRef.ExtensionDictionary.GetObject(OpenMode.ForRead)
 			Dim DicOid As ObjectId = XtdDic.GetAt("ACAD_FIELD")

@@ -2774,7 +2774,7 @@ Public Module SupExtEditor
     Public Sub SendCommand(ByVal CurEdt As Editor, ByVal ComStr As String,
                                ByVal ActApp As Boolean, ByVal WrpDoc As Boolean, ByVal CmdEch As Boolean)
 
-        SendCommand(ActEdt, ComStr, ActApp, WrpDoc, CmdEch)
+        ActDoc.SendStringToExecute(ComStr, ActApp, WrpDoc, CmdEch)
 
     End Sub
 
@@ -3116,6 +3116,12 @@ Public Module SupExtEditor
     Public Sub ZoomCenter(ByVal CurEdt As Editor, ByVal CenPnt As Point3d, Optional ByVal SclFac As Double = 0)
 
         If SclFac = 0 Then SclFac = Application.GetSystemVariable("VIEWSIZE")
+        Using NewVpr As ViewTableRecord = CurEdt.GetCurrentView()
+            NewVpr.CenterPoint = New Point2d(CenPnt.X, CenPnt.Y)
+            NewVpr.Width = NewVpr.Width * SclFac / NewVpr.Height
+            NewVpr.Height = SclFac
+            CurEdt.SetCurrentView(NewVpr)
+        End Using
 
     End Sub
 

@@ -74,4 +74,103 @@ Public Class AliTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AliMakPolDrawsAPolylineOfTheAlignment()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        HostTest.Answer(AliId.Handle.ToString())
+        Dim Txt As String = HostTest.Echoed(Sub() AliCmdUtils.CreatePolys())
+        Assert.Contains("Total of (1) Polylines added", Txt)
+        Dim Ids = HostTest.ModelSpaceIds()
+        Assert.Equal(2, Ids.Count)
+        Using Trn = AliId.Database.TransactionManager.StartTransaction()
+            Dim Pln As Polyline = Trn.GetObject(Ids.Last(), OpenMode.ForRead)
+            Assert.NotEqual(AliId, Pln.ObjectId)
+            Assert.Equal(100 + 50 * Math.PI, Pln.Length, 6)
+            Assert.Null(Pln.GetXDataForApplication("DSMW_CENTAG"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AliLabOfsLabelsAPickedPointWithItsStationAndOffset()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "AliStaOfs", "PrcMod", "Block")
+        HostTest.Answer(AliId.Handle.ToString(), "50,-7", "")
+        AliCmdUtils.LabelStaOfs()
+        Using Trn = AliId.Database.TransactionManager.StartTransaction()
+            Dim Ref As BlockReference = Trn.GetObject(HostTest.ModelSpaceIds().Last(), OpenMode.ForRead)
+            Assert.Equal("AliStaOfs", Ref.Name)
+            Dim Atts As New Dictionary(Of String, String)
+            For Each AttId As ObjectId In Ref.AttributeCollection
+                Dim Att As AttributeReference = Trn.GetObject(AttId, OpenMode.ForRead)
+                Atts(Att.Tag) = Att.TextString
+            Next
+            Assert.Equal("10+50.00", Atts("STATION"))
+            Assert.Equal(7.0, Double.Parse(Atts("OFFSET")), 6)
+            Assert.NotNull(Ref.GetXDataForApplication("DSMW_UPDATE"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AliPntInvReportsStationsOffsetsAndTheirDifference()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        SurveyPoints(New Point3d(30, 5, 0), OnArc(Math.PI / 2, -8))
+        HostTest.Answer(AliId.Handle.ToString(), "1", "2", "")
+        Dim Txt As String = HostTest.Echoed(Sub() AliCmdUtils.PointInverse())
+        Assert.Contains("1  N:5.0000  E:30.0000  S:1030.0000  O:-5.0000", Txt)
+        Assert.Contains(String.Format("Station Difference: {0:F4}", 70 + 50 * Math.PI), Txt)
+        Assert.Contains(String.Format("S:{0:F4}  O:-8.0000", 1100 + 50 * Math.PI), Txt)
+    End Sub
+
+    <Fact>
+    Public Sub AliPntRotTurnsPointsAlongTheAlignment()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        Dim Ids As List(Of ObjectId) = SurveyPoints(New Point3d(30, 5, 0), OnArc(Math.PI / 6, 3))
+        HostTest.Answer("Drawing", "ALL", AliId.Handle.ToString())
+        AliCmdUtils.RotatePts()
+        Using Trn = AliId.Database.TransactionManager.StartTransaction()
+            Dim P1 As BlockReference = Trn.GetObject(Ids(0), OpenMode.ForRead)
+            Dim P2 As BlockReference = Trn.GetObject(Ids(1), OpenMode.ForRead)
+            Assert.Equal(0.0, P1.Rotation, 3)
+            Assert.Equal(Math.PI / 6, P2.Rotation, 3)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AliTagRelTiesAPolylineToTheAlignmentUnderAFigureName()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        Dim EdgId As ObjectId = TangentArc()
+        HostTest.Answer("Add", AliId.Handle.ToString(), EdgId.Handle.ToString(), "EP-L", "")
+        AliCmdUtils.TagRelatives()
+        Using Trn = AliId.Database.TransactionManager.StartTransaction()
+            Dim Rel As Dictionary(Of String, ObjectId) = Alignments.RelatedFigures(AliId)
+            Assert.Equal(EdgId, Rel("EP-L"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AliZomStaCentresTheViewOnTheStation()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        HostTest.Answer(AliId.Handle.ToString(), "900", "1050", "")
+        Dim Txt As String = HostTest.Echoed(Sub() AliCmdUtils.ZoomSta())
+        Assert.Contains("Station Outside Range (1000.00 > 1257.08)", Txt)
+        Dim Vue = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Editor.GetCurrentView()
+        Assert.Equal(50.0, Vue.CenterPoint.X, 6) : Assert.Equal(0.0, Vue.CenterPoint.Y, 6)
+    End Sub
+
+    <Fact>
+    Public Sub SO2EntersThePointAtAStationAndOffset()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        CadHost.HostIO.Pending.Clear()
+        HostTest.Answer(AliId.Handle.ToString(), "1050", "3")
+        AliCmdUtils.StaOffTrans(2)
+        Assert.Equal({"50,-3"}, CadHost.HostIO.Pending.ToArray())
+    End Sub
+
 End Class

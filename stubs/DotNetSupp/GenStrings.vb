@@ -316,12 +316,12 @@ Public Module GenStrings
 
     ''' <summary>
     ''' The text after the last delimiter (all of it when there is none). An empty delimiter means
-    ''' a space.
+    ''' a dot, so SplitLast("Teigha.DatabaseServices.Arc", "") gives the type's name "Arc".
     ''' </summary>
     <Extension()>
     Public Function SplitLast(ByVal WrkStr As String, ByVal DelStr As String) As String
         If WrkStr Is Nothing Then Return ""
-        Dim DelUse As String = DelimOf(DelStr)
+        Dim DelUse As String = If(String.IsNullOrEmpty(DelStr), ".", DelStr)
         Dim PosVal As Integer = WrkStr.LastIndexOf(DelUse, StringComparison.Ordinal)
         Return If(PosVal < 0, WrkStr, WrkStr.Substring(PosVal + DelUse.Length))
     End Function

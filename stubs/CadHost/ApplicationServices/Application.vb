@@ -143,8 +143,8 @@ Namespace IntelliCAD.ApplicationServices
             DocNum += 1
             Dim Doc As New Document(New Database(True, False), "Drawing" & DocNum.ToString() & ".dwg")
             Docs.Add(Doc)
-            RaiseEvent DocumentCreated(Me, New DocumentCollectionEventArgs(Doc))
             MdiActiveDocument = Doc
+            RaiseEvent DocumentCreated(Me, New DocumentCollectionEventArgs(Doc))
         End Sub
 
         ''' <summary>Takes the document away; the active one becomes the last left, or none.</summary>

@@ -61,8 +61,9 @@ Public Module GenFigures
           BulBol = EntObj.GetXDataForApplication(BulApp).AsArray.Length > 0
         End If
         If EntObj.PolyType = Poly3dType.SimplePoly AndAlso Not BulBol Then
-          ' Stepping by whole parameters yields one sample per vertex of a simple 3D polyline.
-          For UvaVal As Double = 0 To EntObj.EndParam Step 1.0
+          ' Stepping by whole parameters yields one sample per vertex of a simple 3D polyline; a
+          ' closed one ends a parameter early, since its end parameter lands back on the start.
+          For UvaVal As Double = 0 To EntObj.EndParam - If(EntObj.Closed, 1, 0) Step 1.0
             Dim UvaVa1 As Double = UvaVal
             ' The start and end parameters are pulled 1e-8 inside the curve, so those samples are
             ' taken just inside the ends rather than exactly on them.

@@ -21,13 +21,37 @@ Public Class FigTests
         End Using
     End Function
 
-    ''' <summary>The figure's vertices as GenFigures reads them.</summary>
+    ''' <summary>The figure's vertex positions: a 3D polyline's vertices, a polyline's points, a line's ends.</summary>
     Friend Shared Function Vtx(id As ObjectId) As List(Of Point3d)
         Using Trn = id.Database.TransactionManager.StartTransaction()
             Dim E As Entity = CType(Trn.GetObject(id, OpenMode.ForRead), Entity)
-            Return GenFigures.GetData(E).Select(Function(V) V.Point).ToList()
+            Dim Res As New List(Of Point3d)
+            If TypeOf E Is Polyline3d Then
+                For Each VId As ObjectId In CType(E, Polyline3d)
+                    Res.Add(CType(Trn.GetObject(VId, OpenMode.ForRead), PolylineVertex3d).Position)
+                Next
+            ElseIf TypeOf E Is Polyline Then
+                Dim Pln = CType(E, Polyline)
+                For I As Integer = 0 To Pln.NumberOfVertices - 1 : Res.Add(Pln.GetPoint3dAt(I)) : Next
+            ElseIf TypeOf E Is Line Then
+                Res.Add(CType(E, Line).StartPoint) : Res.Add(CType(E, Line).EndPoint)
+            Else
+                Res.AddRange(GenFigures.GetData(E).Select(Function(V) V.Point))
+            End If
+            Return Res
         End Using
     End Function
+
+    ''' <summary>Asserts the point lies within 1e-4 of the expected one.</summary>
+    Friend Shared Sub Near(exp As Point3d, act As Point3d)
+        Assert.True(exp.DistanceTo(act) < 0.0001, "expected " & exp.ToString() & ", got " & act.ToString())
+    End Sub
+
+    ''' <summary>Asserts the points are the expected ones, each within 1e-4.</summary>
+    Friend Shared Sub Near(exp As Point3d(), act As List(Of Point3d))
+        Assert.True(exp.Length = act.Count AndAlso exp.Zip(act, Function(A, B) A.DistanceTo(B) < 0.0001).All(Function(B) B),
+                    "expected " & String.Join(" ", exp) & ", got " & String.Join(" ", act))
+    End Sub
 
     <Fact>
     Public Sub ConvertTurnsA3dPolylineInto2dPolyAndErasesIt()
@@ -42,6 +66,122 @@ Public Class FigTests
         Assert.Equal(4, Pln.NumberOfVertices)
         Assert.Equal(New Point2d(100, 50), Pln.GetPoint2dAt(2))
         Assert.True(Out.Contains("Selected Types: Polyline3d"), Out)
+    End Sub
+
+    ''' <summary>A closed (or open) lightweight polyline at elevation 5 through the points.</summary>
+    Friend Shared Function Fig2d(cls As Boolean, ParamArray xy As Double()) As ObjectId
+        Dim Pln As New Polyline()
+        For I As Integer = 0 To xy.Length \ 2 - 1
+            Pln.AddVertexAt(I, New Point2d(xy(2 * I), xy(2 * I + 1)), 0, 0, 0)
+        Next
+        Pln.Elevation = 5
+        Pln.Closed = cls
+        Return CadHost.HostCommands.AddToModelSpace(Pln)
+    End Function
+
+    ''' <summary>An open 3D polyline through the points (x, y, z triples).</summary>
+    Friend Shared Function Poly3d(ParamArray xyz As Double()) As ObjectId
+        Dim Pts As New Point3dCollection()
+        For I As Integer = 0 To xyz.Length \ 3 - 1
+            Pts.Add(New Point3d(xyz(3 * I), xyz(3 * I + 1), xyz(3 * I + 2)))
+        Next
+        Return CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, Pts, False))
+    End Function
+
+    ''' <summary>The texts of the transient markers shown (MText and DBText).</summary>
+    Friend Shared Function MarkerTexts() As List(Of String)
+        Dim Mgr = Teigha.GraphicsInterface.TransientManager.CurrentTransientManager
+        Dim Fld = Mgr.GetType().GetField("Transients", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim Res As New List(Of String)
+        For Each Itm In CType(Fld.GetValue(Mgr), IEnumerable)
+            Dim Drw As Object = Itm.Item1
+            If TypeOf Drw Is MText Then Res.Add(CType(Drw, MText).Contents)
+            If TypeOf Drw Is DBText Then Res.Add(CType(Drw, DBText).TextString)
+        Next
+        Return Res
+    End Function
+
+    <Fact>
+    Public Sub AreaSlideMovesThePickedSideUntilTheAreaIsReached()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig2d(True, 0, 0, 100, 0, 100, 50, 0, 50)
+        HostTest.Answer(Hdl(Fig) & " 100,25", "6000")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.AreaSlide())
+        Assert.True(Out.Contains("Current Area: 5,000.0000"), Out)
+        Dim Pts = Vtx(Fig)
+        Assert.Equal(0, Pts(0).X, 6)
+        Assert.Equal(120, Pts(1).X, 2)
+        Assert.Equal(120, Pts(2).X, 2)
+        Assert.Equal(50, Pts(2).Y, 6)
+        Assert.Equal(6000, CType(Ent(Fig), Polyline).Area, 1)
+    End Sub
+
+    <Fact>
+    Public Sub AuditMarksDuplicatesAndCrossingsButNotAGoodFigure()
+        HostTest.NewDrawing()
+        Dim Bad As ObjectId = Poly3d(0, 0, 0, 10, 10, 0, 10, 10, 0, 10, 0, 0, 0, 10, 0)
+        Dim Good As ObjectId = Fig2d(True, 50, 0, 60, 0, 60, 10)
+        HostTest.Answer(Hdl(Bad) & " " & Hdl(Good), "All")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.Audit())
+        Dim Txt = MarkerTexts()
+        Assert.True(Out.Contains("GMCLEAR"), Out)
+        Assert.Contains("Duplicate\PVertices\PDetected", Txt)
+        Assert.Contains("Self\PIntersecting\PFigure", Txt)
+        Assert.Equal(2, Txt.Count)
+        HostTest.Answer(Hdl(Good), "All")
+        Out = HostTest.Echoed(Sub() FigCmdUtils.Audit())
+        Assert.True(Out.Contains("No errors detected"), Out)
+    End Sub
+
+    <Fact>
+    Public Sub BreakAtAnElevationSplitsTheFigureWhereItCrossesIt()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 10, 100, 0, 14, 100, 50, 18)
+        HostTest.Answer(Hdl(Fig), "Elevation", "12")
+        HostTest.Echoed(Sub() FigCmdUtils.Break())
+        Dim Ids = HostTest.ModelSpaceIds()
+        Assert.Equal(2, Ids.Count)
+        Dim Fst = Vtx(Ids(0)), Snd = Vtx(Ids(1))
+        Near(New Point3d(50, 0, 12), Fst.Last())
+        Near(New Point3d(50, 0, 12), Snd.First())
+        Near(New Point3d(100, 50, 18), Snd.Last())
+    End Sub
+
+    <Fact>
+    Public Sub CloseClosesStandardOrAddsABuildingCorner()
+        HostTest.NewDrawing()
+        Dim Std As ObjectId = Fig2d(False, 0, 0, 100, 0, 100, 50)
+        Dim Bld As ObjectId = Fig2d(False, 200, 0, 300, 0, 300, 50)
+        HostTest.Answer(Hdl(Std), "Standard")
+        HostTest.Echoed(Sub() FigCmdUtils.Close())
+        Assert.True(CType(Ent(Std), Polyline).Closed)
+        Assert.Equal(3, CType(Ent(Std), Polyline).NumberOfVertices)
+        HostTest.Answer(Hdl(Bld), "Building")
+        HostTest.Echoed(Sub() FigCmdUtils.Close())
+        Dim Pln = CType(Ent(Bld), Polyline)
+        Assert.True(Pln.Closed)
+        Assert.Equal(4, Pln.NumberOfVertices)
+        Assert.Equal(New Point2d(200, 50), Pln.GetPoint2dAt(3))
+    End Sub
+
+    ''' <summary>Survey points: blocks PNT with the attributes POINT and DESC, inserted at x,y,z.</summary>
+    Friend Shared Sub SurveyPoints(ParamArray pts As String())
+        CadHost.HostCommands.Execute("BLOCK", {"PNT", "0,0", "POINT", "DESC", "", ""})
+        For I As Integer = 0 To pts.Length \ 2 - 1
+            CadHost.HostCommands.Execute("INSERT", {"PNT", pts(2 * I), "1", "0", (I + 1).ToString(), pts(2 * I + 1)})
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ConnectJoinsThePointsOfADescriptionNearestFirst()
+        HostTest.NewDrawing()
+        SurveyPoints("10,0,1", "EP", "30,0,3", "EP", "20,1,2", "EP", "15,5,9", "CL")
+        HostTest.Answer("All", "0,0", "EP")
+        HostTest.Echoed(Sub() FigCmdUtils.Connect())
+        Dim Ids = HostTest.ModelSpaceIds()
+        Dim Pl3 = Assert.IsType(Of Polyline3d)(Ent(Ids.Last()))
+        Dim Pts = Vtx(Ids.Last())
+        Near({New Point3d(10, 0, 1), New Point3d(20, 1, 2), New Point3d(30, 0, 3)}, Pts)
     End Sub
 
 End Class

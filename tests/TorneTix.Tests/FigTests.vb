@@ -166,10 +166,13 @@ Public Class FigTests
 
     ''' <summary>Survey points: blocks PNT with the attributes POINT and DESC, inserted at x,y,z.</summary>
     Friend Shared Sub SurveyPoints(ParamArray pts As String())
-        CadHost.HostCommands.Execute("BLOCK", {"PNT", "0,0", "POINT", "DESC", "", ""})
-        For I As Integer = 0 To pts.Length \ 2 - 1
-            CadHost.HostCommands.Execute("INSERT", {"PNT", pts(2 * I), "1", "0", (I + 1).ToString(), pts(2 * I + 1)})
-        Next
+        HostTest.Echoed(
+            Sub()
+                CadHost.HostCommands.Execute("BLOCK", {"PNT", "0,0", "POINT", "DESC", "", ""})
+                For I As Integer = 0 To pts.Length \ 2 - 1
+                    CadHost.HostCommands.Execute("INSERT", {"PNT", pts(2 * I), "1", "0", (I + 1).ToString(), pts(2 * I + 1)})
+                Next
+            End Sub)
     End Sub
 
     <Fact>
@@ -182,6 +185,129 @@ Public Class FigTests
         Dim Pl3 = Assert.IsType(Of Polyline3d)(Ent(Ids.Last()))
         Dim Pts = Vtx(Ids.Last())
         Near({New Point3d(10, 0, 1), New Point3d(20, 1, 2), New Point3d(30, 0, 3)}, Pts)
+    End Sub
+
+    ''' <summary>A TIN surface named EG over -100..300 each way: the plane z = z0 + slp * x.</summary>
+    Friend Shared Sub PlaneTin(z0 As Double, Optional slp As Double = 0)
+        Dim Pts As New List(Of Point3d)
+        For X As Integer = -100 To 300 Step 50
+            For Y As Integer = -100 To 300 Step 50
+                Pts.Add(New Point3d(X, Y, z0 + slp * X))
+            Next
+        Next
+        HostTest.Echoed(Sub() Surfaces.QuickMakeTin(Pts, "EG"))
+        ' The surface last read is kept by name across drawings: this one is read afresh.
+        Surfaces.Deactivate()
+    End Sub
+
+    <Fact>
+    Public Sub DaylightDrawsTheFillCatchLineAndGroupedProjections()
+        HostTest.NewDrawing()
+        PlaneTin(100)
+        Dim Fig As ObjectId = Poly3d(0, 0, 110, 100, 0, 110)
+        For Each Kv In {({"CutSlp", "25"}), ({"FilSlp", "25"}), ({"DenVal", "0"}), ({"OvrDir", "None"}), ({"PrjLin", "Yes"})}
+            DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigDrwDay", Kv(0), Kv(1))
+        Next
+        HostTest.Answer(Hdl(Fig), "50,20")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.Daylight())
+        Dim Ids = HostTest.ModelSpaceIds().Where(Function(I) I <> Fig).ToList()
+        Dim Ctc = Ids.Where(Function(I) TypeOf Ent(I) Is Polyline3d).ToList()
+        Assert.True(Ctc.Count = 1, Out)
+        Near({New Point3d(0, 40, 100), New Point3d(100, 40, 100)}, Vtx(Ctc(0)))
+        Dim Prj = Ids.Where(Function(I) TypeOf Ent(I) Is Line).ToList()
+        Assert.Equal(2, Prj.Count)
+        Near({New Point3d(100, 0, 110), New Point3d(100, 40, 100)}, Vtx(Prj(1)))
+        Using Trn = Fig.Database.TransactionManager.StartTransaction()
+            Dim GrpDic = CType(Trn.GetObject(Fig.Database.GroupDictionaryId, OpenMode.ForRead), DBDictionary)
+            Assert.Equal(1, GrpDic.Count)
+        End Using
+    End Sub
+
+    ''' <summary>An MText label linked to the figure as the label commands link theirs: DSMW_UPDATE xdata with its handle.</summary>
+    Friend Shared Function LinkedLabel(fig As ObjectId, txt As String) As ObjectId
+        Dim Db = fig.Database
+        Using Trn = Db.TransactionManager.StartTransaction()
+            SupExtDatabase.RegAppAdd(Db, "DSMW_UPDATE")
+            Trn.Commit()
+        End Using
+        Dim Mtx As New MText() With {.Contents = txt, .Location = New Point3d(5, 5, 0)}
+        Using Rb As New ResultBuffer(New TypedValue(1001, "DSMW_UPDATE"), New TypedValue(1000, "LAB"), New TypedValue(1005, fig.Handle))
+            Mtx.XData = Rb
+        End Using
+        Return CadHost.HostCommands.AddToModelSpace(Mtx)
+    End Function
+
+    <Fact>
+    Public Sub DeleteLabelsErasesOnlyTheLabelsOfTheSelectedFigures()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        Dim Oth As ObjectId = Fig2d(False, 0, 100, 50, 100)
+        Dim Lab As ObjectId = LinkedLabel(Fig, "N 90 E 100.00")
+        Dim Kep As ObjectId = LinkedLabel(Oth, "N 90 E 50.00")
+        HostTest.Answer(Hdl(Fig))
+        HostTest.Echoed(Sub() FigCmdUtils.DeleteLabels())
+        Assert.Equal({Fig, Oth, Kep}, HostTest.ModelSpaceIds())
+    End Sub
+
+    <Fact>
+    Public Sub DifferenceBetweenTwoFiguresReportsDeviationAndVerticalDifference()
+        HostTest.NewDrawing()
+        Dim Pri As ObjectId = Poly3d(0, 0, 10, 50, 0, 11, 100, 0, 12)
+        Dim Sec As ObjectId = Poly3d(0, 2, 10.5, 50, 2, 11.5, 100, 2, 12.5)
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigDifCmd", "PrcMth", "Figure")
+        HostTest.Answer(Hdl(Pri), "Figure", Hdl(Sec))
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.Difference())
+        Assert.True(Out.Contains("DS> Deviation 2.000 Minimum, 2.000 Maximum, 2.000 Average, 2.000 Median"), Out)
+        Assert.True(Out.Contains("DS> VertDiffs 0.500 Minimum, 0.500 Maximum, 0.500 Average, 0.500 Median"), Out)
+        Assert.True(Out.Contains("DS> Elevation 10.000 Minimum, 12.500 Maximum"), Out)
+    End Sub
+
+    <Fact>
+    Public Sub DifferenceToASurfaceListsEachVertexAgainstTheSurface()
+        HostTest.NewDrawing()
+        PlaneTin(100, 0.1)
+        Dim Pri As ObjectId = Poly3d(0, 0, 101, 50, 0, 104, 100, 0, 109)
+        HostTest.Answer(Hdl(Pri), "Surface", "List")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.Difference())
+        Assert.Matches("50\.09\W+0\.00\W+50\.00\W+104\.000\W+105\.00\W+-1\.000", Out)
+        Assert.Matches("100\.34\W+0\.00\W+100\.00\W+109\.000\W+110\.00\W+-1\.000", Out)
+    End Sub
+
+    <Fact>
+    Public Sub ElevationsFromTheSurfaceUnderTheVerticesLevelTheClosedFigure()
+        HostTest.NewDrawing()
+        PlaneTin(100, 0.1)
+        Dim Fig As ObjectId = Fig3d()
+        HostTest.Answer(Hdl(Fig), "Surface", "Vertices")
+        HostTest.Echoed(Sub() FigCmdUtils.Elevations())
+        ' Surface elevations under the corners: 100, 110, 110, 100; their mean for every vertex.
+        Near({New Point3d(0, 0, 105), New Point3d(100, 0, 105), New Point3d(100, 50, 105), New Point3d(0, 50, 105)}, Vtx(Fig))
+        Assert.True(CType(Ent(Fig), Polyline3d).Closed)
+    End Sub
+
+    <Theory>
+    <InlineData("Raise", 2.5, 12.5, 14.5)>
+    <InlineData("Lower", 2.5, 7.5, 9.5)>
+    <InlineData("Flatten", 2.5, 2.5, 2.5)>
+    Public Sub ElevationsRaiseLowerOrFlattenEachVertex(mth As String, val As Double, z0 As Double, z3 As Double)
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        HostTest.Answer(Hdl(Fig), mth, val.ToString(Globalization.CultureInfo.InvariantCulture))
+        HostTest.Echoed(Sub() FigCmdUtils.Elevations())
+        Dim Pts = Vtx(Fig)
+        Assert.Equal(4, Pts.Count)
+        Assert.Equal(z0, Pts(0).Z, 6)
+        Assert.Equal(z3, Pts(3).Z, 6)
+    End Sub
+
+    <Fact>
+    Public Sub ElevationsFromPointsTakeTheElevationOfPointsOnTheVertices()
+        HostTest.NewDrawing()
+        SurveyPoints("100,0,20", "EP", "0,50,30", "EP")
+        Dim Fig As ObjectId = Fig3d()
+        HostTest.Answer(Hdl(Fig), "Points")
+        HostTest.Echoed(Sub() FigCmdUtils.Elevations())
+        Assert.Equal({10.0, 20.0, 14.0, 30.0}, Vtx(Fig).Select(Function(P) Math.Round(P.Z, 6)))
     End Sub
 
 End Class

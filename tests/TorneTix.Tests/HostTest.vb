@@ -6,8 +6,13 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Module HostTest
 
-    ''' <summary>Closes the drawing and opens a new empty one, with no answers left queued.</summary>
+    ''' <summary>
+    ''' Closes the drawing and opens a new empty one, with no answers left queued and the add-in's
+    ''' settings (kept in the registry) back at their defaults.
+    ''' </summary>
     Public Sub NewDrawing()
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\MapWorks", False)
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\TaltaZa", False)
         CadHost.HostIO.Input.Clear()
         CadHost.HostCommands.NewDrawing()
     End Sub
@@ -136,10 +141,30 @@ Public Module HostTest
     ''' types the file name in its File name box and clicks Open or Save.
     ''' </summary>
     Public Sub FileDialogAnswer(dlg As Form, fileName As String)
+        FileDialogListed(dlg)
         Dim NamLbl As Label = dlg.Controls.OfType(Of Label)().First(Function(L) L.Text = "File name:")
         Dim NamBox As ComboBox = dlg.Controls.OfType(Of ComboBox)().OrderBy(Function(C) Math.Abs(C.Top - NamLbl.Top)).First()
         NamBox.Text = fileName
         dlg.Controls.OfType(Of Button)().First(Function(B) B.Text = "Open" OrElse B.Text = "Save").PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Waits until Mono's file dialog (its form) has listed its folder: a dialog closed sooner makes its
+    ''' listing thread throw, which ends the whole test run.
+    ''' </summary>
+    Public Sub FileDialogListed(dlg As Form)
+        Const Flg As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim Owner As Object = dlg.GetType().GetField("owner", Flg).GetValue(dlg)
+        Dim View As Object = GetType(FileDialog).GetField("mwfFileView", Flg).GetValue(Owner)
+        Dim Vfs As Object = View.GetType().GetField("vfs", Flg).GetValue(View)
+        Dim WrkFld As Reflection.FieldInfo = Vfs.GetType().GetField("worker", Flg)
+        Application.DoEvents()
+        Dim Wrk As Threading.Thread = DirectCast(WrkFld.GetValue(Vfs), Threading.Thread)
+        While Wrk IsNot Nothing AndAlso Wrk.IsAlive
+            Threading.Thread.Sleep(10) : Application.DoEvents()
+            Wrk = DirectCast(WrkFld.GetValue(Vfs), Threading.Thread)
+        End While
+        Application.DoEvents()
     End Sub
 
 #End Region
@@ -175,6 +200,7 @@ Public Module HostFileDialog
                     If Not TypeOf Dlg Is FileDialog Then Continue For
                     Titles.Add(DirectCast(Dlg, FileDialog).Title)
                     If Nxt >= names.Length Then
+                        HostTest.FileDialogListed(Frm)
                         Field(Of Button)(Dlg, "cancelButton").PerformClick()
                     Else
                         ' The first file type listing the name's extension is picked, as a user picks it.
@@ -183,6 +209,7 @@ Public Module HostFileDialog
                         For I As Integer = 0 To Typ.Items.Count - 1
                             If Typ.Items(I).ToString().ToLowerInvariant().Contains(Ext) Then Typ.SelectedIndex = I : Exit For
                         Next
+                        HostTest.FileDialogListed(Frm)
                         Field(Of ComboBox)(Dlg, "fileNameComboBox").Text = names(Nxt)
                         Nxt += 1
                         Field(Of Button)(Dlg, "openSaveButton").PerformClick()

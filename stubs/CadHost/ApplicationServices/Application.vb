@@ -142,6 +142,7 @@ Namespace IntelliCAD.ApplicationServices
             If ActDoc IsNot Nothing Then CloseDocument(ActDoc)
             DocNum += 1
             Dim Doc As New Document(New Database(True, False), "Drawing" & DocNum.ToString() & ".dwg")
+            Core.Application.ResetVariables()
             Docs.Add(Doc)
             ' The new drawing is current while its DocumentCreated handlers run (they read its variables).
             ActDoc = Doc
@@ -273,6 +274,11 @@ Namespace IntelliCAD.ApplicationServices.Core
         Public Shared Event SystemVariableChanged As SystemVariableChangedEventHandler
 
         Shared Sub New()
+            ResetVariables()
+        End Sub
+
+        ''' <summary>Puts every system variable at its default: a new drawing starts from them.</summary>
+        Friend Shared Sub ResetVariables()
             Dim Defs As Object(,) = {
                 {"ACADPREFIX", ""}, {"ANGBASE", 0.0}, {"BKGCOLOR", Teigha.Colors.Color.FromRgb(0, 0, 0)}, {"ANGDIR", CShort(0)}, {"APERTURE", CShort(10)},
                 {"AUNITS", CShort(0)}, {"AUPREC", CShort(0)}, {"AUTOSNAP", CShort(63)}, {"CECOLOR", "BYLAYER"},

@@ -6,8 +6,13 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Module HostTest
 
-    ''' <summary>Closes the drawing and opens a new empty one, with no answers left queued.</summary>
+    ''' <summary>
+    ''' Closes the drawing and opens a new empty one, with no answers left queued and the add-in's
+    ''' settings (kept in the registry) back at their defaults.
+    ''' </summary>
     Public Sub NewDrawing()
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\MapWorks", False)
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\TaltaZa", False)
         CadHost.HostIO.Input.Clear()
         CadHost.HostCommands.NewDrawing()
     End Sub
@@ -127,6 +132,102 @@ Public Module HostTest
             Trn.Commit()
         End Using
         Return Ids
+    End Function
+
+#Region "File dialogs (added by part-app)"
+
+    ''' <summary>
+    ''' Answers an open or save file dialog (Mono's, found by WhileShown(Of Form)) as a user does:
+    ''' types the file name in its File name box and clicks Open or Save.
+    ''' </summary>
+    Public Sub FileDialogAnswer(dlg As Form, fileName As String)
+        FileDialogListed(dlg)
+        Dim NamLbl As Label = dlg.Controls.OfType(Of Label)().First(Function(L) L.Text = "File name:")
+        Dim NamBox As ComboBox = dlg.Controls.OfType(Of ComboBox)().OrderBy(Function(C) Math.Abs(C.Top - NamLbl.Top)).First()
+        NamBox.Text = fileName
+        dlg.Controls.OfType(Of Button)().First(Function(B) B.Text = "Open" OrElse B.Text = "Save").PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Waits until Mono's file dialog (its form) has listed its folder: a dialog closed sooner makes its
+    ''' listing thread throw, which ends the whole test run.
+    ''' </summary>
+    Public Sub FileDialogListed(dlg As Form)
+        Const Flg As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim Owner As Object = dlg.GetType().GetField("owner", Flg).GetValue(dlg)
+        Dim View As Object = GetType(FileDialog).GetField("mwfFileView", Flg).GetValue(Owner)
+        Dim Vfs As Object = View.GetType().GetField("vfs", Flg).GetValue(View)
+        Dim WrkFld As Reflection.FieldInfo = Vfs.GetType().GetField("worker", Flg)
+        Application.DoEvents()
+        Dim Wrk As Threading.Thread = DirectCast(WrkFld.GetValue(Vfs), Threading.Thread)
+        While Wrk IsNot Nothing AndAlso Wrk.IsAlive
+            Threading.Thread.Sleep(10) : Application.DoEvents()
+            Wrk = DirectCast(WrkFld.GetValue(Vfs), Threading.Thread)
+        End While
+        Application.DoEvents()
+    End Sub
+
+#End Region
+
+End Module
+
+''' <summary>
+''' Surface tests' helper (part-sur): file dialogs answered as a user answers them.
+''' </summary>
+Public Module HostFileDialog
+
+    ''' <summary>
+    ''' Runs the action, which opens file dialogs (OpenFileDialog, SaveFileDialog). Each one that opens
+    ''' gets the first file type that lists the name's extension, the next of the names typed in its
+    ''' file-name box and its Open/Save button clicked (several files in one answer: "a" "b"); a dialog
+    ''' beyond the names is cancelled. Message boxes shown
+    ''' meanwhile are answered with their first button. Returns the titles of the dialogs answered.
+    ''' </summary>
+    Public Function FileDialogAnswered(act As Action, ParamArray names As String()) As List(Of String)
+        Dim Titles As New List(Of String)
+        Dim Nxt As Integer = 0
+        Dim Tmr As New Timer With {.Interval = 50}
+        AddHandler Tmr.Tick,
+            Sub()
+                For Each Frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(F) F.Visible).ToList()
+                    If Frm.GetType().Name = "MessageBoxForm" Then
+                        Dim Btn As Button = Frm.Controls.OfType(Of Button)().FirstOrDefault()
+                        If Btn IsNot Nothing Then Btn.PerformClick() Else Frm.Close()
+                        Return
+                    End If
+                    If Frm.GetType().Name <> "DialogForm" Then Continue For
+                    Dim Dlg As Object = Frm.GetType().GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Frm)
+                    If Not TypeOf Dlg Is FileDialog Then Continue For
+                    Titles.Add(DirectCast(Dlg, FileDialog).Title)
+                    If Nxt >= names.Length Then
+                        HostTest.FileDialogListed(Frm)
+                        Field(Of Button)(Dlg, "cancelButton").PerformClick()
+                    Else
+                        ' The first file type listing the name's extension is picked, as a user picks it.
+                        Dim Ext As String = "*" & IO.Path.GetExtension(names(Nxt).Split(""""c).Where(Function(N) N.Trim() <> "").First()).ToLowerInvariant()
+                        Dim Typ As ComboBox = Field(Of ComboBox)(Dlg, "fileTypeComboBox")
+                        For I As Integer = 0 To Typ.Items.Count - 1
+                            If Typ.Items(I).ToString().ToLowerInvariant().Contains(Ext) Then Typ.SelectedIndex = I : Exit For
+                        Next
+                        HostTest.FileDialogListed(Frm)
+                        Field(Of ComboBox)(Dlg, "fileNameComboBox").Text = names(Nxt)
+                        Nxt += 1
+                        Field(Of Button)(Dlg, "openSaveButton").PerformClick()
+                    End If
+                    Return
+                Next
+            End Sub
+        Tmr.Start()
+        Try
+            act()
+        Finally
+            Tmr.Stop() : Tmr.Dispose()
+        End Try
+        Return Titles
+    End Function
+
+    Private Function Field(Of T)(obj As Object, name As String) As T
+        Return DirectCast(GetType(FileDialog).GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(obj), T)
     End Function
 
 End Module

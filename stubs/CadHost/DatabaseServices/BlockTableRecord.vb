@@ -112,8 +112,18 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
-        ''' <summary>The parameters of a dynamic block, with their default values (none for a plain block).</summary>
-        Friend DynDefs As New List(Of DynamicBlockReferenceProperty)
+        ''' <summary>The parameters of a dynamic block, with their default values (none for a plain block, or a block read from a file saved without them).</summary>
+        Private DynLst As New List(Of DynamicBlockReferenceProperty)
+
+        Friend Property DynDefs As List(Of DynamicBlockReferenceProperty)
+            Get
+                If DynLst Is Nothing Then DynLst = New List(Of DynamicBlockReferenceProperty)
+                Return DynLst
+            End Get
+            Set(value As List(Of DynamicBlockReferenceProperty))
+                DynLst = value
+            End Set
+        End Property
 
         ''' <summary>True for a block with dynamic parameters.</summary>
         Public ReadOnly Property IsDynamicBlock As Boolean

@@ -275,7 +275,7 @@ Public Module EntDataCmds
             For Each ObjId As ObjectId In selectionRes2.Value.GetObjectIds
                 ' The flag is reset for each object, so one object's result never carries over to
                 ' the next.
-                Dim bSelect As Boolean = False
+                Dim bSelect As Boolean = (PromptResult1.StringResult = "Absent")
                 Dim sFlds As List(Of String) = EntityData.TableList(ObjId)
                 For Each sField As String In sFlds
                     Dim DataD1 As Dictionary(Of String, String) = EntityData.GetDataDict(ObjId, sField)

@@ -136,6 +136,13 @@ Public Module HostTest
     ''' types the file name in its File name box and clicks Open or Save.
     ''' </summary>
     Public Sub FileDialogAnswer(dlg As Form, fileName As String)
+        ' Mono's dialog lists its folder on a worker thread that calls back into the file list:
+        ' closing the dialog before the list is filled would end the process.
+        Dim FilVue As ListView = dlg.Controls.OfType(Of ListView)().First()
+        Dim Started As DateTime = DateTime.Now
+        While FilVue.Items.Count = 0 AndAlso (DateTime.Now - Started).TotalSeconds < 2
+            Application.DoEvents() : Threading.Thread.Sleep(20)
+        End While
         Dim NamLbl As Label = dlg.Controls.OfType(Of Label)().First(Function(L) L.Text = "File name:")
         Dim NamBox As ComboBox = dlg.Controls.OfType(Of ComboBox)().OrderBy(Function(C) Math.Abs(C.Top - NamLbl.Top)).First()
         NamBox.Text = fileName

@@ -306,37 +306,42 @@ Public Module GenStrings
 
     ''' <summary>
     ''' The text before the first delimiter (all of it when there is none). An empty delimiter
-    ''' means a space, so SplitFirst("Upper Case", "") gives "Upper".
+    ''' means any character that is not a letter or digit, so SplitFirst("Upper Case", "") gives
+    ''' "Upper".
     ''' </summary>
     Public Function SplitFirst(ByVal WrkStr As String, ByVal DelStr As String) As String
         If WrkStr Is Nothing Then Return ""
-        Dim DelUse As String = DelimOf(DelStr)
-        Dim PosVal As Integer = WrkStr.IndexOf(DelUse, StringComparison.Ordinal)
-        Return If(PosVal < 0, WrkStr, WrkStr.Substring(0, PosVal))
+        Return SplitParts(WrkStr, DelStr)(0)
     End Function
 
     ''' <summary>
     ''' The text after the last delimiter (all of it when there is none). An empty delimiter means
-    ''' a space.
+    ''' any character that is not a letter or digit: SplitLast("Add to Northing", "") gives
+    ''' "Northing", and a type's full name gives the class name.
     ''' </summary>
     <Extension()>
     Public Function SplitLast(ByVal WrkStr As String, ByVal DelStr As String) As String
         If WrkStr Is Nothing Then Return ""
-        Dim DelUse As String = DelimOf(DelStr)
-        Dim PosVal As Integer = WrkStr.LastIndexOf(DelUse, StringComparison.Ordinal)
-        Return If(PosVal < 0, WrkStr, WrkStr.Substring(PosVal + DelUse.Length))
+        Dim PrtLst As String() = SplitParts(WrkStr, DelStr)
+        Return PrtLst(PrtLst.Length - 1)
     End Function
 
     ''' <summary>
     ''' The item at the zero-based index after splitting at the delimiter, or "" when there is no
-    ''' such item. An empty delimiter means a space: SplitIndex("Desc Upper Case", 1, "") gives
-    ''' "Upper".
+    ''' such item. An empty delimiter means any character that is not a letter or digit:
+    ''' SplitIndex("Desc Upper Case", 1, "") gives "Upper".
     ''' </summary>
     Public Function SplitIndex(ByVal WrkStr As String, ByVal ItmIdx As Integer, ByVal DelStr As String) As String
         If WrkStr Is Nothing Then Return ""
-        Dim PrtLst As String() = WrkStr.Split(New String() {DelimOf(DelStr)}, StringSplitOptions.None)
+        Dim PrtLst As String() = SplitParts(WrkStr, DelStr)
         If ItmIdx < 0 OrElse ItmIdx >= PrtLst.Length Then Return ""
         Return PrtLst(ItmIdx)
+    End Function
+
+    ''' <summary>The pieces between delimiters; an empty delimiter is any character not a letter or digit.</summary>
+    Private Function SplitParts(ByVal WrkStr As String, ByVal DelStr As String) As String()
+        If String.IsNullOrEmpty(DelStr) Then Return Text.RegularExpressions.Regex.Split(WrkStr, "[^\p{L}\p{N}]")
+        Return WrkStr.Split(New String() {DelStr}, StringSplitOptions.None)
     End Function
 
     ''' <summary>

@@ -83,9 +83,7 @@ Public Module SupExtTable
       If Not TblStl.IsTitleSuppressed Then RowInd += 1
       If Not TblStl.IsHeaderSuppressed Then RowInd += 1
     End If
-    ' Both title and header shown gives 2 - 1 = 1. Only one shown gives 0. None gives 0 through
-    ' the Max, so the result is never negative.
-    RowInd = Math.Max(0, RowInd - 1)
+    ' Both title and header shown gives 2, only one shown gives 1, none gives 0.
     Return RowInd
   End Function
 

@@ -195,4 +195,74 @@ Public Class GenTests
         Assert.Contains("[GenTests_bad.fxl] Is Not A Feature Library !!!", Out)
     End Sub
 
+    ''' <summary>The table's data rows (below the title and header rows), cell texts joined by "|".</summary>
+    Private Shared Function TableRows(id As ObjectId) As List(Of String)
+        Dim Rows As New List(Of String)
+        Using Trn As Transaction = Db().TransactionManager.StartTransaction()
+            Dim Tbl As Table = CType(Trn.GetObject(id, OpenMode.ForRead), Table)
+            For Row As Integer = 2 To Tbl.Rows.Count - 1
+                Dim Cels As New List(Of String)
+                For Col As Integer = 0 To Tbl.Columns.Count - 1
+                    Cels.Add(If(Tbl.Cells(Row, Col).Value Is Nothing, "", Tbl.Cells(Row, Col).Value.ToString()))
+                Next
+                Rows.Add(String.Join("|", Cels))
+            Next
+            Trn.Commit()
+        End Using
+        Return Rows
+    End Function
+
+    Private Shared Function TableIds() As List(Of ObjectId)
+        Return HostTest.ModelSpaceIds().Where(Function(Id) TypeOf Read(Of Entity)(Id) Is Table).ToList()
+    End Function
+
+    <Fact>
+    Public Sub GenLtpLegTabulatesTheLinetypesDrawnWithTheirDescriptions()
+        HostTest.NewDrawing()
+        Using Trn As Transaction = Db().TransactionManager.StartTransaction()
+            Dim LtpTbl As LinetypeTable = CType(Trn.GetObject(Db().LinetypeTableId, OpenMode.ForWrite), LinetypeTable)
+            Dim Ltp As New LinetypeTableRecord With {.Name = "DASHED", .Comments = "Dashed __ __ __"}
+            LtpTbl.Add(Ltp)
+            Trn.AddNewlyCreatedDBObject(Ltp, True)
+            Trn.Commit()
+        End Using
+        AddAll(New Line(Point3d.Origin, New Point3d(10, 0, 0)) With {.Linetype = "DASHED"}, New Line(Point3d.Origin, New Point3d(0, 10, 0)))
+        HostTest.Answer("0,0")
+        GenLegends.LtypeLegend()
+        Dim Tbls As List(Of ObjectId) = TableIds()
+        Assert.Single(Tbls)
+        ' Example | Name | Description; the example cell holds the sample block.
+        Assert.Equal({"Continuous|Solid line", "DASHED|Dashed __ __ __"}, TableRows(Tbls(0)).Select(Function(R) R.Substring(R.IndexOf("|"c) + 1)).ToArray())
+        Using Trn As Transaction = Db().TransactionManager.StartTransaction()
+            Dim BlkTbl As BlockTable = CType(Trn.GetObject(Db().BlockTableId, OpenMode.ForRead), BlockTable)
+            Assert.True(BlkTbl.Has("ZLT-DASHED"))
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GenSymLegCountsTheInsertedBlocks()
+        HostTest.NewDrawing()
+        Dim BlkId As ObjectId
+        Using Trn As Transaction = Db().TransactionManager.StartTransaction()
+            Dim BlkTbl As BlockTable = CType(Trn.GetObject(Db().BlockTableId, OpenMode.ForWrite), BlockTable)
+            Dim Blk As New BlockTableRecord With {.Name = "TREE", .Comments = "Deciduous tree"}
+            BlkId = BlkTbl.Add(Blk)
+            Trn.AddNewlyCreatedDBObject(Blk, True)
+            Dim Cir As New Circle(Point3d.Origin, Vector3d.ZAxis, 1)
+            Blk.AppendEntity(Cir)
+            Trn.AddNewlyCreatedDBObject(Cir, True)
+            Trn.Commit()
+        End Using
+        AddAll(New BlockReference(New Point3d(5, 5, 0), BlkId), New BlockReference(New Point3d(9, 1, 0), BlkId))
+        ' Inserts counted, survey point symbols left out; then the table placed.
+        HostTest.Answer("Points", "Add", "0,0")
+        GenLegends.SymbolLegend()
+        Dim Tbls As List(Of ObjectId) = TableIds()
+        Assert.Single(Tbls)
+        Dim Rows As List(Of String) = TableRows(Tbls(0))
+        Assert.Single(Rows)
+        Assert.EndsWith("|TREE|2|Deciduous tree", Rows(0))
+    End Sub
+
 End Class

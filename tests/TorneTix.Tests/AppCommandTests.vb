@@ -19,4 +19,34 @@ Public Class AppCommandTests
         Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
     End Sub
 
+    <Fact>
+    Public Sub AppSetDiaSavesTheEditedSettingsAndTheReplacementTable()
+        HostTest.NewDrawing()
+        Dim DatFol As String = IO.Path.Combine(IO.Path.GetTempPath(), "AppTests_Data")
+        IO.Directory.CreateDirectory(DatFol)
+        IO.File.Delete(IO.Path.Combine(DatFol, "default.drt"))
+        Dim OldFol As String = MapDefault.GenDatFol, OldSpc As String = MapDefault.GenBrgSpc
+        Dim OldDes As New Dictionary(Of String, String)(Points.DesDic)
+        Try
+            Dim Msgs As List(Of String) = HostTest.WhileShown(Of MapSetForm)(
+                Sub() AppCommand.AppSetDia(),
+                Sub(Frm)
+                    Dim SetObj As MapSetClass = CType(Frm.PrpGrd.SelectedObject, MapSetClass)
+                    SetObj.GenDatFolValue = DatFol
+                    SetObj.GenBrgSpcValue = "-"
+                    Frm.DrtGrd.Rows.Add("CL", "CENTER LINE")
+                    Frm.Accept.PerformClick()
+                End Sub)
+            Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
+            Assert.Equal(DatFol, MapDefault.GenDatFol)
+            Assert.Equal("-", MapDefault.GenBrgSpc)
+            Assert.Equal("CENTER LINE", Points.DesDic("CL"))
+            Assert.Contains("CL|CENTER LINE", IO.File.ReadAllLines(IO.Path.Combine(DatFol, "default.drt")))
+        Finally
+            MapDefault.GenDatFol = OldFol : MapDefault.GenBrgSpc = OldSpc
+            Points.DesDic.Clear()
+            For Each Ent In OldDes : Points.DesDic.Add(Ent.Key, Ent.Value) : Next
+        End Try
+    End Sub
+
 End Class

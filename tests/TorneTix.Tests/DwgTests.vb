@@ -94,4 +94,27 @@ Public Class DwgTests
         Assert.Equal({"1", "3"}, GroupPoints("Fence"))
     End Sub
 
+    <Fact>
+    Public Sub DwgPrjTreListsTheDrawingsPointsAndFollowsAnImport()
+        HostTest.NewDrawing()
+        ImportPoints(PointsXml())
+        Dim Pal As New IntelliCAD.Windows.PaletteSet("DwgPrjTre", New Guid("256EDE1B-A412-458C-8069-3117C2B152B3"))
+        Dim Tre As New AppProject
+        Pal.Add("DwgPrjTre", Tre)
+        Pal.Visible = True
+        Try
+            Tre.PrjTre.Nodes("Drawing").Nodes("PointRoot").Expand()
+            Assert.Equal({"1", "2", "3"}, Tre.PrjTre.Nodes("Drawing").Nodes("PointRoot").Nodes.Cast(Of TreeNode)().Select(Function(N) N.Text).ToArray())
+            Assert.Equal("(3) Points", Tre.StaLbl.Text)
+            ' An import sets USERS4, and the tree reloads its points.
+            Dim MorFil As String = TempFile("more.xml")
+            IO.File.WriteAllText(MorFil, "<LandXML xmlns='http://www.landxml.org/schema/LandXML-1.2'><Application name='Test'/>" &
+                                 "<CgPoints><CgPoint name='10'>100 200 3</CgPoint></CgPoints></LandXML>")
+            ImportPoints(MorFil)
+            Assert.Equal({"1", "2", "3", "10"}, Tre.PrjTre.Nodes("Drawing").Nodes("PointRoot").Nodes.Cast(Of TreeNode)().Select(Function(N) N.Text).ToArray())
+        Finally
+            Pal.Visible = False
+        End Try
+    End Sub
+
 End Class

@@ -265,4 +265,92 @@ Public Class GenTests
         Assert.EndsWith("|TREE|2|Deciduous tree", Rows(0))
     End Sub
 
+    <Fact>
+    Public Sub GenDmsDecConvertsBetweenDegreesMinutesSecondsAndDecimal()
+        HostTest.NewDrawing()
+        Dim Pal As New IntelliCAD.Windows.PaletteSet("GenDmsDec", New Guid("A28C4761-6E7E-46AE-B61F-9C90064A9B71"))
+        Dim Dms As New GenDmsConv
+        Pal.Add("GenDmsDec", Dms)
+        Pal.Visible = True
+        Try
+            Dms.DmsLad.Value = -33 : Dms.DmsLam.Value = 30 : Dms.DmsLas.Value = 36
+            Dms.DmsLod.Value = 151 : Dms.DmsLom.Value = 12 : Dms.DmsLos.Value = 0
+            Dms.DmsCnv.PerformClick()
+            Assert.Equal((-33.51).ToString("n8"), Dms.DmsLat.Text)
+            Assert.Equal((151.2).ToString("n8"), Dms.DmsLon.Text)
+            ' Paste sends the result in the chosen layout to the command line.
+            Dms.DmsOpt.Text = "Lon,Lat"
+            Dms.DmsPst.PerformClick()
+            Assert.Equal({(151.2).ToString("n8") & "," & (-33.51).ToString("n8")}, CadHost.HostIO.Pending.ToArray())
+            Dms.TabCon.SelectedTab = Dms.DecPag
+            Dms.DecLad.Value = 45.5D : Dms.DecLod.Value = -122.25D
+            Dms.DecCnv.PerformClick()
+            Assert.Equal(DotNetSupp.GenConvert.Dd2Dms(45.5, 4), Dms.DecLat.Text)
+            Assert.StartsWith("-122", Dms.DecLon.Text)
+        Finally
+            CadHost.HostIO.Pending.Clear()
+            Pal.Visible = False
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GenSymManListsTheSymbolFoldersDrawingsAndInsertsOne()
+        HostTest.NewDrawing()
+        Dim SymFol As String = IO.Path.Combine(IO.Path.GetTempPath(), "GenTests_Symbols")
+        If IO.Directory.Exists(SymFol) Then IO.Directory.Delete(SymFol, True)
+        IO.Directory.CreateDirectory(IO.Path.Combine(SymFol, "Trees"))
+        Dim DwgFil As String = IO.Path.Combine(SymFol, "Trees", "Oak.dwg")
+        Using SymDb As New Database(True, False)
+            SymDb.SaveAs(DwgFil, DwgVersion.Current)
+        End Using
+        Dim OldFol As String = CStr(DotNetSupp.GenRegistry.RegGetValue("MapWorks", "GenSymMan", "SymFol", ""))
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "GenSymMan", "SymFol", SymFol)
+        Dim Pal As New IntelliCAD.Windows.PaletteSet("GenSymMan", New Guid("FEE01BD8-7EB6-472D-BB41-7F6F4C9A38A5"))
+        Dim Sym As New GenSymMan
+        Try
+            Pal.Add("SymbolMan", Sym)
+            Pal.Visible = True
+            Assert.Equal(SymFol, Sym.StaLab.Text)
+            Assert.Equal({"Trees"}, Sym.FolLst.Items.Cast(Of String)().ToArray())
+            Assert.Equal(1, Sym.FilGrd.RowCount)
+            Assert.Equal("Oak", CStr(Sym.FilGrd(1, 0).Value))
+            ' A double-click on the preview brings the CAD window forward and inserts the drawing
+            ' through the command line.
+            Dim CadWin As New Form With {.Text = "IntelliCAD"}
+            CadWin.Show()
+            Dim DblClk As Reflection.MethodInfo = GetType(GenSymMan).GetMethod("FilGrd_CellContentDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            DblClk.Invoke(Sym, New Object() {Sym.FilGrd, New DataGridViewCellEventArgs(0, 0)})
+            CadWin.Close()
+            Assert.Equal({"_-Insert", DwgFil.Replace("\", "/")}, CadHost.HostIO.Pending.ToArray())
+        Finally
+            CadHost.HostIO.Pending.Clear()
+            Pal.Visible = False
+            DotNetSupp.GenRegistry.RegPutValue("MapWorks", "GenSymMan", "SymFol", OldFol)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GenLtpManMakesATextLinetype()
+        HostTest.NewDrawing()
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of GenLtpMan)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GenLtpMan),
+            Sub(Frm)
+                Frm.UseTxt.Checked = True
+                Frm.TxtStr.Text = "GAS"
+                Frm.TxtSty.Text = "Standard"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Using Trn As Transaction = Db().TransactionManager.StartTransaction()
+            Dim LtpTbl As LinetypeTable = CType(Trn.GetObject(Db().LinetypeTableId, OpenMode.ForRead), LinetypeTable)
+            Assert.True(LtpTbl.Has("GAS"))
+            Dim Ltp As LinetypeTableRecord = CType(Trn.GetObject(LtpTbl("GAS"), OpenMode.ForRead), LinetypeTableRecord)
+            Assert.Equal(2, Ltp.NumDashes)
+            Assert.Equal(3.0, Ltp.DashLengthAt(0), 6)
+            Assert.Equal(-0.555, Ltp.DashLengthAt(1), 6)
+            Assert.Equal("GAS", Ltp.TextAt(0))
+            Trn.Commit()
+        End Using
+    End Sub
+
 End Class

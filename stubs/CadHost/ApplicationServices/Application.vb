@@ -224,8 +224,8 @@ Namespace IntelliCAD.ApplicationServices
         End Sub
 
         ''' <summary>
-        ''' Loads a partial menu file: its group is the file's name without extension. A missing
-        ''' file is reported on the command line and not loaded.
+        ''' Loads a partial menu file: its group is the file's name without extension. The load is
+        ''' reported on the command line; a missing file is reported and not loaded.
         ''' </summary>
         Public Shared Function LoadPartialMenu(fileName As String) As Boolean
             If Not IO.File.Exists(fileName) Then
@@ -234,6 +234,7 @@ Namespace IntelliCAD.ApplicationServices
             End If
             Dim Grp As String = IO.Path.GetFileNameWithoutExtension(fileName)
             If Not IsPartialMenuLoaded(Grp) Then Menus.Add(Grp)
+            CadHost.HostIO.Write(vbLf & "Menu group " & Grp & " loaded from " & fileName & "." & vbLf)
             Return True
         End Function
 

@@ -195,4 +195,162 @@ Public Class GenTests
         Assert.Contains("[GenTests_bad.fxl] Is Not A Feature Library !!!", Out)
     End Sub
 
+    ''' <summary>The table's data rows (below the title and header rows), cell texts joined by "|".</summary>
+    Private Shared Function TableRows(id As ObjectId) As List(Of String)
+        Dim Rows As New List(Of String)
+        Using Trn As Transaction = Db().TransactionManager.StartTransaction()
+            Dim Tbl As Table = CType(Trn.GetObject(id, OpenMode.ForRead), Table)
+            For Row As Integer = 2 To Tbl.Rows.Count - 1
+                Dim Cels As New List(Of String)
+                For Col As Integer = 0 To Tbl.Columns.Count - 1
+                    Cels.Add(If(Tbl.Cells(Row, Col).Value Is Nothing, "", Tbl.Cells(Row, Col).Value.ToString()))
+                Next
+                Rows.Add(String.Join("|", Cels))
+            Next
+            Trn.Commit()
+        End Using
+        Return Rows
+    End Function
+
+    Private Shared Function TableIds() As List(Of ObjectId)
+        Return HostTest.ModelSpaceIds().Where(Function(Id) TypeOf Read(Of Entity)(Id) Is Table).ToList()
+    End Function
+
+    <Fact>
+    Public Sub GenLtpLegTabulatesTheLinetypesDrawnWithTheirDescriptions()
+        HostTest.NewDrawing()
+        Using Trn As Transaction = Db().TransactionManager.StartTransaction()
+            Dim LtpTbl As LinetypeTable = CType(Trn.GetObject(Db().LinetypeTableId, OpenMode.ForWrite), LinetypeTable)
+            Dim Ltp As New LinetypeTableRecord With {.Name = "DASHED", .Comments = "Dashed __ __ __"}
+            LtpTbl.Add(Ltp)
+            Trn.AddNewlyCreatedDBObject(Ltp, True)
+            Trn.Commit()
+        End Using
+        AddAll(New Line(Point3d.Origin, New Point3d(10, 0, 0)) With {.Linetype = "DASHED"}, New Line(Point3d.Origin, New Point3d(0, 10, 0)))
+        HostTest.Answer("0,0")
+        GenLegends.LtypeLegend()
+        Dim Tbls As List(Of ObjectId) = TableIds()
+        Assert.Single(Tbls)
+        ' Example | Name | Description; the example cell holds the sample block.
+        Assert.Equal({"Continuous|Solid line", "DASHED|Dashed __ __ __"}, TableRows(Tbls(0)).Select(Function(R) R.Substring(R.IndexOf("|"c) + 1)).ToArray())
+        Using Trn As Transaction = Db().TransactionManager.StartTransaction()
+            Dim BlkTbl As BlockTable = CType(Trn.GetObject(Db().BlockTableId, OpenMode.ForRead), BlockTable)
+            Assert.True(BlkTbl.Has("ZLT-DASHED"))
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GenSymLegCountsTheInsertedBlocks()
+        HostTest.NewDrawing()
+        Dim BlkId As ObjectId
+        Using Trn As Transaction = Db().TransactionManager.StartTransaction()
+            Dim BlkTbl As BlockTable = CType(Trn.GetObject(Db().BlockTableId, OpenMode.ForWrite), BlockTable)
+            Dim Blk As New BlockTableRecord With {.Name = "TREE", .Comments = "Deciduous tree"}
+            BlkId = BlkTbl.Add(Blk)
+            Trn.AddNewlyCreatedDBObject(Blk, True)
+            Dim Cir As New Circle(Point3d.Origin, Vector3d.ZAxis, 1)
+            Blk.AppendEntity(Cir)
+            Trn.AddNewlyCreatedDBObject(Cir, True)
+            Trn.Commit()
+        End Using
+        AddAll(New BlockReference(New Point3d(5, 5, 0), BlkId), New BlockReference(New Point3d(9, 1, 0), BlkId))
+        ' Inserts counted, survey point symbols left out; then the table placed.
+        HostTest.Answer("Points", "Add", "0,0")
+        GenLegends.SymbolLegend()
+        Dim Tbls As List(Of ObjectId) = TableIds()
+        Assert.Single(Tbls)
+        Dim Rows As List(Of String) = TableRows(Tbls(0))
+        Assert.Single(Rows)
+        Assert.EndsWith("|TREE|2|Deciduous tree", Rows(0))
+    End Sub
+
+    <Fact>
+    Public Sub GenDmsDecConvertsBetweenDegreesMinutesSecondsAndDecimal()
+        HostTest.NewDrawing()
+        Dim Pal As New IntelliCAD.Windows.PaletteSet("GenDmsDec", New Guid("A28C4761-6E7E-46AE-B61F-9C90064A9B71"))
+        Dim Dms As New GenDmsConv
+        Pal.Add("GenDmsDec", Dms)
+        Pal.Visible = True
+        Try
+            Dms.DmsLad.Value = -33 : Dms.DmsLam.Value = 30 : Dms.DmsLas.Value = 36
+            Dms.DmsLod.Value = 151 : Dms.DmsLom.Value = 12 : Dms.DmsLos.Value = 0
+            Dms.DmsCnv.PerformClick()
+            Assert.Equal((-33.51).ToString("n8"), Dms.DmsLat.Text)
+            Assert.Equal((151.2).ToString("n8"), Dms.DmsLon.Text)
+            ' Paste sends the result in the chosen layout to the command line.
+            Dms.DmsOpt.Text = "Lon,Lat"
+            Dms.DmsPst.PerformClick()
+            Assert.Equal({(151.2).ToString("n8") & "," & (-33.51).ToString("n8")}, CadHost.HostIO.Pending.ToArray())
+            Dms.TabCon.SelectedTab = Dms.DecPag
+            Dms.DecLad.Value = 45.5D : Dms.DecLod.Value = -122.25D
+            Dms.DecCnv.PerformClick()
+            Assert.Equal(DotNetSupp.GenConvert.Dd2Dms(45.5, 4), Dms.DecLat.Text)
+            Assert.StartsWith("-122", Dms.DecLon.Text)
+        Finally
+            CadHost.HostIO.Pending.Clear()
+            Pal.Visible = False
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GenSymManListsTheSymbolFoldersDrawingsAndInsertsOne()
+        HostTest.NewDrawing()
+        Dim SymFol As String = IO.Path.Combine(IO.Path.GetTempPath(), "GenTests_Symbols")
+        If IO.Directory.Exists(SymFol) Then IO.Directory.Delete(SymFol, True)
+        IO.Directory.CreateDirectory(IO.Path.Combine(SymFol, "Trees"))
+        Dim DwgFil As String = IO.Path.Combine(SymFol, "Trees", "Oak.dwg")
+        Using SymDb As New Database(True, False)
+            SymDb.SaveAs(DwgFil, DwgVersion.Current)
+        End Using
+        Dim OldFol As String = CStr(DotNetSupp.GenRegistry.RegGetValue("MapWorks", "GenSymMan", "SymFol", ""))
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "GenSymMan", "SymFol", SymFol)
+        Dim Pal As New IntelliCAD.Windows.PaletteSet("GenSymMan", New Guid("FEE01BD8-7EB6-472D-BB41-7F6F4C9A38A5"))
+        Dim Sym As New GenSymMan
+        Try
+            Pal.Add("SymbolMan", Sym)
+            Pal.Visible = True
+            Assert.Equal(SymFol, Sym.StaLab.Text)
+            Assert.Equal({"Trees"}, Sym.FolLst.Items.Cast(Of String)().ToArray())
+            Assert.Equal(1, Sym.FilGrd.RowCount)
+            Assert.Equal("Oak", CStr(Sym.FilGrd(1, 0).Value))
+            ' A double-click on the preview brings the CAD window forward and inserts the drawing
+            ' through the command line.
+            Dim CadWin As New Form With {.Text = "IntelliCAD"}
+            CadWin.Show()
+            Dim DblClk As Reflection.MethodInfo = GetType(GenSymMan).GetMethod("FilGrd_CellContentDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            DblClk.Invoke(Sym, New Object() {Sym.FilGrd, New DataGridViewCellEventArgs(0, 0)})
+            CadWin.Close()
+            Assert.Equal({"_-Insert", DwgFil.Replace("\", "/")}, CadHost.HostIO.Pending.ToArray())
+        Finally
+            CadHost.HostIO.Pending.Clear()
+            Pal.Visible = False
+            DotNetSupp.GenRegistry.RegPutValue("MapWorks", "GenSymMan", "SymFol", OldFol)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GenLtpManMakesATextLinetype()
+        HostTest.NewDrawing()
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of GenLtpMan)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GenLtpMan),
+            Sub(Frm)
+                Frm.UseTxt.Checked = True
+                Frm.TxtStr.Text = "GAS"
+                Frm.TxtSty.Text = "Standard"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Using Trn As Transaction = Db().TransactionManager.StartTransaction()
+            Dim LtpTbl As LinetypeTable = CType(Trn.GetObject(Db().LinetypeTableId, OpenMode.ForRead), LinetypeTable)
+            Assert.True(LtpTbl.Has("GAS"))
+            Dim Ltp As LinetypeTableRecord = CType(Trn.GetObject(LtpTbl("GAS"), OpenMode.ForRead), LinetypeTableRecord)
+            Assert.Equal(2, Ltp.NumDashes)
+            Assert.Equal(3.0, Ltp.DashLengthAt(0), 6)
+            Assert.Equal(-0.555, Ltp.DashLengthAt(1), 6)
+            Assert.Equal("GAS", Ltp.TextAt(0))
+            Trn.Commit()
+        End Using
+    End Sub
+
 End Class

@@ -173,4 +173,107 @@ Public Class AliTests
         Assert.Equal({"50,-3"}, CadHost.HostIO.Pending.ToArray())
     End Sub
 
+    ''' <summary>A block of that name at the origin with the attribute tags and a short line.</summary>
+    Friend Shared Sub MakeBlock(Nam As String, ParamArray Tags As String())
+        Dim LinId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(-0.5, 0, 0), New Point3d(0.5, 0, 0)))
+        Dim Ans As New List(Of String) From {Nam, "0,0"}
+        Ans.AddRange(Tags)
+        Ans.Add("") : Ans.Add(LinId.Handle.ToString())
+        CadHost.HostCommands.Execute("BLOCK", Ans.ToArray())
+    End Sub
+
+    ''' <summary>The model-space block references of a block, with their attributes by tag.</summary>
+    Friend Shared Function Inserts(Nam As String) As List(Of KeyValuePair(Of BlockReference, Dictionary(Of String, String)))
+        Dim Ret As New List(Of KeyValuePair(Of BlockReference, Dictionary(Of String, String)))
+        Dim Db = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+        Using Trn = Db.TransactionManager.StartTransaction()
+            For Each Id As ObjectId In HostTest.ModelSpaceIds()
+                Dim Ref As BlockReference = TryCast(Trn.GetObject(Id, OpenMode.ForRead), BlockReference)
+                If Ref Is Nothing OrElse Ref.Name <> Nam Then Continue For
+                Dim Atts As New Dictionary(Of String, String)
+                For Each AttId As ObjectId In Ref.AttributeCollection
+                    Dim Att As AttributeReference = Trn.GetObject(AttId, OpenMode.ForRead)
+                    Atts(Att.Tag) = Att.TextString
+                Next
+                Ret.Add(New KeyValuePair(Of BlockReference, Dictionary(Of String, String))(Ref, Atts))
+            Next
+        End Using
+        Return Ret
+    End Function
+
+    <Fact>
+    Public Sub AliBlkPlcPlacesBlocksAtStationsAndOffsets()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        MakeBlock("Post", "TYPE")
+        Dim Msgs = HostTest.WhileShown(Of AliBlkPlace)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliBlkPlace),
+            Sub(Frm)
+                Frm.SelBlk.PerformClick()
+                Dim Row As Integer = Frm.WrkGrd.CurrentCell.RowIndex
+                Frm.WrkGrd.Item(1, Row).Value = "1050"
+                Frm.WrkGrd.Item(2, Row).Value = "-6"
+                Frm.WrkGrd.Item(3, Row).Value = "2"
+                Frm.WrkGrd.Item(4, Row).Value = "90"
+                Frm.WrkGrd.Item(5, Row).Value = "Posts"
+                Frm.WrkGrd.Item(6, Row).Value = "type:Steel"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Refs = Inserts("Post")
+        Assert.Single(Refs)
+        Dim Ref As BlockReference = Refs(0).Key
+        Assert.Equal(50.0, Ref.Position.X, 6) : Assert.Equal(6.0, Ref.Position.Y, 6)
+        Assert.Equal(Math.PI / 2, Ref.Rotation, 6)
+        Assert.Equal(2.0, Ref.ScaleFactors.X, 6)
+        Assert.Equal("Posts", Ref.Layer)
+        Assert.Equal("Steel", Refs(0).Value("TYPE"))
+    End Sub
+
+    <Fact>
+    Public Sub AliSetPrpRenamesTheAlignmentAndMovesItsStart()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        HostTest.Answer(AliId.Handle.ToString())
+        HostTest.WhileShown(Of AliProperties)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliProperties),
+            Sub(Frm)
+                Assert.Equal("Road-001", Frm.AliNam.Text)
+                Frm.AliNam.Text = "Main Street"
+                Frm.AliDes.Text = "Centreline"
+                Frm.AliBeg.Text = "2000"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Using Trn = AliId.Database.TransactionManager.StartTransaction()
+            Dim Info As Alignments.AlignInfo = Alignments.GetInfo("Main Street")
+            Assert.Equal(AliId, Info.HorOid)
+            Assert.Equal("Centreline", Info.AliDes)
+            Assert.Equal(2000.0 + 100 + 50 * Math.PI, Info.EndSta, 6)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AliStaCenMarksStationsAndLabelsTheCurvePoints()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        MakeBlock("AliMajCen", "MAJOR", "MINOR")
+        MakeBlock("AliMinMrk")
+        MakeBlock("AliStaLin", "LABEL")
+        MakeBlock("AliStaOfs", "STATION", "OFFSET")
+        HostTest.WhileShown(Of AliStation)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliStation),
+            Sub(Frm)
+                Frm.MajInt.Text = "100" : Frm.MinInt.Text = "50" : Frm.DrwScl.Text = "1"
+                Frm.CenAli.Checked = True
+                Frm.LabBen.Checked = True : Frm.LabPct.Checked = True
+                Frm.LabPis.Checked = False : Frm.LabPip.Checked = False : Frm.LabVtx.Checked = False
+                Frm.Accept.PerformClick()
+            End Sub)
+        Dim Majors = Inserts("AliMajCen").Select(Function(R) R.Value("MAJOR") & "+" & R.Value("MINOR")).ToList()
+        Assert.Equal({"10+00", "10+00", "11+00", "12+00"}, Majors)
+        Assert.Equal(4, Inserts("AliMinMrk").Count)
+        Dim Labels = Inserts("AliStaLin").Select(Function(R) R.Value("LABEL")).OrderBy(Function(T) T).ToList()
+        Assert.Equal({"BP:10+00.00", "EP:12+57.08", "PC:11+00.00", "PT:12+57.08"}, Labels)
+    End Sub
+
 End Class

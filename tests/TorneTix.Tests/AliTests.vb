@@ -22,9 +22,8 @@ Public Class AliTests
         Return HostTest.ModelSpaceIds().Last()
     End Function
 
-    ''' <summary>Survey points (the SurveyPoint block with its attributes) at the given places, named 1, 2, ...</summary>
+    ''' <summary>Survey points posted at the given places, named 1, 2, ...</summary>
     Friend Shared Function SurveyPoints(ParamArray Locs As Point3d()) As List(Of ObjectId)
-        CadHost.HostCommands.Execute("BLOCK", {"SurveyPoint", "0,0", "POINT", "DESCRIPTION", "ELEVATION", "", ""})
         Dim PntLst As New List(Of SurveyPoint)
         For I As Integer = 0 To Locs.Length - 1
             PntLst.Add(New SurveyPoint(Locs(I)) With {.Point = (I + 1).ToString(), .RawDescription = "P"})
@@ -274,6 +273,37 @@ Public Class AliTests
         Assert.Equal(4, Inserts("AliMinMrk").Count)
         Dim Labels = Inserts("AliStaLin").Select(Function(R) R.Value("LABEL")).OrderBy(Function(T) T).ToList()
         Assert.Equal({"BP:10+00.00", "EP:12+57.08", "PC:11+00.00", "PT:12+57.08"}, Labels)
+    End Sub
+
+    ''' <summary>Writes the lines to a file of that name in a fresh temp folder; returns its full name.</summary>
+    Friend Shared Function TempFile(Nam As String, ParamArray Lines As String()) As String
+        Dim Fol As String = IO.Path.Combine(IO.Path.GetTempPath(), "TorneTixAli" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(Fol)
+        Dim FilNam As String = IO.Path.Combine(Fol, Nam)
+        IO.File.WriteAllLines(FilNam, Lines)
+        Return FilNam
+    End Function
+
+    <Fact>
+    Public Sub AliPntImpPostsPointsReadByStationAndOffset()
+        HostTest.NewDrawing()
+        Road()
+        Dim FilNam As String = TempFile("stakes.csv", "Point,Station,Offset,Elev,Desc", "101,1050,-6,12.5,EP", "102,1125,4,13,", "", "103," & (1100 + 25 * Math.PI).ToString(Globalization.CultureInfo.InvariantCulture) & ",10,14,BC")
+        Dim Nor As Double = 0, Eas As Double = 0
+        HostTest.WhileShown(Of AliPntImport)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliPntImport),
+            Sub(Frm)
+                Frm.FldDel.Text = "," : Frm.HdrIgn.Text = "1"
+                Frm.PntFld.Text = "1" : Frm.StaFld.Text = "2" : Frm.OfsFld.Text = "3" : Frm.ElvFld.Text = "4" : Frm.DesFld.Text = "5"
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilLod.PerformClick(), FilNam)
+                Frm.TbrCal.PerformClick()
+                Assert.Equal(3, Frm.WrkGrd.Rows.Cast(Of Windows.Forms.DataGridViewRow).Count(Function(R) Not R.IsNewRow))
+                Frm.Accept.PerformClick()
+            End Sub)
+        Dim Pts = Points.GetAll().ToDictionary(Function(P) P.Point)
+        Assert.Equal(50.0, Pts("101").Easting, 6) : Assert.Equal(6.0, Pts("101").Northing, 6)
+        Assert.Equal(12.5, Pts("101").Elevation, 6) : Assert.Equal("EP", Pts("101").RawDescription)
+        Assert.Equal(OnArc(Math.PI / 4, 10).X, Pts("103").Easting, 2) : Assert.Equal(OnArc(Math.PI / 4, 10).Y, Pts("103").Northing, 2)
     End Sub
 
 End Class

@@ -166,7 +166,7 @@ Public Module ExtCircularArc
     <System.Runtime.CompilerServices.Extension>
     Public Function ArcLength3D(ByVal CirArc As CircularArc3d) As Double
 
-        Return CirArc.GetLength(0, 1, 0.00000001)
+        Return CirArc.GetLength(CirArc.StartAngle, CirArc.EndAngle, 0.00000001)
 
     End Function
     <System.Runtime.CompilerServices.Extension>

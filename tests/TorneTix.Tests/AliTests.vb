@@ -306,4 +306,93 @@ Public Class AliTests
         Assert.Equal(OnArc(Math.PI / 4, 10).X, Pts("103").Easting, 2) : Assert.Equal(OnArc(Math.PI / 4, 10).Y, Pts("103").Northing, 2)
     End Sub
 
+    ''' <summary>An edge 10 right of Road at elevation 5, tied to Road as figure "EP-R" by AliTagRel.</summary>
+    Friend Shared Function RightEdge(AliId As ObjectId) As ObjectId
+        Dim Pln As New Polyline()
+        Pln.AddVertexAt(0, New Point2d(0, -10), 0, 0, 0)
+        Pln.AddVertexAt(1, New Point2d(100, -10), Math.Tan(Math.PI / 8), 0, 0)
+        Pln.AddVertexAt(2, New Point2d(210, 100), 0, 0, 0)
+        Pln.Elevation = 5
+        Dim EdgId As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        HostTest.Answer("Add", AliId.Handle.ToString(), EdgId.Handle.ToString(), "EP-R", "")
+        AliCmdUtils.TagRelatives()
+        Return EdgId
+    End Function
+
+    <Fact>
+    Public Sub AliLabEdgLabelsTheEdgeAtEachStation()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        RightEdge(AliId)
+        HostTest.WhileShown(Of AliLabEdges)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliLabEdges),
+            Sub(Frm)
+                Assert.Equal({"EP-R"}, Frm.EdgLst.CheckedItems.Cast(Of String)().ToArray())
+                Frm.StaInt.Text = "50" : Frm.OfsMax.Text = "30"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Dim Texts As New List(Of String)
+        Using Trn = AliId.Database.TransactionManager.StartTransaction()
+            For Each Id As ObjectId In HostTest.ModelSpaceIds()
+                Dim Led As MLeader = TryCast(Trn.GetObject(Id, OpenMode.ForRead), MLeader)
+                If Led IsNot Nothing Then
+                    Texts.Add(Led.MText.Contents)
+                    Assert.NotNull(Led.GetXDataForApplication("DSMW_UPDATE"))
+                End If
+            Next
+        End Using
+        Assert.Equal(7, Texts.Count)
+        Assert.Contains("10+50.00\P10.00", Texts)
+        Assert.Contains("12+57.08\P10.00", Texts)
+    End Sub
+
+    <Fact>
+    Public Sub AliPntAddPostsPointsTypedByStationAndOffset()
+        HostTest.NewDrawing()
+        Road()
+        HostTest.WhileShown(Of AliPntAdd)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliPntAdd),
+            Sub(Frm)
+                Dim Row As Integer = Frm.WrkGrd.Rows.Add()
+                Frm.WrkGrd("PntNum", Row).Value = "201"
+                Frm.WrkGrd("PntOfs", Row).Value = "-6"
+                Frm.WrkGrd("PntSta", Row).Value = "1050"
+                Frm.WrkGrd("PntElv", Row).Value = "12.5"
+                Frm.WrkGrd("PntDes", Row).Value = "EP"
+                Assert.Equal(6.0, CDbl(Frm.WrkGrd("PntNor", Row).Value), 6)
+                Row = Frm.WrkGrd.Rows.Add()
+                Frm.WrkGrd("PntNum", Row).Value = "202"
+                Frm.WrkGrd("PntSta", Row).Value = "1300"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Dim Pts = Points.GetAll()
+        Assert.Single(Pts)
+        Assert.Equal("201", Pts(0).Point)
+        Assert.Equal(50.0, Pts(0).Easting, 6) : Assert.Equal(6.0, Pts(0).Northing, 6)
+        Assert.Equal(12.5, Pts(0).Elevation, 6)
+    End Sub
+
+    <Fact>
+    Public Sub AliSmpFigSamplesTheFigureAndExportsTheTable()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        RightEdge(AliId)
+        Dim FilNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(TempFile("x.txt")), "sample.csv")
+        HostTest.WhileShown(Of AliSample)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliSample),
+            Sub(Frm)
+                Frm.StaInt.Text = "100" : Frm.OfsMax.Text = "30"
+                Frm.TbrCal.PerformClick()
+                HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick(), FilNam)
+            End Sub)
+        Dim Lines As String() = IO.File.ReadAllLines(FilNam)
+        Assert.Equal("Station,EP-R Offset,EP-R Elev", Lines(0))
+        Assert.Equal({"10+00.00", "10.000", "5.000"}, Lines(1).Split(","c))
+        ' On the arc the figure is followed by chords of the drawing's middle ordinate (0.05).
+        Dim Row3 As String() = Lines(3).Split(","c)
+        Assert.Equal("12+00.00", Row3(0))
+        Assert.InRange(Double.Parse(Row3(1), Globalization.CultureInfo.InvariantCulture), 9.95, 10.0)
+        Assert.Equal(5, Lines.Length)
+    End Sub
+
 End Class

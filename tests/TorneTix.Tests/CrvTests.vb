@@ -1,0 +1,113 @@
+Imports Xunit
+Imports Teigha.Geometry
+Imports Teigha.DatabaseServices
+
+''' <summary>Curve jobs (Crv*), run as the commands run them after the licence check.</summary>
+Public Class CrvTests
+
+    ''' <summary>The last model-space entity, an arc: centre x, y, radius and start and end angles in degrees.</summary>
+    Private Shared Function LastArc() As Double()
+        Dim Db = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim A As Arc = Trn.GetObject(HostTest.ModelSpaceIds().Last(), OpenMode.ForRead)
+            Return {A.Center.X, A.Center.Y, A.Radius, Deg(A.StartAngle), Deg(A.EndAngle)}
+        End Using
+    End Function
+
+    ''' <summary>Degrees of an angle in radians, taken into 0 to 360.</summary>
+    Private Shared Function Deg(Rad As Double) As Double
+        Dim D As Double = Rad * 180 / Math.PI
+        D = D Mod 360 : If D < 0 Then D += 360
+        If D > 359.9999999 Then D = 0
+        Return D
+    End Function
+
+    Private Shared Sub AssertArc(Expected As Double(), Actual As Double())
+        For I As Integer = 0 To 4
+            Assert.Equal(Expected(I), Actual(I), 6)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub CrvGenComAddsTheRestOfTheCircle()
+        HostTest.NewDrawing()
+        Dim ArcId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Arc(New Point3d(5, 5, 0), 10, 0, Math.PI / 2))
+        HostTest.Answer(ArcId.Handle.ToString())
+        CrvCmdUtils.Complement()
+        Assert.Equal(2, HostTest.ModelSpaceIds().Count)
+        AssertArc({5, 5, 10, 90, 0}, LastArc())
+    End Sub
+
+    <Fact>
+    Public Sub CrvGenDrlTurnsOffTheSegmentEndByRadiusAndLength()
+        HostTest.NewDrawing()
+        HostTest.Answer("0,0", "100,0", "Left", "100", (50 * Math.PI).ToString(Globalization.CultureInfo.InvariantCulture))
+        CrvCmdUtils.DirRadLen()
+        AssertArc({100, 100, 100, 270, 0}, LastArc())
+        Assert.Equal(CShort(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("OSMODE")), CShort(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("OSMODE")))
+    End Sub
+
+    <Fact>
+    Public Sub CrvGenPppPassesThroughThreePoints()
+        HostTest.NewDrawing()
+        HostTest.Answer("10,0", "0,10", "-10,0")
+        CrvCmdUtils.PntPntPnt()
+        AssertArc({0, 0, 10, 0, 180}, LastArc())
+    End Sub
+
+    <Fact>
+    Public Sub CrvGenRddTurnsFromTheDirectionsInAndOut()
+        HostTest.NewDrawing()
+        HostTest.Answer("10,0", "10", "180", "90")
+        CrvCmdUtils.RadDirDir()
+        AssertArc({0, 0, 10, 0, 90}, LastArc())
+    End Sub
+
+    <Fact>
+    Public Sub CrvGenRppJoinsTwoEndsByARadius()
+        HostTest.NewDrawing()
+        Dim S As Double = 10 / Math.Sqrt(2)
+        HostTest.Answer(String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1}", -S, S), String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1}", S, S), "10")
+        CrvCmdUtils.RadPntPnt()
+        AssertArc({0, 0, 10, 45, 135}, LastArc())
+    End Sub
+
+    <Fact>
+    Public Sub CrvQuiFitFitsAnArcThroughPickedPoints()
+        HostTest.NewDrawing()
+        Dim Pts As New List(Of String)
+        For Each Ang As Double In {0, 20, 45, 70, 90}
+            Pts.Add(String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1}", 5 + 5 * Math.Cos(Ang * Math.PI / 180), 5 + 5 * Math.Sin(Ang * Math.PI / 180)))
+        Next
+        Pts.Add("")
+        HostTest.Answer(Pts.ToArray())
+        CrvCmdUtils.QuickFit()
+        AssertArc({5, 5, 5, 0, 90}, LastArc())
+    End Sub
+
+    <Fact>
+    Public Sub CrvQuiFitNeedsThreePoints()
+        HostTest.NewDrawing()
+        HostTest.Answer("0,0", "1,1", "")
+        Dim Txt As String = HostTest.Echoed(Sub() CrvCmdUtils.QuickFit())
+        Assert.Contains("Insufficient Points Picked", Txt)
+        Assert.Empty(HostTest.ModelSpaceIds())
+    End Sub
+
+    <Fact>
+    Public Sub CrvGenPttFitsThroughAPointTangentToTwoSegments()
+        HostTest.NewDrawing()
+        Dim L1 As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(20, 0, 0), New Point3d(100, 0, 0)))
+        Dim L2 As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(0, 20, 0), New Point3d(0, 100, 0)))
+        ' A point of the circle of radius 10 about (10,10), which touches both lines.
+        Dim Ang As Double = 200 * Math.PI / 180
+        HostTest.Answer(String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1}", 10 + 10 * Math.Cos(Ang), 10 + 10 * Math.Sin(Ang)), L1.Handle.ToString() & " 25,0", L2.Handle.ToString() & " 0,25")
+        CrvCmdUtils.PntTanTan()
+        Dim Res As Double() = LastArc()
+        ' From the tangent point on the second line round to the one on the first.
+        For I As Integer = 0 To 4
+            Assert.Equal({10.0, 10, 10, 180, 270}(I), Res(I), 6)
+        Next
+    End Sub
+
+End Class

@@ -203,7 +203,7 @@ Namespace IntelliCAD.EditorInput
 
         ''' <summary>
         ''' The object snap of the modes (comma list of _END, _MID, _CEN, _NOD, _QUA, _INS, _INT, _NEA)
-        ''' nearest the point among the entities in the pick box; the point itself when none applies.
+        ''' of the entities in the pick box, nearest the point; the point itself when none applies.
         ''' </summary>
         Public Function Snap(snapMode As String, input As Point3d) As Point3d
             Dim Modes As List(Of String) = snapMode.Split(","c).Select(Function(M) M.Trim().TrimStart("_"c).ToUpperInvariant()).Where(Function(M) M.Length >= 3).Select(Function(M) M.Substring(0, 3)).ToList()
@@ -245,12 +245,13 @@ Namespace IntelliCAD.EditorInput
                     End Try
                 Next
             Next
-            Dim Tol As Double = Aperture() * Math.Sqrt(2)
+            ' The pick box chooses the objects; their snap points may lie anywhere (the end of a
+            ' line picked near its middle).
             Dim Best As Point3d = input
             Dim BestDis As Double = Double.MaxValue
             For Each C As Point3d In Cands
                 Dim Dis As Double = Math.Sqrt((C.X - input.X) ^ 2 + (C.Y - input.Y) ^ 2)
-                If Dis <= Tol AndAlso Dis < BestDis Then Best = C : BestDis = Dis
+                If Dis < BestDis Then Best = C : BestDis = Dis
             Next
             Return Best
         End Function

@@ -41,10 +41,12 @@ Public Class CrvTests
     <Fact>
     Public Sub CrvGenDrlTurnsOffTheSegmentEndByRadiusAndLength()
         HostTest.NewDrawing()
+        IntelliCAD.ApplicationServices.Core.Application.SetSystemVariable("OSMODE", 37)
         HostTest.Answer("0,0", "100,0", "Left", "100", (50 * Math.PI).ToString(Globalization.CultureInfo.InvariantCulture))
         CrvCmdUtils.DirRadLen()
         AssertArc({100, 100, 100, 270, 0}, LastArc())
-        Assert.Equal(CShort(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("OSMODE")), CShort(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("OSMODE")))
+        ' The end-point snap it sets while asking is taken back.
+        Assert.Equal(37, CInt(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("OSMODE")))
     End Sub
 
     <Fact>

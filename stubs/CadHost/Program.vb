@@ -115,7 +115,7 @@ Namespace CadHost
             End Get
         End Property
 
-        Private ReadOnly Names As String() = {"LINE", "PLINE", "3DPOLY", "CIRCLE", "POINT", "TEXT", "BLOCK", "INSERT", "LIST", "NEW", "SETVAR"}
+        Private ReadOnly Names As String() = {"LINE", "ARC", "ERASE", "PLINE", "3DPOLY", "CIRCLE", "POINT", "TEXT", "BLOCK", "INSERT", "LIST", "NEW", "SETVAR"}
 
         ''' <summary>Runs a host command between the document's command events; False when the name is not one.</summary>
         Public Function Run(name As String) As Boolean
@@ -127,6 +127,8 @@ Namespace CadHost
             Try
                 Select Case Nam
                     Case "LINE" : DrawLine()
+                    Case "ARC" : DrawArc()
+                    Case "ERASE" : EraseObjects()
                     Case "PLINE" : DrawPline(False)
                     Case "3DPOLY" : DrawPline(True)
                     Case "CIRCLE" : DrawCircle()
@@ -223,16 +225,106 @@ Namespace CadHost
             End Using
         End Function
 
+        ''' <summary>
+        ''' Where the last line or arc drawn by LINE or ARC ended and its direction there, kept when
+        ''' it is erased: an empty first answer to LINE or ARC continues from it.
+        ''' </summary>
+        Private LastEnd As Point3d, LastDir As Vector3d, LastIsArc As Boolean, HasLast As Boolean
+
+        Private Sub KeepLast(endPnt As Point3d, dir As Vector3d, isArc As Boolean)
+            LastEnd = endPnt : LastDir = dir.GetNormal() : LastIsArc = isArc : HasLast = True
+        End Sub
+
+        ''' <summary>
+        ''' LINE: first point, then next points until an empty answer. An empty first answer starts at
+        ''' the end of the last line or arc; after an arc it asks the length of the line, tangent to it.
+        ''' </summary>
         Private Sub DrawLine()
             Dim Ed As Editor = Doc.Editor
-            Dim P1 As PromptPointResult = Ed.GetPoint("Specify first point: ")
-            If P1.Status <> PromptStatus.OK Then Return
+            Dim P1 As PromptPointResult = Ed.GetPoint(New PromptPointOptions("Specify first point: ") With {.AllowNone = True})
+            Dim Beg As Point3d
+            If P1.Status = PromptStatus.None AndAlso HasLast Then
+                Beg = LastEnd
+                If LastIsArc Then
+                    Dim Len As PromptDoubleResult = Ed.GetDistance(New PromptDistanceOptions(vbLf & "Specify length of line: ") With {.AllowNegative = False, .AllowZero = False})
+                    If Len.Status <> PromptStatus.OK Then Return
+                    Dim EndPnt As Point3d = Beg + LastDir * Len.Value
+                    AddToModelSpace(New Line(Beg, EndPnt))
+                    KeepLast(EndPnt, LastDir, False)
+                    Beg = EndPnt
+                End If
+            ElseIf P1.Status = PromptStatus.OK Then
+                Beg = Wcs(P1.Value)
+            Else
+                Return
+            End If
             Do
-                Dim P2 As PromptPointResult = Ed.GetPoint("Specify next point: ")
+                Dim P2 As PromptPointResult = Ed.GetPoint(New PromptPointOptions(vbLf & "Specify next point: ") With {.UseBasePoint = True, .BasePoint = Beg})
                 If P2.Status <> PromptStatus.OK Then Return
-                AddToModelSpace(New Line(Wcs(P1.Value), Wcs(P2.Value)))
-                P1 = P2
+                Dim EndPnt As Point3d = Wcs(P2.Value)
+                AddToModelSpace(New Line(Beg, EndPnt))
+                KeepLast(EndPnt, Beg.GetVectorTo(EndPnt), False)
+                Beg = EndPnt
             Loop
+        End Sub
+
+        ''' <summary>
+        ''' ARC: start, second and end point. An empty first answer starts at the end of the last line
+        ''' or arc, tangent to it, and asks only the end point.
+        ''' </summary>
+        Private Sub DrawArc()
+            Dim Ed As Editor = Doc.Editor
+            Dim P1 As PromptPointResult = Ed.GetPoint(New PromptPointOptions(vbLf & "Specify start point of arc: ") With {.AllowNone = True})
+            Dim Beg, Mid, Fin As Point3d
+            If P1.Status = PromptStatus.None AndAlso HasLast Then
+                Dim P3 As PromptPointResult = Ed.GetPoint(New PromptPointOptions(vbLf & "Specify end point of arc: ") With {.UseBasePoint = True, .BasePoint = LastEnd})
+                If P3.Status <> PromptStatus.OK Then Return
+                Beg = LastEnd : Fin = Wcs(P3.Value)
+                ' The centre lies on the normal to the direction at the start, as far from the end as
+                ' from the start.
+                Dim Chd As Vector3d = Beg.GetVectorTo(Fin)
+                Dim Nrm As Vector3d = Vector3d.ZAxis.CrossProduct(LastDir)
+                Dim Den As Double = 2 * Nrm.DotProduct(Chd)
+                If Math.Abs(Den) < 0.000000001 Then Console.WriteLine(vbLf & "Invalid end point.") : Return
+                Dim Cen As Point3d = Beg + Nrm * (Chd.DotProduct(Chd) / Den)
+                ' The middle of the arc: half its sweep round from the start, counterclockwise when the
+                ' centre lies left of the direction.
+                Dim Rad As Double = Cen.DistanceTo(Beg)
+                Dim A0 As Double = Math.Atan2(Beg.Y - Cen.Y, Beg.X - Cen.X), A1 As Double = Math.Atan2(Fin.Y - Cen.Y, Fin.X - Cen.X)
+                Dim Swp As Double = If(Den > 0, A1 - A0, A0 - A1)
+                While Swp <= 0 : Swp += 2 * Math.PI : End While
+                Dim Am As Double = If(Den > 0, A0 + Swp / 2, A0 - Swp / 2)
+                Mid = New Point3d(Cen.X + Rad * Math.Cos(Am), Cen.Y + Rad * Math.Sin(Am), Beg.Z)
+            ElseIf P1.Status = PromptStatus.OK Then
+                Dim P2 As PromptPointResult = Ed.GetPoint(New PromptPointOptions(vbLf & "Specify second point of arc: ") With {.UseBasePoint = True, .BasePoint = P1.Value})
+                If P2.Status <> PromptStatus.OK Then Return
+                Dim P3 As PromptPointResult = Ed.GetPoint(New PromptPointOptions(vbLf & "Specify end point of arc: ") With {.UseBasePoint = True, .BasePoint = P2.Value})
+                If P3.Status <> PromptStatus.OK Then Return
+                Beg = Wcs(P1.Value) : Mid = Wcs(P2.Value) : Fin = Wcs(P3.Value)
+            Else
+                Return
+            End If
+            Using Crv As New CircularArc3d(Beg, Mid, Fin)
+                ' Stored counterclockwise: an arc running clockwise from start to end is kept from end to start.
+                Dim Cnt As Point3d = Crv.Center
+                Dim Ccw As Boolean = Crv.Normal.Z > 0
+                Dim A0 As Double = Math.Atan2(Beg.Y - Cnt.Y, Beg.X - Cnt.X), A1 As Double = Math.Atan2(Fin.Y - Cnt.Y, Fin.X - Cnt.X)
+                AddToModelSpace(If(Ccw, New Arc(Cnt, Crv.Radius, A0, A1), New Arc(Cnt, Crv.Radius, A1, A0)))
+                Dim Rad As Vector3d = Cnt.GetVectorTo(Fin)
+                KeepLast(Fin, If(Ccw, Vector3d.ZAxis.CrossProduct(Rad), Rad.CrossProduct(Vector3d.ZAxis)), True)
+            End Using
+        End Sub
+
+        ''' <summary>ERASE: a selection (L or Last is the last entity drawn), erased.</summary>
+        Private Sub EraseObjects()
+            Dim Sel As PromptSelectionResult = Doc.Editor.GetSelection()
+            If Sel.Status <> PromptStatus.OK Then Return
+            Using Trn As Transaction = Doc.Database.TransactionManager.StartTransaction()
+                For Each Id As ObjectId In Sel.Value.GetObjectIds()
+                    Trn.GetObject(Id, OpenMode.ForWrite).Erase()
+                Next
+                Trn.Commit()
+            End Using
         End Sub
 
         ''' <summary>A typed point (user coordinates) in world coordinates.</summary>

@@ -388,7 +388,7 @@ Namespace IntelliCAD.EditorInput
         End Function
 
         ''' <summary>
-        ''' ALL (every entity of the layouts) or entity handles separated by
+        ''' ALL (every entity of the layouts), L or Last (the entity drawn last) or entity handles separated by
         ''' spaces or commas; the filter then keeps the matching ones. An empty answer is None.
         ''' </summary>
         Public Function GetSelection(options As PromptSelectionOptions, filter As SelectionFilter) As PromptSelectionResult
@@ -400,6 +400,9 @@ Namespace IntelliCAD.EditorInput
                 Dim Ents As New List(Of Entity)
                 If Inp.Equals("ALL", StringComparison.OrdinalIgnoreCase) Then
                     Ents = LayoutEntities()
+                ElseIf {"L", "LAST"}.Contains(Inp.TrimStart("_"c).ToUpperInvariant()) Then
+                    ' Last: the entity drawn last.
+                    Ents = LayoutEntities().OrderBy(Function(E) E.Handle.Value).Reverse().Take(1).ToList()
                 Else
                     Dim Bad As String = Nothing
                     For Each Tok As String In Inp.Split(New Char() {" "c, ","c, vbTab(0)}, StringSplitOptions.RemoveEmptyEntries)

@@ -2647,8 +2647,8 @@ Public Module SupExtEditor
     ''' <remarks></remarks>
     Public Function RunCommand(ByVal ResBuf As ResultBuffer) As Integer
 
-        ' The function returns Integer, so the True and False assigned below come back as -1 on
-        ' success and 0 when a Teigha exception is caught.
+        ' The function returns the prompt status: OK on success, Error when a Teigha exception is
+        ' caught.
         Dim RetVal As Integer
 
         Dim ComStr As String = "" 'Command String
@@ -2685,10 +2685,10 @@ Public Module SupExtEditor
             Application.SetSystemVariable("NOMUTT", 1) '7C
             IntelliCAD.Internal.Utils.ExecuteCommand(ComStr, ParLst.ToArray)  '7C
             Application.SetSystemVariable("NOMUTT", 0) '7C
-            RetVal = True
+            RetVal = PromptStatus.OK
 
         Catch ICadExc As Teigha.Runtime.Exception
-            RetVal = False
+            RetVal = PromptStatus.Error
         End Try
 
         Return RetVal

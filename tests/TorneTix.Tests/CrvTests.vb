@@ -112,4 +112,54 @@ Public Class CrvTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub CrvCalDiaSolvesTheCurveFromDeltaAndRadius()
+        HostTest.NewDrawing()
+        Dim Vals As New Dictionary(Of String, String)
+        HostTest.WhileShown(Of CrvCalcDia)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New CrvCalcDia),
+            Sub(Frm)
+                Frm.CmdLst.Text = "Delta, Radius"
+                Frm.DelAng.Text = "90" : Frm.RadDis.Text = "100"
+                Frm.CalVal.PerformClick()
+                Vals("Len") = Frm.ArcLen.Text : Vals("Chd") = Frm.ChdLen.Text : Vals("Tan") = Frm.TanDis.Text
+                Vals("Ext") = Frm.ExtDis.Text : Vals("Mid") = Frm.MidOrd.Text
+                Vals("Rad") = Frm.RadDis.ReadOnly.ToString() : Vals("Chd RO") = Frm.ChdLen.ReadOnly.ToString()
+            End Sub)
+        Assert.Equal((50 * Math.PI).ToString("n8"), Vals("Len"))
+        Assert.Equal((100 * Math.Sqrt(2)).ToString("n8"), Vals("Chd"))
+        Assert.Equal(100.0.ToString("n8"), Vals("Tan"))
+        Assert.Equal((100 * (Math.Sqrt(2) - 1)).ToString("n8"), Vals("Ext"))
+        Assert.Equal((100 * (1 - Math.Sqrt(0.5))).ToString("n8"), Vals("Mid"))
+        ' Only the two known values can be typed.
+        Assert.Equal("False", Vals("Rad")) : Assert.Equal("True", Vals("Chd RO"))
+    End Sub
+
+    <Fact>
+    Public Sub CrvDrwTanDrawsAnArcOnFromThePickedEndOfALine()
+        HostTest.NewDrawing()
+        Dim LinId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(10, 20, 0), New Point3d(110, 20, 0)))
+        HostTest.Answer("Arc", LinId.Handle.ToString() & " 100,20", "210,120")
+        CrvCmdUtils.DrawTangent()
+        Dim Ids = HostTest.ModelSpaceIds()
+        Assert.Equal({LinId, Ids.Last()}, Ids)
+        AssertArc({110, 120, 100, 270, 0}, LastArc())
+    End Sub
+
+    <Fact>
+    Public Sub CrvDrwTanDrawsALineOnFromThePickedEndOfAnArc()
+        HostTest.NewDrawing()
+        Dim ArcId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Arc(New Point3d(0, 0, 0), 10, 0, Math.PI / 2))
+        ' Picked near its start (10,0), where the arc runs down when taken from its end.
+        HostTest.Answer("Line", ArcId.Handle.ToString() & " 10,1", "5", "")
+        CrvCmdUtils.DrawTangent()
+        Dim Db = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Lin As Line = Trn.GetObject(HostTest.ModelSpaceIds().Last(), OpenMode.ForRead)
+            Assert.Equal(10.0, Lin.StartPoint.X, 6) : Assert.Equal(0.0, Lin.StartPoint.Y, 6)
+            Assert.Equal(10.0, Lin.EndPoint.X, 6) : Assert.Equal(-5.0, Lin.EndPoint.Y, 6)
+        End Using
+        Assert.Equal(2, HostTest.ModelSpaceIds().Count)
+    End Sub
+
 End Class

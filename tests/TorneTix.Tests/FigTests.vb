@@ -28,7 +28,7 @@ Public Class FigTests
             Dim Res As New List(Of Point3d)
             If TypeOf E Is Polyline3d Then
                 For Each VId As ObjectId In CType(E, Polyline3d)
-                    Res.Add(CType(Trn.GetObject(VId, OpenMode.ForRead), PolylineVertex3d).Position)
+                    If Not VId.IsErased Then Res.Add(CType(Trn.GetObject(VId, OpenMode.ForRead), PolylineVertex3d).Position)
                 Next
             ElseIf TypeOf E Is Polyline Then
                 Dim Pln = CType(E, Polyline)
@@ -308,6 +308,115 @@ Public Class FigTests
         HostTest.Answer(Hdl(Fig), "Points")
         HostTest.Echoed(Sub() FigCmdUtils.Elevations())
         Assert.Equal({10.0, 20.0, 14.0, 30.0}, Vtx(Fig).Select(Function(P) Math.Round(P.Z, 6)))
+    End Sub
+
+    <Fact>
+    Public Sub GradeElevationsInterpolatesBetweenThePickedVerticesByDistance()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 10, 50, 0, 10, 150, 0, 10, 200, 0, 10)
+        HostTest.Answer(Hdl(Fig), "Elevations", "", "150,0", "100", "106")
+        HostTest.Echoed(Sub() FigCmdUtils.Grade())
+        Assert.Equal({100.0, 102.0, 106.0, 10.0}, Vtx(Fig).Select(Function(P) Math.Round(P.Z, 6)))
+    End Sub
+
+    <Fact>
+    Public Sub GradeAtASlopeWalksFromThePickedStartEvenBackwards()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 10, 50, 0, 10, 150, 0, 10, 200, 0, 10)
+        HostTest.Answer(Hdl(Fig), "Grade", "200,0", "50,0", "100", "2")
+        HostTest.Echoed(Sub() FigCmdUtils.Grade())
+        Assert.Equal({10.0, 103.0, 101.0, 100.0}, Vtx(Fig).Select(Function(P) Math.Round(P.Z, 6)))
+    End Sub
+
+    <Fact>
+    Public Sub GradeReportListsStationsElevationsAndGrades()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 100, 50, 0, 102, 150, 0, 101)
+        HostTest.Answer(Hdl(Fig), "Report", "List")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.Grade())
+        Assert.Matches("50\.00\W+102\.000", Out)
+        Assert.Matches("4\.0%\W+2\.29°\W+25:1\W+50\.00\W+2\.00\W+50\.040", Out)
+        Assert.Matches("-1\.0%\W+-0\.57°\W+100:1\W+100\.00\W+-1\.00", Out)
+    End Sub
+
+    ''' <summary>The centres (x, y) of the transient markers shown that are entities, each once.</summary>
+    Friend Shared Function MarkerCenters() As List(Of Point2d)
+        Dim Mgr = Teigha.GraphicsInterface.TransientManager.CurrentTransientManager
+        Dim Fld = Mgr.GetType().GetField("Transients", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim Res As New List(Of Point2d)
+        For Each Itm In CType(Fld.GetValue(Mgr), IEnumerable)
+            Dim Drw As Entity = TryCast(Itm.Item1, Entity)
+            If Drw Is Nothing Then Continue For
+            Dim Ext As Extents3d = Drw.GeometricExtents
+            Dim Ctr As New Point2d(Math.Round((Ext.MinPoint.X + Ext.MaxPoint.X) / 2, 4), Math.Round((Ext.MinPoint.Y + Ext.MaxPoint.Y) / 2, 4))
+            If Not Res.Contains(Ctr) Then Res.Add(Ctr)
+        Next
+        Return Res
+    End Function
+
+    <Fact>
+    Public Sub MarkCommonShowsOneSymbolWhereFiguresShareAVertex()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        Dim Oth As ObjectId = Fig2d(False, 100, 50, 200, 50, 200, 0)
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigMrkTmp", "SymTyp", "Square")
+        HostTest.Answer(Hdl(Fig) & " " & Hdl(Oth), "coMmon")
+        HostTest.Echoed(Sub() FigCmdUtils.Mark())
+        Assert.Equal({New Point2d(100, 50)}, MarkerCenters())
+    End Sub
+
+    <Fact>
+    Public Sub MarkVerticesShowsASymbolOnEachVertexOfTheClosedFigure()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigMrkTmp", "SymTyp", "Dot")
+        HostTest.Answer(Hdl(Fig), "Vertices")
+        HostTest.Echoed(Sub() FigCmdUtils.Mark())
+        Assert.Equal({New Point2d(0, 0), New Point2d(100, 0), New Point2d(100, 50), New Point2d(0, 50)}, MarkerCenters())
+    End Sub
+
+    <Fact>
+    Public Sub OffsetsOfAClosed3dFigureKeepTheVertexElevationsRaised()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        HostTest.Answer(Hdl(Fig), "5", "1", "Normal")
+        HostTest.Echoed(Sub() FigCmdUtils.Offsets())
+        Dim Ids = HostTest.ModelSpaceIds()
+        Assert.Equal(2, Ids.Count)
+        Dim Ofs = Vtx(Ids(1))
+        Assert.True(CType(Ent(Ids(1)), Curve).Closed)
+        Assert.Equal(4, Ofs.Count)
+        ' The figure runs counterclockwise: a positive offset lies outside it.
+        Assert.Contains(Ofs, Function(P) P.DistanceTo(New Point3d(-5, -5, 11)) < 0.0001)
+        Assert.Contains(Ofs, Function(P) P.DistanceTo(New Point3d(105, 55, 15)) < 0.0001)
+    End Sub
+
+    <Fact>
+    Public Sub OriginStartsTheClosedFigureAtThePickedVertex()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        ' The pick snaps to the vertex (OSMODE endpoint), so it carries the vertex's elevation.
+        HostTest.Answer(Hdl(Fig), "100,50,14")
+        HostTest.Echoed(Sub() FigCmdUtils.Origin())
+        Near({New Point3d(100, 50, 14), New Point3d(0, 50, 12), New Point3d(0, 0, 10), New Point3d(100, 0, 12)}, Vtx(Fig))
+        Dim Opn As ObjectId = Poly3d(0, 0, 0, 10, 0, 0, 10, 10, 0)
+        HostTest.Answer(Hdl(Opn))
+        Assert.Contains("Selected Figure is Not Closed", HostTest.Echoed(Sub() FigCmdUtils.Origin()))
+    End Sub
+
+    <Fact>
+    Public Sub OutputListsStationsCoordinatesAndArcRadius()
+        HostTest.NewDrawing()
+        Dim Pln As New Polyline()
+        Pln.AddVertexAt(0, New Point2d(0, 0), 1, 0, 0)
+        Pln.AddVertexAt(1, New Point2d(10, 0), 0, 0, 0)
+        Pln.AddVertexAt(2, New Point2d(10, 20), 0, 0, 0)
+        Dim Fig As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        HostTest.Answer(Hdl(Fig), "List")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.Output())
+        Assert.Matches("(?m)^\s*5\s*$", Out)
+        Assert.Matches("15\.70796\d*\s+0\s+10\s+0", Out)
+        Assert.Matches("35\.70796\d*\s+20\s+10\s+0", Out)
     End Sub
 
 End Class

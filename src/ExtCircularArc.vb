@@ -166,7 +166,9 @@ Public Module ExtCircularArc
     <System.Runtime.CompilerServices.Extension>
     Public Function ArcLength3D(ByVal CirArc As CircularArc3d) As Double
 
-        Return CirArc.GetLength(0, 1, 0.00000001)
+        ' The parameter of a circular arc is its angle, so the length runs from the start angle
+        ' to the end angle.
+        Return CirArc.GetLength(CirArc.StartAngle, CirArc.EndAngle, 0.00000001)
 
     End Function
     <System.Runtime.CompilerServices.Extension>

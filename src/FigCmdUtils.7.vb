@@ -229,7 +229,7 @@ Partial Module FigCmdUtils
                                         ' A figure whose name is not valid is left out of the
                                         ' report entirely, including its points.
                                         If GenStrings.IsValid(FigNam) Then
-                                            ResTbl.Rows.Add(FigNam, "", "", "", "", "", "", "", "", "", "")
+                                            ResTbl.Rows.Add(FigNam, "", "", "", "", "", "", "", "", "")
                                             Dim FigCrv As Curve = CType(FigEnt, Curve)
                                             For Each SrvPnt As SurveyPoint In PntLst
                                                 If SupExtExtents3d.Encloses(FigExt, SrvPnt.Location, True) Then

@@ -419,4 +419,75 @@ Public Class FigTests
         Assert.Matches("35\.70796\d*\s+20\s+10\s+0", Out)
     End Sub
 
+    <Fact>
+    Public Sub LabelOverrulesTurnOnForTheCheckedTypesThenOff()
+        HostTest.NewDrawing()
+        If AppOvrObj Is Nothing Then AppOvrObj = New RegenOverrule
+        AppOvrObj.PrcActTog = False
+        Dim Msgs = HostTest.WhileShown(Of FigLabelOpt)(
+            Sub() FigCmdUtils.Overrules(),
+            Sub(Frm)
+                Frm.LabLin.Checked = True
+                Frm.LabPl3.Checked = True
+                Frm.LabPln.Checked = False
+                Frm.MinLen.Value = 2
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
+        Assert.True(AppOvrObj.PrcActTog)
+        Assert.True(AppOvrObj.PrcLinObj AndAlso AppOvrObj.PrcPl3Obj AndAlso Not AppOvrObj.PrcPlnObj)
+        Assert.Equal(2.0, AppOvrObj.PrmMinLen)
+        Assert.True(Teigha.Runtime.Overrule.Overruling)
+        Assert.True(CBool(DotNetSupp.GenRegistry.RegGetValue("MapWorks", "FigLabInf", "LabLin", False)))
+        Assert.Contains("Overrule Labels Turned Off", HostTest.Echoed(Sub() FigCmdUtils.Overrules()))
+        Assert.False(AppOvrObj.PrcActTog)
+    End Sub
+
+    <Fact>
+    Public Sub PointReportListsThePointsWithinTheDistancesAndDrawsLines()
+        HostTest.NewDrawing()
+        SurveyPoints("30,2,5", "EP", "98,30,6", "EP", "80,20,7", "TREE")
+        Dim Fig As ObjectId = Fig2d(False, 0, 0, 100, 0, 100, 50)
+        HostTest.Answer(Hdl(Fig), "All", "1", "5", "Yes", "List")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.PointReport())
+        Assert.Matches("1\s+2\.000\s+30\.000\s+5\.00\s+30\.000\s+2\.000\s+0\.000\s+30\.000\s+EP", Out)
+        Assert.Matches("2\s+30\.000\s+98\.000\s+6\.00\s+130\.000\s+2\.000\s+30\.000\s+100\.000\s+EP", Out)
+        Assert.DoesNotContain("TREE", Out)
+        Dim Lns = HostTest.ModelSpaceIds().Where(Function(I) TypeOf Ent(I) Is Line).ToList()
+        Assert.Equal(2, Lns.Count)
+        Near({New Point3d(30, 2, 5), New Point3d(30, 0, 5)}, Vtx(Lns(0)))
+    End Sub
+
+    <Fact>
+    Public Sub ProjectDrawsASlopeLineFromTheBaseToTheSurface()
+        HostTest.NewDrawing()
+        PlaneTin(100, 0.1)
+        Dim Bas As ObjectId = Poly3d(0, 0, 95, 0, 100, 95)
+        HostTest.Answer(Hdl(Bas), "30", "100,50", "")
+        HostTest.Echoed(Sub() FigCmdUtils.Project())
+        Dim Prj = HostTest.ModelSpaceIds().Where(Function(I) I <> Bas AndAlso TypeOf Ent(I) Is Polyline3d).ToList()
+        Assert.Single(Prj)
+        Near({New Point3d(0, 50, 95), New Point3d(25, 50, 102.5)}, Vtx(Prj(0)))
+    End Sub
+
+    <Fact>
+    Public Sub RemoveArcsReplacesTheArcByChordsWithinTheMiddleOrdinate()
+        HostTest.NewDrawing()
+        Dim Pln As New Polyline()
+        Pln.AddVertexAt(0, New Point2d(0, 0), 1, 0, 0)
+        Pln.AddVertexAt(1, New Point2d(20, 0), 0, 0, 0)
+        Pln.AddVertexAt(2, New Point2d(20, 20), 0, 0, 0)
+        Dim Fig As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        HostTest.Answer(Hdl(Fig), "0.25")
+        HostTest.Echoed(Sub() FigCmdUtils.RemoveArcs())
+        Dim Res = CType(Ent(Fig), Polyline)
+        Assert.False(Res.HasBulges)
+        Dim Pts = Vtx(Fig)
+        ' Every chord point lies on the half circle of radius 10 about (10, 0).
+        Assert.All(Pts.Take(Pts.Count - 1), Sub(P) Assert.Equal(10, P.DistanceTo(New Point3d(10, 0, 0)), 4))
+        ' Seven chords of the half circle (length 31.4), each of middle ordinate about 0.25.
+        Assert.Equal(8 + 1, Pts.Count)
+        Near(New Point3d(20, 20, 0), Pts.Last())
+    End Sub
+
 End Class

@@ -50,8 +50,9 @@ Partial Module FigCmdUtils
                 Dim Dists As List(Of Double) = Pnts.Distances
 
                 ' This value is both the limit for a "short" span and the arc fit tolerance. A
-                ' shortest spacing of 0.2 gives 0.35.
-                Dim MinDis As Double = Dists.Minimum * 1.75
+                ' shortest spacing of 0.2 gives 0.35. The first entry, the first point to itself,
+                ' is no span.
+                Dim MinDis As Double = Dists.GetRange(1, Dists.Count - 1).Minimum * 1.75
 
                 Dim IntPrs As New List(Of GenInteger.IntegerPair)
 
@@ -101,8 +102,10 @@ Partial Module FigCmdUtils
                     Dim RngNdcs As New List(Of Integer)
                     Dim Vtcs As New List(Of Vertex3d)
 
+                    ' The vertices run to the last point of an open figure, and to the last one
+                    ' before the repeated start of a closed one.
                     Dim Ndx As Integer = 0
-                    Do Until (Ndx = Pnts.Count - 1)
+                    Do Until (Ndx >= Pnts.Count - If(Fig.IsClosed, 2, 0))
 
                         Dim DoAdd As Boolean = True
 

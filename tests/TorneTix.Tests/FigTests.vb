@@ -490,4 +490,84 @@ Public Class FigTests
         Near(New Point3d(20, 20, 0), Pts.Last())
     End Sub
 
+    <Fact>
+    Public Sub RestoreArcsFitsAnArcToARunOfShortChords()
+        HostTest.NewDrawing()
+        ' A straight leg, eight chords of a quarter circle of radius 10 about (0, 10), a straight leg.
+        Dim Xy As New List(Of Double) From {-50, 0}
+        For I As Integer = 0 To 8
+            Dim Ang As Double = -Math.PI / 2 + I * Math.PI / 16
+            Xy.Add(10 * Math.Cos(Ang)) : Xy.Add(10 + 10 * Math.Sin(Ang))
+        Next
+        Xy.Add(10) : Xy.Add(60)
+        Dim Fig As ObjectId = Fig2d(False, Xy.ToArray())
+        HostTest.Answer(Hdl(Fig))
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.RestoreArcs())
+        Assert.Contains("Restored (1) Arcs on (1) Figures.", Out)
+        Dim Pln = CType(Ent(Fig), Polyline)
+        Near({New Point3d(-50, 0, 5), New Point3d(0, 0, 5), New Point3d(10, 10, 5), New Point3d(10, 60, 5)}, Vtx(Fig))
+        Assert.Equal(Math.Tan(Math.PI / 8), Pln.GetBulgeAt(1), 6)
+        Assert.Equal(0, Pln.GetBulgeAt(2))
+    End Sub
+
+    <Fact>
+    Public Sub ReverseTurnsAClosedFigureAboutItsStartAndAnOpenOneEndToEnd()
+        HostTest.NewDrawing()
+        Dim Cls As ObjectId = Fig3d()
+        Dim Opn As ObjectId = Poly3d(0, 0, 1, 10, 0, 2, 10, 10, 3)
+        HostTest.Answer(Hdl(Cls) & " " & Hdl(Opn))
+        HostTest.Echoed(Sub() FigCmdUtils.Reverse())
+        Near({New Point3d(0, 0, 10), New Point3d(0, 50, 12), New Point3d(100, 50, 14), New Point3d(100, 0, 12)}, Vtx(Cls))
+        Assert.True(CType(Ent(Cls), Polyline3d).Closed)
+        Near({New Point3d(10, 10, 3), New Point3d(10, 0, 2), New Point3d(0, 0, 1)}, Vtx(Opn))
+    End Sub
+
+    <Fact>
+    Public Sub ReverseKeepsTheArcOfAPolylineOnItsSegment()
+        HostTest.NewDrawing()
+        Dim Pln As New Polyline()
+        Pln.AddVertexAt(0, New Point2d(0, 0), 0, 0, 0)
+        Pln.AddVertexAt(1, New Point2d(10, 0), 1, 0, 0)
+        Pln.AddVertexAt(2, New Point2d(20, 0), 0, 0, 0)
+        Dim Fig As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        HostTest.Answer(Hdl(Fig))
+        HostTest.Echoed(Sub() FigCmdUtils.Reverse())
+        Dim Res = CType(Ent(Fig), Polyline)
+        Assert.Equal(New Point2d(20, 0), Res.GetPoint2dAt(0))
+        Assert.Equal(-1, Res.GetBulgeAt(0), 9)
+        Assert.Equal(0, Res.GetBulgeAt(1), 9)
+        ' The arc still bulges to the same side: its midpoint is (15, -5).
+        Assert.True(Res.GetPointAtDist(Math.PI * 5 / 2).DistanceTo(New Point3d(15, -5, 0)) < 0.0001)
+    End Sub
+
+    <Theory>
+    <InlineData("Area", "10000")>
+    <InlineData("Length", "300")>
+    Public Sub ScaleByAreaOrLengthDoublesTheFigureFromTheBasePoint(mth As String, tgt As String)
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig2d(False, 0, 0, 100, 0, 100, 50)
+        HostTest.Answer(Hdl(Fig), "0,0", mth, tgt)
+        HostTest.Echoed(Sub() FigCmdUtils.Scale())
+        Dim Pts = Vtx(Fig)
+        Assert.Equal(200, Pts(2).X, 2)
+        Assert.Equal(100, Pts(2).Y, 2)
+    End Sub
+
+    <Fact>
+    Public Sub SegmentExtendsThePickedEndToAnElevationOnItsGrade()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 0, 50, 0, 10, 150, 0, 20)
+        HostTest.Answer(Hdl(Fig) & " 140,0", "Elevation", "22")
+        HostTest.Echoed(Sub() FigCmdUtils.Segment())
+        Near({New Point3d(0, 0, 0), New Point3d(50, 0, 10), New Point3d(170, 0, 22)}, Vtx(Fig))
+    End Sub
+
+    <Fact>
+    Public Sub SegmentRefusesAClosedFigure()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        HostTest.Answer(Hdl(Fig) & " 50,0")
+        Assert.Contains("Selected Figure Is Closed", HostTest.Echoed(Sub() FigCmdUtils.Segment()))
+    End Sub
+
 End Class

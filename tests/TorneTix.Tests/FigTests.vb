@@ -164,11 +164,12 @@ Public Class FigTests
         Assert.Equal(New Point2d(200, 50), Pln.GetPoint2dAt(3))
     End Sub
 
-    ''' <summary>Survey points: blocks PNT with the attributes POINT and DESC, inserted at x,y,z.</summary>
+    ''' <summary>Survey points: blocks PNT (a point marker with the attributes POINT and DESC), inserted at x,y,z.</summary>
     Friend Shared Sub SurveyPoints(ParamArray pts As String())
         HostTest.Echoed(
             Sub()
-                CadHost.HostCommands.Execute("BLOCK", {"PNT", "0,0", "POINT", "DESC", "", ""})
+                Dim Mrk As ObjectId = CadHost.HostCommands.AddToModelSpace(New DBPoint(Point3d.Origin))
+                CadHost.HostCommands.Execute("BLOCK", {"PNT", "0,0", "POINT", "DESC", "", Hdl(Mrk)})
                 For I As Integer = 0 To pts.Length \ 2 - 1
                     CadHost.HostCommands.Execute("INSERT", {"PNT", pts(2 * I), "1", "0", (I + 1).ToString(), pts(2 * I + 1)})
                 Next
@@ -568,6 +569,73 @@ Public Class FigTests
         Dim Fig As ObjectId = Fig3d()
         HostTest.Answer(Hdl(Fig) & " 50,0")
         Assert.Contains("Selected Figure Is Closed", HostTest.Echoed(Sub() FigCmdUtils.Segment()))
+    End Sub
+
+    <Theory>
+    <InlineData("Area", "1000")>
+    <InlineData("Length", "200")>
+    Public Sub SelectByAreaOrLengthSelectsTheFiguresInRange(mth As String, min As String)
+        HostTest.NewDrawing()
+        Dim Big As ObjectId = Fig2d(True, 0, 0, 100, 0, 100, 50, 0, 50)
+        Dim Sml As ObjectId = Fig2d(True, 200, 0, 210, 0, 210, 10)
+        HostTest.Answer(Hdl(Big) & " " & Hdl(Sml), mth, min, "")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.SelectBy())
+        Assert.Contains("Total of (1) Figures Selected", Out)
+        Assert.Equal({Big}, SupExtEditor.ActEdt.SelectImplied().Value.GetObjectIds())
+    End Sub
+
+    <Fact>
+    Public Sub SelectByElevationFlatTakesOnlyLevelFigures()
+        HostTest.NewDrawing()
+        Dim Slp As ObjectId = Fig3d()
+        Dim Lvl As ObjectId = Fig2d(True, 200, 0, 210, 0, 210, 10)
+        HostTest.Answer(Hdl(Slp) & " " & Hdl(Lvl), "Elevation", "Flat")
+        HostTest.Echoed(Sub() FigCmdUtils.SelectBy())
+        Assert.Equal({Lvl}, SupExtEditor.ActEdt.SelectImplied().Value.GetObjectIds())
+    End Sub
+
+    <Fact>
+    Public Sub SetClockwiseReversesACounterclockwiseFigureKeepingItsStart()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        Dim Cw As ObjectId = Fig2d(True, 200, 0, 200, 10, 210, 10)
+        HostTest.Answer(Hdl(Fig) & " " & Hdl(Cw), "clockWise")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.SetClkWise())
+        Assert.Contains("Processed (1) Closed Figures, (0) Open Figures.", Out)
+        Near({New Point3d(0, 0, 10), New Point3d(0, 50, 12), New Point3d(100, 50, 14), New Point3d(100, 0, 12)}, Vtx(Fig))
+        Near({New Point3d(200, 0, 5), New Point3d(200, 10, 5), New Point3d(210, 10, 5)}, Vtx(Cw))
+    End Sub
+
+    <Fact>
+    Public Sub SnapPointsMovesVerticesWithinTheToleranceOntoThePoints()
+        HostTest.NewDrawing()
+        SurveyPoints("100.004,0.003,12.5", "EP", "0,50.5,11", "EP")
+        Dim Fig As ObjectId = Fig3d()
+        HostTest.Answer(Hdl(Fig), "0.01", "No")
+        HostTest.Echoed(Sub() FigCmdUtils.VertexSnap())
+        Near({New Point3d(0, 0, 10), New Point3d(100.004, 0.003, 12.5), New Point3d(100, 50, 14), New Point3d(0, 50, 12)}, Vtx(Fig))
+    End Sub
+
+    <Fact>
+    Public Sub StatisticsReportListsCountBoxSegmentsAndCentre()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig2d(True, 0, 0, 100, 0, 100, 50, 0, 50)
+        HostTest.Answer(Hdl(Fig), "Report", "List")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.Statistics())
+        Assert.Matches(Hdl(Fig) & "\s+4\s+False\s+100\.000\s+50\.000\s+50\.000\s+111\.803\s+50\.000\s+100\.000\s+50\.000,25\.000,0\.000", Out)
+    End Sub
+
+    <Fact>
+    Public Sub StatisticsLabelDimensionsTheLongestSegment()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig2d(False, 0, 0, 100, 0, 100, 50, 0, 50)
+        HostTest.Answer(Hdl(Fig), "Label", "Segmax")
+        HostTest.Echoed(Sub() FigCmdUtils.Statistics())
+        Dim Dms = HostTest.ModelSpaceIds().Select(Function(I) Ent(I)).OfType(Of AlignedDimension)().ToList()
+        Assert.Single(Dms)
+        Assert.Equal(New Point3d(0, 0, 5), Dms(0).XLine1Point)
+        Assert.Equal(New Point3d(100, 0, 5), Dms(0).XLine2Point)
+        Assert.True(Dms(0).Dimse1 AndAlso Dms(0).Dimse2)
     End Sub
 
 End Class

@@ -63,16 +63,10 @@ Public Module GenFigures
         If EntObj.PolyType = Poly3dType.SimplePoly AndAlso Not BulBol Then
           ' Stepping by whole parameters yields one sample per vertex of a simple 3D polyline; a
           ' closed one ends a parameter early, since its end parameter lands back on the start.
+          ' Each sample is the vertex itself: the ends are not pulled inside the curve, since a
+          ' first or last vertex read off its place is no longer found where it is picked.
           For UvaVal As Double = 0 To EntObj.EndParam - If(EntObj.Closed, 1, 0) Step 1.0
-            Dim UvaVa1 As Double = UvaVal
-            ' The start and end parameters are pulled 1e-8 inside the curve, so those samples are
-            ' taken just inside the ends rather than exactly on them.
-            If UvaVa1.Equals(0) Then
-              UvaVa1 += 0.00000001
-            ElseIf UvaVa1.Equals(EntObj.EndParam) Then
-              UvaVa1 -= 0.00000001
-            End If
-            FigLst.Add(New Vertex3d(EntObj.GetPointAtParameter(UvaVa1)))
+            FigLst.Add(New Vertex3d(EntObj.GetPointAtParameter(UvaVal)))
           Next
         Else
           Dim TraBol As Boolean = False

@@ -714,6 +714,9 @@ Public Module SupExtEntity
                     If TarSeg > 0 Then 'Approximation
                         'purge out duplicate points form sequence
                         SupExtPoint3d.PurgeDups(Points, True)
+                        ' The purge also takes out the repeated start of a closed figure, which ends
+                        ' its closing span: it is put back.
+                        If TmpPl3.Closed Then Points.Add(Points.Item(0))
                         'use dictionary to remove duplicate points associated with same distance
                         Dim DrvPts As New SortedDictionary(Of Double, Point3d)
                         For Each CurPnt As Point3d In Points

@@ -314,10 +314,11 @@ Public Class FigTests
     <Fact>
     Public Sub GradeElevationsInterpolatesBetweenThePickedVerticesByDistance()
         HostTest.NewDrawing()
-        Dim Fig As ObjectId = Poly3d(0, 0, 10, 50, 0, 10, 150, 0, 10, 200, 0, 10)
-        HostTest.Answer(Hdl(Fig), "Elevations", "", "150,0", "100", "106")
+        Dim Fig As ObjectId = Poly3d(10, 0, 10, 110, 0, 10, 160, 0, 10, 210, 0, 10)
+        ' The first vertex picked is found among the vertices.
+        HostTest.Answer(Hdl(Fig), "Elevations", "10,0", "160,0", "100", "106")
         HostTest.Echoed(Sub() FigCmdUtils.Grade())
-        Assert.Equal({100.0, 102.0, 106.0, 10.0}, Vtx(Fig).Select(Function(P) Math.Round(P.Z, 6)))
+        Assert.Equal({100.0, 104.0, 106.0, 10.0}, Vtx(Fig).Select(Function(P) Math.Round(P.Z, 6)))
     End Sub
 
     <Fact>
@@ -636,6 +637,72 @@ Public Class FigTests
         Assert.Equal(New Point3d(0, 0, 5), Dms(0).XLine1Point)
         Assert.Equal(New Point3d(100, 0, 5), Dms(0).XLine2Point)
         Assert.True(Dms(0).Dimse1 AndAlso Dms(0).Dimse2)
+    End Sub
+
+    <Fact>
+    Public Sub StraightenDropsTheVerticesBetweenThePickedOnes()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 0, 10, 0, 1, 20, 5, 2, 30, 0, 3, 40, 0, 4)
+        HostTest.Answer(Hdl(Fig), "30,0,3", "10,0,1")
+        HostTest.Echoed(Sub() FigCmdUtils.Straighten())
+        Near({New Point3d(0, 0, 0), New Point3d(10, 0, 1), New Point3d(30, 0, 3), New Point3d(40, 0, 4)}, Vtx(Fig))
+    End Sub
+
+    <Fact>
+    Public Sub TraverseDrawsTheLegsByDirectionAndDistanceAndCloses()
+        HostTest.NewDrawing()
+        HostTest.Answer("10,10", "East", "100", "North", "50", "Left", "100", "Close")
+        HostTest.Echoed(Sub() FigCmdUtils.Traverse())
+        Dim Ids = HostTest.ModelSpaceIds()
+        Assert.Single(Ids)
+        Dim Pln = Assert.IsType(Of Polyline)(Ent(Ids(0)))
+        Assert.True(Pln.Closed)
+        Near({New Point3d(10, 10, 0), New Point3d(110, 10, 0), New Point3d(110, 60, 0), New Point3d(10, 60, 0)}, Vtx(Ids(0)))
+    End Sub
+
+    <Fact>
+    Public Sub TraverseCancelledDrawsNothing()
+        HostTest.NewDrawing()
+        HostTest.Answer("10,10", "East", "100", "*Cancel*")
+        HostTest.Echoed(Sub() FigCmdUtils.Traverse())
+        Assert.Empty(HostTest.ModelSpaceIds())
+    End Sub
+
+    <Fact>
+    Public Sub VertexCommitTurnsASplineFitFigureIntoItsCurvePointsKeepingItsId()
+        HostTest.NewDrawing()
+        Dim Pts As New Point3dCollection({New Point3d(0, 0, 0), New Point3d(10, 10, 1), New Point3d(20, 0, 2), New Point3d(30, 10, 3)})
+        Dim Spl As New Polyline3d(Poly3dType.CubicSplinePoly, Pts, False)
+        Dim Fig As ObjectId = CadHost.HostCommands.AddToModelSpace(Spl)
+        Dim Fit As New List(Of Point3d)
+        Using Trn = Fig.Database.TransactionManager.StartTransaction()
+            For Each VId As ObjectId In Spl
+                Dim V = CType(Trn.GetObject(VId, OpenMode.ForRead), PolylineVertex3d)
+                If V.VertexType <> Vertex3dType.ControlVertex Then Fit.Add(V.Position)
+            Next
+        End Using
+        HostTest.Answer(Hdl(Fig))
+        HostTest.Echoed(Sub() FigCmdUtils.VertexCommit())
+        Dim Res = Assert.IsType(Of Polyline3d)(Ent(Fig))
+        Assert.Equal(Poly3dType.SimplePoly, Res.PolyType)
+        Assert.Single(HostTest.ModelSpaceIds())
+        Near(Fit.ToArray(), Vtx(Fig))
+        Near(New Point3d(0, 0, 0), Fit.First())
+        Near(New Point3d(30, 10, 3), Fit.Last())
+    End Sub
+
+    <Fact>
+    Public Sub VertexDensifyAddsVerticesAlongTheClosedFigureKeepingItsCorners()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        HostTest.Answer(Hdl(Fig), "25")
+        HostTest.Echoed(Sub() FigCmdUtils.VertexDensify())
+        Dim Pts = Vtx(Fig)
+        Assert.True(CType(Ent(Fig), Polyline3d).Closed)
+        Assert.Equal(12, Pts.Count)
+        Near({New Point3d(0, 0, 10), New Point3d(25, 0, 10.5), New Point3d(50, 0, 11), New Point3d(75, 0, 11.5), New Point3d(100, 0, 12),
+              New Point3d(100, 25, 13), New Point3d(100, 50, 14), New Point3d(75, 50, 13.5), New Point3d(50, 50, 13), New Point3d(25, 50, 12.5),
+              New Point3d(0, 50, 12), New Point3d(0, 25, 11)}, Pts)
     End Sub
 
 End Class

@@ -1,0 +1,268 @@
+Imports Xunit
+Imports Teigha.Geometry
+Imports Teigha.DatabaseServices
+
+''' <summary>Surface jobs (TIN, grid, contours, volumes), run as their commands run them after the licence check.</summary>
+Public Class SurTests
+
+    <Fact>
+    Public Sub SurTinMakBuildsATinFromPointsAndWritesItsFile()
+        HostTest.NewDrawing()
+        For Each P In {"0,0,10", "10,0,12", "10,10,14", "0,10,12", "5,5,20"}
+            Dim Pnt As Point3d
+            CadHost.HostIO.TryParsePoint(P, Pnt)
+            CadHost.HostCommands.AddToModelSpace(New DBPoint(Pnt))
+        Next
+        Dim FilNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "SurTinMak.mst")
+        If IO.File.Exists(FilNam) Then IO.File.Delete(FilNam)
+        Dim SrcTxt As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurTinCreate)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTinCreate()),
+            Sub(Frm)
+                HostTest.Answer("ALL")
+                Frm.SrcSel.PerformClick()
+                SrcTxt = Frm.SrcRes.Text
+                Frm.StoExt.Checked = True
+                Frm.ExtFil.Text = FilNam
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("(5) Points Extracted", SrcTxt)
+        Dim Tin As New TinSurface()
+        Assert.True(Tin.LoadFile(FilNam))
+        Assert.Equal(5, Tin.Points.Count)
+        Assert.Equal(4, Tin.GetTriangleIds().Count)
+    End Sub
+
+    <Fact>
+    Public Sub DsmwMakeTinBuildsTheNamedTinFromTheFilesPointsInsideTheWindow()
+        HostTest.NewDrawing()
+        Dim FilNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "dsmw_maketin.xyz")
+        IO.File.WriteAllText(FilNam, "0 0 10" & vbLf & "10 0 12" & vbLf & "10 10 14" & vbLf & "0 10 12" & vbLf & "5 5 20" & vbLf & "50 50 30" & vbLf)
+        ' Item 0 and the item before the name are not file names.
+        Dim Ret As ResultBuffer = AppCommand.dsmw_makesurface(LispArgs("x", FilNam, "y", "EG", New Point3d(-1, -1, 0), New Point3d(11, 11, 0)))
+        Assert.Equal(CInt(LispDataType.T_atom), CInt(Ret.AsArray(0).TypeCode))
+        Dim Tin As New TinSurface("TIN[EG]EMB")
+        Assert.True(Tin.IsValid)
+        Assert.Equal(5, Tin.Points.Count)
+        Assert.Equal(4, Tin.GetTriangleIds().Count)
+        ' No named file exists: nil.
+        Ret = AppCommand.dsmw_makesurface(LispArgs("x", "/no/such.xyz", "y", "EG2", New Point3d(0, 0, 0), New Point3d(1, 1, 0)))
+        Assert.Equal(CInt(LispDataType.Nil), CInt(Ret.AsArray(0).TypeCode))
+    End Sub
+
+    <Fact>
+    Public Sub SurExpPtsWritesTheSelectedObjectsPointsWithoutDuplicatesOrZeros()
+        HostTest.NewDrawing()
+        AddPoints("1,2,3", "4,5,6", "1,2,3", "7,8,0")
+        Dim FilNam As String = TempFile("SurExpPts.csv")
+        HostTest.Answer("ALL")
+        HostFileDialog.FileDialogAnswered(Sub() SurCmdUtils.ExportPts(), FilNam)
+        Assert.Equal({"1,2,3", "4,5,6"}, IO.File.ReadAllLines(FilNam))
+    End Sub
+
+    ''' <summary>Adds a point entity at each x,y,z.</summary>
+    Private Shared Sub AddPoints(ParamArray xyz As String())
+        For Each P In xyz
+            Dim Pnt As Point3d
+            CadHost.HostIO.TryParsePoint(P, Pnt)
+            CadHost.HostCommands.AddToModelSpace(New DBPoint(Pnt))
+        Next
+    End Sub
+
+    ''' <summary>A file name in the temp folder, with no file there yet.</summary>
+    Private Shared Function TempFile(name As String) As String
+        Dim FilNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "SurTests", name)
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FilNam))
+        If IO.File.Exists(FilNam) Then IO.File.Delete(FilNam)
+        Return FilNam
+    End Function
+
+    <Fact>
+    Public Sub SurDrwBndDrawsTheOutlineOfTheSurface()
+        HostTest.NewDrawing()
+        MakeTin("EG", "0,0,10", "10,0,12", "10,10,14", "0,10,12", "5,5,20")
+        SurCmdUtils.DrawBoundary()
+        Dim Bnd As Polyline = Assert.Single(Ents(Of Polyline)())
+        Assert.True(Bnd.Closed)
+        Assert.Equal(100.0, Bnd.Area, 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurQuiMakMakesATinFromTheSelectedObjects()
+        HostTest.NewDrawing()
+        AddPoints("0,0,10", "10,0,12", "10,10,14", "0,10,12", "5,5,20")
+        HostTest.Answer("ALL", "Standard")
+        SurCmdUtils.QuickMake()
+        Dim Nams = Surfaces.GetNameDict()
+        Dim Tin As New TinSurface(Surfaces.KeyName(Assert.Single(Nams.Keys)))
+        Assert.Equal(5, Tin.Points.Count)
+        Assert.Equal(4, Tin.GetTriangleIds().Count)
+    End Sub
+
+    <Fact>
+    Public Sub SurQuiMakDensityAddsTheNeighbourCountToEachElevation()
+        HostTest.NewDrawing()
+        AddPoints("0,0,10", "10,0,10", "10,10,10", "0,10,10", "5,5,10")
+        ' Radius 8: each corner has the centre only; the centre has the four corners.
+        HostTest.Answer("ALL", "Density", "8", "Add")
+        SurCmdUtils.QuickMake()
+        Dim Tin As New TinSurface(Surfaces.KeyName(Assert.Single(Surfaces.GetNameDict().Keys)))
+        Assert.Equal(14.0, Tin.Points.Max(Function(P) P.Z))
+        Assert.Equal(11.0, Tin.Points.Min(Function(P) P.Z))
+    End Sub
+
+    <Fact>
+    Public Sub SurFacCmdExplodeTurnsFacesIntoTheirDistinctEdges()
+        HostTest.NewDrawing()
+        Dim Tri1 As New Face(New Point3d(0, 0, 1), New Point3d(10, 0, 2), New Point3d(10, 10, 3), New Point3d(0, 0, 1), True, True, True, True)
+        Dim Tri2 As New Face(New Point3d(0, 0, 1), New Point3d(10, 10, 3), New Point3d(0, 10, 2), New Point3d(0, 0, 1), True, True, True, True)
+        CadHost.HostCommands.AddToModelSpace(Tri1)
+        CadHost.HostCommands.AddToModelSpace(Tri2)
+        HostTest.Answer("eXplode", "ALL")
+        SurCmdUtils.FaceCmds()
+        Assert.Empty(Ents(Of Face)())
+        Assert.Equal(5, Ents(Of Line)().Count)
+    End Sub
+
+    <Fact>
+    Public Sub SurConLabLabelsTheContoursAFenceCrossesAtTheInterval()
+        HostTest.NewDrawing()
+        For Each Elv In {100.0, 105.0}
+            Dim Pln As New Polyline()
+            Pln.AddVertexAt(0, New Point2d(0, Elv - 100), 0, 0, 0)
+            Pln.AddVertexAt(1, New Point2d(20, Elv - 100), 0, 0, 0)
+            Pln.Elevation = Elv
+            CadHost.HostCommands.AddToModelSpace(Pln)
+        Next
+        HostTest.Answer("Multiple", "10,-1", "10,10", "10")
+        SurCmdUtils.ContourLabels()
+        Dim Lab As MText = Assert.Single(Ents(Of MText)())
+        Assert.Equal(100.0, Lab.Location.Z)
+        Assert.Equal(New Point2d(10, 0), New Point2d(Lab.Location.X, Lab.Location.Y))
+    End Sub
+
+    <Theory>
+    <InlineData("BND", "Interior", "DSMW_BOUNDTAG", 2)>
+    <InlineData("BRK", "Hard", "DSMW_BREAKTAG", 1)>
+    Public Sub SurTagBndAndSurTagBrkTagTheSelectedLines(prcOpt As String, tagAs As String, appNam As String, tagVal As Integer)
+        HostTest.NewDrawing()
+        Dim LinId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(0, 0, 0), New Point3d(5, 5, 5)))
+        HostTest.Answer("Assign", tagAs, "ALL", "eXit")
+        SurCmdUtils.TagFigures(prcOpt)
+        Using Trn = LinId.Database.TransactionManager.StartTransaction()
+            Dim Xd = DirectCast(Trn.GetObject(LinId, OpenMode.ForRead), Entity).GetXDataForApplication(appNam).AsArray()
+            Assert.Equal(tagVal, CInt(Xd(1).Value))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SurPntEdtSetsTheTinPointsInsideTheBoundaryToTheElevation()
+        HostTest.NewDrawing()
+        MakeTin("EG", "0,0,10", "10,0,12", "10,10,14", "0,10,12", "5,5,20")
+        Dim Pln As New Polyline()
+        For Each P In {New Point2d(3, 3), New Point2d(7, 3), New Point2d(7, 7), New Point2d(3, 7)}
+            Pln.AddVertexAt(Pln.NumberOfVertices, P, 0, 0, 0)
+        Next
+        Pln.Closed = True
+        Dim PlnId As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        HostTest.Answer("Boundary", PlnId.Handle.ToString(), "Absolute", "50")
+        SurCmdUtils.PointEdit()
+        Dim Tin As New TinSurface("TIN[EG]EMB")
+        Assert.Equal({10.0, 12.0, 12.0, 14.0, 50.0}, Tin.Points.Select(Function(P) P.Z).OrderBy(Function(Z) Z).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub SurCnvSecTagWritesStationAndElevationMarks()
+        HostTest.NewDrawing()
+        HostTest.Answer("Tag", "5,5", "1000", "100", "5,9", "", "")
+        SurCmdUtils.SectToPlan()
+        Dim Tags = Ents(Of MText)()
+        Assert.Equal(2, Tags.Count)
+        Assert.Equal("1000\P100", Tags(0).Contents)
+        ' The next station defaults to the last plus the interval (100); the elevation to the last.
+        Assert.Equal("1100\P100", Tags(1).Contents)
+    End Sub
+
+    ''' <summary>Makes a TIN stored in the drawing under the name, from the points x,y,z.</summary>
+    Private Shared Sub MakeTin(name As String, ParamArray xyz As String())
+        Dim Pts As New List(Of Point3d)
+        For Each P In xyz
+            Dim Pnt As Point3d
+            CadHost.HostIO.TryParsePoint(P, Pnt)
+            Pts.Add(Pnt)
+        Next
+        Surfaces.QuickMakeTin(Pts, name)
+    End Sub
+
+    ''' <summary>The model-space entities of the type.</summary>
+    Private Shared Function Ents(Of T As Entity)() As List(Of T)
+        Dim Res As New List(Of T)
+        For Each Id In HostTest.ModelSpaceIds()
+            Using Trn = Id.Database.TransactionManager.StartTransaction()
+                Dim Ent = TryCast(Trn.GetObject(Id, OpenMode.ForRead), T)
+                If Ent IsNot Nothing Then Res.Add(Ent)
+            End Using
+        Next
+        Return Res
+    End Function
+
+    ''' <summary>The arguments of a LISP call: strings and points.</summary>
+    Private Shared Function LispArgs(ParamArray atoms As Object()) As ResultBuffer
+        Dim Args As New ResultBuffer()
+        For Each A In atoms
+            If TypeOf A Is Point3d Then Args.Add(New TypedValue(LispDataType.Point3d, A)) Else Args.Add(New TypedValue(LispDataType.Text, A))
+        Next
+        Return Args
+    End Function
+
+    <Fact>
+    Public Sub SurFilImpImportsTinAndGridFilesAsSurfacesNamedForTheFiles()
+        HostTest.NewDrawing()
+        Dim TinNam As String = TempFile("ImpTin.ts")
+        IO.File.WriteAllLines(TinNam, {"GOCAD TSurf 1", "VRTX 1 0 0 10", "VRTX 2 10 0 10", "VRTX 3 10 10 20", "VRTX 4 0 10 20", "TRGL 1 2 3", "TRGL 1 3 4", "END"})
+        Dim GrdNam As String = TempFile("ImpGrd.asc")
+        IO.File.WriteAllLines(GrdNam, {"ncols 3", "nrows 2", "xllcorner 100", "yllcorner 200", "cellsize 10", "NODATA_value -9999", "1 2 3", "4 5 6"})
+        HostFileDialog.FileDialogAnswered(Sub() SurCmdUtils.Import(), """" & TinNam & """ """ & GrdNam & """")
+        Dim Nams = Surfaces.GetNameDict()
+        Assert.Equal("TIN", Nams("ImpTin"))
+        Assert.Equal("GRID", Nams("ImpGrd"))
+        Assert.Equal(15.0, Surfaces.ElevAtPoint(New Point3d(5, 5, 0), "ImpTin"), 6)
+        ' The bottom row is the last line of the file.
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadGrid("GRD[ImpGrd]EMB"))
+        Assert.Equal(4.0, Grd.ElevationAt(New Point3d(105, 205, 0)), 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurTinGrdSamplesTheTinIntoAGridFile()
+        HostTest.NewDrawing()
+        MakeTin("EG", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        Dim FilNam As String = TempFile("SurTinGrd.asc")
+        HostTest.Answer("5", "0,0", "10,10")
+        HostFileDialog.FileDialogAnswered(Sub() SurCmdUtils.TinToGrid(), FilNam)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadFile(FilNam))
+        Assert.Equal(3, Grd.NumCol)
+        Assert.Equal(3, Grd.NumRow)
+        ' The TIN rises 1 a unit northward.
+        Assert.Equal(15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurSolSplSplitsASolidIntoTopAndBottomSurfaces()
+        HostTest.NewDrawing()
+        Dim Sol As New Solid3d()
+        Sol.CreateFrustum(10, 5, 5, 5)
+        Dim SolId As ObjectId = CadHost.HostCommands.AddToModelSpace(Sol)
+        HostTest.Answer(SolId.Handle.ToString(), "0")
+        SurCmdUtils.SplitSolid()
+        Dim Nams = Surfaces.GetNameDict().Keys.ToList()
+        Assert.Equal(2, Nams.Count)
+        Dim Top As New TinSurface(Surfaces.KeyName(Nams.Single(Function(N) N.EndsWith("-TOP"))))
+        Dim Bot As New TinSurface(Surfaces.KeyName(Nams.Single(Function(N) N.EndsWith("-BOT"))))
+        Assert.True(Top.Points.All(Function(P) Math.Abs(P.Z - 5) < 0.000001))
+        Assert.True(Bot.Points.All(Function(P) Math.Abs(P.Z + 5) < 0.000001))
+    End Sub
+
+End Class

@@ -239,10 +239,10 @@ Partial Module FigCmdUtils
                                         ' picked vertex, e.g. vertex at 12.0 and distance 5.0 puts
                                         ' the new point at 17.0.
                                         Dim newDist As Double = flat.GetDistAtPoint(pnt) + oCoordRslt.Value
-                                        ' The new point comes from the flattened curve, not from
-                                        ' the 3D figure as in the Distance option, so its
-                                        ' elevation is that of the flattened curve.
-                                        Dim newPt As Point3d = flat.GetPointAtDist(newDist)
+                                        ' As in the Distance option, the plan distance is found on
+                                        ' the flattened curve and the point taken on the 3D figure
+                                        ' at that parameter, so it keeps the figure's elevation.
+                                        Dim newPt As Point3d = crv.GetPointAtParameter(flat.GetParameterAtDistance(newDist))
                                         oEd.DrawDot(newPt)
                                         ' Adding a second entry with the same distance throws, so
                                         ' an offset ending exactly on an existing vertex stops the

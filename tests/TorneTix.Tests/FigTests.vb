@@ -705,4 +705,81 @@ Public Class FigTests
               New Point3d(0, 50, 12), New Point3d(0, 25, 11)}, Pts)
     End Sub
 
+    <Theory>
+    <InlineData("Distance", "40", "", 1, 40, 0, 14)>
+    <InlineData("Picked", "100,25,26", "100,0", 2, 100, 25, 26)>
+    <InlineData("Relative", "100,0", "25", 2, 100, 25, 25)>
+    Public Sub VertexInsertAddsAVertexByDistancePickOrOffset(opt As String, a1 As String, a2 As String, idx As Integer, x As Double, y As Double, z As Double)
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 10, 100, 0, 20, 100, 50, 30)
+        HostTest.Answer(Hdl(Fig), opt, a1, a2, "")
+        HostTest.Echoed(Sub() FigCmdUtils.VertexInsert())
+        Dim Pts = Vtx(Fig)
+        Assert.Equal(4, Pts.Count)
+        Near(New Point3d(x, y, z), Pts(idx))
+        Near(New Point3d(100, 50, 30), Pts(3))
+    End Sub
+
+    <Fact>
+    Public Sub VertexLinearRemovesVerticesOnAStraightRun()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 1, 10, 0, 2, 20, 0.001, 3, 30, 0, 4, 30, 10, 5)
+        HostTest.Answer(Hdl(Fig), "0.05")
+        HostTest.Echoed(Sub() FigCmdUtils.VertexLinear())
+        Near({New Point3d(0, 0, 1), New Point3d(30, 0, 4), New Point3d(30, 10, 5)}, Vtx(Fig))
+    End Sub
+
+    <Fact>
+    Public Sub VertexTagEditSetsThePickedTagsVertexElevationAndRemovesTheTags()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        ' The tag of the second vertex is picked as soon as it is drawn.
+        Dim Tags As New List(Of ObjectId)
+        Dim OnAdd As ObjectEventHandler =
+            Sub(S, E)
+                If Not TypeOf E.DBObject Is MText Then Return
+                Tags.Add(E.DBObject.ObjectId)
+                If Tags.Count = 2 Then HostTest.Answer(Hdl(Tags(1)), "9.5", "")
+            End Sub
+        AddHandler Fig.Database.ObjectAppended, OnAdd
+        HostTest.Answer(Hdl(Fig))
+        Dim Out As String
+        Try
+            Out = HostTest.Echoed(Sub() FigCmdUtils.VertexTagEdit())
+        Finally
+            RemoveHandler Fig.Database.ObjectAppended, OnAdd
+        End Try
+        Assert.Equal(4, Tags.Count)
+        Assert.Contains("New Elevation <12>", Out)
+        Assert.Equal({10.0, 9.5, 14.0, 12.0}, Vtx(Fig).Select(Function(P) P.Z))
+        Assert.Equal({Fig}, HostTest.ModelSpaceIds())
+    End Sub
+
+    <Fact>
+    Public Sub VertexWeedThinsStraightRunsAndKeepsTheEnds()
+        HostTest.NewDrawing()
+        Dim Xyz As New List(Of Double)
+        For X As Integer = 0 To 20 Step 2
+            Xyz.AddRange({X, 0, 1})
+        Next
+        Xyz.AddRange({20, 20, 2})
+        Dim Fig As ObjectId = Poly3d(Xyz.ToArray())
+        HostTest.Answer(Hdl(Fig), "2", "5", "10")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.VertexWeed())
+        Assert.Contains("Weeded 12 vertices to 4 vertices ... 66.7% Reduction", Out)
+        Near({New Point3d(0, 0, 1), New Point3d(6, 0, 1), New Point3d(16, 0, 1), New Point3d(20, 20, 2)}, Vtx(Fig))
+    End Sub
+
+    <Fact>
+    Public Sub VertexEditAsksItsValuesAndPutsTheSnapModeBack()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        Dim OsMode = IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("OSMODE")
+        HostTest.Answer(Hdl(Fig), "100,0,12", "100,50,14", "Vertical", "0")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.VertexEdit())
+        Assert.Contains("Value Zero, Nothing to Do !!!", Out)
+        Assert.Equal(OsMode, IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("OSMODE"))
+        Near({New Point3d(0, 0, 10), New Point3d(100, 0, 12), New Point3d(100, 50, 14), New Point3d(0, 50, 12)}, Vtx(Fig))
+    End Sub
+
 End Class

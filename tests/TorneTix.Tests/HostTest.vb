@@ -7,13 +7,13 @@ Imports System.Windows.Forms
 Public Module HostTest
 
     ''' <summary>
-    ''' Closes the drawing and opens a new empty one, with no answers left queued and the add-in's
+    ''' Closes the drawing and opens a new empty one, with no answers or commands left queued and the add-in's
     ''' settings (kept in the registry) back at their defaults.
     ''' </summary>
     Public Sub NewDrawing()
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\MapWorks", False)
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\TaltaZa", False)
-        CadHost.HostIO.Input.Clear()
+        CadHost.HostIO.Input.Clear() : CadHost.HostIO.Pending.Clear()
         CadHost.HostCommands.NewDrawing()
     End Sub
 

@@ -2774,7 +2774,7 @@ Public Module SupExtEditor
     Public Sub SendCommand(ByVal CurEdt As Editor, ByVal ComStr As String,
                                ByVal ActApp As Boolean, ByVal WrpDoc As Boolean, ByVal CmdEch As Boolean)
 
-        SendCommand(ActEdt, ComStr, ActApp, WrpDoc, CmdEch)
+        CurEdt.Document.SendStringToExecute(ComStr, ActApp, WrpDoc, CmdEch)
 
     End Sub
 

@@ -331,9 +331,9 @@ Partial Public Module PntCmdUtils
                                 ' endpoint.
                                 Dim ptNea As Point3d = SupExtEditor.ActEdt.Snap("_NEA", Pnt.Location)
                                 Dim ptEnd As Point3d = SupExtEditor.ActEdt.Snap("_END", ptNea)
-                                Dim dblAng As Double = SupExtMath.AngleMath(ptNea, ptEnd)
-                                ' The user angle is added in the same unit as the AngleMath
-                                ' result, before the total is converted to radians.
+                                Dim dblAng As Double = GenConvert.Rad2Deg(SupExtMath.AngleMath(ptNea, ptEnd))
+                                ' AngleMath gives radians: it is taken to degrees, the unit of the
+                                ' user angle, before the total is converted back to radians.
                                 dblAng += DblRes.Value
                                 Points.SetRotation(Pnt, GenDouble.ToRadians(dblAng))
                             End If

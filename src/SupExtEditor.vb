@@ -3116,6 +3116,12 @@ Public Module SupExtEditor
     Public Sub ZoomCenter(ByVal CurEdt As Editor, ByVal CenPnt As Point3d, Optional ByVal SclFac As Double = 0)
 
         If SclFac = 0 Then SclFac = Application.GetSystemVariable("VIEWSIZE")
+        ' The view keeps its proportions: SclFac is its new height, centred on CenPnt.
+        Dim NewVpr As ViewTableRecord = CurEdt.GetCurrentView()
+        NewVpr.CenterPoint = SupExtPoint3d.To2D(CenPnt)
+        NewVpr.Width = NewVpr.Width * SclFac / NewVpr.Height
+        NewVpr.Height = SclFac
+        CurEdt.SetCurrentView(NewVpr)
 
     End Sub
 

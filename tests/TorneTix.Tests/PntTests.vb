@@ -59,6 +59,16 @@ Public Module PntTest
         End Using
     End Sub
 
+    ''' <summary>Makes the point group (Points.GroupAdd) holding the points of those numbers.</summary>
+    Public Sub Group(name As String, ParamArray nums As String())
+        Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
+        Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+            TorneTix.Points.GroupAdd(name)
+            TorneTix.Points.GroupPointsAdd(name, nums.ToList())
+            Trn.Commit()
+        End Using
+    End Sub
+
     ''' <summary>The drawing's points (Points.GetAll), sorted by number.</summary>
     Public Function DrawingPoints() As List(Of TorneTix.SurveyPoint)
         Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database

@@ -4,34 +4,10 @@ Imports Xunit
 Imports IcApp = IntelliCAD.ApplicationServices.Application
 
 ''' <summary>
-''' What the point tests share: the point symbol file the commands load, small input files, points
-''' posted through the project's own add path, and the drawing's points read back.
+''' What the point tests share: small input files, points posted through the project's own add path
+''' (with the point symbol drawing that ships beside the DLL), and the drawing's points read back.
 ''' </summary>
 Public Module PntTest
-
-    ''' <summary>
-    ''' Writes the point symbol drawing the point commands load (SurveyPoint.dwg: a node and the POINT,
-    ''' ELEVATION and DESCRIPTION attributes) into a temp folder and makes that folder the point folder.
-    ''' </summary>
-    Public Sub SymbolFolder()
-        Dim SymFol As String = IO.Path.Combine(IO.Path.GetTempPath(), "TorneTixPntSym")
-        IO.Directory.CreateDirectory(SymFol)
-        Dim SymFil As String = IO.Path.Combine(SymFol, "SurveyPoint.dwg")
-        If Not IO.File.Exists(SymFil) Then
-            Using SymDbs As New Database(True, True)
-                Using Trn As Transaction = SymDbs.TransactionManager.StartTransaction()
-                    Dim Ms As BlockTableRecord = CType(Trn.GetObject(SymDbs.ModelSpaceId, OpenMode.ForWrite), BlockTableRecord)
-                    Ms.AppendEntity(New DBPoint(Point3d.Origin))
-                    Ms.AppendEntity(New AttributeDefinition(New Point3d(0.6, 0.6, 0), "", "POINT", "Point", ObjectId.Null) With {.Height = 1})
-                    Ms.AppendEntity(New AttributeDefinition(New Point3d(0.6, -0.6, 0), "", "ELEVATION", "Elevation", ObjectId.Null) With {.Height = 1})
-                    Ms.AppendEntity(New AttributeDefinition(New Point3d(0.6, -1.8, 0), "", "DESCRIPTION", "Description", ObjectId.Null) With {.Height = 1})
-                    Trn.Commit()
-                End Using
-                SymDbs.SaveAs(SymFil, DwgVersion.Current)
-            End Using
-        End If
-        TorneTix.MapDefault.GenPntFol = SymFol
-    End Sub
 
     ''' <summary>Writes the lines to a file of that name in a fresh temp folder; returns its full name.</summary>
     Public Function TempFile(name As String, ParamArray lines As String()) As String
@@ -42,10 +18,9 @@ Public Module PntTest
         Return FilNam
     End Function
 
-    ''' <summary>A new drawing with the symbol file set, holding the points "P,N,E,Z,D" posted by Points.Add.</summary>
+    ''' <summary>A new drawing holding the points "P,N,E,Z,D" posted by Points.Add.</summary>
     Public Sub DrawingWith(ParamArray rows As String())
         HostTest.NewDrawing()
-        SymbolFolder()
         Dim PntLst As New List(Of TorneTix.SurveyPoint)
         For Each Row As String In rows
             Dim Fld As String() = Row.Split(","c)
@@ -113,7 +88,6 @@ Public Class PntTests
     <Fact>
     Public Sub PntFilImpPostsThePointsOfAFile()
         HostTest.NewDrawing()
-        PntTest.SymbolFolder()
         Dim FilNam As String = PntTest.TempFile("survey.csv", "1,100,200,10.5,IP", "2,110.25,205,11,TREE OAK", "# comment")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileImport)(
             Sub() IcApp.ShowModalDialog(New TorneTix.PntFileImport),

@@ -1,0 +1,90 @@
+Imports Teigha.DatabaseServices
+Imports Teigha.Geometry
+Imports Xunit
+Imports IcApp = IntelliCAD.ApplicationServices.Application
+
+''' <summary>Point jobs that add points through their dialogs, driven as the user drives them.</summary>
+Public Class PntAddFormTests
+
+    <Fact>
+    Public Sub PntAddSngPlacesAPointAtAPickAndOffersTheNextNumber()
+        PntTest.DrawingWith("7,0,0,0,A")
+        Dim NxtTxt As String = ""
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddDialog)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntAddDialog),
+            Sub(Frm)
+                Assert.Equal("8", Frm.PntNum.Text)
+                Frm.RetGrp.Checked = False : Frm.RetNor.Checked = False : Frm.RetEas.Checked = False
+                Frm.RetElv.Checked = False : Frm.RetDes.Checked = False
+                HostTest.Answer("250.5,120.25,33")
+                Frm.PntPik.PerformClick()
+                Frm.PntDes.Text = "MH"
+                Frm.Process.PerformClick()
+                NxtTxt = Frm.PntNum.Text
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("9", NxtTxt)
+        Assert.Equal({"7,0,0,0,A", "8,120.25,250.5,33,MH"}, PntTest.Rows())
+    End Sub
+
+    <Fact>
+    Public Sub PntAddGrdAddsAPointAtEachGridNode()
+        PntTest.DrawingWith()
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddGrid)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntAddGrid),
+            Sub(Frm)
+                Frm.LowNor.Text = "100" : Frm.HghNor.Text = "110" : Frm.IntVer.Text = "10"
+                Frm.LowEas.Text = "200" : Frm.HghEas.Text = "220" : Frm.IntHor.Text = "10"
+                Frm.PntElv.Text = "7.5" : Frm.PntDes.Text = "GRID"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1,100,200,7.5,GRID", "2,100,210,7.5,GRID", "3,100,220,7.5,GRID",
+                      "4,110,200,7.5,GRID", "5,110,210,7.5,GRID", "6,110,220,7.5,GRID"}, PntTest.Rows())
+    End Sub
+
+    <Fact>
+    Public Sub PntAddGrdRefusesBlankFields()
+        PntTest.DrawingWith()
+        Dim Msgs As New List(Of String)
+        HostTest.WhileShown(Of TorneTix.PntAddGrid)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntAddGrid),
+            Sub(Frm)
+                Frm.LowNor.Text = "100" : Frm.HghNor.Text = ""
+                Msgs = HostTest.Answered(Sub() Frm.Accept.PerformClick())
+            End Sub)
+        Assert.Single(Msgs, Function(M) M.EndsWith(": One or more fields are blank"))
+        Assert.Empty(PntTest.DrawingPoints())
+    End Sub
+
+    <Fact>
+    Public Sub PntAddRadAddsAFanOfPointsRoundAHub()
+        PntTest.DrawingWith("1,100,100,50,HUB")
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddRadial)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntAddRadial),
+            Sub(Frm)
+                HostTest.Answer("1")
+                Frm.HubPik.PerformClick()
+                Frm.BegAzi.Text = "0" : Frm.EndAzi.Text = "90" : Frm.IncAng.Text = "90"
+                Frm.HorDis.Text = "10"
+                Frm.OptTrn.Checked = True
+                Frm.TrnEnd.Text = "52"
+                Frm.PntDes.Text = "RAD"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        ' North then east of the hub, the elevation rising from the hub's to the end value.
+        Assert.Equal({"1,100,100,50,HUB", "2,110,100,50,RAD", "3,100,110,52,RAD"}, PntTest.Rows())
+    End Sub
+
+    <Fact>
+    Public Sub PntAddRadRefusesAnAddWithoutAHub()
+        PntTest.DrawingWith()
+        Dim Msgs As New List(Of String)
+        HostTest.WhileShown(Of TorneTix.PntAddRadial)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntAddRadial),
+            Sub(Frm) Msgs = HostTest.Answered(Sub() Frm.Accept.PerformClick()))
+        Assert.Single(Msgs, Function(M) M.EndsWith(": Hub Point Not Defined"))
+    End Sub
+
+End Class

@@ -87,4 +87,52 @@ Public Class PntAddFormTests
         Assert.Single(Msgs, Function(M) M.EndsWith(": Hub Point Not Defined"))
     End Sub
 
+
+    <Fact>
+    Public Sub PntAddObjAddsNumberedPointsAtNewVerticesWithCountingDescriptions()
+        PntTest.DrawingWith("1,0,0,0,A")
+        Dim Pln As New Polyline()
+        For Each Xy In {New Point2d(0, 0), New Point2d(10, 0), New Point2d(10, 10)}
+            Pln.AddVertexAt(Pln.NumberOfVertices, Xy, 0, 0, 0)
+        Next
+        Dim PlnHnd As String = PntTest.AddEnt(Pln)
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddObjects)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntAddObjects),
+            Sub(Frm)
+                Assert.Equal("2", Frm.BegNum.Text)
+                PntTest.Fit(Frm)
+                HostTest.Answer(PlnHnd)
+                Frm.ObjSel.PerformClick()
+                Frm.PtsAlo.Checked = True : Frm.PrcVtx.Checked = True
+                Frm.PntElv.Text = "3" : Frm.PntDes.Text = "MH 7+"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        ' The vertex on point 1 is not added again.
+        Assert.Equal({"1,0,0,0,A", "2,0,10,3,MH 7", "3,10,10,3,MH 8"}, PntTest.Rows())
+    End Sub
+
+    <Fact>
+    Public Sub PntAddDifAddsPointsAtTheDifferenceToTheSurface()
+        PntTest.DrawingWith("1,20,20,98,A", "2,50,60,103.5,B")
+        TorneTix.Surfaces.QuickMakeTin(New List(Of Point3d) From {New Point3d(0, 0, 100), New Point3d(100, 0, 100), New Point3d(100, 100, 100), New Point3d(0, 100, 100)}, "EG")
+        Dim Diffs As New List(Of String)
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddDiff)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntAddDiff),
+            Sub(Frm)
+                Frm.SurNam.Text = "EG" : Frm.GrpLst.Text = "_All Points"
+                Frm.OptSmp.Checked = True
+                Frm.CalGrd.PerformClick()
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.WrkGrd.Rows
+                    Diffs.Add(CStr(Row.Cells("ColPnt").Value) & ":" & CDbl(Row.Cells("ColDif").Value).ToString("0.##"))
+                Next
+                Frm.OutPts.Checked = True
+                Frm.GrpFld.Text = "DIFF"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1:2", "2:-3.5"}, Diffs)
+        Assert.Equal({"1,20,20,98,A", "2,50,60,103.5,B", "3,20,20,2,A", "4,50,60,-3.5,B"}, PntTest.Rows())
+    End Sub
+
 End Class

@@ -44,6 +44,15 @@ Public Module PntTest
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Gives an auto-sized form a screen-sized height. Mono lays some of them out far taller than
+    ''' the screen, and such a window fails its repaint (GDI+) when it is shown again after a pick in
+    ''' the drawing, which ends the run's windows.
+    ''' </summary>
+    Public Sub Fit(frm As Windows.Forms.Form)
+        If frm.Height > 600 Then frm.AutoSize = False : frm.Height = 600
+    End Sub
+
     ''' <summary>The drawing's points (Points.GetAll), sorted by number.</summary>
     Public Function DrawingPoints() As List(Of TorneTix.SurveyPoint)
         Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database

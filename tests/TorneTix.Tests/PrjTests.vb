@@ -144,4 +144,96 @@ Public Class PrjTests
         AssertHas("http://maps.google.com/maps\?q=loc:44\.99999\d*,-123\s", OutTxt)
     End Sub
 
+    ''' <summary>Saves the drawing into a new temp folder, so the file dialogs open there; returns the folder.</summary>
+    Friend Shared Function DrawingInTempFolder() As String
+        Dim DirNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "PrjTests" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(DirNam)
+        Db().SaveAs(IO.Path.Combine(DirNam, "Drawing.dwg"), DwgVersion.Current)
+        Return DirNam
+    End Function
+
+    ''' <summary>Clicks the OK button of a file or folder dialog left at the folder it opened in.</summary>
+    Friend Shared Sub ClickOk(Dlg As Windows.Forms.Form)
+        Dim Btn = AllControls(Dlg).OfType(Of Windows.Forms.Button)().First(Function(B) B.Text.Replace("&", "") = "OK")
+        Btn.PerformClick()
+    End Sub
+
+    Friend Shared Function AllControls(Ctl As Windows.Forms.Control) As List(Of Windows.Forms.Control)
+        Dim CtlLst As New List(Of Windows.Forms.Control)
+        For Each Sub1 As Windows.Forms.Control In Ctl.Controls
+            CtlLst.Add(Sub1) : CtlLst.AddRange(AllControls(Sub1))
+        Next
+        Return CtlLst
+    End Function
+
+    <Fact>
+    Public Sub PrjGtfExpWritesStopsAndShapesThatPrjGtfImpDrawsBack()
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        Using Trn = Db().TransactionManager.StartTransaction()
+            GeoMarker.Add(New GeoMarker.MarkerData With {.InsPnt = New Point3d(500000, 4982950.4, 0), .TxtStr = "S1", .NotStr = ""})
+            Trn.Commit()
+        End Using
+        HostTest.Answer("500000,4982950.4", "510000,4982950.4", "")
+        CadHost.HostCommands.Run("PLINE")
+        HostTest.Answer("ALL")
+        Dim Msgs = HostTest.WhileShown(Of Windows.Forms.Form)(Sub() PrjCmdUtils.GtfsExport(), AddressOf ClickOk)
+        Dim StpTxt As String() = IO.File.ReadAllLines(IO.Path.Combine(DirNam, "stops.txt"))
+        Dim ShpTxt As String() = IO.File.ReadAllLines(IO.Path.Combine(DirNam, "shapes.txt"))
+        Assert.Equal("stop_id,stop_code,stop_name,stop_lat,stop_lon,stop_url", StpTxt(0))
+        AssertHas("^\w+,\S+,"""",44\.9999999\d*,-123,""""$", StpTxt(1))
+        Assert.Equal(3, ShpTxt.Length)
+        AssertHas("^\w+,-123,44\.9999999\d*,1$", ShpTxt(1))
+        AssertHas("^\w+,-122\.87312\d*,44\.99992\d*,2$", ShpTxt(2))
+
+        NewDrawingIn("UTM84-10N")
+        Db().SaveAs(IO.Path.Combine(DirNam, "Other.dwg"), DwgVersion.Current)
+        HostTest.WhileShown(Of Windows.Forms.Form)(Sub() PrjCmdUtils.GtfsImport(), AddressOf ClickOk)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Mrk = Entities(Of BlockReference)(Trn).Single()
+            Assert.Equal(500000.0, Mrk.Position.X, 2)
+            Assert.Equal(4982950.4, Mrk.Position.Y, 1)
+            Dim Pln = Entities(Of Polyline)(Trn).Single()
+            Assert.Equal(2, Pln.NumberOfVertices)
+            Assert.Equal(510000.0, Pln.GetPoint2dAt(1).X, 2)
+            Assert.Equal(4982950.4, Pln.GetPoint2dAt(1).Y, 1)
+            Trn.Commit()
+        End Using
+    End Sub
+
+    ''' <summary>Types the file names (quoted, space-separated when more than one) into a file dialog and clicks Open or Save.</summary>
+    Friend Shared Sub ChooseFiles(Dlg As Windows.Forms.Form, ParamArray FilNam As String())
+        Dim NamBox = AllControls(Dlg).OfType(Of Windows.Forms.ComboBox)().First(Function(C) C.GetType() Is GetType(Windows.Forms.ComboBox) AndAlso C.DropDownStyle = Windows.Forms.ComboBoxStyle.DropDown)
+        NamBox.Text = If(FilNam.Length = 1, FilNam(0), String.Join(" ", FilNam.Select(Function(F) """" & F & """")))
+        Dim Btn = AllControls(Dlg).OfType(Of Windows.Forms.Button)().First(Function(B) {"Open", "Save"}.Contains(B.Text.Replace("&", "")))
+        Btn.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub PrjExtOptSetsAndRemovesTheSystemOfOtherDrawings()
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        Dim ExtFil As String = IO.Path.Combine(DirNam, "External.dwg")
+        Using ExtDb As New Database(True, True)
+            ExtDb.SaveAs(ExtFil, DwgVersion.Current)
+        End Using
+        Dim SysOf = Function() As String
+                        Using ExtDb As New Database(False, True)
+                            ExtDb.ReadDwgFile(ExtFil, FileOpenMode.OpenForReadAndReadShare, True, "")
+                            Using Trn = ExtDb.TransactionManager.StartTransaction()
+                                Using XrcBuf = SupExtDatabase.XRecordGet(ExtDb, "MapWorks", "ProjCode")
+                                    Return If(XrcBuf Is Nothing, "", String.Join("|", XrcBuf.AsArray().Select(Function(V) CStr(V.Value))))
+                                End Using
+                            End Using
+                        End Using
+                    End Function
+        HostTest.Answer("Set", "UTM84-11N")
+        HostTest.WhileShown(Of Windows.Forms.Form)(Sub() PrjCmdUtils.SetExternalDwgs(), Sub(Dlg) ChooseFiles(Dlg, ExtFil))
+        Assert.Equal("7.0|UTM84-11N", SysOf())
+        HostTest.Answer("Remove")
+        HostTest.WhileShown(Of Windows.Forms.Form)(Sub() PrjCmdUtils.SetExternalDwgs(), Sub(Dlg) ChooseFiles(Dlg, ExtFil))
+        Assert.Equal("", SysOf())
+        ' The current drawing keeps its own system.
+        Assert.Equal("UTM84-10N", Project.DwgCodeGet())
+    End Sub
 End Class

@@ -22,12 +22,6 @@ Public Class PrjTests
         Assert.Equal(6, CInt(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("INSUNITS")))
     End Sub
 
-    ''' <summary>A new drawing assigned a system, as PrjDwgSys leaves it.</summary>
-    Private Shared Sub NewDrawingIn(SysCod As String)
-        HostTest.NewDrawing()
-        Assert.True(Project.DwgCodeSet(SysCod))
-    End Sub
-
     <Fact>
     Public Sub AcSendsTheAlternatePointConvertedToTheDrawingSystem()
         NewDrawingIn("UTM84-10N")
@@ -56,20 +50,6 @@ Public Class PrjTests
         ' 1000 m of grid northing on the central meridian is 1000.4 m on the sphere (scale 0.9996).
         AssertHas("Spherical Approximation: \w+ .* distance of 100[01]\.\d", OutTxt)
     End Sub
-
-    ''' <summary>The model-space entities of a type, opened for read in a transaction the caller commits.</summary>
-    Private Shared Function Entities(Of T As Entity)(Trn As Transaction) As List(Of T)
-        Return HostTest.ModelSpaceIds().Select(Function(Id) Trn.GetObject(Id, OpenMode.ForRead)).OfType(Of T)().ToList()
-    End Function
-
-    ''' <summary>Asserts the pattern is found in the text, showing the whole text when it is not.</summary>
-    Friend Shared Sub AssertHas(Pat As String, Txt As String)
-        Assert.True(System.Text.RegularExpressions.Regex.IsMatch(Txt, Pat), "Pattern " & Pat & " not in:" & vbLf & Txt)
-    End Sub
-
-    Private Shared Function Db() As Database
-        Return IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
-    End Function
 
     <Fact>
     Public Sub PrjAltLblPlacesAMarkerStampedWithTheAlternateSystem()
@@ -144,28 +124,6 @@ Public Class PrjTests
         AssertHas("http://maps.google.com/maps\?q=loc:44\.99999\d*,-123\s", OutTxt)
     End Sub
 
-    ''' <summary>Saves the drawing into a new temp folder, so the file dialogs open there; returns the folder.</summary>
-    Friend Shared Function DrawingInTempFolder() As String
-        Dim DirNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "PrjTests" & Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(DirNam)
-        Db().SaveAs(IO.Path.Combine(DirNam, "Drawing.dwg"), DwgVersion.Current)
-        Return DirNam
-    End Function
-
-    ''' <summary>Clicks the OK button of a file or folder dialog left at the folder it opened in.</summary>
-    Friend Shared Sub ClickOk(Dlg As Windows.Forms.Form)
-        Dim Btn = AllControls(Dlg).OfType(Of Windows.Forms.Button)().First(Function(B) B.Text.Replace("&", "") = "OK")
-        Btn.PerformClick()
-    End Sub
-
-    Friend Shared Function AllControls(Ctl As Windows.Forms.Control) As List(Of Windows.Forms.Control)
-        Dim CtlLst As New List(Of Windows.Forms.Control)
-        For Each Sub1 As Windows.Forms.Control In Ctl.Controls
-            CtlLst.Add(Sub1) : CtlLst.AddRange(AllControls(Sub1))
-        Next
-        Return CtlLst
-    End Function
-
     <Fact>
     Public Sub PrjGtfExpWritesStopsAndShapesThatPrjGtfImpDrawsBack()
         NewDrawingIn("UTM84-10N")
@@ -201,14 +159,6 @@ Public Class PrjTests
         End Using
     End Sub
 
-    ''' <summary>Types the file names (quoted, space-separated when more than one) into a file dialog and clicks Open or Save.</summary>
-    Friend Shared Sub ChooseFiles(Dlg As Windows.Forms.Form, ParamArray FilNam As String())
-        Dim NamBox = AllControls(Dlg).OfType(Of Windows.Forms.ComboBox)().First(Function(C) C.GetType() Is GetType(Windows.Forms.ComboBox) AndAlso C.DropDownStyle = Windows.Forms.ComboBoxStyle.DropDown)
-        NamBox.Text = If(FilNam.Length = 1, FilNam(0), String.Join(" ", FilNam.Select(Function(F) """" & F & """")))
-        Dim Btn = AllControls(Dlg).OfType(Of Windows.Forms.Button)().First(Function(B) {"Open", "Save"}.Contains(B.Text.Replace("&", "")))
-        Btn.PerformClick()
-    End Sub
-
     <Fact>
     Public Sub PrjExtOptSetsAndRemovesTheSystemOfOtherDrawings()
         NewDrawingIn("UTM84-10N")
@@ -235,5 +185,19 @@ Public Class PrjTests
         Assert.Equal("", SysOf())
         ' The current drawing keeps its own system.
         Assert.Equal("UTM84-10N", Project.DwgCodeGet())
+    End Sub
+
+    <Fact>
+    Public Sub PrjAltUdpStoresEachPointsCoordinatesInTheAlternateSystems()
+        NewDrawingIn("UTM84-10N")
+        AddSurveyPoints("1,4982950.4,500000,100")
+        HostTest.Answer("LL84,UTM84-11N", "Yes", "All")
+        PrjCmdUtils.AltPointUdp()
+        Dim ExtDic As Dictionary(Of String, String) = Points.GetPoint("1").Extended
+        Assert.Equal(45.0, CDbl(ExtDic("LL84_Northing")), 6)
+        Assert.Equal(-123.0, CDbl(ExtDic("LL84_Easting")), 6)
+        Assert.Equal(100.0, CDbl(ExtDic("LL84_Elevation")), 6)
+        ' -123 degrees is 6 degrees west of zone 11's central meridian.
+        Assert.Equal(27108.2, CDbl(ExtDic("UTM84-11N_Easting")), 1)
     End Sub
 End Class

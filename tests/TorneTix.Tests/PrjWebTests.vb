@@ -7,28 +7,6 @@ Imports Xunit
 ''' </summary>
 Public Class PrjWebTests
 
-    ''' <summary>
-    ''' Starts the stand-in server on a free port with the given data files (Nothing for none), sends
-    ''' the add-in's requests to it, and returns it; the caller stops it.
-    ''' </summary>
-    Friend Shared Function StartServer(GrdFil As String, PlcFil As String, OsmFil As String) As WebStandIn.Server
-        Dim FreLis As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        FreLis.Start()
-        Dim PrtNum As Integer = CType(FreLis.LocalEndpoint, Net.IPEndPoint).Port
-        FreLis.Stop()
-        Dim SrvObj As New WebStandIn.Server(PrtNum, GrdFil, PlcFil, OsmFil)
-        SrvObj.Start()
-        WebStandIn.Route.Register(SrvObj.BaseUrl)
-        Return SrvObj
-    End Function
-
-    ''' <summary>Writes the text to a new file of the temp folder and returns its path.</summary>
-    Friend Shared Function TempFile(ExtStr As String, FilTxt As String) As String
-        Dim FilNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "PrjWeb" & Guid.NewGuid().ToString("N") & ExtStr)
-        IO.File.WriteAllText(FilNam, FilTxt)
-        Return FilNam
-    End Function
-
     Private Shared ReadOnly PlcCsv As String =
         "name,lat,lon,house_number,road,city,state,postcode,country,country_code" & vbLf &
         "Town Hall,45.0,-123.0,12,Main Street,Salem,Oregon,97301,United States,us" & vbLf
@@ -84,7 +62,7 @@ Public Class PrjWebTests
             "<way id=""10""><nd ref=""1""/><nd ref=""2""/><nd ref=""3""/><nd ref=""1""/><tag k=""building"" v=""yes""/></way>" &
             "<way id=""11""><nd ref=""4""/><nd ref=""5""/><tag k=""highway"" v=""residential""/></way>" &
             "</osm>"
-        Dim SrvObj = PrjWebTests.StartServer(Nothing, Nothing, TempFile(".osm", OsmXml))
+        Dim SrvObj = StartServer(Nothing, Nothing, TempFile(".osm", OsmXml))
         Try
             HostTest.Answer("499500,4982500", "500500,4983500")
             PrjCmdUtils.OsmGetData()

@@ -37,4 +37,62 @@ Public Class PrjFormTests
         End Using
     End Sub
 
+
+    <Fact>
+    Public Sub PrjAltLstListsPointsInTheAlternateSystemAndMovesAnEditedOne()
+        NewDrawingIn("UTM84-10N")
+        AddSurveyPoints("1,4982950.4,500000,100", "2,4983950.4,500000,100")
+        RegSet("PrjAltLst", "AltSys", "LL84")
+        Dim LatTxt As String = "", UpdOn As Boolean = False
+        HostTest.WhileShown(Of PrjAltList)(
+            Sub() IcApp.ShowModalDialog(New PrjAltList()),
+            Sub(Frm)
+                HostTest.Answer("All")
+                Frm.PntSel.PerformClick()
+                Dim Row As Windows.Forms.DataGridViewRow = Frm.PntGrd.Rows.Cast(Of Windows.Forms.DataGridViewRow)().First(Function(R) CStr(R.Cells(0).Value) = "1")
+                LatTxt = CStr(Row.Cells(Frm.AltNor.Index).Value) & " " & CStr(Row.Cells(Frm.AltEas.Index).Value)
+                ' Point 1 is moved 0.001 degrees east.
+                Row.Cells(Frm.AltEas.Index).Value = "-122.99900000"
+                UpdOn = Frm.PntUpd.Enabled
+                Frm.PntUpd.PerformClick()
+            End Sub)
+        Assert.Equal("45.00000000 -123.00000000", LatTxt)
+        Assert.True(UpdOn)
+        Dim SvyPnt As SurveyPoint = Points.GetPoint("1")
+        Assert.Equal(500078.8, SvyPnt.Easting, 1)
+        Assert.Equal(4982950.4, SvyPnt.Northing, 1)
+        Assert.Equal(100.0, SvyPnt.Elevation, 3)
+        Assert.Equal(4983950.4, Points.GetPoint("2").Northing, 3)
+    End Sub
+
+    <Fact>
+    Public Sub PrjGnsQueFindsFeaturesOfTheNamesFileAndMarksThem()
+        NewDrawingIn("UTM84-10N")
+        RegSet("PrjGnsQue", "FilNam", "", "DwgChk", False)
+        Dim GnsFil As String = TempFile(".txt",
+            "FEATURE_ID|FEATURE_NAME|FEATURE_CLASS|STATE_ALPHA|STATE_NUMERIC|COUNTY_NAME|PRIM_LAT_DEC|PRIM_LONG_DEC|ELEV_IN_M|ELEV_IN_FT" & vbLf &
+            "1|Mill Creek|Stream|OR|41|Marion|45.0|-123.0|50|164" & vbLf &
+            "2|Mill Hill|Summit|OR|41|Marion|45.01|-123.01|300|984" & vbLf &
+            "3|Oak Creek|Stream|WA|53|Clark|45.7|-122.6|20|66" & vbLf)
+        Dim ResTxt As String = ""
+        HostTest.WhileShown(Of PrjGnisQuery)(
+            Sub() IcApp.ShowModalDialog(New PrjGnisQuery()),
+            Sub(Frm)
+                HostTest.WhileShown(Of Windows.Forms.Form)(Sub() Frm.FilSel.PerformClick(), Sub(Dlg) ChooseFiles(Dlg, GnsFil))
+                Frm.FeaNam.Text = "creek"
+                Frm.FeaSta.SelectedItem = "OR"
+                Frm.QryRun.PerformClick()
+                ResTxt = Frm.ResCnt.Text & " " & CStr(Frm.ResGrd.Rows(0).Cells(Frm.NamCol.Index).Value)
+                Frm.ResDrw.PerformClick()
+            End Sub)
+        Assert.Equal("(1) Features Mill Creek", ResTxt)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Mrk = Entities(Of BlockReference)(Trn).Single()
+            Assert.Equal(500000.0, Mrk.Position.X, 2)
+            Assert.Equal(4982950.4, Mrk.Position.Y, 1)
+            Assert.Equal("Mill Creek", SupExtBlockRef.GetAttributes(Mrk)("TEXT"))
+            Assert.Equal("Stream, Marion, OR", SupExtBlockRef.GetAttributes(Mrk)("NOTES"))
+            Trn.Commit()
+        End Using
+    End Sub
 End Class

@@ -95,4 +95,61 @@ Public Class PrjFormTests
             Trn.Commit()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub PrjAltSysSetsTheAlternateSystemPickedFromTheSystemList()
+        NewDrawingIn("UTM84-10N")
+        RegSet("PrjAltCrd", "AltSys", "LL84", "AltDec", 2)
+        Dim PikTxt As String = "", AliTxt As String = ""
+        HostTest.WhileShown(Of PrjAltSysSet)(
+            Sub() IcApp.ShowModalDialog(New PrjAltSysSet()),
+            Sub(Frm)
+                HostTest.WhileShown(Of ComSysSelect)(
+                    Sub() Frm.SrcSel.PerformClick(),
+                    Sub(Sel)
+                        Sel.CatLst.SelectedItem = "UTM, WGS84 Datum"
+                        Dim Row = Sel.WrkGrd.Rows.Cast(Of Windows.Forms.DataGridViewRow)().First(Function(R) CStr(R.Cells(0).Value) = "UTM84-11N")
+                        Sel.WrkGrd.CurrentCell = Row.Cells(0)
+                        PikTxt = Sel.SysNum.Text & " " & Sel.EasMin.Text
+                        Sel.Accept.PerformClick()
+                    End Sub)
+                AliTxt = Frm.SysNam.Text & " " & Frm.SysAli.Text & " " & Frm.SysUni.Text
+                Frm.DecFld.Value = 3
+                Frm.Accept.PerformClick()
+            End Sub)
+        ' The picker shows the zone's number and its western easting bound.
+        AssertHas("^32611 \d{3},\d{3}$", PikTxt)
+        Assert.Equal("UTM84-11N 32611 METER", AliTxt)
+        Assert.Equal("UTM84-11N", CStr(DotNetSupp.GenRegistry.RegGetValue("MapWorks", "PrjAltCrd", "AltSys", "")))
+        Assert.Equal("UTM84-11N", AppSupport.AppAltSys)
+        Assert.Equal(3, AppSupport.AppAltDec)
+    End Sub
+
+    <Fact>
+    Public Sub PrjBlkPlcInsertsABlockAtEachLatitudeLongitudeOfTheFile()
+        NewDrawingIn("UTM84-10N")
+        Dim CsvFil As String = TempFile(".csv", "NAME,LONGITUDE,LATITUDE,ELEVATION" & vbLf & "Gauge,-123,45,100" & vbLf)
+        Dim Msgs = HostTest.WhileShown(Of PrjBlkPlace)(
+            Sub() IcApp.ShowModalDialog(New PrjBlkPlace()),
+            Sub(Frm)
+                HostTest.WhileShown(Of Windows.Forms.Form)(Sub() Frm.FilSel.PerformClick(), Sub(Dlg) ChooseFiles(Dlg, CsvFil))
+                ' A block is built from the file's columns; the columns named for positions are taken.
+                Frm.BlkBld.PerformClick()
+                Frm.BlkScl.Text = "2"
+                Frm.BlkRot.Text = "0"
+                Frm.Accept.PerformClick()
+            End Sub)
+        ' The drawing has no block when the form opens.
+        Assert.Equal(1, Msgs.Count)
+        Assert.Contains("No Blocks Found!", Msgs(0))
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Ins = Entities(Of BlockReference)(Trn).Single()
+            Assert.Equal(500000.0, Ins.Position.X, 2)
+            Assert.Equal(4982950.4, Ins.Position.Y, 1)
+            Assert.Equal(100.0, Ins.Position.Z, 3)
+            Assert.Equal(2.0, Ins.ScaleFactors.X, 6)
+            Assert.Equal("Gauge", SupExtBlockRef.GetAttributes(Ins)("NAME"))
+            Trn.Commit()
+        End Using
+    End Sub
 End Class

@@ -152,4 +152,31 @@ Public Class PrjFormTests
             Trn.Commit()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub PrjCnvLlcConvertsLatitudeLongitudeLinesIntoDrawingPoints()
+        NewDrawingIn("UTM84-10N")
+        PointSymbols()
+        RegSet("PrjGenCfg", "LstSrc", "", "LstTar", "")
+        Dim GrdTxt As String = ""
+        HostTest.WhileShown(Of PrjCnvLatLon)(
+            Sub() IcApp.ShowModalDialog(New PrjCnvLatLon()),
+            Sub(Frm)
+                Frm.SrcTxt.Text = "4326" : Frm.TarTxt.Text = "UTM84-10N"
+                Frm.ValidateChildren()
+                Frm.UseDPD.Checked = True
+                Frm.RawTxt.Text = "1,45,-123,100,GAUGE" & vbCrLf & "2,45.00898,-123,50,TREE" & vbCrLf
+                Frm.PrcDat.PerformClick()
+                GrdTxt = Frm.SrcTxt.Text & " " & CDbl(Frm.ResGrd(1, 1).Value).ToString("0.0") & " " & CDbl(Frm.ResGrd(2, 1).Value).ToString("0.0")
+                Frm.OutDwg.Checked = True
+                Frm.Accept.PerformClick()
+            End Sub)
+        ' Typed as an EPSG number, the source becomes its code; 0.00898 degrees north is about 1 km.
+        Assert.Equal("LL84 4983948.0 500000.0", GrdTxt)
+        Dim SvyPnt As SurveyPoint = Points.GetPoint("1")
+        Assert.Equal(4982950.4, SvyPnt.Northing, 1)
+        Assert.Equal(500000.0, SvyPnt.Easting, 2)
+        Assert.Equal(100.0, SvyPnt.Elevation, 3)
+        Assert.Equal("TREE", Points.GetPoint("2").RawDescription)
+    End Sub
 End Class

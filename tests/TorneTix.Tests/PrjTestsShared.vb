@@ -58,11 +58,22 @@ Friend Module PrjTest
         Btn.PerformClick()
     End Sub
 
-    ''' <summary>
-    ''' Posts survey points "P,N,E,Z" through Points.Add, with the point symbol drawing it loads
-    ''' (a node and the POINT, ELEVATION, DESCRIPTION attributes) written to a temp folder first.
-    ''' </summary>
+    ''' <summary>Posts survey points "P,N,E,Z" through Points.Add.</summary>
     Friend Sub AddSurveyPoints(ParamArray Rows As String())
+        PointSymbols()
+        Dim PntLst As List(Of SurveyPoint) = Rows.Select(Function(Row) Row.Split(","c)).Select(
+            Function(Fld) New SurveyPoint With {.Point = Fld(0), .Northing = CDbl(Fld(1)), .Easting = CDbl(Fld(2)), .Elevation = CDbl(Fld(3)), .RawDescription = ""}).ToList()
+        Using Trn As Transaction = Db().TransactionManager.StartTransaction()
+            Points.Add(PntLst, False)
+            Trn.Commit()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Makes the point folder a temp folder holding the point symbol drawing the point jobs load (a
+    ''' node and the POINT, ELEVATION, DESCRIPTION attributes).
+    ''' </summary>
+    Friend Sub PointSymbols()
         Dim SymFol As String = IO.Path.Combine(IO.Path.GetTempPath(), "PrjTestsPntSym")
         Dim SymFil As String = IO.Path.Combine(SymFol, "SurveyPoint.dwg")
         If Not IO.File.Exists(SymFil) Then
@@ -80,12 +91,6 @@ Friend Module PrjTest
             End Using
         End If
         MapDefault.GenPntFol = SymFol
-        Dim PntLst As List(Of SurveyPoint) = Rows.Select(Function(Row) Row.Split(","c)).Select(
-            Function(Fld) New SurveyPoint With {.Point = Fld(0), .Northing = CDbl(Fld(1)), .Easting = CDbl(Fld(2)), .Elevation = CDbl(Fld(3)), .RawDescription = ""}).ToList()
-        Using Trn As Transaction = Db().TransactionManager.StartTransaction()
-            Points.Add(PntLst, False)
-            Trn.Commit()
-        End Using
     End Sub
 
     ''' <summary>

@@ -179,4 +179,27 @@ Public Class PrjFormTests
         Assert.Equal(100.0, SvyPnt.Elevation, 3)
         Assert.Equal("TREE", Points.GetPoint("2").RawDescription)
     End Sub
+
+    <Fact>
+    Public Sub PrjCrdEntConvertsEachEnteredCoordinateIntoARow()
+        HostTest.NewDrawing()
+        RegSet("PrjGenCfg", "LstSrc", "LL84", "LstTar", "UTM84-10N")
+        RegSet("PrjCrdEnt", "LstEnt", "3")
+        Dim RowTxt As New List(Of String)
+        HostTest.WhileShown(Of PrjCoordEntry)(
+            Sub() IcApp.ShowModalDialog(New PrjCoordEntry()),
+            Sub(Frm)
+                ' Latitude and longitude in decimal degrees, then in degrees, minutes and seconds.
+                Frm.EntOne.Text = "45" : Frm.EntTwo.Text = "-123"
+                Frm.PrcEnt.PerformClick()
+                Frm.Entry6.PerformClick()
+                Frm.EntOne.Text = "-123°00'00""" : Frm.EntTwo.Text = "45°00'29.16"""
+                Frm.PrcEnt.PerformClick()
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.ResGrd.Rows
+                    RowTxt.Add(String.Join(" ", Row.Cells.Cast(Of Windows.Forms.DataGridViewCell)().Select(Function(C) CStr(C.Value))))
+                Next
+            End Sub)
+        AssertHas("^LL84 45\.0000 -123\.0000 UTM84-10N 4982950\.4\d+ 500000\.0000$", RowTxt(0))
+        AssertHas("^LL84 45\.0081 -123\.0000 UTM84-10N 498385\d\.\d+ 500000\.0000$", RowTxt(1))
+    End Sub
 End Class

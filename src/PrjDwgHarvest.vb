@@ -161,7 +161,8 @@ Public Class PrjDwgHarvest
                             ' VB keeps a local declared inside a loop across passes, so the record
                             ' is rebuilt here. Without it, a thumbnail, coordinate system or
                             ' properties from the previous drawing would carry into this one.
-                            RecDat = New DataRecord
+                            ' A drawing with no system keeps an empty code (the drawing output compares it).
+                            RecDat = New DataRecord With {.CrdSys = ""}
 
                             '   Open drawing in point file.
                             DbtPnt = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database

@@ -202,4 +202,61 @@ Public Class PrjFormTests
         AssertHas("^LL84 45\.0000 -123\.0000 UTM84-10N 4982950\.4\d+ 500000\.0000$", RowTxt(0))
         AssertHas("^LL84 45\.0081 -123\.0000 UTM84-10N 498385\d\.\d+ 500000\.0000$", RowTxt(1))
     End Sub
+
+    ''' <summary>Saves a drawing holding a line, assigned the system when one is given; returns its file name.</summary>
+    Private Shared Function SavedDrawing(FilNam As String, SysCod As String, PntBeg As Point3d, PntEnd As Point3d) As String
+        HostTest.NewDrawing()
+        If SysCod.Length > 0 Then Project.DwgCodeSet(SysCod)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            CadHost.HostCommands.AddToModelSpace(New Line(PntBeg, PntEnd))
+            Trn.Commit()
+        End Using
+        ' Saved after a zoom to extents, so the file's header holds its extents.
+        Db().UpdateExt(True)
+        Db().SaveAs(FilNam, DwgVersion.Current)
+        Return FilNam
+    End Function
+
+    <Fact>
+    Public Sub PrjDwgHarListsTheDrawingsOfAFolderWithTheirSystemsAndDrawsTheirExtents()
+        Dim DirNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "PrjDwgHar" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(DirNam, "Sub"))
+        SavedDrawing(IO.Path.Combine(DirNam, "A.dwg"), "UTM84-11N", New Point3d(26000, 4982000, 0), New Point3d(28000, 4984000, 0))
+        SavedDrawing(IO.Path.Combine(DirNam, "Sub", "B.dwg"), "", New Point3d(100, 100, 0), New Point3d(110, 105, 0))
+        NewDrawingIn("UTM84-10N")
+        Dim CsvFil As String = IO.Path.Combine(DirNam, "Harvest.csv")
+        RegSet("PrjDwgHar", "OptFol", True, "OptFil", False, "TarCsv", True, "TarDwg", False, "TarKml", False, "TarRep", False, "TarRun", False)
+        HostTest.WhileShown(Of PrjDwgHarvest)(
+            Sub() IcApp.ShowModalDialog(New PrjDwgHarvest()),
+            Sub(Frm)
+                Frm.FolNam.Text = DirNam
+                Frm.TarFil.Text = CsvFil
+                Frm.Accept.PerformClick()
+            End Sub)
+        Dim CsvTxt As String() = IO.File.ReadAllLines(CsvFil)
+        Assert.Equal("Name,CrdSys,MinNor,MinEas,MinElv,MaxNor,MaxEas,MaxElv,Properties", CsvTxt(0))
+        AssertHas("A\.dwg"",""UTM84-11N"",4982000,26000,0,4984000,28000,0,", CsvTxt.Single(Function(L) L.Contains("A.dwg")))
+        AssertHas("B\.dwg"","""",100,100,0,105,110,0,", CsvTxt.Single(Function(L) L.Contains("B.dwg")))
+
+        ' Into the drawing: each drawing's extents, in the drawing's system.
+        RegSet("PrjDwgHar", "TarCsv", False, "TarDwg", True)
+        HostTest.WhileShown(Of PrjDwgHarvest)(
+            Sub() IcApp.ShowModalDialog(New PrjDwgHarvest()),
+            Sub(Frm)
+                Frm.FolNam.Text = DirNam
+                Frm.Accept.PerformClick()
+            End Sub)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim PlnLst = Entities(Of Polyline)(Trn)
+            ' B, with no system, is drawn where it is; A's easting 26 km in zone 11 is near zone 10's central meridian.
+            Dim ExtLst = PlnLst.Select(Function(P) P.GeometricExtents).OrderBy(Function(E) E.MinPoint.X).ToList()
+            Assert.Equal(2, ExtLst.Count)
+            Assert.Equal(100.0, ExtLst(0).MinPoint.X, 6)
+            Assert.Equal(105.0, ExtLst(0).MaxPoint.Y, 6)
+            Assert.Equal(500262.6, ExtLst(1).MinPoint.X, 1)
+            Assert.Equal(4966615.5, ExtLst(1).MaxPoint.Y, 1)
+            Assert.Equal(2, Entities(Of MText)(Trn).Count)
+            Trn.Commit()
+        End Using
+    End Sub
 End Class

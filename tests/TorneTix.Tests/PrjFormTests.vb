@@ -259,4 +259,29 @@ Public Class PrjFormTests
             Trn.Commit()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub PrjFndSysFindsTheSystemsEnclosingACoordinateAndAssignsTheOnePicked()
+        HostTest.NewDrawing()
+        Dim FndTxt As New List(Of String)
+        HostTest.WhileShown(Of PrjFindSystem)(
+            Sub() IcApp.ShowModalDialog(New PrjFindSystem()),
+            Sub(Frm)
+                ' A UTM coordinate lies in every zone's area, the filter keeps the NAD83 ones.
+                Frm.HorTxt.Text = "500000" : Frm.VerTxt.Text = "4982950"
+                Frm.FltTxt.Text = "UTM83*"
+                Frm.PrcDat.PerformClick()
+                FndTxt.Add(Frm.StaLab.Text)
+                ' A California state plane coordinate in US survey feet, near Sacramento.
+                Frm.HorTxt.Text = "6710000" : Frm.VerTxt.Text = "1990000"
+                Frm.FltTxt.Text = ""
+                Frm.PrcDat.PerformClick()
+                FndTxt.Add(Frm.StaLab.Text & " " & CStr(Frm.ResGrd(0, 0).Value) & " " & CStr(Frm.ResGrd(1, 0).Value))
+                Frm.ResGrd.Rows(0).Selected = True
+                Frm.ResGrd.CurrentCell = Frm.ResGrd(0, 0)
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Equal({"Total of (10) Systems Found", "Total of (1) Systems Found CA83-IIIF 2227"}, FndTxt)
+        Assert.Equal("CA83-IIIF", Project.DwgCodeGet())
+    End Sub
 End Class

@@ -1,0 +1,287 @@
+Imports Teigha.DatabaseServices
+Imports Teigha.Geometry
+Imports Xunit
+Imports IcApp = IntelliCAD.ApplicationServices.Application
+
+''' <summary>Prj jobs that open a form, driven as the user drives them.</summary>
+Public Class PrjFormTests
+
+    <Fact>
+    Public Sub PrjAltGrdDrawsTheLatitudeAndLongitudeLinesCrossingTheWindow()
+        NewDrawingIn("UTM84-10N")
+        RegSet("PrjAltGrd", "CrdLft", True, "CrdBot", True, "CrdTop", False, "CrdRgt", False, "DrwTic", False, "LayNam", "ALT-GRID", "LayLok", False)
+        Dim Msgs = HostTest.WhileShown(Of PrjAltGrid)(
+            Sub() IcApp.ShowModalDialog(New PrjAltGrid()),
+            Sub(Frm)
+                Frm.SysNam.Text = "LL84"
+                Frm.LowEas.Text = "499000" : Frm.LowNor.Text = "4982000"
+                Frm.HghEas.Text = "501000" : Frm.HghNor.Text = "4984000"
+                Frm.HorInt.Text = "0.01" : Frm.VerInt.Text = "0.01"
+                Frm.DecFld.Value = 2
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            ' The window spans longitudes -123.013 to -122.987 and latitudes 44.992 to 45.010:
+            ' meridians -123.01, -123.00, -122.99 and the parallel 45.00.
+            Dim PlnLst = Entities(Of Polyline)(Trn)
+            Assert.Equal(4, PlnLst.Count)
+            Dim Mer = PlnLst.Single(Function(P) Math.Abs(P.StartPoint.X - 500000) < 0.01 AndAlso Math.Abs(P.EndPoint.X - 500000) < 0.01)
+            Assert.Equal(4982000.0, Math.Min(Mer.StartPoint.Y, Mer.EndPoint.Y), 2)
+            Assert.Equal(4984000.0, Math.Max(Mer.StartPoint.Y, Mer.EndPoint.Y), 2)
+            Dim TxtLst = Entities(Of MText)(Trn).Select(Function(M) M.Contents).ToList()
+            Assert.Equal(4, TxtLst.Count)
+            Assert.Contains("123°00'00.00"" W", TxtLst)
+            Assert.Contains("45°00'00.00"" N", TxtLst)
+            Trn.Commit()
+        End Using
+    End Sub
+
+
+    <Fact>
+    Public Sub PrjAltLstListsPointsInTheAlternateSystemAndMovesAnEditedOne()
+        NewDrawingIn("UTM84-10N")
+        AddSurveyPoints("1,4982950.4,500000,100", "2,4983950.4,500000,100")
+        RegSet("PrjAltLst", "AltSys", "LL84")
+        Dim LatTxt As String = "", UpdOn As Boolean = False
+        HostTest.WhileShown(Of PrjAltList)(
+            Sub() IcApp.ShowModalDialog(New PrjAltList()),
+            Sub(Frm)
+                HostTest.Answer("All")
+                Frm.PntSel.PerformClick()
+                Dim Row As Windows.Forms.DataGridViewRow = Frm.PntGrd.Rows.Cast(Of Windows.Forms.DataGridViewRow)().First(Function(R) CStr(R.Cells(0).Value) = "1")
+                LatTxt = CStr(Row.Cells(Frm.AltNor.Index).Value) & " " & CStr(Row.Cells(Frm.AltEas.Index).Value)
+                ' Point 1 is moved 0.001 degrees east.
+                Row.Cells(Frm.AltEas.Index).Value = "-122.99900000"
+                UpdOn = Frm.PntUpd.Enabled
+                Frm.PntUpd.PerformClick()
+            End Sub)
+        Assert.Equal("45.00000000 -123.00000000", LatTxt)
+        Assert.True(UpdOn)
+        Dim SvyPnt As SurveyPoint = Points.GetPoint("1")
+        Assert.Equal(500078.8, SvyPnt.Easting, 1)
+        Assert.Equal(4982950.4, SvyPnt.Northing, 1)
+        Assert.Equal(100.0, SvyPnt.Elevation, 3)
+        Assert.Equal(4983950.4, Points.GetPoint("2").Northing, 3)
+    End Sub
+
+    <Fact>
+    Public Sub PrjGnsQueFindsFeaturesOfTheNamesFileAndMarksThem()
+        NewDrawingIn("UTM84-10N")
+        RegSet("PrjGnsQue", "FilNam", "", "DwgChk", False)
+        Dim GnsFil As String = TempFile(".txt",
+            "FEATURE_ID|FEATURE_NAME|FEATURE_CLASS|STATE_ALPHA|STATE_NUMERIC|COUNTY_NAME|PRIM_LAT_DEC|PRIM_LONG_DEC|ELEV_IN_M|ELEV_IN_FT" & vbLf &
+            "1|Mill Creek|Stream|OR|41|Marion|45.0|-123.0|50|164" & vbLf &
+            "2|Mill Hill|Summit|OR|41|Marion|45.01|-123.01|300|984" & vbLf &
+            "3|Oak Creek|Stream|WA|53|Clark|45.7|-122.6|20|66" & vbLf)
+        Dim ResTxt As String = ""
+        HostTest.WhileShown(Of PrjGnisQuery)(
+            Sub() IcApp.ShowModalDialog(New PrjGnisQuery()),
+            Sub(Frm)
+                HostTest.WhileShown(Of Windows.Forms.Form)(Sub() Frm.FilSel.PerformClick(), Sub(Dlg) ChooseFiles(Dlg, GnsFil))
+                Frm.FeaNam.Text = "creek"
+                Frm.FeaSta.SelectedItem = "OR"
+                Frm.QryRun.PerformClick()
+                ResTxt = Frm.ResCnt.Text & " " & CStr(Frm.ResGrd.Rows(0).Cells(Frm.NamCol.Index).Value)
+                Frm.ResDrw.PerformClick()
+            End Sub)
+        Assert.Equal("(1) Features Mill Creek", ResTxt)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Mrk = Entities(Of BlockReference)(Trn).Single()
+            Assert.Equal(500000.0, Mrk.Position.X, 2)
+            Assert.Equal(4982950.4, Mrk.Position.Y, 1)
+            Assert.Equal("Mill Creek", SupExtBlockRef.GetAttributes(Mrk)("TEXT"))
+            Assert.Equal("Stream, Marion, OR", SupExtBlockRef.GetAttributes(Mrk)("NOTES"))
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrjAltSysSetsTheAlternateSystemPickedFromTheSystemList()
+        NewDrawingIn("UTM84-10N")
+        RegSet("PrjAltCrd", "AltSys", "LL84", "AltDec", 2)
+        Dim PikTxt As String = "", AliTxt As String = ""
+        HostTest.WhileShown(Of PrjAltSysSet)(
+            Sub() IcApp.ShowModalDialog(New PrjAltSysSet()),
+            Sub(Frm)
+                HostTest.WhileShown(Of ComSysSelect)(
+                    Sub() Frm.SrcSel.PerformClick(),
+                    Sub(Sel)
+                        Sel.CatLst.SelectedItem = "UTM, WGS84 Datum"
+                        Dim Row = Sel.WrkGrd.Rows.Cast(Of Windows.Forms.DataGridViewRow)().First(Function(R) CStr(R.Cells(0).Value) = "UTM84-11N")
+                        Sel.WrkGrd.CurrentCell = Row.Cells(0)
+                        PikTxt = Sel.SysNum.Text & " " & Sel.EasMin.Text
+                        Sel.Accept.PerformClick()
+                    End Sub)
+                AliTxt = Frm.SysNam.Text & " " & Frm.SysAli.Text & " " & Frm.SysUni.Text
+                Frm.DecFld.Value = 3
+                Frm.Accept.PerformClick()
+            End Sub)
+        ' The picker shows the zone's number and its western easting bound.
+        AssertHas("^32611 \d{3},\d{3}$", PikTxt)
+        Assert.Equal("UTM84-11N 32611 METER", AliTxt)
+        Assert.Equal("UTM84-11N", CStr(DotNetSupp.GenRegistry.RegGetValue("MapWorks", "PrjAltCrd", "AltSys", "")))
+        Assert.Equal("UTM84-11N", AppSupport.AppAltSys)
+        Assert.Equal(3, AppSupport.AppAltDec)
+    End Sub
+
+    <Fact>
+    Public Sub PrjBlkPlcInsertsABlockAtEachLatitudeLongitudeOfTheFile()
+        NewDrawingIn("UTM84-10N")
+        Dim CsvFil As String = TempFile(".csv", "NAME,LONGITUDE,LATITUDE,ELEVATION" & vbLf & "Gauge,-123,45,100" & vbLf)
+        Dim Msgs = HostTest.WhileShown(Of PrjBlkPlace)(
+            Sub() IcApp.ShowModalDialog(New PrjBlkPlace()),
+            Sub(Frm)
+                HostTest.WhileShown(Of Windows.Forms.Form)(Sub() Frm.FilSel.PerformClick(), Sub(Dlg) ChooseFiles(Dlg, CsvFil))
+                ' A block is built from the file's columns; the columns named for positions are taken.
+                Frm.BlkBld.PerformClick()
+                Frm.BlkScl.Text = "2"
+                Frm.BlkRot.Text = "0"
+                Frm.Accept.PerformClick()
+            End Sub)
+        ' The drawing has no block when the form opens.
+        Assert.Equal(1, Msgs.Count)
+        Assert.Contains("No Blocks Found!", Msgs(0))
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Ins = Entities(Of BlockReference)(Trn).Single()
+            Assert.Equal(500000.0, Ins.Position.X, 2)
+            Assert.Equal(4982950.4, Ins.Position.Y, 1)
+            Assert.Equal(100.0, Ins.Position.Z, 3)
+            Assert.Equal(2.0, Ins.ScaleFactors.X, 6)
+            Assert.Equal("Gauge", SupExtBlockRef.GetAttributes(Ins)("NAME"))
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrjCnvLlcConvertsLatitudeLongitudeLinesIntoDrawingPoints()
+        NewDrawingIn("UTM84-10N")
+        PointSymbols()
+        RegSet("PrjGenCfg", "LstSrc", "", "LstTar", "")
+        Dim GrdTxt As String = ""
+        HostTest.WhileShown(Of PrjCnvLatLon)(
+            Sub() IcApp.ShowModalDialog(New PrjCnvLatLon()),
+            Sub(Frm)
+                Frm.SrcTxt.Text = "4326" : Frm.TarTxt.Text = "UTM84-10N"
+                Frm.ValidateChildren()
+                Frm.UseDPD.Checked = True
+                Frm.RawTxt.Text = "1,45,-123,100,GAUGE" & vbCrLf & "2,45.00898,-123,50,TREE" & vbCrLf
+                Frm.PrcDat.PerformClick()
+                GrdTxt = Frm.SrcTxt.Text & " " & CDbl(Frm.ResGrd(1, 1).Value).ToString("0.0") & " " & CDbl(Frm.ResGrd(2, 1).Value).ToString("0.0")
+                Frm.OutDwg.Checked = True
+                Frm.Accept.PerformClick()
+            End Sub)
+        ' Typed as an EPSG number, the source becomes its code; 0.00898 degrees north is about 1 km.
+        Assert.Equal("LL84 4983948.0 500000.0", GrdTxt)
+        Dim SvyPnt As SurveyPoint = Points.GetPoint("1")
+        Assert.Equal(4982950.4, SvyPnt.Northing, 1)
+        Assert.Equal(500000.0, SvyPnt.Easting, 2)
+        Assert.Equal(100.0, SvyPnt.Elevation, 3)
+        Assert.Equal("TREE", Points.GetPoint("2").RawDescription)
+    End Sub
+
+    <Fact>
+    Public Sub PrjCrdEntConvertsEachEnteredCoordinateIntoARow()
+        HostTest.NewDrawing()
+        RegSet("PrjGenCfg", "LstSrc", "LL84", "LstTar", "UTM84-10N")
+        RegSet("PrjCrdEnt", "LstEnt", "3")
+        Dim RowTxt As New List(Of String)
+        HostTest.WhileShown(Of PrjCoordEntry)(
+            Sub() IcApp.ShowModalDialog(New PrjCoordEntry()),
+            Sub(Frm)
+                ' Latitude and longitude in decimal degrees, then in degrees, minutes and seconds.
+                Frm.EntOne.Text = "45" : Frm.EntTwo.Text = "-123"
+                Frm.PrcEnt.PerformClick()
+                Frm.Entry6.PerformClick()
+                Frm.EntOne.Text = "-123°00'00""" : Frm.EntTwo.Text = "45°00'29.16"""
+                Frm.PrcEnt.PerformClick()
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.ResGrd.Rows
+                    RowTxt.Add(String.Join(" ", Row.Cells.Cast(Of Windows.Forms.DataGridViewCell)().Select(Function(C) CStr(C.Value))))
+                Next
+            End Sub)
+        AssertHas("^LL84 45\.0000 -123\.0000 UTM84-10N 4982950\.4\d+ 500000\.0000$", RowTxt(0))
+        AssertHas("^LL84 45\.0081 -123\.0000 UTM84-10N 498385\d\.\d+ 500000\.0000$", RowTxt(1))
+    End Sub
+
+    ''' <summary>Saves a drawing holding a line, assigned the system when one is given; returns its file name.</summary>
+    Private Shared Function SavedDrawing(FilNam As String, SysCod As String, PntBeg As Point3d, PntEnd As Point3d) As String
+        HostTest.NewDrawing()
+        If SysCod.Length > 0 Then Project.DwgCodeSet(SysCod)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            CadHost.HostCommands.AddToModelSpace(New Line(PntBeg, PntEnd))
+            Trn.Commit()
+        End Using
+        ' Saved after a zoom to extents, so the file's header holds its extents.
+        Db().UpdateExt(True)
+        Db().SaveAs(FilNam, DwgVersion.Current)
+        Return FilNam
+    End Function
+
+    <Fact>
+    Public Sub PrjDwgHarListsTheDrawingsOfAFolderWithTheirSystemsAndDrawsTheirExtents()
+        Dim DirNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "PrjDwgHar" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(DirNam, "Sub"))
+        SavedDrawing(IO.Path.Combine(DirNam, "A.dwg"), "UTM84-11N", New Point3d(26000, 4982000, 0), New Point3d(28000, 4984000, 0))
+        SavedDrawing(IO.Path.Combine(DirNam, "Sub", "B.dwg"), "", New Point3d(100, 100, 0), New Point3d(110, 105, 0))
+        NewDrawingIn("UTM84-10N")
+        Dim CsvFil As String = IO.Path.Combine(DirNam, "Harvest.csv")
+        RegSet("PrjDwgHar", "OptFol", True, "OptFil", False, "TarCsv", True, "TarDwg", False, "TarKml", False, "TarRep", False, "TarRun", False)
+        HostTest.WhileShown(Of PrjDwgHarvest)(
+            Sub() IcApp.ShowModalDialog(New PrjDwgHarvest()),
+            Sub(Frm)
+                Frm.FolNam.Text = DirNam
+                Frm.TarFil.Text = CsvFil
+                Frm.Accept.PerformClick()
+            End Sub)
+        Dim CsvTxt As String() = IO.File.ReadAllLines(CsvFil)
+        Assert.Equal("Name,CrdSys,MinNor,MinEas,MinElv,MaxNor,MaxEas,MaxElv,Properties", CsvTxt(0))
+        AssertHas("A\.dwg"",""UTM84-11N"",4982000,26000,0,4984000,28000,0,", CsvTxt.Single(Function(L) L.Contains("A.dwg")))
+        AssertHas("B\.dwg"","""",100,100,0,105,110,0,", CsvTxt.Single(Function(L) L.Contains("B.dwg")))
+
+        ' Into the drawing: each drawing's extents, in the drawing's system.
+        RegSet("PrjDwgHar", "TarCsv", False, "TarDwg", True)
+        HostTest.WhileShown(Of PrjDwgHarvest)(
+            Sub() IcApp.ShowModalDialog(New PrjDwgHarvest()),
+            Sub(Frm)
+                Frm.FolNam.Text = DirNam
+                Frm.Accept.PerformClick()
+            End Sub)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim PlnLst = Entities(Of Polyline)(Trn)
+            ' B, with no system, is drawn where it is; A's easting 26 km in zone 11 is near zone 10's central meridian.
+            Dim ExtLst = PlnLst.Select(Function(P) P.GeometricExtents).OrderBy(Function(E) E.MinPoint.X).ToList()
+            Assert.Equal(2, ExtLst.Count)
+            Assert.Equal(100.0, ExtLst(0).MinPoint.X, 6)
+            Assert.Equal(105.0, ExtLst(0).MaxPoint.Y, 6)
+            Assert.Equal(500262.6, ExtLst(1).MinPoint.X, 1)
+            Assert.Equal(4966615.5, ExtLst(1).MaxPoint.Y, 1)
+            Assert.Equal(2, Entities(Of MText)(Trn).Count)
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrjFndSysFindsTheSystemsEnclosingACoordinateAndAssignsTheOnePicked()
+        HostTest.NewDrawing()
+        Dim FndTxt As New List(Of String)
+        HostTest.WhileShown(Of PrjFindSystem)(
+            Sub() IcApp.ShowModalDialog(New PrjFindSystem()),
+            Sub(Frm)
+                ' A UTM coordinate lies in every zone's area, the filter keeps the NAD83 ones.
+                Frm.HorTxt.Text = "500000" : Frm.VerTxt.Text = "4982950"
+                Frm.FltTxt.Text = "UTM83*"
+                Frm.PrcDat.PerformClick()
+                FndTxt.Add(Frm.StaLab.Text)
+                ' A California state plane coordinate in US survey feet, near Sacramento.
+                Frm.HorTxt.Text = "6710000" : Frm.VerTxt.Text = "1990000"
+                Frm.FltTxt.Text = ""
+                Frm.PrcDat.PerformClick()
+                FndTxt.Add(Frm.StaLab.Text & " " & CStr(Frm.ResGrd(0, 0).Value) & " " & CStr(Frm.ResGrd(1, 0).Value))
+                Frm.ResGrd.Rows(0).Selected = True
+                Frm.ResGrd.CurrentCell = Frm.ResGrd(0, 0)
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Equal({"Total of (10) Systems Found", "Total of (1) Systems Found CA83-IIIF 2227"}, FndTxt)
+        Assert.Equal("CA83-IIIF", Project.DwgCodeGet())
+    End Sub
+End Class

@@ -265,4 +265,28 @@ Public Class SurTests
         Assert.True(Bot.Points.All(Function(P) Math.Abs(P.Z + 5) < 0.000001))
     End Sub
 
+    <Fact>
+    Public Sub SurPndSplOutlinesTheHighestClosedContourAroundTheLowPoint()
+        HostTest.NewDrawing()
+        ' A bowl: the low point 100 at the centre, a ring at 102, the rim at 105 but 103 at its east side.
+        Dim Pts As New List(Of String)
+        For X As Integer = 0 To 40 Step 10
+            For Y As Integer = 0 To 40 Step 10
+                Dim Z As Double = If(X = 20 AndAlso Y = 20, 100, If(X >= 10 AndAlso X <= 30 AndAlso Y >= 10 AndAlso Y <= 30, 102, If(X = 40 AndAlso Y = 20, 103, 105)))
+                Pts.Add(X & "," & Y & "," & Z)
+            Next
+        Next
+        MakeTin("Pond", Pts.ToArray())
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "SurPndSpl", "ShoRep", False)
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "SurPndSpl", "ConInt", 0.5)
+        HostTest.Answer("15,15", "25,25", "")
+        Dim Out As String = HostTest.Echoed(Sub() SurCmdUtils.SpillPoint())
+        Assert.Contains("DS> Lowest Point (20.00,20.00,100.00) Shown", Out)
+        Dim Fin As Double = CDbl(System.Text.RegularExpressions.Regex.Match(Out, "Final Elevation: ([0-9.]+)").Groups(1).Value)
+        Assert.InRange(Fin, 102.98, 103.01)
+        Dim Outlines = Ents(Of Polyline)()
+        Assert.NotEmpty(Outlines)
+        Assert.True(Outlines.All(Function(P) P.Closed AndAlso P.ColorIndex = 1))
+    End Sub
+
 End Class

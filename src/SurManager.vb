@@ -46,7 +46,7 @@ Public Class SurManager
 
         SurfaceName = ""
         If SurGrd.CurrentCell IsNot Nothing Then
-            SurfaceName = CType(SurGrd.Item(0, SurGrd.CurrentCell.RowIndex).Value, String)
+            SurfaceName = System.Convert.ToString(SurGrd.Item(0, SurGrd.CurrentCell.RowIndex).Value)
         End If
 
     End Function
@@ -58,7 +58,7 @@ Public Class SurManager
 
         SurfaceType = ""
         If SurGrd.CurrentCell IsNot Nothing Then
-            SurfaceType = CType(SurGrd.Item(1, SurGrd.CurrentCell.RowIndex).Value, String)
+            SurfaceType = System.Convert.ToString(SurGrd.Item(1, SurGrd.CurrentCell.RowIndex).Value)
         End If
 
     End Function

@@ -289,4 +289,114 @@ Public Class SurTests
         Assert.True(Outlines.All(Function(P) P.Closed AndAlso P.ColorIndex = 1))
     End Sub
 
+    <Fact>
+    Public Sub SurConGenDrawsContoursOnMajorAndMinorLayers()
+        HostTest.NewDrawing()
+        MakeTin("ConSur", "0,0,10", "10,0,10", "10,10,20", "0,10,20", "5,5,15")
+        Dim Rng As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurContour)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurContour()),
+            Sub(Frm)
+                Rng = Frm.SurNam.Text & " " & Frm.LowElv.Text & "-" & Frm.HghElv.Text & " " & Frm.MajLay.Text
+                Frm.IntVal.Text = "2.5"
+                Frm.MajCnt.Value = 2
+                Frm.LowElv.Text = "12.5"
+                Frm.HghElv.Text = "17.5"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("ConSur 10.00-20.00 ConSur_CONTMAJ", Rng)
+        Dim Cons = Ents(Of Polyline)().OrderBy(Function(P) P.Elevation).ToList()
+        Assert.Equal({12.5, 15.0, 17.5}, Cons.Select(Function(P) P.Elevation).ToArray())
+        Assert.Equal({"ConSur_CONTMIN", "ConSur_CONTMAJ", "ConSur_CONTMIN"}, Cons.Select(Function(P) P.Layer).ToArray())
+        ' Each contour crosses the square from west to east.
+        Assert.Equal(10.0, Cons(1).Length, 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurSolMakMakesTheSolidUnderTheSurfaceDownToTheBase()
+        HostTest.NewDrawing()
+        MakeTin("SolSur", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        Dim BasTxt As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurMakeSolid)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMakeSolid()),
+            Sub(Frm)
+                BasTxt = Frm.BasElv.Text
+                Frm.BasElv.Text = "0"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("9.00", BasTxt)
+        Dim Sol As Solid3d = Assert.Single(Ents(Of Solid3d)())
+        Assert.Equal("SolSur_SOLID", Sol.Layer)
+        ' Top 10 by 14.14, bottom 10 by 10, south side 10 high, north side 20, east and west 15 on average.
+        Assert.Equal(100 * Math.Sqrt(2) + 100 + 100 + 200 + 150 + 150, Sol.Area, 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurManDiaListsExportsAndRemovesSurfaces()
+        HostTest.NewDrawing()
+        MakeTin("ManA", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        MakeTin("ManB", "0,0,1", "10,0,1", "10,10,2", "0,10,2", "5,5,3")
+        Dim FilNam As String = TempFile("ManB.ts")
+        Dim Rows As String = Nothing, Stats As Integer, Left As Integer
+        Dim Msgs = HostTest.WhileShown(Of SurManager)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurManager()),
+            Sub(Frm)
+                Rows = String.Join(";", Frm.SurGrd.Rows.Cast(Of System.Windows.Forms.DataGridViewRow)().Select(Function(R) R.Cells(0).Value & " " & R.Cells(1).Value & " " & R.Cells(2).Value))
+                Frm.SurGrd.CurrentCell = Frm.SurGrd.Item(0, 1)
+                Stats = Frm.PrpGrd.Rows.Count
+                HostFileDialog.FileDialogAnswered(Sub() Frm.SurExp.PerformClick(), FilNam)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.SurDel.PerformClick())
+                Left = Frm.SurGrd.Rows.Count
+            End Sub)
+        Assert.Equal("ManA TIN Drawing;ManB TIN Drawing", Rows)
+        Assert.True(Stats > 0)
+        Dim Tin As New TinFile()
+        Tin.Import(FilNam)
+        Assert.Equal(5, Tin.Points.Count)
+        Assert.Equal(4, Tin.Triangles.Count)
+        ' Remove asks first; the answer is Yes.
+        Assert.Equal(1, Left)
+        Assert.False(Surfaces.GetNameDict().ContainsKey("ManB"))
+    End Sub
+
+    <Fact>
+    Public Sub SurMulPrcMakesOneSurfaceForEachFile()
+        HostTest.NewDrawing()
+        Dim One As String = TempFile("MulOne.xyz"), Two As String = TempFile("MulTwo.xyz")
+        IO.File.WriteAllText(One, "0 0 1" & vbLf & "10 0 1" & vbLf & "10 10 1" & vbLf & "0 10 1" & vbLf)
+        IO.File.WriteAllText(Two, "0 0 2" & vbLf & "10 0 2" & vbLf & "10 10 2" & vbLf)
+        Dim Msgs = HostTest.WhileShown(Of SurMultiProc)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMultiProc()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilAdd.PerformClick(), """" & One & """ """ & Two & """")
+                Frm.PrcEac.Checked = True
+                Frm.WinChk.Checked = False
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(4, New TinSurface("TIN[MULONE]EMB").Points.Count)
+        Assert.Equal(3, New TinSurface("TIN[MULTWO]EMB").Points.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SurMulPrcKeepsOnlyThePointsInTheWindowForTheNamedSurface()
+        HostTest.NewDrawing()
+        Dim One As String = TempFile("MulWin.xyz")
+        IO.File.WriteAllText(One, "0 0 1" & vbLf & "10 0 1" & vbLf & "10 10 1" & vbLf & "0 10 1" & vbLf & "50 50 9" & vbLf)
+        Dim Msgs = HostTest.WhileShown(Of SurMultiProc)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMultiProc()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilAdd.PerformClick(), One)
+                Frm.PrcOne.Checked = True
+                Frm.SurNam.Text = "Windowed"
+                HostTest.Answer("-1,-1", "20,20")
+                Frm.WinPik.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(4, New TinSurface("TIN[Windowed]EMB").Points.Count)
+    End Sub
+
 End Class

@@ -58,7 +58,7 @@ Public Class SurVolumes
                 Select Case BasType
                 Case "TIN"
                     Call BasTin.LoadTin(BasSurf)
-                Case "GRD"
+                Case "GRID"
                     Dim GrdSur As New GridSurface
                     Call GrdSur.LoadGrid(BasSurf)
                     Call BasTin.ConvertGrid(GrdSur)
@@ -96,7 +96,7 @@ Public Class SurVolumes
                 Select Case CmpType
                     Case "TIN"
                         Call CmpTin.LoadTin(CmpSurf)
-                    Case "GRD"
+                    Case "GRID"
                         Dim GrdSur As New GridSurface
                         Call GrdSur.LoadGrid(CmpSurf)
                         Call CmpTin.ConvertGrid(GrdSur)

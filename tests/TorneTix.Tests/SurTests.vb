@@ -399,4 +399,66 @@ Public Class SurTests
         Assert.Equal(4, New TinSurface("TIN[Windowed]EMB").Points.Count)
     End Sub
 
+    <Fact>
+    Public Sub SurVolCalCutsASurfaceAgainstAPlane()
+        HostTest.NewDrawing()
+        ' A pyramid 10 high over a 10 by 10 square: 333.33 above the plane at its foot.
+        MakeTin("Pyramid", "0,0,10", "10,0,10", "10,10,10", "0,10,10", "5,5,20")
+        Dim Res As Dictionary(Of String, String) = VolumeRows(Sub(Frm)
+                                                                  Frm.BasCon.SelectedTab = Frm.BasPg3
+                                                                  Frm.BasLlx.Text = "0" : Frm.BasLly.Text = "0" : Frm.BasUrx.Text = "10" : Frm.BasUry.Text = "10" : Frm.BasElv.Text = "10"
+                                                                  Frm.CmpCon.SelectedTab = Frm.CmpPg4
+                                                                  PickRow(Frm.CmpGrd, "Pyramid")
+                                                              End Sub)
+        Assert.Equal("Pyramid", Res("Compare Surface:"))
+        Assert.Equal(0.0, CDbl(Res("Cut Volume:")), 6)
+        Assert.Equal(1000.0 / 3, CDbl(Res("Fill Volume:")), 6)
+        Assert.Equal(100.0, CDbl(Res("Total Area:")), 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurVolCalTakesAGridSurfaceAsTheBase()
+        HostTest.NewDrawing()
+        Dim GrdNam As String = TempFile("VolGrd.asc")
+        IO.File.WriteAllLines(GrdNam, {"ncols 3", "nrows 3", "xllcorner -2.5", "yllcorner -2.5", "cellsize 5", "NODATA_value -9999", "12 12 12", "12 12 12", "12 12 12"})
+        Dim Db = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Surfaces.Import(GrdNam, "Flat12")
+            Trn.Commit()
+        End Using
+        MakeTin("Pyramid", "0,0,10", "10,0,10", "10,10,10", "0,10,10", "5,5,20")
+        Dim Res As Dictionary(Of String, String) = VolumeRows(Sub(Frm)
+                                                                  Frm.BasCon.SelectedTab = Frm.BasPg4
+                                                                  PickRow(Frm.BasGrd, "Flat12")
+                                                                  Frm.CmpCon.SelectedTab = Frm.CmpPg4
+                                                                  PickRow(Frm.CmpGrd, "Pyramid")
+                                                              End Sub)
+        Assert.Equal("Flat12", Res("Base Surface:"))
+        ' Each triangle's net (its corners 2 below the grid, its apex 8 above) is booked whole.
+        Assert.Equal(400.0 / 3, CDbl(Res("Fill Volume:")), 6)
+        Assert.Equal(0.0, CDbl(Res("Cut Volume:")), 6)
+    End Sub
+
+    ''' <summary>Opens the volumes form, sets its sources, calculates in feet and returns the result rows (label: value).</summary>
+    Private Shared Function VolumeRows(setSources As Action(Of SurVolumes)) As Dictionary(Of String, String)
+        Dim Res As New Dictionary(Of String, String)
+        Dim Msgs = HostTest.WhileShown(Of SurVolumes)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurVolumes()),
+            Sub(Frm)
+                setSources(Frm)
+                Frm.LinUni.Text = "Feet"
+                Frm.CalVol.PerformClick()
+                For Each Row As System.Windows.Forms.DataGridViewRow In Frm.ResGrd.Rows
+                    Res(CStr(Row.Cells(0).Value)) = System.Convert.ToString(Row.Cells(1).Value, Globalization.CultureInfo.InvariantCulture)
+                Next
+            End Sub)
+        Assert.Empty(Msgs)
+        Return Res
+    End Function
+
+    ''' <summary>Clicks the row whose first cell holds the text.</summary>
+    Private Shared Sub PickRow(grd As System.Windows.Forms.DataGridView, text As String)
+        grd.CurrentCell = grd.Rows.Cast(Of System.Windows.Forms.DataGridViewRow)().First(Function(R) CStr(R.Cells(0).Value) = text).Cells(0)
+    End Sub
+
 End Class

@@ -461,4 +461,43 @@ Public Class SurTests
         grd.CurrentCell = grd.Rows.Cast(Of System.Windows.Forms.DataGridViewRow)().First(Function(R) CStr(R.Cells(0).Value) = text).Cells(0)
     End Sub
 
+    <Fact>
+    Public Sub SurFilExpWritesTheChosenSurfacesInTheChosenFormats()
+        HostTest.NewDrawing()
+        MakeTin("ExpTin", "0,0,10", "10,0,12", "10,10,14", "0,10,12", "5,5,20")
+        ImportGrid("ExpGrd", "ncols 2", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "3 4", "1 2")
+        Dim Fol As String = IO.Path.GetDirectoryName(TempFile("ExpTin.xml"))
+        IO.File.Delete(IO.Path.Combine(Fol, "ExpGrd.asc"))
+        Dim Msgs = HostTest.WhileShown(Of SurFileExport)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurFileExport()),
+            Sub(Frm)
+                Frm.TinAll.PerformClick()
+                Frm.GrdAll.PerformClick()
+                Frm.TinFmt.Text = "LandXML Single Surface (*.xml)"
+                Frm.GrdFmt.Text = "ESRI ArcView Ascii Grid (*.asc)"
+                Frm.FolNam.Text = Fol
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Tin As New TinFile()
+        Tin.Import(IO.Path.Combine(Fol, "ExpTin.xml"))
+        Assert.Equal(5, Tin.Points.Count)
+        Assert.Equal(4, Tin.Triangles.Count)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadFile(IO.Path.Combine(Fol, "ExpGrd.asc")))
+        Assert.Equal(1.0, Grd.ElevationAt(0, 0))
+        Assert.Equal(3.0, Grd.ElevationAt(1, 0))
+    End Sub
+
+    ''' <summary>Imports an ESRI ASCII grid of the lines as a surface stored in the drawing.</summary>
+    Private Shared Sub ImportGrid(name As String, ParamArray lines As String())
+        Dim GrdNam As String = TempFile(name & ".asc")
+        IO.File.WriteAllLines(GrdNam, lines)
+        Dim Db = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Surfaces.Import(GrdNam, name)
+            Trn.Commit()
+        End Using
+    End Sub
+
 End Class

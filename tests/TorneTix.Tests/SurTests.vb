@@ -500,4 +500,37 @@ Public Class SurTests
         End Using
     End Sub
 
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub SurGrdMakGridsTheSelectedPointsIntoTheDrawing(byTriangles As Boolean)
+        HostTest.NewDrawing()
+        ' A plane rising 1 a unit northward: 10 on the south edge, 20 on the north.
+        AddPoints("0,0,10", "10,0,10", "10,10,20", "0,10,20", "5,5,15", "0,5,15", "10,5,15", "5,0,10", "5,10,20")
+        Dim SrcTxt As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurGridCreate)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridCreate()),
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.SngPag
+                Frm.SngObj.Checked = True
+                HostTest.Answer("ALL")
+                Frm.SrcSel.PerformClick()
+                SrcTxt = Frm.SrcInf.Text
+                Frm.MthTri.Checked = byTriangles
+                Frm.MthInv.Checked = Not byTriangles
+                Frm.InvVal.Text = "2" : Frm.InvRad.Text = ""
+                Frm.CelSiz.Text = "5"
+                Frm.AppBnd.Checked = False : Frm.AppBrk.Checked = False
+                Frm.SngDwg.Checked = True
+                Frm.SngNam.Text = "GrdMak"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("(9) Points Extracted", SrcTxt)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadGrid("GRD[GrdMak]EMB"))
+        ' The centre of the plane, by either method (the inverse distances there are symmetric).
+        Assert.Equal(15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
+    End Sub
+
 End Class

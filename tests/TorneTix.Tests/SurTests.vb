@@ -265,4 +265,272 @@ Public Class SurTests
         Assert.True(Bot.Points.All(Function(P) Math.Abs(P.Z + 5) < 0.000001))
     End Sub
 
+    <Fact>
+    Public Sub SurPndSplOutlinesTheHighestClosedContourAroundTheLowPoint()
+        HostTest.NewDrawing()
+        ' A bowl: the low point 100 at the centre, a ring at 102, the rim at 105 but 103 at its east side.
+        Dim Pts As New List(Of String)
+        For X As Integer = 0 To 40 Step 10
+            For Y As Integer = 0 To 40 Step 10
+                Dim Z As Double = If(X = 20 AndAlso Y = 20, 100, If(X >= 10 AndAlso X <= 30 AndAlso Y >= 10 AndAlso Y <= 30, 102, If(X = 40 AndAlso Y = 20, 103, 105)))
+                Pts.Add(X & "," & Y & "," & Z)
+            Next
+        Next
+        MakeTin("Pond", Pts.ToArray())
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "SurPndSpl", "ShoRep", False)
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "SurPndSpl", "ConInt", 0.5)
+        HostTest.Answer("15,15", "25,25", "")
+        Dim Out As String = HostTest.Echoed(Sub() SurCmdUtils.SpillPoint())
+        Assert.Contains("DS> Lowest Point (20.00,20.00,100.00) Shown", Out)
+        Dim Fin As Double = CDbl(System.Text.RegularExpressions.Regex.Match(Out, "Final Elevation: ([0-9.]+)").Groups(1).Value)
+        Assert.InRange(Fin, 102.98, 103.01)
+        Dim Outlines = Ents(Of Polyline)()
+        Assert.NotEmpty(Outlines)
+        Assert.True(Outlines.All(Function(P) P.Closed AndAlso P.ColorIndex = 1))
+    End Sub
+
+    <Fact>
+    Public Sub SurConGenDrawsContoursOnMajorAndMinorLayers()
+        HostTest.NewDrawing()
+        MakeTin("ConSur", "0,0,10", "10,0,10", "10,10,20", "0,10,20", "5,5,15")
+        Dim Rng As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurContour)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurContour()),
+            Sub(Frm)
+                Rng = Frm.SurNam.Text & " " & Frm.LowElv.Text & "-" & Frm.HghElv.Text & " " & Frm.MajLay.Text
+                Frm.IntVal.Text = "2.5"
+                Frm.MajCnt.Value = 2
+                Frm.LowElv.Text = "12.5"
+                Frm.HghElv.Text = "17.5"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("ConSur 10.00-20.00 ConSur_CONTMAJ", Rng)
+        Dim Cons = Ents(Of Polyline)().OrderBy(Function(P) P.Elevation).ToList()
+        Assert.Equal({12.5, 15.0, 17.5}, Cons.Select(Function(P) P.Elevation).ToArray())
+        Assert.Equal({"ConSur_CONTMIN", "ConSur_CONTMAJ", "ConSur_CONTMIN"}, Cons.Select(Function(P) P.Layer).ToArray())
+        ' Each contour crosses the square from west to east.
+        Assert.Equal(10.0, Cons(1).Length, 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurSolMakMakesTheSolidUnderTheSurfaceDownToTheBase()
+        HostTest.NewDrawing()
+        MakeTin("SolSur", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        Dim BasTxt As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurMakeSolid)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMakeSolid()),
+            Sub(Frm)
+                BasTxt = Frm.BasElv.Text
+                Frm.BasElv.Text = "0"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("9.00", BasTxt)
+        Dim Sol As Solid3d = Assert.Single(Ents(Of Solid3d)())
+        Assert.Equal("SolSur_SOLID", Sol.Layer)
+        ' Top 10 by 14.14, bottom 10 by 10, south side 10 high, north side 20, east and west 15 on average.
+        Assert.Equal(100 * Math.Sqrt(2) + 100 + 100 + 200 + 150 + 150, Sol.Area, 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurManDiaListsExportsAndRemovesSurfaces()
+        HostTest.NewDrawing()
+        MakeTin("ManA", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        MakeTin("ManB", "0,0,1", "10,0,1", "10,10,2", "0,10,2", "5,5,3")
+        Dim FilNam As String = TempFile("ManB.ts")
+        Dim Rows As String = Nothing, Stats As Integer, Left As Integer
+        Dim Msgs = HostTest.WhileShown(Of SurManager)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurManager()),
+            Sub(Frm)
+                Rows = String.Join(";", Frm.SurGrd.Rows.Cast(Of System.Windows.Forms.DataGridViewRow)().Select(Function(R) R.Cells(0).Value & " " & R.Cells(1).Value & " " & R.Cells(2).Value))
+                Frm.SurGrd.CurrentCell = Frm.SurGrd.Item(0, 1)
+                Stats = Frm.PrpGrd.Rows.Count
+                HostFileDialog.FileDialogAnswered(Sub() Frm.SurExp.PerformClick(), FilNam)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.SurDel.PerformClick())
+                Left = Frm.SurGrd.Rows.Count
+            End Sub)
+        Assert.Equal("ManA TIN Drawing;ManB TIN Drawing", Rows)
+        Assert.True(Stats > 0)
+        Dim Tin As New TinFile()
+        Tin.Import(FilNam)
+        Assert.Equal(5, Tin.Points.Count)
+        Assert.Equal(4, Tin.Triangles.Count)
+        ' Remove asks first; the answer is Yes.
+        Assert.Equal(1, Left)
+        Assert.False(Surfaces.GetNameDict().ContainsKey("ManB"))
+    End Sub
+
+    <Fact>
+    Public Sub SurMulPrcMakesOneSurfaceForEachFile()
+        HostTest.NewDrawing()
+        Dim One As String = TempFile("MulOne.xyz"), Two As String = TempFile("MulTwo.xyz")
+        IO.File.WriteAllText(One, "0 0 1" & vbLf & "10 0 1" & vbLf & "10 10 1" & vbLf & "0 10 1" & vbLf)
+        IO.File.WriteAllText(Two, "0 0 2" & vbLf & "10 0 2" & vbLf & "10 10 2" & vbLf)
+        Dim Msgs = HostTest.WhileShown(Of SurMultiProc)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMultiProc()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilAdd.PerformClick(), """" & One & """ """ & Two & """")
+                Frm.PrcEac.Checked = True
+                Frm.WinChk.Checked = False
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(4, New TinSurface("TIN[MULONE]EMB").Points.Count)
+        Assert.Equal(3, New TinSurface("TIN[MULTWO]EMB").Points.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SurMulPrcKeepsOnlyThePointsInTheWindowForTheNamedSurface()
+        HostTest.NewDrawing()
+        Dim One As String = TempFile("MulWin.xyz")
+        IO.File.WriteAllText(One, "0 0 1" & vbLf & "10 0 1" & vbLf & "10 10 1" & vbLf & "0 10 1" & vbLf & "50 50 9" & vbLf)
+        Dim Msgs = HostTest.WhileShown(Of SurMultiProc)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMultiProc()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilAdd.PerformClick(), One)
+                Frm.PrcOne.Checked = True
+                Frm.SurNam.Text = "Windowed"
+                HostTest.Answer("-1,-1", "20,20")
+                Frm.WinPik.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(4, New TinSurface("TIN[Windowed]EMB").Points.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SurVolCalCutsASurfaceAgainstAPlane()
+        HostTest.NewDrawing()
+        ' A pyramid 10 high over a 10 by 10 square: 333.33 above the plane at its foot.
+        MakeTin("Pyramid", "0,0,10", "10,0,10", "10,10,10", "0,10,10", "5,5,20")
+        Dim Res As Dictionary(Of String, String) = VolumeRows(Sub(Frm)
+                                                                  Frm.BasCon.SelectedTab = Frm.BasPg3
+                                                                  Frm.BasLlx.Text = "0" : Frm.BasLly.Text = "0" : Frm.BasUrx.Text = "10" : Frm.BasUry.Text = "10" : Frm.BasElv.Text = "10"
+                                                                  Frm.CmpCon.SelectedTab = Frm.CmpPg4
+                                                                  PickRow(Frm.CmpGrd, "Pyramid")
+                                                              End Sub)
+        Assert.Equal("Pyramid", Res("Compare Surface:"))
+        Assert.Equal(0.0, CDbl(Res("Cut Volume:")), 6)
+        Assert.Equal(1000.0 / 3, CDbl(Res("Fill Volume:")), 6)
+        Assert.Equal(100.0, CDbl(Res("Total Area:")), 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurVolCalTakesAGridSurfaceAsTheBase()
+        HostTest.NewDrawing()
+        Dim GrdNam As String = TempFile("VolGrd.asc")
+        IO.File.WriteAllLines(GrdNam, {"ncols 3", "nrows 3", "xllcorner -2.5", "yllcorner -2.5", "cellsize 5", "NODATA_value -9999", "12 12 12", "12 12 12", "12 12 12"})
+        Dim Db = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Surfaces.Import(GrdNam, "Flat12")
+            Trn.Commit()
+        End Using
+        MakeTin("Pyramid", "0,0,10", "10,0,10", "10,10,10", "0,10,10", "5,5,20")
+        Dim Res As Dictionary(Of String, String) = VolumeRows(Sub(Frm)
+                                                                  Frm.BasCon.SelectedTab = Frm.BasPg4
+                                                                  PickRow(Frm.BasGrd, "Flat12")
+                                                                  Frm.CmpCon.SelectedTab = Frm.CmpPg4
+                                                                  PickRow(Frm.CmpGrd, "Pyramid")
+                                                              End Sub)
+        Assert.Equal("Flat12", Res("Base Surface:"))
+        ' Each triangle's net (its corners 2 below the grid, its apex 8 above) is booked whole.
+        Assert.Equal(400.0 / 3, CDbl(Res("Fill Volume:")), 6)
+        Assert.Equal(0.0, CDbl(Res("Cut Volume:")), 6)
+    End Sub
+
+    ''' <summary>Opens the volumes form, sets its sources, calculates in feet and returns the result rows (label: value).</summary>
+    Private Shared Function VolumeRows(setSources As Action(Of SurVolumes)) As Dictionary(Of String, String)
+        Dim Res As New Dictionary(Of String, String)
+        Dim Msgs = HostTest.WhileShown(Of SurVolumes)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurVolumes()),
+            Sub(Frm)
+                setSources(Frm)
+                Frm.LinUni.Text = "Feet"
+                Frm.CalVol.PerformClick()
+                For Each Row As System.Windows.Forms.DataGridViewRow In Frm.ResGrd.Rows
+                    Res(CStr(Row.Cells(0).Value)) = System.Convert.ToString(Row.Cells(1).Value, Globalization.CultureInfo.InvariantCulture)
+                Next
+            End Sub)
+        Assert.Empty(Msgs)
+        Return Res
+    End Function
+
+    ''' <summary>Clicks the row whose first cell holds the text.</summary>
+    Private Shared Sub PickRow(grd As System.Windows.Forms.DataGridView, text As String)
+        grd.CurrentCell = grd.Rows.Cast(Of System.Windows.Forms.DataGridViewRow)().First(Function(R) CStr(R.Cells(0).Value) = text).Cells(0)
+    End Sub
+
+    <Fact>
+    Public Sub SurFilExpWritesTheChosenSurfacesInTheChosenFormats()
+        HostTest.NewDrawing()
+        MakeTin("ExpTin", "0,0,10", "10,0,12", "10,10,14", "0,10,12", "5,5,20")
+        ImportGrid("ExpGrd", "ncols 2", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "3 4", "1 2")
+        Dim Fol As String = IO.Path.GetDirectoryName(TempFile("ExpTin.xml"))
+        IO.File.Delete(IO.Path.Combine(Fol, "ExpGrd.asc"))
+        Dim Msgs = HostTest.WhileShown(Of SurFileExport)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurFileExport()),
+            Sub(Frm)
+                Frm.TinAll.PerformClick()
+                Frm.GrdAll.PerformClick()
+                Frm.TinFmt.Text = "LandXML Single Surface (*.xml)"
+                Frm.GrdFmt.Text = "ESRI ArcView Ascii Grid (*.asc)"
+                Frm.FolNam.Text = Fol
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Tin As New TinFile()
+        Tin.Import(IO.Path.Combine(Fol, "ExpTin.xml"))
+        Assert.Equal(5, Tin.Points.Count)
+        Assert.Equal(4, Tin.Triangles.Count)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadFile(IO.Path.Combine(Fol, "ExpGrd.asc")))
+        Assert.Equal(1.0, Grd.ElevationAt(0, 0))
+        Assert.Equal(3.0, Grd.ElevationAt(1, 0))
+    End Sub
+
+    ''' <summary>Imports an ESRI ASCII grid of the lines as a surface stored in the drawing.</summary>
+    Private Shared Sub ImportGrid(name As String, ParamArray lines As String())
+        Dim GrdNam As String = TempFile(name & ".asc")
+        IO.File.WriteAllLines(GrdNam, lines)
+        Dim Db = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Surfaces.Import(GrdNam, name)
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub SurGrdMakGridsTheSelectedPointsIntoTheDrawing(byTriangles As Boolean)
+        HostTest.NewDrawing()
+        ' A plane rising 1 a unit northward: 10 on the south edge, 20 on the north.
+        AddPoints("0,0,10", "10,0,10", "10,10,20", "0,10,20", "5,5,15", "0,5,15", "10,5,15", "5,0,10", "5,10,20")
+        Dim SrcTxt As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurGridCreate)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridCreate()),
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.SngPag
+                Frm.SngObj.Checked = True
+                HostTest.Answer("ALL")
+                Frm.SrcSel.PerformClick()
+                SrcTxt = Frm.SrcInf.Text
+                Frm.MthTri.Checked = byTriangles
+                Frm.MthInv.Checked = Not byTriangles
+                Frm.InvVal.Text = "2" : Frm.InvRad.Text = ""
+                Frm.CelSiz.Text = "5"
+                Frm.AppBnd.Checked = False : Frm.AppBrk.Checked = False
+                Frm.SngDwg.Checked = True
+                Frm.SngNam.Text = "GrdMak"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("(9) Points Extracted", SrcTxt)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadGrid("GRD[GrdMak]EMB"))
+        ' The centre of the plane, by either method (the inverse distances there are symmetric).
+        Assert.Equal(15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
+    End Sub
+
 End Class

@@ -144,6 +144,43 @@ Public Module HostTest
 
 #End Region
 
+#Region "Report pages (added by part-par)"
+
+    ''' <summary>
+    ''' Runs the action with each page a WebBrowser of an open window starts marked as loaded. Mono's
+    ''' WebBrowser has no engine here (its null browser never finishes a page), so the reports, which
+    ''' wait While IsBusy after Navigate, would wait forever; a timer ends each load as a loaded page does.
+    ''' </summary>
+    Public Sub WithPagesLoaded(act As Action)
+        Dim RdyFld As Reflection.FieldInfo = GetType(WebBrowserBase).GetField("documentReady", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim Seen As New HashSet(Of WebBrowser)
+        Dim Tmr As New Timer With {.Interval = 20}
+        AddHandler Tmr.Tick,
+            Sub()
+                ' A closed window leaves OpenForms while its code may still load a page.
+                For Each Frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    Seen.UnionWith(Browsers(Frm))
+                Next
+                For Each Web As WebBrowser In Seen : RdyFld.SetValue(Web, True) : Next
+            End Sub
+        Tmr.Start()
+        Try
+            act()
+        Finally
+            Tmr.Stop() : Tmr.Dispose()
+        End Try
+    End Sub
+
+    Private Function Browsers(ctl As Control) As List(Of WebBrowser)
+        Dim Lst As New List(Of WebBrowser)
+        For Each Sub1 As Control In ctl.Controls
+            If TypeOf Sub1 Is WebBrowser Then Lst.Add(DirectCast(Sub1, WebBrowser)) Else Lst.AddRange(Browsers(Sub1))
+        Next
+        Return Lst
+    End Function
+
+#End Region
+
 End Module
 
 ''' <summary>

@@ -1,0 +1,141 @@
+Imports System.Windows.Forms
+Imports Teigha.DatabaseServices
+Imports Teigha.Geometry
+Imports Xunit
+
+''' <summary>Parcel commands (module 2), run behind the licence check as the commands run them.</summary>
+Public Class ParTests
+
+    ''' <summary>A closed square polyline with its lower left corner at (x, y), and a text inside naming it.</summary>
+    Friend Shared Function Square(x As Double, y As Double, side As Double, Optional name As String = Nothing) As ObjectId
+        Dim Pln As New Polyline()
+        Pln.AddVertexAt(0, New Point2d(x, y), 0, 0, 0)
+        Pln.AddVertexAt(1, New Point2d(x + side, y), 0, 0, 0)
+        Pln.AddVertexAt(2, New Point2d(x + side, y + side), 0, 0, 0)
+        Pln.AddVertexAt(3, New Point2d(x, y + side), 0, 0, 0)
+        Pln.Closed = True
+        Dim PlnOid As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        If name IsNot Nothing Then CadHost.HostCommands.AddToModelSpace(New DBText() With {.Position = New Point3d(x + side / 2, y + side / 2, 0), .Height = 1, .TextString = name})
+        Return PlnOid
+    End Function
+
+    ''' <summary>The parcel names, read in a transaction as the commands read them.</summary>
+    Friend Shared Function ParcelNames() As List(Of String)
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            Dim Lst As List(Of String) = Parcels.List()
+            Trn.Commit()
+            Return Lst
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub ConvertMakesParcelsNamedByTheTextInside()
+        HostTest.NewDrawing()
+        Square(0, 0, 100, "12")
+        Square(100, 0, 100, "7")
+        HostTest.Answer("ALL", "Text")
+        Dim Out As String = HostTest.Echoed(Sub() ParCmdUtils.Convert())
+        Assert.Contains("Total of (2) Parcels Created.", Out)
+        Assert.Equal(New List(Of String) From {"7", "12"}, ParcelNames())
+    End Sub
+
+    <Fact>
+    Public Sub BreakAllBreaksCrossingLinesAtTheirCrossing()
+        HostTest.NewDrawing()
+        CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(0, 0, 0), New Point3d(10, 10, 0)))
+        CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(0, 10, 0), New Point3d(10, 0, 0)))
+        HostTest.Answer("ALL")
+        Dim Out As String = HostTest.Echoed(Sub() ParCmdUtils.BreakAll())
+        Assert.Contains("Total of (2) Objects Broken Into (4) Segments.", Out)
+        Dim Lens As New List(Of Double)
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            For Each Oid As ObjectId In HostTest.ModelSpaceIds()
+                Dim Lin As Line = Trn.GetObject(Oid, OpenMode.ForRead)
+                Lens.Add(Lin.Length)
+                Assert.True(Lin.StartPoint.IsEqualTo(New Point3d(5, 5, 0)) OrElse Lin.EndPoint.IsEqualTo(New Point3d(5, 5, 0)))
+            Next
+            Trn.Commit()
+        End Using
+        Assert.Equal(4, Lens.Count)
+    End Sub
+
+    <Fact>
+    Public Sub DeedEntryDrawsTheCoursesAndMakesTheParcel()
+        HostTest.NewDrawing()
+        HostTest.Answer("1000,2000", "N 00-00-00 E", "100", "N 90-00-00 E", "50", "S 00-00-00 E", "100", "C", "D1")
+        Dim Out As String = HostTest.Echoed(Sub() ParCmdUtils.DeedEntry())
+        Assert.Contains("Misclosure: 50.0000", Out)
+        Assert.Contains("Parcel [D1] Created.", Out)
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            Dim Inf As Parcels.ParcelInfo = Parcels.GetData("D1")
+            Assert.True(Inf.ValPar)
+            Assert.Equal(5000.0, Inf.AreVal, 6)
+            Assert.Equal(300.0, Inf.PerVal, 6)
+            Assert.True(Inf.PlnObj.GetPoint3dAt(1).IsEqualTo(New Point3d(1000, 2100, 0)))
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SetbackOffsetsDrawsTheSetbackInside()
+        HostTest.NewDrawing()
+        Square(0, 0, 100)
+        HostTest.Answer("ALL", "10")
+        Dim Out As String = HostTest.Echoed(Sub() ParCmdUtils.SetbackOffsets())
+        Assert.Contains("Total of (1) Setbacks Drawn.", Out)
+        Dim Ids As List(Of ObjectId) = HostTest.ModelSpaceIds()
+        Assert.Equal(2, Ids.Count)
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            Dim Ofs As Polyline = Trn.GetObject(Ids(1), OpenMode.ForRead)
+            Assert.Equal(6400.0, Ofs.Area, 6)
+            Trn.Commit()
+        End Using
+    End Sub
+
+    ''' <summary>Two parcels, 12 and 7, made by ParCnvObj from closed polylines and the texts inside.</summary>
+    Friend Shared Sub TwoParcels()
+        Square(0, 0, 100, "12")
+        Square(100, 0, 100, "7")
+        HostTest.Answer("ALL", "Text")
+        HostTest.Echoed(Sub() ParCmdUtils.Convert())
+    End Sub
+
+    <Fact>
+    Public Sub DetailReportListsTheVerticesAndCoursesOfTheFirstParcel()
+        HostTest.NewDrawing()
+        TwoParcels()
+        Dim Parcel As String = Nothing, Html As String = Nothing
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of ParDetReport)(
+            Sub() HostTest.WithPagesLoaded(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ParDetReport)),
+            Sub(Frm)
+                Frm.ParLst.SelectedIndex = 1
+                Parcel = Frm.ParLst.Text
+                Html = IO.File.ReadAllText(IO.Path.GetTempPath() & "tempfile.htm")
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("12", Parcel)
+        ' Parcel 12 runs counterclockwise from (0,0): east 100, north 100, west 100, south 100.
+        Assert.Contains("Area:&nbsp;</font></td><td><font face='Arial' size='2'>&nbsp;10000&nbsp;", Html)
+        Assert.Contains("CounterClockwise", Html)
+        Dim Brgs As List(Of String) = System.Text.RegularExpressions.Regex.Matches(Html, "[NS] \d\d&#176;\d\d&#39;\d\d&quot; [EW]").Cast(Of System.Text.RegularExpressions.Match).Select(Function(M) M.Value.Replace("&#176;", "-").Replace("&#39;", "-").Replace("&quot;", "")).ToList()
+        Assert.Equal(New List(Of String) From {"N 90-00-00 E", "N 00-00-00 E", "N 90-00-00 W", "S 00-00-00 E"}, Brgs)
+    End Sub
+
+
+    <Fact>
+    Public Sub SummaryReportListsEachParcelAndTheTotals()
+        HostTest.NewDrawing()
+        TwoParcels()
+        Dim Rows As New List(Of String)
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of ParSumReport)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ParSumReport),
+            Sub(Frm)
+                For Each Row As DataGridViewRow In Frm.RepGrd.Rows
+                    Rows.Add(String.Join("|", Row.Cells.Cast(Of DataGridViewCell).Select(Function(C) System.Convert.ToString(C.Value))))
+                Next
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(New List(Of String) From {"7||10000|400|CounterClockwise|2", "12||10000|400|CounterClockwise|2", "{SUM}||20000|800||"}, Rows)
+    End Sub
+
+End Class

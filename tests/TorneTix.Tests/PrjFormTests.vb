@@ -69,7 +69,7 @@ Public Class PrjFormTests
     Public Sub PrjGnsQueFindsFeaturesOfTheNamesFileAndMarksThem()
         NewDrawingIn("UTM84-10N")
         RegSet("PrjGnsQue", "FilNam", "", "DwgChk", False)
-        Dim GnsFil As String = TempFile(".txt",
+        Dim GnsFil As String = PrjTest.TempFile(".txt",
             "FEATURE_ID|FEATURE_NAME|FEATURE_CLASS|STATE_ALPHA|STATE_NUMERIC|COUNTY_NAME|PRIM_LAT_DEC|PRIM_LONG_DEC|ELEV_IN_M|ELEV_IN_FT" & vbLf &
             "1|Mill Creek|Stream|OR|41|Marion|45.0|-123.0|50|164" & vbLf &
             "2|Mill Hill|Summit|OR|41|Marion|45.01|-123.01|300|984" & vbLf &
@@ -128,7 +128,7 @@ Public Class PrjFormTests
     <Fact>
     Public Sub PrjBlkPlcInsertsABlockAtEachLatitudeLongitudeOfTheFile()
         NewDrawingIn("UTM84-10N")
-        Dim CsvFil As String = TempFile(".csv", "NAME,LONGITUDE,LATITUDE,ELEVATION" & vbLf & "Gauge,-123,45,100" & vbLf)
+        Dim CsvFil As String = PrjTest.TempFile(".csv", "NAME,LONGITUDE,LATITUDE,ELEVATION" & vbLf & "Gauge,-123,45,100" & vbLf)
         Dim Msgs = HostTest.WhileShown(Of PrjBlkPlace)(
             Sub() IcApp.ShowModalDialog(New PrjBlkPlace()),
             Sub(Frm)

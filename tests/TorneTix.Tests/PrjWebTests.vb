@@ -34,7 +34,7 @@ Public Class PrjWebTests
         DotNetSupp.GenRegistry.RegPutValue("MapWorks", "PrjGeoCod", "DrwPnt", "Yes")
         DotNetSupp.GenRegistry.RegPutValue("MapWorks", "PrjGeoCod", "ZomPnt", "No")
         DotNetSupp.GenRegistry.RegPutValue("MapWorks", "PrjGeoCod", "TplStr", "[House] [Road]\P[City], [State] [Zip]")
-        Dim SrvObj = StartServer(Nothing, TempFile(".csv", PlcCsv), Nothing)
+        Dim SrvObj = StartServer(Nothing, PrjTest.TempFile(".csv", PlcCsv), Nothing)
         Try
             HostTest.Answer("Forward", "12 Main Street Salem", "Reverse", "500100,4983000", "eXit")
             PrjCmdUtils.GeoCoding()
@@ -62,7 +62,7 @@ Public Class PrjWebTests
             "<way id=""10""><nd ref=""1""/><nd ref=""2""/><nd ref=""3""/><nd ref=""1""/><tag k=""building"" v=""yes""/></way>" &
             "<way id=""11""><nd ref=""4""/><nd ref=""5""/><tag k=""highway"" v=""residential""/></way>" &
             "</osm>"
-        Dim SrvObj = StartServer(Nothing, Nothing, TempFile(".osm", OsmXml))
+        Dim SrvObj = StartServer(Nothing, Nothing, PrjTest.TempFile(".osm", OsmXml))
         Try
             HostTest.Answer("499500,4982500", "500500,4983500")
             PrjCmdUtils.OsmGetData()

@@ -14,6 +14,8 @@ Public Module HostTest
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\MapWorks", False)
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\TaltaZa", False)
         CadHost.HostIO.Input.Clear() : CadHost.HostIO.Pending.Clear()
+        ' The add-in keeps the active surface by name, across drawings: each test's drawing starts without one.
+        Surfaces.Deactivate()
         CadHost.HostCommands.NewDrawing()
     End Sub
 

@@ -115,12 +115,12 @@ Public Class PntAddFormTests
     <Fact>
     Public Sub PntAddDifAddsPointsAtTheDifferenceToTheSurface()
         PntTest.DrawingWith("1,20,20,98,A", "2,50,60,103.5,B")
-        TorneTix.Surfaces.QuickMakeTin(New List(Of Point3d) From {New Point3d(0, 0, 100), New Point3d(100, 0, 100), New Point3d(100, 100, 100), New Point3d(0, 100, 100)}, "EG")
+        TorneTix.Surfaces.QuickMakeTin(New List(Of Point3d) From {New Point3d(0, 0, 100), New Point3d(100, 0, 100), New Point3d(100, 100, 100), New Point3d(0, 100, 100)}, "PNTDIF")
         Dim Diffs As New List(Of String)
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddDiff)(
             Sub() IcApp.ShowModalDialog(New TorneTix.PntAddDiff),
             Sub(Frm)
-                Frm.SurNam.Text = "EG" : Frm.GrpLst.Text = "_All Points"
+                Frm.SurNam.Text = "PNTDIF" : Frm.GrpLst.Text = "_All Points"
                 Frm.OptSmp.Checked = True
                 Frm.CalGrd.PerformClick()
                 For Each Row As Windows.Forms.DataGridViewRow In Frm.WrkGrd.Rows

@@ -117,6 +117,7 @@ Public Class PntInqTests
     <Fact>
     Public Sub PN2AndPN3SendTheNamedPointsCoordinatesToTheCommandLine()
         PntTest.DrawingWith("1,100,200,10,A", "2,110,205,11,B", "3,120,210,12,C")
+        CadHost.HostIO.Pending.Clear()
         ' The host's own window, which AppActivate brings to the front (the stand-in shows none).
         Using CadWin As New Windows.Forms.Form With {.Text = "IntelliCAD", .ShowInTaskbar = False}
             CadWin.Show()

@@ -124,8 +124,8 @@ Public Class PntFileConvert
         ' This is joined as Path & File, which depends on the Path cell already ending in "\".
         Dim PntFleLod As String
         ' The output keeps the source folder and base name and only swaps the extension. SavFlr is
-        ' the three characters before the last one in the format text, so a text ending "(*.XYZ)"
-        ' gives "xyz".
+        ' the extension between "*." and the closing bracket of the format text, so a text ending
+        ' "(*.XLSX)" gives "xlsx".
         Dim P3dFleSav As String
 
         'Make sure an export format has been selected
@@ -137,7 +137,7 @@ Public Class PntFileConvert
             If PrcGrd.RowCount > 0 Then
 
                 'Get the file extension being converted to
-                Dim SavFlr As String = ExpFmt.Text.Substring(ExpFmt.Text.Length - 4, 3).ToLower
+                Dim SavFlr As String = ExpFmt.Text.Substring(ExpFmt.Text.LastIndexOf("*.") + 2).TrimEnd(")"c).ToLower
 
                 'Begin looping thru each file
                 '-------------------------------------------------------------------------------------

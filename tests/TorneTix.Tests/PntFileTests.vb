@@ -1,0 +1,77 @@
+Imports Xunit
+Imports IcApp = IntelliCAD.ApplicationServices.Application
+
+''' <summary>Point file jobs: convert, combine, compare files, driven through their dialogs.</summary>
+Public Class PntFileTests
+
+    <Fact>
+    Public Sub PntFilCnvWritesEachFileInTheChosenFormatBesideIt()
+        HostTest.NewDrawing()
+        Dim SrcNam As String = PntTest.TempFile("field.txt", "1 5000 3000 101.5 CURB", "2 5010 3010 102 IP")
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileConvert)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileConvert),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.PrcAdd.PerformClick(), SrcNam)
+                Frm.ExpFmt.SelectedItem = "Microsoft Excel OpenXML Spreadsheet (*.xlsx)"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Pts As List(Of TorneTix.SurveyPoint) = TorneTix.PointSupport.PntFileRead(IO.Path.ChangeExtension(SrcNam, ".xlsx"))
+        Assert.Equal({"1|5000|3000|101.5|CURB", "2|5010|3010|102|IP"},
+                     Pts.Select(Function(P) String.Join("|", P.Point, P.Northing, P.Easting, P.Elevation, P.RawDescription)))
+    End Sub
+
+    <Fact>
+    Public Sub PntFilCmbMergesFilesByPointNumberTheLaterFileWinning()
+        HostTest.NewDrawing()
+        Dim OneNam As String = PntTest.TempFile("one.txt", "1,100,200,10,A", "2,110,210,11,B")
+        Dim TwoNam As String = PntTest.TempFile("two.txt", "2,111,211,12,B2", "3,120,220,13,C")
+        Dim OutNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(OneNam), "all.txt")
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileCombine)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileCombine),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.PrcAdd.PerformClick(), OneNam)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.PrcAdd.PerformClick(), TwoNam)
+                Frm.OutFil.Text = OutNam
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1,100,200,10,A", "2,111,211,12,B2", "3,120,220,13,C"}, IO.File.ReadAllLines(OutNam))
+    End Sub
+
+    <Fact>
+    Public Sub PntFilCmpListsTheDifferencesBetweenTwoFiles()
+        HostTest.NewDrawing()
+        Dim PriNam As String = PntTest.TempFile("pri.txt", "1,100,200,10,A", "2,110,210,11,B")
+        Dim SecNam As String = PntTest.TempFile("sec.txt", "1,100,200,10,A", "2,113,214,11.5,B", "9,1,2,3,X")
+        Dim Rows As New List(Of String)
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileCompare)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileCompare),
+            Sub(Frm)
+                Frm.PriFil.Text = PriNam : Frm.SecFil.Text = SecNam
+                Frm.CmpDec.Text = "2" : Frm.RepDec.Text = "3"
+                Frm.Process.PerformClick()
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.ResGrd.Rows
+                    Rows.Add(String.Join("|", Row.Cells.Cast(Of Windows.Forms.DataGridViewCell).Select(Function(C) CStr(C.Value))))
+                Next
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1|100.000|200.000|10.000|100.000|200.000|10.000|||||",
+                      "2|110.000|210.000|11.000|113.000|214.000|11.500|4.000|3.000|0.500|53" & ChrW(176) & "07'48""|5.025",
+                      "9||||1.000|2.000|3.000|||||"}, Rows)
+    End Sub
+
+    <Fact>
+    Public Sub PntFilCmpReportsAnUnreadablePrimaryFile()
+        HostTest.NewDrawing()
+        Dim Msgs As New List(Of String)
+        HostTest.WhileShown(Of TorneTix.PntFileCompare)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileCompare),
+            Sub(Frm)
+                Frm.PriFil.Text = IO.Path.Combine(IO.Path.GetTempPath(), "no-such-file.txt")
+                Msgs = HostTest.Answered(Sub() Frm.Process.PerformClick())
+            End Sub)
+        Assert.Equal({"MapWorks: Error Reading Primary File"}, Msgs)
+    End Sub
+
+End Class

@@ -104,18 +104,18 @@ Public Class PntFileText
                         If TypSpc.Checked Then
                             ' Mid is 1-based and matches the ruler. Begin 9 with width 10 takes
                             ' columns 9 to 18. A short line gives a shorter or empty string rather
-                            ' than an error.
-                            PntStr = IIf(GenStrings.IsValid(PntBeg.Text), Trim(Mid(RowStr, CInt(PntBeg.Text), CInt(PntWid.Text))), Format(LinCnt, "0"))
+                            ' than an error. If() reads a column only when its begin is given.
+                            PntStr = If(GenStrings.IsValid(PntBeg.Text), Trim(Mid(RowStr, CInt(PntBeg.Text), CInt(PntWid.Text))), Format(LinCnt, "0"))
                             NorStr = Trim(Mid(RowStr, CInt(NorBeg.Text), CInt(NorWid.Text)))
                             EasStr = Trim(Mid(RowStr, CInt(EasBeg.Text), CInt(EasWid.Text)))
                             ElvStr = IIf(GenStrings.IsValid(ElvBeg.Text), Trim(Mid(RowStr, CInt(ElvBeg.Text), CInt(ElvWid.Text))), Trim(Mid(RowStr, CInt(ElvBeg.Text), CInt(ElvWid.Text))))
-                            DesStr = IIf(GenStrings.IsValid(DesBeg.Text), Trim(Mid(RowStr, CInt(DesBeg.Text), CInt(DesWid.Text))), "")
+                            DesStr = If(GenStrings.IsValid(DesBeg.Text), Trim(Mid(RowStr, CInt(DesBeg.Text), CInt(DesWid.Text))), "")
                         Else
                             ' Only the first character of the delimiter text is used. Adjacent
                             ' delimiters give empty fields.
                             FldDel = RowStr.Split(CChar(DelStr))
                             ' Field numbers entered by the user are 1-based.
-                            PntStr = IIf(GenStrings.IsValid(PntFld.Text), Trim(FldDel(PntFld.Text - 1)), Format(LinCnt, "0"))
+                            PntStr = If(GenStrings.IsValid(PntFld.Text), Trim(FldDel(PntFld.Text - 1)), Format(LinCnt, "0"))
                             NorStr = Trim(FldDel(CInt(NorFld.Text) - 1))
                             EasStr = Trim(FldDel(CInt(EasFld.Text) - 1))
                             If GenStrings.IsValid(ElvFld.Text) Then

@@ -74,4 +74,47 @@ Public Class PntFileTests
         Assert.Equal({"MapWorks: Error Reading Primary File"}, Msgs)
     End Sub
 
+
+    <Fact>
+    Public Sub PntFilTxtReadsChosenFieldsOfADelimitedFileAndSavesAPointFile()
+        HostTest.NewDrawing()
+        Dim SrcNam As String = PntTest.TempFile("shots.csv", "East,North,Elev,Id,Code", "3000.5,5000.25,101.5,7,CURB", "3010,5010,102,8,IP")
+        Dim OutNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(SrcNam), "shots.txt")
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileText)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileText),
+            Sub(Frm)
+                Frm.PriFil.Text = SrcNam
+                Frm.Open.PerformClick()
+                Assert.True(Frm.TypCom.Checked)
+                Frm.HdrIgn.Text = "1"
+                Frm.PntFld.Text = "4" : Frm.NorFld.Text = "2" : Frm.EasFld.Text = "1" : Frm.ElvFld.Text = "3" : Frm.DesFld.Text = "5"
+                Frm.Process.PerformClick()
+                HostFileDialog.FileDialogAnswered(Sub() Frm.Save.PerformClick(), OutNam)
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"7,5000.25,3000.5,101.5,CURB", "8,5010,3010,102,IP"}, IO.File.ReadAllLines(OutNam))
+    End Sub
+
+    <Fact>
+    Public Sub PntFilTxtCutsFixedWidthColumnsAndNumbersRowsWithoutAPointColumn()
+        HostTest.NewDrawing()
+        Dim SrcNam As String = PntTest.TempFile("fixed.prn", "  5000.25   3000.50  101.50", "  5010.00   3010.00  102.00")
+        Dim Rows As New List(Of String)
+        HostTest.WhileShown(Of TorneTix.PntFileText)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileText),
+            Sub(Frm)
+                Frm.PriFil.Text = SrcNam
+                Frm.Open.PerformClick()
+                Assert.True(Frm.TypSpc.Checked)
+                Frm.HdrIgn.Text = "0"
+                Frm.PntBeg.Text = "" : Frm.NorBeg.Text = "1" : Frm.NorWid.Text = "9"
+                Frm.EasBeg.Text = "10" : Frm.EasWid.Text = "10" : Frm.ElvBeg.Text = "20" : Frm.ElvWid.Text = "8" : Frm.DesBeg.Text = ""
+                Frm.Process.PerformClick()
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.ResGrd.Rows
+                    Rows.Add(String.Join("|", Row.Cells.Cast(Of Windows.Forms.DataGridViewCell).Select(Function(C) CStr(C.Value))))
+                Next
+            End Sub)
+        Assert.Equal({"1|5000.25|3000.50|101.50|", "2|5010.00|3010.00|102.00|"}, Rows)
+    End Sub
+
 End Class

@@ -175,7 +175,8 @@ Public Class PntFileHarvest
               Case "Northing" : Val = PntRec.Northing.ToString
               Case "Easting" : Val = PntRec.Easting.ToString
               Case "Elevation" : Val = PntRec.Elevation.ToString
-              Case "Description" : Val = PntRec.RawDescription.Replace("""", "'")
+              Case "RawDescription" : Val = PntRec.RawDescription.Replace("""", "'")
+              Case "FullDescription" : Val = PntRec.FullDescription.Replace("""", "'")
               Case Else
                 If PntRec.Extended.ContainsKey(Fld) Then Val = PntRec.Extended.Item(Fld).Replace("""", "'")
             End Select

@@ -117,4 +117,30 @@ Public Class PntFileTests
         Assert.Equal({"1|5000.25|3000.50|101.50|", "2|5010.00|3010.00|102.00|"}, Rows)
     End Sub
 
+    <Fact>
+    Public Sub PntFilHarCollectsThePointsOfTheDrawingsAndPointFilesOfAFolderIntoACsv()
+        PntTest.DrawingWith("1,100,200,10,IP", "2,110,210,11,TREE")
+        Dim TxtNam As String = PntTest.TempFile("more.txt", "5,500,600,50,MH")
+        Dim Fol As String = IO.Path.GetDirectoryName(TxtNam)
+        IntelliCAD.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Database.SaveAs(IO.Path.Combine(Fol, "site.dwg"), Teigha.DatabaseServices.DwgVersion.Current)
+        HostTest.NewDrawing()
+        Dim OutNam As String = IO.Path.Combine(Fol, "harvest.csv")
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileHarvest)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileHarvest),
+            Sub(Frm)
+                Frm.SrcTab.SelectedIndex = 0
+                Frm.TopFol.Text = Fol
+                Frm.ExtLst.SetItemChecked(Frm.ExtLst.Items.IndexOf("CAD Drawings (*.dwg)"), True)
+                Frm.ExtLst.SetItemChecked(Frm.ExtLst.Items.IndexOf("ASCII Text File (*.txt)"), True)
+                Frm.TarCsv.Checked = True : Frm.TarRun.Checked = False
+                Frm.TarFil.Text = OutNam
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Lins As String() = IO.File.ReadAllLines(OutNam)
+        Assert.Equal("Point,Northing,Easting,Elevation,RawDescription,FullDescription,FILEPATH,FILENAME,FILECODE", Lins(0))
+        Assert.Equal({"1,100,200,10,IP,IP,'" & Fol & "','site.dwg',''", "2,110,210,11,TREE,TREE,'" & Fol & "','site.dwg',''",
+                      "5,500,600,50,MH,MH,'" & Fol & "','more.txt',''"}, Lins.Skip(1).OrderBy(Function(L) L))
+    End Sub
+
 End Class

@@ -99,7 +99,7 @@ Public Class PntGroupMgr
 
                     For Num = 0 To WrkGrd.RowCount() - 1
 
-                        If WrkGrd.Item(3, Num).Value.Between(ElvMin, ElvMax) = True Then
+                        If GenDouble.Between(CDbl(WrkGrd.Item(3, Num).Value), ElvMin, ElvMax) = True Then
 
                             WrkGrd.Rows(Num).Selected = Sel
 
@@ -238,7 +238,7 @@ Public Class PntGroupMgr
 
                     For Num = 0 To WrkGrd.RowCount() - 1
 
-                        If WrkGrd(0, Num).Value.ToInteger.Between(Min, Max) = True Then
+                        If GenInteger.Between(GenStrings.ToInteger(WrkGrd(0, Num).Value), Min, Max) = True Then
 
                             WrkGrd.Rows(Num).Selected = Sel
 

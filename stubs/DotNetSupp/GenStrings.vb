@@ -317,14 +317,15 @@ Public Module GenStrings
 
     ''' <summary>
     ''' The text after the last delimiter (all of it when there is none). An empty delimiter means
-    ''' a dot, so SplitLast("Teigha.DatabaseServices.Arc", "") gives the type's name "Arc".
+    ''' the last dot or space, so SplitLast("Teigha.DatabaseServices.Arc", "") gives the type's name
+    ''' "Arc" and SplitLast("Add to Elevation", "") the last word "Elevation".
     ''' </summary>
     <Extension()>
     Public Function SplitLast(ByVal WrkStr As String, ByVal DelStr As String) As String
         If WrkStr Is Nothing Then Return ""
-        Dim DelUse As String = If(String.IsNullOrEmpty(DelStr), ".", DelStr)
-        Dim PosVal As Integer = WrkStr.LastIndexOf(DelUse, StringComparison.Ordinal)
-        Return If(PosVal < 0, WrkStr, WrkStr.Substring(PosVal + DelUse.Length))
+        If String.IsNullOrEmpty(DelStr) Then Return WrkStr.Substring(WrkStr.LastIndexOfAny(New Char() {"."c, " "c}) + 1)
+        Dim PosVal As Integer = WrkStr.LastIndexOf(DelStr, StringComparison.Ordinal)
+        Return If(PosVal < 0, WrkStr, WrkStr.Substring(PosVal + DelStr.Length))
     End Function
 
     ''' <summary>

@@ -52,4 +52,25 @@ Public Class PntFormTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub PntEdtSprAppliesAnEditToTheSelectedRowsAndDeletesMarkedRows()
+        PntTest.DrawingWith("1,0,0,10,A", "2,0,10,12,B", "3,0,20,13,C")
+        Dim Msgs As List(Of String) = PntTest.Driven(New TorneTix.PntEditSpread,
+            Sub(Frm)
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.WrkGrd.Rows
+                    Row.Selected = CStr(Row.Cells(0).Value) <> "3"
+                Next
+                Frm.ActLst.SelectedItem = "Add to Elevation"
+                Frm.ValOne.Text = "1.5"
+                Frm.CmdBeg.PerformClick()
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.WrkGrd.Rows
+                    Row.Selected = CStr(Row.Cells(0).Value) = "3"
+                Next
+                Frm.TbrDel.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1,0,0,11.5,A", "2,0,10,13.5,B"}, PntTest.Rows())
+    End Sub
+
 End Class

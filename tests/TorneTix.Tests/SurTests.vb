@@ -533,4 +533,28 @@ Public Class SurTests
         Assert.Equal(15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
     End Sub
 
+    <Fact>
+    Public Sub SurDatRepReportsTheFacesAreasBySlopeRange()
+        HostTest.NewDrawing()
+        ' A flat triangle and one sloping 50 %, each 50 in plan.
+        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 0), New Point3d(10, 0, 0), New Point3d(0, 10, 0), New Point3d(0, 0, 0), True, True, True, True))
+        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(20, 0, 0), New Point3d(30, 0, 0), New Point3d(20, 10, 5), New Point3d(20, 0, 0), True, True, True, True))
+        Dim Html As String = Nothing, MinMax As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurDataReport)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDataReport()),
+            Sub(Frm)
+                Frm.MinVal.Text = "0" : Frm.MaxVal.Text = "100" : Frm.IntVal.Text = "25"
+                Frm.RngBld.PerformClick()
+                HostTest.Answer("ALL")
+                Frm.ObjSel.PerformClick()
+                MinMax = Frm.MinFnd.Text & "-" & Frm.MaxFnd.Text
+                Html = Frm.WebWin.DocumentText
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("0.0-50.0", MinMax)
+        Assert.Contains("Average Slope:", Html)
+        Assert.Matches("Average Slope:.*?25\.00", Html)
+        Assert.Matches("Total Area 2D:.*?100\.00", Html)
+    End Sub
+
 End Class

@@ -6,9 +6,14 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Module HostTest
 
-    ''' <summary>Closes the drawing and opens a new empty one, with no answers left queued.</summary>
+    ''' <summary>
+    ''' Closes the drawing and opens a new empty one, with no answers or commands left queued and the add-in's
+    ''' settings (kept in the registry) back at their defaults.
+    ''' </summary>
     Public Sub NewDrawing()
-        CadHost.HostIO.Input.Clear()
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\MapWorks", False)
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\TaltaZa", False)
+        CadHost.HostIO.Input.Clear() : CadHost.HostIO.Pending.Clear()
         CadHost.HostCommands.NewDrawing()
     End Sub
 
@@ -129,6 +134,78 @@ Public Module HostTest
         Return Ids
     End Function
 
+#Region "File dialogs (added by part-app)"
+
+    ''' <summary>
+    ''' Answers an open or save file dialog (Mono's, found by WhileShown(Of Form)) as a user does:
+    ''' types the file name in its File name box and clicks Open or Save.
+    ''' </summary>
+    Public Sub FileDialogAnswer(dlg As Form, fileName As String)
+        FileDialogListed(dlg)
+        Dim NamLbl As Label = dlg.Controls.OfType(Of Label)().First(Function(L) L.Text = "File name:")
+        Dim NamBox As ComboBox = dlg.Controls.OfType(Of ComboBox)().OrderBy(Function(C) Math.Abs(C.Top - NamLbl.Top)).First()
+        NamBox.Text = fileName
+        dlg.Controls.OfType(Of Button)().First(Function(B) B.Text = "Open" OrElse B.Text = "Save").PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Waits until Mono's file dialog (its form) has listed its folder: a dialog closed sooner makes its
+    ''' listing thread throw, which ends the whole test run.
+    ''' </summary>
+    Public Sub FileDialogListed(dlg As Form)
+        Const Flg As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim Owner As Object = dlg.GetType().GetField("owner", Flg).GetValue(dlg)
+        Dim View As Object = GetType(FileDialog).GetField("mwfFileView", Flg).GetValue(Owner)
+        Dim Vfs As Object = View.GetType().GetField("vfs", Flg).GetValue(View)
+        Dim WrkFld As Reflection.FieldInfo = Vfs.GetType().GetField("worker", Flg)
+        Application.DoEvents()
+        Dim Wrk As Threading.Thread = DirectCast(WrkFld.GetValue(Vfs), Threading.Thread)
+        While Wrk IsNot Nothing AndAlso Wrk.IsAlive
+            Threading.Thread.Sleep(10) : Application.DoEvents()
+            Wrk = DirectCast(WrkFld.GetValue(Vfs), Threading.Thread)
+        End While
+        Application.DoEvents()
+    End Sub
+
+#End Region
+
+#Region "Report pages (added by part-par)"
+
+    ''' <summary>
+    ''' Runs the action with each page a WebBrowser of an open window starts marked as loaded. Mono's
+    ''' WebBrowser has no engine here (its null browser never finishes a page), so the reports, which
+    ''' wait While IsBusy after Navigate, would wait forever; a timer ends each load as a loaded page does.
+    ''' </summary>
+    Public Sub WithPagesLoaded(act As Action)
+        Dim RdyFld As Reflection.FieldInfo = GetType(WebBrowserBase).GetField("documentReady", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim Seen As New HashSet(Of WebBrowser)
+        Dim Tmr As New Timer With {.Interval = 20}
+        AddHandler Tmr.Tick,
+            Sub()
+                ' A closed window leaves OpenForms while its code may still load a page.
+                For Each Frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    Seen.UnionWith(Browsers(Frm))
+                Next
+                For Each Web As WebBrowser In Seen : RdyFld.SetValue(Web, True) : Next
+            End Sub
+        Tmr.Start()
+        Try
+            act()
+        Finally
+            Tmr.Stop() : Tmr.Dispose()
+        End Try
+    End Sub
+
+    Private Function Browsers(ctl As Control) As List(Of WebBrowser)
+        Dim Lst As New List(Of WebBrowser)
+        For Each Sub1 As Control In ctl.Controls
+            If TypeOf Sub1 Is WebBrowser Then Lst.Add(DirectCast(Sub1, WebBrowser)) Else Lst.AddRange(Browsers(Sub1))
+        Next
+        Return Lst
+    End Function
+
+#End Region
+
 End Module
 
 ''' <summary>
@@ -160,6 +237,7 @@ Public Module HostFileDialog
                     If Not TypeOf Dlg Is FileDialog Then Continue For
                     Titles.Add(DirectCast(Dlg, FileDialog).Title)
                     If Nxt >= names.Length Then
+                        HostTest.FileDialogListed(Frm)
                         Field(Of Button)(Dlg, "cancelButton").PerformClick()
                     Else
                         ' The first file type listing the name's extension is picked, as a user picks it.
@@ -168,6 +246,7 @@ Public Module HostFileDialog
                         For I As Integer = 0 To Typ.Items.Count - 1
                             If Typ.Items(I).ToString().ToLowerInvariant().Contains(Ext) Then Typ.SelectedIndex = I : Exit For
                         Next
+                        HostTest.FileDialogListed(Frm)
                         Field(Of ComboBox)(Dlg, "fileNameComboBox").Text = names(Nxt)
                         Nxt += 1
                         Field(Of Button)(Dlg, "openSaveButton").PerformClick()

@@ -142,10 +142,12 @@ Namespace IntelliCAD.ApplicationServices
             If ActDoc IsNot Nothing Then CloseDocument(ActDoc)
             DocNum += 1
             Dim Doc As New Document(New Database(True, False), "Drawing" & DocNum.ToString() & ".dwg")
+            Core.Application.ResetVariables()
             Docs.Add(Doc)
-            ' The new drawing is current before DocumentCreated, so handlers can read its variables.
-            MdiActiveDocument = Doc
+            ' The new drawing is current while its DocumentCreated handlers run (they read its variables).
+            ActDoc = Doc
             RaiseEvent DocumentCreated(Me, New DocumentCollectionEventArgs(Doc))
+            RaiseEvent DocumentBecameCurrent(Me, New DocumentCollectionEventArgs(Doc))
         End Sub
 
         ''' <summary>Takes the document away; the active one becomes the last left, or none.</summary>
@@ -224,8 +226,8 @@ Namespace IntelliCAD.ApplicationServices
         End Sub
 
         ''' <summary>
-        ''' Loads a partial menu file: its group is the file's name without extension. A missing
-        ''' file is reported on the command line and not loaded.
+        ''' Loads a partial menu file: its group is the file's name without extension. The load is
+        ''' reported on the command line; a missing file is reported and not loaded.
         ''' </summary>
         Public Shared Function LoadPartialMenu(fileName As String) As Boolean
             If Not IO.File.Exists(fileName) Then
@@ -234,6 +236,7 @@ Namespace IntelliCAD.ApplicationServices
             End If
             Dim Grp As String = IO.Path.GetFileNameWithoutExtension(fileName)
             If Not IsPartialMenuLoaded(Grp) Then Menus.Add(Grp)
+            CadHost.HostIO.Write(vbLf & "Menu group " & Grp & " loaded from " & fileName & "." & vbLf)
             Return True
         End Function
 
@@ -272,6 +275,11 @@ Namespace IntelliCAD.ApplicationServices.Core
         Public Shared Event SystemVariableChanged As SystemVariableChangedEventHandler
 
         Shared Sub New()
+            ResetVariables()
+        End Sub
+
+        ''' <summary>Puts every system variable at its default: a new drawing starts from them.</summary>
+        Friend Shared Sub ResetVariables()
             Dim Defs As Object(,) = {
                 {"ACADPREFIX", ""}, {"ANGBASE", 0.0}, {"BKGCOLOR", Teigha.Colors.Color.FromRgb(0, 0, 0)}, {"ANGDIR", CShort(0)}, {"APERTURE", CShort(10)},
                 {"AUNITS", CShort(0)}, {"AUPREC", CShort(0)}, {"AUTOSNAP", CShort(63)}, {"CECOLOR", "BYLAYER"},

@@ -541,18 +541,18 @@ Public Class SurTests
         CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(20, 0, 0), New Point3d(30, 0, 0), New Point3d(20, 10, 5), New Point3d(20, 0, 0), True, True, True, True))
         Dim Html As String = Nothing, MinMax As String = Nothing
         Dim Msgs = HostTest.WhileShown(Of SurDataReport)(
-            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDataReport()),
+            Sub() HostTest.WithPagesLoaded(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDataReport())),
             Sub(Frm)
                 Frm.MinVal.Text = "0" : Frm.MaxVal.Text = "100" : Frm.IntVal.Text = "25"
                 Frm.RngBld.PerformClick()
                 HostTest.Answer("ALL")
                 Frm.ObjSel.PerformClick()
                 MinMax = Frm.MinFnd.Text & "-" & Frm.MaxFnd.Text
-                Html = Frm.WebWin.DocumentText
+                ' The page the report shows.
+                Html = IO.File.ReadAllText(IO.Path.GetTempPath() & "tempfile.htm")
             End Sub)
         Assert.Empty(Msgs)
         Assert.Equal("0.0-50.0", MinMax)
-        Assert.Contains("Average Slope:", Html)
         Assert.Matches("Average Slope:.*?25\.00", Html)
         Assert.Matches("Total Area 2D:.*?100\.00", Html)
     End Sub

@@ -557,4 +557,31 @@ Public Class SurTests
         Assert.Matches("Total Area 2D:.*?100\.00", Html)
     End Sub
 
+    <Fact>
+    Public Sub SurColRngColoursFacesByTheirSlopeRange()
+        HostTest.NewDrawing()
+        Dim Flat As ObjectId = CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 0), New Point3d(10, 0, 0), New Point3d(0, 10, 0), New Point3d(0, 0, 0), True, True, True, True))
+        Dim Steep As ObjectId = CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(20, 0, 0), New Point3d(30, 0, 0), New Point3d(20, 10, 5), New Point3d(20, 0, 0), True, True, True, True))
+        Dim Msgs = HostTest.WhileShown(Of SurColorRange)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurColorRange()),
+            Sub(Frm)
+                Frm.PerSlp.Checked = True
+                Frm.RngMin.BackColor = System.Drawing.Color.FromArgb(255, 0, 0)
+                Frm.RngMax.BackColor = System.Drawing.Color.FromArgb(0, 0, 255)
+                Frm.MinVal.Text = "0" : Frm.MaxVal.Text = "100" : Frm.IntVal.Text = "50"
+                Frm.RngBld.PerformClick()
+                HostTest.Answer("ALL")
+                Frm.SelObj.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Using Trn = Flat.Database.TransactionManager.StartTransaction()
+            Dim FlatCol = DirectCast(Trn.GetObject(Flat, OpenMode.ForRead), Entity).Color
+            Dim SteepCol = DirectCast(Trn.GetObject(Steep, OpenMode.ForRead), Entity).Color
+            Assert.Equal("255,0,0", FlatCol.Red & "," & FlatCol.Green & "," & FlatCol.Blue)
+            ' Slope 50 takes the middle range's colour, half way from red to blue.
+            Assert.Equal("128,0,128", SteepCol.Red & "," & SteepCol.Green & "," & SteepCol.Blue)
+        End Using
+    End Sub
+
 End Class

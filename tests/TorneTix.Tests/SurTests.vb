@@ -584,4 +584,18 @@ Public Class SurTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SurDisBlkRefusesToDrawWithNoSurfaceChosen()
+        HostTest.NewDrawing()
+        Dim Open As Boolean
+        Dim Msgs = HostTest.WhileShown(Of SurDisplayBlock)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDisplayBlock()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+                Open = Frm.Visible
+            End Sub)
+        Assert.True(Open)
+        Assert.Empty(Ents(Of Entity)())
+    End Sub
+
 End Class

@@ -598,4 +598,28 @@ Public Class SurTests
         Assert.Empty(Ents(Of Entity)())
     End Sub
 
+    <Fact>
+    Public Sub SurDrpObjSetsTheObjectsVerticesOnTheSurfacePlusTheOffset()
+        HostTest.NewDrawing()
+        MakeTin("Drape", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        Dim PlnId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(2, 2, 0), New Point3d(8, 8, 0), New Point3d(50, 50, 7)}), False))
+        Dim PntId As ObjectId = CadHost.HostCommands.AddToModelSpace(New DBPoint(New Point3d(5, 5, 0)))
+        Dim Msgs = HostTest.WhileShown(Of SurDrape)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDrape()),
+            Sub(Frm)
+                HostTest.Answer("ALL")
+                Frm.SelObj.PerformClick()
+                Frm.VerOfs.Text = "0.5"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Using Trn = PlnId.Database.TransactionManager.StartTransaction()
+            Dim Pln = DirectCast(Trn.GetObject(PlnId, OpenMode.ForRead), Polyline3d)
+            Dim Zs = Pln.Cast(Of ObjectId)().Select(Function(V) DirectCast(Trn.GetObject(V, OpenMode.ForRead), PolylineVertex3d).Position.Z).ToArray()
+            ' A vertex off the surface keeps its elevation.
+            Assert.Equal({12.5, 18.5, 7.0}, Zs)
+            Assert.Equal(15.5, DirectCast(Trn.GetObject(PntId, OpenMode.ForRead), DBPoint).Position.Z, 6)
+        End Using
+    End Sub
+
 End Class

@@ -622,4 +622,27 @@ Public Class SurTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SurFilCvtConvertsATinFileToAGridFile()
+        HostTest.NewDrawing()
+        Dim TinNam As String = TempFile("CvtTin.ts")
+        IO.File.WriteAllLines(TinNam, {"GOCAD TSurf 1", "VRTX 1 0 0 10", "VRTX 2 10 0 10", "VRTX 3 10 10 20", "VRTX 4 0 10 20", "TRGL 1 2 3", "TRGL 1 3 4", "END"})
+        Dim GrdNam As String = TempFile("CvtGrd.asc")
+        Dim Msgs = HostTest.WhileShown(Of SurConvert)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurConvert()),
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.CnvSng
+                Frm.SrcTin.PerformClick()
+                Frm.SrcFil.Text = TinNam
+                Frm.TarGrd.PerformClick()
+                Frm.TarFil.Text = GrdNam
+                Frm.TarSiz.Text = "5"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadFile(GrdNam))
+        Assert.Equal(15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
+    End Sub
+
 End Class

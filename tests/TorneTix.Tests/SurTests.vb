@@ -645,4 +645,44 @@ Public Class SurTests
         Assert.Equal(15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
     End Sub
 
+    <Fact>
+    Public Sub SurFilRevPreviewsASurfaceFileAndDrawsItsExtents()
+        HostTest.NewDrawing()
+        ' A folder beside the tests (the temp folder holds too many others to list in the tree quickly).
+        Dim Fol As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SurRev")
+        If IO.Directory.Exists(Fol) Then IO.Directory.Delete(Fol, True)
+        IO.Directory.CreateDirectory(Fol)
+        IO.File.WriteAllLines(IO.Path.Combine(Fol, "RevTin.ts"), {"GOCAD TSurf 1", "VRTX 1 0 0 10", "VRTX 2 30 0 10", "VRTX 3 30 20 20", "VRTX 4 0 20 20", "TRGL 1 2 3", "TRGL 1 3 4", "END"})
+        IO.File.WriteAllText(IO.Path.Combine(Fol, "Notes.txt"), "not a surface")
+        DotNetSupp.GenRegistry.RegPutValue("TaltaZa", "SurFilRev", "WrkPth", Fol)
+        Dim Files As Integer, Rows As New Dictionary(Of String, String)
+        Dim Msgs = HostTest.WhileShown(Of SurReview)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurReview()),
+            Sub(Frm)
+                ' The folder tree is keyed by Windows paths; here the user opens the folder from the root.
+                Dim Nod As System.Windows.Forms.TreeNode = Frm.DirTre.Nodes(0).Nodes("/")
+                Dim Pth As String = ""
+                For Each Prt In Fol.Trim("/"c).Split("/"c)
+                    Nod.Expand()
+                    Pth &= "/" & Prt
+                    Nod = Nod.Nodes(Pth)
+                Next
+                Frm.DirTre.SelectedNode = Nod
+                Files = Frm.FilLst.Rows.Count
+                Frm.FilLst.CurrentCell = Frm.FilLst.Item(0, 0)
+                GetType(System.Windows.Forms.Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Frm.FilLst, {EventArgs.Empty})
+                For Each Row As System.Windows.Forms.DataGridViewRow In Frm.ResGrd.Rows
+                    Rows(CStr(Row.Cells(0).Value)) = CStr(Row.Cells(1).Value)
+                Next
+                Frm.ExtDrw.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(1, Files)
+        Assert.Equal("4", Rows("Points:"))
+        Assert.Equal("2", Rows("Triangles:"))
+        Assert.Equal("20.0000", Rows("MaxElv:"))
+        Dim Ext As Polyline = Assert.Single(Ents(Of Polyline)())
+        Assert.Equal(600.0, Ext.Area, 6)
+    End Sub
+
 End Class

@@ -198,13 +198,13 @@ Public Class SurGridEdit
             ReDim tbl(Me.WrkGrd.RowCount, Me.WrkGrd.ColumnCount)
             For row = 0 To SurObj.RowCount - 1
                 For col = 0 To (SurObj.ColumnCount - 1)                         'create data values for row
-                    If (WrkGrd(col, row).Value Is Nothing) Then                 'use nullvalue if appropriate
+                    If (WrkGrd(col, SurObj.RowCount - row - 1).Value Is Nothing) Then                 'use nullvalue if appropriate
                         tbl(row, col) = SurObj.NullValue
                     Else
-                        If (WrkGrd(col, row).Value.ToString = "") Then
+                        If (WrkGrd(col, SurObj.RowCount - row - 1).Value.ToString = "") Then
                             tbl(row, col) = SurObj.NullValue
                         Else
-                            tbl(row, col) = WrkGrd(col, row).Value
+                            tbl(row, col) = WrkGrd(col, SurObj.RowCount - row - 1).Value
                             zlo = Math.Min(zlo, tbl(row, col))
                             zhi = Math.Max(zhi, tbl(row, col))
                         End If

@@ -685,4 +685,33 @@ Public Class SurTests
         Assert.Equal(600.0, Ext.Area, 6)
     End Sub
 
+    <Fact>
+    Public Sub SurGrdEdtChangesTheSelectedCellsAndSavesTheGrid()
+        HostTest.NewDrawing()
+        Dim SrcNam As String = TempFile("EdtSrc.asc"), OutNam As String = TempFile("EdtOut.asc")
+        IO.File.WriteAllLines(SrcNam, {"ncols 3", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "4 5 6", "1 2 3"})
+        Dim Shown As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurGridEdit)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridEdit()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilLod.PerformClick(), SrcNam)
+                ' The grid shows the north row on top.
+                Shown = String.Join(" ", Frm.WrkGrd.Rows.Cast(Of System.Windows.Forms.DataGridViewRow)().SelectMany(Function(R) R.Cells.Cast(Of System.Windows.Forms.DataGridViewCell)().Select(Function(C) CStr(C.Value))))
+                Frm.WrkGrd.ClearSelection()
+                Frm.WrkGrd.Item(0, 1).Selected = True
+                Frm.FacOpt.Text = "Add"
+                Frm.FacVal.Text = "10"
+                Frm.FacPrc.PerformClick()
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilSav.PerformClick(), OutNam)
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("4 5 6 1 2 3", Shown)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadFile(OutNam))
+        Assert.Equal(2, Grd.NumRow)
+        Assert.Equal(3, Grd.NumCol)
+        ' Row 0 is the south row: its first cell took the 10 added.
+        Assert.Equal({11.0, 2.0, 3.0, 4.0, 5.0, 6.0}, {Grd.ElevationAt(0, 0), Grd.ElevationAt(0, 1), Grd.ElevationAt(0, 2), Grd.ElevationAt(1, 0), Grd.ElevationAt(1, 1), Grd.ElevationAt(1, 2)})
+    End Sub
+
 End Class

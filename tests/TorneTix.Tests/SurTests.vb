@@ -714,4 +714,26 @@ Public Class SurTests
         Assert.Equal({11.0, 2.0, 3.0, 4.0, 5.0, 6.0}, {Grd.ElevationAt(0, 0), Grd.ElevationAt(0, 1), Grd.ElevationAt(0, 2), Grd.ElevationAt(1, 0), Grd.ElevationAt(1, 1), Grd.ElevationAt(1, 2)})
     End Sub
 
+    <Fact>
+    Public Sub SurTinRecRebuildsASurfaceFromFaces()
+        HostTest.NewDrawing()
+        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 10), New Point3d(10, 0, 10), New Point3d(10, 10, 20), New Point3d(0, 0, 10), True, True, True, True))
+        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 10), New Point3d(10, 10, 20), New Point3d(0, 10, 20), New Point3d(0, 0, 10), True, True, True, True))
+        Dim Msgs = HostTest.WhileShown(Of SurTinRecon)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTinRecon()),
+            Sub(Frm)
+                HostTest.Answer("ALL")
+                Frm.ObjSel.PerformClick()
+                Frm.OutSur.Checked = True
+                Frm.SurNam.Text = "Recon"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Tin As New TinSurface("TIN[Recon]EMB")
+        Assert.Equal(4, Tin.Points.Count)
+        Assert.Equal(2, Tin.GetTriangleIds().Count)
+        Assert.Equal(15.0, Tin.ElevationAt(New Point3d(5, 5, 0)), 6)
+        Assert.Equal(12.0, Tin.ElevationAt(New Point3d(8, 2, 0)), 6)
+    End Sub
+
 End Class

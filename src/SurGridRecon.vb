@@ -181,7 +181,7 @@ Public Class SurGridRecon
     End Sub
 
     '==========================================================================================
-    Private Sub CelHgt_Validated(sender As Object, e As EventArgs)
+    Private Sub CelHgt_Validated(sender As Object, e As EventArgs) Handles CelHgt.Validated
 
         ' Validate & Calculate Rows
 
@@ -202,7 +202,7 @@ Public Class SurGridRecon
     '==========================================================================================
     ' Validate & Calculate Columns
 
-    Private Sub CelWid_Validated(sender As Object, e As EventArgs)
+    Private Sub CelWid_Validated(sender As Object, e As EventArgs) Handles CelWid.Validated
         Dim Col As Double
         Dim Txt As String
 

@@ -736,4 +736,29 @@ Public Class SurTests
         Assert.Equal(12.0, Tin.ElevationAt(New Point3d(8, 2, 0)), 6)
     End Sub
 
+    <Fact>
+    Public Sub SurGrdRecWritesTheLatticePointsAsAGridFile()
+        HostTest.NewDrawing()
+        AddPoints("0,0,1", "10,0,2", "20,0,3", "0,10,4", "10,10,5", "20,10,6", "5,5,99")
+        Dim OutNam As String = TempFile("Recon.asc")
+        Dim Counts As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurGridRecon)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridRecon()),
+            Sub(Frm)
+                HostTest.Answer("ALL")
+                Frm.ObjSel.PerformClick()
+                Frm.CelWid.Text = "10" : Frm.CelHgt.Text = "10"
+                Frm.ValidateChildren()
+                Counts = Frm.NumRow.Text & "x" & Frm.NumCol.Text
+                Frm.TarFil.Text = OutNam
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("2x3", Counts)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadFile(OutNam))
+        ' A point off the lattice (5,5) is left out.
+        Assert.Equal({1.0, 2.0, 3.0, 4.0, 5.0, 6.0}, {Grd.ElevationAt(0, 0), Grd.ElevationAt(0, 1), Grd.ElevationAt(0, 2), Grd.ElevationAt(1, 0), Grd.ElevationAt(1, 1), Grd.ElevationAt(1, 2)})
+    End Sub
+
 End Class

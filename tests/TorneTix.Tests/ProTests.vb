@@ -1,0 +1,87 @@
+Imports Xunit
+Imports Teigha.Geometry
+Imports Teigha.DatabaseServices
+
+''' <summary>Profile jobs (Pro*), run as the commands run them after the licence check.</summary>
+Public Class ProTests
+
+    Private Shared ReadOnly Property Db As Database
+        Get
+            Return IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+        End Get
+    End Property
+
+    ''' <summary>A 3D polyline: 50 along at a rise of 5, then 30 at a fall of 2.</summary>
+    Friend Shared Function Path() As ObjectId
+        Dim Pts As New Point3dCollection({New Point3d(10, 10, 100), New Point3d(40, 50, 105), New Point3d(70, 50, 103)})
+        Return CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, Pts, False))
+    End Function
+
+    ''' <summary>ProFrmPln on the path, stationed along itself, grid 10 by 10, heights doubled, placed at (500,500).</summary>
+    Friend Shared Function Profile(PthId As ObjectId) As String
+        Dim BlkNam As String = Nothing
+        HostTest.Answer(PthId.Handle.ToString(), "500,500")
+        HostTest.WhileShown(Of ProPolyline)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ProPolyline),
+            Sub(Frm)
+                Frm.StaPth.Checked = True
+                Frm.HorInt.Text = "10" : Frm.VerInt.Text = "10" : Frm.VerScl.Text = "2"
+                Frm.PlnSel.PerformClick()
+                BlkNam = Frm.ProNam.Text
+                Assert.Equal({"0.00", "90.00", "100.00", "110.00"}, {Frm.GrdLft.Text, Frm.GrdRgt.Text, Frm.GrdBot.Text, Frm.GrdTop.Text})
+                Frm.Accept.PerformClick()
+            End Sub)
+        Return BlkNam
+    End Function
+
+    <Fact>
+    Public Sub ProFrmPlnDrawsTheProfileOfA3dPolylineInAGrid()
+        HostTest.NewDrawing()
+        Dim PthId As ObjectId = Path()
+        Dim BlkNam As String = Profile(PthId)
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Ref As BlockReference = Trn.GetObject(HostTest.ModelSpaceIds().Last(), OpenMode.ForRead)
+            Assert.Equal(BlkNam, Ref.Name)
+            Assert.Equal(New Point3d(500, 500, 0), Ref.Position)
+            Dim Btr As BlockTableRecord = Trn.GetObject(Ref.BlockTableRecord, OpenMode.ForRead)
+            Assert.Equal(New Point3d(0, 100, 0), Btr.Origin)
+            Dim Ents = Btr.Cast(Of ObjectId).Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).ToList()
+            Dim Pln As Polyline = Ents.OfType(Of Polyline).Single()
+            ' Stations along the path (its length in 3D, as the path measures itself); heights
+            ' doubled about the grid bottom (100).
+            Dim Sta1 As Double = Math.Sqrt(50 ^ 2 + 5 ^ 2), Sta2 As Double = Sta1 + Math.Sqrt(30 ^ 2 + 2 ^ 2)
+            Dim Exp As Point2d() = {New Point2d(0, 100), New Point2d(Sta1, 110), New Point2d(Sta2, 106)}
+            For I As Integer = 0 To 2
+                Assert.True(Exp(I).IsEqualTo(Pln.GetPoint2dAt(I), New Tolerance(0.000001, 0.000001)), Pln.GetPoint2dAt(I).ToString())
+            Next
+            ' Grid lines every 10: 10 across (0 to 90), 2 up (100, 110), each with its label.
+            Assert.Equal(12, Ents.OfType(Of Line).Count())
+            Assert.Equal({"0", "10", "90", "100", "110"}, Ents.OfType(Of MText).Select(Function(T) T.Contents).Where(Function(T) {"0", "10", "90", "100", "110"}.Contains(T)).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProLabSlpLabelsTheGradesOfTheProfileFromThe3dSource()
+        HostTest.NewDrawing()
+        Dim PthId As ObjectId = Path()
+        Profile(PthId)
+        Dim RefId As ObjectId = HostTest.ModelSpaceIds().Last()
+        Dim PlnId As ObjectId
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Ref As BlockReference = Trn.GetObject(RefId, OpenMode.ForRead)
+            Dim Btr As BlockTableRecord = Trn.GetObject(Ref.BlockTableRecord, OpenMode.ForRead)
+            PlnId = Btr.Cast(Of ObjectId).First(Function(I) TypeOf Trn.GetObject(I, OpenMode.ForRead) Is Polyline)
+        End Using
+        ' The view's first and last vertices lie at (500,500) and about (580.3,506) in the drawing.
+        HostTest.Answer(PlnId.Handle.ToString() & " 525,505", "Slopes", "500,500", "580,506", "eXit")
+        ComDrawing.AddLabels()
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Ref As BlockReference = Trn.GetObject(RefId, OpenMode.ForRead)
+            Dim Btr As BlockTableRecord = Trn.GetObject(Ref.BlockTableRecord, OpenMode.ForRead)
+            Dim Labs = Btr.Cast(Of ObjectId).Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of MText).Select(Function(T) T.Contents).ToList()
+            Assert.Contains("10.0%", Labs)
+            Assert.Contains("6.7%", Labs)
+        End Using
+    End Sub
+
+End Class

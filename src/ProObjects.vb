@@ -111,7 +111,48 @@ Public Class ProObjects
 
     End Sub
 
+    ''' <summary>
+    ''' Where the path crosses the curves on the checked layers, other than the path itself: each
+    ''' crossing gives a plan point at the curve's elevation there and a profile point (station
+    ''' along the flattened path, elevation), in station order. IgnZer leaves out crossings at
+    ''' elevation zero. The elevation range and grid follow, and OK is enabled once points exist.
+    ''' </summary>
     Private Sub IntersectObjs(PntLst As List(Of Point3d), IgnOid As ObjectId)
+
+        PlnPts.Clear()
+        ProPts.Clear()
+        Dim PthPln As New Polyline(PntLst.Count)
+        For PntIdx As Integer = 0 To PntLst.Count - 1
+            PthPln.AddVertexAt(PntIdx, SupExtPoint3d.To2D(PntLst(PntIdx)), 0, 0, 0)
+        Next
+        Dim HitLst As New List(Of Point3d)
+        Using CurTrn As Transaction = ActDbs.TransactionManager.StartTransaction
+            For Each EntOid As ObjectId In ModelSpace(ActDbs, OpenMode.ForRead)
+                If EntOid.Equals(IgnOid) Then Continue For
+                Dim CurEnt As Entity = EntOid.GetObject(OpenMode.ForRead)
+                If TypeOf CurEnt Is Curve AndAlso ProLay.CheckedItems.Contains(CurEnt.Layer) Then
+                    Dim CrvPts As List(Of Point3d) = SupExtEntity.Points(CurEnt, -1.0)
+                    For CrvIdx As Integer = 0 To CrvPts.Count - 2
+                        For Each HitPnt As Point3d In SupExtPoint3d.PntIntersects(PntLst, CrvPts(CrvIdx), CrvPts(CrvIdx + 1), New List(Of Integer)({1, 3, 4}))
+                            If IgnZer.Checked AndAlso HitPnt.Z = 0.0 Then Continue For
+                            If Not HitLst.Exists(Function(OldPnt) SupExtPoint3d.FuzzEquals(OldPnt, HitPnt, True)) Then HitLst.Add(HitPnt)
+                        Next
+                    Next
+                End If
+            Next
+        End Using
+        For Each HitPnt As Point3d In HitLst.OrderBy(Function(SrtPnt) PthPln.GetDistAtPoint(SupExtPoint3d.Flattened(SrtPnt, 0)))
+            PlnPts.Add(HitPnt)
+            ProPts.Add(New Point2d(PthPln.GetDistAtPoint(SupExtPoint3d.Flattened(HitPnt, 0)), HitPnt.Z))
+        Next
+        If ProPts.Count > 0 Then
+            ElvMin.Text = ProPts.Min(Function(PrfPnt) PrfPnt.Y).ToString("0.00")
+            ElvMax.Text = ProPts.Max(Function(PrfPnt) PrfPnt.Y).ToString("0.00")
+            HorInt_Validated(Nothing, Nothing)
+            VerInt_Validated(Nothing, Nothing)
+            Accept.Enabled = True
+        End If
+        EchoString(ActEdt, "DS> Intersections Found: " & ProPts.Count.ToString, True)
 
     End Sub
 

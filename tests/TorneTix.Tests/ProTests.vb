@@ -84,4 +84,51 @@ Public Class ProTests
         End Using
     End Sub
 
+    ''' <summary>A line across the path at x, on the layer, drawn as a polyline at the elevation.</summary>
+    Private Shared Sub Contour(X As Double, Elv As Double, Lay As String)
+        Dim Pln As New Polyline()
+        Pln.AddVertexAt(0, New Point2d(X, -20), 0, 0, 0)
+        Pln.AddVertexAt(1, New Point2d(X + 5, 20), 0, 0, 0)
+        Pln.Elevation = Elv
+        Dim Id As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        Using Trn = Db.TransactionManager.StartTransaction()
+            SupExtDatabase.LayerAdd(SupExtDatabase.ActDbs, Lay)
+            Dim Ent As Entity = Trn.GetObject(Id, OpenMode.ForWrite)
+            Ent.Layer = Lay
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProIntObjDrawsTheProfileOfTheObjectsAPathCrosses()
+        HostTest.NewDrawing()
+        Contour(20, 100, "Contours") : Contour(50, 105, "Contours") : Contour(80, 103, "Contours")
+        Contour(60, 0, "Contours") : Contour(40, 200, "Other")
+        Dim Msgs As New List(Of String)
+        HostTest.Answer("0,0", "100,0", "0,-50")
+        HostTest.WhileShown(Of ProObjects)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ProObjects),
+            Sub(Frm)
+                For I As Integer = 0 To Frm.ProLay.Items.Count - 1
+                    Frm.ProLay.SetItemChecked(I, Frm.ProLay.Items(I).ToString() = "Contours")
+                Next
+                Frm.IgnZer.Checked = True
+                Frm.HorInt.Text = "10" : Frm.VerInt.Text = "10" : Frm.VerScl.Text = "1"
+                Frm.PikPts.PerformClick()
+                Msgs.Add(Frm.ElvMin.Text & " " & Frm.ElvMax.Text & " " & Frm.GrdRgt.Text & " " & Frm.GrdBot.Text & " " & Frm.GrdTop.Text)
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Equal({"100.00 105.00 90.00 100.00 110.00"}, Msgs)
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Ref As BlockReference = Trn.GetObject(HostTest.ModelSpaceIds().Last(), OpenMode.ForRead)
+            Dim Btr As BlockTableRecord = Trn.GetObject(Ref.BlockTableRecord, OpenMode.ForRead)
+            Dim Pln As Polyline = Btr.Cast(Of ObjectId).Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of Polyline).Single()
+            Dim Exp As Point2d() = {New Point2d(22.5, 100), New Point2d(52.5, 105), New Point2d(82.5, 103)}
+            Assert.Equal(3, Pln.NumberOfVertices)
+            For I As Integer = 0 To 2
+                Assert.True(Exp(I).IsEqualTo(Pln.GetPoint2dAt(I)), Pln.GetPoint2dAt(I).ToString())
+            Next
+        End Using
+    End Sub
+
 End Class

@@ -131,4 +131,54 @@ Public Class ProTests
         End Using
     End Sub
 
+    ''' <summary>A profile drawn as a polyline, X station and Y elevation, on layer "Existing".</summary>
+    Private Shared Function ProfileLine() As ObjectId
+        Dim Pln As New Polyline()
+        Pln.AddVertexAt(0, New Point2d(0, 100), 0, 0, 0)
+        Pln.AddVertexAt(1, New Point2d(50, 105), 0, 0, 0)
+        Pln.AddVertexAt(2, New Point2d(80, 103), 0, 0, 0)
+        Dim Id As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Ent As Entity = Trn.GetObject(Id, OpenMode.ForWrite)
+            Ent.LayerId = SupExtDatabase.LayerAdd(SupExtDatabase.ActDbs, "Existing", 3)
+            Trn.Commit()
+        End Using
+        Return Id
+    End Function
+
+    <Fact>
+    Public Sub ProExpFilWritesTheProfileStationsAndElevations()
+        HostTest.NewDrawing()
+        Dim Id As ObjectId = ProfileLine()
+        Dim FilNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(AliTests.TempFile("x.txt")), "profile.csv")
+        HostTest.Answer("Type", "Csv", "Proceed", Id.Handle.ToString())
+        HostFileDialog.FileDialogAnswered(Sub() ProCmdUtils.ExportFile(), FilNam)
+        Assert.Equal({"Station,Elevation", "0,100", "50,105", "80,103"}, IO.File.ReadAllLines(FilNam))
+    End Sub
+
+
+    <Fact>
+    Public Sub ProExpFilWritesADrawingWithTheProfileOnItsLayerAndFramed()
+        HostTest.NewDrawing()
+        Dim Id As ObjectId = ProfileLine()
+        Dim FilNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(AliTests.TempFile("x.txt")), "profile.dwg")
+        HostTest.Answer("Type", "dWg", "Extents", "Yes", "Proceed", Id.Handle.ToString())
+        HostFileDialog.FileDialogAnswered(Sub() ProCmdUtils.ExportFile(), FilNam)
+        Using OutDb As New Database(False, True)
+            OutDb.ReadDwgFile(FilNam, IO.FileShare.Read, True, "")
+            Using Trn = OutDb.TransactionManager.StartTransaction()
+                Dim Ms As BlockTableRecord = Trn.GetObject(SymbolUtilityServices.GetBlockModelSpaceId(OutDb), OpenMode.ForRead)
+                Dim Ents = Ms.Cast(Of ObjectId).Select(Function(I) CType(Trn.GetObject(I, OpenMode.ForRead), Entity)).ToList()
+                Dim Pln As Polyline = Ents.OfType(Of Polyline).Single()
+                Assert.Equal("Existing", Pln.Layer)
+                Assert.Equal(New Point2d(50, 105), Pln.GetPoint2dAt(1))
+                Dim Lay As LayerTableRecord = Trn.GetObject(Pln.LayerId, OpenMode.ForRead)
+                Assert.Equal(3, CInt(Lay.Color.ColorIndex))
+                ' The frame: four lines round the profile's extents.
+                Assert.Equal(4, Ents.OfType(Of Line).Count())
+                Assert.Contains(Ents.OfType(Of Line), Function(L) L.StartPoint = New Point3d(0, 100, 0) AndAlso L.EndPoint = New Point3d(0, 105, 0))
+            End Using
+        End Using
+    End Sub
+
 End Class

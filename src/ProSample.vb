@@ -264,7 +264,7 @@ Public Class ProSample
                 SrvInt.Add(Stat)
             Next
         End If
-        SrvInt.Add(ResPoly.Length)
+        If SrvInt.Contains(ResPoly.Length) = False Then SrvInt.Add(ResPoly.Length)
 
         ' Each vertex gets its own station so the profile breaks at path corners; Contains needs
         ' an exact match.

@@ -181,4 +181,47 @@ Public Class ProTests
         End Using
     End Sub
 
+
+    ''' <summary>A TIN surface of that name over -50..250 by -50..150, rising 1 in 10 eastward from 100 at x = 0.</summary>
+    Friend Shared Sub Slope(SurNam As String)
+        Dim Pts As New List(Of Point3d)
+        For X As Double = -50 To 250 Step 50
+            For Y As Double = -50 To 150 Step 50
+                Pts.Add(New Point3d(X, Y, 100 + X / 10))
+            Next
+        Next
+        Surfaces.QuickMakeTin(Pts, SurNam)
+    End Sub
+
+    <Fact>
+    Public Sub ProSmpSurDrawsTheProfileOfASurfaceAlongAPath()
+        HostTest.NewDrawing()
+        Slope("Ground")
+        Dim Txt As String = Nothing
+        HostTest.Answer("0,0", "100,0", "0,-50")
+        HostTest.WhileShown(Of ProSample)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ProSample),
+            Sub(Frm)
+                Assert.Equal({"Ground"}, Frm.SurLst.CheckedItems.Cast(Of String)().ToArray())
+                Frm.SmpDis.Text = "25" : Frm.HorInt.Text = "10" : Frm.VerInt.Text = "5" : Frm.VerScl.Text = "1"
+                Frm.DrwPts.Checked = True
+                Frm.PikPts.PerformClick()
+                Txt = Frm.ElvMin.Text & " " & Frm.ElvMax.Text & " " & Frm.GrdRgt.Text & " " & Frm.GrdBot.Text & " " & Frm.GrdTop.Text
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Equal("100.00 110.00 100.00 100.00 110.00", Txt)
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Ents = HostTest.ModelSpaceIds().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).ToList()
+            ' The sample points, drawn on the surface's layer.
+            Assert.Equal(5, Ents.OfType(Of DBPoint).Count(Function(P) P.Layer = "Ground"))
+            Dim Ref As BlockReference = Ents.OfType(Of BlockReference).Last()
+            Dim Btr As BlockTableRecord = Trn.GetObject(Ref.BlockTableRecord, OpenMode.ForRead)
+            Dim Pln As Polyline = Btr.Cast(Of ObjectId).Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of Polyline).Single()
+            Assert.Equal(5, Pln.NumberOfVertices)
+            For I As Integer = 0 To 4
+                Assert.True(New Point2d(25 * I, 100 + 2.5 * I).IsEqualTo(Pln.GetPoint2dAt(I), New Tolerance(0.000001, 0.000001)), Pln.GetPoint2dAt(I).ToString())
+            Next
+        End Using
+    End Sub
+
 End Class

@@ -99,12 +99,14 @@ Public Module GenStrings
 
     ''' <summary>
     ''' Reads a number. The invariant culture is tried first ("12.5", "1,234.5"), then the current
-    ''' culture. Empty or unreadable text gives 0.
+    ''' culture; a station as the add-in shows it ("12+34.50") reads as 1234.5. Empty or
+    ''' unreadable text gives 0.
     ''' </summary>
     <Extension()>
     Public Function ToDouble(ByVal ChkStr As String) As Double
         Dim RetVal As Double
         If TryNumber(ChkStr, RetVal) Then Return RetVal
+        If ChkStr IsNot Nothing AndAlso RegularExpressions.Regex.IsMatch(ChkStr.Trim, "^-?\d+\+\d+(\.\d*)?$") AndAlso TryNumber(ChkStr.Replace("+", ""), RetVal) Then Return RetVal
         Return 0.0
     End Function
 

@@ -58,10 +58,11 @@ Public Class SecSampleSurface
 
                                             Dim TmpXdt As System.Array = CType(TmpOid.GetObject(OpenMode.ForRead), Teigha.DatabaseServices.Entity).GetXDataForApplication("DSMW_SECSRC").AsArray
 
-                                            ' XData element 2 holds the alignment name and element
-                                            ' 3 the series name; both must match, ignoring case,
-                                            ' before an entity is erased.
-                                            If AliLst.Text.ToUpper = CType(TmpXdt(2), Teigha.DatabaseServices.TypedValue).Value.ToString.ToUpper Then
+                                            ' XData element 2 holds the alignment, by name or (as
+                                            ' written below) by handle, and element 3 the series
+                                            ' name; both must match, ignoring case, before an
+                                            ' entity is erased.
+                                            If AliLst.Text.ToUpper = CType(TmpXdt(2), Teigha.DatabaseServices.TypedValue).Value.ToString.ToUpper Or TmpAli.HorOid.Handle.ToString.ToUpper = CType(TmpXdt(2), Teigha.DatabaseServices.TypedValue).Value.ToString.ToUpper Then
                                                 If TmpNam.ToUpper = CType(TmpXdt(3), Teigha.DatabaseServices.TypedValue).Value.ToString.ToUpper Then
                                                     SupExtDatabase.ObjectErase(SupExtDatabase.ActDbs, TmpOid)
                                                 End If
@@ -129,7 +130,7 @@ Public Class SecSampleSurface
                                         ' Colour index 256 is ByLayer.
                                         TmpPlL.ColorIndex = 256
 
-                                        ComSections.SetSectionInfo(TmpPlL, New ComSections.SectionInfo With {.AliOid = TmpAli.HorOid, .SerNam = SerNam.Text})
+                                        ComSections.SetSectionInfo(TmpPlL, New ComSections.SectionInfo With {.AliOid = TmpAli.HorOid, .SerNam = TmpNam})
                                         TmpBTR.AppendEntity(TmpPlL)
                                         ' The entity is appended first and then handed to the
                                         ' transaction; it is only kept once the commit below runs.

@@ -90,4 +90,73 @@ Public Class SecTests
         Assert.Equal(6, SampleSurface(AliId).Count)
     End Sub
 
+
+    ''' <summary>Road with sample lines, the Ground surface sampled on them, and the section views generated (grid 10 by 1).</summary>
+    Friend Shared Function Views() As ObjectId
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = AliTests.Road()
+        SampleLines()
+        Ground()
+        SampleSurface(AliId)
+        ' Mono's DataGridView sorts a column whose values are numbers by parsing their formatted
+        ' text, which the station format (0+00.00) makes unreadable: the form's station column is
+        ' shown unformatted here so its sort on load works as it does on .NET.
+        Dim GenFrm As New SecGenerate
+        GenFrm.SecSta.DefaultCellStyle.Format = ""
+        HostTest.WhileShown(Of SecGenerate)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(GenFrm),
+            Sub(Frm)
+                Frm.HorInt.Text = "10" : Frm.VerInt.Text = "1" : Frm.VerScl.Text = "1"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Return AliId
+    End Function
+
+    <Fact>
+    Public Sub SecGenVueDrawsAViewOfEachStationsSections()
+        Views()
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Bt As BlockTable = Trn.GetObject(Db.BlockTableId, OpenMode.ForRead)
+            For Each Sta As String In {"10+00.00", "10+50.00", "11+00.00", "11+50.00", "12+00.00", "12+50.00"}
+                Assert.True(Bt.Has("Road-001 " & Sta), Sta)
+            Next
+            Dim Btr As BlockTableRecord = Trn.GetObject(Bt("Road-001 10+50.00"), OpenMode.ForRead)
+            Dim Ents = Btr.Cast(Of ObjectId).Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).ToList()
+            ' The section: offsets across (left negative), elevations up.
+            Dim Pln As Polyline = Ents.OfType(Of Polyline).Single()
+            Assert.Equal(6, Pln.NumberOfVertices)
+            Assert.True(New Point2d(-20, 102).IsEqualTo(Pln.GetPoint2dAt(0), New Tolerance(0.01, 0.01)), Pln.GetPoint2dAt(0).ToString())
+            Assert.True(New Point2d(30, 97).IsEqualTo(Pln.GetPoint2dAt(5), New Tolerance(0.01, 0.01)), Pln.GetPoint2dAt(5).ToString())
+            ' Its grid from -20 to 30 and 97 to 102, and its station label.
+            Assert.Contains("10+50.00", Ents.OfType(Of MText).Select(Function(T) T.Contents))
+            Dim Across = Ents.OfType(Of Line).Where(Function(L) L.StartPoint.X = L.EndPoint.X).Select(Function(L) L.StartPoint.X).ToList()
+            Dim Up = Ents.OfType(Of Line).Where(Function(L) L.StartPoint.Y = L.EndPoint.Y).Select(Function(L) L.StartPoint.Y).ToList()
+            Assert.Equal({-20.0, 30.0}, {Across.Min(), Across.Max()})
+            Assert.Equal({97.0, 102.0}, {Up.Min(), Up.Max()})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SecInsMulPlacesTheViewsInAColumn()
+        Views()
+        HostTest.WhileShown(Of SecInsert)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecInsert),
+            Sub(Frm)
+                Assert.Equal(6, Frm.SecLst.CheckedItems.Count)
+                Frm.InsHor.Text = "500" : Frm.InsVer.Text = "0" : Frm.GapDis.Text = "10"
+                Frm.DrwMth.SelectedIndex = 1
+                Frm.Accept.PerformClick()
+            End Sub)
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Refs = HostTest.ModelSpaceIds().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of BlockReference).Where(Function(R) R.Name.StartsWith("Road-001 ")).ToList()
+            Assert.Equal({"Road-001 10+00.00", "Road-001 10+50.00", "Road-001 11+00.00", "Road-001 11+50.00", "Road-001 12+00.00", "Road-001 12+50.00"}, Refs.Select(Function(R) R.Name).ToArray())
+            Assert.Equal(New Point3d(500, 0, 0), Refs(0).Position)
+            Assert.True(Refs(1).Position.Y > 0 AndAlso Refs(1).Position.X = 500)
+            Assert.Equal("Sections", Refs(0).Layer)
+            ' Each next view sits above the previous one, a gap of 10 apart.
+            Dim Ext0 As Extents3d = Refs(0).GeometricExtents, Ext1 As Extents3d = Refs(1).GeometricExtents
+            Assert.Equal(10.0, Ext1.MinPoint.Y - Ext0.MaxPoint.Y, 6)
+        End Using
+    End Sub
+
 End Class

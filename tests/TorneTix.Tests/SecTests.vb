@@ -139,14 +139,7 @@ Public Class SecTests
     <Fact>
     Public Sub SecInsMulPlacesTheViewsInAColumn()
         Views()
-        HostTest.WhileShown(Of SecInsert)(
-            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecInsert),
-            Sub(Frm)
-                Assert.Equal(6, Frm.SecLst.CheckedItems.Count)
-                Frm.InsHor.Text = "500" : Frm.InsVer.Text = "0" : Frm.GapDis.Text = "10"
-                Frm.DrwMth.SelectedIndex = 1
-                Frm.Accept.PerformClick()
-            End Sub)
+        InsertViews()
         Using Trn = Db.TransactionManager.StartTransaction()
             Dim Refs = HostTest.ModelSpaceIds().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of BlockReference).Where(Function(R) R.Name.StartsWith("Road-001 ")).ToList()
             Assert.Equal({"Road-001 10+00.00", "Road-001 10+50.00", "Road-001 11+00.00", "Road-001 11+50.00", "Road-001 12+00.00", "Road-001 12+50.00"}, Refs.Select(Function(R) R.Name).ToArray())
@@ -157,6 +150,48 @@ Public Class SecTests
             Dim Ext0 As Extents3d = Refs(0).GeometricExtents, Ext1 As Extents3d = Refs(1).GeometricExtents
             Assert.Equal(10.0, Ext1.MinPoint.Y - Ext0.MaxPoint.Y, 6)
         End Using
+    End Sub
+
+    ''' <summary>SecInsMul: every view of Road in a column from (500,0), 10 apart.</summary>
+    Friend Shared Sub InsertViews()
+        HostTest.WhileShown(Of SecInsert)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecInsert),
+            Sub(Frm)
+                Assert.Equal(6, Frm.SecLst.CheckedItems.Count)
+                Frm.InsHor.Text = "500" : Frm.InsVer.Text = "0" : Frm.GapDis.Text = "10"
+                Frm.DrwMth.SelectedIndex = 1
+                Frm.Accept.PerformClick()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SecVueSelListsTheViewsAndZoomsToTheChosenOne()
+        Views()
+        InsertViews()
+        Dim Pal As New IntelliCAD.Windows.PaletteSet("SecVueSel", New Guid("6B94FC73-5E7F-46B4-9F99-32EFB38F7BD6"))
+        Dim Sel As New SecViewSelect
+        Try
+            Pal.Add("SelVueSel", Sel)
+            Pal.Visible = True
+            Assert.Equal(6, Sel.SecLst.Items.Count)
+            Sel.SecLst.SelectedItem = "Road-001 10+50.00"
+            ' The grid's lines reach half a text height (0.25) past its left and bottom edges.
+            Assert.Equal({"-20.25", "30.00", "96.75", "102.00"}, {Sel.OfsMin.Text, Sel.OfsMax.Text, Sel.ElvMin.Text, Sel.ElvMax.Text})
+            Dim Vue = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Editor.GetCurrentView()
+            Using Trn = Db.TransactionManager.StartTransaction()
+                Dim Ref As BlockReference = HostTest.ModelSpaceIds().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of BlockReference).First(Function(R) R.Name = "Road-001 10+50.00")
+                Dim Ext As Extents3d = Ref.GeometricExtents
+                Assert.Equal((Ext.MinPoint.X + Ext.MaxPoint.X) / 2, Vue.CenterPoint.X, 6)
+                Assert.Equal((Ext.MinPoint.Y + Ext.MaxPoint.Y) / 2, Vue.CenterPoint.Y, 6)
+            End Using
+            ' Stepping on and back.
+            Sel.ForOne.PerformClick()
+            Assert.Equal("Road-001 11+00.00", Sel.SecLst.Text)
+            Sel.BakFst.PerformClick()
+            Assert.False(Sel.BakOne.Enabled)
+        Finally
+            Pal.Visible = False
+        End Try
     End Sub
 
 End Class

@@ -194,4 +194,29 @@ Public Class SecTests
         End Try
     End Sub
 
+
+    <Fact>
+    Public Sub SecConPtsJoinsThePointsAcrossTheAlignmentIntoSections()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = AliTests.Road()
+        ' Across station 1050: 10 left, on the centreline, 15 right; and one point far off any section.
+        AliTests.SurveyPoints(New Point3d(50, 10, 101), New Point3d(50, 0.2, 100), New Point3d(50, -15, 98), New Point3d(80, 30, 90))
+        HostTest.WhileShown(Of SecConnect)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecConnect),
+            Sub(Frm)
+                Assert.Equal("_All Points", Frm.GrpLst.Text)
+                Assert.Equal("Road-001-Sections", Frm.SerNam.Text)
+                Frm.CenTol.Text = "0.5" : Frm.DefTol.Text = "1" : Frm.MaxLft.Text = "50" : Frm.MaxRgt.Text = "50"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Ids As List(Of ObjectId) = ComSections.GetAllSectionIds(AliId)
+            Assert.Single(Ids)
+            Dim Sec As Polyline3d = Trn.GetObject(Ids(0), OpenMode.ForRead)
+            Assert.Equal("Sections", Sec.Layer)
+            Assert.Equal("Road-001-Sections", ComSections.GetSectionInfo(Sec, False).SerNam)
+            Assert.Equal({New Point3d(50, 10, 101), New Point3d(50, 0.2, 100), New Point3d(50, -15, 98)}, SupExtCurve.Points(Sec).ToArray())
+        End Using
+    End Sub
+
 End Class

@@ -219,4 +219,25 @@ Public Class SecTests
         End Using
     End Sub
 
+
+    <Fact>
+    Public Sub SecPlnPrpTagsA3dPolylineCrossingTheAlignmentAsASection()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = AliTests.Road()
+        Dim Across As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(50, 20, 102), New Point3d(50, 0, 100), New Point3d(50, -30, 97)}), False))
+        Dim Beside As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(20, 5, 1), New Point3d(40, 5, 1)}), False))
+        HostTest.Answer(Across.Handle.ToString() & " " & Beside.Handle.ToString(), AliId.Handle.ToString(), "Field Sections")
+        Dim Txt As String = HostTest.Echoed(Sub() SecCmdUtils.PolyProperties())
+        Assert.Contains("(1) Selected Polylines Not Processed", Txt)
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Sec As Polyline3d = Trn.GetObject(Across, OpenMode.ForRead)
+            Dim Xdt = Sec.GetXDataForApplication("DSMW_SECSRC").AsArray().Select(Function(T) T.Value.ToString()).ToArray()
+            Assert.Equal({"DSMW_SECSRC", "1.0", "Road-001", "Field Sections", "10+50.00", "-20.00", "30.00"}, Xdt)
+            Dim Inf As ComSections.SectionInfo = ComSections.GetSectionInfo(Sec)
+            Assert.Equal(AliId, Inf.AliOid)
+            Assert.Equal(1050.0, Inf.StaVal, 6)
+            Assert.Null(CType(Trn.GetObject(Beside, OpenMode.ForRead), Entity).GetXDataForApplication("DSMW_SECSRC"))
+        End Using
+    End Sub
+
 End Class

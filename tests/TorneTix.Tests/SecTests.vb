@@ -240,4 +240,46 @@ Public Class SecTests
         End Using
     End Sub
 
+
+    <Theory>
+    <InlineData("Absolute", "40", 40.0, 40.0)>
+    <InlineData("Increment", "10", 30.0, 40.0)>
+    <InlineData("Percent", "2", 40.0, 60.0)>
+    Public Sub SecSmpExtExtendsTheSampleLines(Mth As String, Val As String, Lft As Double, Rgt As Double)
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = AliTests.Road()
+        SampleLines()
+        HostTest.Answer(AliId.Handle.ToString(), Mth, Val)
+        SecCmdUtils.SampleExtend()
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Smp As Dictionary(Of Double, ObjectId) = ComSections.GetSampleIds(AliId, "Road-001-Samples")
+            Assert.Equal(6, Smp.Count)
+            Dim Pln As Polyline = Trn.GetObject(Smp(1050), OpenMode.ForRead)
+            Assert.True(New Point2d(50, Lft).IsEqualTo(Pln.GetPoint2dAt(0)), Pln.GetPoint2dAt(0).ToString())
+            Assert.True(New Point2d(50, 0).IsEqualTo(Pln.GetPoint2dAt(1)), Pln.GetPoint2dAt(1).ToString())
+            Assert.True(New Point2d(50, -Rgt).IsEqualTo(Pln.GetPoint2dAt(2)), Pln.GetPoint2dAt(2).ToString())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SecSmpExtExtendsTheSampleLinesToObjects()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = AliTests.Road()
+        SampleLines()
+        ' A bank line 35 left of the tangent, and one 45 right of it.
+        Dim Lft As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(-10, 35, 0), New Point3d(95, 35, 0)))
+        Dim Rgt As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(-10, -45, 0), New Point3d(95, -45, 0)))
+        HostTest.Answer(AliId.Handle.ToString(), "Objects", Lft.Handle.ToString() & " " & Rgt.Handle.ToString())
+        SecCmdUtils.SampleExtend()
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Smp As Dictionary(Of Double, ObjectId) = ComSections.GetSampleIds(AliId, "Road-001-Samples")
+            Dim Pln As Polyline = Trn.GetObject(Smp(1050), OpenMode.ForRead)
+            Assert.True(New Point2d(50, 35).IsEqualTo(Pln.GetPoint2dAt(0)), Pln.GetPoint2dAt(0).ToString())
+            Assert.True(New Point2d(50, -45).IsEqualTo(Pln.GetPoint2dAt(2)), Pln.GetPoint2dAt(2).ToString())
+            ' Past the lines' ends (on the arc) the samples stay as they were.
+            Pln = Trn.GetObject(Smp(1200), OpenMode.ForRead)
+            Assert.Equal(50.0, Pln.GetPoint2dAt(0).GetDistanceTo(Pln.GetPoint2dAt(2)), 6)
+        End Using
+    End Sub
+
 End Class

@@ -282,4 +282,23 @@ Public Class SecTests
         End Using
     End Sub
 
+
+    <Fact>
+    Public Sub SecSmpExpReportsTheSurfaceAtOffsetsAcrossEachSampleAsPoints()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = AliTests.Road()
+        SampleLines()
+        Ground()
+        HostTest.Answer(AliId.Handle.ToString(), "-10,0,10", "Yes", "List")
+        Dim Txt As String = HostTest.Echoed(Sub() SecCmdUtils.SampleExport())
+        Dim Pts = Points.GetAll().Where(Function(P) P.RawDescription.StartsWith("S:1050.000 ")).OrderByDescending(Function(P) P.Northing).ToList()
+        Assert.Equal({"S:1050.000 O:-10.000", "S:1050.000 O:0.000", "S:1050.000 O:10.000"}, Pts.Select(Function(P) P.RawDescription).ToArray())
+        ' Offsets are taken along the sample from its centre: 10 to the left is 10 north here.
+        Assert.Equal(New Point3d(50, 10, 101), Pts(0).Location)
+        Assert.Equal(New Point3d(50, 0, 100), Pts(1).Location)
+        Assert.Equal(New Point3d(50, -10, 99), Pts(2).Location)
+        ' The report listed on the command line.
+        Assert.Contains("Northing", Txt)
+    End Sub
+
 End Class

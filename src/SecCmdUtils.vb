@@ -161,10 +161,11 @@ Module SecCmdUtils
                             ' Ensure no duplicates by removing intersection point.
                             '''''''''''''''''''''''''''''''''''''''''''''''''''''
                             Dim secPnts As List(Of Point3d) = ComSections.GetSamplePoints(secItm.Value, False)
-                            ' The copy keeps the crossing vertex and the original Z values for the
-                            ' SURFACE LINE. secPnts loses the crossing vertex and becomes the 2D
-                            ' CUT LINE.
+                            ' The copy keeps the crossing vertex and takes its Z values from the
+                            ' surface for the SURFACE LINE. secPnts loses the crossing vertex and
+                            ' becomes the 2D CUT LINE.
                             Dim secPnts2 As New List(Of Point3d)(secPnts.ToArray)
+                            Surfaces.ElevatePoints(secPnts2, surInfo.SurNam)
                             Using acPoly As Polyline = GetPolyLine(aliUserData.HorOid)
                                 ' The sample is flattened so the crossing with the alignment is
                                 ' found in plan.

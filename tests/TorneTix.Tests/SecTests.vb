@@ -301,4 +301,58 @@ Public Class SecTests
         Assert.Contains("Northing", Txt)
     End Sub
 
+
+    <Fact>
+    Public Sub SecHecExpWritesAHecRasGeometryFile()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = AliTests.Road()
+        SampleLines()
+        Ground()
+        Dim FilNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(AliTests.TempFile("x.txt")), "Road.geo")
+        HostTest.Answer(AliId.Handle.ToString(), "")
+        HostFileDialog.FileDialogAnswered(Sub() SecCmdUtils.HecRasExport(), FilNam)
+        Dim Txt As String = IO.File.ReadAllText(FilNam).Replace(vbCrLf, vbLf)
+        Assert.Contains("  NUMBER OF CROSS-SECTIONS: 6" & vbLf, Txt)
+        Assert.Contains("  CENTERLINE:" & vbLf & "    0.00, 0.00, 100.00, 1000.00" & vbLf & "    100.00, 0.00, 100.00, 1100.00" & vbLf & "    200.00, 100.00, 110.00, 1257.08" & vbLf & "END:", Txt)
+        ' The alignment ends higher than it starts, so the river is taken to run from its end: the
+        ' sections come from the highest station down, each looked at downstream (right bank first).
+        Dim Stas = Txt.Split(vbLf(0)).Where(Function(L) L.Trim().StartsWith("STATION:")).Select(Function(L) L.Trim()).ToArray()
+        Assert.Equal({"STATION: 1250.00", "STATION: 1200.00", "STATION: 1150.00", "STATION: 1100.00", "STATION: 1050.00", "STATION: 1000.00"}, Stas)
+        ' At 1050 the cut line runs across in plan, the surface line over the ground.
+        Assert.Contains("    STATION: 1050.00" & vbLf & vbLf & "    CUT LINE:" & vbLf & "      50, -30" & vbLf & "      50, 0" & vbLf & "      50, 20" & vbLf & vbLf &
+                        "    SURFACE LINE:" & vbLf & "      50.00, -30.00, 97.00" & vbLf & "      50.00, 0.00, 100.00" & vbLf & "      50.00, 20.00, 102.00" & vbLf, Txt)
+    End Sub
+
+
+    <Fact>
+    Public Sub SecHecExpPlacesTheBanksAlongEachCutLine()
+        HostTest.NewDrawing()
+        ' A straight creek east from (0,0) to (200,0), level along its length.
+        Dim Pln As New Polyline()
+        Pln.AddVertexAt(0, New Point2d(0, 0), 0, 0, 0) : Pln.AddVertexAt(1, New Point2d(200, 0), 0, 0, 0)
+        Dim PlnId As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        HostTest.Answer("Road", "1000", PlnId.Handle.ToString())
+        AliCmdUtils.ConvertEnts()
+        Dim AliId As ObjectId = HostTest.ModelSpaceIds().Last()
+        SampleLines()
+        Ground()
+        ' Bank lines 15 either side.
+        Dim Bank As Func(Of Double, ObjectId) =
+            Function(Y)
+                Dim Bnk As New Polyline()
+                Bnk.AddVertexAt(0, New Point2d(-10, Y), 0, 0, 0) : Bnk.AddVertexAt(1, New Point2d(210, Y), 0, 0, 0)
+                Return CadHost.HostCommands.AddToModelSpace(Bnk)
+            End Function
+        Dim North As ObjectId = Bank(15), South As ObjectId = Bank(-15)
+        Dim FilNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(AliTests.TempFile("x.txt")), "Banks.geo")
+        HostTest.Answer(AliId.Handle.ToString(), North.Handle.ToString() & " " & South.Handle.ToString())
+        HostFileDialog.FileDialogAnswered(Sub() SecCmdUtils.HecRasExport(), FilNam)
+        Dim Txt As String = IO.File.ReadAllText(FilNam).Replace(vbCrLf, vbLf)
+        ' The cut line at 1050 runs 50 from its left end (20 north) and meets the banks 5 and 35
+        ' along; the reach to the next section is 50 along both banks and the channel.
+        Assert.Contains("    STATION: 1050.00" & vbLf & "    BANK POSITIONS: 0.1000, 0.7000" & vbLf & "    REACH LENGTHS: 50.0000, 50.0000, 50.0000" & vbLf, Txt)
+        ' The last section has no reach on.
+        Assert.Contains("    STATION: 1200.00" & vbLf & "    BANK POSITIONS: 0.1000, 0.7000" & vbLf & vbLf & "    CUT LINE:", Txt)
+    End Sub
+
 End Class

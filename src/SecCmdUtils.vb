@@ -472,7 +472,7 @@ Module SecCmdUtils
                             End If
                         ElseIf streamId = "SEC" Then
                             If nowLine2.ToUpper.StartsWith("STREAM ID:") Then
-                                surNam = GenStrings.SplitLast(nowLine2, ":")
+                                surNam = GenStrings.SplitLast(nowLine2, ":").Trim
                             ElseIf nowLine2.ToUpper.StartsWith("STATION:") Then
                                 secStat = GenStrings.ToDouble(GenStrings.SplitLast(nowLine2, ":"))
                             ElseIf nowLine2.ToUpper = "CUT LINE:" Then

@@ -355,4 +355,41 @@ Public Class SecTests
         Assert.Contains("    STATION: 1200.00" & vbLf & "    BANK POSITIONS: 0.1000, 0.7000" & vbLf & vbLf & "    CUT LINE:", Txt)
     End Sub
 
+
+    <Fact>
+    Public Sub SecHecImpDrawsTheRiverAndBuildsItsWaterSurface()
+        HostTest.NewDrawing()
+        Dim FilNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(AliTests.TempFile("x.txt")), "Creek.RASexport.sdf")
+        Dim Sdf As New List(Of String) From {
+            "# RAS export file", "", "BEGIN HEADER:", "UNITS: METRIC", "NUMBER OF PROFILES: 1", "PROFILE NAMES:", "PF 1", "END HEADER:", "",
+            "BEGIN STREAM NETWORK:", "ENDPOINT: 200, 0, 0, 1", "ENDPOINT: 0, 0, 0, 2", "", "REACH:", "STREAM ID: Creek", "REACH ID: Upper",
+            "FROM POINT: 1", "TO POINT: 2", "CENTERLINE:", "200, 0, 0", "100, 0, 0", "0, 0, 0", "END:", "END STREAM NETWORK:", "",
+            "BEGIN CROSS-SECTIONS:"}
+        For Each Sta As Integer In {200, 100, 0}
+            Sdf.AddRange({"CROSS-SECTION:", "STREAM ID: Creek", "REACH ID: Upper", "STATION: " & Sta, "CUT LINE:",
+                          Sta & ", 20", Sta & ", -30", "WATER ELEVATION: " & (100 + Sta / 100), "END:", ""})
+        Next
+        Sdf.Add("END CROSS-SECTIONS:")
+        IO.File.WriteAllLines(FilNam, Sdf)
+        HostFileDialog.FileDialogAnswered(Sub() SecCmdUtils.HecRasImport(), FilNam)
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Ents = HostTest.ModelSpaceIds().Select(Function(I) CType(Trn.GetObject(I, OpenMode.ForRead), Entity)).ToList()
+            Dim Cuts = Ents.OfType(Of Polyline).Where(Function(P) P.Layer = "Creek (CUT LINE)").ToList()
+            Assert.Equal(3, Cuts.Count)
+            Assert.True(New Point2d(100, 20).IsEqualTo(Cuts(1).GetPoint2dAt(0)))
+            Assert.Single(Ents.OfType(Of Polyline).Where(Function(P) P.Layer = "Creek (CENTERLINE)"))
+            ' Each cut line labelled with its station, the centreline with its reach.
+            Assert.Equal({"Upper", "2+00.00", "1+00.00", "0+00.00"}, Ents.OfType(Of MText).Select(Function(T) T.Contents).ToArray())
+            ' The boundary round the sections' ends, closed.
+            Dim Bnd As Polyline = Ents.OfType(Of Polyline).Single(Function(P) P.Layer = "Creek (Boundary)")
+            Assert.True(Bnd.Closed)
+            Assert.Equal(200.0 * 50, Bnd.Area, 6)
+        End Using
+        ' The water surface of the profile: its elevation across each section.
+        Dim Nam As String = Surfaces.GetNameDict().Keys.Single()
+        Assert.Equal("Creek (PF 1)", Nam)
+        Assert.Equal(101.0, Surfaces.ElevAtPoint(New Point3d(100, 0, 0), Nam), 6)
+        Assert.Equal(101.5, Surfaces.ElevAtPoint(New Point3d(150, 10, 0), Nam), 6)
+    End Sub
+
 End Class

@@ -208,8 +208,10 @@ Public Module PlcCmdUtils
                     Using trns = ActDbs().TransactionManager.StartTransaction()
                         If GenStrings.Contains(SupExtGroup.GroupList, keyv, True) = True Then
                             ' Only the group object is erased. Its member polylines stay in the
-                            ' drawing.
-                            SupExtGroup.GroupByName(keyv).Erase()
+                            ' drawing. GroupByName opens it for read, so it is upgraded first.
+                            Dim ungr As Group = SupExtGroup.GroupByName(keyv)
+                            ungr.UpgradeOpen()
+                            ungr.Erase()
                         End If
                         trns.Commit()
                     End Using

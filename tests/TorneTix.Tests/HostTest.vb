@@ -134,6 +134,35 @@ Public Module HostTest
         Return Ids
     End Function
 
+#Region "Forms that pump messages while they load (added by part-lab)"
+
+    ''' <summary>
+    ''' Shows the form as a command does (Application.ShowModalDialog) and drives it once it is shown
+    ''' and its loading is over (such forms call DoEvents in Load, where WhileShown would drive them
+    ''' too early), then closes and disposes it (Mono's finalizer of a dialog left undisposed can end
+    ''' the whole run). Message boxes shown meanwhile are answered with their first button; their texts are
+    ''' returned.
+    ''' </summary>
+    Public Function ShownDriven(Of T As Form)(frm As T, drive As Action(Of T)) As List(Of String)
+        AddHandler frm.Shown, Sub() frm.BeginInvoke(New Action(Sub()
+                                                                   drive(frm)
+                                                                   If frm.Visible Then frm.Close()
+                                                               End Sub))
+        Try
+            Return Answered(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(frm))
+        Finally
+            ' Mono's Dispose can throw laying out a button whose image list went first; the form
+            ' is left to the collector without its finalizer either way.
+            Try
+                frm.Dispose()
+            Catch ex As ArgumentOutOfRangeException
+            End Try
+            GC.SuppressFinalize(frm)
+        End Try
+    End Function
+
+#End Region
+
 #Region "File dialogs (added by part-app)"
 
     ''' <summary>

@@ -45,18 +45,6 @@ Public Class EntDatTests
         Return LabData.Add(New Circle(New Point3d(0, 150, 0), Vector3d.ZAxis, 5))
     End Function
 
-    ''' <summary>
-    ''' Shows the form as the command does and drives it once its loading is over (these forms pump
-    ''' messages while they load), closing it afterwards; message boxes are answered.
-    ''' </summary>
-    Private Shared Function Shown(Of T As Form)(frm As T, drive As Action(Of T)) As List(Of String)
-        AddHandler frm.Shown, Sub() frm.BeginInvoke(New Action(Sub()
-                                                                   drive(frm)
-                                                                   If frm.Visible Then frm.Close()
-                                                               End Sub))
-        Return HostTest.Answered(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(frm))
-    End Function
-
     <Fact>
     Public Sub EntDatBrkSplitsTheObjectAndEveryPieceKeepsItsData()
         HostTest.NewDrawing()
@@ -78,7 +66,7 @@ Public Class EntDatTests
         LabData.Add(New DBText() With {.Position = New Point3d(10, 140, 0), .TextString = "Outside", .Height = 2})
         LabData.View(50, 50, 300)
         ' Stacked text: the texts from the top down fill the checked fields in their order.
-        Shown(New EntDataCont, Sub(Frm)
+        HostTest.ShownDriven(New EntDataCont, Sub(Frm)
                                    Frm.OptSta.Checked = True
                                    HostTest.Answer(Bnd)
                                    Frm.ObjSel.PerformClick()
@@ -103,7 +91,7 @@ Public Class EntDatTests
             Trn.Commit()
         End Using
         LabData.View(50, 50, 300)
-        Shown(New EntDataCont, Sub(Frm)
+        HostTest.ShownDriven(New EntDataCont, Sub(Frm)
                                    Frm.OptLay.Checked = True
                                    HostTest.Answer(Bnd)
                                    Frm.ObjSel.PerformClick()
@@ -143,7 +131,7 @@ Public Class EntDatTests
         HostTest.NewDrawing()
         Dim Bnd As String = Square()
         Give(Bnd, "LOT", "12", "OWNER", "Smith")
-        Shown(New EntDataDraw, Sub(Frm)
+        HostTest.ShownDriven(New EntDataDraw, Sub(Frm)
                                    Frm.RowAdd.PerformClick()
                                    Frm.PrcGrd.Item(1, 0).Value = "LOT = 12"
                                    Frm.PrcGrd.Item(2, 0).Value = "MTEXT"
@@ -236,7 +224,7 @@ Public Class EntDatTests
         Give(One, "LOT", "12", "OWNER", "Smith")
         Give(Two, "LOT", "13")
         Dim Rows As New List(Of String)
-        Shown(New EntDataGrid, Sub(Frm)
+        HostTest.ShownDriven(New EntDataGrid, Sub(Frm)
                                    For R As Integer = 0 To Frm.WrkGrd.RowCount - 1
                                        Rows.Add(String.Join("|", Frm.WrkGrd.Rows(R).Cells.Cast(Of DataGridViewCell)().Select(Function(C) C.Value.ToString())))
                                    Next
@@ -256,7 +244,7 @@ Public Class EntDatTests
         Dim Bnd As String = Square()
         Give(Bnd, "LOT", "12", "OWNER", "Smith")
         Dim Flds As New List(Of String)
-        Shown(New EntDataLabel, Sub(Frm)
+        HostTest.ShownDriven(New EntDataLabel, Sub(Frm)
                                     Flds.AddRange(Frm.FldLst.Items.Cast(Of String)())
                                     Frm.DatTpl.Text = "Lot [LOT]" & vbCrLf & "[OWNER]"
                                     HostTest.Answer(Bnd)
@@ -287,7 +275,7 @@ Public Class EntDatTests
         Give(Bnd, "LOT", "12", "ELEV", "5")
         Dim Flds As New List(Of String)
         Dim Okay As Boolean = True
-        Shown(New EntDataProp, Sub(Frm)
+        HostTest.ShownDriven(New EntDataProp, Sub(Frm)
                                    Flds.AddRange(Frm.DatFld.Items.Cast(Of String)())
                                    Okay = Frm.Accept.Enabled
                                    Frm.RowAdd.PerformClick()

@@ -21,18 +21,6 @@ Public Class PlcTests
         Return LabData.Ents(Of Polyline)().Select(Function(P) P.Elevation.ToString(Globalization.CultureInfo.InvariantCulture) & " " & P.Layer).ToList()
     End Function
 
-    ''' <summary>
-    ''' Shows the form as the command does and drives it once its loading is over, closing it
-    ''' afterwards; message boxes are answered.
-    ''' </summary>
-    Private Shared Function Shown(Of T As Form)(frm As T, drive As Action(Of T)) As List(Of String)
-        AddHandler frm.Shown, Sub() frm.BeginInvoke(New Action(Sub()
-                                                                   drive(frm)
-                                                                   If frm.Visible Then frm.Close()
-                                                               End Sub))
-        Return HostTest.Answered(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(frm))
-    End Function
-
     ''' <summary>A grid's rows, their cells joined by "|".</summary>
     Private Shared Function Cells(grd As DataGridView) As List(Of String)
         Return grd.Rows.Cast(Of DataGridViewRow)().Select(Function(R) String.Join("|", R.Cells.Cast(Of DataGridViewCell)().Select(Function(C) System.Convert.ToString(C.Value, Globalization.CultureInfo.InvariantCulture)))).ToList()
@@ -82,7 +70,7 @@ Public Class PlcTests
         HostTest.Answer("Add", "Pond", Low & " " & Mid & " " & Top)
         PlcCmdUtils.ContourGroup()
         Dim Rows As New List(Of String)
-        Shown(New PlcVolumes, Sub(Frm)
+        HostTest.ShownDriven(New PlcVolumes, Sub(Frm)
                                   Frm.GrpLst.Text = "Pond"
                                   Rows = Cells(Frm.WrkGrd)
                                   HostTest.Answer("0,200")
@@ -97,7 +85,7 @@ Public Class PlcTests
     Public Sub PlcDelIntErasesTheContoursBetweenTheMajorInterval()
         HostTest.NewDrawing()
         Ring(30, 98) : Ring(20, 100) : Ring(10, 102) : Ring(5, 110.0002)
-        Shown(New PlcIntermediate, Sub(Frm)
+        HostTest.ShownDriven(New PlcIntermediate, Sub(Frm)
                                        HostTest.Answer("ALL")
                                        Frm.SelPol.PerformClick()
                                        Frm.Accept.PerformClick()
@@ -109,7 +97,7 @@ Public Class PlcTests
     Public Sub PlcLayIndPutsIndexContoursOnTheMajorLayer()
         HostTest.NewDrawing()
         Ring(30, 98) : Ring(20, 100) : Ring(10, 102)
-        Shown(New PlcIndexLayer, Sub(Frm)
+        HostTest.ShownDriven(New PlcIndexLayer, Sub(Frm)
                                      HostTest.Answer("ALL")
                                      Frm.SelPol.PerformClick()
                                      Frm.MajLay.Text = "INDEX"
@@ -124,7 +112,7 @@ Public Class PlcTests
         Dim One As String = Ring(10, 102)
         Dim Two As String = Ring(20, 100)
         Dim Rows As New List(Of String)
-        Shown(New PlcElevEdit, Sub(Frm)
+        HostTest.ShownDriven(New PlcElevEdit, Sub(Frm)
                                    HostTest.Answer("ALL")
                                    Frm.TbrSel.PerformClick()
                                    Rows = Cells(Frm.WrkGrd)
@@ -143,7 +131,7 @@ Public Class PlcTests
     Public Sub PlcLabElvGivesEachContourALinetypeLabellingItsElevation()
         HostTest.NewDrawing()
         Ring(10, 102.4) : Ring(20, 100)
-        Shown(New PlcElevLabel, Sub(Frm)
+        HostTest.ShownDriven(New PlcElevLabel, Sub(Frm)
                                     HostTest.Answer("ALL")
                                     Frm.SelPol.PerformClick()
                                     Frm.Accept.PerformClick()
@@ -197,7 +185,7 @@ Public Class PlcTests
         Dim Shp As String = IO.Path.Combine(IO.Path.GetTempPath(), "PlcShp" & Process.GetCurrentProcess().Id & ".shp")
         WriteShp(Shp, {100.0, 110.0}, New Double() {0, 0, 50, 0, 50, 50}, New Double() {10, 10, 40, 10})
         Dim Elv As String = ""
-        Shown(New PlcShapeRead, Sub(Frm)
+        HostTest.ShownDriven(New PlcShapeRead, Sub(Frm)
                                     HostFileDialog.FileDialogAnswered(Sub() Frm.ShpSel.PerformClick(), Shp)
                                     Elv = Frm.ElvLst.Text
                                     Frm.MajLst.Text = "CONTMAJ"

@@ -22,9 +22,8 @@ Public Class AliTests
         Return HostTest.ModelSpaceIds().Last()
     End Function
 
-    ''' <summary>Survey points (the SurveyPoint block with its attributes) at the given places, named 1, 2, ...</summary>
+    ''' <summary>Survey points posted at the given places, named 1, 2, ...</summary>
     Friend Shared Function SurveyPoints(ParamArray Locs As Point3d()) As List(Of ObjectId)
-        CadHost.HostCommands.Execute("BLOCK", {"SurveyPoint", "0,0", "POINT", "DESCRIPTION", "ELEVATION", "", ""})
         Dim PntLst As New List(Of SurveyPoint)
         For I As Integer = 0 To Locs.Length - 1
             PntLst.Add(New SurveyPoint(Locs(I)) With {.Point = (I + 1).ToString(), .RawDescription = "P"})
@@ -171,6 +170,229 @@ Public Class AliTests
         HostTest.Answer(AliId.Handle.ToString(), "1050", "3")
         AliCmdUtils.StaOffTrans(2)
         Assert.Equal({"50,-3"}, CadHost.HostIO.Pending.ToArray())
+    End Sub
+
+    ''' <summary>A block of that name at the origin with the attribute tags and a short line.</summary>
+    Friend Shared Sub MakeBlock(Nam As String, ParamArray Tags As String())
+        Dim LinId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(-0.5, 0, 0), New Point3d(0.5, 0, 0)))
+        Dim Ans As New List(Of String) From {Nam, "0,0"}
+        Ans.AddRange(Tags)
+        Ans.Add("") : Ans.Add(LinId.Handle.ToString())
+        CadHost.HostCommands.Execute("BLOCK", Ans.ToArray())
+    End Sub
+
+    ''' <summary>The model-space block references of a block, with their attributes by tag.</summary>
+    Friend Shared Function Inserts(Nam As String) As List(Of KeyValuePair(Of BlockReference, Dictionary(Of String, String)))
+        Dim Ret As New List(Of KeyValuePair(Of BlockReference, Dictionary(Of String, String)))
+        Dim Db = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+        Using Trn = Db.TransactionManager.StartTransaction()
+            For Each Id As ObjectId In HostTest.ModelSpaceIds()
+                Dim Ref As BlockReference = TryCast(Trn.GetObject(Id, OpenMode.ForRead), BlockReference)
+                If Ref Is Nothing OrElse Ref.Name <> Nam Then Continue For
+                Dim Atts As New Dictionary(Of String, String)
+                For Each AttId As ObjectId In Ref.AttributeCollection
+                    Dim Att As AttributeReference = Trn.GetObject(AttId, OpenMode.ForRead)
+                    Atts(Att.Tag) = Att.TextString
+                Next
+                Ret.Add(New KeyValuePair(Of BlockReference, Dictionary(Of String, String))(Ref, Atts))
+            Next
+        End Using
+        Return Ret
+    End Function
+
+    <Fact>
+    Public Sub AliBlkPlcPlacesBlocksAtStationsAndOffsets()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        MakeBlock("Post", "TYPE")
+        Dim Msgs = HostTest.WhileShown(Of AliBlkPlace)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliBlkPlace),
+            Sub(Frm)
+                Frm.SelBlk.PerformClick()
+                Dim Row As Integer = Frm.WrkGrd.CurrentCell.RowIndex
+                Frm.WrkGrd.Item(1, Row).Value = "1050"
+                Frm.WrkGrd.Item(2, Row).Value = "-6"
+                Frm.WrkGrd.Item(3, Row).Value = "2"
+                Frm.WrkGrd.Item(4, Row).Value = "90"
+                Frm.WrkGrd.Item(5, Row).Value = "Posts"
+                Frm.WrkGrd.Item(6, Row).Value = "type:Steel"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Refs = Inserts("Post")
+        Assert.Single(Refs)
+        Dim Ref As BlockReference = Refs(0).Key
+        Assert.Equal(50.0, Ref.Position.X, 6) : Assert.Equal(6.0, Ref.Position.Y, 6)
+        Assert.Equal(Math.PI / 2, Ref.Rotation, 6)
+        Assert.Equal(2.0, Ref.ScaleFactors.X, 6)
+        Assert.Equal("Posts", Ref.Layer)
+        Assert.Equal("Steel", Refs(0).Value("TYPE"))
+    End Sub
+
+    <Fact>
+    Public Sub AliSetPrpRenamesTheAlignmentAndMovesItsStart()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        HostTest.Answer(AliId.Handle.ToString())
+        HostTest.WhileShown(Of AliProperties)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliProperties),
+            Sub(Frm)
+                Assert.Equal("Road-001", Frm.AliNam.Text)
+                Frm.AliNam.Text = "Main Street"
+                Frm.AliDes.Text = "Centreline"
+                Frm.AliBeg.Text = "2000"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Using Trn = AliId.Database.TransactionManager.StartTransaction()
+            Dim Info As Alignments.AlignInfo = Alignments.GetInfo("Main Street")
+            Assert.Equal(AliId, Info.HorOid)
+            Assert.Equal("Centreline", Info.AliDes)
+            Assert.Equal(2000.0 + 100 + 50 * Math.PI, Info.EndSta, 6)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AliStaCenMarksStationsAndLabelsTheCurvePoints()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        MakeBlock("AliMajCen", "MAJOR", "MINOR")
+        MakeBlock("AliMinMrk")
+        MakeBlock("AliStaLin", "LABEL")
+        MakeBlock("AliStaOfs", "STATION", "OFFSET")
+        HostTest.WhileShown(Of AliStation)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliStation),
+            Sub(Frm)
+                Frm.MajInt.Text = "100" : Frm.MinInt.Text = "50" : Frm.DrwScl.Text = "1"
+                Frm.CenAli.Checked = True
+                Frm.LabBen.Checked = True : Frm.LabPct.Checked = True
+                Frm.LabPis.Checked = False : Frm.LabPip.Checked = False : Frm.LabVtx.Checked = False
+                Frm.Accept.PerformClick()
+            End Sub)
+        Dim Majors = Inserts("AliMajCen").Select(Function(R) R.Value("MAJOR") & "+" & R.Value("MINOR")).ToList()
+        Assert.Equal({"10+00", "10+00", "11+00", "12+00"}, Majors)
+        Assert.Equal(4, Inserts("AliMinMrk").Count)
+        Dim Labels = Inserts("AliStaLin").Select(Function(R) R.Value("LABEL")).OrderBy(Function(T) T).ToList()
+        Assert.Equal({"BP:10+00.00", "EP:12+57.08", "PC:11+00.00", "PT:12+57.08"}, Labels)
+    End Sub
+
+    ''' <summary>Writes the lines to a file of that name in a fresh temp folder; returns its full name.</summary>
+    Friend Shared Function TempFile(Nam As String, ParamArray Lines As String()) As String
+        Dim Fol As String = IO.Path.Combine(IO.Path.GetTempPath(), "TorneTixAli" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(Fol)
+        Dim FilNam As String = IO.Path.Combine(Fol, Nam)
+        IO.File.WriteAllLines(FilNam, Lines)
+        Return FilNam
+    End Function
+
+    <Fact>
+    Public Sub AliPntImpPostsPointsReadByStationAndOffset()
+        HostTest.NewDrawing()
+        Road()
+        Dim FilNam As String = TempFile("stakes.csv", "Point,Station,Offset,Elev,Desc", "101,1050,-6,12.5,EP", "102,1125,4,13,", "", "103," & (1100 + 25 * Math.PI).ToString(Globalization.CultureInfo.InvariantCulture) & ",10,14,BC")
+        Dim Nor As Double = 0, Eas As Double = 0
+        HostTest.WhileShown(Of AliPntImport)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliPntImport),
+            Sub(Frm)
+                Frm.FldDel.Text = "," : Frm.HdrIgn.Text = "1"
+                Frm.PntFld.Text = "1" : Frm.StaFld.Text = "2" : Frm.OfsFld.Text = "3" : Frm.ElvFld.Text = "4" : Frm.DesFld.Text = "5"
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilLod.PerformClick(), FilNam)
+                Frm.TbrCal.PerformClick()
+                Assert.Equal(3, Frm.WrkGrd.Rows.Cast(Of Windows.Forms.DataGridViewRow).Count(Function(R) Not R.IsNewRow))
+                Frm.Accept.PerformClick()
+            End Sub)
+        Dim Pts = Points.GetAll().ToDictionary(Function(P) P.Point)
+        Assert.Equal(50.0, Pts("101").Easting, 6) : Assert.Equal(6.0, Pts("101").Northing, 6)
+        Assert.Equal(12.5, Pts("101").Elevation, 6) : Assert.Equal("EP", Pts("101").RawDescription)
+        Assert.Equal(OnArc(Math.PI / 4, 10).X, Pts("103").Easting, 2) : Assert.Equal(OnArc(Math.PI / 4, 10).Y, Pts("103").Northing, 2)
+    End Sub
+
+    ''' <summary>An edge 10 right of Road at elevation 5, tied to Road as figure "EP-R" by AliTagRel.</summary>
+    Friend Shared Function RightEdge(AliId As ObjectId) As ObjectId
+        Dim Pln As New Polyline()
+        Pln.AddVertexAt(0, New Point2d(0, -10), 0, 0, 0)
+        Pln.AddVertexAt(1, New Point2d(100, -10), Math.Tan(Math.PI / 8), 0, 0)
+        Pln.AddVertexAt(2, New Point2d(210, 100), 0, 0, 0)
+        Pln.Elevation = 5
+        Dim EdgId As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        HostTest.Answer("Add", AliId.Handle.ToString(), EdgId.Handle.ToString(), "EP-R", "")
+        AliCmdUtils.TagRelatives()
+        Return EdgId
+    End Function
+
+    <Fact>
+    Public Sub AliLabEdgLabelsTheEdgeAtEachStation()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        RightEdge(AliId)
+        HostTest.WhileShown(Of AliLabEdges)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliLabEdges),
+            Sub(Frm)
+                Assert.Equal({"EP-R"}, Frm.EdgLst.CheckedItems.Cast(Of String)().ToArray())
+                Frm.StaInt.Text = "50" : Frm.OfsMax.Text = "30"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Dim Texts As New List(Of String)
+        Using Trn = AliId.Database.TransactionManager.StartTransaction()
+            For Each Id As ObjectId In HostTest.ModelSpaceIds()
+                Dim Led As MLeader = TryCast(Trn.GetObject(Id, OpenMode.ForRead), MLeader)
+                If Led IsNot Nothing Then
+                    Texts.Add(Led.MText.Contents)
+                    Assert.NotNull(Led.GetXDataForApplication("DSMW_UPDATE"))
+                End If
+            Next
+        End Using
+        Assert.Equal(7, Texts.Count)
+        Assert.Contains("10+50.00\P10.00", Texts)
+        Assert.Contains("12+57.08\P10.00", Texts)
+    End Sub
+
+    <Fact>
+    Public Sub AliPntAddPostsPointsTypedByStationAndOffset()
+        HostTest.NewDrawing()
+        Road()
+        HostTest.WhileShown(Of AliPntAdd)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliPntAdd),
+            Sub(Frm)
+                Dim Row As Integer = Frm.WrkGrd.Rows.Add()
+                Frm.WrkGrd("PntNum", Row).Value = "201"
+                Frm.WrkGrd("PntOfs", Row).Value = "-6"
+                Frm.WrkGrd("PntSta", Row).Value = "1050"
+                Frm.WrkGrd("PntElv", Row).Value = "12.5"
+                Frm.WrkGrd("PntDes", Row).Value = "EP"
+                Assert.Equal(6.0, CDbl(Frm.WrkGrd("PntNor", Row).Value), 6)
+                Row = Frm.WrkGrd.Rows.Add()
+                Frm.WrkGrd("PntNum", Row).Value = "202"
+                Frm.WrkGrd("PntSta", Row).Value = "1300"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Dim Pts = Points.GetAll()
+        Assert.Single(Pts)
+        Assert.Equal("201", Pts(0).Point)
+        Assert.Equal(50.0, Pts(0).Easting, 6) : Assert.Equal(6.0, Pts(0).Northing, 6)
+        Assert.Equal(12.5, Pts(0).Elevation, 6)
+    End Sub
+
+    <Fact>
+    Public Sub AliSmpFigSamplesTheFigureAndExportsTheTable()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        RightEdge(AliId)
+        Dim FilNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(TempFile("x.txt")), "sample.csv")
+        HostTest.WhileShown(Of AliSample)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliSample),
+            Sub(Frm)
+                Frm.StaInt.Text = "100" : Frm.OfsMax.Text = "30"
+                Frm.TbrCal.PerformClick()
+                HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick(), FilNam)
+            End Sub)
+        Dim Lines As String() = IO.File.ReadAllLines(FilNam)
+        Assert.Equal("Station,EP-R Offset,EP-R Elev", Lines(0))
+        Assert.Equal({"10+00.00", "10.000", "5.000"}, Lines(1).Split(","c))
+        ' On the arc the figure is followed by chords of the drawing's middle ordinate (0.05).
+        Dim Row3 As String() = Lines(3).Split(","c)
+        Assert.Equal("12+00.00", Row3(0))
+        Assert.InRange(Double.Parse(Row3(1), Globalization.CultureInfo.InvariantCulture), 9.95, 10.0)
+        Assert.Equal(5, Lines.Length)
     End Sub
 
 End Class

@@ -22,12 +22,6 @@ Public Class PrjTests
         Assert.Equal(6, CInt(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("INSUNITS")))
     End Sub
 
-    ''' <summary>A new drawing assigned a system, as PrjDwgSys leaves it.</summary>
-    Private Shared Sub NewDrawingIn(SysCod As String)
-        HostTest.NewDrawing()
-        Assert.True(Project.DwgCodeSet(SysCod))
-    End Sub
-
     <Fact>
     Public Sub AcSendsTheAlternatePointConvertedToTheDrawingSystem()
         NewDrawingIn("UTM84-10N")
@@ -56,20 +50,6 @@ Public Class PrjTests
         ' 1000 m of grid northing on the central meridian is 1000.4 m on the sphere (scale 0.9996).
         AssertHas("Spherical Approximation: \w+ .* distance of 100[01]\.\d", OutTxt)
     End Sub
-
-    ''' <summary>The model-space entities of a type, opened for read in a transaction the caller commits.</summary>
-    Private Shared Function Entities(Of T As Entity)(Trn As Transaction) As List(Of T)
-        Return HostTest.ModelSpaceIds().Select(Function(Id) Trn.GetObject(Id, OpenMode.ForRead)).OfType(Of T)().ToList()
-    End Function
-
-    ''' <summary>Asserts the pattern is found in the text, showing the whole text when it is not.</summary>
-    Friend Shared Sub AssertHas(Pat As String, Txt As String)
-        Assert.True(System.Text.RegularExpressions.Regex.IsMatch(Txt, Pat), "Pattern " & Pat & " not in:" & vbLf & Txt)
-    End Sub
-
-    Private Shared Function Db() As Database
-        Return IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
-    End Function
 
     <Fact>
     Public Sub PrjAltLblPlacesAMarkerStampedWithTheAlternateSystem()
@@ -144,4 +124,80 @@ Public Class PrjTests
         AssertHas("http://maps.google.com/maps\?q=loc:44\.99999\d*,-123\s", OutTxt)
     End Sub
 
+    <Fact>
+    Public Sub PrjGtfExpWritesStopsAndShapesThatPrjGtfImpDrawsBack()
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        Using Trn = Db().TransactionManager.StartTransaction()
+            GeoMarker.Add(New GeoMarker.MarkerData With {.InsPnt = New Point3d(500000, 4982950.4, 0), .TxtStr = "S1", .NotStr = ""})
+            Trn.Commit()
+        End Using
+        HostTest.Answer("500000,4982950.4", "510000,4982950.4", "")
+        CadHost.HostCommands.Run("PLINE")
+        HostTest.Answer("ALL")
+        Dim Msgs = HostTest.WhileShown(Of Windows.Forms.Form)(Sub() PrjCmdUtils.GtfsExport(), AddressOf ClickOk)
+        Dim StpTxt As String() = IO.File.ReadAllLines(IO.Path.Combine(DirNam, "stops.txt"))
+        Dim ShpTxt As String() = IO.File.ReadAllLines(IO.Path.Combine(DirNam, "shapes.txt"))
+        Assert.Equal("stop_id,stop_code,stop_name,stop_lat,stop_lon,stop_url", StpTxt(0))
+        AssertHas("^\w+,\S+,"""",44\.9999999\d*,-123,""""$", StpTxt(1))
+        Assert.Equal(3, ShpTxt.Length)
+        AssertHas("^\w+,-123,44\.9999999\d*,1$", ShpTxt(1))
+        AssertHas("^\w+,-122\.87312\d*,44\.99992\d*,2$", ShpTxt(2))
+
+        NewDrawingIn("UTM84-10N")
+        Db().SaveAs(IO.Path.Combine(DirNam, "Other.dwg"), DwgVersion.Current)
+        HostTest.WhileShown(Of Windows.Forms.Form)(Sub() PrjCmdUtils.GtfsImport(), AddressOf ClickOk)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Mrk = Entities(Of BlockReference)(Trn).Single()
+            Assert.Equal(500000.0, Mrk.Position.X, 2)
+            Assert.Equal(4982950.4, Mrk.Position.Y, 1)
+            Dim Pln = Entities(Of Polyline)(Trn).Single()
+            Assert.Equal(2, Pln.NumberOfVertices)
+            Assert.Equal(510000.0, Pln.GetPoint2dAt(1).X, 2)
+            Assert.Equal(4982950.4, Pln.GetPoint2dAt(1).Y, 1)
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrjExtOptSetsAndRemovesTheSystemOfOtherDrawings()
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        Dim ExtFil As String = IO.Path.Combine(DirNam, "External.dwg")
+        Using ExtDb As New Database(True, True)
+            ExtDb.SaveAs(ExtFil, DwgVersion.Current)
+        End Using
+        Dim SysOf = Function() As String
+                        Using ExtDb As New Database(False, True)
+                            ExtDb.ReadDwgFile(ExtFil, FileOpenMode.OpenForReadAndReadShare, True, "")
+                            Using Trn = ExtDb.TransactionManager.StartTransaction()
+                                Using XrcBuf = SupExtDatabase.XRecordGet(ExtDb, "MapWorks", "ProjCode")
+                                    Return If(XrcBuf Is Nothing, "", String.Join("|", XrcBuf.AsArray().Select(Function(V) CStr(V.Value))))
+                                End Using
+                            End Using
+                        End Using
+                    End Function
+        HostTest.Answer("Set", "UTM84-11N")
+        HostTest.WhileShown(Of Windows.Forms.Form)(Sub() PrjCmdUtils.SetExternalDwgs(), Sub(Dlg) ChooseFiles(Dlg, ExtFil))
+        Assert.Equal("7.0|UTM84-11N", SysOf())
+        HostTest.Answer("Remove")
+        HostTest.WhileShown(Of Windows.Forms.Form)(Sub() PrjCmdUtils.SetExternalDwgs(), Sub(Dlg) ChooseFiles(Dlg, ExtFil))
+        Assert.Equal("", SysOf())
+        ' The current drawing keeps its own system.
+        Assert.Equal("UTM84-10N", Project.DwgCodeGet())
+    End Sub
+
+    <Fact>
+    Public Sub PrjAltUdpStoresEachPointsCoordinatesInTheAlternateSystems()
+        NewDrawingIn("UTM84-10N")
+        AddSurveyPoints("1,4982950.4,500000,100")
+        HostTest.Answer("LL84,UTM84-11N", "Yes", "All")
+        PrjCmdUtils.AltPointUdp()
+        Dim ExtDic As Dictionary(Of String, String) = Points.GetPoint("1").Extended
+        Assert.Equal(45.0, CDbl(ExtDic("LL84_Northing")), 6)
+        Assert.Equal(-123.0, CDbl(ExtDic("LL84_Easting")), 6)
+        Assert.Equal(100.0, CDbl(ExtDic("LL84_Elevation")), 6)
+        ' -123 degrees is 6 degrees west of zone 11's central meridian.
+        Assert.Equal(27108.2, CDbl(ExtDic("UTM84-11N_Easting")), 1)
+    End Sub
 End Class

@@ -180,6 +180,23 @@ Public Class LabTests
     End Sub
 
     <Fact>
+    Public Sub LabLinObjLabelsLongArcsAndTagsShortOnes()
+        HostTest.NewDrawing() : LabData.Use()
+        Dim Pln As Polyline = LabData.Pline(False, 0, 0, 40, 0, 50, 0)
+        Pln.SetBulgeAt(0, 1.0)
+        Pln.SetBulgeAt(1, 0.2)
+        HostTest.Answer(LabData.Add(Pln), "")
+        MapLabels.Objects()
+        Dim Blks As List(Of BlockReference) = LabData.Ents(Of BlockReference)()
+        ' The half circle of radius 20 (length 62.83) gets a curve label, the short arc a C tag.
+        Assert.Equal(2, Blks.Count)
+        Assert.Equal("CL1", LabData.UpdCode(Blks(0)))
+        Assert.StartsWith("L=62.83D=180°00'00.00""R=20.00C=40.00", LabData.BlockText(Blks(0)))
+        Assert.Equal("C1", LabData.Atts(Blks(1))("TAGATT"))
+        Assert.Equal("CT1", LabData.UpdCode(Blks(1)))
+    End Sub
+
+    <Fact>
     Public Sub LabPerOfsDimensionsThePerpendicularFromEachVertexToTheTarget()
         HostTest.NewDrawing() : LabData.Use()
         Dim Trg As String = LabData.Add(LabData.Pline(False, 0, 0, 100, 0))

@@ -621,6 +621,7 @@ Public Class ParManager
         Dim Nam As String = CType(ParGrd.Item(0, ParGrd.CurrentCell.RowIndex).Value, String)
 
         Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction()
+            Parcels.SetExtended(Nam, PrpDic)
             Trans.Commit()
         End Using
 

@@ -196,6 +196,30 @@ Public Module HostTest
         End Try
     End Sub
 
+    ''' <summary>
+    ''' As WhileShown, but the window of type T is handed to drive only when its message loop first
+    ''' waits idle: a form whose Load or Shown pumps messages (DoEvents) is visible before they end,
+    ''' and WhileShown would drive it half loaded. Message boxes are answered as WhileShown answers them.
+    ''' </summary>
+    Public Function WhenIdle(Of T As Form)(act As Action, drive As Action(Of T)) As List(Of String)
+        Dim Driven As Boolean = False
+        Dim OnIdle As EventHandler =
+            Sub(Snd, Arg)
+                If Driven Then Return
+                Dim Frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(F) F.Visible)
+                If Frm Is Nothing Then Return
+                Driven = True
+                drive(Frm)
+                If Frm.Visible Then Frm.Close()
+            End Sub
+        AddHandler Application.Idle, OnIdle
+        Try
+            Return WhileShown(Of MessageBoxFormPlaceholder)(act, Sub(F) F.Close())
+        Finally
+            RemoveHandler Application.Idle, OnIdle
+        End Try
+    End Function
+
     Private Function Browsers(ctl As Control) As List(Of WebBrowser)
         Dim Lst As New List(Of WebBrowser)
         For Each Sub1 As Control In ctl.Controls

@@ -138,4 +138,84 @@ Public Class ParTests
         Assert.Equal(New List(Of String) From {"7||10000|400|CounterClockwise|2", "12||10000|400|CounterClockwise|2", "{SUM}||20000|800||"}, Rows)
     End Sub
 
+
+    <Fact>
+    Public Sub ManagerMakesNumberedParcelsFromSelectedPolylinesAndSavesTheirProperties()
+        HostTest.NewDrawing()
+        Square(0, 0, 100)
+        Square(100, 0, 100)
+        Dim Names As New List(Of String), Props As New List(Of String)
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of ParManager)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ParManager),
+            Sub(Frm)
+                Frm.PlnNum.Checked = True : Frm.PlnPad.Checked = True : Frm.PlnLbl.Checked = True
+                Frm.PlnPre.Text = "LOT-" : Frm.PlnBeg.Text = "7"
+                HostTest.Answer("ALL")
+                Frm.PlnSel.PerformClick()
+                Frm.PlnPrc.PerformClick()
+                For Each Row As DataGridViewRow In Frm.ParGrd.Rows
+                    Names.Add(Row.Cells(0).Value & "|" & Row.Cells(1).Value)
+                Next
+                Frm.ParGrd.ClearSelection()
+                Frm.ParGrd.Rows(1).Selected = True
+                Frm.ParGrd.CurrentCell = Frm.ParGrd.Item(0, 1)
+                Frm.PrpGrd.Rows.Add(New Object() {"Owner", "Smith"})
+                Frm.PrpSav.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        ' Each parcel holds its polyline and the MText label made for it.
+        Assert.Equal(New List(Of String) From {"LOT-0007|2", "LOT-0008|2"}, Names)
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            Assert.Equal("Smith", Parcels.GetExtended("LOT-0008")("Owner"))
+            Assert.Empty(Parcels.GetExtended("LOT-0007"))
+            Trn.Commit()
+        End Using
+    End Sub
+
+
+    ''' <summary>The legal writer's description of parcel 12, with its default templates.</summary>
+    Friend Const Parcel12Legal As String = "Beginning at a point having coordinates of N:0.00, E:0.00; thence with a bearing of N 90°00'00"" E a distance of 100.00 feet to a point; thence with a bearing of N 0°00'00"" E a distance of 100.00 feet to a point; thence with a bearing of N 90°00'00"" W a distance of 100.00 feet to a point; thence with a bearing of S 0°00'00"" E a distance of 100.00 feet to the point of beginning.; containing 10000.00 square feet or 0.230 acres."
+
+    <Fact>
+    Public Sub LegalWriterDescribesTheSelectedParcel()
+        HostTest.NewDrawing()
+        TwoParcels()
+        Dim Desc As String = Nothing
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of ParLegWriter)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ParLegWriter),
+            Sub(Frm)
+                Frm.ParLst.SelectedItem = "12"
+                Desc = Frm.RtfBox.Text
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Contains(Parcel12Legal, Desc)
+    End Sub
+
+
+    <Fact>
+    Public Sub LegalReaderReadsBackTheWrittenDescriptionAndDrawsIt()
+        HostTest.NewDrawing()
+        Dim Rows As New List(Of String)
+        Dim Out As String = Nothing
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of ParLegReader)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ParLegReader),
+            Sub(Frm)
+                Frm.DesRaw.Text = Parcel12Legal
+                Frm.PrcTxt.PerformClick()
+                For Each Row As DataGridViewRow In Frm.WrkGrd.Rows
+                    Rows.Add(String.Join("|", Row.Cells.Cast(Of DataGridViewCell).Select(Function(C) System.Convert.ToString(C.Value))))
+                Next
+                Out = HostTest.Echoed(Sub() Frm.DrwRes.PerformClick())
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(New List(Of String) From {"|||5000|10000|POB", "N900000E|100||5000|10100|POINT", "N000000E|100||5100|10100|POINT",
+                                               "N900000W|100||5100|10000|POINT", "S000000E|100||5000|10000|POINT OF BEGINNING."}, Rows)
+        Assert.Contains("DS> Polyline Drawn, Area: 10000.000, Length: 400.000", Out)
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            Dim Pln As Polyline = Trn.GetObject(HostTest.ModelSpaceIds().Single(), OpenMode.ForRead)
+            Assert.True(Pln.GetPoint3dAt(2).IsEqualTo(New Point3d(10100, 5100, 0)))
+            Trn.Commit()
+        End Using
+    End Sub
+
 End Class

@@ -218,4 +218,82 @@ Public Class ParTests
         End Using
     End Sub
 
+
+    ''' <summary>A new empty folder under the temporary folder, for a test's files.</summary>
+    Friend Shared Function TempDir() As String
+        Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "TorneTixPar", Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(Dir)
+        Return Dir
+    End Function
+
+    ''' <summary>Parcels 12 and 7 written to a shapefile by ParShpWrt, parcel 12 with an owner stored as extended data.</summary>
+    Friend Shared Function WriteParcelShapes(shpFil As String) As String
+        TwoParcels()
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            Parcels.SetExtended("12", New Dictionary(Of String, String) From {{"Owner Name", "Smith"}})
+            Parcels.DescPut("7", "Corner lot")
+            Trn.Commit()
+        End Using
+        Return HostTest.Echoed(
+            Sub()
+                Dim Msgs As List(Of String) = HostTest.WhileShown(Of ParShapeWrite)(
+                    Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ParShapeWrite),
+                    Sub(Frm)
+                        Frm.ExtTog.Checked = True
+                        Frm.OutFil.Text = shpFil
+                        Frm.Accept.PerformClick()
+                    End Sub)
+                Assert.Empty(Msgs)
+            End Sub)
+    End Function
+
+    <Fact>
+    Public Sub ShapeWriteWritesEachParcelAsAPolygonWithItsData()
+        HostTest.NewDrawing()
+        Dim ShpFil As String = IO.Path.Combine(TempDir(), "parcels.shp")
+        Assert.Contains("DS> Parcels Written: 2", WriteParcelShapes(ShpFil))
+        Using Shp As New ShapeFile
+            Shp.Open(ShpFil)
+            Assert.Equal(ShapeSupport.ShapeType.Polygon, Shp.FileType)
+            Assert.Equal(2, CInt(Shp.Count))
+            Dim Dat As Dictionary(Of String, String) = Shp.ReadData(1)
+            Assert.Equal("12", Dat("NAME").Trim)
+            Assert.Equal("Smith", Dat("OWNERNAME").Trim)
+            Assert.Equal(10000.0, Double.Parse(Dat("AREA"), Globalization.CultureInfo.InvariantCulture))
+            Assert.Equal("Corner lot", Shp.ReadData(0)("DESC").Trim)
+            Dim Ring As List(Of Point3d) = Shp.ReadPoints(1).Single()
+            Assert.Equal(5, Ring.Count)
+            Assert.True(SupExtPoint3d.Clockwise(Ring))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ShapeReadMakesParcelsOfTheWrittenPolygons()
+        HostTest.NewDrawing()
+        Dim ShpFil As String = IO.Path.Combine(TempDir(), "parcels.shp")
+        WriteParcelShapes(ShpFil)
+        HostTest.NewDrawing()
+        Dim Out As String = HostTest.Echoed(
+            Sub()
+                Dim Msgs As List(Of String) = HostTest.WhileShown(Of ParShapeRead)(
+                    Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ParShapeRead),
+                    Sub(Frm)
+                        Frm.ExtTog.Checked = True
+                        Frm.ShpFil.Text = ShpFil
+                        Frm.Accept.PerformClick()
+                    End Sub)
+                Assert.Empty(Msgs)
+            End Sub)
+        Assert.Contains("DS> Parcels Read: 2, Existing Names Skipped: 0", Out)
+        Assert.Equal(New List(Of String) From {"7", "12"}, ParcelNames())
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            Dim Inf As Parcels.ParcelInfo = Parcels.GetData("12", True)
+            Assert.Equal(10000.0, Inf.AreVal, 6)
+            Assert.Equal("Parcels", Inf.PlnObj.Layer)
+            Assert.Equal("Smith", Inf.ExtDat("OWNERNAME").Trim)
+            Assert.Equal("Corner lot", Parcels.GetData("7").DesVal)
+            Trn.Commit()
+        End Using
+    End Sub
+
 End Class

@@ -15,18 +15,23 @@ Public Module NetCmdUtils
   ''' Imports the drainage network of an EPA SWMM input file (*.inp) as a pipe network named after
   ''' the file (ComPipes.NetworkCreate): a round structure of the diameter given at each junction,
   ''' outfall and storage node that has coordinates (invert from the node elevation, rim from its
-  ''' maximum depth), and a pipe for each conduit between two such nodes, its ends at the node
-  ''' inverts plus the conduit offsets (or at the offsets themselves when LINK_OFFSETS is
-  ''' ELEVATION) and its size the first cross section dimension.
+  ''' maximum depth, or for a node without one the crown of the highest pipe reaching it), and a pipe
+  ''' for each conduit between two such nodes, its ends at the node inverts plus the conduit offsets
+  ''' (or at the offsets themselves when LINK_OFFSETS is ELEVATION) and its size the first cross
+  ''' section dimension.
   ''' </summary>
   Public Sub Import()
 
     SupExtEditor.SetCommandHelp(SupExtEditor.ActEdt, "")
     Dim RegKey As String = "PipNetImp"
-    Dim FilLst As List(Of String) = GenCmdUtils.FileSelect("Select SWMM Input File", "SWMM Input Files (*.inp)|*.inp", False,
-                                                           CStr(SupExt.RegGetValue("MapWorks", RegKey, "LstFil", "")))
-    If FilLst.Count = 0 Then Exit Sub
-    Dim FilNam As String = FilLst(0)
+    Dim FilNam As String = ""
+    Using OpnDlg As New OpenFileDialog
+      OpnDlg.Title = "Select SWMM Input File"
+      OpnDlg.Filter = "SWMM Input Files (*.inp)|*.inp"
+      OpnDlg.FileName = CStr(SupExt.RegGetValue("MapWorks", RegKey, "LstFil", ""))
+      If OpnDlg.ShowDialog <> DialogResult.OK Then Exit Sub
+      FilNam = OpnDlg.FileName
+    End Using
 
     Dim DiaOpt As New PromptDistanceOptions(vbLf & "DS> Structure Diameter:")
     DiaOpt.AllowNegative = False
@@ -124,6 +129,18 @@ Public Module NetCmdUtils
         If XscFld(1).ToUpper <> "CIRCULAR" Then PipDat.TypNam = XscFld(1)
       End If
       PipDic.Add(PipDat.PipNam, PipDat)
+    Next
+
+    ' A node without a depth (an outfall) gets its rim at the crown of the highest pipe reaching
+    ' it, so its structure has a height to draw.
+    For Each StrNam As String In New List(Of String)(StrDic.Keys)
+      Dim StrDat As NetStructure = StrDic(StrNam)
+      If StrDat.RimElv > StrDat.SmpElv Then Continue For
+      For Each PipDat As NetPipe In PipDic.Values
+        If PipDat.BegStr = StrNam Then StrDat.RimElv = Math.Max(StrDat.RimElv, PipDat.BegElv + PipDat.PipSiz)
+        If PipDat.EndStr = StrNam Then StrDat.RimElv = Math.Max(StrDat.RimElv, PipDat.EndElv + PipDat.PipSiz)
+      Next
+      StrDic(StrNam) = StrDat
     Next
 
     If StrDic.Count = 0 Then

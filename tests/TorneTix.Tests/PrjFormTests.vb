@@ -284,4 +284,32 @@ Public Class PrjFormTests
         Assert.Equal({"Total of (10) Systems Found", "Total of (1) Systems Found CA83-IIIF 2227"}, FndTxt)
         Assert.Equal("CA83-IIIF", Project.DwgCodeGet())
     End Sub
+
+    <Fact>
+    Public Sub PrjObjTrnMovesTheDrawingsObjectsIntoTheTargetSystem()
+        HostTest.NewDrawing()
+        RegSet("PrjObjTrn", "EndPts", False, "EndZom", False, "EndNon", True)
+        HostTest.Answer("500000,4982950.4", "500000,4983950.4", "")
+        CadHost.HostCommands.Run("PLINE")
+        Dim OrgTxt As String = ""
+        HostTest.WhileShown(Of PrjObjectTran)(
+            Sub() IcApp.ShowModalDialog(New PrjObjectTran()),
+            Sub(Frm)
+                Frm.SrcTxt.Text = "UTM84-10N" : Frm.TarTxt.Text = "32611"
+                Frm.ValidateChildren()
+                Frm.MdlSel.PerformClick()
+                OrgTxt = Frm.ObjRes.Text & " " & Frm.TarTxt.Text & " " & Frm.PrjLLE.Text
+                Frm.Accept.PerformClick()
+            End Sub)
+        ' The line on zone 10's central meridian lies 6 degrees west of zone 11's.
+        AssertHas("^\(1\) Objects Selected UTM84-11N 27,?108\.2", OrgTxt)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Pln = Entities(Of Polyline)(Trn).Single()
+            Assert.Equal(27108.2, Pln.GetPoint2dAt(0).X, 1)
+            Assert.Equal(27182.5, Pln.GetPoint2dAt(1).X, 1)
+            ' Longer by the scale factor near the zone's edge.
+            Assert.InRange(Pln.Length, 1002.0, 1004.0)
+            Trn.Commit()
+        End Using
+    End Sub
 End Class

@@ -43,11 +43,12 @@ Public Module GenStrings
 #Region "Tests"
 
     ''' <summary>
-    ''' True when the text holds something other than white space.
+    ''' True when the text holds anything, white space too: callers check a space or tab separator
+    ''' with it (SupExtPoint3d.Str2P3D, PntParseStr) and trim first where blanks must not count.
     ''' </summary>
     <Extension()>
     Public Function IsValid(ByVal ChkStr As String) As Boolean
-        Return Not String.IsNullOrWhiteSpace(ChkStr)
+        Return Not String.IsNullOrEmpty(ChkStr)
     End Function
 
     ''' <summary>
@@ -59,11 +60,11 @@ Public Module GenStrings
     End Function
 
     ''' <summary>
-    ''' The opposite of IsValid: Nothing, empty or only white space.
+    ''' The opposite of IsValid: Nothing or empty.
     ''' </summary>
     <Extension()>
     Public Function IsInvalid(ByVal ChkStr As String) As Boolean
-        Return String.IsNullOrWhiteSpace(ChkStr)
+        Return String.IsNullOrEmpty(ChkStr)
     End Function
 
     ''' <summary>

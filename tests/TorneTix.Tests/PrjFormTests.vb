@@ -312,4 +312,36 @@ Public Class PrjFormTests
             Trn.Commit()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub PrjXmlFilWritesTheLandXmlFileProjectedIntoTheTargetSystem()
+        HostTest.NewDrawing()
+        Dim SrcFil As String = TempFile(".xml",
+            "<LandXML xmlns=""http://www.landxml.org/schema/LandXML-1.2"" version=""1.2"">" &
+            "<Units><Metric linearUnit=""meter"" areaUnit=""squareMeter"" volumeUnit=""cubicMeter"" angularUnit=""decimal degrees""/></Units>" &
+            "<CoordinateSystem name=""WGS 84 / UTM zone 10N""/>" &
+            "<Application name=""Other"" desc="""" version=""1"" manufacturer="""" manufacturerURL="""" timeStamp=""""/>" &
+            "<CgPoints><CgPoint name=""1"">4982950.4 500000 100</CgPoint></CgPoints>" &
+            "<Parcels><Parcel name=""P1"" area=""12.5""><CoordGeom><Line dir=""0"" length=""1000""><Start>4982950.4 500000</Start><End>4983950.4 500000</End></Line></CoordGeom></Parcel></Parcels>" &
+            "</LandXML>")
+        Dim TarFil As String = IO.Path.ChangeExtension(SrcFil, ".out.xml")
+        HostTest.WhileShown(Of PrjLandXmlFile)(
+            Sub() IcApp.ShowModalDialog(New PrjLandXmlFile()),
+            Sub(Frm)
+                Frm.SrcFil.Text = SrcFil : Frm.TarFil.Text = TarFil
+                Frm.SrcCod.Text = "32610" : Frm.TarCod.Text = "UTM84-11N"
+                Frm.ValidateChildren()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Dim OutDoc = XDocument.Load(TarFil)
+        Dim Lx As XNamespace = "http://www.landxml.org/schema/LandXML-1.2"
+        Assert.Null(OutDoc.Root.Element(Lx + "CoordinateSystem"))
+        Dim CgpVal As Double() = OutDoc.Descendants(Lx + "CgPoint").Single().Value.Split(" "c).Select(Function(V) CDbl(V)).ToArray()
+        Assert.Equal(27108.2, CgpVal(1), 1)
+        Assert.Equal(100.0, CgpVal(2), 6)
+        Dim LinEle = OutDoc.Descendants(Lx + "Line").Single()
+        Assert.Null(LinEle.Attribute("length"))
+        Assert.Equal(CgpVal(0), CDbl(LinEle.Element(Lx + "Start").Value.Split(" "c)(0)), 6)
+        Assert.Null(OutDoc.Descendants(Lx + "Parcel").Single().Attribute("area"))
+    End Sub
 End Class

@@ -141,6 +141,11 @@ Public Module HostTest
     ''' types the file name in its File name box and clicks Open or Save.
     ''' </summary>
     Public Sub FileDialogAnswer(dlg As Form, fileName As String)
+        ' Mono shows the dialog's window before it has added its controls.
+        Dim Started As DateTime = DateTime.Now
+        While Not dlg.Controls.OfType(Of Label)().Any(Function(L) L.Text = "File name:") AndAlso (DateTime.Now - Started).TotalSeconds < 5
+            Threading.Thread.Sleep(10) : Application.DoEvents()
+        End While
         FileDialogListed(dlg)
         Dim NamLbl As Label = dlg.Controls.OfType(Of Label)().First(Function(L) L.Text = "File name:")
         Dim NamBox As ComboBox = dlg.Controls.OfType(Of ComboBox)().OrderBy(Function(C) Math.Abs(C.Top - NamLbl.Top)).First()

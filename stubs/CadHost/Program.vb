@@ -694,13 +694,26 @@ Namespace CadHost
     End Module
 
     Public Module Program
+        ''' <summary>
+        ''' Runs the session in an application domain of its own. The real host is a native program, so
+        ''' a plug-in finds no managed entry assembly (My.Application.Info then describes the plug-in
+        ''' itself); a domain entered by DoCallBack has none either.
+        ''' </summary>
         Public Function Main(args As String()) As Integer
             If args.Length < 1 Then
                 Console.WriteLine("Usage: CadHost.exe path/to/PlugIn.dll")
                 Return 2
             End If
+            Dim SesDom As AppDomain = AppDomain.CreateDomain("CadHost", Nothing, AppDomain.CurrentDomain.SetupInformation)
+            SesDom.SetData("PlugIn", IO.Path.GetFullPath(args(0)))
+            SesDom.DoCallBack(AddressOf Session)
+            Return 0
+        End Function
+
+        ''' <summary>Loads the plug-in and reads the command lines until QUIT or the end of input.</summary>
+        Private Sub Session()
             HostIO.UseConsole = True
-            Dim Plg As New PlugIn(IO.Path.GetFullPath(args(0)))
+            Dim Plg As New PlugIn(CStr(AppDomain.CurrentDomain.GetData("PlugIn")))
             Do
                 HostIO.RunPending()
                 Console.Write(vbLf & "Command: ")
@@ -719,8 +732,7 @@ Namespace CadHost
                 If Plg.RunCommand(Nam) Then Continue Do
                 Console.WriteLine("Unknown command """ & Nam.ToUpperInvariant() & """.")
             Loop
-            Return 0
-        End Function
+        End Sub
     End Module
 
 End Namespace

@@ -166,4 +166,26 @@ Public Class AppCommandTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GenSelectClsReturnsTheItemsPickedForSelectItem()
+        HostTest.NewDrawing()
+        Dim OneRes As String = Nothing, MulRes As String = Nothing
+        HostTest.WhileShown(Of GenSelectCls)(
+            Sub() OneRes = AppSupport.SelectItem("Select Group", New List(Of String) From {"A", "B", "C"}, False),
+            Sub(Frm)
+                ' OK waits for a choice.
+                Assert.False(Frm.Accept.Enabled)
+                Frm.LstBox.SelectedIndex = 1
+                Frm.Accept.PerformClick()
+            End Sub)
+        HostTest.WhileShown(Of GenSelectCls)(
+            Sub() MulRes = AppSupport.SelectItem("Select Groups", New List(Of String) From {"A", "B", "C"}, True),
+            Sub(Frm)
+                Frm.LstBox.SetSelected(0, True) : Frm.LstBox.SetSelected(2, True)
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Equal("B", OneRes)
+        Assert.Equal("A¦C", MulRes)
+    End Sub
+
 End Class

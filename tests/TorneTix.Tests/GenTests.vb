@@ -353,4 +353,21 @@ Public Class GenTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub MapFilExtDrawsTheExtentsOfAMapFile()
+        HostTest.NewDrawing()
+        Dim Fil As String = TempFile("roads.bln")
+        IO.File.WriteAllText(Fil, "3,0" & vbLf & "2,1" & vbLf & "12,1" & vbLf & "12,6" & vbLf)
+        Dim Out As String = HostTest.Echoed(Sub() HostTest.WhileShown(Of Form)(Sub() GenCmdUtils.FileExtents(), Sub(Dlg) HostTest.FileDialogAnswer(Dlg, Fil)))
+        Assert.Contains("DS> [GenTests_roads.bln] Extents: 2.000,1.000 To 12.000,6.000", Out)
+        ' Only the rectangle and its name join the drawing, not the file's objects.
+        Dim Ids As List(Of ObjectId) = HostTest.ModelSpaceIds()
+        Assert.Equal(2, Ids.Count)
+        Dim Rct As Polyline = Read(Of Polyline)(Ids(0))
+        Assert.True(Rct.Closed)
+        Assert.Equal(50.0, Rct.Area, 6)
+        Assert.Equal("GenTests_roads.bln", Read(Of MText)(Ids(1)).Contents)
+        Near(New Point3d(7, 3.5, 0), Read(Of MText)(Ids(1)).Location)
+    End Sub
+
 End Class

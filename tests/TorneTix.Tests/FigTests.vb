@@ -782,4 +782,107 @@ Public Class FigTests
         Near({New Point3d(0, 0, 10), New Point3d(100, 0, 12), New Point3d(100, 50, 14), New Point3d(0, 50, 12)}, Vtx(Fig))
     End Sub
 
+    ''' <summary>Puts the entity on the layer (made when missing) and gives it the entity data fields.</summary>
+    Friend Shared Sub Tag(id As ObjectId, lay As String, ParamArray fldVal As String())
+        Using Trn = id.Database.TransactionManager.StartTransaction()
+            SupExtDatabase.LayerAdd(id.Database, lay)
+            CType(Trn.GetObject(id, OpenMode.ForWrite), Entity).Layer = lay
+            Dim Dic As New Dictionary(Of String, String)
+            For I As Integer = 0 To fldVal.Length \ 2 - 1 : Dic(fldVal(2 * I)) = fldVal(2 * I + 1) : Next
+            If Dic.Count > 0 Then EntityData.SetDataDict(id, "XD¦DSMW_XDATA", Dic)
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ContentCountCountsTheContentsOfEachFigureByField()
+        HostTest.NewDrawing()
+        Dim LotA As ObjectId = Fig2d(True, 0, 0, 100, 0, 100, 100, 0, 100)
+        Dim LotB As ObjectId = Fig2d(True, 200, 0, 300, 0, 300, 100, 200, 100)
+        Tag(LotA, "LOTS", "NAME", "A") : Tag(LotB, "LOTS", "NAME", "B")
+        For Each Tre In {({"10", "10", "OAK"}), ({"20", "50", "OAK"}), ({"30", "30", "PINE"}), ({"250", "50", "PINE"}), ({"150", "50", "OAK"})}
+            Dim Pnt As ObjectId = CadHost.HostCommands.AddToModelSpace(New DBPoint(New Point3d(CDbl(Tre(0)), CDbl(Tre(1)), 0)))
+            Tag(Pnt, "TREES", "TYPE", Tre(2))
+        Next
+        Dim Rows As New List(Of String)
+        Dim Msgs = HostTest.WhileShown(Of FigContentCount)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigContentCount),
+            Sub(Frm)
+                Frm.FigLst.SelectedIndex = 0
+                Frm.FigLay.SelectedItem = "LOTS"
+                Frm.FigFld.SelectedItem = "NAME"
+                Frm.ConLst.SelectedIndex = 0
+                Frm.ConLay.SelectedItem = "TREES"
+                Frm.ConFld.SelectedItem = "TYPE"
+                Frm.GenRep.PerformClick()
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.WrkGrd.Rows
+                    Rows.Add(String.Join(",", Row.Cells.Cast(Of Windows.Forms.DataGridViewCell)().Select(Function(C) Frm.WrkGrd.Columns(C.ColumnIndex).Name & "=" & CStr(If(C.Value, "")))))
+                Next
+            End Sub)
+        Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
+        Assert.Equal({"FigNam=A,TYPE_OAK=2,TYPE_PINE=1", "FigNam=B,TYPE_OAK=,TYPE_PINE=1"}, Rows)
+    End Sub
+
+    ''' <summary>
+    ''' Mono's WebBrowser here has no engine and no document, so the text a report sets in
+    ''' DocumentText is dropped. This gives the browser a stand-in document whose element keeps the
+    ''' text set (DocumentText sets the document element's outer HTML); the function returns it.
+    ''' </summary>
+    Friend Shared Function DocumentTextKept(web As Windows.Forms.WebBrowser) As Func(Of String)
+        Dim Fld = GetType(Windows.Forms.WebBrowserBase).GetField("webHost", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim Org As Object = Fld.GetValue(web)
+        Dim Kep As New KeptText(Org.GetType().GetInterface("IWebBrowser"), Org)
+        Fld.SetValue(web, Kep.GetTransparentProxy())
+        Return Function() Kep.Html
+    End Function
+
+    ''' <summary>Answers for the browser engine: calls go on to it, a missing document or element is a stand-in that keeps its outer HTML.</summary>
+    Private Class KeptText
+        Inherits System.Runtime.Remoting.Proxies.RealProxy
+        Private ReadOnly Org As Object
+        Private ReadOnly Root As KeptText
+        Public Html As String = ""
+        Public Sub New(itf As Type, org As Object, Optional root As KeptText = Nothing)
+            MyBase.New(itf)
+            Me.Org = org : Me.Root = If(root, Me)
+        End Sub
+        Public Overrides Function Invoke(msg As System.Runtime.Remoting.Messaging.IMessage) As System.Runtime.Remoting.Messaging.IMessage
+            Dim Cal = CType(msg, System.Runtime.Remoting.Messaging.IMethodCallMessage)
+            Dim Mth = CType(Cal.MethodBase, Reflection.MethodInfo)
+            Dim Ret As Object = Nothing
+            If Org IsNot Nothing Then Ret = Mth.Invoke(Org, Cal.Args)
+            If Cal.MethodName = "set_OuterHTML" Then Root.Html = CStr(Cal.Args(0))
+            If Cal.MethodName = "get_OuterHTML" Then Ret = Root.Html
+            If Ret Is Nothing AndAlso Mth.ReturnType.IsInterface Then Ret = New KeptText(Mth.ReturnType, Nothing, Root).GetTransparentProxy()
+            If Ret Is Nothing AndAlso Mth.ReturnType.IsValueType AndAlso Mth.ReturnType IsNot GetType(Void) Then Ret = Activator.CreateInstance(Mth.ReturnType)
+            Return New System.Runtime.Remoting.Messaging.ReturnMessage(Ret, Nothing, 0, Cal.LogicalCallContext, Cal)
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub DetailReportListsEachSegmentAndTheClosureOfAClosedFigure()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        Dim Html As String = ""
+        HostTest.Answer(Hdl(Fig))
+        Dim Msgs = HostTest.WhileShown(Of FigDetReport)(
+            Sub() HostTest.WithPagesLoaded(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigDetReport)),
+            Sub(Frm)
+                Dim Kept = DocumentTextKept(Frm.WebWin)
+                Frm.FigSel.PerformClick()
+                Html = Kept()
+                Frm.ShoElv.PerformClick()
+                Html &= Kept()
+            End Sub)
+        Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
+        Dim Brg = System.Text.RegularExpressions.Regex.Matches(Html.Split({"</html>"}, StringSplitOptions.None)(0), "[NS]&nbsp;\d\d°\d\d'\d\d""&nbsp;[EW]").Cast(Of System.Text.RegularExpressions.Match)().Select(Function(M) M.Value.Replace("&nbsp;", " ")).ToList()
+        Assert.Equal({"N 90°00'00"" E", "N 00°00'00"" E", "N 90°00'00"" W", "S 00°00'00"" E"}, Brg)
+        Assert.Contains("Area:&nbsp;</font></td><td><font face='' size='2'>&nbsp;5000.000&nbsp;", Html)
+        Assert.Contains("Perimeter:&nbsp;</font></td><td><font face='' size='2'>&nbsp;300.000&nbsp;", Html)
+        Assert.Contains("Closure Error:&nbsp;</font></td><td><font face='' size='2'>&nbsp;0.000&nbsp;", Html)
+        ' With elevations: 10 to 12 over 100 is a 2% grade, 12 to 14 over 50 a 4% grade.
+        Assert.Matches("&nbsp;2\.000&nbsp;</font></td><td><font face='' size='2'>&nbsp;2\.000&nbsp;", Html)
+        Assert.Matches("&nbsp;2\.000&nbsp;</font></td><td><font face='' size='2'>&nbsp;4\.000&nbsp;", Html)
+    End Sub
+
 End Class

@@ -431,12 +431,13 @@ Public Class PntInqReport
                         "|Extensible Markup Language (*.xml)|*.xml"
             FD.Title = "Specify Output File"
             If FD.ShowDialog() = DialogResult.OK Then
-                Select Case FD.FilterIndex
-                    Case 1
+                ' The file's extension picks the format (the first filter lists all three).
+                Select Case IO.Path.GetExtension(FD.FileName).ToUpper
+                    Case ".CSV"
                         GenDataTable.SaveCSV(RepTbl, FD.FileName)
-                    Case 2
+                    Case ".DBF"
                         GenDataTable.SaveDBF(RepTbl, FD.FileName)
-                    Case 3
+                    Case ".XML"
                         GenDataTable.SaveXML(RepTbl, FD.FileName)
                 End Select
             End If

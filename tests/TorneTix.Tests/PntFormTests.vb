@@ -11,7 +11,7 @@ Public Class PntFormTests
         PntTest.DrawingWith("1,0,0,10,A", "2,0,10,12,B", "3,0,20,13,C", "4,0,30,20,D")
         PntTest.Group("FENCE")
         Dim PtsTxt As String = ""
-        Dim Msgs As List(Of String) = PntTest.Driven(New TorneTix.PntGroupMgr,
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntGroupMgr)(Sub() IcApp.ShowModalDialog(New TorneTix.PntGroupMgr),
             Sub(Frm)
                 Frm.GrpLst.SelectedItem = "FENCE"
                 Frm.CmdLst.SelectedItem = "Add Elevation Range"
@@ -36,7 +36,7 @@ Public Class PntFormTests
         PntTest.DrawingWith("1,0,0,10,A", "2,0,10,12,B")
         PntTest.Group("FENCE", "1")
         Dim PtsTxt As String = ""
-        PntTest.Driven(New TorneTix.PntGroupMgr,
+        HostTest.WhenIdle(Of TorneTix.PntGroupMgr)(Sub() IcApp.ShowModalDialog(New TorneTix.PntGroupMgr),
             Sub(Frm)
                 Frm.GrpLst.SelectedItem = "FENCE"
                 Frm.CmdLst.SelectedItem = "Add All"
@@ -55,7 +55,7 @@ Public Class PntFormTests
     <Fact>
     Public Sub PntEdtSprAppliesAnEditToTheSelectedRowsAndDeletesMarkedRows()
         PntTest.DrawingWith("1,0,0,10,A", "2,0,10,12,B", "3,0,20,13,C")
-        Dim Msgs As List(Of String) = PntTest.Driven(New TorneTix.PntEditSpread,
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditSpread)(Sub() IcApp.ShowModalDialog(New TorneTix.PntEditSpread),
             Sub(Frm)
                 For Each Row As Windows.Forms.DataGridViewRow In Frm.WrkGrd.Rows
                     Row.Selected = CStr(Row.Cells(0).Value) <> "3"
@@ -71,6 +71,20 @@ Public Class PntFormTests
             End Sub)
         Assert.Empty(Msgs)
         Assert.Equal({"1,0,0,11.5,A", "2,0,10,13.5,B"}, PntTest.Rows())
+    End Sub
+
+    <Fact>
+    Public Sub PntInqRepReportsTheGroupsPointsAndExportsTheTable()
+        PntTest.DrawingWith("2,110.5,210,11,TREE", "1,100,200,10.25,IP")
+        Dim OutNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(PntTest.TempFile("x.txt")), "report.csv")
+        Dim Msgs As New List(Of String)
+        HostTest.WithPagesLoaded(
+            Sub() Msgs = HostTest.WhenIdle(Of TorneTix.PntInqReport)(Sub() IcApp.ShowModalDialog(New TorneTix.PntInqReport),
+                Sub(Frm)
+                    HostFileDialog.FileDialogAnswered(Sub() Frm.TbrExp.PerformClick(), OutNam)
+                End Sub))
+        Assert.Empty(Msgs)
+        Assert.Equal({"Point,Northing,Easting,Elevation,Description", "1,100,200,10.25,IP", "2,110.5,210,11,TREE"}, IO.File.ReadAllLines(OutNam))
     End Sub
 
 End Class

@@ -53,20 +53,6 @@ Public Module PntTest
         If frm.Height > 600 Then frm.AutoSize = False : frm.Height = 600
     End Sub
 
-    ''' <summary>
-    ''' Shows the form as the command shows it (Application.ShowModalDialog) and drives it once it is
-    ''' shown, for forms whose Load lets window messages run (HostTest.WhileShown could hand them
-    ''' over half loaded); closes it if drive left it open. Returns the message boxes' texts.
-    ''' </summary>
-    Public Function Driven(Of T As Windows.Forms.Form)(frm As T, drive As Action(Of T)) As List(Of String)
-        AddHandler frm.Shown,
-            Sub()
-                drive(frm)
-                If frm.Visible Then frm.Close()
-            End Sub
-        Return HostTest.Answered(Sub() IcApp.ShowModalDialog(frm))
-    End Function
-
     ''' <summary>The drawing's points (Points.GetAll), sorted by number.</summary>
     Public Function DrawingPoints() As List(Of TorneTix.SurveyPoint)
         Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database

@@ -87,4 +87,25 @@ Public Class PntFormTests
         Assert.Equal({"Point,Northing,Easting,Elevation,Description", "1,100,200,10.25,IP", "2,110.5,210,11,TREE"}, IO.File.ReadAllLines(OutNam))
     End Sub
 
+    <Fact>
+    Public Sub PntInqStkReportsTheAngleAndDistanceToEachPointFromAnOccupiedPoint()
+        PntTest.DrawingWith("1,0,0,10,OCC", "2,100,0,11,BS", "3,0,50,12,STAKE")
+        Dim Html As String = ""
+        Dim Msgs As New List(Of String)
+        HostTest.WithPagesLoaded(
+            Sub() Msgs = HostTest.WhenIdle(Of TorneTix.PntInqStakeout)(Sub() IcApp.ShowModalDialog(New TorneTix.PntInqStakeout),
+                Sub(Frm)
+                    Frm.OccNam.Text = "1" : Frm.BakNam.Text = "2"
+                    Frm.GenRep.PerformClick()
+                    ' The page the report writes and shows (SupExtWebBrowser.ReportGenerate).
+                    Html = IO.File.ReadAllText(IO.Path.GetTempPath() & "tempfile.htm")
+                End Sub))
+        Assert.Empty(Msgs)
+        ' Point 3 lies a right angle clockwise from the backsight, 50 from the occupied point.
+        Assert.Contains("&nbsp;90&#176;00&#39;00&quot;&nbsp;", Html)
+        Assert.Contains("&nbsp;50.000&nbsp;", Html)
+        Assert.Contains("STAKE", Html)
+        Assert.DoesNotContain("OCC", Html.Split({"Backsight:"}, StringSplitOptions.None).Last())
+    End Sub
+
 End Class

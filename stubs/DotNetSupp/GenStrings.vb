@@ -38,6 +38,14 @@ Public Module GenStrings
         Public Overrides Function ToString() As String
             Return Item1 & ", " & Item2
         End Function
+        ''' <summary>Two pairs are equal when both their strings are (callers look pairs up with Contains).</summary>
+        Public Overrides Function Equals(ByVal obj As Object) As Boolean
+            Dim Oth As StringPair = TryCast(obj, StringPair)
+            Return Oth IsNot Nothing AndAlso String.Equals(Item1, Oth.Item1) AndAlso String.Equals(Item2, Oth.Item2)
+        End Function
+        Public Overrides Function GetHashCode() As Integer
+            Return If(Item1, "").GetHashCode() Xor (If(Item2, "").GetHashCode() * 31)
+        End Function
     End Class
 
 #Region "Tests"

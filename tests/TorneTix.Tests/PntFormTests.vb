@@ -108,4 +108,21 @@ Public Class PntFormTests
         Assert.DoesNotContain("OCC", Html.Split({"Backsight:"}, StringSplitOptions.None).Last())
     End Sub
 
+    <Fact>
+    Public Sub PntInqCmpListsThePointsWithinTheRadiusOfEachOther()
+        PntTest.DrawingWith("1,100,200,10,IP", "2,100.3,200.4,10.5,IP2", "3,500,500,0,FAR")
+        Dim Rows As New List(Of String)
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntInqCompare)(Sub() IcApp.ShowModalDialog(New TorneTix.PntInqCompare),
+            Sub(Frm)
+                Frm.GrpLst.SelectedItem = "_All Points"
+                Frm.FndRad.Text = "1"
+                Frm.GenRep.PerformClick()
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.WrkGrd.Rows
+                    Rows.Add(String.Join("|", Row.Cells.Cast(Of Windows.Forms.DataGridViewCell).Select(Function(C) CStr(C.Value))))
+                Next
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1|100.000|200.000|10.000|IP|||||", "2|100.300|200.400|10.500|IP2|0.400|0.300|0.500|53" & ChrW(176) & "07'48""|0.500"}, Rows)
+    End Sub
+
 End Class

@@ -125,4 +125,33 @@ Public Class PntFormTests
         Assert.Equal({"1|100.000|200.000|10.000|IP|||||", "2|100.300|200.400|10.500|IP2|0.400|0.300|0.500|53" & ChrW(176) & "07'48""|0.500"}, Rows)
     End Sub
 
+    <Fact>
+    Public Sub PntEdtTrnShiftsTheGroupFromAReferenceToATargetPoint()
+        PntTest.DrawingWith("1,100,200,10,A", "2,150,260,15,B", "3,110,210,12,C")
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditTransform)(Sub() IcApp.ShowModalDialog(New TorneTix.PntEditTransform),
+            Sub(Frm)
+                Frm.TrnOpt.Checked = True : Frm.AdjElv.Checked = True
+                Frm.TrnRef.Text = "1" : Frm.TrnTar.Text = "2"
+                Frm.TrnPrc.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1,150,260,15,A", "2,200,320,20,B", "3,160,270,17,C"}, PntTest.Rows())
+    End Sub
+
+    <Fact>
+    Public Sub PntEdtTrnRotatesAboutAHubFromOnePointsDirectionToAnothers()
+        PntTest.DrawingWith("1,0,0,0,HUB", "2,10,0,0,REF", "3,0,10,0,TAR")
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditTransform)(Sub() IcApp.ShowModalDialog(New TorneTix.PntEditTransform),
+            Sub(Frm)
+                Frm.RotOpt.Checked = True
+                Frm.RotNum.Text = "1" : Frm.RefNum.Text = "2" : Frm.TarNum.Text = "3"
+                Frm.RotPrc.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        ' North turned to east: a quarter turn clockwise about point 1.
+        Assert.Equal({"1,0,0,0,HUB", "2,0,10,0,REF", "3,-10,0,0,TAR"}, PntTest.Rows())
+    End Sub
+
 End Class

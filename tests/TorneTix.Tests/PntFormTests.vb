@@ -154,4 +154,19 @@ Public Class PntFormTests
         Assert.Equal({"1,0,0,0,HUB", "2,0,10,0,REF", "3,-10,0,0,TAR"}, PntTest.Rows())
     End Sub
 
+    <Fact>
+    Public Sub PntEdtCluMergesEachClusterIntoItsLowestNumberedPoint()
+        PntTest.DrawingWith("1,0,0,10,A", "2,0,0.4,11,B", "3,50,50,0,C")
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditClusters)(Sub() IcApp.ShowModalDialog(New TorneTix.PntEditClusters),
+            Sub(Frm)
+                Frm.PntLow.Checked = True : Frm.CrdAvg.Checked = True : Frm.ElvAvg.Checked = True : Frm.DesCmb.Checked = True
+                ' Leaving the radius box (its Validated) builds the grid with these options.
+                Frm.FndRad.Text = "1"
+                Frm.ValidateChildren()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1,0,0.2,10.5,A B", "3,50,50,0,C"}, PntTest.Rows())
+    End Sub
+
 End Class

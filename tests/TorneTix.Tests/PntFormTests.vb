@@ -169,4 +169,51 @@ Public Class PntFormTests
         Assert.Equal({"1,0,0.2,10.5,A B", "3,50,50,0,C"}, PntTest.Rows())
     End Sub
 
+    ''' <summary>Makes a block of that name with the attribute tags and inserts it at each x,y,z with the values given.</summary>
+    Private Shared Sub InsertShots(name As String, tags As String(), ParamArray shots As Object())
+        Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
+        Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+            Dim Bt As BlockTable = CType(Trn.GetObject(Db.BlockTableId, OpenMode.ForWrite), BlockTable)
+            Dim Blk As New BlockTableRecord With {.Name = name}
+            Bt.Add(Blk) : Trn.AddNewlyCreatedDBObject(Blk, True)
+            Blk.AppendEntity(New DBPoint(Point3d.Origin))
+            Dim Defs As New List(Of AttributeDefinition)
+            For Each Tag As String In tags
+                Dim Def As New AttributeDefinition(Point3d.Origin, "", Tag, Tag, ObjectId.Null) With {.Height = 1}
+                Blk.AppendEntity(Def) : Trn.AddNewlyCreatedDBObject(Def, True) : Defs.Add(Def)
+            Next
+            Dim Ms As BlockTableRecord = CType(Trn.GetObject(Db.ModelSpaceId, OpenMode.ForWrite), BlockTableRecord)
+            For I As Integer = 0 To shots.Length - 1 Step 2
+                Dim Ref As New BlockReference(CType(shots(I), Point3d), Blk.ObjectId)
+                Ms.AppendEntity(Ref) : Trn.AddNewlyCreatedDBObject(Ref, True)
+                Dim Vals As String() = CType(shots(I + 1), String())
+                For J As Integer = 0 To Defs.Count - 1
+                    Dim Att As New AttributeReference()
+                    Att.SetAttributeFromBlock(Defs(J), Ref.BlockTransform)
+                    Att.TextString = Vals(J)
+                    Ref.AttributeCollection.AppendAttribute(Att) : Trn.AddNewlyCreatedDBObject(Att, True)
+                Next
+            Next
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PntCnvBlkTurnsAttributedInsertsIntoPointsAndErasesThem()
+        PntTest.DrawingWith()
+        InsertShots("SHOT", {"PNO", "ELV", "CODE"}, New Point3d(200, 100, 0), {"7", "EL 12.5", "IP"}, New Point3d(210, 110, 0), {"8", "13", "TREE"})
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntConvBlock)(Sub() IcApp.ShowModalDialog(New TorneTix.PntConvBlock),
+            Sub(Frm)
+                PntTest.Fit(Frm)
+                Frm.BlkPnt.Text = "PNO" : Frm.BlkElv.Text = "ELV" : Frm.BlkDes.Text = "CODE"
+                Frm.BlkObt.Checked = True : Frm.BlkDel.Checked = True
+                HostTest.Answer("ALL")
+                Frm.BlkSel.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"7,100,200,12.5,IP", "8,110,210,13,TREE"}, PntTest.Rows())
+        Assert.DoesNotContain(PntTest.Ents(Of BlockReference)(), Function(B) B.Name = "SHOT")
+    End Sub
+
 End Class

@@ -216,4 +216,26 @@ Public Class PntFormTests
         Assert.DoesNotContain(PntTest.Ents(Of BlockReference)(), Function(B) B.Name = "SHOT")
     End Sub
 
+    <Fact>
+    Public Sub PntCnvTxtPlacesAPointOnEachNodeWithTheElevationOfTheNearestText()
+        PntTest.DrawingWith()
+        PntTest.AddEnt(New Circle(New Point3d(10, 10, 0), Vector3d.ZAxis, 0.5))
+        PntTest.AddEnt(New Circle(New Point3d(50, 50, 0), Vector3d.ZAxis, 0.5))
+        PntTest.AddEnt(New DBText() With {.Position = New Point3d(11, 11, 0), .Height = 1, .TextString = "101.25"})
+        PntTest.AddEnt(New DBText() With {.Position = New Point3d(51, 48, 0), .Height = 1, .TextString = "99.5"})
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntConvText)(Sub() IcApp.ShowModalDialog(New TorneTix.PntConvText),
+            Sub(Frm)
+                PntTest.Fit(Frm)
+                Frm.OthNod.Checked = True : Frm.TxtEl1.Checked = True : Frm.TxtDel.Checked = True
+                Frm.MaxDis.Text = "5"
+                HostTest.Answer("ALL")
+                Frm.GeoSel.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1,10,10,101.25,", "2,50,50,99.5,"}, PntTest.Rows())
+        Assert.Empty(PntTest.Ents(Of Circle)())
+        Assert.DoesNotContain(PntTest.Ents(Of DBText)(), Function(T) T.TextString = "99.5")
+    End Sub
+
 End Class

@@ -238,4 +238,45 @@ Public Class PntFormTests
         Assert.DoesNotContain(PntTest.Ents(Of DBText)(), Function(T) T.TextString = "99.5")
     End Sub
 
+    <Fact>
+    Public Sub PntShpWrtWritesTheGroupAsAPointShapeWithItsTable()
+        PntTest.DrawingWith("1,100,200,10,IP", "2,110,210,11,TREE")
+        Dim ShpNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(PntTest.TempFile("x.txt")), "pts.shp")
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntShapeWrite)(Sub() IcApp.ShowModalDialog(New TorneTix.PntShapeWrite),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.ShpSel.PerformClick(), ShpNam)
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Using Rdr As New IO.BinaryReader(IO.File.OpenRead(ShpNam))
+            Dim Byt As Byte() = Rdr.ReadBytes(CInt(Rdr.BaseStream.Length))
+            Assert.Equal(100 + 2 * 28, Byt.Length)
+            Assert.Equal(1, BitConverter.ToInt32(Byt, 32))
+            ' The second record's point: shape type, then easting and northing.
+            Assert.Equal(1, BitConverter.ToInt32(Byt, 128 + 8))
+            Assert.Equal(210.0, BitConverter.ToDouble(Byt, 128 + 12))
+            Assert.Equal(110.0, BitConverter.ToDouble(Byt, 128 + 20))
+        End Using
+        Assert.Equal({"POINT", "NORTHING", "EASTING", "ELEVATION", "RAWDEPTION", "FULLDPTION"},
+                     DotNetSupp.GenDataTable.DbfFields(IO.Path.ChangeExtension(ShpNam, ".dbf")).Select(Function(F) F.FldNam))
+    End Sub
+
+    <Fact>
+    Public Sub PntShpRedPostsThePointsOfAShapeFileWithTheChosenFields()
+        PntTest.DrawingWith()
+        Dim ShpNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(PntTest.TempFile("x.txt")), "field.shp")
+        TorneTix.PointSupport.PntFileWrite(ShpNam, New List(Of TorneTix.SurveyPoint) From {
+            New TorneTix.SurveyPoint With {.Point = "31", .Northing = 100, .Easting = 200, .Elevation = 10.5, .RawDescription = "IP"},
+            New TorneTix.SurveyPoint With {.Point = "32", .Northing = 110, .Easting = 210, .Elevation = 11, .RawDescription = "MH"}})
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntShapeRead)(Sub() IcApp.ShowModalDialog(New TorneTix.PntShapeRead),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.ShpSel.PerformClick(), ShpNam)
+                Frm.PntFld.Text = "POINT" : Frm.DesFld.Text = "DESC"
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.ExtGrd.Rows : Row.Cells(0).Value = False : Next
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"31,100,200,10.5,IP", "32,110,210,11,MH"}, PntTest.Rows())
+    End Sub
+
 End Class

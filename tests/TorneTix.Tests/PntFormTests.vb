@@ -279,4 +279,33 @@ Public Class PntFormTests
         Assert.Equal({"31,100,200,10.5,IP", "32,110,210,11,MH"}, PntTest.Rows())
     End Sub
 
+    <Fact>
+    Public Sub PntDrwAutConnectsThePointsOfACodeWithLinework()
+        PntTest.DrawingWith("1,0,0,10,FENCE", "2,0,10,11,TREE", "3,10,10,12,FENCE", "4,10,20,13,FENCE GATE")
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAutoDraw)(Sub() IcApp.ShowModalDialog(New TorneTix.PntAutoDraw),
+            Sub(Frm)
+                Frm.OptGrp.Checked = True : Frm.GrpLst.SelectedItem = "_All Points"
+                Frm.PrcMth.Text = "Generic Connect"
+                Frm.WrkGrd.Rows.Clear()
+                Dim Row As Integer = Frm.WrkGrd.Rows.Add()
+                For Each Cel As Windows.Forms.DataGridViewCell In Frm.WrkGrd.Rows(Row).Cells
+                    If Cel.Value Is Nothing Then Cel.Value = ""
+                Next
+                Frm.WrkGrd("ColFlt", Row).Value = False
+                Frm.WrkGrd("ColCod", Row).Value = "FENCE"
+                Frm.WrkGrd("ColDrw", Row).Value = "3DPoly"
+                Frm.WrkGrd("ColLay", Row).Value = "V-FENCE"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Pln As Polyline3d = Assert.Single(PntTest.Ents(Of Polyline3d)())
+        Assert.Equal("V-FENCE", Pln.Layer)
+        Dim Vtx As New List(Of Point3d)
+        Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
+        Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+            For Each VId As ObjectId In Pln : Vtx.Add(CType(Trn.GetObject(VId, OpenMode.ForRead), PolylineVertex3d).Position) : Next
+        End Using
+        Assert.Equal({New Point3d(0, 0, 10), New Point3d(10, 10, 12), New Point3d(20, 10, 13)}, Vtx)
+    End Sub
+
 End Class

@@ -308,4 +308,26 @@ Public Class PntFormTests
         Assert.Equal({New Point3d(0, 0, 10), New Point3d(10, 10, 12), New Point3d(20, 10, 13)}, Vtx)
     End Sub
 
+    <Fact>
+    Public Sub PntAddTrvComputesTheTraverseAndPostsItsPointsAndLines()
+        PntTest.DrawingWith()
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddTraverse)(Sub() IcApp.ShowModalDialog(New TorneTix.PntAddTraverse),
+            Sub(Frm)
+                PntTest.Fit(Frm)
+                ' Columns: tag, occupied, shot code, angle type, backsight, horizontal angle, vertical angle,
+                ' slope distance, instrument and rod heights, stored point, N, E, Z, balanced N, E, Z, description.
+                Frm.WrkGrd.Rows.Add(New Object() {True, "", "SP", "", "", "", "", "", "", "", "1", "1000", "2000", "100", "", "", "", "CP"})
+                Frm.WrkGrd.Rows.Add(New Object() {True, "1", "TR", "AZ", "", "90", "", "100", "0", "0", "2", "", "", "", "", "", "", "TRV"})
+                Frm.WrkGrd.Rows.Add(New Object() {True, "2", "SS", "AR", "1", "90", "", "50", "1.5", "1.5", "3", "", "", "", "", "", "", "SHOT"})
+                Frm.CalCrd.PerformClick()
+                CType(Frm.TabPlt.Parent, Windows.Forms.TabControl).SelectedTab = Frm.TabPlt
+                Frm.PltBeg.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        ' The side shot turns a right angle clockwise from the backsight (west), so it runs north.
+        Assert.Equal({"1,1000,2000,100,CP", "2,1000,2100,100,TRV", "3,1050,2100,100,SHOT"}, PntTest.Rows())
+        Dim Lin As Polyline3d = Assert.Single(PntTest.Ents(Of Polyline3d)())
+        Assert.Equal("Traverse", Lin.Layer)
+    End Sub
+
 End Class

@@ -11,7 +11,7 @@ Public Class PntAddFormTests
         PntTest.DrawingWith("7,0,0,0,A")
         Dim NxtTxt As String = ""
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddDialog)(
-            Sub() IcApp.ShowModalDialog(New TorneTix.PntAddDialog),
+            Sub() PntTest.Shown(New TorneTix.PntAddDialog),
             Sub(Frm)
                 Assert.Equal("8", Frm.PntNum.Text)
                 Frm.RetGrp.Checked = False : Frm.RetNor.Checked = False : Frm.RetEas.Checked = False
@@ -31,7 +31,7 @@ Public Class PntAddFormTests
     Public Sub PntAddGrdAddsAPointAtEachGridNode()
         PntTest.DrawingWith()
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddGrid)(
-            Sub() IcApp.ShowModalDialog(New TorneTix.PntAddGrid),
+            Sub() PntTest.Shown(New TorneTix.PntAddGrid),
             Sub(Frm)
                 Frm.LowNor.Text = "100" : Frm.HghNor.Text = "110" : Frm.IntVer.Text = "10"
                 Frm.LowEas.Text = "200" : Frm.HghEas.Text = "220" : Frm.IntHor.Text = "10"
@@ -48,7 +48,7 @@ Public Class PntAddFormTests
         PntTest.DrawingWith()
         Dim Msgs As New List(Of String)
         HostTest.WhileShown(Of TorneTix.PntAddGrid)(
-            Sub() IcApp.ShowModalDialog(New TorneTix.PntAddGrid),
+            Sub() PntTest.Shown(New TorneTix.PntAddGrid),
             Sub(Frm)
                 Frm.LowNor.Text = "100" : Frm.HghNor.Text = ""
                 Msgs = HostTest.Answered(Sub() Frm.Accept.PerformClick())
@@ -61,7 +61,7 @@ Public Class PntAddFormTests
     Public Sub PntAddRadAddsAFanOfPointsRoundAHub()
         PntTest.DrawingWith("1,100,100,50,HUB")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddRadial)(
-            Sub() IcApp.ShowModalDialog(New TorneTix.PntAddRadial),
+            Sub() PntTest.Shown(New TorneTix.PntAddRadial),
             Sub(Frm)
                 HostTest.Answer("1")
                 Frm.HubPik.PerformClick()
@@ -82,7 +82,7 @@ Public Class PntAddFormTests
         PntTest.DrawingWith()
         Dim Msgs As New List(Of String)
         HostTest.WhileShown(Of TorneTix.PntAddRadial)(
-            Sub() IcApp.ShowModalDialog(New TorneTix.PntAddRadial),
+            Sub() PntTest.Shown(New TorneTix.PntAddRadial),
             Sub(Frm) Msgs = HostTest.Answered(Sub() Frm.Accept.PerformClick()))
         Assert.Single(Msgs, Function(M) M.EndsWith(": Hub Point Not Defined"))
     End Sub
@@ -97,7 +97,7 @@ Public Class PntAddFormTests
         Next
         Dim PlnHnd As String = PntTest.AddEnt(Pln)
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddObjects)(
-            Sub() IcApp.ShowModalDialog(New TorneTix.PntAddObjects),
+            Sub() PntTest.Shown(New TorneTix.PntAddObjects),
             Sub(Frm)
                 Assert.Equal("2", Frm.BegNum.Text)
                 PntTest.Fit(Frm)
@@ -118,7 +118,7 @@ Public Class PntAddFormTests
         TorneTix.Surfaces.QuickMakeTin(New List(Of Point3d) From {New Point3d(0, 0, 100), New Point3d(100, 0, 100), New Point3d(100, 100, 100), New Point3d(0, 100, 100)}, "PNTDIF")
         Dim Diffs As New List(Of String)
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddDiff)(
-            Sub() IcApp.ShowModalDialog(New TorneTix.PntAddDiff),
+            Sub() PntTest.Shown(New TorneTix.PntAddDiff),
             Sub(Frm)
                 Frm.SurNam.Text = "PNTDIF" : Frm.GrpLst.Text = "_All Points"
                 Frm.OptSmp.Checked = True

@@ -9,7 +9,7 @@ Public Class PntFileTests
         HostTest.NewDrawing()
         Dim SrcNam As String = PntTest.TempFile("field.txt", "1 5000 3000 101.5 CURB", "2 5010 3010 102 IP")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileConvert)(
-            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileConvert),
+            Sub() PntTest.Shown(New TorneTix.PntFileConvert),
             Sub(Frm)
                 HostFileDialog.FileDialogAnswered(Sub() Frm.PrcAdd.PerformClick(), SrcNam)
                 Frm.ExpFmt.SelectedItem = "Microsoft Excel OpenXML Spreadsheet (*.xlsx)"
@@ -28,7 +28,7 @@ Public Class PntFileTests
         Dim TwoNam As String = PntTest.TempFile("two.txt", "2,111,211,12,B2", "3,120,220,13,C")
         Dim OutNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(OneNam), "all.txt")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileCombine)(
-            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileCombine),
+            Sub() PntTest.Shown(New TorneTix.PntFileCombine),
             Sub(Frm)
                 HostFileDialog.FileDialogAnswered(Sub() Frm.PrcAdd.PerformClick(), OneNam)
                 HostFileDialog.FileDialogAnswered(Sub() Frm.PrcAdd.PerformClick(), TwoNam)
@@ -46,7 +46,7 @@ Public Class PntFileTests
         Dim SecNam As String = PntTest.TempFile("sec.txt", "1,100,200,10,A", "2,113,214,11.5,B", "9,1,2,3,X")
         Dim Rows As New List(Of String)
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileCompare)(
-            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileCompare),
+            Sub() PntTest.Shown(New TorneTix.PntFileCompare),
             Sub(Frm)
                 Frm.PriFil.Text = PriNam : Frm.SecFil.Text = SecNam
                 Frm.CmpDec.Text = "2" : Frm.RepDec.Text = "3"
@@ -66,7 +66,7 @@ Public Class PntFileTests
         HostTest.NewDrawing()
         Dim Msgs As New List(Of String)
         HostTest.WhileShown(Of TorneTix.PntFileCompare)(
-            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileCompare),
+            Sub() PntTest.Shown(New TorneTix.PntFileCompare),
             Sub(Frm)
                 Frm.PriFil.Text = IO.Path.Combine(IO.Path.GetTempPath(), "no-such-file.txt")
                 Msgs = HostTest.Answered(Sub() Frm.Process.PerformClick())
@@ -81,7 +81,7 @@ Public Class PntFileTests
         Dim SrcNam As String = PntTest.TempFile("shots.csv", "East,North,Elev,Id,Code", "3000.5,5000.25,101.5,7,CURB", "3010,5010,102,8,IP")
         Dim OutNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(SrcNam), "shots.txt")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileText)(
-            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileText),
+            Sub() PntTest.Shown(New TorneTix.PntFileText),
             Sub(Frm)
                 Frm.PriFil.Text = SrcNam
                 Frm.Open.PerformClick()
@@ -101,7 +101,7 @@ Public Class PntFileTests
         Dim SrcNam As String = PntTest.TempFile("fixed.prn", "  5000.25   3000.50  101.50", "  5010.00   3010.00  102.00")
         Dim Rows As New List(Of String)
         HostTest.WhileShown(Of TorneTix.PntFileText)(
-            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileText),
+            Sub() PntTest.Shown(New TorneTix.PntFileText),
             Sub(Frm)
                 Frm.PriFil.Text = SrcNam
                 Frm.Open.PerformClick()
@@ -126,7 +126,7 @@ Public Class PntFileTests
         HostTest.NewDrawing()
         Dim OutNam As String = IO.Path.Combine(Fol, "harvest.csv")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileHarvest)(
-            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileHarvest),
+            Sub() PntTest.Shown(New TorneTix.PntFileHarvest),
             Sub(Frm)
                 Frm.SrcTab.SelectedIndex = 0
                 Frm.TopFol.Text = Fol

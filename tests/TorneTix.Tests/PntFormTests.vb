@@ -11,7 +11,7 @@ Public Class PntFormTests
         PntTest.DrawingWith("1,0,0,10,A", "2,0,10,12,B", "3,0,20,13,C", "4,0,30,20,D")
         PntTest.Group("FENCE")
         Dim PtsTxt As String = ""
-        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntGroupMgr)(Sub() IcApp.ShowModalDialog(New TorneTix.PntGroupMgr),
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntGroupMgr)(Sub() PntTest.Shown(New TorneTix.PntGroupMgr),
             Sub(Frm)
                 Frm.GrpLst.SelectedItem = "FENCE"
                 Frm.CmdLst.SelectedItem = "Add Elevation Range"
@@ -36,7 +36,7 @@ Public Class PntFormTests
         PntTest.DrawingWith("1,0,0,10,A", "2,0,10,12,B")
         PntTest.Group("FENCE", "1")
         Dim PtsTxt As String = ""
-        HostTest.WhenIdle(Of TorneTix.PntGroupMgr)(Sub() IcApp.ShowModalDialog(New TorneTix.PntGroupMgr),
+        HostTest.WhenIdle(Of TorneTix.PntGroupMgr)(Sub() PntTest.Shown(New TorneTix.PntGroupMgr),
             Sub(Frm)
                 Frm.GrpLst.SelectedItem = "FENCE"
                 Frm.CmdLst.SelectedItem = "Add All"
@@ -55,7 +55,7 @@ Public Class PntFormTests
     <Fact>
     Public Sub PntEdtSprAppliesAnEditToTheSelectedRowsAndDeletesMarkedRows()
         PntTest.DrawingWith("1,0,0,10,A", "2,0,10,12,B", "3,0,20,13,C")
-        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditSpread)(Sub() IcApp.ShowModalDialog(New TorneTix.PntEditSpread),
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditSpread)(Sub() PntTest.Shown(New TorneTix.PntEditSpread),
             Sub(Frm)
                 For Each Row As Windows.Forms.DataGridViewRow In Frm.WrkGrd.Rows
                     Row.Selected = CStr(Row.Cells(0).Value) <> "3"
@@ -79,7 +79,7 @@ Public Class PntFormTests
         Dim OutNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(PntTest.TempFile("x.txt")), "report.csv")
         Dim Msgs As New List(Of String)
         HostTest.WithPagesLoaded(
-            Sub() Msgs = HostTest.WhenIdle(Of TorneTix.PntInqReport)(Sub() IcApp.ShowModalDialog(New TorneTix.PntInqReport),
+            Sub() Msgs = HostTest.WhenIdle(Of TorneTix.PntInqReport)(Sub() PntTest.Shown(New TorneTix.PntInqReport),
                 Sub(Frm)
                     HostFileDialog.FileDialogAnswered(Sub() Frm.TbrExp.PerformClick(), OutNam)
                 End Sub))
@@ -93,7 +93,7 @@ Public Class PntFormTests
         Dim Html As String = ""
         Dim Msgs As New List(Of String)
         HostTest.WithPagesLoaded(
-            Sub() Msgs = HostTest.WhenIdle(Of TorneTix.PntInqStakeout)(Sub() IcApp.ShowModalDialog(New TorneTix.PntInqStakeout),
+            Sub() Msgs = HostTest.WhenIdle(Of TorneTix.PntInqStakeout)(Sub() PntTest.Shown(New TorneTix.PntInqStakeout),
                 Sub(Frm)
                     Frm.OccNam.Text = "1" : Frm.BakNam.Text = "2"
                     Frm.GenRep.PerformClick()
@@ -112,7 +112,7 @@ Public Class PntFormTests
     Public Sub PntInqCmpListsThePointsWithinTheRadiusOfEachOther()
         PntTest.DrawingWith("1,100,200,10,IP", "2,100.3,200.4,10.5,IP2", "3,500,500,0,FAR")
         Dim Rows As New List(Of String)
-        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntInqCompare)(Sub() IcApp.ShowModalDialog(New TorneTix.PntInqCompare),
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntInqCompare)(Sub() PntTest.Shown(New TorneTix.PntInqCompare),
             Sub(Frm)
                 Frm.GrpLst.SelectedItem = "_All Points"
                 Frm.FndRad.Text = "1"
@@ -128,7 +128,7 @@ Public Class PntFormTests
     <Fact>
     Public Sub PntEdtTrnShiftsTheGroupFromAReferenceToATargetPoint()
         PntTest.DrawingWith("1,100,200,10,A", "2,150,260,15,B", "3,110,210,12,C")
-        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditTransform)(Sub() IcApp.ShowModalDialog(New TorneTix.PntEditTransform),
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditTransform)(Sub() PntTest.Shown(New TorneTix.PntEditTransform),
             Sub(Frm)
                 Frm.TrnOpt.Checked = True : Frm.AdjElv.Checked = True
                 Frm.TrnRef.Text = "1" : Frm.TrnTar.Text = "2"
@@ -142,7 +142,7 @@ Public Class PntFormTests
     <Fact>
     Public Sub PntEdtTrnRotatesAboutAHubFromOnePointsDirectionToAnothers()
         PntTest.DrawingWith("1,0,0,0,HUB", "2,10,0,0,REF", "3,0,10,0,TAR")
-        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditTransform)(Sub() IcApp.ShowModalDialog(New TorneTix.PntEditTransform),
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditTransform)(Sub() PntTest.Shown(New TorneTix.PntEditTransform),
             Sub(Frm)
                 Frm.RotOpt.Checked = True
                 Frm.RotNum.Text = "1" : Frm.RefNum.Text = "2" : Frm.TarNum.Text = "3"
@@ -157,7 +157,7 @@ Public Class PntFormTests
     <Fact>
     Public Sub PntEdtCluMergesEachClusterIntoItsLowestNumberedPoint()
         PntTest.DrawingWith("1,0,0,10,A", "2,0,0.4,11,B", "3,50,50,0,C")
-        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditClusters)(Sub() IcApp.ShowModalDialog(New TorneTix.PntEditClusters),
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditClusters)(Sub() PntTest.Shown(New TorneTix.PntEditClusters),
             Sub(Frm)
                 Frm.PntLow.Checked = True : Frm.CrdAvg.Checked = True : Frm.ElvAvg.Checked = True : Frm.DesCmb.Checked = True
                 ' Leaving the radius box (its Validated) builds the grid with these options.
@@ -202,7 +202,7 @@ Public Class PntFormTests
     Public Sub PntCnvBlkTurnsAttributedInsertsIntoPointsAndErasesThem()
         PntTest.DrawingWith()
         InsertShots("SHOT", {"PNO", "ELV", "CODE"}, New Point3d(200, 100, 0), {"7", "EL 12.5", "IP"}, New Point3d(210, 110, 0), {"8", "13", "TREE"})
-        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntConvBlock)(Sub() IcApp.ShowModalDialog(New TorneTix.PntConvBlock),
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntConvBlock)(Sub() PntTest.Shown(New TorneTix.PntConvBlock),
             Sub(Frm)
                 PntTest.Fit(Frm)
                 Frm.BlkPnt.Text = "PNO" : Frm.BlkElv.Text = "ELV" : Frm.BlkDes.Text = "CODE"
@@ -223,7 +223,7 @@ Public Class PntFormTests
         PntTest.AddEnt(New Circle(New Point3d(50, 50, 0), Vector3d.ZAxis, 0.5))
         PntTest.AddEnt(New DBText() With {.Position = New Point3d(11, 11, 0), .Height = 1, .TextString = "101.25"})
         PntTest.AddEnt(New DBText() With {.Position = New Point3d(51, 48, 0), .Height = 1, .TextString = "99.5"})
-        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntConvText)(Sub() IcApp.ShowModalDialog(New TorneTix.PntConvText),
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntConvText)(Sub() PntTest.Shown(New TorneTix.PntConvText),
             Sub(Frm)
                 PntTest.Fit(Frm)
                 Frm.OthNod.Checked = True : Frm.TxtEl1.Checked = True : Frm.TxtDel.Checked = True
@@ -242,7 +242,7 @@ Public Class PntFormTests
     Public Sub PntShpWrtWritesTheGroupAsAPointShapeWithItsTable()
         PntTest.DrawingWith("1,100,200,10,IP", "2,110,210,11,TREE")
         Dim ShpNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(PntTest.TempFile("x.txt")), "pts.shp")
-        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntShapeWrite)(Sub() IcApp.ShowModalDialog(New TorneTix.PntShapeWrite),
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntShapeWrite)(Sub() PntTest.Shown(New TorneTix.PntShapeWrite),
             Sub(Frm)
                 HostFileDialog.FileDialogAnswered(Sub() Frm.ShpSel.PerformClick(), ShpNam)
                 Frm.Accept.PerformClick()
@@ -268,7 +268,7 @@ Public Class PntFormTests
         TorneTix.PointSupport.PntFileWrite(ShpNam, New List(Of TorneTix.SurveyPoint) From {
             New TorneTix.SurveyPoint With {.Point = "31", .Northing = 100, .Easting = 200, .Elevation = 10.5, .RawDescription = "IP"},
             New TorneTix.SurveyPoint With {.Point = "32", .Northing = 110, .Easting = 210, .Elevation = 11, .RawDescription = "MH"}})
-        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntShapeRead)(Sub() IcApp.ShowModalDialog(New TorneTix.PntShapeRead),
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntShapeRead)(Sub() PntTest.Shown(New TorneTix.PntShapeRead),
             Sub(Frm)
                 HostFileDialog.FileDialogAnswered(Sub() Frm.ShpSel.PerformClick(), ShpNam)
                 Frm.PntFld.Text = "POINT" : Frm.DesFld.Text = "DESC"
@@ -282,7 +282,7 @@ Public Class PntFormTests
     <Fact>
     Public Sub PntDrwAutConnectsThePointsOfACodeWithLinework()
         PntTest.DrawingWith("1,0,0,10,FENCE", "2,0,10,11,TREE", "3,10,10,12,FENCE", "4,10,20,13,FENCE GATE")
-        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAutoDraw)(Sub() IcApp.ShowModalDialog(New TorneTix.PntAutoDraw),
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAutoDraw)(Sub() PntTest.Shown(New TorneTix.PntAutoDraw),
             Sub(Frm)
                 Frm.OptGrp.Checked = True : Frm.GrpLst.SelectedItem = "_All Points"
                 Frm.PrcMth.Text = "Generic Connect"
@@ -311,7 +311,7 @@ Public Class PntFormTests
     <Fact>
     Public Sub PntAddTrvComputesTheTraverseAndPostsItsPointsAndLines()
         PntTest.DrawingWith()
-        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddTraverse)(Sub() IcApp.ShowModalDialog(New TorneTix.PntAddTraverse),
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddTraverse)(Sub() PntTest.Shown(New TorneTix.PntAddTraverse),
             Sub(Frm)
                 PntTest.Fit(Frm)
                 ' Columns: tag, occupied, shot code, angle type, backsight, horizontal angle, vertical angle,

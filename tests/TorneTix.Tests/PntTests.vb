@@ -9,6 +9,19 @@ Imports IcApp = IntelliCAD.ApplicationServices.Application
 ''' </summary>
 Public Module PntTest
 
+    ''' <summary>
+    ''' Windows the run left undisposed (dialogs the jobs create and never dispose) are finalized
+    ''' when the test domain unloads, before the display goes; their finalizers, run later, can
+    ''' end the whole run.
+    ''' </summary>
+    Sub New()
+        AddHandler AppDomain.CurrentDomain.DomainUnload,
+            Sub()
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
+            End Sub
+    End Sub
+
     ''' <summary>Writes the lines to a file of that name in a fresh temp folder; returns its full name.</summary>
     Public Function TempFile(name As String, ParamArray lines As String()) As String
         Dim Fol As String = IO.Path.Combine(IO.Path.GetTempPath(), "TorneTixPnt" & Guid.NewGuid().ToString("N"))
@@ -52,6 +65,40 @@ Public Module PntTest
     Public Sub Fit(frm As Windows.Forms.Form)
         If frm.Height > 600 Then frm.AutoSize = False : frm.Height = 600
     End Sub
+
+    ''' <summary>
+    ''' Shows the form as its command does (Application.ShowModalDialog), then disposes it: a dialog
+    ''' left to Mono's finalizer can end the whole run when the test domain unloads.
+    ''' </summary>
+    Public Sub Shown(frm As Windows.Forms.Form)
+        Try
+            IcApp.ShowModalDialog(frm)
+        Finally
+            ' Mono's Dispose can throw laying out a control whose image list went first; whatever it
+            ' left is kept from the finalizer, which would run once the display is gone.
+            Dim Parts As List(Of Object) = FormParts(frm)
+            Try
+                frm.Dispose()
+            Catch ex As ArgumentOutOfRangeException
+            End Try
+            For Each Prt As Object In Parts : GC.SuppressFinalize(Prt) : Next
+        End Try
+    End Sub
+
+    ''' <summary>The control, its child controls and tool strip items, and theirs.</summary>
+    Private Function FormParts(ctl As Windows.Forms.Control) As List(Of Object)
+        Dim Lst As New List(Of Object) From {ctl}
+        For Each Sub1 As Windows.Forms.Control In ctl.Controls : Lst.AddRange(FormParts(Sub1)) : Next
+        Dim Bar As Windows.Forms.ToolStrip = TryCast(ctl, Windows.Forms.ToolStrip)
+        If Bar IsNot Nothing Then
+            For Each Itm As Windows.Forms.ToolStripItem In Bar.Items
+                Lst.Add(Itm)
+                Dim Hst As Windows.Forms.ToolStripControlHost = TryCast(Itm, Windows.Forms.ToolStripControlHost)
+                If Hst IsNot Nothing Then Lst.AddRange(FormParts(Hst.Control))
+            Next
+        End If
+        Return Lst
+    End Function
 
     ''' <summary>The drawing's points (Points.GetAll), sorted by number.</summary>
     Public Function DrawingPoints() As List(Of TorneTix.SurveyPoint)
@@ -99,7 +146,7 @@ Public Class PntTests
         HostTest.NewDrawing()
         Dim FilNam As String = PntTest.TempFile("survey.csv", "1,100,200,10.5,IP", "2,110.25,205,11,TREE OAK", "# comment")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileImport)(
-            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileImport),
+            Sub() PntTest.Shown(New TorneTix.PntFileImport),
             Sub(Frm)
                 Frm.PrcGrd.Rows.Add(New Object() {IO.Path.GetFileName(FilNam), IO.Path.GetDirectoryName(FilNam) & "\"})
                 Frm.Accept.Enabled = True
@@ -141,7 +188,7 @@ Public Class PntTests
         PntTest.DrawingWith("1,100.123,200.456,10.789,IP", "2,110,205,11,TREE")
         Dim OutNam As String = PntTest.TempFile("out.txt")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileExport)(
-            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileExport),
+            Sub() PntTest.Shown(New TorneTix.PntFileExport),
             Sub(Frm)
                 Assert.Equal("_All Points", Frm.GrpLst.Text)
                 Frm.DecLst.Text = "2"
@@ -159,7 +206,7 @@ Public Class PntTests
         Dim Cells As New List(Of String)
         Dim CntTxt As String = ""
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileView)(
-            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileView),
+            Sub() PntTest.Shown(New TorneTix.PntFileView),
             Sub(Frm)
                 Frm.FilNam.Text = FilNam
                 For Each Row As Windows.Forms.DataGridViewRow In Frm.WrkGrd.Rows

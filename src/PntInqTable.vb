@@ -14,7 +14,7 @@ Public Class PntInqTable
             ' If the transaction ends without Commit, disposing it aborts every change made here.
             Using ActTrn As Teigha.DatabaseServices.Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction()
                 Dim BlkNam As String = TplLst.Text
-                SupExtDatabase.BlockLoad(SupExtDatabase.ActDbs, MapDefault.GenDatFol, BlkNam)
+                SupExtDatabase.BlockLoad(SupExtDatabase.ActDbs, MapDefault.GenDatFol & "\" & BlkNam & ".dwg", BlkNam)
                 Dim ModSpc As Teigha.DatabaseServices.BlockTableRecord = SupExtDatabase.ModelSpace(SupExtDatabase.ActDbs, Teigha.DatabaseServices.OpenMode.ForWrite)
                 Dim BlkTbl As Teigha.DatabaseServices.BlockTable = SupExtDatabase.ActDbs.BlockTableId.GetObject(Teigha.DatabaseServices.OpenMode.ForWrite)
                 Dim BlkRcd As Teigha.DatabaseServices.BlockTableRecord = BlkTbl(BlkNam).GetObject(Teigha.DatabaseServices.OpenMode.ForWrite, False)

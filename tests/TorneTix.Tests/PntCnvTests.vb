@@ -63,4 +63,21 @@ Public Class PntCnvTests
         Assert.Equal({"1", "3"}, PntTest.DrawingPoints().Select(Function(P) P.Point))
     End Sub
 
+    <Fact>
+    Public Sub PntCnvExpTurnsAProxyPointMarkerIntoAPointFromItsLinesAndLabels()
+        PntTest.DrawingWith()
+        ' A COGO point saved by an application this host lacks: a cross and its labels.
+        Dim Gfx As New List(Of Entity) From {
+            New Line(New Point3d(199, 99, 0), New Point3d(201, 101, 0)),
+            New Line(New Point3d(199, 101, 0), New Point3d(201, 99, 0)),
+            New MText() With {.Location = New Point3d(202, 102, 0), .Contents = "105"},
+            New MText() With {.Location = New Point3d(202, 100, 0), .Contents = "12.34"},
+            New MText() With {.Location = New Point3d(202, 98, 0), .Contents = "IP"}}
+        Dim PrxHnd As String = PntTest.AddEnt(New ProxyEntity(Gfx) With {.Layer = "0"})
+        HostTest.Answer(PrxHnd)
+        TorneTix.PntCmdUtils.ConvertExplode()
+        Assert.Equal({"105,100,200,12.34,IP"}, PntTest.Rows())
+        Assert.Empty(PntTest.Ents(Of ProxyEntity)())
+    End Sub
+
 End Class

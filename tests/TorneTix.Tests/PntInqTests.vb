@@ -130,4 +130,25 @@ Public Class PntInqTests
         CadHost.HostIO.Pending.Clear()
     End Sub
 
+    <Fact>
+    Public Sub HPPPumpsTheCoordinatesOfThePointUnderTheCursorIntoA3dPolyline()
+        ' The add-in as the host loads it: its start attaches the cursor monitor to each new drawing.
+        If CadHost.PlugIn.Current Is Nothing Then HostTest.Echoed(Sub() CadHost.PlugIn.Current = New CadHost.PlugIn(GetType(TorneTix.AppStartup).Assembly.Location))
+        PntTest.DrawingWith("1,100,200,10.5,IP", "2,150,260,12,TREE")
+        CadHost.HostIO.Pending.Clear()
+        ' What HPP does once the licence is checked.
+        TorneTix.AppSupport.AppLstOid = New ObjectId
+        TorneTix.SupExtEditor.ActEdt.TurnForcedPickOn()
+        TorneTix.AppSupport.AppHovPnt = True
+        Try
+            HostTest.Answer("200.05,100.05", "")
+            CadHost.HostCommands.Run("3DPOLY")
+        Finally
+            TorneTix.SupExtEditor.ActEdt.TurnForcedPickOff()
+            TorneTix.AppSupport.AppHovPnt = False
+        End Try
+        Assert.Equal({"200,100,10.5"}, CadHost.HostIO.Pending)
+        CadHost.HostIO.Pending.Clear()
+    End Sub
+
 End Class

@@ -98,7 +98,7 @@ Public Module GenForms
 
     ''' <summary>
     ''' Replaces the combo box's items with the list. The text shown before stays when the new list
-    ''' holds it; otherwise the first item is selected.
+    ''' holds it; otherwise nothing is selected (the caller picks).
     ''' </summary>
     Public Sub SetToList(ByVal CmbBox As ComboBox, ByVal StrLst As List(Of String))
         If CmbBox Is Nothing Then Exit Sub
@@ -108,11 +108,7 @@ Public Module GenForms
         If StrLst IsNot Nothing Then CmbBox.Items.AddRange(StrLst.ToArray)
         CmbBox.EndUpdate()
         Dim OldIdx As Integer = If(String.IsNullOrEmpty(OldTxt), -1, CmbBox.FindStringExact(OldTxt))
-        If OldIdx >= 0 Then
-            CmbBox.SelectedIndex = OldIdx
-        ElseIf CmbBox.Items.Count > 0 Then
-            CmbBox.SelectedIndex = 0
-        End If
+        If OldIdx >= 0 Then CmbBox.SelectedIndex = OldIdx
     End Sub
 
     ''' <summary>

@@ -761,4 +761,39 @@ Public Class SurTests
         Assert.Equal({1.0, 2.0, 3.0, 4.0, 5.0, 6.0}, {Grd.ElevationAt(0, 0), Grd.ElevationAt(0, 1), Grd.ElevationAt(0, 2), Grd.ElevationAt(1, 0), Grd.ElevationAt(1, 1), Grd.ElevationAt(1, 2)})
     End Sub
 
+    <Fact>
+    Public Sub SurGrdVecProjectsEachAnchorAtItsSlopeDownToTheTargetSurface()
+        HostTest.NewDrawing()
+        MakeTin("A_Top", "0,0,20", "30,0,20", "30,30,20", "0,30,20")
+        MakeTin("B_Bottom", "0,0,10", "30,0,10", "30,30,10", "0,30,10")
+        HostTest.Answer("ANCHOR", "0,0", "SLOPE", "LENGTH", "ELEV", "", "")
+        CadHost.HostCommands.Run("BLOCK")
+        ' An anchor at (5,5) facing east, falling 50 %.
+        HostTest.Answer("ANCHOR", "5,5", "1", "0", "-50", "0", "0")
+        CadHost.HostCommands.Run("INSERT")
+        Dim AncId As ObjectId = HostTest.ModelSpaceIds().Last()
+        Dim Msgs = HostTest.WhileShown(Of SurGradeVecs)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGradeVecs()),
+            Sub(Frm)
+                Frm.BlkLst.Text = "ANCHOR"
+                Frm.PriLst.Text = "A_Top"
+                Frm.TarLst.Text = "B_Bottom"
+                Frm.DrwLst.Text = "Lines"
+                Frm.SetElv.Checked = True
+                HostTest.Answer(AncId.Handle.ToString(), "")
+                HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Vec As Line = Assert.Single(Ents(Of Line)())
+        Assert.Equal(New Point3d(5, 5, 20), Vec.StartPoint)
+        Assert.True(Vec.EndPoint.IsEqualTo(New Point3d(25, 5, 10), New Tolerance(0.000001, 0.000001)), Vec.EndPoint.ToString())
+        Using Trn = AncId.Database.TransactionManager.StartTransaction()
+            Dim Anc = DirectCast(Trn.GetObject(AncId, OpenMode.ForRead), BlockReference)
+            Dim Atts = SupExtBlockRef.GetAttributes(Anc)
+            Assert.Equal((Math.Sqrt(500)).ToString("0.000"), Atts("LENGTH"))
+            Assert.Equal("10.000", Atts("ELEV"))
+            Assert.Equal(20.0, Anc.Position.Z, 6)
+        End Using
+    End Sub
+
 End Class

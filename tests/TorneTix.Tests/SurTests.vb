@@ -796,4 +796,43 @@ Public Class SurTests
         End Using
     End Sub
 
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub SurGrdPthTracesAPathAtTheGradeAcrossTheSurface(byTriangles As Boolean)
+        HostTest.NewDrawing()
+        ' A plane rising 10 % northward: a 5 % path runs 60 degrees off north.
+        Dim Pts As New List(Of String)
+        For X As Integer = 0 To 40 Step 10
+            For Y As Integer = 0 To 40 Step 10
+                Pts.Add(X & "," & Y & "," & (100 + 0.1 * Y))
+            Next
+        Next
+        MakeTin("Slope", Pts.ToArray())
+        Dim Msgs = HostTest.WhileShown(Of SurGradePath)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGradePath()),
+            Sub(Frm)
+                Frm.MthTin.Checked = byTriangles
+                Frm.MthPol.Checked = Not byTriangles
+                Frm.PerGrd.Value = 5
+                Frm.HorVal.Value = 2
+                Frm.MaxVal.Value = 20
+                Frm.PanSwp.Checked = False
+                HostTest.Answer("5,5", "13.66,10", "")
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Pth As Polyline3d = Assert.Single(Ents(Of Polyline3d)())
+        Dim Vtx As List(Of Point3d)
+        Using Trn = Pth.ObjectId.Database.TransactionManager.StartTransaction()
+            Vtx = Pth.Cast(Of ObjectId)().Select(Function(V) DirectCast(Trn.GetObject(V, OpenMode.ForRead), PolylineVertex3d).Position).ToList()
+        End Using
+        Assert.True(Vtx.Count >= 3, Vtx.Count.ToString())
+        Assert.Equal(100.5, Vtx(0).Z, 6)
+        For I As Integer = 1 To Vtx.Count - 1
+            Dim Run As Double = New Point2d(Vtx(I).X, Vtx(I).Y).GetDistanceTo(New Point2d(Vtx(I - 1).X, Vtx(I - 1).Y))
+            Assert.InRange((Vtx(I).Z - Vtx(I - 1).Z) / Run * 100, 4.0, 6.0)
+        Next
+    End Sub
+
 End Class

@@ -153,7 +153,7 @@ Public Class SurSpotAnno
 
     End Sub
 
-    Private Sub Cancel_Click(sender As Object, e As EventArgs)
+    Private Sub Cancel_Click(sender As Object, e As EventArgs) Handles Cancel.Click
         DrawClear(ActEdt)
         Me.Close()
     End Sub

@@ -871,4 +871,40 @@ Public Class SurTests
         Assert.True(Spots.All(Function(B) B.Layer = "SPOTS"))
     End Sub
 
+    <Fact>
+    Public Sub SurTplDesSweepsTheTemplateAlongThePathAtTheInterval()
+        HostTest.NewDrawing()
+        MakeTin("Tpl", "0,0,10", "30,0,10", "30,20,10", "0,20,10")
+        ' The template: 5 each side of the path, its crown 0.2 up.
+        Dim Tpl As New Polyline()
+        For Each P In {New Point2d(-5, 0), New Point2d(0, 0.2), New Point2d(5, 0)}
+            Tpl.AddVertexAt(Tpl.NumberOfVertices, P, 0, 0, 0)
+        Next
+        Dim TplId As ObjectId = CadHost.HostCommands.AddToModelSpace(Tpl)
+        HostTest.Answer("ROAD", "0,0", "", TplId.Handle.ToString())
+        CadHost.HostCommands.Run("BLOCK")
+        Dim PthId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(0, 10, 10), New Point3d(20, 10, 12)}), False))
+        Dim Msgs = HostTest.WhileShown(Of SurTplDesign)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTplDesign()),
+            Sub(Frm)
+                Frm.SurNam.Text = "Tpl"
+                Frm.BlkLst.Text = "ROAD"
+                Frm.TarInt.Value = 10
+                Frm.GrpRes.Checked = False
+                HostTest.Answer(PthId.Handle.ToString())
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Secs = Ents(Of Polyline3d)().Where(Function(P) P.ObjectId <> PthId).ToList()
+        Assert.Equal(3, Secs.Count)
+        Using Trn = PthId.Database.TransactionManager.StartTransaction()
+            Dim Mid As List(Of Point3d) = Secs(1).Cast(Of ObjectId)().Select(Function(V) DirectCast(Trn.GetObject(V, OpenMode.ForRead), PolylineVertex3d).Position).ToList()
+            ' The section at 10 along the path: north 5, the crown, south 5.
+            Assert.Equal(3, Mid.Count)
+            Assert.True(Mid.Any(Function(P) P.IsEqualTo(New Point3d(10, 10, 11.2), New Tolerance(0.000001, 0.000001))), String.Join(" ", Mid))
+            Assert.True(Mid.Any(Function(P) P.IsEqualTo(New Point3d(10, 15, 11), New Tolerance(0.000001, 0.000001))), String.Join(" ", Mid))
+            Assert.True(Mid.Any(Function(P) P.IsEqualTo(New Point3d(10, 5, 11), New Tolerance(0.000001, 0.000001))), String.Join(" ", Mid))
+        End Using
+    End Sub
+
 End Class

@@ -907,4 +907,37 @@ Public Class SurTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SurWebElvAsksTheElevationServiceForTheGridPoints()
+        HostTest.NewDrawing()
+        Project.DwgCodeSet("UTM84-10N")
+        ' Elevations 100, 110, 120 from south to north, 0.01 degree apart, centred on 45 N 123 W.
+        Dim GrdFil As String = TempFile("WebElv.asc")
+        IO.File.WriteAllLines(GrdFil, {"ncols 3", "nrows 3", "xllcorner -123.015", "yllcorner 44.985", "cellsize 0.01", "120 120 120", "110 110 110", "100 100 100"})
+        Dim SrvObj = PrjTest.StartServer(GrdFil, Nothing, Nothing)
+        Dim Msgs As List(Of String)
+        Try
+            Msgs = HostTest.WhileShown(Of SurWebElev)(
+                Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurWebElev()),
+                Sub(Frm)
+                    Frm.GrdMth.Checked = True
+                    Frm.GrdSrv.SelectedIndex = 3
+                    Frm.GrdInt.Value = 20
+                    HostTest.Answer("499990,4982940", "500010,4982960")
+                    Frm.GrdPik.PerformClick()
+                    Frm.OutPts.Checked = True
+                    Frm.PntLay.Text = "WEBPTS"
+                    Frm.Accept.PerformClick()
+                End Sub)
+        Finally
+            SrvObj.Stop()
+        End Try
+        Assert.Empty(Msgs)
+        Dim Pts = Ents(Of DBPoint)().Select(Function(P) P.Position).ToList()
+        Assert.Equal(4, Pts.Count)
+        ' The point at 45 N 123 W is near (500000, 4982950): about 110 m, rising northward.
+        Assert.True(Pts.All(Function(P) Math.Abs(P.Z - 110) < 0.2), String.Join(" ", Pts))
+        Assert.True(Pts.Where(Function(P) P.Y > 4982950).Min(Function(P) P.Z) > Pts.Where(Function(P) P.Y < 4982950).Max(Function(P) P.Z))
+    End Sub
+
 End Class

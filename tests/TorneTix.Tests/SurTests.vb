@@ -940,4 +940,34 @@ Public Class SurTests
         Assert.True(Pts.Where(Function(P) P.Y > 4982950).Min(Function(P) P.Z) > Pts.Where(Function(P) P.Y < 4982950).Max(Function(P) P.Z))
     End Sub
 
+    <Fact>
+    Public Sub SurShpRedMakesATinFromTheShapePointsAndTheirElevationField()
+        HostTest.NewDrawing()
+        Dim ShpNam As String = TempFile("Spots.shp")
+        Using Shp As New ShapeFile
+            Shp.Create(ShpNam, ShapeSupport.ShapeType.Point)
+            Shp.AddField("NAME", "C", 10)
+            Shp.AddField("ELEV", "N", 10, 2)
+            For Each P In {New Point3d(0, 0, 0), New Point3d(10, 0, 0), New Point3d(10, 10, 0), New Point3d(0, 10, 0)}
+                Shp.WritePoint(P)
+                Shp.WriteData(New Dictionary(Of String, String) From {{"NAME", "P"}, {"ELEV", (10 + P.Y).ToString()}})
+            Next
+        End Using
+        Dim Fields As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurShapeRead)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurShapeRead()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.ShpSel.PerformClick(), ShpNam)
+                Fields = Frm.PntCnt.Text & " " & String.Join(",", Frm.FldLst.Items.Cast(Of String)())
+                Frm.FldLst.Text = "ELEV"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("4 ELEV,NAME", Fields)
+        ' The surface takes the file's name.
+        Dim Tin As New TinSurface("TIN[Spots]EMB")
+        Assert.Equal(4, Tin.Points.Count)
+        Assert.Equal(15.0, Tin.ElevationAt(New Point3d(5, 5, 0)), 6)
+    End Sub
+
 End Class

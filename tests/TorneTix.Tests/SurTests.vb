@@ -970,4 +970,29 @@ Public Class SurTests
         Assert.Equal(15.0, Tin.ElevationAt(New Point3d(5, 5, 0)), 6)
     End Sub
 
+    <Fact>
+    Public Sub SurPltAllPlotsTheGridNodesAsPointsExaggeratedAboveTheBase()
+        HostTest.NewDrawing()
+        Dim GrdNam As String = TempFile("PltAll.asc")
+        IO.File.WriteAllLines(GrdNam, {"ncols 3", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "14 15 -9999", "11 12 13"})
+        Dim Base As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurPlotAll)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurPlotAll()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilSel.PerformClick(), GrdNam)
+                Base = Frm.VerBas.Text
+                Frm.DrwInt.Checked = True
+                Frm.DrwPts.PerformClick()
+                Frm.DrwPts.Checked = True
+                Frm.DrwExt.Checked = False
+                Frm.VerExg.Text = "2"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("11.000", Base)
+        ' The null node is left out; the others stand twice as high above the lowest (11).
+        Dim Pts = Ents(Of DBPoint)().Select(Function(P) P.Position).OrderBy(Function(P) P.Z).ToList()
+        Assert.Equal({11.0, 13.0, 15.0, 17.0, 19.0}, Pts.Select(Function(P) P.Z).ToArray())
+    End Sub
+
 End Class

@@ -851,15 +851,15 @@ Public Class TinSurface
     ''' qualifies wins. Point3d.Origin is returned when none does.
     ''' </summary>
     Public Function Intersection(ByVal PriPnt As Point3d, ByVal SecPnt As Point3d) As Point3d
-        Dim TriIdx As Integer, CurPnt As Point3d, RayDir As Boolean, IntPnt As Point3d = Point3d.Origin
-        RayDir = (SecPnt.X - PriPnt.X > 0)
+        Dim TriIdx As Integer, CurPnt As Point3d, RayDir As Vector3d, IntPnt As Point3d = Point3d.Origin
+        RayDir = PriPnt.GetVectorTo(SecPnt)
         For Each TriEnt In _TriLst
             TriIdx = SupExtMath.RayPlaneIntersect(PriPnt, SecPnt, _PntLst(TriEnt.Id1), _
                                                                   _PntLst(TriEnt.Id2), _
                                                                   _PntLst(TriEnt.Id3), CurPnt)
             If TriIdx = 1 Then
-                Dim CurDir As Boolean = (CurPnt.X - PriPnt.X > 0)
-                If RayDir = CurDir Then
+                ' Only a hit ahead of the primary point along the ray counts.
+                If PriPnt.GetVectorTo(CurPnt).DotProduct(RayDir) >= 0 Then
                     IntPnt = CurPnt
                     Exit For
                 End If

@@ -995,4 +995,37 @@ Public Class SurTests
         Assert.Equal({11.0, 13.0, 15.0, 17.0, 19.0}, Pts.Select(Function(P) P.Z).ToArray())
     End Sub
 
+    <Fact>
+    Public Sub SurPadDesDaylightsAPadOntoTheSurfaceAtTheFillSlope()
+        HostTest.NewDrawing()
+        MakeTin("Ground", "0,0,10", "100,0,10", "100,100,10", "0,100,10")
+        ' A pad 5 above the ground: at 100 % its fill reaches the ground 5 out.
+        Dim PadId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(40, 40, 15), New Point3d(60, 40, 15), New Point3d(60, 60, 15), New Point3d(40, 60, 15)}), True))
+        Dim Out As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurPadDesign)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurPadDesign()),
+            Sub(Frm)
+                Frm.UseUni.Text = "Percent"
+                Frm.CutSlp.Text = "100" : Frm.FilSlp.Text = "100"
+                Frm.VecLen.Text = "50" : Frm.LinSpc.Text = "5" : Frm.AngSpc.Text = "30"
+                Frm.DrwLin.Checked = True
+                Frm.IntMod.Checked = False
+                Frm.CalVol.Checked = True
+                Frm.GrpRes.Checked = False
+                HostTest.Answer(PadId.Handle.ToString())
+                Out = HostTest.Echoed(Sub() Frm.Accept.PerformClick())
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Lines = Ents(Of Polyline3d)()
+        ' The daylight line: the longest, closed, on the ground all round 5 out from the pad.
+        Dim Bnd As Polyline3d = Lines.OrderByDescending(Function(P) P.Length).First()
+        Dim Vtx As List(Of Point3d)
+        Using Trn = Bnd.ObjectId.Database.TransactionManager.StartTransaction()
+            Vtx = Bnd.Cast(Of ObjectId)().Select(Function(V) DirectCast(Trn.GetObject(V, OpenMode.ForRead), PolylineVertex3d).Position).ToList()
+        End Using
+        Assert.True(Vtx.All(Function(P) Math.Abs(P.Z - 10) < 0.01), String.Join(" ", Vtx))
+        Assert.True(Vtx.All(Function(P) Math.Abs(New Vector2d(Math.Max(0, Math.Max(40 - P.X, P.X - 60)), Math.Max(0, Math.Max(40 - P.Y, P.Y - 60))).Length - 5) < 0.01), String.Join(" ", Vtx))
+        Assert.Contains("MinElv: 15.0", Out)
+    End Sub
+
 End Class

@@ -1028,4 +1028,29 @@ Public Class SurTests
         Assert.Contains("MinElv: 15.0", Out)
     End Sub
 
+    <Fact>
+    Public Sub SurMasPtsFiltersTheFilesPointsByElevationIntoATin()
+        HostTest.NewDrawing()
+        Dim XyzNam As String = TempFile("Mass.xyz")
+        IO.File.WriteAllText(XyzNam, "0 0 10" & vbLf & "10 0 12" & vbLf & "10 10 14" & vbLf & "0 10 12" & vbLf & "5 5 99" & vbLf)
+        Dim Rows As Integer
+        Dim Msgs = HostTest.WhileShown(Of SurMassPoints)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMassPoints()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.TbrOpn.PerformClick(), XyzNam)
+                Rows = Frm.PrcGrd.Rows.Count
+                Frm.ElvApp.Checked = True
+                Frm.ElvMin.Value = 0 : Frm.ElvMax.Value = 50
+                Frm.OutTin.Checked = True
+                Frm.TinNam.Text = "Mass"
+                Frm.PrcTog.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(1, Rows)
+        ' The point at 99 is above the range.
+        Dim Tin As New TinSurface("TIN[Mass]EMB")
+        Assert.Equal(4, Tin.Points.Count)
+        Assert.Equal(14.0, Tin.Points.Max(Function(P) P.Z))
+    End Sub
+
 End Class

@@ -127,4 +127,158 @@ Public Class SurLidTests
         Return Res
     End Function
 
+    <Fact>
+    Public Sub SurLidTilOutlinesEachFilesExtentsWithItsName()
+        HostTest.NewDrawing()
+        Dim One As String = WriteLas("TileA.las", Sample)
+        Dim Two As String = WriteLas("TileB.las", LidPnt(2, 100, 0, 1), LidPnt(2, 130, 20, 2))
+        HostFileDialog.FileDialogAnswered(Sub() SurLidarUtils.DrawTiles(), """" & One & """ """ & Two & """")
+        Dim Tiles = Ents(Of Polyline)()
+        Assert.Equal(2, Tiles.Count)
+        Assert.True(Tiles.All(Function(T) T.Layer = "LIDAR-TILES"))
+        Assert.Equal({400.0, 600.0}, Tiles.Select(Function(T) Math.Round(T.Area, 6)).OrderBy(Function(A) A).ToArray())
+        Dim Names = Ents(Of MText)()
+        Assert.Equal({"TileA.las", "TileB.las"}, Names.Select(Function(M) M.Contents).OrderBy(Function(S) S).ToArray())
+        Assert.Contains(Names, Function(M) M.Location = New Point3d(115, 10, 0))
+    End Sub
+
+    <Fact>
+    Public Sub SurLidMakBuildsATinOfTheGroundPointsNamedForTheFile()
+        HostTest.NewDrawing()
+        Dim LasNam As String = WriteLas("LidGround.las", Sample)
+        HostTest.Answer("Ground")
+        HostFileDialog.FileDialogAnswered(Sub() SurLidarUtils.DrawingMake(), LasNam)
+        Dim Tin As New TinSurface("TIN[LidGround]EMB")
+        ' The building point is left out.
+        Assert.Equal(5, Tin.Points.Count)
+        Assert.Equal(4, Tin.GetTriangleIds().Count)
+        Assert.Equal(12.0, Tin.Points.Max(Function(P) P.Z))
+    End Sub
+
+    <Fact>
+    Public Sub SurLidPadOutlinesEachBuildingAtItsLowestPoint()
+        HostTest.NewDrawing()
+        Dim LasNam As String = WriteLas("Pads.las", LidPnt(6, 20, 20, 31), LidPnt(6, 22, 20, 30), LidPnt(6, 22, 23, 32), LidPnt(6, 20, 23, 31), LidPnt(6, 21, 21, 33),
+                                        LidPnt(6, 60, 60, 40), LidPnt(6, 61, 60, 40), LidPnt(6, 61, 61, 41), LidPnt(2, 40, 40, 10))
+        HostTest.Answer("2.5")
+        HostFileDialog.FileDialogAnswered(Sub() SurLidarUtils.BuildingPads(), LasNam)
+        Dim Pads = Ents(Of Polyline)().OrderBy(Function(P) P.Elevation).ToList()
+        Assert.Equal(2, Pads.Count)
+        Assert.True(Pads.All(Function(P) P.Layer = "LIDAR-PADS"))
+        Assert.Equal(30.0, Pads(0).Elevation)
+        Assert.Equal(6.0, Pads(0).Area, 6)
+        Assert.Equal(0.5, Pads(1).Area, 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurLidExtWritesThePointsOfTheListedClasses()
+        HostTest.NewDrawing()
+        Dim LasNam As String = WriteLas("Extract.las", LidPnt(1, 0, 0, 1), LidPnt(2, 1, 0, 2), LidPnt(5, 2, 0, 3), LidPnt(6, 3, 0, 4), LidPnt(9, 4, 0, 5))
+        Dim OutNam As String = TempFile("Extract-Ext.las")
+        HostTest.Answer("2,5-6")
+        HostFileDialog.FileDialogAnswered(Sub() SurLidarUtils.ExtractOpts(), LasNam, OutNam)
+        Assert.Equal({2S, 5S, 6S}, ReadLas(OutNam).Select(Function(P) P.C).OrderBy(Function(C) C).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub SurLidComWritesThePointsOfAllTheFilesIntoOne()
+        HostTest.NewDrawing()
+        Dim One As String = WriteLas("ComA.las", Sample)
+        Dim Two As String = WriteLas("ComB.las", LidPnt(2, 100, 0, 1), LidPnt(2, 130, 20, 2))
+        Dim OutNam As String = TempFile("ComA-Com.las")
+        HostFileDialog.FileDialogAnswered(Sub() SurLidarUtils.CombineFiles(), """" & One & """ """ & Two & """", OutNam)
+        Dim Pts = ReadLas(OutNam)
+        Assert.Equal(8, Pts.Count)
+        Assert.Contains(Pts, Function(P) P.X = 130 AndAlso P.Y = 20 AndAlso P.Z = 2)
+    End Sub
+
+    <Fact>
+    Public Sub SurLidCnvConvertsEachFileBesideItToTheChosenFormat()
+        HostTest.NewDrawing()
+        Dim LasNam As String = WriteLas("Convert.las", Sample)
+        Dim XyzNam As String = IO.Path.ChangeExtension(LasNam, ".xyz")
+        If IO.File.Exists(XyzNam) Then IO.File.Delete(XyzNam)
+        HostTest.Answer("Xyz")
+        HostFileDialog.FileDialogAnswered(Sub() SurLidarUtils.ConvertFiles(), LasNam)
+        Dim Lines = IO.File.ReadAllLines(XyzNam)
+        Assert.Equal(6, Lines.Length)
+        Dim Cld As New CloudFile
+        Cld.Import(XyzNam)
+        Assert.Contains(Cld.Points, Function(P) P = New Point3d(20, 20, 30))
+    End Sub
+
+    <Fact>
+    Public Sub SurLidRotRotatesThePointsInPlanAboutTheBasePoint()
+        HostTest.NewDrawing()
+        Dim LasNam As String = WriteLas("Rotate.las", Sample)
+        Dim OutNam As String = TempFile("Rotate-Rot.las")
+        HostTest.Answer("10,10", "90")
+        HostFileDialog.FileDialogAnswered(Sub() SurLidarUtils.Rotate(), LasNam, OutNam)
+        Dim Pts = ReadLas(OutNam)
+        ' (20,20) a quarter turn anticlockwise about (10,10): (0,20); (10,0) goes to (20,10).
+        Assert.Contains(Pts, Function(P) P.X = 0 AndAlso P.Y = 20 AndAlso P.Z = 30 AndAlso P.C = 6)
+        Assert.Contains(Pts, Function(P) P.X = 20 AndAlso P.Y = 10 AndAlso P.Z = 11)
+    End Sub
+
+    <Fact>
+    Public Sub SurLidPrjTransformsThePointsToTheTargetSystem()
+        HostTest.NewDrawing()
+        Project.DwgCodeSet("UTM84-10N")
+        ' A point at 45 N 123 W, on the zone's central meridian.
+        Dim LasNam As String = WriteLas("Geo.las", LidPnt(2, -123, 45, 100))
+        Dim OutNam As String = TempFile("Geo-Prj.las")
+        HostTest.Answer("LL84", "")
+        HostFileDialog.FileDialogAnswered(Sub() SurLidarUtils.ProjectTo(), LasNam, OutNam)
+        Dim Pnt = Assert.Single(ReadLas(OutNam))
+        Assert.Equal(500000.0, Pnt.X, 1)
+        Assert.Equal(4982950.4, Pnt.Y, 1)
+        Assert.Equal(100.0, Pnt.Z, 2)
+    End Sub
+
+    <Fact>
+    Public Sub SurLidGndClassesThePointsNearTheLowestOfEachGroundCell()
+        HostTest.NewDrawing()
+        Project.DwgCodeSet("UTM84-10N")
+        Dim LasNam As String = WriteLas("Gnd.las", LidPnt(1, 1, 1, 10), LidPnt(1, 2, 2, 10.2), LidPnt(2, 3, 3, 15), LidPnt(1, 11, 1, 11), LidPnt(6, 12, 2, 20))
+        Dim OutNam As String = TempFile("Gnd-Gnd.las")
+        HostTest.Answer("10", "0.5", "30")
+        HostFileDialog.FileDialogAnswered(Sub() SurLidarUtils.ClassGround(), LasNam, OutNam)
+        ' The tree once called ground (15) becomes unclassified; the building keeps its class.
+        Assert.Equal({"1,1:2", "11,1:2", "12,2:6", "2,2:2", "3,3:1"}, ReadLas(OutNam).Select(Function(P) P.X & "," & P.Y & ":" & P.C).OrderBy(Function(S) S, StringComparer.Ordinal).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub SurLidColColoursThePointsOnTheImageWithItsPixels()
+        HostTest.NewDrawing()
+        ' A picture of ten pixels, red on the left half and blue on the right, over (0,0)-(10,10).
+        Dim PngNam As String = TempFile("Colours.png")
+        Using Bmp As New System.Drawing.Bitmap(10, 1)
+            For I As Integer = 0 To 9
+                Bmp.SetPixel(I, 0, If(I < 5, System.Drawing.Color.FromArgb(255, 0, 0), System.Drawing.Color.FromArgb(0, 0, 255)))
+            Next
+            Bmp.Save(PngNam, System.Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Dim ImgId As ObjectId
+        Dim Db = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Dic = CType(Trn.GetObject(RasterImageDef.CreateImageDictionary(Db), OpenMode.ForWrite), DBDictionary)
+            Dim Def As New RasterImageDef With {.SourceFileName = PngNam}
+            Def.Load()
+            Dim DefId As ObjectId = Dic.SetAt("Colours", Def)
+            Trn.AddNewlyCreatedDBObject(Def, True)
+            Dim Img As New RasterImage With {.ImageDefId = DefId}
+            Img.Orientation = New CoordinateSystem3d(Point3d.Origin, New Vector3d(10, 0, 0), New Vector3d(0, 10, 0))
+            Dim Ms = CType(Trn.GetObject(Db.ModelSpaceId, OpenMode.ForWrite), BlockTableRecord)
+            ImgId = Ms.AppendEntity(Img)
+            Trn.AddNewlyCreatedDBObject(Img, True)
+            Trn.Commit()
+        End Using
+        Dim LasNam As String = WriteLas("Colour.las", LidPnt(2, 2, 5, 1), LidPnt(2, 8, 5, 2), LidPnt(2, 20, 20, 3))
+        Dim OutNam As String = TempFile("Colour-Col.las")
+        HostTest.Answer(ImgId.Handle.ToString())
+        HostFileDialog.FileDialogAnswered(Sub() SurLidarUtils.ColorByImage(), LasNam, OutNam)
+        Dim Pts = ReadLas(OutNam).OrderBy(Function(P) P.X).ToList()
+        Assert.Equal({"255,0,0", "0,0,255", "0,0,0"}, Pts.Select(Function(P) P.R & "," & P.G & "," & P.B).ToArray())
+    End Sub
+
 End Class

@@ -281,4 +281,34 @@ Public Class SurLidTests
         Assert.Equal({"255,0,0", "0,0,255", "0,0,0"}, Pts.Select(Function(P) P.R & "," & P.G & "," & P.B).ToArray())
     End Sub
 
+    <Fact>
+    Public Sub SurLidEdtClassesThePointsInTheElevationRangeAndPlotsThemOnTheirClassLayer()
+        HostTest.NewDrawing()
+        Dim LasNam As String = WriteLas("Edit.las", Sample)
+        Dim Pal As New IntelliCAD.Windows.PaletteSet("SurLidEdt", New Guid("A515518E-6847-4603-9422-6DA10870940E"))
+        Dim LidCtl As New SurLidarEdit()
+        Pal.Add("SurLidEdt", LidCtl)
+        Pal.MinimumSize = New System.Drawing.Size(200, 250)
+        Pal.Visible = True
+        Dim Stats As String
+        Try
+            HostFileDialog.FileDialogAnswered(Sub() LidCtl.TbrOpn.PerformClick(), LasNam)
+            Assert.Equal("10.0000-30.0000", LidCtl.CbeMin.Text & "-" & LidCtl.CbeMax.Text)
+            ' The points from 10.5 to 11 become water (class 9).
+            LidCtl.ClsElv.Checked = True
+            LidCtl.CbeMin.Text = "10.5" : LidCtl.CbeMax.Text = "11"
+            LidCtl.PrcCls.SelectedIndex = 9
+            LidCtl.PrcBtn.PerformClick()
+            HostTest.Answer("-1,-1", "11,11")
+            LidCtl.TbrRec.PerformClick()
+            Stats = LidCtl.StaLbl.Text
+        Finally
+            Pal.Visible = False
+        End Try
+        Assert.Equal("Showing (5) of (6) Points", Stats)
+        Dim Pts = Ents(Of DBPoint)()
+        Assert.Equal({"02", "02", "09", "09", "09"}, Pts.Select(Function(P) P.Layer).OrderBy(Function(L) L).ToArray())
+        Assert.True(Pts.All(Function(P) P.XData IsNot Nothing))
+    End Sub
+
 End Class

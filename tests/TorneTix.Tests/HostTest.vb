@@ -136,6 +136,35 @@ Public Module HostTest
         Return Ids
     End Function
 
+#Region "Forms that pump messages while they load (added by part-lab)"
+
+    ''' <summary>
+    ''' Shows the form as a command does (Application.ShowModalDialog) and drives it once it is shown
+    ''' and its loading is over (such forms call DoEvents in Load, where WhileShown would drive them
+    ''' too early), then closes and disposes it (Mono's finalizer of a dialog left undisposed can end
+    ''' the whole run). Message boxes shown meanwhile are answered with their first button; their texts are
+    ''' returned.
+    ''' </summary>
+    Public Function ShownDriven(Of T As Form)(frm As T, drive As Action(Of T)) As List(Of String)
+        AddHandler frm.Shown, Sub() frm.BeginInvoke(New Action(Sub()
+                                                                   drive(frm)
+                                                                   If frm.Visible Then frm.Close()
+                                                               End Sub))
+        Try
+            Return Answered(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(frm))
+        Finally
+            ' Mono's Dispose can throw laying out a button whose image list went first; the form
+            ' is left to the collector without its finalizer either way.
+            Try
+                frm.Dispose()
+            Catch ex As ArgumentOutOfRangeException
+            End Try
+            GC.SuppressFinalize(frm)
+        End Try
+    End Function
+
+#End Region
+
 #Region "File dialogs (added by part-app)"
 
     ''' <summary>
@@ -143,6 +172,11 @@ Public Module HostTest
     ''' types the file name in its File name box and clicks Open or Save.
     ''' </summary>
     Public Sub FileDialogAnswer(dlg As Form, fileName As String)
+        ' Mono shows the dialog's window before it has added its controls.
+        Dim Started As DateTime = DateTime.Now
+        While Not dlg.Controls.OfType(Of Label)().Any(Function(L) L.Text = "File name:") AndAlso (DateTime.Now - Started).TotalSeconds < 5
+            Threading.Thread.Sleep(10) : Application.DoEvents()
+        End While
         FileDialogListed(dlg)
         Dim NamLbl As Label = dlg.Controls.OfType(Of Label)().First(Function(L) L.Text = "File name:")
         Dim NamBox As ComboBox = dlg.Controls.OfType(Of ComboBox)().OrderBy(Function(C) Math.Abs(C.Top - NamLbl.Top)).First()
@@ -197,6 +231,30 @@ Public Module HostTest
             Tmr.Stop() : Tmr.Dispose()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' As WhileShown, but the window of type T is handed to drive only when its message loop first
+    ''' waits idle: a form whose Load or Shown pumps messages (DoEvents) is visible before they end,
+    ''' and WhileShown would drive it half loaded. Message boxes are answered as WhileShown answers them.
+    ''' </summary>
+    Public Function WhenIdle(Of T As Form)(act As Action, drive As Action(Of T)) As List(Of String)
+        Dim Driven As Boolean = False
+        Dim OnIdle As EventHandler =
+            Sub(Snd, Arg)
+                If Driven Then Return
+                Dim Frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(F) F.Visible)
+                If Frm Is Nothing Then Return
+                Driven = True
+                drive(Frm)
+                If Frm.Visible Then Frm.Close()
+            End Sub
+        AddHandler Application.Idle, OnIdle
+        Try
+            Return WhileShown(Of MessageBoxFormPlaceholder)(act, Sub(F) F.Close())
+        Finally
+            RemoveHandler Application.Idle, OnIdle
+        End Try
+    End Function
 
     Private Function Browsers(ctl As Control) As List(Of WebBrowser)
         Dim Lst As New List(Of WebBrowser)

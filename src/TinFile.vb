@@ -1110,7 +1110,7 @@ Public Class TinFile
                     Next
                     TinIO.WriteLine("EDGES")
                     For EdgLop = 0 To _EdgLst.Count - 1
-                        TinIO.WriteLine(String.Format("{0} {1} {2} {3}", EdgLop + 1, _EdgLst(EdgLop).Id1, _EdgLst(EdgLop).Id2, GenBoolean.ToByte(_EdgLst(EdgLop).Int)))
+                        TinIO.WriteLine(String.Format("{0} {1} {2} {3}", EdgLop + 1, _EdgLst(EdgLop).Id1 + 1, _EdgLst(EdgLop).Id2 + 1, GenBoolean.ToByte(_EdgLst(EdgLop).Int)))
                     Next
                     TinIO.WriteLine("TRIANGLES")
                     For TriLop = 0 To _TriLst.Count - 1
@@ -1130,7 +1130,7 @@ Public Class TinFile
                             If _EdgLst(EdgLop).Id1 = Ts2 AndAlso _EdgLst(EdgLop).Id2 = Te2 Then Op2 = EdgLop
                             If _EdgLst(EdgLop).Id1 = Ts3 AndAlso _EdgLst(EdgLop).Id2 = Te3 Then Op3 = EdgLop
                         Next
-                        TinIO.WriteLine(String.Format("{0} {1} {2} {3}", TriLop + 1, Op1, Op2, Op3))
+                        TinIO.WriteLine(String.Format("{0} {1} {2} {3}", TriLop + 1, Op1 + 1, Op2 + 1, Op3 + 1))
                     Next
                     TinIO.Close()
                     FilOk = True

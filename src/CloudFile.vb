@@ -381,6 +381,8 @@ Public Class CloudFile
             ' Every line needs at least three fields or Item throws.
             lneImp = lneImp.Replace(" ", ",")
             Dim impLst As New List(Of String)(lneImp.Split(CChar(",")))
+            ' The header line the CSV writer puts first (X,Y,Z) holds no point.
+            If Not IsNumeric(impLst.Item(0)) Then Continue While
             Dim datRec As New CloudSupport.CloudPoint 'Create a Data Record
             datRec.S = 1 'Active
             datRec.C = 0 'Classification
@@ -1047,6 +1049,7 @@ Public Class CloudFile
           txtWrt.WriteLine("WIDTH " & (Me._MaxEas - Me._MinEas))
           txtWrt.WriteLine("HEIGHT " & (Me._MaxNor - Me._MinNor))
           txtWrt.WriteLine("VIEWPOINT 0 0 0 1 0 0 0")
+          txtWrt.WriteLine("POINTS " & Me._DatLst.Count)
           txtWrt.WriteLine("DATA ascii")
           If Me._HasCol = False Then 'No Color - No R, G, B
             For datInd As UInteger = 0 To Me._DatLst.Count - 1
@@ -1091,7 +1094,7 @@ Public Class CloudFile
         Using txtWrt As New IO.StreamWriter(FilNam, False, System.Text.Encoding.ASCII)
           For datInd As UInteger = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
-            txtWrt.WriteLine("{0} {1} {2} {3}", datRec.X, datRec.Y, datRec.Z, datRec.C) 'Classification Value
+            txtWrt.WriteLine("{0},{1},{2},{3}", datRec.X, datRec.Y, datRec.Z, datRec.C) 'Classification Value
           Next
           txtWrt.Close()
         End Using
@@ -1100,7 +1103,7 @@ Public Class CloudFile
         Using txtWrt As New IO.StreamWriter(FilNam, False, System.Text.Encoding.ASCII)
           For datInd As UInteger = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
-            txtWrt.WriteLine("{0} {1} {2} {3}", datRec.X, datRec.Y, datRec.Z, datRec.I) 'Intensity Value
+            txtWrt.WriteLine("{0},{1},{2},{3}", datRec.X, datRec.Y, datRec.Z, datRec.I) 'Intensity Value
           Next
           txtWrt.Close()
         End Using

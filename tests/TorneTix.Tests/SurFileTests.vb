@@ -32,4 +32,68 @@ Public Class SurFileTests
         Assert.Equal(Org.GetTriangleIds().Select(Function(T) Tri(Org.Points, T)).OrderBy(Function(S) S), Back.Triangles.Select(Function(T) Tri(Back.Points, T)).OrderBy(Function(S) S))
     End Sub
 
+    <Theory>
+    <InlineData(".asc", 0)>
+    <InlineData(".bt", 0)>
+    <InlineData(".flt", 0)>
+    <InlineData(".grd", 1)>
+    <InlineData(".grd", 2)>
+    <InlineData(".grd", 3)>
+    <InlineData(".gxf", 0)>
+    <InlineData(".msg", 0)>
+    <InlineData(".sdat", 0)>
+    <InlineData(".tif", 0)>
+    Public Sub AGridWrittenInEachExportFormatReadsBackTheSame(ext As String, opt As Integer)
+        HostTest.NewDrawing()
+        Dim SrcNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "SurFileTests", "GrdSrc.asc")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(SrcNam))
+        IO.File.WriteAllLines(SrcNam, {"ncols 3", "nrows 2", "xllcorner 1000", "yllcorner 2000", "cellsize 5", "NODATA_value -9999", "4.5 5.25 6", "1 2 -9999"})
+        Dim Org As New GridSurface()
+        Assert.True(Org.LoadFile(SrcNam))
+        Dim FilNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "SurFileTests", "Grd" & opt & ext)
+        If IO.File.Exists(FilNam) Then IO.File.Delete(FilNam)
+        Org.SaveFile(FilNam, opt)
+        Dim Back As New GridSurface()
+        Assert.True(Back.LoadFile(FilNam))
+        Assert.Equal(2, Back.NumRow)
+        Assert.Equal(3, Back.NumCol)
+        Assert.Equal(Org.Extents.MinPoint.X, Back.Extents.MinPoint.X, 3)
+        Assert.Equal(Org.Extents.MinPoint.Y, Back.Extents.MinPoint.Y, 3)
+        For Row As Integer = 0 To 1
+            For Col As Integer = 0 To 2
+                If Org.ElevationAt(Row, Col) = Org.NulVal Then
+                    Assert.Equal(Back.NulVal, Back.ElevationAt(Row, Col))
+                Else
+                    Assert.Equal(Org.ElevationAt(Row, Col), Back.ElevationAt(Row, Col), 3)
+                End If
+            Next
+        Next
+    End Sub
+
+    <Theory>
+    <InlineData(".csv")>
+    <InlineData(".xyz")>
+    <InlineData(".xyzc")>
+    <InlineData(".xyzi")>
+    <InlineData(".pts")>
+    <InlineData(".pcd")>
+    <InlineData(".mpb")>
+    <InlineData(".cl3")>
+    <InlineData(".las")>
+    Public Sub APointCloudWrittenInEachExportFormatReadsBackTheSame(ext As String)
+        HostTest.NewDrawing()
+        Dim FilNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "SurFileTests", "Cloud" & ext)
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FilNam))
+        If IO.File.Exists(FilNam) Then IO.File.Delete(FilNam)
+        Dim Pts As New List(Of CloudSupport.CloudPoint) From {New CloudSupport.CloudPoint(2, 2000.25, 1000.5, 10.75), New CloudSupport.CloudPoint(6, 2010, 1020, 30), New CloudSupport.CloudPoint(2, 2005, 1010.25, 12)}
+        Using Cld As New CloudFile
+            Cld.AddList(Pts)
+            Assert.True(Cld.Export(FilNam))
+        End Using
+        Using Back As New CloudFile
+            Back.Import(FilNam)
+            Assert.Equal(Pts.Select(Function(P) New Point3d(P.X, P.Y, P.Z).ToString()).OrderBy(Function(S) S), Back.Points.Select(Function(P) P.ToString()).OrderBy(Function(S) S))
+        End Using
+    End Sub
+
 End Class

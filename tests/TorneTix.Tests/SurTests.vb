@@ -1053,4 +1053,44 @@ Public Class SurTests
         Assert.Equal(14.0, Tin.Points.Max(Function(P) P.Z))
     End Sub
 
+    <Theory>
+    <InlineData("Exterior", True)>
+    <InlineData("Interior", False)>
+    Public Sub SurTinMakTrimsTheTinToItsTaggedBoundary(tagAs As String, keepsInside As Boolean)
+        HostTest.NewDrawing()
+        Dim Pts As New List(Of String)
+        For X As Integer = 0 To 20 Step 10
+            For Y As Integer = 0 To 20 Step 10
+                Pts.Add(X & "," & Y & "," & (10 + X))
+            Next
+        Next
+        AddPoints(Pts.ToArray())
+        ' A boundary round the western half, tagged as the surface's outside or a hole.
+        Dim Bnd As New Polyline()
+        For Each P In {New Point2d(-1, -1), New Point2d(10.5, -1), New Point2d(10.5, 21), New Point2d(-1, 21)}
+            Bnd.AddVertexAt(Bnd.NumberOfVertices, P, 0, 0, 0)
+        Next
+        Bnd.Closed = True
+        CadHost.HostCommands.AddToModelSpace(Bnd)
+        HostTest.Answer("Assign", tagAs, "ALL", "eXit")
+        SurCmdUtils.TagFigures("BND")
+        Dim FilNam As String = TempFile("Bounded.mst")
+        Dim Msgs = HostTest.WhileShown(Of SurTinCreate)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTinCreate()),
+            Sub(Frm)
+                Frm.AppBnd.Checked = True
+                Frm.AppBrk.Checked = False
+                HostTest.Answer("ALL")
+                Frm.SrcSel.PerformClick()
+                Frm.StoExt.Checked = True
+                Frm.ExtFil.Text = FilNam
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Tin As New TinSurface()
+        Assert.True(Tin.LoadFile(FilNam))
+        Assert.Equal(keepsInside, Tin.ElevationAt(New Point3d(3, 10, 0)) > -32767)
+        Assert.Equal(Not keepsInside, Tin.ElevationAt(New Point3d(17, 10, 0)) > -32767)
+    End Sub
+
 End Class

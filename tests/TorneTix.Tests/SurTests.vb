@@ -1093,4 +1093,35 @@ Public Class SurTests
         Assert.Equal(Not keepsInside, Tin.ElevationAt(New Point3d(17, 10, 0)) > -32767)
     End Sub
 
+    <Fact>
+    Public Sub SurTinMakMakesATaggedBreaklineAnEdge()
+        HostTest.NewDrawing()
+        ' A lozenge: the short diagonal (10,-3)-(10,3) lies in the valley at 5, the long one on the ridge at 10.
+        AddPoints("0,0,10", "10,-3,5", "20,0,10", "10,3,5")
+        Dim Rdg As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(0, 0, 10), New Point3d(20, 0, 10)}), False))
+        HostTest.Answer("Assign", "Hard", Rdg.Handle.ToString(), "eXit")
+        SurCmdUtils.TagFigures("BRK")
+        Dim Elv As New List(Of Double)
+        For Each AppBrk In {False, True}
+            Dim FilNam As String = TempFile("Break" & AppBrk & ".mst")
+            Dim Msgs = HostTest.WhileShown(Of SurTinCreate)(
+                Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTinCreate()),
+                Sub(Frm)
+                    Frm.AppBnd.Checked = False
+                    Frm.AppBrk.Checked = AppBrk
+                    HostTest.Answer("ALL")
+                    Frm.SrcSel.PerformClick()
+                    Frm.StoExt.Checked = True
+                    Frm.ExtFil.Text = FilNam
+                    Frm.Accept.PerformClick()
+                End Sub)
+            Assert.Empty(Msgs)
+            Dim Tin As New TinSurface()
+            Assert.True(Tin.LoadFile(FilNam))
+            Elv.Add(Tin.ElevationAt(New Point3d(10, 0, 0)))
+        Next
+        ' Without the breakline the middle lies in the valley; with it, on the ridge.
+        Assert.Equal({5.0, 10.0}, Elv.Select(Function(E) Math.Round(E, 6)).ToArray())
+    End Sub
+
 End Class

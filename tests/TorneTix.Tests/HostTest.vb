@@ -277,8 +277,8 @@ Public Module HostFileDialog
     ''' Runs the action, which opens file dialogs (OpenFileDialog, SaveFileDialog). Each one that opens
     ''' gets the first file type that lists the name's extension, the next of the names typed in its
     ''' file-name box and its Open/Save button clicked (several files in one answer: "a" "b"); a dialog
-    ''' beyond the names is cancelled. Message boxes shown
-    ''' meanwhile are answered with their first button. Returns the titles of the dialogs answered.
+    ''' beyond the names is cancelled. Message boxes shown meanwhile are answered with their first
+    ''' button. Returns the titles of the file dialogs answered and the texts of the message boxes.
     ''' </summary>
     Public Function FileDialogAnswered(act As Action, ParamArray names As String()) As List(Of String)
         Dim Titles As New List(Of String)
@@ -288,6 +288,7 @@ Public Module HostFileDialog
             Sub()
                 For Each Frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(F) F.Visible).ToList()
                     If Frm.GetType().Name = "MessageBoxForm" Then
+                        Titles.Add(String.Join(" ", Frm.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(F) F.FieldType Is GetType(String)).Select(Function(F) CStr(F.GetValue(Frm))).Where(Function(T) Not String.IsNullOrEmpty(T) AndAlso T <> Frm.Text)))
                         Dim Btn As Button = Frm.Controls.OfType(Of Button)().FirstOrDefault()
                         If Btn IsNot Nothing Then Btn.PerformClick() Else Frm.Close()
                         Return

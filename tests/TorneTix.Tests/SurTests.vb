@@ -585,17 +585,20 @@ Public Class SurTests
     End Sub
 
     <Fact>
-    Public Sub SurDisBlkRefusesToDrawWithNoSurfaceChosen()
+    Public Sub SurDisBlkOpensWithItsDisplayOptionsAndCancelCloses()
         HostTest.NewDrawing()
-        Dim Open As Boolean
-        Dim Msgs = HostTest.WhileShown(Of SurDisplayBlock)(
+        MakeTin("Shown", "0,0,10", "10,0,10", "10,10,20")
+        Dim Opts As String = Nothing, Open As Boolean = True
+        Dim Shown = HostTest.WhileShown(Of SurDisplayBlock)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDisplayBlock()),
             Sub(Frm)
-                HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+                Opts = String.Join(",", {Frm.BdrTog, Frm.FacTog, Frm.PntTog, Frm.MajTog, Frm.MinTog}.Select(Function(C) C.Text))
+                Frm.Cancel.PerformClick()
                 Open = Frm.Visible
             End Sub)
-        Assert.True(Open)
-        Assert.Empty(Ents(Of Entity)())
+        Assert.Empty(Shown)
+        Assert.False(Open)
+        Assert.Equal(5, Opts.Split(","c).Length)
     End Sub
 
     <Fact>
@@ -1123,5 +1126,65 @@ Public Class SurTests
         ' Without the breakline the middle lies in the valley; with it, on the ridge.
         Assert.Equal({5.0, 10.0}, Elv.Select(Function(E) Math.Round(E, 6)).ToArray())
     End Sub
+
+    <Fact>
+    Public Sub SurMulPrcRefusesASurfaceNameTheDrawingHolds()
+        HostTest.NewDrawing()
+        MakeTin("Taken", "0,0,1", "10,0,1", "10,10,1")
+        Dim One As String = TempFile("MulTaken.xyz")
+        IO.File.WriteAllText(One, "0 0 5" & vbLf & "10 0 5" & vbLf & "10 10 5" & vbLf)
+        Dim Msgs As List(Of String) = Nothing, Open As Boolean
+        Dim Shown = HostTest.WhileShown(Of SurMultiProc)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMultiProc()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilAdd.PerformClick(), One)
+                Frm.PrcOne.Checked = True
+                Frm.WinChk.Checked = False
+                Frm.SurNam.Text = "taken"
+                Msgs = HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+                Open = Frm.Visible
+            End Sub)
+        Assert.Equal({"Designated Surface Already Exists!"}, Said(Msgs, Shown))
+        Assert.True(Open)
+        Assert.Equal(1.0, New TinSurface("TIN[Taken]EMB").Points.Max(Function(P) P.Z))
+    End Sub
+
+    <Fact>
+    Public Sub SurSolMakRefusesABaseNotBelowTheSurface()
+        HostTest.NewDrawing()
+        MakeTin("High", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        Dim Msgs As List(Of String) = Nothing
+        Dim Shown = HostTest.WhileShown(Of SurMakeSolid)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMakeSolid()),
+            Sub(Frm)
+                Frm.BasElv.Text = "15"
+                Msgs = HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+            End Sub)
+        Assert.Equal({"Base Elevation Must Be Below the Surface"}, Said(Msgs, Shown))
+        Assert.Empty(Ents(Of Solid3d)())
+    End Sub
+
+    <Fact>
+    Public Sub SurConGenRefusesAZeroInterval()
+        HostTest.NewDrawing()
+        MakeTin("Flat", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        Dim Msgs As List(Of String) = Nothing
+        Dim Shown = HostTest.WhileShown(Of SurContour)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurContour()),
+            Sub(Frm)
+                Frm.IntVal.Text = "0"
+                Msgs = HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+            End Sub)
+        Assert.Equal({"Contour Interval Must Not Be Zero"}, Said(Msgs, Shown))
+        Assert.Empty(Ents(Of Polyline)())
+    End Sub
+
+    ''' <summary>
+    ''' The texts of the message boxes a dialog's button showed, whichever of the two helpers
+    ''' answered them (the dialog's driver answers them as well, as "caption: text").
+    ''' </summary>
+    Private Shared Function Said(byButton As List(Of String), byDialog As List(Of String)) As String()
+        Return byButton.Concat(byDialog.Where(Function(M) Not M.StartsWith("unexpected")).Select(Function(M) M.Substring(M.IndexOf(": ") + 2))).ToArray()
+    End Function
 
 End Class

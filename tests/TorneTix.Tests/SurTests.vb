@@ -1187,4 +1187,36 @@ Public Class SurTests
         Return byButton.Concat(byDialog.Where(Function(M) Not M.StartsWith("unexpected")).Select(Function(M) M.Substring(M.IndexOf(": ") + 2))).ToArray()
     End Function
 
+    <Fact>
+    Public Sub SurCnvSecProcessPlacesTheSectionLinesAlongTheAlignment()
+        HostTest.NewDrawing()
+        ' An alignment running east from (0,0), stationed from 0.
+        Dim Ali As New Polyline()
+        Ali.AddVertexAt(0, New Point2d(0, 0), 0, 0, 0)
+        Ali.AddVertexAt(1, New Point2d(100, 0), 0, 0, 0)
+        Dim AliId As ObjectId = CadHost.HostCommands.AddToModelSpace(Ali)
+        Using Trn = AliId.Database.TransactionManager.StartTransaction()
+            SupExtDatabase.RegAppAdd(AliId.Database, "DSMW_CENTAG")
+            Alignments.SetInfo(New Alignments.AlignInfo With {.HorOid = AliId, .AliNam = "CL", .AliDes = "", .BegSta = 0})
+            Trn.Commit()
+        End Using
+        ' A section drawn at (1000,1000): its reference mark says station 50, elevation 100.
+        HostTest.Answer("Tag", "1000,1000", "50", "100", "")
+        SurCmdUtils.SectToPlan()
+        Dim Sec As New Polyline()
+        For Each P In {New Point2d(990, 1000), New Point2d(1000, 1002), New Point2d(1010, 1000)}
+            Sec.AddVertexAt(Sec.NumberOfVertices, P, 0, 0, 0)
+        Next
+        Dim SecId As ObjectId = CadHost.HostCommands.AddToModelSpace(Sec)
+        Dim TagId As ObjectId = Ents(Of MText)().Single().ObjectId
+        HostTest.Answer("Process", AliId.Handle.ToString(), SecId.Handle.ToString() & " " & TagId.Handle.ToString(), "1")
+        SurCmdUtils.SectToPlan()
+        Dim Pln As Polyline3d = Ents(Of Polyline3d)().Single()
+        Using Trn = Pln.ObjectId.Database.TransactionManager.StartTransaction()
+            Dim Vtx = Pln.Cast(Of ObjectId)().Select(Function(V) DirectCast(Trn.GetObject(V, OpenMode.ForRead), PolylineVertex3d).Position).ToList()
+            ' Across the alignment at station 50: 10 to the left (north), on it, 10 to the right.
+            Assert.Equal({New Point3d(50, 10, 100), New Point3d(50, 0, 102), New Point3d(50, -10, 100)}, Vtx.Select(Function(P) New Point3d(Math.Round(P.X, 6), Math.Round(P.Y, 6), Math.Round(P.Z, 6))).ToArray())
+        End Using
+    End Sub
+
 End Class

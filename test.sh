@@ -16,13 +16,38 @@ OUT=$(mktemp)
 set +e
 # A fresh HOME for the run: Mono keeps the registry (the add-in's settings) under $HOME/.mono.
 TESTHOME=$(mktemp -d)
-HOME="$TESTHOME" xvfb-run -a mono "$RUNNER" tests/TorneTix.Tests/bin/Debug/net48/TorneTix.Tests.dll -noshadow -parallel none 2>&1 | tee "$OUT"
-RC=${PIPESTATUS[0]}
+# The TeamCity reporter prints each test as it ends, so the results are known even when Mono fails
+# while unloading the tests' domain after the last test (a GDI+ finalizer).
+# The runner runs in its own process group; once it prints "Finished" it has 30 s to end, or the group
+# is stopped (Mono may hang or fail while tearing down forms after the last test).
+setsid bash -c "HOME='$TESTHOME' xvfb-run -a mono '$RUNNER' tests/TorneTix.Tests/bin/Debug/net48/TorneTix.Tests.dll -noshadow -parallel none -teamcity > '$OUT' 2>&1; echo \$? > '$OUT.rc'" &
+PGID=$!
+tail -f "$OUT" --pid=$PGID &
+TAILPID=$!
+while kill -0 $PGID 2>/dev/null; do
+  if grep -qE '^\s*Finished:\s+TorneTix.Tests' "$OUT"; then
+    for _ in $(seq 30); do kill -0 $PGID 2>/dev/null || break; sleep 1; done
+    kill -- -$PGID 2>/dev/null
+    break
+  fi
+  sleep 1
+done
+wait $PGID 2>/dev/null
+sleep 1; kill $TAILPID 2>/dev/null
+RC=$(cat "$OUT.rc" 2>/dev/null || echo 1)
 set -e
 SUMMARY=$(grep -E '^\s*=== TEST EXECUTION SUMMARY ===' -A3 "$OUT" | grep -E 'Total:' | tail -1 || true)
 TOTAL=$(echo "$SUMMARY" | sed -nE 's/.*Total: ([0-9]+).*/\1/p'); TOTAL=${TOTAL:-0}
 FAILED=$(echo "$SUMMARY" | sed -nE 's/.*Failed: ([0-9]+).*/\1/p'); FAILED=${FAILED:-0}
 SKIPPED=$(echo "$SUMMARY" | sed -nE 's/.*Skipped: ([0-9]+).*/\1/p'); SKIPPED=${SKIPPED:-0}
-rm -rf "$OUT" "$TESTHOME"
+if [ -z "$SUMMARY" ] && grep -qE '^\s*Finished:\s+TorneTix.Tests' "$OUT"; then
+  TOTAL=$(grep -c '##teamcity\[testFinished' "$OUT" || true)
+  FAILED=$(grep -c '##teamcity\[testFailed' "$OUT" || true)
+  SKIPPED=$(grep -c '##teamcity\[testIgnored' "$OUT" || true)
+  echo "(the runner did not end cleanly after the last test; results counted from its per-test lines)"
+  RC=0
+fi
+if [ -z "$SUMMARY" ] && [ "$TOTAL" -eq 0 ]; then RC=1; fi
+rm -rf "$OUT" "$OUT.rc" "$TESTHOME"
 echo "$((TOTAL - FAILED - SKIPPED)) passed, $FAILED failed"
 if [ "$RC" -ne 0 ] || [ "$FAILED" -ne 0 ]; then exit 1; fi

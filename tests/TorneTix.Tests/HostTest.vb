@@ -16,6 +16,8 @@ Public Module HostTest
         CadHost.HostIO.Input.Clear() : CadHost.HostIO.Pending.Clear()
         ' The add-in keeps the active surface by name, across drawings: each test's drawing starts without one.
         Surfaces.Deactivate()
+        ' The markers drawn on screen go with the drawing, as the add-in's DocDestroyed handler clears them.
+        SupExtEditor.DrawClear(SupExtEditor.ActEdt())
         CadHost.HostCommands.NewDrawing()
     End Sub
 
@@ -39,7 +41,7 @@ Public Module HostTest
 
     ''' <summary>
     ''' Runs the action, which opens modal windows. The first window of type T that opens is handed to
-    ''' drive and closed afterwards if drive left it open. Each message box shown meanwhile is answered
+    ''' drive, closed afterwards if drive left it open, and disposed. Each message box shown meanwhile is answered
     ''' with its first button (OK or Yes) and each InputBox with an empty text; their captions and texts
     ''' are returned, in order. Any other window still open after ten seconds is closed and reported as
     ''' "unexpected".
@@ -48,6 +50,7 @@ Public Module HostTest
         Dim Shown As New List(Of String)
         Dim Before As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
         Dim Driven As Boolean = False, Busy As Boolean = False
+        Dim DrvFrm As Form = Nothing
         Dim Started As DateTime = DateTime.Now
         Dim Tmr As New Timer With {.Interval = 50}
         AddHandler Tmr.Tick,
@@ -69,7 +72,7 @@ Public Module HostTest
                 Next
                 For Each Frm As Form In Opn
                     If Not Driven AndAlso Not Busy AndAlso TypeOf Frm Is T AndAlso Opn.Count = 1 Then
-                        Driven = True : Busy = True
+                        Driven = True : Busy = True : DrvFrm = Frm
                         Try
                             drive(DirectCast(Frm, T))
                         Finally
@@ -90,6 +93,9 @@ Public Module HostTest
             act()
         Finally
             Tmr.Stop() : Tmr.Dispose()
+            ' A dialog shown with ShowDialog is not disposed by closing it; left to Mono's finalizers
+            ' it fails once the test run tears its windows down.
+            If DrvFrm IsNot Nothing AndAlso Not DrvFrm.IsDisposed Then DrvFrm.Dispose()
         End Try
         Return Shown
     End Function

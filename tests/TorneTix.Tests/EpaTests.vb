@@ -20,7 +20,7 @@ Public Class EpaTests
 
     ''' <summary>
     ''' A SWMM input file as the SWMM program writes it: subcatchment S1 (4.5 acres, draining to J1)
-    ''' drawn as a 200 square, junctions J1 and J2 and outfall O1 400 apart, conduits C1 and C2, and
+    ''' drawn as a 200 square, junctions J1 (1000,2000), J2 (1400,2200) and outfall O1 (1800,2000), conduits C1 and C2, and
     ''' conduit C2 bent through one vertex.
     ''' </summary>
     Friend Shared Function SwmmProgramFile() As String
@@ -33,7 +33,7 @@ Public Class EpaTests
         Txt &= Section("CONDUITS", {"Name", "From Node", "To Node", "Length", "Roughness", "InOffset", "OutOffset", "InitFlow", "MaxFlow"},
                        {"C1", "J1", "J2", "400", "0.013", "0.5", "0", "0", "0"}, {"C2", "J2", "O1", "450", "0.013", "0", "0", "0", "0"})
         Txt &= Section("COORDINATES", {"Node", "X-Coord", "Y-Coord"},
-                       {"J1", "1000.000", "2000.000"}, {"J2", "1400.000", "2000.000"}, {"O1", "1800.000", "2000.000"})
+                       {"J1", "1000.000", "2000.000"}, {"J2", "1400.000", "2200.000"}, {"O1", "1800.000", "2000.000"})
         Txt &= Section("VERTICES", {"Link", "X-Coord", "Y-Coord"}, {"C2", "1600.000", "2100.000"})
         Txt &= Section("POLYGONS", {"Subcatchment", "X-Coord", "Y-Coord"},
                        {"S1", "900", "2100"}, {"S1", "1100", "2100"}, {"S1", "1100", "2300"}, {"S1", "900", "2300"}, {"S1", "900", "2100"})
@@ -139,6 +139,52 @@ Public Class EpaTests
         Assert.Contains("S1 1100.000 2300.000", Polys)
         ' Each ring ends back on its first point.
         Assert.Equal(10, Polys.Count)
+    End Sub
+
+
+    ''' <summary>A SWMM report with its Node Depth Summary: maximum water levels 101.250 at J1, 99.500 at J2 and 97.000 at O1, in columns 52 to 58 (where the dialog reads by default).</summary>
+    Friend Shared Function SwmmReportFile(dir As String) As String
+        Dim Row As Func(Of String, String, String) = Function(Nam, Hgl) ("  " & Nam).PadRight(23) & "JUNCTION     0.10     0.50".PadRight(22) & Hgl.PadLeft(10) & "     0  01:00        0.50"
+        Dim Txt As New List(Of String) From {"  EPA STORM WATER MANAGEMENT MODEL - VERSION 5.1", "", "  ******************", "  Node Depth Summary", "  ******************", "",
+            "  " & New String("-"c, 85), "                                 Average  Maximum  Maximum  Time of Max    Reported",
+            "  Node                 Type         Feet     Feet     Feet  days hr:min   Max Depth", "  " & New String("-"c, 85),
+            Row("J1", "101.250"), Row("J2", "99.500"), Row("O1", "97.000"), "", "", "", "", "", "", "", "", "", "", "", ""}
+        Dim RptFil As String = IO.Path.Combine(dir, "program.rpt")
+        IO.File.WriteAllLines(RptFil, Txt)
+        Return RptFil
+    End Function
+
+    <Fact>
+    Public Sub SurfaceTakesTheNodesMaximumWaterLevelsAsPointsAndATin()
+        HostTest.NewDrawing()
+        Dim InpFil As String = SwmmProgramFile()
+        Dim RptFil As String = SwmmReportFile(IO.Path.GetDirectoryName(InpFil))
+        Dim Rows As New List(Of String), Sections As New List(Of String)
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of EpaSwmmSurface)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New EpaSwmmSurface),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.InpSel.PerformClick(), InpFil)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.RepSel.PerformClick(), RptFil)
+                For Each Itm As Object In Frm.SecLst.Items : Sections.Add(CStr(Itm)) : Next
+                Frm.SecLst.SelectedItem = "Node Depth Summary"
+                Frm.CalElv.PerformClick()
+                For Each Row As DataGridViewRow In Frm.PntGrd.Rows
+                    Rows.Add(String.Join(" ", Row.Cells.Cast(Of DataGridViewCell).Select(Function(C) System.Convert.ToString(C.Value))))
+                Next
+                Frm.GenSur.Checked = True : Frm.GenPts.Checked = True
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(New List(Of String) From {"Node Depth Summary"}, Sections)
+        Assert.Equal(New List(Of String) From {"J1 2000.000 1000.000 101.250", "J2 2200.000 1400.000 99.500", "O1 2000.000 1800.000 97.000"}, Rows)
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            ' The TIN of the three nodes: halfway from J1 to O1 the water stands at 99.125.
+            Assert.Equal(99.125, Surfaces.ElevAtPoint(New Point3d(1400, 2000, 0), "program"), 6)
+            Dim Pts As List(Of SurveyPoint) = Points.GetAll()
+            Assert.Equal(3, Pts.Count)
+            Assert.Equal(101.25, Pts.Single(Function(P) P.RawDescription = "J1" OrElse P.Point = "J1").Elevation, 6)
+            Trn.Commit()
+        End Using
     End Sub
 
 End Class

@@ -157,8 +157,8 @@ Public Class GeoBoreColumns
 
                             Dim VtxLst As New List(Of Point3d)
                             VtxLst.Add(New Point3d(HorMin, VerTmp, 0))
-                            VtxLst.Add(New Point3d(HorMin, VerTmp + CorThk, 0))
-                            VtxLst.Add(New Point3d(HorMax, VerTmp + CorThk, 0))
+                            VtxLst.Add(New Point3d(HorMin, VerTmp - CorThk, 0))
+                            VtxLst.Add(New Point3d(HorMax, VerTmp - CorThk, 0))
                             VtxLst.Add(New Point3d(HorMax, VerTmp, 0))
 
                             Dim HatEnt = SupExtBlockRec.AddHatch(BorBtr, VtxLst, BrnPat, BrnSiz, BrnRot)

@@ -83,4 +83,102 @@ Public Class GeoTests
         End Using
     End Sub
 
+
+    ''' <summary>A code strata table: topsoil solid green, clay hatched ANSI31 red on layer CLAY at 45 degrees; sand has none.</summary>
+    Friend Shared Function StrataTable() As DataTable
+        Dim Tbl As DataTable = GeoBoreSupport.StrataTableNew()
+        Tbl.Rows.Add("TS", "Topsoil", "3", "", "SOLID", 1.0, 0.0, "0,255,0")
+        Tbl.Rows.Add("CL", "Clay", "1", "CLAY", "ANSI31", 2.0, 45.0, "255,0,0")
+        Return Tbl
+    End Function
+
+    ''' <summary>
+    ''' The strata editor as GeoStrEdt makes it, its grid's columns not sized to their cells: Mono's
+    ''' DataGridView fails to bind a table (its DataSource, set in Load) while it sizes columns to all
+    ''' cells and shows the row for adding.
+    ''' </summary>
+    Friend Shared Function MonoStrataEditor() As GeoStrataEditor
+        Dim Frm As New GeoStrataEditor
+        Frm.PrcGrd.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
+        Return Frm
+    End Function
+
+    <Fact>
+    Public Sub StrataEditorSavesTheTableAndOpensItAgain()
+        HostTest.NewDrawing()
+        Dim CstFil As String = IO.Path.Combine(TempDir(), "codes.cst")
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of GeoStrataEditor)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(MonoStrataEditor()),
+            Sub(Frm)
+                Dim Tbl As DataTable = Frm.PrcGrd.DataSource
+                For Each Row As DataRow In StrataTable().Rows : Tbl.ImportRow(Row) : Next
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilSav.PerformClick(), CstFil)
+            End Sub)
+        Assert.Empty(Msgs)
+        ' Closing remembers the file, and the editor opens it next time.
+        Assert.Equal(CstFil, MapDefault.GeoCstFil)
+        Dim Rows As New List(Of String)
+        HostTest.WhileShown(Of GeoStrataEditor)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(MonoStrataEditor()),
+            Sub(Frm)
+                For Each Row As DataRow In CType(Frm.PrcGrd.DataSource, DataTable).Rows
+                    Rows.Add(String.Join("|", Row.ItemArray.Select(Function(V) System.Convert.ToString(V, Globalization.CultureInfo.InvariantCulture))))
+                Next
+            End Sub)
+        Assert.Equal(New List(Of String) From {"TS|Topsoil|3||SOLID|1|0|0,255,0", "CL|Clay|1|CLAY|ANSI31|2|45|255,0,0"}, Rows)
+    End Sub
+
+    ''' <summary>The entities of a block definition as "type layer Ymin Ymax" (their extents), sorted.</summary>
+    Friend Shared Function BlockParts(blkNam As String) As List(Of String)
+        Dim Lst As New List(Of String)
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            Dim Blk As BlockTableRecord = SupExtDatabase.BlockRecByName(SupExtDatabase.ActDbs, blkNam)
+            For Each Oid As ObjectId In Blk
+                Dim Ent As Entity = Trn.GetObject(Oid, OpenMode.ForRead)
+                If TypeOf Ent Is Hatch OrElse TypeOf Ent Is Line Then
+                    Dim Ext As Extents3d = Ent.GeometricExtents
+                    Lst.Add(Ent.GetType().Name & " " & Ent.Layer & " " & Ext.MinPoint.Y.ToString("0.0##") & " " & Ext.MaxPoint.Y.ToString("0.0##"))
+                End If
+            Next
+            Trn.Commit()
+        End Using
+        Lst.Sort()
+        Return Lst
+    End Function
+
+    <Fact>
+    Public Sub ColumnsDrawEachBoreholeAsAColumnOfItsStrataInARow()
+        HostTest.NewDrawing()
+        ImportBoreholes()
+        Dim CstFil As String = IO.Path.Combine(TempDir(), "codes.cst")
+        GeoBoreSupport.StrataTablePut(CstFil, StrataTable())
+        MapDefault.GeoCstFil = CstFil
+        Dim Seq As New List(Of String)
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of GeoBoreColumns)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GeoBoreColumns),
+            Sub(Frm)
+                Frm.InsBor.Checked = False : Frm.ElvBar.Checked = False
+                Frm.FldLst.SetSelected(Frm.FldLst.Items.IndexOf("Code"), True)
+                Frm.CorAdd.PerformClick()
+                For R As Integer = 0 To Frm.SeqGrd.RowCount - 2
+                    Seq.Add(Frm.SeqGrd.Item(0, R).Value & " " & Frm.SeqGrd.Item(1, R).Value & " " & Frm.SeqGrd.Item(2, R).Value)
+                Next
+                Frm.InsHor.Text = "0" : Frm.InsVer.Text = "0" : Frm.LayNam.Text = "COLUMNS" : Frm.SclFac.Text = "10"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(New List(Of String) From {"BH1 0.00 Code", "BH2 50.00 Code", "BH3 100.00 Code"}, Seq)
+        ' BH1's column from its collar at 100 down: topsoil to 99.5 (solid), clay to 97 (hatched), sand to 94.
+        Assert.Equal(New List(Of String) From {"Hatch 0 99.5 100.0", "Hatch CLAY 97.0 99.5",
+                                               "Line 0 100.0 100.0", "Line 0 94.0 100.0", "Line 0 94.0 100.0", "Line 0 99.5 99.5", "Line 0 97.0 97.0", "Line 0 94.0 94.0"}.OrderBy(Function(S) S).ToList(),
+                     BlockParts("BORE_BH1"))
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            Dim Refs As List(Of BlockReference) = HostTest.ModelSpaceIds().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of BlockReference)().Where(Function(R) R.Name.StartsWith("BORE_")).ToList()
+            ' Placed along the row 50 apart at scale 10, the highest collar (BH1, 100) at the picked point.
+            Assert.Equal(New List(Of String) From {"BORE_BH1 (0,0,0) COLUMNS", "BORE_BH2 (500,-20,0) COLUMNS", "BORE_BH3 (1000,-10,0) COLUMNS"},
+                         Refs.Select(Function(R) R.Name & " " & R.Position.ToString() & " " & R.Layer).OrderBy(Function(S) S).ToList())
+            Trn.Commit()
+        End Using
+    End Sub
+
 End Class

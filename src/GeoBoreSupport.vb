@@ -288,12 +288,13 @@ Public Module GeoBoreSupport
 
   ''' <summary>
   ''' An empty code strata table: Code, Strata, Color, Layer, Fill (hatch pattern), Scale, Angle and
-  ''' Highlight ("R,G,B"); the text columns default to "".
+  ''' Highlight ("R,G,B"); the text columns default to "", but Layer to none (DBNull), which the
+  ''' drawing forms read as "keep the layer of the dialog".
   ''' </summary>
   Public Function StrataTableNew() As DataTable
     Dim RetTbl As New DataTable("Strata")
     For Each ColNam As String In New String() {"Code", "Strata", "Color", "Layer", "Fill"}
-      RetTbl.Columns.Add(ColNam, GetType(String)).DefaultValue = ""
+      RetTbl.Columns.Add(ColNam, GetType(String)).DefaultValue = If(ColNam = "Layer", CObj(DBNull.Value), "")
     Next
     RetTbl.Columns.Add("Scale", GetType(Double))
     RetTbl.Columns.Add("Angle", GetType(Double))
@@ -303,14 +304,15 @@ Public Module GeoBoreSupport
 
   ''' <summary>
   ''' Reads a code strata table written by StrataTablePut into the StrataTableNew columns (a
-  ''' missing file gives the empty table); empty text cells read as "".
+  ''' missing file gives the empty table); empty text cells read as "", but an empty Layer stays none.
   ''' </summary>
   Public Function StrataTableGet(ByVal FilNam As String) As DataTable
     Dim RetTbl As DataTable = StrataTableNew()
     GenDataTable.LoadData(RetTbl, FilNam)
     For Each DatRow As DataRow In RetTbl.Rows
       For Each DatCol As DataColumn In RetTbl.Columns
-        If DatCol.DataType Is GetType(String) AndAlso IsDBNull(DatRow(DatCol)) Then DatRow(DatCol) = ""
+        If DatCol.ColumnName = "Layer" AndAlso Not IsDBNull(DatRow(DatCol)) AndAlso CStr(DatRow(DatCol)).Length = 0 Then DatRow(DatCol) = DBNull.Value
+        If DatCol.DataType Is GetType(String) AndAlso DatCol.ColumnName <> "Layer" AndAlso IsDBNull(DatRow(DatCol)) Then DatRow(DatCol) = ""
       Next
     Next
     RetTbl.AcceptChanges()

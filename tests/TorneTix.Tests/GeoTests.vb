@@ -181,4 +181,34 @@ Public Class GeoTests
         End Using
     End Sub
 
+
+    <Fact>
+    Public Sub CylindersDrawEachStratumAsASolidOnItsStrataLayer()
+        HostTest.NewDrawing()
+        ImportBoreholes()
+        Dim CstFil As String = IO.Path.Combine(TempDir(), "codes.cst")
+        GeoBoreSupport.StrataTablePut(CstFil, StrataTable())
+        MapDefault.GeoCstFil = CstFil
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of GeoBoreCylinders)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GeoBoreCylinders),
+            Sub(Frm)
+                Frm.DrwSol.Checked = True : Frm.DrwRad.Text = "2" : Frm.DrwLay.Text = "Cylinders"
+                Frm.CorLst.SetSelected(Frm.CorLst.Items.IndexOf("BH2"), False)
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Pieces As New List(Of String)
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            For Each Sol As Solid3d In HostTest.ModelSpaceIds().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of Solid3d)()
+                Dim Ext As Extents3d = Sol.GeometricExtents
+                Pieces.Add(Ext.MinPoint.X.ToString("0.#") & " " & Ext.MinPoint.Z.ToString("0.0#") & "-" & Ext.MaxPoint.Z.ToString("0.0#") & " " & Sol.Layer & " " & Sol.ColorIndex)
+            Next
+            Trn.Commit()
+        End Using
+        ' BH1 (x 1000) and BH3 (x 1050), 2 in radius, stratum by stratum from the collar down; topsoil
+        ' green, clay red on CLAY, sand (not in the table) on the current layer.
+        Assert.Equal(New List(Of String) From {"998 94.0-97.0 0 256", "998 97.0-99.5 CLAY 1", "998 99.5-100.0 Cylinders 3",
+                                               "1048 92.0-95.0 0 256", "1048 95.0-98.6 CLAY 1", "1048 98.6-99.0 Cylinders 3"}.OrderBy(Function(S) S).ToList(), Pieces.OrderBy(Function(S) S).ToList())
+    End Sub
+
 End Class

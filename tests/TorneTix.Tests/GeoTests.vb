@@ -211,4 +211,28 @@ Public Class GeoTests
                                                "1048 92.0-95.0 0 256", "1048 95.0-98.6 CLAY 1", "1048 98.6-99.0 Cylinders 3"}.OrderBy(Function(S) S).ToList(), Pieces.OrderBy(Function(S) S).ToList())
     End Sub
 
+
+    <Fact>
+    Public Sub ExportWritesTheHeadersAndStrataOfTheChosenBoreholesAsCsv()
+        HostTest.NewDrawing()
+        ImportBoreholes()
+        Dim Dir As String = TempDir() & IO.Path.DirectorySeparatorChar
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of GeoBoreExport)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GeoBoreExport),
+            Sub(Frm)
+                Frm.OptFil.Checked = True : Frm.FmtLst.SelectedIndex = 0 : Frm.FolVal.Text = Dir
+                Frm.CorLst.SetSelected(Frm.CorLst.Items.IndexOf("BH2"), False)
+                ' Only the driller of the header fields, and the code and depth of the strata.
+                Frm.HdrNon.PerformClick() : Frm.HdrLst.SetSelected(Frm.HdrLst.Items.IndexOf("DRILLER"), True)
+                Frm.HolNon.PerformClick()
+                Frm.HolLst.SetSelected(Frm.HolLst.Items.IndexOf("CODE"), True) : Frm.HolLst.SetSelected(Frm.HolLst.Items.IndexOf("DEPTH"), True)
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"BorNam,BorNor,BorEas,BorElv,DRILLER", "BH1,5000,1000,100,Smith", "BH3,5100,1050,99,Jones"},
+                     IO.File.ReadAllLines(Dir & "header.csv"))
+        Assert.Equal({"BorNam,CODE,DEPTH", "BH1,TS,0.5", "BH1,CL,3", "BH1,SA,6", "BH3,TS,0.4", "BH3,CL,4", "BH3,SA,7"},
+                     IO.File.ReadAllLines(Dir & "borehole.csv"))
+    End Sub
+
 End Class

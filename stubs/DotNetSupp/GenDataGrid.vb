@@ -256,11 +256,16 @@ Public Module GenDataGrid
         WrkGrd.Rows.Clear()
         WrkGrd.Columns.Clear()
         If DatTbl Is Nothing Then Exit Sub
+        ' Columns are added with the grid's column sizing off and it is put back after: Mono's grid,
+        ' sizing columns to all cells, fails to add a column while its row for adding is shown.
+        Dim SizMod As DataGridViewAutoSizeColumnsMode = WrkGrd.AutoSizeColumnsMode
+        WrkGrd.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
         For Each DatCol As DataColumn In DatTbl.Columns
             Dim NewCol As New DataGridViewTextBoxColumn With {.Name = DatCol.ColumnName, .HeaderText = DatCol.Caption, .ValueType = DatCol.DataType}
             If IsNumericType(DatCol.DataType) Then NewCol.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             WrkGrd.Columns.Add(NewCol)
         Next
+        WrkGrd.AutoSizeColumnsMode = SizMod
         For Each DatRow As DataRow In DatTbl.Rows
             If DatRow.RowState = DataRowState.Deleted Then Continue For
             WrkGrd.Rows.Add(DatRow.ItemArray.Select(Function(CelVal) If(TypeOf CelVal Is DBNull, Nothing, CelVal)).ToArray)

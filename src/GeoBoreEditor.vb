@@ -58,6 +58,7 @@ Public Class GeoBoreEditor
     GetOpt.AddAllowedClass(GetType(BlockReference), True)
     Dim GetRes As PromptEntityResult = ActEdt.GetEntity(GetOpt)
     If (GetRes.Status = PromptStatus.OK) Then
+      PrcOid = GetRes.ObjectId
       HdrGrd.Rows.Clear()
       Using ActTrn As Transaction = ActDbs.TransactionManager.StartTransaction
         Dim BorBlk As BlockReference = GetRes.ObjectId.GetObject(OpenMode.ForRead)
@@ -167,7 +168,7 @@ Public Class GeoBoreEditor
           Dim DefNam As String = MapDefault.GeoBorBlk
           Dim DefRec As BlockTableRecord = BlockRecByName(ActDbs, DefNam, OpenMode.ForRead)
           BorBlk = SupExtBlockRec.AddInsert(ModSpc, DefRec, BorPnt, MapDefault.GeoBorScl, 0.0, Nothing)
-          BorBlk.LayerId = LayerAdd(ActDbs, "BorLay", -1)
+          BorBlk.LayerId = LayerAdd(ActDbs, MapDefault.GeoBorLay, -1)
           PrcOid = BorBlk.ObjectId
         End If
         Dim DatCol As New List(Of String)({"NORTH", "EAST"})
@@ -178,14 +179,14 @@ Public Class GeoBoreEditor
         IdxTbl.Add(1000) : DatVal.Add("NAME¦" + BorNam.Text)
         Dim AtrTbl As New Dictionary(Of String, String) From
           {{"NAME", BorNam.Text}, {"COLLAR", ToDouble(BorCol.Text).ToString("0.00")}}
-        ' Stops before the new-row placeholder. North and East stay out of the attributes. A
-        ' header field named NAME or COLLAR, or a repeated field name, is a duplicate attribute
-        ' key.
+        ' Stops before the new-row placeholder. North and East stay out of the attributes, and a
+        ' header field named NAME or COLLAR (an imported borehole has COLLAR) or repeated keeps the
+        ' attribute already set.
         For R As Integer = 0 To HdrGrd.RowCount - 2
           Dim ColNam As String = HdrGrd(0, R).Value
           Dim ColStr As String = HdrGrd(1, R).Value
           IdxTbl.Add(1000) : DatVal.Add(ColNam + "¦" + ColStr)
-          If Not (DatCol.Contains(ColNam.ToUpper)) Then AtrTbl.Add(ColNam.ToUpper, ColStr)
+          If Not (DatCol.Contains(ColNam.ToUpper)) AndAlso Not AtrTbl.ContainsKey(ColNam.ToUpper) Then AtrTbl.Add(ColNam.ToUpper, ColStr)
         Next
         SupExtBlockRef.SetAttributes(BorBlk, AtrTbl)
         SupExtEntity.XdataSet(BorBlk, IdxTbl.ToArray, DatVal.ToArray)

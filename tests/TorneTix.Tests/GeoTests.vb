@@ -235,4 +235,61 @@ Public Class GeoTests
                      IO.File.ReadAllLines(Dir & "borehole.csv"))
     End Sub
 
+
+    <Fact>
+    Public Sub EditorSavesANewBoreholeWithItsHeaderAndStrata()
+        HostTest.NewDrawing()
+        ImportBoreholes()
+        Dim Out As String = HostTest.Echoed(
+            Sub()
+                Dim Msgs As List(Of String) = HostTest.WhenIdle(Of GeoBoreEditor)(
+                    Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GeoBoreEditor),
+                    Sub(Frm)
+                        Frm.BorNam.Text = "BH4" : Frm.BorNor.Text = "5050" : Frm.BorEas.Text = "1200" : Frm.BorCol.Text = "97"
+                        Frm.HdrGrd.Rows.Add("DRILLER", "Brown")
+                        Frm.BorGrd.Rows.Add("TS", "Topsoil", 0.25)
+                        Frm.BorGrd.Rows.Add("CL", "Clay", 2.0)
+                        Frm.BorCal.PerformClick()
+                        Frm.BorSav.PerformClick()
+                    End Sub)
+                Assert.Empty(Msgs)
+            End Sub)
+        Assert.Contains("DS> Borehole BH4 Saved At", Out)
+        Dim Bor As SortedDictionary(Of String, String) = Boreholes()
+        Assert.Equal(New List(Of String) From {"BH1", "BH2", "BH3", "BH4"}, Bor.Keys.ToList())
+        Assert.Equal("(1200,5050,97) TS 0.25 96.75 CL 2.25 94.75", Bor("BH4"))
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            Dim Oid As ObjectId = GeoBoreSupport.CoresInDrawing()("BH4")
+            Assert.Equal("Brown", GeoBoreSupport.GetBoreHead(Oid)("DRILLER"))
+            ' On the borehole layer, as the imported boreholes are.
+            Assert.Equal(MapDefault.GeoBorLay, CType(Trn.GetObject(Oid, OpenMode.ForRead), Entity).Layer)
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditorSavesAnOpenedBoreholeInPlace()
+        HostTest.NewDrawing()
+        ImportBoreholes()
+        Dim Bh1 As ObjectId
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            Bh1 = GeoBoreSupport.CoresInDrawing()("BH1")
+            Trn.Commit()
+        End Using
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of GeoBoreEditor)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GeoBoreEditor),
+            Sub(Frm)
+                HostTest.Answer(Bh1.Handle.ToString())
+                Frm.BorLod.PerformClick()
+                Frm.BorCol.Text = "101"
+                Frm.BorGrd.Item(2, 0).Value = 1.5
+                Frm.BorCal.PerformClick()
+                Frm.BorSav.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Bor As SortedDictionary(Of String, String) = Boreholes()
+        Assert.Equal(3, HostTest.ModelSpaceIds().Count)
+        Assert.Equal("(1000,5000,101) TS 1.5 99.5 CL 4.0 97.0 SA 7.0 94.0", Bor("BH1"))
+    End Sub
+
 End Class

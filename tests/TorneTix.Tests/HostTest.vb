@@ -202,15 +202,19 @@ Public Module HostTest
     ''' and WhileShown would drive it half loaded. Message boxes are answered as WhileShown answers them.
     ''' </summary>
     Public Function WhenIdle(Of T As Form)(act As Action, drive As Action(Of T)) As List(Of String)
+        Dim Before As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
         Dim Driven As Boolean = False
         Dim OnIdle As EventHandler =
             Sub(Snd, Arg)
                 If Driven Then Return
-                Dim Frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(F) F.Visible)
+                Dim Frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(F) F.Visible AndAlso Not Before.Contains(F))
                 If Frm Is Nothing Then Return
                 Driven = True
-                drive(Frm)
-                If Frm.Visible Then Frm.Close()
+                Try
+                    drive(Frm)
+                Finally
+                    If Frm.Visible Then Frm.Close()
+                End Try
             End Sub
         AddHandler Application.Idle, OnIdle
         Try

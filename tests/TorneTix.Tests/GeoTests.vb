@@ -29,7 +29,7 @@ Public Class GeoTests
                                        "BH3,TS,Topsoil,0,0.4,Brown topsoil", "BH3,CL,Clay,0.4,4,Soft clay", "BH3,SA,Sand,4,7,Dense sand"})
     End Sub
 
-    ''' <summary>The three boreholes imported by GeoBorImp from their header and geology files (its ASC page).</summary>
+    ''' <summary>The three boreholes imported by GeoBorImp from their header and geology files (its ASC page), the geology code their strata.</summary>
     Friend Shared Function ImportBoreholes() As String
         Dim HdrFil As String = Nothing, GeoFil As String = Nothing
         BoreholeFiles(TempDir(), HdrFil, GeoFil)
@@ -41,6 +41,7 @@ Public Class GeoTests
                         Frm.TabCon.SelectedTab = Frm.TabCon.TabPages("ImpAsc")
                         HostFileDialog.FileDialogAnswered(Sub() Frm.AscSe1.PerformClick(), HdrFil)
                         HostFileDialog.FileDialogAnswered(Sub() Frm.AscSe2.PerformClick(), GeoFil)
+                        Frm.AscStr.Text = "GEOLOGYCODE"
                         Frm.Accept.PerformClick()
                     End Sub)
                 Assert.Empty(Msgs)
@@ -290,6 +291,41 @@ Public Class GeoTests
         Dim Bor As SortedDictionary(Of String, String) = Boreholes()
         Assert.Equal(3, HostTest.ModelSpaceIds().Count)
         Assert.Equal("(1000,5000,101) TS 1.5 99.5 CL 4.0 97.0 SA 7.0 94.0", Bor("BH1"))
+    End Sub
+
+
+    ''' <summary>The model-space points as "layer x,y,z", sorted.</summary>
+    Friend Shared Function PointsByLayer() As List(Of String)
+        Dim Lst As New List(Of String)
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            For Each Pnt As DBPoint In HostTest.ModelSpaceIds().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of DBPoint)()
+                Lst.Add(Pnt.Layer & " " & Pnt.Position.X & "," & Pnt.Position.Y & "," & Pnt.Position.Z)
+            Next
+            Trn.Commit()
+        End Using
+        Lst.Sort()
+        Return Lst
+    End Function
+
+    <Fact>
+    Public Sub PointsPlaceEachStratumsBaseAndThicknessAtTheBoreholes()
+        HostTest.NewDrawing()
+        ImportBoreholes()
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of GeoBorePoints)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GeoBorePoints),
+            Sub(Frm)
+                Frm.ConStr.Checked = True
+                Frm.CorLst.SetSelected(Frm.CorLst.Items.IndexOf("BH1"), True)
+                Frm.CorLst.SetSelected(Frm.CorLst.Items.IndexOf("BH3"), True)
+                Frm.FldLst.SetSelected(Frm.FldLst.Items.IndexOf("Elevation"), True)
+                Frm.FldLst.SetSelected(Frm.FldLst.Items.IndexOf("Thick"), True)
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(New List(Of String) From {
+            "Clay_Elevation 1000,5000,97", "Clay_Elevation 1050,5100,95", "Clay_Thick 1000,5000,2.5", "Clay_Thick 1050,5100,3.6",
+            "Sand_Elevation 1000,5000,94", "Sand_Elevation 1050,5100,92", "Sand_Thick 1000,5000,3", "Sand_Thick 1050,5100,3",
+            "Topsoil_Elevation 1000,5000,99.5", "Topsoil_Elevation 1050,5100,98.6", "Topsoil_Thick 1000,5000,0.5", "Topsoil_Thick 1050,5100,0.4"}, PointsByLayer())
     End Sub
 
 End Class

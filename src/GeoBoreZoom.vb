@@ -23,7 +23,7 @@ Public Class GeoBoreZoom
                 Dim SelCorBknObj As ObjectId = WrkDic(CorLst.Text)
                 Dim SelCorBkn As BlockReference = SelCorBknObj.GetObject(Mode:=OpenMode.ForRead)
 
-                ZoomCenter(ActEdt, SelCorBkn.Position, 0.05)
+                ZoomCenter(ActEdt, SelCorBkn.Position, DotNetSupp.GenStrings.ToDouble(ZomScl.Text))
 
                 TmpTrn.Commit()
 

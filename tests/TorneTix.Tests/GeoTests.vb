@@ -328,4 +328,28 @@ Public Class GeoTests
             "Topsoil_Elevation 1000,5000,99.5", "Topsoil_Elevation 1050,5100,98.6", "Topsoil_Thick 1000,5000,0.5", "Topsoil_Thick 1050,5100,0.4"}, PointsByLayer())
     End Sub
 
+
+    <Fact>
+    Public Sub ZoomCentresTheViewOnTheChosenBoreholeAtTheGivenScale()
+        HostTest.NewDrawing()
+        ImportBoreholes()
+        ' Modeless: the command returns with the window open.
+        Dim Frm As New GeoBoreZoom
+        IntelliCAD.ApplicationServices.Application.ShowModelessDialog(Frm)
+        Try
+            Assert.True(Frm.Visible)
+            Assert.Equal(New List(Of String) From {"BH1", "BH2", "BH3"}, Frm.CorLst.Items.Cast(Of String).ToList())
+            Frm.ZomScl.Text = "40"
+            Frm.CorLst.SelectedItem = "BH3"
+            Assert.Equal(New Point3d(1050, 5100, 0), CType(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("VIEWCTR"), Point3d))
+            Assert.Equal(40.0, CDbl(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("VIEWSIZE")), 6)
+            ' C takes the current view's size back into the box.
+            Frm.ZomScl.Text = ""
+            Frm.SclCur.PerformClick()
+            Assert.Equal("40.00", Frm.ZomScl.Text)
+        Finally
+            Frm.Close()
+        End Try
+    End Sub
+
 End Class

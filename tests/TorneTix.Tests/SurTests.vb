@@ -533,4 +533,232 @@ Public Class SurTests
         Assert.Equal(15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
     End Sub
 
+    <Fact>
+    Public Sub SurDatRepReportsTheFacesAreasBySlopeRange()
+        HostTest.NewDrawing()
+        ' A flat triangle and one sloping 50 %, each 50 in plan.
+        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 0), New Point3d(10, 0, 0), New Point3d(0, 10, 0), New Point3d(0, 0, 0), True, True, True, True))
+        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(20, 0, 0), New Point3d(30, 0, 0), New Point3d(20, 10, 5), New Point3d(20, 0, 0), True, True, True, True))
+        Dim Html As String = Nothing, MinMax As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurDataReport)(
+            Sub() HostTest.WithPagesLoaded(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDataReport())),
+            Sub(Frm)
+                Frm.MinVal.Text = "0" : Frm.MaxVal.Text = "100" : Frm.IntVal.Text = "25"
+                Frm.RngBld.PerformClick()
+                HostTest.Answer("ALL")
+                Frm.ObjSel.PerformClick()
+                MinMax = Frm.MinFnd.Text & "-" & Frm.MaxFnd.Text
+                ' The page the report shows.
+                Html = IO.File.ReadAllText(IO.Path.GetTempPath() & "tempfile.htm")
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("0.0-50.0", MinMax)
+        Assert.Matches("Average Slope:.*?25\.00", Html)
+        Assert.Matches("Total Area 2D:.*?100\.00", Html)
+    End Sub
+
+    <Fact>
+    Public Sub SurColRngColoursFacesByTheirSlopeRange()
+        HostTest.NewDrawing()
+        Dim Flat As ObjectId = CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 0), New Point3d(10, 0, 0), New Point3d(0, 10, 0), New Point3d(0, 0, 0), True, True, True, True))
+        Dim Steep As ObjectId = CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(20, 0, 0), New Point3d(30, 0, 0), New Point3d(20, 10, 5), New Point3d(20, 0, 0), True, True, True, True))
+        Dim Msgs = HostTest.WhileShown(Of SurColorRange)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurColorRange()),
+            Sub(Frm)
+                Frm.PerSlp.Checked = True
+                Frm.RngMin.BackColor = System.Drawing.Color.FromArgb(255, 0, 0)
+                Frm.RngMax.BackColor = System.Drawing.Color.FromArgb(0, 0, 255)
+                Frm.MinVal.Text = "0" : Frm.MaxVal.Text = "100" : Frm.IntVal.Text = "50"
+                Frm.RngBld.PerformClick()
+                HostTest.Answer("ALL")
+                Frm.SelObj.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Using Trn = Flat.Database.TransactionManager.StartTransaction()
+            Dim FlatCol = DirectCast(Trn.GetObject(Flat, OpenMode.ForRead), Entity).Color
+            Dim SteepCol = DirectCast(Trn.GetObject(Steep, OpenMode.ForRead), Entity).Color
+            Assert.Equal("255,0,0", FlatCol.Red & "," & FlatCol.Green & "," & FlatCol.Blue)
+            ' Slope 50 takes the middle range's colour, half way from red to blue.
+            Assert.Equal("128,0,128", SteepCol.Red & "," & SteepCol.Green & "," & SteepCol.Blue)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SurDisBlkRefusesToDrawWithNoSurfaceChosen()
+        HostTest.NewDrawing()
+        Dim Open As Boolean
+        Dim Msgs = HostTest.WhileShown(Of SurDisplayBlock)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDisplayBlock()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+                Open = Frm.Visible
+            End Sub)
+        Assert.True(Open)
+        Assert.Empty(Ents(Of Entity)())
+    End Sub
+
+    <Fact>
+    Public Sub SurDrpObjSetsTheObjectsVerticesOnTheSurfacePlusTheOffset()
+        HostTest.NewDrawing()
+        MakeTin("Drape", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        Dim PlnId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(2, 2, 0), New Point3d(8, 8, 0), New Point3d(50, 50, 7)}), False))
+        Dim PntId As ObjectId = CadHost.HostCommands.AddToModelSpace(New DBPoint(New Point3d(5, 5, 0)))
+        Dim Msgs = HostTest.WhileShown(Of SurDrape)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDrape()),
+            Sub(Frm)
+                HostTest.Answer("ALL")
+                Frm.SelObj.PerformClick()
+                Frm.VerOfs.Text = "0.5"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Using Trn = PlnId.Database.TransactionManager.StartTransaction()
+            Dim Pln = DirectCast(Trn.GetObject(PlnId, OpenMode.ForRead), Polyline3d)
+            Dim Zs = Pln.Cast(Of ObjectId)().Select(Function(V) DirectCast(Trn.GetObject(V, OpenMode.ForRead), PolylineVertex3d).Position.Z).ToArray()
+            ' A vertex off the surface keeps its elevation.
+            Assert.Equal({12.5, 18.5, 7.0}, Zs)
+            Assert.Equal(15.5, DirectCast(Trn.GetObject(PntId, OpenMode.ForRead), DBPoint).Position.Z, 6)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SurFilCvtConvertsATinFileToAGridFile()
+        HostTest.NewDrawing()
+        Dim TinNam As String = TempFile("CvtTin.ts")
+        IO.File.WriteAllLines(TinNam, {"GOCAD TSurf 1", "VRTX 1 0 0 10", "VRTX 2 10 0 10", "VRTX 3 10 10 20", "VRTX 4 0 10 20", "TRGL 1 2 3", "TRGL 1 3 4", "END"})
+        Dim GrdNam As String = TempFile("CvtGrd.asc")
+        Dim Msgs = HostTest.WhileShown(Of SurConvert)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurConvert()),
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.CnvSng
+                Frm.SrcTin.PerformClick()
+                Frm.SrcFil.Text = TinNam
+                Frm.TarGrd.PerformClick()
+                Frm.TarFil.Text = GrdNam
+                Frm.TarSiz.Text = "5"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadFile(GrdNam))
+        Assert.Equal(15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurFilRevPreviewsASurfaceFileAndDrawsItsExtents()
+        HostTest.NewDrawing()
+        ' A folder beside the tests (the temp folder holds too many others to list in the tree quickly).
+        Dim Fol As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SurRev")
+        If IO.Directory.Exists(Fol) Then IO.Directory.Delete(Fol, True)
+        IO.Directory.CreateDirectory(Fol)
+        IO.File.WriteAllLines(IO.Path.Combine(Fol, "RevTin.ts"), {"GOCAD TSurf 1", "VRTX 1 0 0 10", "VRTX 2 30 0 10", "VRTX 3 30 20 20", "VRTX 4 0 20 20", "TRGL 1 2 3", "TRGL 1 3 4", "END"})
+        IO.File.WriteAllText(IO.Path.Combine(Fol, "Notes.txt"), "not a surface")
+        DotNetSupp.GenRegistry.RegPutValue("TaltaZa", "SurFilRev", "WrkPth", Fol)
+        Dim Files As Integer, Rows As New Dictionary(Of String, String)
+        Dim Msgs = HostTest.WhileShown(Of SurReview)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurReview()),
+            Sub(Frm)
+                ' The folder tree is keyed by Windows paths; here the user opens the folder from the root.
+                Dim Nod As System.Windows.Forms.TreeNode = Frm.DirTre.Nodes(0).Nodes("/")
+                Dim Pth As String = ""
+                For Each Prt In Fol.Trim("/"c).Split("/"c)
+                    Nod.Expand()
+                    Pth &= "/" & Prt
+                    Nod = Nod.Nodes(Pth)
+                Next
+                Frm.DirTre.SelectedNode = Nod
+                Files = Frm.FilLst.Rows.Count
+                Frm.FilLst.CurrentCell = Frm.FilLst.Item(0, 0)
+                GetType(System.Windows.Forms.Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Frm.FilLst, {EventArgs.Empty})
+                For Each Row As System.Windows.Forms.DataGridViewRow In Frm.ResGrd.Rows
+                    Rows(CStr(Row.Cells(0).Value)) = CStr(Row.Cells(1).Value)
+                Next
+                Frm.ExtDrw.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(1, Files)
+        Assert.Equal("4", Rows("Points:"))
+        Assert.Equal("2", Rows("Triangles:"))
+        Assert.Equal("20.0000", Rows("MaxElv:"))
+        Dim Ext As Polyline = Assert.Single(Ents(Of Polyline)())
+        Assert.Equal(600.0, Ext.Area, 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurGrdEdtChangesTheSelectedCellsAndSavesTheGrid()
+        HostTest.NewDrawing()
+        Dim SrcNam As String = TempFile("EdtSrc.asc"), OutNam As String = TempFile("EdtOut.asc")
+        IO.File.WriteAllLines(SrcNam, {"ncols 3", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "4 5 6", "1 2 3"})
+        Dim Shown As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurGridEdit)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridEdit()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilLod.PerformClick(), SrcNam)
+                ' The grid shows the north row on top.
+                Shown = String.Join(" ", Frm.WrkGrd.Rows.Cast(Of System.Windows.Forms.DataGridViewRow)().SelectMany(Function(R) R.Cells.Cast(Of System.Windows.Forms.DataGridViewCell)().Select(Function(C) CStr(C.Value))))
+                Frm.WrkGrd.ClearSelection()
+                Frm.WrkGrd.Item(0, 1).Selected = True
+                Frm.FacOpt.Text = "Add"
+                Frm.FacVal.Text = "10"
+                Frm.FacPrc.PerformClick()
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilSav.PerformClick(), OutNam)
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("4 5 6 1 2 3", Shown)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadFile(OutNam))
+        Assert.Equal(2, Grd.NumRow)
+        Assert.Equal(3, Grd.NumCol)
+        ' Row 0 is the south row: its first cell took the 10 added.
+        Assert.Equal({11.0, 2.0, 3.0, 4.0, 5.0, 6.0}, {Grd.ElevationAt(0, 0), Grd.ElevationAt(0, 1), Grd.ElevationAt(0, 2), Grd.ElevationAt(1, 0), Grd.ElevationAt(1, 1), Grd.ElevationAt(1, 2)})
+    End Sub
+
+    <Fact>
+    Public Sub SurTinRecRebuildsASurfaceFromFaces()
+        HostTest.NewDrawing()
+        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 10), New Point3d(10, 0, 10), New Point3d(10, 10, 20), New Point3d(0, 0, 10), True, True, True, True))
+        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 10), New Point3d(10, 10, 20), New Point3d(0, 10, 20), New Point3d(0, 0, 10), True, True, True, True))
+        Dim Msgs = HostTest.WhileShown(Of SurTinRecon)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTinRecon()),
+            Sub(Frm)
+                HostTest.Answer("ALL")
+                Frm.ObjSel.PerformClick()
+                Frm.OutSur.Checked = True
+                Frm.SurNam.Text = "Recon"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Tin As New TinSurface("TIN[Recon]EMB")
+        Assert.Equal(4, Tin.Points.Count)
+        Assert.Equal(2, Tin.GetTriangleIds().Count)
+        Assert.Equal(15.0, Tin.ElevationAt(New Point3d(5, 5, 0)), 6)
+        Assert.Equal(12.0, Tin.ElevationAt(New Point3d(8, 2, 0)), 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurGrdRecWritesTheLatticePointsAsAGridFile()
+        HostTest.NewDrawing()
+        AddPoints("0,0,1", "10,0,2", "20,0,3", "0,10,4", "10,10,5", "20,10,6", "5,5,99")
+        Dim OutNam As String = TempFile("Recon.asc")
+        Dim Counts As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurGridRecon)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridRecon()),
+            Sub(Frm)
+                HostTest.Answer("ALL")
+                Frm.ObjSel.PerformClick()
+                Frm.CelWid.Text = "10" : Frm.CelHgt.Text = "10"
+                Frm.ValidateChildren()
+                Counts = Frm.NumRow.Text & "x" & Frm.NumCol.Text
+                Frm.TarFil.Text = OutNam
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("2x3", Counts)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadFile(OutNam))
+        ' A point off the lattice (5,5) is left out.
+        Assert.Equal({1.0, 2.0, 3.0, 4.0, 5.0, 6.0}, {Grd.ElevationAt(0, 0), Grd.ElevationAt(0, 1), Grd.ElevationAt(0, 2), Grd.ElevationAt(1, 0), Grd.ElevationAt(1, 1), Grd.ElevationAt(1, 2)})
+    End Sub
+
 End Class

@@ -1,0 +1,146 @@
+Imports Xunit
+Imports IcApp = IntelliCAD.ApplicationServices.Application
+
+''' <summary>Point file jobs: convert, combine, compare files, driven through their dialogs.</summary>
+Public Class PntFileTests
+
+    <Fact>
+    Public Sub PntFilCnvWritesEachFileInTheChosenFormatBesideIt()
+        HostTest.NewDrawing()
+        Dim SrcNam As String = PntTest.TempFile("field.txt", "1 5000 3000 101.5 CURB", "2 5010 3010 102 IP")
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileConvert)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileConvert),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.PrcAdd.PerformClick(), SrcNam)
+                Frm.ExpFmt.SelectedItem = "Microsoft Excel OpenXML Spreadsheet (*.xlsx)"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Pts As List(Of TorneTix.SurveyPoint) = TorneTix.PointSupport.PntFileRead(IO.Path.ChangeExtension(SrcNam, ".xlsx"))
+        Assert.Equal({"1|5000|3000|101.5|CURB", "2|5010|3010|102|IP"},
+                     Pts.Select(Function(P) String.Join("|", P.Point, P.Northing, P.Easting, P.Elevation, P.RawDescription)))
+    End Sub
+
+    <Fact>
+    Public Sub PntFilCmbMergesFilesByPointNumberTheLaterFileWinning()
+        HostTest.NewDrawing()
+        Dim OneNam As String = PntTest.TempFile("one.txt", "1,100,200,10,A", "2,110,210,11,B")
+        Dim TwoNam As String = PntTest.TempFile("two.txt", "2,111,211,12,B2", "3,120,220,13,C")
+        Dim OutNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(OneNam), "all.txt")
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileCombine)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileCombine),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.PrcAdd.PerformClick(), OneNam)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.PrcAdd.PerformClick(), TwoNam)
+                Frm.OutFil.Text = OutNam
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1,100,200,10,A", "2,111,211,12,B2", "3,120,220,13,C"}, IO.File.ReadAllLines(OutNam))
+    End Sub
+
+    <Fact>
+    Public Sub PntFilCmpListsTheDifferencesBetweenTwoFiles()
+        HostTest.NewDrawing()
+        Dim PriNam As String = PntTest.TempFile("pri.txt", "1,100,200,10,A", "2,110,210,11,B")
+        Dim SecNam As String = PntTest.TempFile("sec.txt", "1,100,200,10,A", "2,113,214,11.5,B", "9,1,2,3,X")
+        Dim Rows As New List(Of String)
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileCompare)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileCompare),
+            Sub(Frm)
+                Frm.PriFil.Text = PriNam : Frm.SecFil.Text = SecNam
+                Frm.CmpDec.Text = "2" : Frm.RepDec.Text = "3"
+                Frm.Process.PerformClick()
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.ResGrd.Rows
+                    Rows.Add(String.Join("|", Row.Cells.Cast(Of Windows.Forms.DataGridViewCell).Select(Function(C) CStr(C.Value))))
+                Next
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1|100.000|200.000|10.000|100.000|200.000|10.000|||||",
+                      "2|110.000|210.000|11.000|113.000|214.000|11.500|4.000|3.000|0.500|53" & ChrW(176) & "07'48""|5.025",
+                      "9||||1.000|2.000|3.000|||||"}, Rows)
+    End Sub
+
+    <Fact>
+    Public Sub PntFilCmpReportsAnUnreadablePrimaryFile()
+        HostTest.NewDrawing()
+        Dim Msgs As New List(Of String)
+        HostTest.WhileShown(Of TorneTix.PntFileCompare)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileCompare),
+            Sub(Frm)
+                Frm.PriFil.Text = IO.Path.Combine(IO.Path.GetTempPath(), "no-such-file.txt")
+                Msgs = HostTest.Answered(Sub() Frm.Process.PerformClick())
+            End Sub)
+        Assert.Equal({"MapWorks: Error Reading Primary File"}, Msgs)
+    End Sub
+
+
+    <Fact>
+    Public Sub PntFilTxtReadsChosenFieldsOfADelimitedFileAndSavesAPointFile()
+        HostTest.NewDrawing()
+        Dim SrcNam As String = PntTest.TempFile("shots.csv", "East,North,Elev,Id,Code", "3000.5,5000.25,101.5,7,CURB", "3010,5010,102,8,IP")
+        Dim OutNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(SrcNam), "shots.txt")
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileText)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileText),
+            Sub(Frm)
+                Frm.PriFil.Text = SrcNam
+                Frm.Open.PerformClick()
+                Assert.True(Frm.TypCom.Checked)
+                Frm.HdrIgn.Text = "1"
+                Frm.PntFld.Text = "4" : Frm.NorFld.Text = "2" : Frm.EasFld.Text = "1" : Frm.ElvFld.Text = "3" : Frm.DesFld.Text = "5"
+                Frm.Process.PerformClick()
+                HostFileDialog.FileDialogAnswered(Sub() Frm.Save.PerformClick(), OutNam)
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"7,5000.25,3000.5,101.5,CURB", "8,5010,3010,102,IP"}, IO.File.ReadAllLines(OutNam))
+    End Sub
+
+    <Fact>
+    Public Sub PntFilTxtCutsFixedWidthColumnsAndNumbersRowsWithoutAPointColumn()
+        HostTest.NewDrawing()
+        Dim SrcNam As String = PntTest.TempFile("fixed.prn", "  5000.25   3000.50  101.50", "  5010.00   3010.00  102.00")
+        Dim Rows As New List(Of String)
+        HostTest.WhileShown(Of TorneTix.PntFileText)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileText),
+            Sub(Frm)
+                Frm.PriFil.Text = SrcNam
+                Frm.Open.PerformClick()
+                Assert.True(Frm.TypSpc.Checked)
+                Frm.HdrIgn.Text = "0"
+                Frm.PntBeg.Text = "" : Frm.NorBeg.Text = "1" : Frm.NorWid.Text = "9"
+                Frm.EasBeg.Text = "10" : Frm.EasWid.Text = "10" : Frm.ElvBeg.Text = "20" : Frm.ElvWid.Text = "8" : Frm.DesBeg.Text = ""
+                Frm.Process.PerformClick()
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.ResGrd.Rows
+                    Rows.Add(String.Join("|", Row.Cells.Cast(Of Windows.Forms.DataGridViewCell).Select(Function(C) CStr(C.Value))))
+                Next
+            End Sub)
+        Assert.Equal({"1|5000.25|3000.50|101.50|", "2|5010.00|3010.00|102.00|"}, Rows)
+    End Sub
+
+    <Fact>
+    Public Sub PntFilHarCollectsThePointsOfTheDrawingsAndPointFilesOfAFolderIntoACsv()
+        PntTest.DrawingWith("1,100,200,10,IP", "2,110,210,11,TREE")
+        Dim TxtNam As String = PntTest.TempFile("more.txt", "5,500,600,50,MH")
+        Dim Fol As String = IO.Path.GetDirectoryName(TxtNam)
+        IntelliCAD.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Database.SaveAs(IO.Path.Combine(Fol, "site.dwg"), Teigha.DatabaseServices.DwgVersion.Current)
+        HostTest.NewDrawing()
+        Dim OutNam As String = IO.Path.Combine(Fol, "harvest.csv")
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileHarvest)(
+            Sub() IcApp.ShowModalDialog(New TorneTix.PntFileHarvest),
+            Sub(Frm)
+                Frm.SrcTab.SelectedIndex = 0
+                Frm.TopFol.Text = Fol
+                Frm.ExtLst.SetItemChecked(Frm.ExtLst.Items.IndexOf("CAD Drawings (*.dwg)"), True)
+                Frm.ExtLst.SetItemChecked(Frm.ExtLst.Items.IndexOf("ASCII Text File (*.txt)"), True)
+                Frm.TarCsv.Checked = True : Frm.TarRun.Checked = False
+                Frm.TarFil.Text = OutNam
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Lins As String() = IO.File.ReadAllLines(OutNam)
+        Assert.Equal("Point,Northing,Easting,Elevation,RawDescription,FullDescription,FILEPATH,FILENAME,FILECODE", Lins(0))
+        Assert.Equal({"1,100,200,10,IP,IP,'" & Fol & "','site.dwg',''", "2,110,210,11,TREE,TREE,'" & Fol & "','site.dwg',''",
+                      "5,500,600,50,MH,MH,'" & Fol & "','more.txt',''"}, Lins.Skip(1).OrderBy(Function(L) L))
+    End Sub
+
+End Class

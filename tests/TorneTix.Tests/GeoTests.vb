@@ -352,4 +352,50 @@ Public Class GeoTests
         End Try
     End Sub
 
+
+    <Fact>
+    Public Sub ImportReadsCoreProHoleFiles()
+        HostTest.NewDrawing()
+        Dim Dir As String = TempDir()
+        Dim HolFil As String = IO.Path.Combine(Dir, "BH7.hol")
+        IO.File.WriteAllLines(HolFil, {"; CorePro drillhole", "NORTH=5200", "EAST=1100", "COLLAR=102.5", "DRILLER=Jones", "",
+                                       "Code,Description,Thick,Moist", "TS,Topsoil,0.5,12", "CL,Clay,2.25,20"})
+        Dim Res As New List(Of String)
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of GeoBoreImport)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GeoBoreImport),
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.TabCon.TabPages("ImpHol")
+                HostFileDialog.FileDialogAnswered(Sub() Frm.HolAdd.PerformClick(), HolFil)
+                Frm.Accept.PerformClick()
+                Res.Add(CStr(Frm.HolGrd(2, 0).Value))
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"Borehole Imported Successfully"}, Res)
+        ' Named after the file; depth and elevation run down from the collar; the file's other column kept.
+        Assert.Equal("(1100,5200,102.5) TS 0.5 102.0 CL 2.75 99.75", Boreholes()("BH7"))
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            Dim Oid As ObjectId = GeoBoreSupport.CoresInDrawing()("BH7")
+            Assert.Equal("20", CStr(GeoBoreSupport.GetBoreData(Oid).Rows(1)("Moist")))
+            Assert.Equal("Jones", GeoBoreSupport.GetBoreHead(Oid)("DRILLER"))
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExportToExcelFindsNoRunningExcel()
+        HostTest.NewDrawing()
+        ImportBoreholes()
+        Dim Out As String = HostTest.Echoed(
+            Sub()
+                HostTest.WhenIdle(Of GeoBoreExport)(
+                    Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GeoBoreExport),
+                    Sub(Frm)
+                        Frm.OptExl.Checked = True
+                        Frm.Accept.PerformClick()
+                    End Sub)
+            End Sub)
+        ' The export attaches to a running Excel only (GetObject), which Mono never finds.
+        Assert.Contains("DS> Error Creating or Populating Sheets", Out)
+    End Sub
+
 End Class

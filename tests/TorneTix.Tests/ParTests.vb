@@ -296,4 +296,85 @@ Public Class ParTests
         End Using
     End Sub
 
+
+    <Fact>
+    Public Sub ConvertNumbersFromTheStartGivenSkippingOpenPolylinesAndTakenNames()
+        HostTest.NewDrawing()
+        Square(0, 0, 100)
+        Dim Opn As New Polyline()
+        Opn.AddVertexAt(0, New Point2d(200, 0), 0, 0, 0) : Opn.AddVertexAt(1, New Point2d(300, 0), 0, 0, 0) : Opn.AddVertexAt(2, New Point2d(300, 100), 0, 0, 0)
+        Dim OpnOid As ObjectId = CadHost.HostCommands.AddToModelSpace(Opn)
+        Square(400, 0, 100)
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            Parcels.AddByName("6")
+            Trn.Commit()
+        End Using
+        HostTest.Answer("ALL", "Number", "5")
+        Dim Out As String = HostTest.Echoed(Sub() ParCmdUtils.Convert())
+        Assert.Contains("DS> Polyline [" & OpnOid.Handle.ToString() & "] Is Not Closed, Skipped.", Out)
+        Assert.Contains("DS> Parcel [6] Already Exists, Skipped.", Out)
+        Assert.Contains("DS> Total of (1) Parcels Created.", Out)
+        Assert.Equal(New List(Of String) From {"5", "6"}, ParcelNames())
+        ' The next run offers the number after the last one used.
+        HostTest.Answer("ALL", "", "")
+        Out = HostTest.Echoed(Sub() ParCmdUtils.Convert())
+        Assert.Equal(New List(Of String) From {"5", "6", "7", "8"}, ParcelNames())
+    End Sub
+
+    <Fact>
+    Public Sub DeedEntryTakesBackACourseAndClosesOnTheBeginning()
+        HostTest.NewDrawing()
+        HostTest.Answer("1000,2000", "N 00-00-00 E", "100", "NORTH", "N 90-00-00 E", "999", "U",
+                        "N 90-00-00 E", "50", "S 00-00-00 E", "100", "N 90-00-00 W", "50", "", "")
+        Dim Out As String = HostTest.Echoed(Sub() ParCmdUtils.DeedEntry())
+        Assert.Contains("DS> Bearing Not Understood !!!", Out)
+        Assert.Contains("DS> Length: 300.000  Misclosure: 0.0000  Precision: 1/Infinity", Out)
+        Assert.Empty(ParcelNames())
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            ' The last course ends on the beginning, so the boundary closes there with four vertices.
+            Dim Pln As Polyline = Trn.GetObject(HostTest.ModelSpaceIds().Single(), OpenMode.ForRead)
+            Assert.True(Pln.Closed)
+            Assert.Equal(4, Pln.NumberOfVertices)
+            Assert.Equal(5000.0, Pln.Area, 6)
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ShapeReadKeepsParcelsThatExistAndSkipsTheirPolygons()
+        HostTest.NewDrawing()
+        Dim ShpFil As String = IO.Path.Combine(TempDir(), "parcels.shp")
+        WriteParcelShapes(ShpFil)
+        Dim Count As Integer = HostTest.ModelSpaceIds().Count
+        Dim Out As String = HostTest.Echoed(
+            Sub()
+                HostTest.WhileShown(Of ParShapeRead)(
+                    Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ParShapeRead),
+                    Sub(Frm)
+                        Frm.ShpFil.Text = ShpFil
+                        Frm.Accept.PerformClick()
+                    End Sub)
+            End Sub)
+        Assert.Contains("DS> Parcels Read: 0, Existing Names Skipped: 2", Out)
+        Assert.Equal(Count, HostTest.ModelSpaceIds().Count)
+    End Sub
+
+    <Fact>
+    Public Sub SummaryReportGoesToExcel()
+        HostTest.NewDrawing()
+        TwoParcels()
+        HostTest.WhileShown(Of ParSumReport)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ParSumReport),
+            Sub(Frm) Frm.TbrExl.PerformClick())
+        Dim ExlApp As OfficeStandIn.Excel.Application = OfficeStandIn.Excel.Application.Running.Last()
+        Dim CsvFil As String = IO.Path.Combine(TempDir(), "summary.csv")
+        Try
+            ExlApp.ActiveWorkbook.SaveAs(CsvFil, 6)
+        Finally
+            ExlApp.Quit()
+        End Try
+        Assert.Equal({"Parcel,Description,Area,Perimeter,Direction,Objects", "7,,10000,400,CounterClockwise,2",
+                      "12,,10000,400,CounterClockwise,2", "{SUM},,20000,800,,"}, IO.File.ReadAllLines(CsvFil))
+    End Sub
+
 End Class

@@ -142,4 +142,55 @@ Public Class PipTests
         Assert.Equal(5, HostTest.ModelSpaceIds().Count)
     End Sub
 
+
+    ' PipConFea, PipSegPrp and PipStrRen are unfinished in the first commit: their selections
+    ' (ComPipes.PipesSelect, ComPipes.StructuresSelect) hand back no objects, and the bodies that
+    ' would chain, resize or rename the parts are empty. These tests hold what they do answer.
+
+    <Fact>
+    Public Sub ConnectFindsNoPipesToChain()
+        HostTest.NewDrawing()
+        ImportNetwork()
+        HostTest.Answer("ALL")
+        Dim Out As String = HostTest.Echoed(Sub() PipCmdUtils.Connect())
+        Assert.Contains("DS> Insufficient number of pipes selected !!!", Out)
+    End Sub
+
+    <Fact>
+    Public Sub SegmentPropertiesFindNoPipesToChange()
+        HostTest.NewDrawing()
+        ImportNetwork()
+        Dim Before As List(Of NetPipe) = Nothing, Strs As List(Of NetStructure) = Nothing
+        NetworkParts(Before, Strs)
+        HostTest.Answer("ALL", "Diameter", "3")
+        Dim Out As String = HostTest.Echoed(Sub() PipCmdUtils.SegmentProps())
+        Assert.DoesNotContain("pipes found", Out)
+        Dim After As List(Of NetPipe) = Nothing
+        NetworkParts(After, Strs)
+        Assert.Equal(Before.Select(Function(P) P.PipSiz), After.Select(Function(P) P.PipSiz))
+    End Sub
+
+    <Fact>
+    Public Sub RenameFindsNoStructuresToRename()
+        HostTest.NewDrawing()
+        ImportNetwork()
+        Dim Out As String = HostTest.Echoed(Sub() StrCmdUtils.Rename())
+        Assert.Contains("DS> Insufficient number of structures selected !!!", Out)
+    End Sub
+
+
+    <Fact>
+    Public Sub NetworkImportTakesOffsetsAsElevationsWhenTheFileSaysSo()
+        HostTest.NewDrawing()
+        Dim InpFil As String = SwmmFile()
+        IO.File.WriteAllText(InpFil, SwmmInp.Replace("LINK_OFFSETS DEPTH", "LINK_OFFSETS ELEVATION").Replace("C1 J1 J2 400 0.013 0.5 0", "C1 J1 J2 400 0.013 100.5 98.25"))
+        HostTest.Answer("4")
+        HostTest.Echoed(Sub() HostFileDialog.FileDialogAnswered(Sub() NetCmdUtils.Import(), InpFil))
+        Dim Pips As List(Of NetPipe) = Nothing, Strs As List(Of NetStructure) = Nothing
+        NetworkParts(Pips, Strs)
+        ' C1's ends at the elevations given; C2's "0" offsets are elevations too.
+        Assert.Equal(New List(Of String) From {"C1 100.5 98.25", "C2 0 0"},
+                     Pips.Select(Function(P) P.PipNam & " " & P.BegElv & " " & P.EndElv).OrderBy(Function(S) S).ToList())
+    End Sub
+
 End Class

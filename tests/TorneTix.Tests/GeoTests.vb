@@ -398,4 +398,26 @@ Public Class GeoTests
         Assert.Contains("DS> Error Creating or Populating Sheets", Out)
     End Sub
 
+
+    <Fact>
+    Public Sub EditorKeepsTheDefaultLayoutForNewBoreholes()
+        HostTest.NewDrawing()
+        Dim Hdr As New List(Of String), Cols As New List(Of String)
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of GeoBoreEditor)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GeoBoreEditor),
+            Sub(Frm)
+                Frm.HdrGrd.Rows.Add("DRILLER", "Brown")
+                Frm.HdrGrd.Rows.Add("METHOD", "Auger")
+                Frm.DefSet.PerformClick()
+                Frm.BorNew.PerformClick()
+                For R As Integer = 0 To Frm.HdrGrd.RowCount - 2 : Hdr.Add(Frm.HdrGrd(0, R).Value & "=" & Frm.HdrGrd(1, R).Value) : Next
+                For Each Col As DataGridViewColumn In Frm.BorGrd.Columns : Cols.Add(Col.Name & " " & Col.ValueType.Name) : Next
+            End Sub)
+        Assert.Equal({"Borehole Editor Defaults: Set Current Layout As Default"}, Msgs)
+        ' A new borehole starts with the saved header fields, empty, and the saved columns with their types.
+        Assert.Equal({"DRILLER=", "METHOD="}, Hdr)
+        Assert.Equal({"Code String", "Description String", "Thick Double", "Depth Double", "Elevation Double", "Strata String",
+                      "Split String", "Comment String"}, Cols)
+    End Sub
+
 End Class

@@ -377,4 +377,24 @@ Public Class ParTests
                       "12,,10000,400,CounterClockwise,2", "{SUM},,20000,800,,"}, IO.File.ReadAllLines(CsvFil))
     End Sub
 
+
+    <Fact>
+    Public Sub LegalWriterSendsTheDescriptionToWord()
+        HostTest.NewDrawing()
+        TwoParcels()
+        HostTest.WhenIdle(Of ParLegWriter)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ParLegWriter),
+            Sub(Frm)
+                Frm.ParLst.SelectedItem = "12"
+                Frm.TbrWrd.PerformClick()
+            End Sub)
+        Dim WrdApp As OfficeStandIn.Word.Application = OfficeStandIn.Word.Application.Running.Last()
+        Try
+            Assert.True(WrdApp.Visible)
+            Assert.Contains(Parcel12Legal, WrdApp.ActiveDocument.Content.Text)
+        Finally
+            WrdApp.Quit()
+        End Try
+    End Sub
+
 End Class

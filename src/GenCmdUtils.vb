@@ -542,54 +542,6 @@ Public Module GenCmdUtils
 #Region "Support"
 
   ''' <summary>
-  ''' The file names for the pipe network import (NetCmdUtils.Import): the file dialog, or, with
-  ''' the host's FILEDIA at 0 (its convention for scripts), one name typed at the command line,
-  ''' which must exist when opening. An empty list means cancelled.
-  ''' </summary>
-  Friend Function FileSelect(ByVal TitStr As String, ByVal FltStr As String, ByVal ForSav As Boolean,
-                             Optional ByVal DefFil As String = "", Optional ByVal MulSel As Boolean = False) As List(Of String)
-    Dim RetLst As New List(Of String)
-    ' A host without FILEDIA shows the dialog.
-    Dim FilDia As Integer = 1
-    Try
-      FilDia = CInt(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("FILEDIA"))
-    Catch ex As System.Exception
-    End Try
-    If FilDia = 0 Then
-      Dim StrOpt As New PromptStringOptions(vbLf & "DS> " & TitStr & ":")
-      StrOpt.AllowSpaces = True
-      If DefFil.Length > 0 Then StrOpt.DefaultValue = DefFil
-      Dim StrRes As PromptResult = SupExtEditor.ActEdt.GetString(StrOpt)
-      If StrRes.Status = PromptStatus.OK Then
-        Dim FilNam As String = StrRes.StringResult.Trim.Trim(""""c)
-        If FilNam.Length > 0 Then
-          If ForSav OrElse IO.File.Exists(FilNam) Then
-            RetLst.Add(FilNam)
-          Else
-            SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> File [" & FilNam & "] Not Found !!!", True)
-          End If
-        End If
-      End If
-    ElseIf ForSav Then
-      Using SavDlg As New SaveFileDialog
-        SavDlg.Title = TitStr
-        SavDlg.Filter = FltStr
-        SavDlg.FileName = DefFil
-        If SavDlg.ShowDialog = DialogResult.OK Then RetLst.Add(SavDlg.FileName)
-      End Using
-    Else
-      Using OpnDlg As New OpenFileDialog
-        OpnDlg.Title = TitStr
-        OpnDlg.Filter = FltStr
-        OpnDlg.FileName = DefFil
-        OpnDlg.Multiselect = MulSel
-        If OpnDlg.ShowDialog = DialogResult.OK Then RetLst.AddRange(OpnDlg.FileNames)
-      End Using
-    End If
-    Return RetLst
-  End Function
-
-  ''' <summary>
   ''' Applies the matrix to every model space object (locked layers included) and returns how
   ''' many were transformed.
   ''' </summary>

@@ -131,9 +131,11 @@ Public Class AppCommandTests
     <Fact>
     Public Sub GMCLEARErasesTheMarkersDrawn()
         HostTest.NewDrawing()
+        ' Markers other commands drew stay until cleared.
+        Dim OldCnt As Integer = SupExtEditor.DrawCount(SupExtEditor.ActEdt())
         SupExtEditor.DrawCircle(SupExtEditor.ActEdt(), Teigha.Geometry.Point3d.Origin, 2.0)
         SupExtEditor.DrawCircle(SupExtEditor.ActEdt(), New Teigha.Geometry.Point3d(5, 0, 0), 1.0)
-        Assert.Equal(2, SupExtEditor.DrawCount(SupExtEditor.ActEdt()))
+        Assert.Equal(OldCnt + 2, SupExtEditor.DrawCount(SupExtEditor.ActEdt()))
         AppCommand.GMCLEAR()
         Assert.Equal(0, SupExtEditor.DrawCount(SupExtEditor.ActEdt()))
     End Sub

@@ -325,6 +325,8 @@ Public Class GenTests
         Finally
             CadHost.HostIO.Pending.Clear()
             Pal.Visible = False
+            ' Disposed while the process is alive: Mono's finalizer of a tool strip's combo box can fail.
+            Sym.Dispose()
             DotNetSupp.GenRegistry.RegPutValue("MapWorks", "GenSymMan", "SymFol", OldFol)
         End Try
     End Sub

@@ -392,4 +392,39 @@ Public Class SecTests
         Assert.Equal(101.5, Surfaces.ElevAtPoint(New Point3d(150, 10, 0), Nam), 6)
     End Sub
 
+
+    <Fact>
+    Public Sub SecIntObjDrawsSectionsWhereTheSamplesCrossTheObjects()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = AliTests.Road()
+        SampleLines()
+        ' Lines along the tangent at elevations: 10 left at 101, 10 right at 99, 25 right at 98.
+        Using Trn = Db.TransactionManager.StartTransaction()
+            SupExtDatabase.LayerAdd(SupExtDatabase.ActDbs, "Breaklines")
+            Trn.Commit()
+        End Using
+        For Each YZ As Double() In {New Double() {10, 101}, New Double() {-10, 99}, New Double() {-25, 98}}
+            Dim Lin As New Line(New Point3d(-10, YZ(0), YZ(1)), New Point3d(110, YZ(0), YZ(1))) With {.Layer = "Breaklines"}
+            CadHost.HostCommands.AddToModelSpace(Lin)
+        Next
+        HostTest.WhileShown(Of SecSampleObjects)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecSampleObjects),
+            Sub(Frm)
+                Assert.Equal("Road-001-Samples", Frm.SmpLst.Text)
+                For I As Integer = 0 To Frm.SecLay.Items.Count - 1
+                    Frm.SecLay.SetItemChecked(I, Frm.SecLay.Items(I).ToString() = "Breaklines")
+                Next
+                Frm.Accept.PerformClick()
+            End Sub)
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Secs = ComSections.GetAllSectionIds(AliId).Select(Function(I) CType(Trn.GetObject(I, OpenMode.ForRead), Polyline3d)).ToList()
+            ' The samples on the tangent cross all three lines; those on the curve none.
+            Assert.Equal(3, Secs.Count)
+            Dim Sec As Polyline3d = Secs.Single(Function(S) Math.Abs(ComSections.GetSectionInfo(S).StaVal - 1050) < 0.001)
+            Assert.Equal({New Point3d(50, 10, 101), New Point3d(50, -10, 99), New Point3d(50, -25, 98)}, SupExtCurve.Points(Sec).ToArray())
+            Assert.Equal("Road-001-Sections", ComSections.GetSectionInfo(Sec, False).SerNam)
+            Assert.Equal("Sections", Sec.Layer)
+        End Using
+    End Sub
+
 End Class

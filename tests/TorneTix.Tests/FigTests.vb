@@ -28,7 +28,7 @@ Public Class FigTests
             Dim Res As New List(Of Point3d)
             If TypeOf E Is Polyline3d Then
                 For Each VId As ObjectId In CType(E, Polyline3d)
-                    Res.Add(CType(Trn.GetObject(VId, OpenMode.ForRead), PolylineVertex3d).Position)
+                    If Not VId.IsErased Then Res.Add(CType(Trn.GetObject(VId, OpenMode.ForRead), PolylineVertex3d).Position)
                 Next
             ElseIf TypeOf E Is Polyline Then
                 Dim Pln = CType(E, Polyline)
@@ -164,11 +164,12 @@ Public Class FigTests
         Assert.Equal(New Point2d(200, 50), Pln.GetPoint2dAt(3))
     End Sub
 
-    ''' <summary>Survey points: blocks PNT with the attributes POINT and DESC, inserted at x,y,z.</summary>
+    ''' <summary>Survey points: blocks PNT (a point marker with the attributes POINT and DESC), inserted at x,y,z.</summary>
     Friend Shared Sub SurveyPoints(ParamArray pts As String())
         HostTest.Echoed(
             Sub()
-                CadHost.HostCommands.Execute("BLOCK", {"PNT", "0,0", "POINT", "DESC", "", ""})
+                Dim Mrk As ObjectId = CadHost.HostCommands.AddToModelSpace(New DBPoint(Point3d.Origin))
+                CadHost.HostCommands.Execute("BLOCK", {"PNT", "0,0", "POINT", "DESC", "", Hdl(Mrk)})
                 For I As Integer = 0 To pts.Length \ 2 - 1
                     CadHost.HostCommands.Execute("INSERT", {"PNT", pts(2 * I), "1", "0", (I + 1).ToString(), pts(2 * I + 1)})
                 Next
@@ -308,6 +309,477 @@ Public Class FigTests
         HostTest.Answer(Hdl(Fig), "Points")
         HostTest.Echoed(Sub() FigCmdUtils.Elevations())
         Assert.Equal({10.0, 20.0, 14.0, 30.0}, Vtx(Fig).Select(Function(P) Math.Round(P.Z, 6)))
+    End Sub
+
+    <Fact>
+    Public Sub GradeElevationsInterpolatesBetweenThePickedVerticesByDistance()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(10, 0, 10, 110, 0, 10, 160, 0, 10, 210, 0, 10)
+        ' The first vertex picked is found among the vertices.
+        HostTest.Answer(Hdl(Fig), "Elevations", "10,0", "160,0", "100", "106")
+        HostTest.Echoed(Sub() FigCmdUtils.Grade())
+        Assert.Equal({100.0, 104.0, 106.0, 10.0}, Vtx(Fig).Select(Function(P) Math.Round(P.Z, 6)))
+    End Sub
+
+    <Fact>
+    Public Sub GradeAtASlopeWalksFromThePickedStartEvenBackwards()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 10, 50, 0, 10, 150, 0, 10, 200, 0, 10)
+        HostTest.Answer(Hdl(Fig), "Grade", "200,0", "50,0", "100", "2")
+        HostTest.Echoed(Sub() FigCmdUtils.Grade())
+        Assert.Equal({10.0, 103.0, 101.0, 100.0}, Vtx(Fig).Select(Function(P) Math.Round(P.Z, 6)))
+    End Sub
+
+    <Fact>
+    Public Sub GradeReportListsStationsElevationsAndGrades()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 100, 50, 0, 102, 150, 0, 101)
+        HostTest.Answer(Hdl(Fig), "Report", "List")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.Grade())
+        Assert.Matches("50\.00\W+102\.000", Out)
+        Assert.Matches("4\.0%\W+2\.29°\W+25:1\W+50\.00\W+2\.00\W+50\.040", Out)
+        Assert.Matches("-1\.0%\W+-0\.57°\W+100:1\W+100\.00\W+-1\.00", Out)
+    End Sub
+
+    ''' <summary>The centres (x, y) of the transient markers shown that are entities, each once.</summary>
+    Friend Shared Function MarkerCenters() As List(Of Point2d)
+        Dim Mgr = Teigha.GraphicsInterface.TransientManager.CurrentTransientManager
+        Dim Fld = Mgr.GetType().GetField("Transients", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim Res As New List(Of Point2d)
+        For Each Itm In CType(Fld.GetValue(Mgr), IEnumerable)
+            Dim Drw As Entity = TryCast(Itm.Item1, Entity)
+            If Drw Is Nothing Then Continue For
+            Dim Ext As Extents3d = Drw.GeometricExtents
+            Dim Ctr As New Point2d(Math.Round((Ext.MinPoint.X + Ext.MaxPoint.X) / 2, 4), Math.Round((Ext.MinPoint.Y + Ext.MaxPoint.Y) / 2, 4))
+            If Not Res.Contains(Ctr) Then Res.Add(Ctr)
+        Next
+        Return Res
+    End Function
+
+    <Fact>
+    Public Sub MarkCommonShowsOneSymbolWhereFiguresShareAVertex()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        Dim Oth As ObjectId = Fig2d(False, 100, 50, 200, 50, 200, 0)
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigMrkTmp", "SymTyp", "Square")
+        HostTest.Answer(Hdl(Fig) & " " & Hdl(Oth), "coMmon")
+        HostTest.Echoed(Sub() FigCmdUtils.Mark())
+        Assert.Equal({New Point2d(100, 50)}, MarkerCenters())
+    End Sub
+
+    <Fact>
+    Public Sub MarkVerticesShowsASymbolOnEachVertexOfTheClosedFigure()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigMrkTmp", "SymTyp", "Dot")
+        HostTest.Answer(Hdl(Fig), "Vertices")
+        HostTest.Echoed(Sub() FigCmdUtils.Mark())
+        Assert.Equal({New Point2d(0, 0), New Point2d(100, 0), New Point2d(100, 50), New Point2d(0, 50)}, MarkerCenters())
+    End Sub
+
+    <Fact>
+    Public Sub OffsetsOfAClosed3dFigureKeepTheVertexElevationsRaised()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        HostTest.Answer(Hdl(Fig), "5", "1", "Normal")
+        HostTest.Echoed(Sub() FigCmdUtils.Offsets())
+        Dim Ids = HostTest.ModelSpaceIds()
+        Assert.Equal(2, Ids.Count)
+        Dim Ofs = Vtx(Ids(1))
+        Assert.True(CType(Ent(Ids(1)), Curve).Closed)
+        Assert.Equal(4, Ofs.Count)
+        ' The figure runs counterclockwise: a positive offset lies outside it.
+        Assert.Contains(Ofs, Function(P) P.DistanceTo(New Point3d(-5, -5, 11)) < 0.0001)
+        Assert.Contains(Ofs, Function(P) P.DistanceTo(New Point3d(105, 55, 15)) < 0.0001)
+    End Sub
+
+    <Fact>
+    Public Sub OriginStartsTheClosedFigureAtThePickedVertex()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        ' The pick snaps to the vertex (OSMODE endpoint), so it carries the vertex's elevation.
+        HostTest.Answer(Hdl(Fig), "100,50,14")
+        HostTest.Echoed(Sub() FigCmdUtils.Origin())
+        Near({New Point3d(100, 50, 14), New Point3d(0, 50, 12), New Point3d(0, 0, 10), New Point3d(100, 0, 12)}, Vtx(Fig))
+        Dim Opn As ObjectId = Poly3d(0, 0, 0, 10, 0, 0, 10, 10, 0)
+        HostTest.Answer(Hdl(Opn))
+        Assert.Contains("Selected Figure is Not Closed", HostTest.Echoed(Sub() FigCmdUtils.Origin()))
+    End Sub
+
+    <Fact>
+    Public Sub OutputListsStationsCoordinatesAndArcRadius()
+        HostTest.NewDrawing()
+        Dim Pln As New Polyline()
+        Pln.AddVertexAt(0, New Point2d(0, 0), 1, 0, 0)
+        Pln.AddVertexAt(1, New Point2d(10, 0), 0, 0, 0)
+        Pln.AddVertexAt(2, New Point2d(10, 20), 0, 0, 0)
+        Dim Fig As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        HostTest.Answer(Hdl(Fig), "List")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.Output())
+        Assert.Matches("(?m)^\s*5\s*$", Out)
+        Assert.Matches("15\.70796\d*\s+0\s+10\s+0", Out)
+        Assert.Matches("35\.70796\d*\s+20\s+10\s+0", Out)
+    End Sub
+
+    <Fact>
+    Public Sub LabelOverrulesTurnOnForTheCheckedTypesThenOff()
+        HostTest.NewDrawing()
+        If AppOvrObj Is Nothing Then AppOvrObj = New RegenOverrule
+        AppOvrObj.PrcActTog = False
+        Dim Msgs = HostTest.WhileShown(Of FigLabelOpt)(
+            Sub() FigCmdUtils.Overrules(),
+            Sub(Frm)
+                Frm.LabLin.Checked = True
+                Frm.LabPl3.Checked = True
+                Frm.LabPln.Checked = False
+                Frm.MinLen.Value = 2
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
+        Assert.True(AppOvrObj.PrcActTog)
+        Assert.True(AppOvrObj.PrcLinObj AndAlso AppOvrObj.PrcPl3Obj AndAlso Not AppOvrObj.PrcPlnObj)
+        Assert.Equal(2.0, AppOvrObj.PrmMinLen)
+        Assert.True(Teigha.Runtime.Overrule.Overruling)
+        Assert.True(CBool(DotNetSupp.GenRegistry.RegGetValue("MapWorks", "FigLabInf", "LabLin", False)))
+        Assert.Contains("Overrule Labels Turned Off", HostTest.Echoed(Sub() FigCmdUtils.Overrules()))
+        Assert.False(AppOvrObj.PrcActTog)
+    End Sub
+
+    <Fact>
+    Public Sub PointReportListsThePointsWithinTheDistancesAndDrawsLines()
+        HostTest.NewDrawing()
+        SurveyPoints("30,2,5", "EP", "98,30,6", "EP", "80,20,7", "TREE")
+        Dim Fig As ObjectId = Fig2d(False, 0, 0, 100, 0, 100, 50)
+        HostTest.Answer(Hdl(Fig), "All", "1", "5", "Yes", "List")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.PointReport())
+        Assert.Matches("1\s+2\.000\s+30\.000\s+5\.00\s+30\.000\s+2\.000\s+0\.000\s+30\.000\s+EP", Out)
+        Assert.Matches("2\s+30\.000\s+98\.000\s+6\.00\s+130\.000\s+2\.000\s+30\.000\s+100\.000\s+EP", Out)
+        Assert.DoesNotContain("TREE", Out)
+        Dim Lns = HostTest.ModelSpaceIds().Where(Function(I) TypeOf Ent(I) Is Line).ToList()
+        Assert.Equal(2, Lns.Count)
+        Near({New Point3d(30, 2, 5), New Point3d(30, 0, 5)}, Vtx(Lns(0)))
+    End Sub
+
+    <Fact>
+    Public Sub ProjectDrawsASlopeLineFromTheBaseToTheSurface()
+        HostTest.NewDrawing()
+        PlaneTin(100, 0.1)
+        Dim Bas As ObjectId = Poly3d(0, 0, 95, 0, 100, 95)
+        HostTest.Answer(Hdl(Bas), "30", "100,50", "")
+        HostTest.Echoed(Sub() FigCmdUtils.Project())
+        Dim Prj = HostTest.ModelSpaceIds().Where(Function(I) I <> Bas AndAlso TypeOf Ent(I) Is Polyline3d).ToList()
+        Assert.Single(Prj)
+        Near({New Point3d(0, 50, 95), New Point3d(25, 50, 102.5)}, Vtx(Prj(0)))
+    End Sub
+
+    <Fact>
+    Public Sub RemoveArcsReplacesTheArcByChordsWithinTheMiddleOrdinate()
+        HostTest.NewDrawing()
+        Dim Pln As New Polyline()
+        Pln.AddVertexAt(0, New Point2d(0, 0), 1, 0, 0)
+        Pln.AddVertexAt(1, New Point2d(20, 0), 0, 0, 0)
+        Pln.AddVertexAt(2, New Point2d(20, 20), 0, 0, 0)
+        Dim Fig As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        HostTest.Answer(Hdl(Fig), "0.25")
+        HostTest.Echoed(Sub() FigCmdUtils.RemoveArcs())
+        Dim Res = CType(Ent(Fig), Polyline)
+        Assert.False(Res.HasBulges)
+        Dim Pts = Vtx(Fig)
+        ' Every chord point lies on the half circle of radius 10 about (10, 0).
+        Assert.All(Pts.Take(Pts.Count - 1), Sub(P) Assert.Equal(10, P.DistanceTo(New Point3d(10, 0, 0)), 4))
+        ' Seven chords of the half circle (length 31.4), each of middle ordinate about 0.25.
+        Assert.Equal(8 + 1, Pts.Count)
+        Near(New Point3d(20, 20, 0), Pts.Last())
+    End Sub
+
+    <Fact>
+    Public Sub RestoreArcsFitsAnArcToARunOfShortChords()
+        HostTest.NewDrawing()
+        ' A straight leg, eight chords of a quarter circle of radius 10 about (0, 10), a straight leg.
+        Dim Xy As New List(Of Double) From {-50, 0}
+        For I As Integer = 0 To 8
+            Dim Ang As Double = -Math.PI / 2 + I * Math.PI / 16
+            Xy.Add(10 * Math.Cos(Ang)) : Xy.Add(10 + 10 * Math.Sin(Ang))
+        Next
+        Xy.Add(10) : Xy.Add(60)
+        Dim Fig As ObjectId = Fig2d(False, Xy.ToArray())
+        HostTest.Answer(Hdl(Fig))
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.RestoreArcs())
+        Assert.Contains("Restored (1) Arcs on (1) Figures.", Out)
+        Dim Pln = CType(Ent(Fig), Polyline)
+        Near({New Point3d(-50, 0, 5), New Point3d(0, 0, 5), New Point3d(10, 10, 5), New Point3d(10, 60, 5)}, Vtx(Fig))
+        Assert.Equal(Math.Tan(Math.PI / 8), Pln.GetBulgeAt(1), 6)
+        Assert.Equal(0, Pln.GetBulgeAt(2))
+    End Sub
+
+    <Fact>
+    Public Sub ReverseTurnsAClosedFigureAboutItsStartAndAnOpenOneEndToEnd()
+        HostTest.NewDrawing()
+        Dim Cls As ObjectId = Fig3d()
+        Dim Opn As ObjectId = Poly3d(0, 0, 1, 10, 0, 2, 10, 10, 3)
+        HostTest.Answer(Hdl(Cls) & " " & Hdl(Opn))
+        HostTest.Echoed(Sub() FigCmdUtils.Reverse())
+        Near({New Point3d(0, 0, 10), New Point3d(0, 50, 12), New Point3d(100, 50, 14), New Point3d(100, 0, 12)}, Vtx(Cls))
+        Assert.True(CType(Ent(Cls), Polyline3d).Closed)
+        Near({New Point3d(10, 10, 3), New Point3d(10, 0, 2), New Point3d(0, 0, 1)}, Vtx(Opn))
+    End Sub
+
+    <Fact>
+    Public Sub ReverseKeepsTheArcOfAPolylineOnItsSegment()
+        HostTest.NewDrawing()
+        Dim Pln As New Polyline()
+        Pln.AddVertexAt(0, New Point2d(0, 0), 0, 0, 0)
+        Pln.AddVertexAt(1, New Point2d(10, 0), 1, 0, 0)
+        Pln.AddVertexAt(2, New Point2d(20, 0), 0, 0, 0)
+        Dim Fig As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        HostTest.Answer(Hdl(Fig))
+        HostTest.Echoed(Sub() FigCmdUtils.Reverse())
+        Dim Res = CType(Ent(Fig), Polyline)
+        Assert.Equal(New Point2d(20, 0), Res.GetPoint2dAt(0))
+        Assert.Equal(-1, Res.GetBulgeAt(0), 9)
+        Assert.Equal(0, Res.GetBulgeAt(1), 9)
+        ' The arc still bulges to the same side: its midpoint is (15, -5).
+        Assert.True(Res.GetPointAtDist(Math.PI * 5 / 2).DistanceTo(New Point3d(15, -5, 0)) < 0.0001)
+    End Sub
+
+    <Theory>
+    <InlineData("Area", "10000")>
+    <InlineData("Length", "300")>
+    Public Sub ScaleByAreaOrLengthDoublesTheFigureFromTheBasePoint(mth As String, tgt As String)
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig2d(False, 0, 0, 100, 0, 100, 50)
+        HostTest.Answer(Hdl(Fig), "0,0", mth, tgt)
+        HostTest.Echoed(Sub() FigCmdUtils.Scale())
+        Dim Pts = Vtx(Fig)
+        Assert.Equal(200, Pts(2).X, 2)
+        Assert.Equal(100, Pts(2).Y, 2)
+    End Sub
+
+    <Fact>
+    Public Sub SegmentExtendsThePickedEndToAnElevationOnItsGrade()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 0, 50, 0, 10, 150, 0, 20)
+        HostTest.Answer(Hdl(Fig) & " 140,0", "Elevation", "22")
+        HostTest.Echoed(Sub() FigCmdUtils.Segment())
+        Near({New Point3d(0, 0, 0), New Point3d(50, 0, 10), New Point3d(170, 0, 22)}, Vtx(Fig))
+    End Sub
+
+    <Fact>
+    Public Sub SegmentRefusesAClosedFigure()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        HostTest.Answer(Hdl(Fig) & " 50,0")
+        Assert.Contains("Selected Figure Is Closed", HostTest.Echoed(Sub() FigCmdUtils.Segment()))
+    End Sub
+
+    <Theory>
+    <InlineData("Area", "1000")>
+    <InlineData("Length", "200")>
+    Public Sub SelectByAreaOrLengthSelectsTheFiguresInRange(mth As String, min As String)
+        HostTest.NewDrawing()
+        Dim Big As ObjectId = Fig2d(True, 0, 0, 100, 0, 100, 50, 0, 50)
+        Dim Sml As ObjectId = Fig2d(True, 200, 0, 210, 0, 210, 10)
+        HostTest.Answer(Hdl(Big) & " " & Hdl(Sml), mth, min, "")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.SelectBy())
+        Assert.Contains("Total of (1) Figures Selected", Out)
+        Assert.Equal({Big}, SupExtEditor.ActEdt.SelectImplied().Value.GetObjectIds())
+    End Sub
+
+    <Fact>
+    Public Sub SelectByElevationFlatTakesOnlyLevelFigures()
+        HostTest.NewDrawing()
+        Dim Slp As ObjectId = Fig3d()
+        Dim Lvl As ObjectId = Fig2d(True, 200, 0, 210, 0, 210, 10)
+        HostTest.Answer(Hdl(Slp) & " " & Hdl(Lvl), "Elevation", "Flat")
+        HostTest.Echoed(Sub() FigCmdUtils.SelectBy())
+        Assert.Equal({Lvl}, SupExtEditor.ActEdt.SelectImplied().Value.GetObjectIds())
+    End Sub
+
+    <Fact>
+    Public Sub SetClockwiseReversesACounterclockwiseFigureKeepingItsStart()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        Dim Cw As ObjectId = Fig2d(True, 200, 0, 200, 10, 210, 10)
+        HostTest.Answer(Hdl(Fig) & " " & Hdl(Cw), "clockWise")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.SetClkWise())
+        Assert.Contains("Processed (1) Closed Figures, (0) Open Figures.", Out)
+        Near({New Point3d(0, 0, 10), New Point3d(0, 50, 12), New Point3d(100, 50, 14), New Point3d(100, 0, 12)}, Vtx(Fig))
+        Near({New Point3d(200, 0, 5), New Point3d(200, 10, 5), New Point3d(210, 10, 5)}, Vtx(Cw))
+    End Sub
+
+    <Fact>
+    Public Sub SnapPointsMovesVerticesWithinTheToleranceOntoThePoints()
+        HostTest.NewDrawing()
+        SurveyPoints("100.004,0.003,12.5", "EP", "0,50.5,11", "EP")
+        Dim Fig As ObjectId = Fig3d()
+        HostTest.Answer(Hdl(Fig), "0.01", "No")
+        HostTest.Echoed(Sub() FigCmdUtils.VertexSnap())
+        Near({New Point3d(0, 0, 10), New Point3d(100.004, 0.003, 12.5), New Point3d(100, 50, 14), New Point3d(0, 50, 12)}, Vtx(Fig))
+    End Sub
+
+    <Fact>
+    Public Sub StatisticsReportListsCountBoxSegmentsAndCentre()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig2d(True, 0, 0, 100, 0, 100, 50, 0, 50)
+        HostTest.Answer(Hdl(Fig), "Report", "List")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.Statistics())
+        Assert.Matches(Hdl(Fig) & "\s+4\s+False\s+100\.000\s+50\.000\s+50\.000\s+111\.803\s+50\.000\s+100\.000\s+50\.000,25\.000,0\.000", Out)
+    End Sub
+
+    <Fact>
+    Public Sub StatisticsLabelDimensionsTheLongestSegment()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig2d(False, 0, 0, 100, 0, 100, 50, 0, 50)
+        HostTest.Answer(Hdl(Fig), "Label", "Segmax")
+        HostTest.Echoed(Sub() FigCmdUtils.Statistics())
+        Dim Dms = HostTest.ModelSpaceIds().Select(Function(I) Ent(I)).OfType(Of AlignedDimension)().ToList()
+        Assert.Single(Dms)
+        Assert.Equal(New Point3d(0, 0, 5), Dms(0).XLine1Point)
+        Assert.Equal(New Point3d(100, 0, 5), Dms(0).XLine2Point)
+        Assert.True(Dms(0).Dimse1 AndAlso Dms(0).Dimse2)
+    End Sub
+
+    <Fact>
+    Public Sub StraightenDropsTheVerticesBetweenThePickedOnes()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 0, 10, 0, 1, 20, 5, 2, 30, 0, 3, 40, 0, 4)
+        HostTest.Answer(Hdl(Fig), "30,0,3", "10,0,1")
+        HostTest.Echoed(Sub() FigCmdUtils.Straighten())
+        Near({New Point3d(0, 0, 0), New Point3d(10, 0, 1), New Point3d(30, 0, 3), New Point3d(40, 0, 4)}, Vtx(Fig))
+    End Sub
+
+    <Fact>
+    Public Sub TraverseDrawsTheLegsByDirectionAndDistanceAndCloses()
+        HostTest.NewDrawing()
+        HostTest.Answer("10,10", "East", "100", "North", "50", "Left", "100", "Close")
+        HostTest.Echoed(Sub() FigCmdUtils.Traverse())
+        Dim Ids = HostTest.ModelSpaceIds()
+        Assert.Single(Ids)
+        Dim Pln = Assert.IsType(Of Polyline)(Ent(Ids(0)))
+        Assert.True(Pln.Closed)
+        Near({New Point3d(10, 10, 0), New Point3d(110, 10, 0), New Point3d(110, 60, 0), New Point3d(10, 60, 0)}, Vtx(Ids(0)))
+    End Sub
+
+    <Fact>
+    Public Sub TraverseCancelledDrawsNothing()
+        HostTest.NewDrawing()
+        HostTest.Answer("10,10", "East", "100", "*Cancel*")
+        HostTest.Echoed(Sub() FigCmdUtils.Traverse())
+        Assert.Empty(HostTest.ModelSpaceIds())
+    End Sub
+
+    <Fact>
+    Public Sub VertexCommitTurnsASplineFitFigureIntoItsCurvePointsKeepingItsId()
+        HostTest.NewDrawing()
+        Dim Pts As New Point3dCollection({New Point3d(0, 0, 0), New Point3d(10, 10, 1), New Point3d(20, 0, 2), New Point3d(30, 10, 3)})
+        Dim Spl As New Polyline3d(Poly3dType.CubicSplinePoly, Pts, False)
+        Dim Fig As ObjectId = CadHost.HostCommands.AddToModelSpace(Spl)
+        Dim Fit As New List(Of Point3d)
+        Using Trn = Fig.Database.TransactionManager.StartTransaction()
+            For Each VId As ObjectId In Spl
+                Dim V = CType(Trn.GetObject(VId, OpenMode.ForRead), PolylineVertex3d)
+                If V.VertexType <> Vertex3dType.ControlVertex Then Fit.Add(V.Position)
+            Next
+        End Using
+        HostTest.Answer(Hdl(Fig))
+        HostTest.Echoed(Sub() FigCmdUtils.VertexCommit())
+        Dim Res = Assert.IsType(Of Polyline3d)(Ent(Fig))
+        Assert.Equal(Poly3dType.SimplePoly, Res.PolyType)
+        Assert.Single(HostTest.ModelSpaceIds())
+        Near(Fit.ToArray(), Vtx(Fig))
+        Near(New Point3d(0, 0, 0), Fit.First())
+        Near(New Point3d(30, 10, 3), Fit.Last())
+    End Sub
+
+    <Fact>
+    Public Sub VertexDensifyAddsVerticesAlongTheClosedFigureKeepingItsCorners()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        HostTest.Answer(Hdl(Fig), "25")
+        HostTest.Echoed(Sub() FigCmdUtils.VertexDensify())
+        Dim Pts = Vtx(Fig)
+        Assert.True(CType(Ent(Fig), Polyline3d).Closed)
+        Assert.Equal(12, Pts.Count)
+        Near({New Point3d(0, 0, 10), New Point3d(25, 0, 10.5), New Point3d(50, 0, 11), New Point3d(75, 0, 11.5), New Point3d(100, 0, 12),
+              New Point3d(100, 25, 13), New Point3d(100, 50, 14), New Point3d(75, 50, 13.5), New Point3d(50, 50, 13), New Point3d(25, 50, 12.5),
+              New Point3d(0, 50, 12), New Point3d(0, 25, 11)}, Pts)
+    End Sub
+
+    <Theory>
+    <InlineData("Distance", "40", "", 1, 40, 0, 14)>
+    <InlineData("Picked", "100,25,26", "100,0", 2, 100, 25, 26)>
+    <InlineData("Relative", "100,0", "25", 2, 100, 25, 25)>
+    Public Sub VertexInsertAddsAVertexByDistancePickOrOffset(opt As String, a1 As String, a2 As String, idx As Integer, x As Double, y As Double, z As Double)
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 10, 100, 0, 20, 100, 50, 30)
+        HostTest.Answer(Hdl(Fig), opt, a1, a2, "")
+        HostTest.Echoed(Sub() FigCmdUtils.VertexInsert())
+        Dim Pts = Vtx(Fig)
+        Assert.Equal(4, Pts.Count)
+        Near(New Point3d(x, y, z), Pts(idx))
+        Near(New Point3d(100, 50, 30), Pts(3))
+    End Sub
+
+    <Fact>
+    Public Sub VertexLinearRemovesVerticesOnAStraightRun()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 1, 10, 0, 2, 20, 0.001, 3, 30, 0, 4, 30, 10, 5)
+        HostTest.Answer(Hdl(Fig), "0.05")
+        HostTest.Echoed(Sub() FigCmdUtils.VertexLinear())
+        Near({New Point3d(0, 0, 1), New Point3d(30, 0, 4), New Point3d(30, 10, 5)}, Vtx(Fig))
+    End Sub
+
+    <Fact>
+    Public Sub VertexTagEditSetsThePickedTagsVertexElevationAndRemovesTheTags()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        ' The tag of the second vertex is picked as soon as it is drawn.
+        Dim Tags As New List(Of ObjectId)
+        Dim OnAdd As ObjectEventHandler =
+            Sub(S, E)
+                If Not TypeOf E.DBObject Is MText Then Return
+                Tags.Add(E.DBObject.ObjectId)
+                If Tags.Count = 2 Then HostTest.Answer(Hdl(Tags(1)), "9.5", "")
+            End Sub
+        AddHandler Fig.Database.ObjectAppended, OnAdd
+        HostTest.Answer(Hdl(Fig))
+        Dim Out As String
+        Try
+            Out = HostTest.Echoed(Sub() FigCmdUtils.VertexTagEdit())
+        Finally
+            RemoveHandler Fig.Database.ObjectAppended, OnAdd
+        End Try
+        Assert.Equal(4, Tags.Count)
+        Assert.Contains("New Elevation <12>", Out)
+        Assert.Equal({10.0, 9.5, 14.0, 12.0}, Vtx(Fig).Select(Function(P) P.Z))
+        Assert.Equal({Fig}, HostTest.ModelSpaceIds())
+    End Sub
+
+    <Fact>
+    Public Sub VertexWeedThinsStraightRunsAndKeepsTheEnds()
+        HostTest.NewDrawing()
+        Dim Xyz As New List(Of Double)
+        For X As Integer = 0 To 20 Step 2
+            Xyz.AddRange({X, 0, 1})
+        Next
+        Xyz.AddRange({20, 20, 2})
+        Dim Fig As ObjectId = Poly3d(Xyz.ToArray())
+        HostTest.Answer(Hdl(Fig), "2", "5", "10")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.VertexWeed())
+        Assert.Contains("Weeded 12 vertices to 4 vertices ... 66.7% Reduction", Out)
+        Near({New Point3d(0, 0, 1), New Point3d(6, 0, 1), New Point3d(16, 0, 1), New Point3d(20, 20, 2)}, Vtx(Fig))
+    End Sub
+
+    <Fact>
+    Public Sub VertexEditAsksItsValuesAndPutsTheSnapModeBack()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        Dim OsMode = IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("OSMODE")
+        HostTest.Answer(Hdl(Fig), "100,0,12", "100,50,14", "Vertical", "0")
+        Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.VertexEdit())
+        Assert.Contains("Value Zero, Nothing to Do !!!", Out)
+        Assert.Equal(OsMode, IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("OSMODE"))
+        Near({New Point3d(0, 0, 10), New Point3d(100, 0, 12), New Point3d(100, 50, 14), New Point3d(0, 50, 12)}, Vtx(Fig))
     End Sub
 
 End Class

@@ -265,4 +265,500 @@ Public Class SurTests
         Assert.True(Bot.Points.All(Function(P) Math.Abs(P.Z + 5) < 0.000001))
     End Sub
 
+    <Fact>
+    Public Sub SurPndSplOutlinesTheHighestClosedContourAroundTheLowPoint()
+        HostTest.NewDrawing()
+        ' A bowl: the low point 100 at the centre, a ring at 102, the rim at 105 but 103 at its east side.
+        Dim Pts As New List(Of String)
+        For X As Integer = 0 To 40 Step 10
+            For Y As Integer = 0 To 40 Step 10
+                Dim Z As Double = If(X = 20 AndAlso Y = 20, 100, If(X >= 10 AndAlso X <= 30 AndAlso Y >= 10 AndAlso Y <= 30, 102, If(X = 40 AndAlso Y = 20, 103, 105)))
+                Pts.Add(X & "," & Y & "," & Z)
+            Next
+        Next
+        MakeTin("Pond", Pts.ToArray())
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "SurPndSpl", "ShoRep", False)
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "SurPndSpl", "ConInt", 0.5)
+        HostTest.Answer("15,15", "25,25", "")
+        Dim Out As String = HostTest.Echoed(Sub() SurCmdUtils.SpillPoint())
+        Assert.Contains("DS> Lowest Point (20.00,20.00,100.00) Shown", Out)
+        Dim Fin As Double = CDbl(System.Text.RegularExpressions.Regex.Match(Out, "Final Elevation: ([0-9.]+)").Groups(1).Value)
+        Assert.InRange(Fin, 102.98, 103.01)
+        Dim Outlines = Ents(Of Polyline)()
+        Assert.NotEmpty(Outlines)
+        Assert.True(Outlines.All(Function(P) P.Closed AndAlso P.ColorIndex = 1))
+    End Sub
+
+    <Fact>
+    Public Sub SurConGenDrawsContoursOnMajorAndMinorLayers()
+        HostTest.NewDrawing()
+        MakeTin("ConSur", "0,0,10", "10,0,10", "10,10,20", "0,10,20", "5,5,15")
+        Dim Rng As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurContour)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurContour()),
+            Sub(Frm)
+                Rng = Frm.SurNam.Text & " " & Frm.LowElv.Text & "-" & Frm.HghElv.Text & " " & Frm.MajLay.Text
+                Frm.IntVal.Text = "2.5"
+                Frm.MajCnt.Value = 2
+                Frm.LowElv.Text = "12.5"
+                Frm.HghElv.Text = "17.5"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("ConSur 10.00-20.00 ConSur_CONTMAJ", Rng)
+        Dim Cons = Ents(Of Polyline)().OrderBy(Function(P) P.Elevation).ToList()
+        Assert.Equal({12.5, 15.0, 17.5}, Cons.Select(Function(P) P.Elevation).ToArray())
+        Assert.Equal({"ConSur_CONTMIN", "ConSur_CONTMAJ", "ConSur_CONTMIN"}, Cons.Select(Function(P) P.Layer).ToArray())
+        ' Each contour crosses the square from west to east.
+        Assert.Equal(10.0, Cons(1).Length, 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurSolMakMakesTheSolidUnderTheSurfaceDownToTheBase()
+        HostTest.NewDrawing()
+        MakeTin("SolSur", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        Dim BasTxt As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurMakeSolid)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMakeSolid()),
+            Sub(Frm)
+                BasTxt = Frm.BasElv.Text
+                Frm.BasElv.Text = "0"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("9.00", BasTxt)
+        Dim Sol As Solid3d = Assert.Single(Ents(Of Solid3d)())
+        Assert.Equal("SolSur_SOLID", Sol.Layer)
+        ' Top 10 by 14.14, bottom 10 by 10, south side 10 high, north side 20, east and west 15 on average.
+        Assert.Equal(100 * Math.Sqrt(2) + 100 + 100 + 200 + 150 + 150, Sol.Area, 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurManDiaListsExportsAndRemovesSurfaces()
+        HostTest.NewDrawing()
+        MakeTin("ManA", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        MakeTin("ManB", "0,0,1", "10,0,1", "10,10,2", "0,10,2", "5,5,3")
+        Dim FilNam As String = TempFile("ManB.ts")
+        Dim Rows As String = Nothing, Stats As Integer, Left As Integer
+        Dim Msgs = HostTest.WhileShown(Of SurManager)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurManager()),
+            Sub(Frm)
+                Rows = String.Join(";", Frm.SurGrd.Rows.Cast(Of System.Windows.Forms.DataGridViewRow)().Select(Function(R) R.Cells(0).Value & " " & R.Cells(1).Value & " " & R.Cells(2).Value))
+                Frm.SurGrd.CurrentCell = Frm.SurGrd.Item(0, 1)
+                Stats = Frm.PrpGrd.Rows.Count
+                HostFileDialog.FileDialogAnswered(Sub() Frm.SurExp.PerformClick(), FilNam)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.SurDel.PerformClick())
+                Left = Frm.SurGrd.Rows.Count
+            End Sub)
+        Assert.Equal("ManA TIN Drawing;ManB TIN Drawing", Rows)
+        Assert.True(Stats > 0)
+        Dim Tin As New TinFile()
+        Tin.Import(FilNam)
+        Assert.Equal(5, Tin.Points.Count)
+        Assert.Equal(4, Tin.Triangles.Count)
+        ' Remove asks first; the answer is Yes.
+        Assert.Equal(1, Left)
+        Assert.False(Surfaces.GetNameDict().ContainsKey("ManB"))
+    End Sub
+
+    <Fact>
+    Public Sub SurMulPrcMakesOneSurfaceForEachFile()
+        HostTest.NewDrawing()
+        Dim One As String = TempFile("MulOne.xyz"), Two As String = TempFile("MulTwo.xyz")
+        IO.File.WriteAllText(One, "0 0 1" & vbLf & "10 0 1" & vbLf & "10 10 1" & vbLf & "0 10 1" & vbLf)
+        IO.File.WriteAllText(Two, "0 0 2" & vbLf & "10 0 2" & vbLf & "10 10 2" & vbLf)
+        Dim Msgs = HostTest.WhileShown(Of SurMultiProc)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMultiProc()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilAdd.PerformClick(), """" & One & """ """ & Two & """")
+                Frm.PrcEac.Checked = True
+                Frm.WinChk.Checked = False
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(4, New TinSurface("TIN[MULONE]EMB").Points.Count)
+        Assert.Equal(3, New TinSurface("TIN[MULTWO]EMB").Points.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SurMulPrcKeepsOnlyThePointsInTheWindowForTheNamedSurface()
+        HostTest.NewDrawing()
+        Dim One As String = TempFile("MulWin.xyz")
+        IO.File.WriteAllText(One, "0 0 1" & vbLf & "10 0 1" & vbLf & "10 10 1" & vbLf & "0 10 1" & vbLf & "50 50 9" & vbLf)
+        Dim Msgs = HostTest.WhileShown(Of SurMultiProc)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMultiProc()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilAdd.PerformClick(), One)
+                Frm.PrcOne.Checked = True
+                Frm.SurNam.Text = "Windowed"
+                HostTest.Answer("-1,-1", "20,20")
+                Frm.WinPik.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(4, New TinSurface("TIN[Windowed]EMB").Points.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SurVolCalCutsASurfaceAgainstAPlane()
+        HostTest.NewDrawing()
+        ' A pyramid 10 high over a 10 by 10 square: 333.33 above the plane at its foot.
+        MakeTin("Pyramid", "0,0,10", "10,0,10", "10,10,10", "0,10,10", "5,5,20")
+        Dim Res As Dictionary(Of String, String) = VolumeRows(Sub(Frm)
+                                                                  Frm.BasCon.SelectedTab = Frm.BasPg3
+                                                                  Frm.BasLlx.Text = "0" : Frm.BasLly.Text = "0" : Frm.BasUrx.Text = "10" : Frm.BasUry.Text = "10" : Frm.BasElv.Text = "10"
+                                                                  Frm.CmpCon.SelectedTab = Frm.CmpPg4
+                                                                  PickRow(Frm.CmpGrd, "Pyramid")
+                                                              End Sub)
+        Assert.Equal("Pyramid", Res("Compare Surface:"))
+        Assert.Equal(0.0, CDbl(Res("Cut Volume:")), 6)
+        Assert.Equal(1000.0 / 3, CDbl(Res("Fill Volume:")), 6)
+        Assert.Equal(100.0, CDbl(Res("Total Area:")), 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurVolCalTakesAGridSurfaceAsTheBase()
+        HostTest.NewDrawing()
+        Dim GrdNam As String = TempFile("VolGrd.asc")
+        IO.File.WriteAllLines(GrdNam, {"ncols 3", "nrows 3", "xllcorner -2.5", "yllcorner -2.5", "cellsize 5", "NODATA_value -9999", "12 12 12", "12 12 12", "12 12 12"})
+        Dim Db = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Surfaces.Import(GrdNam, "Flat12")
+            Trn.Commit()
+        End Using
+        MakeTin("Pyramid", "0,0,10", "10,0,10", "10,10,10", "0,10,10", "5,5,20")
+        Dim Res As Dictionary(Of String, String) = VolumeRows(Sub(Frm)
+                                                                  Frm.BasCon.SelectedTab = Frm.BasPg4
+                                                                  PickRow(Frm.BasGrd, "Flat12")
+                                                                  Frm.CmpCon.SelectedTab = Frm.CmpPg4
+                                                                  PickRow(Frm.CmpGrd, "Pyramid")
+                                                              End Sub)
+        Assert.Equal("Flat12", Res("Base Surface:"))
+        ' Each triangle's net (its corners 2 below the grid, its apex 8 above) is booked whole.
+        Assert.Equal(400.0 / 3, CDbl(Res("Fill Volume:")), 6)
+        Assert.Equal(0.0, CDbl(Res("Cut Volume:")), 6)
+    End Sub
+
+    ''' <summary>Opens the volumes form, sets its sources, calculates in feet and returns the result rows (label: value).</summary>
+    Private Shared Function VolumeRows(setSources As Action(Of SurVolumes)) As Dictionary(Of String, String)
+        Dim Res As New Dictionary(Of String, String)
+        Dim Msgs = HostTest.WhileShown(Of SurVolumes)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurVolumes()),
+            Sub(Frm)
+                setSources(Frm)
+                Frm.LinUni.Text = "Feet"
+                Frm.CalVol.PerformClick()
+                For Each Row As System.Windows.Forms.DataGridViewRow In Frm.ResGrd.Rows
+                    Res(CStr(Row.Cells(0).Value)) = System.Convert.ToString(Row.Cells(1).Value, Globalization.CultureInfo.InvariantCulture)
+                Next
+            End Sub)
+        Assert.Empty(Msgs)
+        Return Res
+    End Function
+
+    ''' <summary>Clicks the row whose first cell holds the text.</summary>
+    Private Shared Sub PickRow(grd As System.Windows.Forms.DataGridView, text As String)
+        grd.CurrentCell = grd.Rows.Cast(Of System.Windows.Forms.DataGridViewRow)().First(Function(R) CStr(R.Cells(0).Value) = text).Cells(0)
+    End Sub
+
+    <Fact>
+    Public Sub SurFilExpWritesTheChosenSurfacesInTheChosenFormats()
+        HostTest.NewDrawing()
+        MakeTin("ExpTin", "0,0,10", "10,0,12", "10,10,14", "0,10,12", "5,5,20")
+        ImportGrid("ExpGrd", "ncols 2", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "3 4", "1 2")
+        Dim Fol As String = IO.Path.GetDirectoryName(TempFile("ExpTin.xml"))
+        IO.File.Delete(IO.Path.Combine(Fol, "ExpGrd.asc"))
+        Dim Msgs = HostTest.WhileShown(Of SurFileExport)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurFileExport()),
+            Sub(Frm)
+                Frm.TinAll.PerformClick()
+                Frm.GrdAll.PerformClick()
+                Frm.TinFmt.Text = "LandXML Single Surface (*.xml)"
+                Frm.GrdFmt.Text = "ESRI ArcView Ascii Grid (*.asc)"
+                Frm.FolNam.Text = Fol
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Tin As New TinFile()
+        Tin.Import(IO.Path.Combine(Fol, "ExpTin.xml"))
+        Assert.Equal(5, Tin.Points.Count)
+        Assert.Equal(4, Tin.Triangles.Count)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadFile(IO.Path.Combine(Fol, "ExpGrd.asc")))
+        Assert.Equal(1.0, Grd.ElevationAt(0, 0))
+        Assert.Equal(3.0, Grd.ElevationAt(1, 0))
+    End Sub
+
+    ''' <summary>Imports an ESRI ASCII grid of the lines as a surface stored in the drawing.</summary>
+    Private Shared Sub ImportGrid(name As String, ParamArray lines As String())
+        Dim GrdNam As String = TempFile(name & ".asc")
+        IO.File.WriteAllLines(GrdNam, lines)
+        Dim Db = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Surfaces.Import(GrdNam, name)
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub SurGrdMakGridsTheSelectedPointsIntoTheDrawing(byTriangles As Boolean)
+        HostTest.NewDrawing()
+        ' A plane rising 1 a unit northward: 10 on the south edge, 20 on the north.
+        AddPoints("0,0,10", "10,0,10", "10,10,20", "0,10,20", "5,5,15", "0,5,15", "10,5,15", "5,0,10", "5,10,20")
+        Dim SrcTxt As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurGridCreate)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridCreate()),
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.SngPag
+                Frm.SngObj.Checked = True
+                HostTest.Answer("ALL")
+                Frm.SrcSel.PerformClick()
+                SrcTxt = Frm.SrcInf.Text
+                Frm.MthTri.Checked = byTriangles
+                Frm.MthInv.Checked = Not byTriangles
+                Frm.InvVal.Text = "2" : Frm.InvRad.Text = ""
+                Frm.CelSiz.Text = "5"
+                Frm.AppBnd.Checked = False : Frm.AppBrk.Checked = False
+                Frm.SngDwg.Checked = True
+                Frm.SngNam.Text = "GrdMak"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("(9) Points Extracted", SrcTxt)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadGrid("GRD[GrdMak]EMB"))
+        ' The centre of the plane, by either method (the inverse distances there are symmetric).
+        Assert.Equal(15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurDatRepReportsTheFacesAreasBySlopeRange()
+        HostTest.NewDrawing()
+        ' A flat triangle and one sloping 50 %, each 50 in plan.
+        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 0), New Point3d(10, 0, 0), New Point3d(0, 10, 0), New Point3d(0, 0, 0), True, True, True, True))
+        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(20, 0, 0), New Point3d(30, 0, 0), New Point3d(20, 10, 5), New Point3d(20, 0, 0), True, True, True, True))
+        Dim Html As String = Nothing, MinMax As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurDataReport)(
+            Sub() HostTest.WithPagesLoaded(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDataReport())),
+            Sub(Frm)
+                Frm.MinVal.Text = "0" : Frm.MaxVal.Text = "100" : Frm.IntVal.Text = "25"
+                Frm.RngBld.PerformClick()
+                HostTest.Answer("ALL")
+                Frm.ObjSel.PerformClick()
+                MinMax = Frm.MinFnd.Text & "-" & Frm.MaxFnd.Text
+                ' The page the report shows.
+                Html = IO.File.ReadAllText(IO.Path.GetTempPath() & "tempfile.htm")
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("0.0-50.0", MinMax)
+        Assert.Matches("Average Slope:.*?25\.00", Html)
+        Assert.Matches("Total Area 2D:.*?100\.00", Html)
+    End Sub
+
+    <Fact>
+    Public Sub SurColRngColoursFacesByTheirSlopeRange()
+        HostTest.NewDrawing()
+        Dim Flat As ObjectId = CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 0), New Point3d(10, 0, 0), New Point3d(0, 10, 0), New Point3d(0, 0, 0), True, True, True, True))
+        Dim Steep As ObjectId = CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(20, 0, 0), New Point3d(30, 0, 0), New Point3d(20, 10, 5), New Point3d(20, 0, 0), True, True, True, True))
+        Dim Msgs = HostTest.WhileShown(Of SurColorRange)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurColorRange()),
+            Sub(Frm)
+                Frm.PerSlp.Checked = True
+                Frm.RngMin.BackColor = System.Drawing.Color.FromArgb(255, 0, 0)
+                Frm.RngMax.BackColor = System.Drawing.Color.FromArgb(0, 0, 255)
+                Frm.MinVal.Text = "0" : Frm.MaxVal.Text = "100" : Frm.IntVal.Text = "50"
+                Frm.RngBld.PerformClick()
+                HostTest.Answer("ALL")
+                Frm.SelObj.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Using Trn = Flat.Database.TransactionManager.StartTransaction()
+            Dim FlatCol = DirectCast(Trn.GetObject(Flat, OpenMode.ForRead), Entity).Color
+            Dim SteepCol = DirectCast(Trn.GetObject(Steep, OpenMode.ForRead), Entity).Color
+            Assert.Equal("255,0,0", FlatCol.Red & "," & FlatCol.Green & "," & FlatCol.Blue)
+            ' Slope 50 takes the middle range's colour, half way from red to blue.
+            Assert.Equal("128,0,128", SteepCol.Red & "," & SteepCol.Green & "," & SteepCol.Blue)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SurDisBlkRefusesToDrawWithNoSurfaceChosen()
+        HostTest.NewDrawing()
+        Dim Open As Boolean
+        Dim Msgs = HostTest.WhileShown(Of SurDisplayBlock)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDisplayBlock()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+                Open = Frm.Visible
+            End Sub)
+        Assert.True(Open)
+        Assert.Empty(Ents(Of Entity)())
+    End Sub
+
+    <Fact>
+    Public Sub SurDrpObjSetsTheObjectsVerticesOnTheSurfacePlusTheOffset()
+        HostTest.NewDrawing()
+        MakeTin("Drape", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        Dim PlnId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(2, 2, 0), New Point3d(8, 8, 0), New Point3d(50, 50, 7)}), False))
+        Dim PntId As ObjectId = CadHost.HostCommands.AddToModelSpace(New DBPoint(New Point3d(5, 5, 0)))
+        Dim Msgs = HostTest.WhileShown(Of SurDrape)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDrape()),
+            Sub(Frm)
+                HostTest.Answer("ALL")
+                Frm.SelObj.PerformClick()
+                Frm.VerOfs.Text = "0.5"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Using Trn = PlnId.Database.TransactionManager.StartTransaction()
+            Dim Pln = DirectCast(Trn.GetObject(PlnId, OpenMode.ForRead), Polyline3d)
+            Dim Zs = Pln.Cast(Of ObjectId)().Select(Function(V) DirectCast(Trn.GetObject(V, OpenMode.ForRead), PolylineVertex3d).Position.Z).ToArray()
+            ' A vertex off the surface keeps its elevation.
+            Assert.Equal({12.5, 18.5, 7.0}, Zs)
+            Assert.Equal(15.5, DirectCast(Trn.GetObject(PntId, OpenMode.ForRead), DBPoint).Position.Z, 6)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SurFilCvtConvertsATinFileToAGridFile()
+        HostTest.NewDrawing()
+        Dim TinNam As String = TempFile("CvtTin.ts")
+        IO.File.WriteAllLines(TinNam, {"GOCAD TSurf 1", "VRTX 1 0 0 10", "VRTX 2 10 0 10", "VRTX 3 10 10 20", "VRTX 4 0 10 20", "TRGL 1 2 3", "TRGL 1 3 4", "END"})
+        Dim GrdNam As String = TempFile("CvtGrd.asc")
+        Dim Msgs = HostTest.WhileShown(Of SurConvert)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurConvert()),
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.CnvSng
+                Frm.SrcTin.PerformClick()
+                Frm.SrcFil.Text = TinNam
+                Frm.TarGrd.PerformClick()
+                Frm.TarFil.Text = GrdNam
+                Frm.TarSiz.Text = "5"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadFile(GrdNam))
+        Assert.Equal(15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurFilRevPreviewsASurfaceFileAndDrawsItsExtents()
+        HostTest.NewDrawing()
+        ' A folder beside the tests (the temp folder holds too many others to list in the tree quickly).
+        Dim Fol As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SurRev")
+        If IO.Directory.Exists(Fol) Then IO.Directory.Delete(Fol, True)
+        IO.Directory.CreateDirectory(Fol)
+        IO.File.WriteAllLines(IO.Path.Combine(Fol, "RevTin.ts"), {"GOCAD TSurf 1", "VRTX 1 0 0 10", "VRTX 2 30 0 10", "VRTX 3 30 20 20", "VRTX 4 0 20 20", "TRGL 1 2 3", "TRGL 1 3 4", "END"})
+        IO.File.WriteAllText(IO.Path.Combine(Fol, "Notes.txt"), "not a surface")
+        DotNetSupp.GenRegistry.RegPutValue("TaltaZa", "SurFilRev", "WrkPth", Fol)
+        Dim Files As Integer, Rows As New Dictionary(Of String, String)
+        Dim Msgs = HostTest.WhileShown(Of SurReview)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurReview()),
+            Sub(Frm)
+                ' The folder tree is keyed by Windows paths; here the user opens the folder from the root.
+                Dim Nod As System.Windows.Forms.TreeNode = Frm.DirTre.Nodes(0).Nodes("/")
+                Dim Pth As String = ""
+                For Each Prt In Fol.Trim("/"c).Split("/"c)
+                    Nod.Expand()
+                    Pth &= "/" & Prt
+                    Nod = Nod.Nodes(Pth)
+                Next
+                Frm.DirTre.SelectedNode = Nod
+                Files = Frm.FilLst.Rows.Count
+                Frm.FilLst.CurrentCell = Frm.FilLst.Item(0, 0)
+                GetType(System.Windows.Forms.Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Frm.FilLst, {EventArgs.Empty})
+                For Each Row As System.Windows.Forms.DataGridViewRow In Frm.ResGrd.Rows
+                    Rows(CStr(Row.Cells(0).Value)) = CStr(Row.Cells(1).Value)
+                Next
+                Frm.ExtDrw.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(1, Files)
+        Assert.Equal("4", Rows("Points:"))
+        Assert.Equal("2", Rows("Triangles:"))
+        Assert.Equal("20.0000", Rows("MaxElv:"))
+        Dim Ext As Polyline = Assert.Single(Ents(Of Polyline)())
+        Assert.Equal(600.0, Ext.Area, 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurGrdEdtChangesTheSelectedCellsAndSavesTheGrid()
+        HostTest.NewDrawing()
+        Dim SrcNam As String = TempFile("EdtSrc.asc"), OutNam As String = TempFile("EdtOut.asc")
+        IO.File.WriteAllLines(SrcNam, {"ncols 3", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "4 5 6", "1 2 3"})
+        Dim Shown As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurGridEdit)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridEdit()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilLod.PerformClick(), SrcNam)
+                ' The grid shows the north row on top.
+                Shown = String.Join(" ", Frm.WrkGrd.Rows.Cast(Of System.Windows.Forms.DataGridViewRow)().SelectMany(Function(R) R.Cells.Cast(Of System.Windows.Forms.DataGridViewCell)().Select(Function(C) CStr(C.Value))))
+                Frm.WrkGrd.ClearSelection()
+                Frm.WrkGrd.Item(0, 1).Selected = True
+                Frm.FacOpt.Text = "Add"
+                Frm.FacVal.Text = "10"
+                Frm.FacPrc.PerformClick()
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilSav.PerformClick(), OutNam)
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("4 5 6 1 2 3", Shown)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadFile(OutNam))
+        Assert.Equal(2, Grd.NumRow)
+        Assert.Equal(3, Grd.NumCol)
+        ' Row 0 is the south row: its first cell took the 10 added.
+        Assert.Equal({11.0, 2.0, 3.0, 4.0, 5.0, 6.0}, {Grd.ElevationAt(0, 0), Grd.ElevationAt(0, 1), Grd.ElevationAt(0, 2), Grd.ElevationAt(1, 0), Grd.ElevationAt(1, 1), Grd.ElevationAt(1, 2)})
+    End Sub
+
+    <Fact>
+    Public Sub SurTinRecRebuildsASurfaceFromFaces()
+        HostTest.NewDrawing()
+        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 10), New Point3d(10, 0, 10), New Point3d(10, 10, 20), New Point3d(0, 0, 10), True, True, True, True))
+        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 10), New Point3d(10, 10, 20), New Point3d(0, 10, 20), New Point3d(0, 0, 10), True, True, True, True))
+        Dim Msgs = HostTest.WhileShown(Of SurTinRecon)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTinRecon()),
+            Sub(Frm)
+                HostTest.Answer("ALL")
+                Frm.ObjSel.PerformClick()
+                Frm.OutSur.Checked = True
+                Frm.SurNam.Text = "Recon"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Tin As New TinSurface("TIN[Recon]EMB")
+        Assert.Equal(4, Tin.Points.Count)
+        Assert.Equal(2, Tin.GetTriangleIds().Count)
+        Assert.Equal(15.0, Tin.ElevationAt(New Point3d(5, 5, 0)), 6)
+        Assert.Equal(12.0, Tin.ElevationAt(New Point3d(8, 2, 0)), 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurGrdRecWritesTheLatticePointsAsAGridFile()
+        HostTest.NewDrawing()
+        AddPoints("0,0,1", "10,0,2", "20,0,3", "0,10,4", "10,10,5", "20,10,6", "5,5,99")
+        Dim OutNam As String = TempFile("Recon.asc")
+        Dim Counts As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurGridRecon)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridRecon()),
+            Sub(Frm)
+                HostTest.Answer("ALL")
+                Frm.ObjSel.PerformClick()
+                Frm.CelWid.Text = "10" : Frm.CelHgt.Text = "10"
+                Frm.ValidateChildren()
+                Counts = Frm.NumRow.Text & "x" & Frm.NumCol.Text
+                Frm.TarFil.Text = OutNam
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("2x3", Counts)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadFile(OutNam))
+        ' A point off the lattice (5,5) is left out.
+        Assert.Equal({1.0, 2.0, 3.0, 4.0, 5.0, 6.0}, {Grd.ElevationAt(0, 0), Grd.ElevationAt(0, 1), Grd.ElevationAt(0, 2), Grd.ElevationAt(1, 0), Grd.ElevationAt(1, 1), Grd.ElevationAt(1, 2)})
+    End Sub
+
 End Class

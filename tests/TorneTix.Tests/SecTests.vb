@@ -427,4 +427,50 @@ Public Class SecTests
         End Using
     End Sub
 
+
+    <Fact>
+    Public Sub SecSmpLidDrawsTheGroundPointsNearEachSampleAsASection()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = AliTests.Road()
+        SampleLines()
+        ' Ground (class 2) half a unit beside the sample at 1050, every 5 across; trees (class 5)
+        ' there too; and ground far from any sample.
+        Dim LasNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(AliTests.TempFile("x.txt")), "scan.las")
+        Dim Pts As New List(Of Double())
+        For Y As Double = -30 To 20 Step 5
+            Pts.Add({50.5, Y, 100 + Y / 10, 2})
+            Pts.Add({49.6, Y + 2, 120, 5})
+        Next
+        Pts.Add({75, 5, 90, 2})
+        Dim Las As New LASzip.Net.laszip
+        Las.header.number_of_point_records = CUInt(Pts.Count)
+        Las.open_writer(LasNam, False)
+        For Each P As Double() In Pts
+            Las.set_coordinates({P(0), P(1), P(2)})
+            Las.point.classification = CByte(P(3))
+            Las.write_point()
+        Next
+        Las.close_writer()
+        HostTest.WhileShown(Of SecSampleLidar)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecSampleLidar),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilSel.PerformClick(), LasNam)
+                Assert.Equal(LasNam, Frm.FilNam.Text)
+                Frm.OfsTol.Text = "1" : Frm.ClsStr.Text = "2" : Frm.SnpLin.Checked = True
+                Frm.OrdOfs.Checked = True : Frm.BrkGap.Checked = False : Frm.DrwLst.Text = "3dPolyline"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Secs = ComSections.GetAllSectionIds(AliId).Select(Function(I) CType(Trn.GetObject(I, OpenMode.ForRead), Polyline3d)).ToList()
+            Assert.Single(Secs)
+            Assert.Equal("LidarSamples", Secs(0).Layer)
+            Dim Got As List(Of Point3d) = SupExtCurve.Points(Secs(0))
+            ' From the sample's left end to its right, moved onto the sample line.
+            Assert.Equal(11, Got.Count)
+            Assert.True(New Point3d(50, 20, 102).IsEqualTo(Got.First(), New Tolerance(0.001, 0.001)), Got.First().ToString())
+            Assert.True(New Point3d(50, -30, 97).IsEqualTo(Got.Last(), New Tolerance(0.001, 0.001)), Got.Last().ToString())
+            Assert.Equal(AliId, ComSections.GetSectionInfo(Secs(0), False).AliOid)
+        End Using
+    End Sub
+
 End Class

@@ -473,4 +473,32 @@ Public Class SecTests
         End Using
     End Sub
 
+
+    ''' <summary>
+    ''' SecQuiRev opens this review only on AutoCAD (ProductType here is IntelliCAD, so the command
+    ''' refuses); the review itself is driven as it would be there.
+    ''' </summary>
+    <Fact>
+    Public Sub SecQuiRevListsTheViewsAndWritesOneToADrawing()
+        Views()
+        Dim FilNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(AliTests.TempFile("x.txt")), "Road-001 10+50.00.dwg")
+        Assert.Equal(SupExtEditor.ProductEnum.IntelliCAD, SupExtEditor.ProductType(SupExtEditor.ActEdt))
+        HostTest.WhileShown(Of SecReview)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecReview),
+            Sub(Frm)
+                Assert.Equal({"Road-001 10+00.00", "Road-001 10+50.00", "Road-001 11+00.00", "Road-001 11+50.00", "Road-001 12+00.00", "Road-001 12+50.00"}, Frm.SecLst.Items.Cast(Of String)().ToArray())
+                Frm.SecLst.ClearSelected()
+                Frm.SecLst.SelectedItem = "Road-001 10+50.00"
+                HostFileDialog.FileDialogAnswered(Sub() Frm.TbrExp.PerformClick(), FilNam)
+            End Sub)
+        Using OutDb As New Database(False, True)
+            OutDb.ReadDwgFile(FilNam, IO.FileShare.Read, True, "")
+            Using Trn = OutDb.TransactionManager.StartTransaction()
+                Dim Ms As BlockTableRecord = Trn.GetObject(SymbolUtilityServices.GetBlockModelSpaceId(OutDb), OpenMode.ForRead)
+                Dim Pln As Polyline = Ms.Cast(Of ObjectId).Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of Polyline).Single()
+                Assert.Equal(6, Pln.NumberOfVertices)
+            End Using
+        End Using
+    End Sub
+
 End Class

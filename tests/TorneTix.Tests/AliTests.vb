@@ -56,6 +56,23 @@ Public Class AliTests
         Assert.True(Info.ValAli)
         Assert.Equal(1000.0, Info.BegSta, 6)
         Assert.Equal(1000.0 + 100 + 50 * Math.PI, Info.EndSta, 6)
+        ' DELOBJ is 1: the polyline it was made from is gone.
+        Assert.Equal({Info.HorOid}, HostTest.ModelSpaceIds())
+    End Sub
+
+    <Fact>
+    Public Sub AliTagRelRefusesAFigureNameTheAlignmentAlreadyHas()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        Dim EdgId As ObjectId = TangentArc()
+        Dim OthId As ObjectId = TangentArc()
+        HostTest.Answer("Add", AliId.Handle.ToString(), EdgId.Handle.ToString(), "EP-L", OthId.Handle.ToString(), "ep-l", "")
+        Dim Msgs = HostTest.Answered(Sub() AliCmdUtils.TagRelatives())
+        Assert.Equal({"MapWorks: Figure Name: [ep-l] Already Exists"}, Msgs)
+        Using Trn = AliId.Database.TransactionManager.StartTransaction()
+            Assert.Equal({"EP-L"}, Alignments.RelatedFigures(AliId).Keys.ToArray())
+            Assert.Null(CType(Trn.GetObject(OthId, OpenMode.ForRead), Entity).GetXDataForApplication("DSMW_CENREL"))
+        End Using
     End Sub
 
     <Fact>

@@ -17,7 +17,9 @@ Public Module SupExtCurve
 	<System.Runtime.CompilerServices.Extension>
 	Public Function Area2D(ByVal CrvObj As Curve) As Double
 		Dim AreVal As Double = 0
-		If CrvObj.IsPlanar Then
+		' A planar curve gives its own area only when its plane is level; one in a sloping plane
+		' is projected like a non-planar one.
+		If CrvObj.IsPlanar AndAlso CrvObj.GeometricExtents.MinPoint.Z = CrvObj.GeometricExtents.MaxPoint.Z Then
 			Return CrvObj.Area
 		Else
 			Dim PlnNrm As New Vector3d(0, 0, 1)
@@ -354,7 +356,8 @@ Public Module SupExtCurve
 	<System.Runtime.CompilerServices.Extension>
 	Public Function Length2D(ByVal CrvObj As Curve) As Double
 		Dim LenVal As Double = 0
-		If CrvObj.IsPlanar Then
+		' As in Area2D, only a curve in a level plane is measured as it is.
+		If CrvObj.IsPlanar AndAlso CrvObj.GeometricExtents.MinPoint.Z = CrvObj.GeometricExtents.MaxPoint.Z Then
 			LenVal = CrvObj.GetDistanceAtParameter(CrvObj.EndParam)
 		Else
 			Dim PlnNrm As New Vector3d(0, 0, 1)

@@ -59,7 +59,9 @@ Public Module SupExtEntity
                 If TmpPlA.Closed Then Area2D = TmpPlA.Area
             Case "AcDb3dPolyline"
                 Dim Tmpp3d As Polyline3d = ChkEnt
-                If Tmpp3d.Closed Then Area2D = Tmpp3d.Area
+                ' A 3D polyline's own area lies in its sloping plane; the plan area is the one
+                ' projected on XY.
+                If Tmpp3d.Closed Then Area2D = SupExtCurve.Area2D(Tmpp3d)
             Case "AcDbSpline"
                 Dim TmpSpl As Spline = ChkEnt
                 Area2D = TmpSpl.Area

@@ -885,4 +885,29 @@ Public Class FigTests
         Assert.Matches("&nbsp;2\.000&nbsp;</font></td><td><font face='' size='2'>&nbsp;4\.000&nbsp;", Html)
     End Sub
 
+    <Fact>
+    Public Sub SummaryReportListsThePickedFiguresAndTheirSums()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        Dim Opn As ObjectId = Fig2d(False, 200, 0, 230, 40)
+        Dim Oth As ObjectId = Fig2d(True, 300, 0, 310, 0, 310, 10)
+        Dim Html As String = ""
+        HostTest.Answer(Hdl(Fig) & " " & Hdl(Opn))
+        Dim Msgs = HostTest.WhileShown(Of FigSumReport)(
+            Sub() HostTest.WithPagesLoaded(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigSumReport)),
+            Sub(Frm)
+                Frm.FigSel.PerformClick()
+                Frm.RepGen.PerformClick()
+                Html = IO.File.ReadAllText(IO.Path.GetTempPath() & "tempfile.htm")
+            End Sub)
+        Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
+        Dim Txt As String = System.Text.RegularExpressions.Regex.Replace(Html.Replace("&nbsp;", " "), "<[^>]*>", " ")
+        Txt = System.Text.RegularExpressions.Regex.Replace(Txt, "\s+", " ")
+        ' Plan area and length of the sloping rectangle, its 3D length; the open figure's length; the sums.
+        Assert.Contains(" " & Hdl(Fig) & " 5000.000 12.000 14.000 10.000 12.000 -2.000 4.000 1.333 0.800 0.800 300.000 300.120 ", Txt)
+        Assert.Contains(" " & Hdl(Opn) & " 0.000 5.000 5.000 5.000 5.000 0.000 0.000 0.000 0.000 0.000 50.000 50.000 ", Txt)
+        Assert.Contains(" {SUM} 5000.000 17.000 19.000 15.000 17.000 -2.000 4.000 1.333 0.800 0.800 350.000 350.120 ", Txt)
+        Assert.DoesNotContain(" " & Hdl(Oth) & " ", Txt)
+    End Sub
+
 End Class

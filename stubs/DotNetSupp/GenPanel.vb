@@ -208,6 +208,20 @@ Public Module GenPanel
 
     Private Sub SetImage(ByVal WrkPan As Panel, ByVal NewBmp As Bitmap)
         Dim OldImg As Image = WrkPan.BackgroundImage
+        ' At the same size the shown image is drawn over and the panel drawn at once, with no new
+        ' paint asked for: a Paint handler that redraws the panel would otherwise repaint for ever.
+        If OldImg IsNot Nothing AndAlso OldImg.Size = NewBmp.Size Then
+            Using OldGra As Graphics = Graphics.FromImage(OldImg)
+                OldGra.DrawImageUnscaled(NewBmp, 0, 0)
+            End Using
+            If WrkPan.IsHandleCreated Then
+                Using PanGra As Graphics = WrkPan.CreateGraphics()
+                    PanGra.DrawImageUnscaled(NewBmp, 0, 0)
+                End Using
+            End If
+            NewBmp.Dispose()
+            Return
+        End If
         WrkPan.BackgroundImageLayout = ImageLayout.None
         WrkPan.BackgroundImage = NewBmp
         If OldImg IsNot Nothing Then OldImg.Dispose()

@@ -910,4 +910,57 @@ Public Class FigTests
         Assert.DoesNotContain(" " & Hdl(Oth) & " ", Txt)
     End Sub
 
+    ''' <summary>
+    ''' Mono's grid adds a row before it sets the row's values, so a CellValueChanged handler sees the
+    ''' row's later cells empty (.NET sets the values first). New rows' cells start at 0 here, as
+    ''' those handlers find them on .NET.
+    ''' </summary>
+    Friend Shared Sub FilledRows(grd As Windows.Forms.DataGridView)
+        For Each Col As Windows.Forms.DataGridViewColumn In grd.Columns
+            Col.CellTemplate.Value = 0.0
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub LinkedOffsetsDrawTheOffsetsAndRedrawThemWhenChanged()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig2d(False, 0, 0, 100, 0)
+        HostTest.Answer(Hdl(Fig))
+        Dim Msgs = HostTest.WhileShown(Of FigLinkOffsets)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigLinkOffsets),
+            Sub(Frm)
+                Frm.FloDir.Text = "Normal"
+                FilledRows(Frm.WrkGrd)
+                Frm.FigLod.PerformClick()
+                Frm.WrkGrd.Rows.Add(5.0, 1.0, 0)
+                Frm.WrkGrd.Rows.Add(-3.0, 0.0, 0)
+                Frm.FigSav.PerformClick()
+            End Sub)
+        Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
+        Dim Ofs = HostTest.ModelSpaceIds().Where(Function(I) I <> Fig).ToList()
+        Assert.Equal(2, Ofs.Count)
+        ' A positive offset lies right of the figure's direction (south of it), here raised 1.
+        Near({New Point3d(0, -5, 6), New Point3d(100, -5, 6)}, Vtx(Ofs(0)))
+        Near({New Point3d(0, 3, 5), New Point3d(100, 3, 5)}, Vtx(Ofs(1)))
+        ' The figure keeps the links: loaded again it lists both; a changed row redraws its offset.
+        Dim Rows As New List(Of String)
+        HostTest.Answer(Hdl(Fig))
+        HostTest.WhileShown(Of FigLinkOffsets)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigLinkOffsets),
+            Sub(Frm)
+                FilledRows(Frm.WrkGrd)
+                Frm.FigLod.PerformClick()
+                For R As Integer = 0 To Frm.WrkGrd.RowCount - 2
+                    Rows.Add(Frm.WrkGrd.Item(0, R).Value.ToString() & "," & Frm.WrkGrd.Item(1, R).Value.ToString())
+                Next
+                Frm.WrkGrd.Item(0, 1).Value = -8.0
+                Frm.FigSav.PerformClick()
+            End Sub)
+        Assert.Equal({"5,1", "-3,0"}, Rows)
+        Dim Now = HostTest.ModelSpaceIds().Where(Function(I) I <> Fig).ToList()
+        Assert.Equal(2, Now.Count)
+        Assert.Contains(Now, Function(I) Vtx(I)(0).DistanceTo(New Point3d(0, 8, 5)) < 0.0001)
+        Assert.DoesNotContain(Now, Function(I) Vtx(I)(0).DistanceTo(New Point3d(0, 3, 5)) < 0.0001)
+    End Sub
+
 End Class

@@ -963,4 +963,37 @@ Public Class FigTests
         Assert.DoesNotContain(Now, Function(I) Vtx(I)(0).DistanceTo(New Point3d(0, 3, 5)) < 0.0001)
     End Sub
 
+    <Theory>
+    <InlineData(True, 4)>
+    <InlineData(False, 5)>
+    Public Sub SubdivideSplitsAFourSidedFigureIntoCellsOrDividingLines(cells As Boolean, count As Integer)
+        HostTest.NewDrawing()
+        ' A skewed four-sided figure, its vertices not starting at the south-west corner.
+        Dim Fig As ObjectId = Fig2d(True, 120, 0, 120, 90, 0, 90, 0, 0)
+        HostTest.Answer(Hdl(Fig))
+        Dim Msgs = HostTest.WhileShown(Of FigSubdivide)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigSubdivide),
+            Sub(Frm)
+                Frm.BndPln.Checked = True
+                Frm.NumCol.Text = If(cells, "2", "3")
+                Frm.NumRow.Text = If(cells, "2", "4")
+                Frm.GenPln.Checked = cells
+                Frm.GenLin.Checked = Not cells
+                Frm.NorOri.Checked = True
+                Frm.SelObj.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
+        Dim Made = HostTest.ModelSpaceIds().Where(Function(I) I <> Fig).ToList()
+        Assert.Equal(count, Made.Count)
+        If cells Then
+            ' The south-west cell: columns run west to east, rows south to north.
+            Near({New Point3d(0, 0, 0), New Point3d(60, 0, 0), New Point3d(60, 45, 0), New Point3d(0, 45, 0)}, Vtx(Made(0)).Select(Function(P) New Point3d(P.X, P.Y, 0)).ToList())
+        Else
+            ' Two column lines at 40 and 80, three row lines at 22.5, 45 and 67.5.
+            Near({New Point3d(40, 0, 5), New Point3d(40, 90, 5)}, Vtx(Made(0)))
+            Near({New Point3d(0, 67.5, 5), New Point3d(120, 67.5, 5)}, Vtx(Made(4)))
+        End If
+    End Sub
+
 End Class

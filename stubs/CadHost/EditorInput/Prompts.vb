@@ -71,6 +71,8 @@ Namespace IntelliCAD.EditorInput
         ''' </summary>
         Friend Function Match(input As String) As String
             Dim Inp As String = input.Trim()
+            ' A leading underscore names a keyword by its global name, as scripts do ("_P").
+            If Inp.StartsWith("_") Then Inp = Inp.Substring(1)
             If Inp = "" Then Return Nothing
             Dim Act = Lst
             For Each K In Act

@@ -996,4 +996,59 @@ Public Class FigTests
         End If
     End Sub
 
+    <Fact>
+    Public Sub VertexFilletRoundsEachCornerOfAPolyline()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig2d(True, 0, 0, 100, 0, 100, 50, 0, 50)
+        HostTest.Answer(Hdl(Fig), "5", "0.1")
+        HostTest.Echoed(Sub() FigCmdUtils.VertexFillet())
+        Dim Pln = CType(Ent(Fig), Polyline)
+        Assert.Equal(8, Pln.NumberOfVertices)
+        ' The first corner too: the figure now starts where its arc begins, at (0, 5).
+        Assert.Equal(New Point2d(0, 5), Pln.GetPoint2dAt(0))
+        Assert.Equal(New Point2d(95, 0), Pln.GetPoint2dAt(2))
+        Assert.Equal(Math.Tan(Math.PI / 8), Pln.GetBulgeAt(2), 9)
+        Assert.Equal(New Point2d(100, 5), Pln.GetPoint2dAt(3))
+        Assert.Equal(5000 - (100 - 25 * Math.PI), Pln.Area, 6)
+    End Sub
+
+    <Fact>
+    Public Sub VertexFilletRoundsA3dFigureCornerWithArcPoints()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 5, 100, 0, 5, 100, 50, 5)
+        HostTest.Answer(Hdl(Fig), "10", "0.1")
+        HostTest.Echoed(Sub() FigCmdUtils.VertexFillet())
+        Dim Pts = Vtx(Fig)
+        Assert.Equal({Fig}, HostTest.ModelSpaceIds())
+        Near(New Point3d(0, 0, 5), Pts(0))
+        Near(New Point3d(90, 0, 5), Pts(1))
+        Near(New Point3d(100, 10, 5), Pts(Pts.Count - 2))
+        Near(New Point3d(100, 50, 5), Pts.Last())
+        Assert.True(Pts.Count > 4)
+        Assert.All(Pts.Skip(1).Take(Pts.Count - 2), Sub(P) Assert.Equal(10, P.DistanceTo(New Point3d(90, 10, 5)), 6))
+    End Sub
+
+    <Fact>
+    Public Sub SubdivideByPickedPointDividesTheEnclosingBoundary()
+        HostTest.NewDrawing()
+        Dim Sqr As ObjectId = Fig2d(True, 0, 0, 100, 0, 100, 100, 0, 100)
+        Dim Cut As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(40, 0, 5), New Point3d(40, 100, 5)))
+        HostTest.Answer("20,50", "")
+        Dim Msgs = HostTest.WhileShown(Of FigSubdivide)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigSubdivide),
+            Sub(Frm)
+                Frm.BndPik.Checked = True
+                Frm.NumCol.Text = "2"
+                Frm.NumRow.Text = "2"
+                Frm.GenPln.Checked = True
+                Frm.NorOri.Checked = True
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
+        ' The traced boundary (0,0)-(40,100) is divided into four cells and then erased.
+        Dim Made = HostTest.ModelSpaceIds().Where(Function(I) I <> Sqr AndAlso I <> Cut).ToList()
+        Assert.Equal(4, Made.Count)
+        Near({New Point3d(20, 50, 0), New Point3d(40, 50, 0), New Point3d(40, 100, 0), New Point3d(20, 100, 0)}, Vtx(Made(3)).Select(Function(P) New Point3d(P.X, P.Y, 0)).ToList())
+    End Sub
+
 End Class

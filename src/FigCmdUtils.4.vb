@@ -275,8 +275,9 @@ Partial Module FigCmdUtils
             End If
         End If
 
-        ' This removes the entry and exit triangles, and it still runs when the exit pick is
-        ' cancelled.
+        ' This removes the entry and exit triangles and puts the user's snap mode back, and it
+        ' still runs when the exit pick is cancelled.
+        IntelliCAD.ApplicationServices.Application.SetSystemVariable("OSMODE", iOsMode)
         DrawClear(ActEdt)
 
     End Sub

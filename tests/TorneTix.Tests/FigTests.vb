@@ -1051,4 +1051,34 @@ Public Class FigTests
         Near({New Point3d(20, 50, 0), New Point3d(40, 50, 0), New Point3d(40, 100, 0), New Point3d(20, 100, 0)}, Vtx(Made(3)).Select(Function(P) New Point3d(P.X, P.Y, 0)).ToList())
     End Sub
 
+    <Fact>
+    Public Sub FollowFeedsTheFigureVerticesBetweenEntryAndExitToThe3dPolyCommand()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        Dim OsMode = IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("OSMODE")
+        ' FFV is typed at 3DPOLY's second prompt, as the host runs a transparent command: it runs,
+        ' and what it sends to the command line is answered next.
+        Dim Ed = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Editor
+        Dim Ran As Boolean = False
+        Dim OnPnt As IntelliCAD.EditorInput.PointMonitorEventHandler =
+            Sub(S, E)
+                If Ran Then Return
+                Ran = True
+                FigCmdUtils.Follow()
+                CadHost.HostIO.RunPending()
+            End Sub
+        AddHandler Ed.PointMonitor, OnPnt
+        HostTest.Answer("500,500,0", Hdl(Fig), "100,0,12", "0,50,12", "")
+        Dim Out As String
+        Try
+            Out = HostTest.Echoed(Sub() CadHost.HostCommands.Run("3DPOLY"))
+        Finally
+            RemoveHandler Ed.PointMonitor, OnPnt
+        End Try
+        Assert.Contains("Following (AcDb3dPolyline) Object (3) Total Points.", Out)
+        Dim Ids = HostTest.ModelSpaceIds()
+        Near({New Point3d(500, 500, 0), New Point3d(100, 0, 12), New Point3d(100, 50, 14), New Point3d(0, 50, 12)}, Vtx(Ids.Last()))
+        Assert.Equal(OsMode, IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("OSMODE"))
+    End Sub
+
 End Class

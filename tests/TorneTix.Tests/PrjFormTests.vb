@@ -344,4 +344,34 @@ Public Class PrjFormTests
         Assert.Equal(CgpVal(0), CDbl(LinEle.Element(Lx + "Start").Value.Split(" "c)(0)), 6)
         Assert.Null(OutDoc.Descendants(Lx + "Parcel").Single().Attribute("area"))
     End Sub
+
+    <Fact>
+    Public Sub PrjCurTrkShowsThePointerAndTheIdPointInEachListedSystem()
+        NewDrawingIn("UTM84-10N")
+        RegSet("PrjCurTrk", "CrdAdd", "LL84", "CrdDec", "3", "CrdCom", False, "CrdEch", True, "CrdElv", False)
+        ' The palette as the command makes it, shown.
+        Dim TrkCtl As New PrjCursorTrack()
+        AppCommand.CurTrk = New IntelliCAD.Windows.PaletteSet("PrjCurTrk", New Guid("1CE6A13F-A2E3-473F-BEAC-980A4BB56CE6"))
+        AppCommand.CurTrk.Add("PrjCurTrk", TrkCtl)
+        AppCommand.CurTrk.Visible = True
+        Dim RowTxt As New List(Of String), OutTxt As String
+        Try
+            ' The pointer passes over a point (typed at a point prompt here).
+            HostTest.Answer("500000,4982950.4")
+            SupExtEditor.ActEdt.GetPoint(New IntelliCAD.EditorInput.PromptPointOptions(vbLf & "Point:"))
+            For Each Row As Windows.Forms.DataGridViewRow In TrkCtl.CrdGrd.Rows
+                RowTxt.Add(String.Join(" ", Row.Cells.Cast(Of Windows.Forms.DataGridViewCell)().Take(3).Select(Function(C) CStr(C.Value))))
+            Next
+            ' With the DMS option turned off, the ID command ends at a point: each system's coordinates are echoed.
+            TrkCtl.CrdDms.PerformClick()
+            IcApp.SetSystemVariable("LASTPOINT", New Point3d(500000, 4983950.4, 0))
+            OutTxt = HostTest.Echoed(Sub() IcApp.DocumentManager.MdiActiveDocument.OnCommandEnded("ID"))
+        Finally
+            AppCommand.CurTrk.Visible = False
+        End Try
+        ' Geographic coordinates in degrees, minutes and seconds (the option is on when the palette opens).
+        Assert.Equal({"UTM84-10N 4982950.400 500000.000", "LL84 45°00'00.000"" N 123°00'00.000"" W"}, RowTxt)
+        AssertHas("UTM84-10N  N:4983950\.400  E:500000\.000", OutTxt)
+        AssertHas("LL84  N:45\.009  E:-123\.000", OutTxt)
+    End Sub
 End Class

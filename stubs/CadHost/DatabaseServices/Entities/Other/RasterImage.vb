@@ -113,12 +113,15 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
-        ''' <summary>From pixel coordinates (column, row from the top) to the world.</summary>
+        ''' <summary>
+        ''' From pixel coordinates (column, row from the top) to the world; a pixel's centre is at whole
+        ''' coordinates, so (0, 0) is the centre of the upper left pixel (the frame runs from -0.5).
+        ''' </summary>
         Public ReadOnly Property PixelToModelTransform As Matrix3d
             Get
                 Dim W, H As Double
                 PixelSize(W, H)
-                Return MatAxes(PntAdd(Org, VVec), Scale3(UVec, 1 / W), Scale3(VVec, -1 / H), Nrm())
+                Return MatAxes(PntAdd(PntAdd(Org, VVec), Add3(Scale3(UVec, 0.5 / W), Scale3(VVec, -0.5 / H))), Scale3(UVec, 1 / W), Scale3(VVec, -1 / H), Nrm())
             End Get
         End Property
 

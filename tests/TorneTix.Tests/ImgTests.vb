@@ -1,0 +1,57 @@
+Imports Teigha.DatabaseServices
+Imports Teigha.Geometry
+Imports Xunit
+Imports IcApp = IntelliCAD.ApplicationServices.Application
+
+''' <summary>Image jobs (Img), run behind the licence check.</summary>
+Public Class ImgTests
+
+    ''' <summary>Writes a small PNG image (width by height pixels) into a new temp folder; returns its name.</summary>
+    Friend Shared Function PngFile(FilNam As String, PixWid As Integer, PixHgt As Integer) As String
+        Dim DirNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "ImgTests" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(DirNam)
+        Dim ImgFil As String = IO.Path.Combine(DirNam, FilNam)
+        Using ImgBmp As New System.Drawing.Bitmap(PixWid, PixHgt)
+            For PixX As Integer = 0 To PixWid - 1
+                For PixY As Integer = 0 To PixHgt - 1
+                    ImgBmp.SetPixel(PixX, PixY, System.Drawing.Color.FromArgb(255, PixX * 40 Mod 256, PixY * 40 Mod 256, 128))
+                Next
+            Next
+            ImgBmp.Save(ImgFil, System.Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Return ImgFil
+    End Function
+
+    <Fact>
+    Public Sub ImgWldCmdInsertsAnImageAtItsWorldFilePlaceAndWritesTheWorldFileBack()
+        HostTest.NewDrawing()
+        Dim ImgFil As String = PngFile("Ortho.png", 4, 2)
+        Dim WldFil As String = IO.Path.ChangeExtension(ImgFil, ".pgw")
+        ' Half-unit pixels, the upper-left pixel's centre at (1000.25, 2000.75).
+        IO.File.WriteAllText(WldFil, "0.5" & vbCrLf & "0" & vbCrLf & "0" & vbCrLf & "-0.5" & vbCrLf & "1000.25" & vbCrLf & "2000.75" & vbCrLf)
+        HostTest.Answer("Insert")
+        HostTest.WhileShown(Of Windows.Forms.Form)(Sub() ImgCmdUtils.WorldCommand(), Sub(Dlg) ChooseFiles(Dlg, ImgFil))
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Img = Entities(Of RasterImage)(Trn).Single()
+            Dim CrnLst As List(Of Point3d) = SupExtRasterRef.Corners(Img)
+            ' The image covers X 1000 to 1002 and Y 2000 to 2001.
+            Assert.Equal(1000.0, CrnLst.Min(Function(P) P.X), 6)
+            Assert.Equal(1002.0, CrnLst.Max(Function(P) P.X), 6)
+            Assert.Equal(2000.0, CrnLst.Min(Function(P) P.Y), 6)
+            Assert.Equal(2001.0, CrnLst.Max(Function(P) P.Y), 6)
+            Trn.Commit()
+        End Using
+
+        ' Make: the world file written from the image in the drawing holds the same values.
+        IO.File.Delete(WldFil)
+        HostTest.Answer("Make", "ALL")
+        ImgCmdUtils.WorldCommand()
+        Dim WldVal As Double() = IO.File.ReadAllLines(WldFil).Select(Function(L) Double.Parse(L, Globalization.CultureInfo.InvariantCulture)).ToArray()
+        Assert.Equal(6, WldVal.Length)
+        Dim ExpVal As Double() = {0.5, 0, 0, -0.5, 1000.25, 2000.75}
+        For ValIdx As Integer = 0 To 5
+            Assert.Equal(ExpVal(ValIdx), WldVal(ValIdx), 9)
+        Next
+    End Sub
+
+End Class

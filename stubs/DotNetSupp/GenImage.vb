@@ -67,7 +67,10 @@ Public NotInheritable Class GenImage
     ''' Saves the bitmap in the format its file name's extension names.
     ''' </summary>
     Public Shared Sub SaveAs(ByVal WrkBmp As Bitmap, ByVal ImgFil As String)
-        WrkBmp.Save(ImgFil, FormatByExt(Path.GetExtension(ImgFil)))
+        ' Through a file stream, so the file name is taken as the runtime takes file names.
+        Using ImgStr As New FileStream(ImgFil, FileMode.Create, FileAccess.Write)
+            WrkBmp.Save(ImgStr, FormatByExt(Path.GetExtension(ImgFil)))
+        End Using
     End Sub
 
     ''' <summary>

@@ -46,14 +46,28 @@ Namespace Teigha.DatabaseServices
         End Property
 
         ''' <summary>Finds the file (as given, beside the drawing, in the current folder) and reads its size; throws eFileNotFound.</summary>
+        ''' <remarks>
+        ''' A raster image keeps the world size of one pixel, so when the file now read has another
+        ''' pixel size the images using this definition grow or shrink with it.
+        ''' </remarks>
         Public Sub Load()
             Dim Pth As String = HostApplicationServices.Current.FindFile(SourceFileName, Database, FindFileHint.EmbeddedImageFile)
+            Dim OldPix As Vector2d = Pixels
             Using Fs As New IO.FileStream(Pth, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
                 Using Img As System.Drawing.Image = System.Drawing.Image.FromStream(Fs, False, False)
                     Pixels = New Vector2d(Img.Width, Img.Height)
                 End Using
             End Using
             Found = Pth : Loaded = True
+            If OldPix.X > 0 AndAlso OldPix.Y > 0 AndAlso Not OldPix.IsEqualTo(Pixels) AndAlso Not ObjectId.IsNull Then
+                For Each Obj As DBObject In Database.AllObjects()
+                    Dim UseImg As RasterImage = TryCast(Obj, RasterImage)
+                    If UseImg Is Nothing OrElse UseImg.IsErased OrElse UseImg.ImageDefId <> ObjectId Then Continue For
+                    UseImg = DirectCast(Database.OpenObject(UseImg.ObjectId, OpenMode.ForWrite, False, Database.TransactionManager.TopTransaction), RasterImage)
+                    UseImg.UVec = New Vector3d(UseImg.UVec.X, UseImg.UVec.Y, UseImg.UVec.Z) * (Pixels.X / OldPix.X)
+                    UseImg.VVec = New Vector3d(UseImg.VVec.X, UseImg.VVec.Y, UseImg.VVec.Z) * (Pixels.Y / OldPix.Y)
+                Next
+            End If
         End Sub
 
         ''' <summary>How many live objects (raster images) use this definition.</summary>

@@ -54,4 +54,37 @@ Public Class ImgTests
         Next
     End Sub
 
+
+    ''' <summary>Inserts the image through the world-file job, as a user places an image.</summary>
+    Private Shared Sub InsertWithWorldFile(ImgFil As String, ParamArray WldVal As String())
+        IO.File.WriteAllText(IO.Path.ChangeExtension(ImgFil, ".pgw"), String.Join(vbCrLf, WldVal) & vbCrLf)
+        HostTest.Answer("Insert")
+        HostTest.WhileShown(Of Windows.Forms.Form)(Sub() ImgCmdUtils.WorldCommand(), Sub(Dlg) ChooseFiles(Dlg, ImgFil))
+    End Sub
+
+    <Fact>
+    Public Sub ImgChgResWritesTheImageAtThePercentageAndKeepsItsPlace()
+        HostTest.NewDrawing()
+        Dim ImgFil As String = PngFile("Ortho.png", 8, 4)
+        InsertWithWorldFile(ImgFil, "0.5", "0", "0", "-0.5", "1000.25", "2001.75")
+        HostTest.Answer("ALL", "50")
+        ImgCmdUtils.Resolution()
+        Dim NewFil As String = IO.Path.Combine(IO.Path.GetDirectoryName(ImgFil), "Ortho (50%).png")
+        Using NewBmp As New System.Drawing.Bitmap(NewFil)
+            Assert.Equal(4, NewBmp.Width)
+            Assert.Equal(2, NewBmp.Height)
+        End Using
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Img = Entities(Of RasterImage)(Trn).Single()
+            Dim ImgDef = CType(Trn.GetObject(Img.ImageDefId, OpenMode.ForRead), RasterImageDef)
+            Assert.Equal(NewFil, ImgDef.SourceFileName.Replace("\", "/"))
+            ' Still X 1000 to 1004 and Y 2000 to 2002.
+            Dim ImgExt = Img.GeometricExtents
+            Assert.Equal(1000.0, ImgExt.MinPoint.X, 6)
+            Assert.Equal(1004.0, ImgExt.MaxPoint.X, 6)
+            Assert.Equal(2000.0, ImgExt.MinPoint.Y, 6)
+            Assert.Equal(2002.0, ImgExt.MaxPoint.Y, 6)
+            Trn.Commit()
+        End Using
+    End Sub
 End Class

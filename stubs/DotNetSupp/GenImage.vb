@@ -91,7 +91,8 @@ Public NotInheritable Class GenImage
         Dim RetInf As New ImageInfo
         If String.IsNullOrEmpty(ImgFil) OrElse Not File.Exists(ImgFil) Then Return RetInf
         Try
-            Using ImgStr As FileStream = File.OpenRead(ImgFil), ImgObj As Image = Image.FromStream(ImgStr, False, False)
+            ' Read from the file itself: Mono's GDI+ reads no EXIF items of an image read from a stream.
+            Using ImgObj As Image = Image.FromFile(ImgFil)
                 Dim PrpDic As New Dictionary(Of Integer, PropertyItem)
                 For Each PrpItm As PropertyItem In ImgObj.PropertyItems
                     PrpDic(PrpItm.Id) = PrpItm

@@ -87,4 +87,64 @@ Public Class ImgTests
             Trn.Commit()
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Writes a small JPEG image with an EXIF GPS position (latitude, longitude in whole degrees,
+    ''' altitude in metres) into a new temp folder; returns its name.
+    ''' </summary>
+    Friend Shared Function GpsJpeg(FilNam As String, LatDeg As Integer, LonDeg As Integer, AltMet As Integer) As String
+        Dim ImgFil As String = IO.Path.ChangeExtension(PngFile(IO.Path.ChangeExtension(FilNam, ".png"), 4, 4), ".jpg")
+        Dim JpgByt As Byte()
+        Using ImgBmp As New System.Drawing.Bitmap(IO.Path.ChangeExtension(ImgFil, ".png")), MemStr As New IO.MemoryStream()
+            ImgBmp.Save(MemStr, System.Drawing.Imaging.ImageFormat.Jpeg)
+            JpgByt = MemStr.ToArray()
+        End Using
+        ' TIFF header, IFD0 with the GPS pointer, the GPS IFD (refs, latitude, longitude, altitude), then the rationals.
+        Dim Tif As New List(Of Byte)
+        Dim U16 = Sub(Val As Integer) Tif.AddRange(BitConverter.GetBytes(CUShort(Val)))
+        Dim U32 = Sub(Val As Long) Tif.AddRange(BitConverter.GetBytes(CUInt(Val)))
+        Tif.AddRange({AscW("I"c), AscW("I"c)}.Select(Function(C) CByte(C))) : U16(42) : U32(8)
+        Const GpsOff As Integer = 8 + 2 + 12 + 4, DatOff As Integer = GpsOff + 2 + 6 * 12 + 4
+        U16(1) : U16(&H8825) : U16(4) : U32(1) : U32(GpsOff) : U32(0)
+        U16(6)
+        U16(1) : U16(2) : U32(2) : Tif.AddRange({CByte(AscW(If(LatDeg >= 0, "N"c, "S"c))), 0, 0, 0})
+        U16(2) : U16(5) : U32(3) : U32(DatOff)
+        U16(3) : U16(2) : U32(2) : Tif.AddRange({CByte(AscW(If(LonDeg >= 0, "E"c, "W"c))), 0, 0, 0})
+        U16(4) : U16(5) : U32(3) : U32(DatOff + 24)
+        U16(5) : U16(1) : U32(1) : U32(0)
+        U16(6) : U16(5) : U32(1) : U32(DatOff + 48)
+        U32(0)
+        For Each RatVal As Integer In {Math.Abs(LatDeg), 0, 0, Math.Abs(LonDeg), 0, 0, AltMet}
+            U32(RatVal) : U32(1)
+        Next
+        Dim App As New List(Of Byte)(System.Text.Encoding.ASCII.GetBytes("Exif" & vbNullChar & vbNullChar))
+        App.AddRange(Tif)
+        Dim OutByt As New List(Of Byte)(JpgByt.Take(2))
+        OutByt.AddRange({&HFF, &HE1, CByte((App.Count + 2) >> 8), CByte((App.Count + 2) And &HFF)})
+        OutByt.AddRange(App)
+        OutByt.AddRange(JpgByt.Skip(2))
+        IO.File.WriteAllBytes(ImgFil, OutByt.ToArray())
+        Return ImgFil
+    End Function
+
+    <Fact>
+    Public Sub ImgGeoInsPlacesEachPhotoOnALeaderAtItsGpsPosition()
+        NewDrawingIn("UTM84-10N")
+        Dim ImgFil As String = GpsJpeg("Photo.jpg", 45, -123, 100)
+        HostTest.Answer("2")
+        HostTest.WhileShown(Of Windows.Forms.Form)(Sub() ImgCmdUtils.GeoInsert(), Sub(Dlg) ChooseFiles(Dlg, ImgFil))
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Ldr = Entities(Of MLeader)(Trn).Single()
+            ' The leader points at the photo's place; its block shows the photo.
+            Dim PntTip As Point3d = Ldr.GetFirstVertex(0)
+            Assert.Equal(500000.0, PntTip.X, 2)
+            Assert.Equal(4982950.4, PntTip.Y, 1)
+            Assert.Equal(2.0, Ldr.BlockScale.X, 6)
+            Dim ImgBlk = CType(Trn.GetObject(Ldr.BlockContentId, OpenMode.ForRead), BlockTableRecord)
+            Dim Img = ImgBlk.Cast(Of ObjectId)().Select(Function(Id) Trn.GetObject(Id, OpenMode.ForRead)).OfType(Of RasterImage)().Single()
+            Dim ImgDef = CType(Trn.GetObject(Img.ImageDefId, OpenMode.ForRead), RasterImageDef)
+            Assert.Equal(ImgFil, ImgDef.SourceFileName)
+            Trn.Commit()
+        End Using
+    End Sub
 End Class

@@ -163,9 +163,10 @@ Public Class ImgTmsTiles
 		ActEdt.FormShow(Me, False)
 	End Sub
 	Private Sub WindowCalcLatLong()
+		' The window is kept in longitude/latitude even before a zoom level is chosen, for the choice to use.
+		Me.GeoExt = Project.TransformExtents(DwgSys, "LL84", Me.WldExt)
 		If GenStrings.IsValid(ZomLev.Text) = False Then Exit Sub
 
-		Me.GeoExt = Project.TransformExtents(DwgSys, "LL84", Me.WldExt)
 		ActEdt.EchoString("DS> Lat/Long Window (" & Me.GeoExt.MinPoint.X.ToString("N4") & "," & Me.GeoExt.MinPoint.Y.ToString("N4") & ")-(" & Me.GeoExt.MaxPoint.X.ToString("N4") & "," & Me.GeoExt.MaxPoint.Y.ToString("N4") & ")", True)
 
 		Me.TilWin = Project.TileWindow(Me.GeoExt, ZomLev.Text)

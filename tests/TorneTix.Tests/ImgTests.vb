@@ -147,4 +147,45 @@ Public Class ImgTests
             Trn.Commit()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ImgTmsTilAssemblesTheTilesOfTheWindowAndInsertsTheImageAtTheirPlace()
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        Dim SrvObj = StartServer(Nothing, Nothing, Nothing)
+        Dim TilTxt As String = ""
+        Try
+            DotNetSupp.GenRegistry.RegPutValue("MapWorks", "AppGenSet", "WebFol", IO.Path.Combine(DirNam, "Cache"))
+            For Each KeyVal As String() In {({"SrvKey", "Stand-in"}), ({"SrvCod", "TST"}), ({"SrvUrl", SrvObj.BaseUrl & "tms/[z]/[y]/[x].png"}),
+                                             ({"FilExt", "PNG"}), ({"ZomMin", "10"}), ({"ZomMax", "12"}), ({"SecPro", "Default"}),
+                                             ({"UsrNam", ""}), ({"PasWrd", ""}), ({"ApiKey", ""})}
+                DotNetSupp.GenRegistry.RegPutValue("MapWorks", "ImgTmsTil", KeyVal(0), KeyVal(1))
+            Next
+            HostTest.WhileShown(Of ImgTmsTiles)(
+                Sub() IcApp.ShowModalDialog(New ImgTmsTiles()),
+                Sub(Frm)
+                    ' A 2 km window near latitude 45 on the zone's central meridian, at zoom 10: one tile.
+                    HostTest.Answer("499000,4982000", "501000,4984000")
+                    Frm.WinPik.PerformClick()
+                    Frm.ZomLev.SelectedItem = 10
+                    Frm.GenImg.PerformClick()
+                    TilTxt = Frm.TilLbl.Text
+                    Frm.ImgIns.PerformClick()
+                End Sub)
+        Finally
+            SrvObj.Stop()
+        End Try
+        Assert.Equal("TST 1 Rows, 1 Columns, 1 Tiles", TilTxt)
+        ' Tile 162/368 of zoom 10 spans longitudes -123.047 to -122.695 and latitudes 44.840 to 45.089.
+        Dim TilCrn As List(Of Point3d) = Project.FromLatLon(Project.TileExtents(368, 162, 10), -1)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Img = Entities(Of RasterImage)(Trn).Single()
+            Dim ImgDef = CType(Trn.GetObject(Img.ImageDefId, OpenMode.ForRead), RasterImageDef)
+            Assert.Equal(New Teigha.Geometry.Vector2d(256, 256), ImgDef.Size)
+            Assert.True(IO.File.Exists(IO.Path.Combine(DirNam, "TST 10 368-162 368-162.png")))
+            Dim CrnLst As List(Of Point3d) = SupExtRasterRef.Corners(Img)
+            Assert.True(CrnLst(0).DistanceTo(TilCrn(0)) < 1.0, CrnLst(0).ToString & " " & TilCrn(0).ToString)
+            Trn.Commit()
+        End Using
+    End Sub
 End Class

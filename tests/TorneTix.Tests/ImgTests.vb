@@ -188,4 +188,60 @@ Public Class ImgTests
             Trn.Commit()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ImgWmsGetRequestsTheMapOfTheWindowAndInsertsItThere()
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        Dim SrvObj = StartServer(Nothing, TempFile(".csv", "name,lat,lon" & vbLf & "Town Hall,45.0,-123.0" & vbLf & "Mill,45.01,-122.99" & vbLf), Nothing)
+        ' The server list the form reads (WebImgDat.xsd and .xml in the data folder), naming the stand-in.
+        Using DatSet As New System.Data.DataSet("WebImgDat")
+            Dim SrvTbl = DatSet.Tables.Add("WmsServers")
+            For Each ColNam As String In {"Key", "Desc", "GetCap", "GetMap"} : SrvTbl.Columns.Add(ColNam, GetType(String)) : Next
+            For Each ColNam As String In {"Enabled", "Cache"} : SrvTbl.Columns.Add(ColNam, GetType(Boolean)) : Next
+            Dim PasTbl = DatSet.Tables.Add("Passwords")
+            For Each ColNam As String In {"Server", "Username", "Password"} : PasTbl.Columns.Add(ColNam, GetType(String)) : Next
+            SrvTbl.Rows.Add("Stand-in", "Local map images", SrvObj.BaseUrl & "wms?SERVICE=WMS&REQUEST=GetCapabilities&VERSION=1.1.1",
+                            SrvObj.BaseUrl & "wms?SERVICE=WMS&REQUEST=GetMap&VERSION=1.1.1&SRS=EPSG:4326&BBOX=[x1],[y1],[x2],[y2]&LAYERS=[LayStr]&STYLES=&WIDTH=[ImgWid]&HEIGHT=[ImgHgt]&FORMAT=image/png",
+                            True, False)
+            DatSet.WriteXmlSchema(IO.Path.Combine(DirNam, "WebImgDat.xsd"))
+            DatSet.WriteXml(IO.Path.Combine(DirNam, "WebImgDat.xml"))
+        End Using
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "AppGenSet", "DatFol", DirNam)
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "ImgWmsGet", "WmsMax", "400")
+        Dim LayTxt As String = "", ImgSiz As String = ""
+        ' The user zooms to the area and picks it. The form takes the view as its window when it is
+        ' shown, which Mono does only once the pick shows it again: the view is the window here.
+        SupExtEditor.ZoomWindow(SupExtEditor.ActEdt, New Point3d(499000, 4982000, 0), New Point3d(501000, 4984000, 0), 0)
+        Dim VueExt As Extents3d = SupExtPoint3d.Extents(SupExtEditor.CurrWindow(SupExtEditor.ActEdt))
+        Try
+            HostTest.WhileShown(Of ImgWmsBuild)(
+                Sub() IcApp.ShowModalDialog(New ImgWmsBuild()),
+                Sub(Frm)
+                    HostTest.Answer("499000,4982000", "501000,4984000")
+                    Frm.WinPik.PerformClick()
+                    Frm.WmsSrv.SelectedItem = "Stand-in"
+                    Frm.WmsCap.PerformClick()
+                    LayTxt = String.Join(",", Frm.WmsGrd.Rows.Cast(Of Windows.Forms.DataGridViewRow)().Select(Function(R) CStr(R.Tag)))
+                    Frm.WmsAll.PerformClick()
+                    Frm.WmsImg.PerformClick()
+                    ImgSiz = Frm.VuePic.Image.Width & "x" & Frm.VuePic.Image.Height
+                    Frm.ImgIns.PerformClick()
+                End Sub)
+        Finally
+            SrvObj.Stop()
+        End Try
+        Assert.Equal("places", LayTxt)
+        ' The view is wider than high: 400 pixels wide.
+        AssertHas("^400x\d{2,3}$", ImgSiz)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim ImgExt = Entities(Of RasterImage)(Trn).Single().GeometricExtents
+            Assert.True(VueExt.MaxPoint.X - VueExt.MinPoint.X >= 2000.0)
+            Assert.Equal(VueExt.MinPoint.X, ImgExt.MinPoint.X, 3)
+            Assert.Equal(VueExt.MinPoint.Y, ImgExt.MinPoint.Y, 3)
+            Assert.Equal(VueExt.MaxPoint.X, ImgExt.MaxPoint.X, 3)
+            Assert.Equal(VueExt.MaxPoint.Y, ImgExt.MaxPoint.Y, 3)
+            Trn.Commit()
+        End Using
+    End Sub
 End Class

@@ -162,7 +162,12 @@ Public Class ImgTests
                 DotNetSupp.GenRegistry.RegPutValue("MapWorks", "ImgTmsTil", KeyVal(0), KeyVal(1))
             Next
             HostTest.WhileShown(Of ImgTmsTiles)(
-                Sub() IcApp.ShowModalDialog(New ImgTmsTiles()),
+                Sub()
+                    ' Disposed when closed: an undisposed tool-strip text box fails in Mono's finalizer at unload.
+                    Using Frm As New ImgTmsTiles()
+                        IcApp.ShowModalDialog(Frm)
+                    End Using
+                End Sub,
                 Sub(Frm)
                     ' A 2 km window near latitude 45 on the zone's central meridian, at zoom 10: one tile.
                     HostTest.Answer("499000,4982000", "501000,4984000")
@@ -216,7 +221,12 @@ Public Class ImgTests
         Dim VueExt As Extents3d = SupExtPoint3d.Extents(SupExtEditor.CurrWindow(SupExtEditor.ActEdt))
         Try
             HostTest.WhileShown(Of ImgWmsBuild)(
-                Sub() IcApp.ShowModalDialog(New ImgWmsBuild()),
+                Sub()
+                    ' Disposed when closed: an undisposed tool-strip text box fails in Mono's finalizer at unload.
+                    Using Frm As New ImgWmsBuild()
+                        IcApp.ShowModalDialog(Frm)
+                    End Using
+                End Sub,
                 Sub(Frm)
                     HostTest.Answer("499000,4982000", "501000,4984000")
                     Frm.WinPik.PerformClick()

@@ -6,9 +6,16 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Module HostTest
 
-    ''' <summary>Closes the drawing and opens a new empty one, with no answers left queued.</summary>
+    ''' <summary>
+    ''' Closes the drawing and opens a new empty one, with no answers or commands left queued and the add-in's
+    ''' settings (kept in the registry) back at their defaults.
+    ''' </summary>
     Public Sub NewDrawing()
-        CadHost.HostIO.Input.Clear()
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\MapWorks", False)
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\TaltaZa", False)
+        CadHost.HostIO.Input.Clear() : CadHost.HostIO.Pending.Clear()
+        ' The add-in keeps the active surface by name, across drawings: each test's drawing starts without one.
+        Surfaces.Deactivate()
         CadHost.HostCommands.NewDrawing()
     End Sub
 
@@ -127,6 +134,197 @@ Public Module HostTest
             Trn.Commit()
         End Using
         Return Ids
+    End Function
+
+#Region "Forms that pump messages while they load (added by part-lab)"
+
+    ''' <summary>
+    ''' Shows the form as a command does (Application.ShowModalDialog) and drives it once it is shown
+    ''' and its loading is over (such forms call DoEvents in Load, where WhileShown would drive them
+    ''' too early), then closes and disposes it (Mono's finalizer of a dialog left undisposed can end
+    ''' the whole run). Message boxes shown meanwhile are answered with their first button; their texts are
+    ''' returned.
+    ''' </summary>
+    Public Function ShownDriven(Of T As Form)(frm As T, drive As Action(Of T)) As List(Of String)
+        AddHandler frm.Shown, Sub() frm.BeginInvoke(New Action(Sub()
+                                                                   drive(frm)
+                                                                   If frm.Visible Then frm.Close()
+                                                               End Sub))
+        Try
+            Return Answered(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(frm))
+        Finally
+            ' Mono's Dispose can throw laying out a button whose image list went first; the form
+            ' is left to the collector without its finalizer either way.
+            Try
+                frm.Dispose()
+            Catch ex As ArgumentOutOfRangeException
+            End Try
+            GC.SuppressFinalize(frm)
+        End Try
+    End Function
+
+#End Region
+
+#Region "File dialogs (added by part-app)"
+
+    ''' <summary>
+    ''' Answers an open or save file dialog (Mono's, found by WhileShown(Of Form)) as a user does:
+    ''' types the file name in its File name box and clicks Open or Save.
+    ''' </summary>
+    Public Sub FileDialogAnswer(dlg As Form, fileName As String)
+        ' Mono shows the dialog's window before it has added its controls.
+        Dim Started As DateTime = DateTime.Now
+        While Not dlg.Controls.OfType(Of Label)().Any(Function(L) L.Text = "File name:") AndAlso (DateTime.Now - Started).TotalSeconds < 5
+            Threading.Thread.Sleep(10) : Application.DoEvents()
+        End While
+        FileDialogListed(dlg)
+        Dim NamLbl As Label = dlg.Controls.OfType(Of Label)().First(Function(L) L.Text = "File name:")
+        Dim NamBox As ComboBox = dlg.Controls.OfType(Of ComboBox)().OrderBy(Function(C) Math.Abs(C.Top - NamLbl.Top)).First()
+        NamBox.Text = fileName
+        dlg.Controls.OfType(Of Button)().First(Function(B) B.Text = "Open" OrElse B.Text = "Save").PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Waits until Mono's file dialog (its form) has listed its folder: a dialog closed sooner makes its
+    ''' listing thread throw, which ends the whole test run.
+    ''' </summary>
+    Public Sub FileDialogListed(dlg As Form)
+        Const Flg As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim Owner As Object = dlg.GetType().GetField("owner", Flg).GetValue(dlg)
+        Dim View As Object = GetType(FileDialog).GetField("mwfFileView", Flg).GetValue(Owner)
+        Dim Vfs As Object = View.GetType().GetField("vfs", Flg).GetValue(View)
+        Dim WrkFld As Reflection.FieldInfo = Vfs.GetType().GetField("worker", Flg)
+        Application.DoEvents()
+        Dim Wrk As Threading.Thread = DirectCast(WrkFld.GetValue(Vfs), Threading.Thread)
+        While Wrk IsNot Nothing AndAlso Wrk.IsAlive
+            Threading.Thread.Sleep(10) : Application.DoEvents()
+            Wrk = DirectCast(WrkFld.GetValue(Vfs), Threading.Thread)
+        End While
+        Application.DoEvents()
+    End Sub
+
+#End Region
+
+#Region "Report pages (added by part-par)"
+
+    ''' <summary>
+    ''' Runs the action with each page a WebBrowser of an open window starts marked as loaded. Mono's
+    ''' WebBrowser has no engine here (its null browser never finishes a page), so the reports, which
+    ''' wait While IsBusy after Navigate, would wait forever; a timer ends each load as a loaded page does.
+    ''' </summary>
+    Public Sub WithPagesLoaded(act As Action)
+        Dim RdyFld As Reflection.FieldInfo = GetType(WebBrowserBase).GetField("documentReady", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim Seen As New HashSet(Of WebBrowser)
+        Dim Tmr As New Timer With {.Interval = 20}
+        AddHandler Tmr.Tick,
+            Sub()
+                ' A closed window leaves OpenForms while its code may still load a page.
+                For Each Frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    Seen.UnionWith(Browsers(Frm))
+                Next
+                For Each Web As WebBrowser In Seen : RdyFld.SetValue(Web, True) : Next
+            End Sub
+        Tmr.Start()
+        Try
+            act()
+        Finally
+            Tmr.Stop() : Tmr.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As WhileShown, but the window of type T is handed to drive only when its message loop first
+    ''' waits idle: a form whose Load or Shown pumps messages (DoEvents) is visible before they end,
+    ''' and WhileShown would drive it half loaded. Message boxes are answered as WhileShown answers them.
+    ''' </summary>
+    Public Function WhenIdle(Of T As Form)(act As Action, drive As Action(Of T)) As List(Of String)
+        Dim Driven As Boolean = False
+        Dim OnIdle As EventHandler =
+            Sub(Snd, Arg)
+                If Driven Then Return
+                Dim Frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(F) F.Visible)
+                If Frm Is Nothing Then Return
+                Driven = True
+                drive(Frm)
+                If Frm.Visible Then Frm.Close()
+            End Sub
+        AddHandler Application.Idle, OnIdle
+        Try
+            Return WhileShown(Of MessageBoxFormPlaceholder)(act, Sub(F) F.Close())
+        Finally
+            RemoveHandler Application.Idle, OnIdle
+        End Try
+    End Function
+
+    Private Function Browsers(ctl As Control) As List(Of WebBrowser)
+        Dim Lst As New List(Of WebBrowser)
+        For Each Sub1 As Control In ctl.Controls
+            If TypeOf Sub1 Is WebBrowser Then Lst.Add(DirectCast(Sub1, WebBrowser)) Else Lst.AddRange(Browsers(Sub1))
+        Next
+        Return Lst
+    End Function
+
+#End Region
+
+End Module
+
+''' <summary>
+''' Surface tests' helper (part-sur): file dialogs answered as a user answers them.
+''' </summary>
+Public Module HostFileDialog
+
+    ''' <summary>
+    ''' Runs the action, which opens file dialogs (OpenFileDialog, SaveFileDialog). Each one that opens
+    ''' gets the first file type that lists the name's extension, the next of the names typed in its
+    ''' file-name box and its Open/Save button clicked (several files in one answer: "a" "b"); a dialog
+    ''' beyond the names is cancelled. Message boxes shown
+    ''' meanwhile are answered with their first button. Returns the titles of the dialogs answered.
+    ''' </summary>
+    Public Function FileDialogAnswered(act As Action, ParamArray names As String()) As List(Of String)
+        Dim Titles As New List(Of String)
+        Dim Nxt As Integer = 0
+        Dim Tmr As New Timer With {.Interval = 50}
+        AddHandler Tmr.Tick,
+            Sub()
+                For Each Frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(F) F.Visible).ToList()
+                    If Frm.GetType().Name = "MessageBoxForm" Then
+                        Dim Btn As Button = Frm.Controls.OfType(Of Button)().FirstOrDefault()
+                        If Btn IsNot Nothing Then Btn.PerformClick() Else Frm.Close()
+                        Return
+                    End If
+                    If Frm.GetType().Name <> "DialogForm" Then Continue For
+                    Dim Dlg As Object = Frm.GetType().GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Frm)
+                    If Not TypeOf Dlg Is FileDialog Then Continue For
+                    Titles.Add(DirectCast(Dlg, FileDialog).Title)
+                    If Nxt >= names.Length Then
+                        HostTest.FileDialogListed(Frm)
+                        Field(Of Button)(Dlg, "cancelButton").PerformClick()
+                    Else
+                        ' The first file type listing the name's extension is picked, as a user picks it.
+                        Dim Ext As String = "*" & IO.Path.GetExtension(names(Nxt).Split(""""c).Where(Function(N) N.Trim() <> "").First()).ToLowerInvariant()
+                        Dim Typ As ComboBox = Field(Of ComboBox)(Dlg, "fileTypeComboBox")
+                        For I As Integer = 0 To Typ.Items.Count - 1
+                            If Typ.Items(I).ToString().ToLowerInvariant().Contains(Ext) Then Typ.SelectedIndex = I : Exit For
+                        Next
+                        HostTest.FileDialogListed(Frm)
+                        Field(Of ComboBox)(Dlg, "fileNameComboBox").Text = names(Nxt)
+                        Nxt += 1
+                        Field(Of Button)(Dlg, "openSaveButton").PerformClick()
+                    End If
+                    Return
+                Next
+            End Sub
+        Tmr.Start()
+        Try
+            act()
+        Finally
+            Tmr.Stop() : Tmr.Dispose()
+        End Try
+        Return Titles
+    End Function
+
+    Private Function Field(Of T)(obj As Object, name As String) As T
+        Return DirectCast(GetType(FileDialog).GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(obj), T)
     End Function
 
 End Module

@@ -20,7 +20,7 @@ TESTHOME=$(mktemp -d)
 # while unloading the tests' domain after the last test (a GDI+ finalizer).
 # The runner runs in its own process group; once it prints "Finished" it has 30 s to end, or the group
 # is stopped (Mono may hang or fail while tearing down forms after the last test).
-setsid bash -c "HOME='$TESTHOME' xvfb-run -a mono '$RUNNER' tests/TorneTix.Tests/bin/Debug/net48/TorneTix.Tests.dll -noshadow -parallel none -teamcity > '$OUT' 2>&1; echo \$? > '$OUT.rc'" &
+setsid bash -c "HOME='$TESTHOME' xvfb-run -a -n $((100 + RANDOM % 800)) mono '$RUNNER' tests/TorneTix.Tests/bin/Debug/net48/TorneTix.Tests.dll -noshadow -parallel none -teamcity > '$OUT' 2>&1; echo \$? > '$OUT.rc'" &
 PGID=$!
 tail -f "$OUT" --pid=$PGID &
 TAILPID=$!

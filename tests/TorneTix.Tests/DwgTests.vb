@@ -114,6 +114,12 @@ Public Class DwgTests
             Assert.Equal({"1", "2", "3", "10"}, Tre.PrjTre.Nodes("Drawing").Nodes("PointRoot").Nodes.Cast(Of TreeNode)().Select(Function(N) N.Text).ToArray())
         Finally
             Pal.Visible = False
+            ' The tree follows the drawings as long as its window lives; this test's window goes now.
+            Dim Flg As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+            Dim DocMgr = IntelliCAD.ApplicationServices.Application.DocumentManager
+            RemoveHandler DocMgr.DocumentBecameCurrent, DirectCast([Delegate].CreateDelegate(GetType(IntelliCAD.ApplicationServices.DocumentCollectionEventHandler), Tre, GetType(AppProject).GetMethod("DocActivated", Flg)), IntelliCAD.ApplicationServices.DocumentCollectionEventHandler)
+            RemoveHandler DocMgr.DocumentToBeDestroyed, DirectCast([Delegate].CreateDelegate(GetType(IntelliCAD.ApplicationServices.DocumentCollectionEventHandler), Tre, GetType(AppProject).GetMethod("DocToBeDestroyed", Flg)), IntelliCAD.ApplicationServices.DocumentCollectionEventHandler)
+            RemoveHandler IntelliCAD.ApplicationServices.Core.Application.SystemVariableChanged, DirectCast([Delegate].CreateDelegate(GetType(IntelliCAD.ApplicationServices.SystemVariableChangedEventHandler), Tre, GetType(AppProject).GetMethod("SysVarChanged", Flg)), IntelliCAD.ApplicationServices.SystemVariableChangedEventHandler)
         End Try
     End Sub
 

@@ -392,4 +392,113 @@ Public Class SecTests
         Assert.Equal(101.5, Surfaces.ElevAtPoint(New Point3d(150, 10, 0), Nam), 6)
     End Sub
 
+
+    <Fact>
+    Public Sub SecIntObjDrawsSectionsWhereTheSamplesCrossTheObjects()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = AliTests.Road()
+        SampleLines()
+        ' Lines along the tangent at elevations: 10 left at 101, 10 right at 99, 25 right at 98.
+        Using Trn = Db.TransactionManager.StartTransaction()
+            SupExtDatabase.LayerAdd(SupExtDatabase.ActDbs, "Breaklines")
+            Trn.Commit()
+        End Using
+        For Each YZ As Double() In {New Double() {10, 101}, New Double() {-10, 99}, New Double() {-25, 98}}
+            Dim Lin As New Line(New Point3d(-10, YZ(0), YZ(1)), New Point3d(110, YZ(0), YZ(1))) With {.Layer = "Breaklines"}
+            CadHost.HostCommands.AddToModelSpace(Lin)
+        Next
+        HostTest.WhileShown(Of SecSampleObjects)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecSampleObjects),
+            Sub(Frm)
+                Assert.Equal("Road-001-Samples", Frm.SmpLst.Text)
+                For I As Integer = 0 To Frm.SecLay.Items.Count - 1
+                    Frm.SecLay.SetItemChecked(I, Frm.SecLay.Items(I).ToString() = "Breaklines")
+                Next
+                Frm.Accept.PerformClick()
+            End Sub)
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Secs = ComSections.GetAllSectionIds(AliId).Select(Function(I) CType(Trn.GetObject(I, OpenMode.ForRead), Polyline3d)).ToList()
+            ' The samples on the tangent cross all three lines; those on the curve none.
+            Assert.Equal(3, Secs.Count)
+            Dim Sec As Polyline3d = Secs.Single(Function(S) Math.Abs(ComSections.GetSectionInfo(S).StaVal - 1050) < 0.001)
+            Assert.Equal({New Point3d(50, 10, 101), New Point3d(50, -10, 99), New Point3d(50, -25, 98)}, SupExtCurve.Points(Sec).ToArray())
+            Assert.Equal("Road-001-Sections", ComSections.GetSectionInfo(Sec, False).SerNam)
+            Assert.Equal("Sections", Sec.Layer)
+        End Using
+    End Sub
+
+
+    <Fact>
+    Public Sub SecSmpLidDrawsTheGroundPointsNearEachSampleAsASection()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = AliTests.Road()
+        SampleLines()
+        ' Ground (class 2) half a unit beside the sample at 1050, every 5 across; trees (class 5)
+        ' there too; and ground far from any sample.
+        Dim LasNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(AliTests.TempFile("x.txt")), "scan.las")
+        Dim Pts As New List(Of Double())
+        For Y As Double = -30 To 20 Step 5
+            Pts.Add({50.5, Y, 100 + Y / 10, 2})
+            Pts.Add({49.6, Y + 2, 120, 5})
+        Next
+        Pts.Add({75, 5, 90, 2})
+        Dim Las As New LASzip.Net.laszip
+        Las.header.number_of_point_records = CUInt(Pts.Count)
+        Las.open_writer(LasNam, False)
+        For Each P As Double() In Pts
+            Las.set_coordinates({P(0), P(1), P(2)})
+            Las.point.classification = CByte(P(3))
+            Las.write_point()
+        Next
+        Las.close_writer()
+        HostTest.WhileShown(Of SecSampleLidar)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecSampleLidar),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilSel.PerformClick(), LasNam)
+                Assert.Equal(LasNam, Frm.FilNam.Text)
+                Frm.OfsTol.Text = "1" : Frm.ClsStr.Text = "2" : Frm.SnpLin.Checked = True
+                Frm.OrdOfs.Checked = True : Frm.BrkGap.Checked = False : Frm.DrwLst.Text = "3dPolyline"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Secs = ComSections.GetAllSectionIds(AliId).Select(Function(I) CType(Trn.GetObject(I, OpenMode.ForRead), Polyline3d)).ToList()
+            Assert.Single(Secs)
+            Assert.Equal("LidarSamples", Secs(0).Layer)
+            Dim Got As List(Of Point3d) = SupExtCurve.Points(Secs(0))
+            ' From the sample's left end to its right, moved onto the sample line.
+            Assert.Equal(11, Got.Count)
+            Assert.True(New Point3d(50, 20, 102).IsEqualTo(Got.First(), New Tolerance(0.001, 0.001)), Got.First().ToString())
+            Assert.True(New Point3d(50, -30, 97).IsEqualTo(Got.Last(), New Tolerance(0.001, 0.001)), Got.Last().ToString())
+            Assert.Equal(AliId, ComSections.GetSectionInfo(Secs(0), False).AliOid)
+        End Using
+    End Sub
+
+
+    ''' <summary>
+    ''' SecQuiRev opens this review only on AutoCAD (ProductType here is IntelliCAD, so the command
+    ''' refuses); the review itself is driven as it would be there.
+    ''' </summary>
+    <Fact>
+    Public Sub SecQuiRevListsTheViewsAndWritesOneToADrawing()
+        Views()
+        Dim FilNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(AliTests.TempFile("x.txt")), "Road-001 10+50.00.dwg")
+        Assert.Equal(SupExtEditor.ProductEnum.IntelliCAD, SupExtEditor.ProductType(SupExtEditor.ActEdt))
+        HostTest.WhileShown(Of SecReview)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecReview),
+            Sub(Frm)
+                Assert.Equal({"Road-001 10+00.00", "Road-001 10+50.00", "Road-001 11+00.00", "Road-001 11+50.00", "Road-001 12+00.00", "Road-001 12+50.00"}, Frm.SecLst.Items.Cast(Of String)().ToArray())
+                Frm.SecLst.ClearSelected()
+                Frm.SecLst.SelectedItem = "Road-001 10+50.00"
+                HostFileDialog.FileDialogAnswered(Sub() Frm.TbrExp.PerformClick(), FilNam)
+            End Sub)
+        Using OutDb As New Database(False, True)
+            OutDb.ReadDwgFile(FilNam, IO.FileShare.Read, True, "")
+            Using Trn = OutDb.TransactionManager.StartTransaction()
+                Dim Ms As BlockTableRecord = Trn.GetObject(SymbolUtilityServices.GetBlockModelSpaceId(OutDb), OpenMode.ForRead)
+                Dim Pln As Polyline = Ms.Cast(Of ObjectId).Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of Polyline).Single()
+                Assert.Equal(6, Pln.NumberOfVertices)
+            End Using
+        End Using
+    End Sub
+
 End Class

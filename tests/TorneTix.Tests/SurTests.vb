@@ -585,17 +585,20 @@ Public Class SurTests
     End Sub
 
     <Fact>
-    Public Sub SurDisBlkRefusesToDrawWithNoSurfaceChosen()
+    Public Sub SurDisBlkOpensWithItsDisplayOptionsAndCancelCloses()
         HostTest.NewDrawing()
-        Dim Open As Boolean
-        Dim Msgs = HostTest.WhileShown(Of SurDisplayBlock)(
+        MakeTin("Shown", "0,0,10", "10,0,10", "10,10,20")
+        Dim Opts As String = Nothing, Open As Boolean = True
+        Dim Shown = HostTest.WhileShown(Of SurDisplayBlock)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDisplayBlock()),
             Sub(Frm)
-                HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+                Opts = String.Join(",", {Frm.BdrTog, Frm.FacTog, Frm.PntTog, Frm.MajTog, Frm.MinTog}.Select(Function(C) C.Text))
+                Frm.Cancel.PerformClick()
                 Open = Frm.Visible
             End Sub)
-        Assert.True(Open)
-        Assert.Empty(Ents(Of Entity)())
+        Assert.Empty(Shown)
+        Assert.False(Open)
+        Assert.Equal(5, Opts.Split(","c).Length)
     End Sub
 
     <Fact>
@@ -1091,6 +1094,129 @@ Public Class SurTests
         Assert.True(Tin.LoadFile(FilNam))
         Assert.Equal(keepsInside, Tin.ElevationAt(New Point3d(3, 10, 0)) > -32767)
         Assert.Equal(Not keepsInside, Tin.ElevationAt(New Point3d(17, 10, 0)) > -32767)
+    End Sub
+
+    <Fact>
+    Public Sub SurTinMakMakesATaggedBreaklineAnEdge()
+        HostTest.NewDrawing()
+        ' A lozenge: the short diagonal (10,-3)-(10,3) lies in the valley at 5, the long one on the ridge at 10.
+        AddPoints("0,0,10", "10,-3,5", "20,0,10", "10,3,5")
+        Dim Rdg As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(0, 0, 10), New Point3d(20, 0, 10)}), False))
+        HostTest.Answer("Assign", "Hard", Rdg.Handle.ToString(), "eXit")
+        SurCmdUtils.TagFigures("BRK")
+        Dim Elv As New List(Of Double)
+        For Each AppBrk In {False, True}
+            Dim FilNam As String = TempFile("Break" & AppBrk & ".mst")
+            Dim Msgs = HostTest.WhileShown(Of SurTinCreate)(
+                Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTinCreate()),
+                Sub(Frm)
+                    Frm.AppBnd.Checked = False
+                    Frm.AppBrk.Checked = AppBrk
+                    HostTest.Answer("ALL")
+                    Frm.SrcSel.PerformClick()
+                    Frm.StoExt.Checked = True
+                    Frm.ExtFil.Text = FilNam
+                    Frm.Accept.PerformClick()
+                End Sub)
+            Assert.Empty(Msgs)
+            Dim Tin As New TinSurface()
+            Assert.True(Tin.LoadFile(FilNam))
+            Elv.Add(Tin.ElevationAt(New Point3d(10, 0, 0)))
+        Next
+        ' Without the breakline the middle lies in the valley; with it, on the ridge.
+        Assert.Equal({5.0, 10.0}, Elv.Select(Function(E) Math.Round(E, 6)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub SurMulPrcRefusesASurfaceNameTheDrawingHolds()
+        HostTest.NewDrawing()
+        MakeTin("Taken", "0,0,1", "10,0,1", "10,10,1")
+        Dim One As String = TempFile("MulTaken.xyz")
+        IO.File.WriteAllText(One, "0 0 5" & vbLf & "10 0 5" & vbLf & "10 10 5" & vbLf)
+        Dim Msgs As List(Of String) = Nothing, Open As Boolean
+        Dim Shown = HostTest.WhileShown(Of SurMultiProc)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMultiProc()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilAdd.PerformClick(), One)
+                Frm.PrcOne.Checked = True
+                Frm.WinChk.Checked = False
+                Frm.SurNam.Text = "taken"
+                Msgs = HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+                Open = Frm.Visible
+            End Sub)
+        Assert.Equal({"Designated Surface Already Exists!"}, Said(Msgs, Shown))
+        Assert.True(Open)
+        Assert.Equal(1.0, New TinSurface("TIN[Taken]EMB").Points.Max(Function(P) P.Z))
+    End Sub
+
+    <Fact>
+    Public Sub SurSolMakRefusesABaseNotBelowTheSurface()
+        HostTest.NewDrawing()
+        MakeTin("High", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        Dim Msgs As List(Of String) = Nothing
+        Dim Shown = HostTest.WhileShown(Of SurMakeSolid)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMakeSolid()),
+            Sub(Frm)
+                Frm.BasElv.Text = "15"
+                Msgs = HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+            End Sub)
+        Assert.Equal({"Base Elevation Must Be Below the Surface"}, Said(Msgs, Shown))
+        Assert.Empty(Ents(Of Solid3d)())
+    End Sub
+
+    <Fact>
+    Public Sub SurConGenRefusesAZeroInterval()
+        HostTest.NewDrawing()
+        MakeTin("Flat", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        Dim Msgs As List(Of String) = Nothing
+        Dim Shown = HostTest.WhileShown(Of SurContour)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurContour()),
+            Sub(Frm)
+                Frm.IntVal.Text = "0"
+                Msgs = HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+            End Sub)
+        Assert.Equal({"Contour Interval Must Not Be Zero"}, Said(Msgs, Shown))
+        Assert.Empty(Ents(Of Polyline)())
+    End Sub
+
+    ''' <summary>
+    ''' The texts of the message boxes a dialog's button showed, whichever of the two helpers
+    ''' answered them (the dialog's driver answers them as well, as "caption: text").
+    ''' </summary>
+    Private Shared Function Said(byButton As List(Of String), byDialog As List(Of String)) As String()
+        Return byButton.Concat(byDialog.Where(Function(M) Not M.StartsWith("unexpected")).Select(Function(M) M.Substring(M.IndexOf(": ") + 2))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub SurCnvSecProcessPlacesTheSectionLinesAlongTheAlignment()
+        HostTest.NewDrawing()
+        ' An alignment running east from (0,0), stationed from 0.
+        Dim Ali As New Polyline()
+        Ali.AddVertexAt(0, New Point2d(0, 0), 0, 0, 0)
+        Ali.AddVertexAt(1, New Point2d(100, 0), 0, 0, 0)
+        Dim AliId As ObjectId = CadHost.HostCommands.AddToModelSpace(Ali)
+        Using Trn = AliId.Database.TransactionManager.StartTransaction()
+            SupExtDatabase.RegAppAdd(AliId.Database, "DSMW_CENTAG")
+            Alignments.SetInfo(New Alignments.AlignInfo With {.HorOid = AliId, .AliNam = "CL", .AliDes = "", .BegSta = 0})
+            Trn.Commit()
+        End Using
+        ' A section drawn at (1000,1000): its reference mark says station 50, elevation 100.
+        HostTest.Answer("Tag", "1000,1000", "50", "100", "")
+        SurCmdUtils.SectToPlan()
+        Dim Sec As New Polyline()
+        For Each P In {New Point2d(990, 1000), New Point2d(1000, 1002), New Point2d(1010, 1000)}
+            Sec.AddVertexAt(Sec.NumberOfVertices, P, 0, 0, 0)
+        Next
+        Dim SecId As ObjectId = CadHost.HostCommands.AddToModelSpace(Sec)
+        Dim TagId As ObjectId = Ents(Of MText)().Single().ObjectId
+        HostTest.Answer("Process", AliId.Handle.ToString(), SecId.Handle.ToString() & " " & TagId.Handle.ToString(), "1")
+        SurCmdUtils.SectToPlan()
+        Dim Pln As Polyline3d = Ents(Of Polyline3d)().Single()
+        Using Trn = Pln.ObjectId.Database.TransactionManager.StartTransaction()
+            Dim Vtx = Pln.Cast(Of ObjectId)().Select(Function(V) DirectCast(Trn.GetObject(V, OpenMode.ForRead), PolylineVertex3d).Position).ToList()
+            ' Across the alignment at station 50: 10 to the left (north), on it, 10 to the right.
+            Assert.Equal({New Point3d(50, 10, 100), New Point3d(50, 0, 102), New Point3d(50, -10, 100)}, Vtx.Select(Function(P) New Point3d(Math.Round(P.X, 6), Math.Round(P.Y, 6), Math.Round(P.Z, 6))).ToArray())
+        End Using
     End Sub
 
 End Class

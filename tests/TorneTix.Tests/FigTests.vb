@@ -1081,4 +1081,40 @@ Public Class FigTests
         Assert.Equal(OsMode, IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("OSMODE"))
     End Sub
 
+    <Theory>
+    <InlineData("Distance", "30", 4)>
+    <InlineData("Vertices", "", 3)>
+    Public Sub BreakByDistanceOrAtEachVertexSplitsTheFigure(opt As String, val As String, pieces As Integer)
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig2d(False, 0, 0, 50, 0, 100, 0, 100, 10)
+        HostTest.Answer(Hdl(Fig), opt, val)
+        HostTest.Echoed(Sub() FigCmdUtils.Break())
+        Dim Ids = HostTest.ModelSpaceIds()
+        Assert.Equal(pieces, Ids.Count)
+        Near(New Point3d(0, 0, 5), Vtx(Ids(0)).First())
+        Near(New Point3d(100, 10, 5), Vtx(Ids.Last()).Last())
+    End Sub
+
+    <Fact>
+    Public Sub ConvertTo3dPolyKeepsThePolylinesArcsAndTheOriginalWhenDelobjIsOff()
+        HostTest.NewDrawing()
+        Dim Pln As New Polyline()
+        Pln.AddVertexAt(0, New Point2d(0, 0), 0.5, 0, 0)
+        Pln.AddVertexAt(1, New Point2d(20, 0), 0, 0, 0)
+        Pln.AddVertexAt(2, New Point2d(20, 20), 0, 0, 0)
+        Pln.Elevation = 7
+        Dim Fig As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        IntelliCAD.ApplicationServices.Core.Application.SetSystemVariable("DELOBJ", 0)
+        HostTest.Answer(Hdl(Fig), "3dPoly")
+        HostTest.Echoed(Sub() FigCmdUtils.Convert())
+        Dim Ids = HostTest.ModelSpaceIds()
+        Assert.Equal(2, Ids.Count)
+        Assert.IsType(Of Polyline3d)(Ent(Ids(1)))
+        Using Trn = Fig.Database.TransactionManager.StartTransaction()
+            Dim Dat = GenFigures.GetData(CType(Trn.GetObject(Ids(1), OpenMode.ForRead), Entity))
+            Assert.Equal({0.5, 0.0, 0.0}, Dat.Select(Function(V) V.Bulge))
+            Assert.Equal(New Point3d(20, 20, 7), Dat(2).Point)
+        End Using
+    End Sub
+
 End Class

@@ -67,7 +67,10 @@ Public NotInheritable Class GenImage
     ''' Saves the bitmap in the format its file name's extension names.
     ''' </summary>
     Public Shared Sub SaveAs(ByVal WrkBmp As Bitmap, ByVal ImgFil As String)
-        WrkBmp.Save(ImgFil, FormatByExt(Path.GetExtension(ImgFil)))
+        ' Through a file stream, so the file name is taken as the runtime takes file names.
+        Using ImgStr As New FileStream(ImgFil, FileMode.Create, FileAccess.Write)
+            WrkBmp.Save(ImgStr, FormatByExt(Path.GetExtension(ImgFil)))
+        End Using
     End Sub
 
     ''' <summary>
@@ -88,7 +91,8 @@ Public NotInheritable Class GenImage
         Dim RetInf As New ImageInfo
         If String.IsNullOrEmpty(ImgFil) OrElse Not File.Exists(ImgFil) Then Return RetInf
         Try
-            Using ImgStr As FileStream = File.OpenRead(ImgFil), ImgObj As Image = Image.FromStream(ImgStr, False, False)
+            ' Read from the file itself: Mono's GDI+ reads no EXIF items of an image read from a stream.
+            Using ImgObj As Image = Image.FromFile(ImgFil)
                 Dim PrpDic As New Dictionary(Of Integer, PropertyItem)
                 For Each PrpItm As PropertyItem In ImgObj.PropertyItems
                     PrpDic(PrpItm.Id) = PrpItm

@@ -38,6 +38,14 @@ Public Module GenStrings
         Public Overrides Function ToString() As String
             Return Item1 & ", " & Item2
         End Function
+        ''' <summary>Two pairs are equal when both their strings are (callers look pairs up with Contains).</summary>
+        Public Overrides Function Equals(ByVal obj As Object) As Boolean
+            Dim Oth As StringPair = TryCast(obj, StringPair)
+            Return Oth IsNot Nothing AndAlso String.Equals(Item1, Oth.Item1) AndAlso String.Equals(Item2, Oth.Item2)
+        End Function
+        Public Overrides Function GetHashCode() As Integer
+            Return If(Item1, "").GetHashCode() Xor (If(Item2, "").GetHashCode() * 31)
+        End Function
     End Class
 
 #Region "Tests"
@@ -99,12 +107,14 @@ Public Module GenStrings
 
     ''' <summary>
     ''' Reads a number. The invariant culture is tried first ("12.5", "1,234.5"), then the current
-    ''' culture. Empty or unreadable text gives 0.
+    ''' culture; a station as the add-in shows it ("12+34.50") reads as 1234.5. Empty or
+    ''' unreadable text gives 0.
     ''' </summary>
     <Extension()>
     Public Function ToDouble(ByVal ChkStr As String) As Double
         Dim RetVal As Double
         If TryNumber(ChkStr, RetVal) Then Return RetVal
+        If ChkStr IsNot Nothing AndAlso RegularExpressions.Regex.IsMatch(ChkStr.Trim, "^-?\d+\+\d+(\.\d*)?$") AndAlso TryNumber(ChkStr.Replace("+", ""), RetVal) Then Return RetVal
         Return 0.0
     End Function
 

@@ -131,9 +131,11 @@ Public Class AppCommandTests
     <Fact>
     Public Sub GMCLEARErasesTheMarkersDrawn()
         HostTest.NewDrawing()
+        ' Markers other commands drew stay until cleared.
+        Dim OldCnt As Integer = SupExtEditor.DrawCount(SupExtEditor.ActEdt())
         SupExtEditor.DrawCircle(SupExtEditor.ActEdt(), Teigha.Geometry.Point3d.Origin, 2.0)
         SupExtEditor.DrawCircle(SupExtEditor.ActEdt(), New Teigha.Geometry.Point3d(5, 0, 0), 1.0)
-        Assert.Equal(2, SupExtEditor.DrawCount(SupExtEditor.ActEdt()))
+        Assert.Equal(OldCnt + 2, SupExtEditor.DrawCount(SupExtEditor.ActEdt()))
         AppCommand.GMCLEAR()
         Assert.Equal(0, SupExtEditor.DrawCount(SupExtEditor.ActEdt()))
     End Sub
@@ -164,6 +166,28 @@ Public Class AppCommandTests
         Finally
             IO.File.Delete(HlpFil)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub GenSelectClsReturnsTheItemsPickedForSelectItem()
+        HostTest.NewDrawing()
+        Dim OneRes As String = Nothing, MulRes As String = Nothing
+        HostTest.WhileShown(Of GenSelectCls)(
+            Sub() OneRes = AppSupport.SelectItem("Select Group", New List(Of String) From {"A", "B", "C"}, False),
+            Sub(Frm)
+                ' OK waits for a choice.
+                Assert.False(Frm.Accept.Enabled)
+                Frm.LstBox.SelectedIndex = 1
+                Frm.Accept.PerformClick()
+            End Sub)
+        HostTest.WhileShown(Of GenSelectCls)(
+            Sub() MulRes = AppSupport.SelectItem("Select Groups", New List(Of String) From {"A", "B", "C"}, True),
+            Sub(Frm)
+                Frm.LstBox.SetSelected(0, True) : Frm.LstBox.SetSelected(2, True)
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Equal("B", OneRes)
+        Assert.Equal("A¦C", MulRes)
     End Sub
 
 End Class

@@ -16,6 +16,8 @@ Public Module HostTest
         CadHost.HostIO.Input.Clear() : CadHost.HostIO.Pending.Clear()
         ' The add-in keeps the active surface by name, across drawings: each test's drawing starts without one.
         Surfaces.Deactivate()
+        ' The markers drawn on screen go with the drawing, as the add-in's DocDestroyed handler clears them.
+        SupExtEditor.DrawClear(SupExtEditor.ActEdt())
         CadHost.HostCommands.NewDrawing()
     End Sub
 
@@ -39,7 +41,7 @@ Public Module HostTest
 
     ''' <summary>
     ''' Runs the action, which opens modal windows. The first window of type T that opens is handed to
-    ''' drive and closed afterwards if drive left it open. Each message box shown meanwhile is answered
+    ''' drive, closed afterwards if drive left it open, and disposed. Each message box shown meanwhile is answered
     ''' with its first button (OK or Yes) and each InputBox with an empty text; their captions and texts
     ''' are returned, in order. Any other window still open after ten seconds is closed and reported as
     ''' "unexpected".
@@ -48,6 +50,7 @@ Public Module HostTest
         Dim Shown As New List(Of String)
         Dim Before As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
         Dim Driven As Boolean = False, Busy As Boolean = False
+        Dim DrvFrm As Form = Nothing
         Dim Started As DateTime = DateTime.Now
         Dim Tmr As New Timer With {.Interval = 50}
         AddHandler Tmr.Tick,
@@ -69,7 +72,7 @@ Public Module HostTest
                 Next
                 For Each Frm As Form In Opn
                     If Not Driven AndAlso Not Busy AndAlso TypeOf Frm Is T AndAlso Opn.Count = 1 Then
-                        Driven = True : Busy = True
+                        Driven = True : Busy = True : DrvFrm = Frm
                         Try
                             drive(DirectCast(Frm, T))
                         Finally
@@ -90,6 +93,9 @@ Public Module HostTest
             act()
         Finally
             Tmr.Stop() : Tmr.Dispose()
+            ' A dialog shown with ShowDialog is not disposed by closing it; left to Mono's finalizers
+            ' it fails once the test run tears its windows down.
+            If DrvFrm IsNot Nothing AndAlso Not DrvFrm.IsDisposed Then DrvFrm.Dispose()
         End Try
         Return Shown
     End Function
@@ -136,6 +142,35 @@ Public Module HostTest
         Return Ids
     End Function
 
+#Region "Forms that pump messages while they load (added by part-lab)"
+
+    ''' <summary>
+    ''' Shows the form as a command does (Application.ShowModalDialog) and drives it once it is shown
+    ''' and its loading is over (such forms call DoEvents in Load, where WhileShown would drive them
+    ''' too early), then closes and disposes it (Mono's finalizer of a dialog left undisposed can end
+    ''' the whole run). Message boxes shown meanwhile are answered with their first button; their texts are
+    ''' returned.
+    ''' </summary>
+    Public Function ShownDriven(Of T As Form)(frm As T, drive As Action(Of T)) As List(Of String)
+        AddHandler frm.Shown, Sub() frm.BeginInvoke(New Action(Sub()
+                                                                   drive(frm)
+                                                                   If frm.Visible Then frm.Close()
+                                                               End Sub))
+        Try
+            Return Answered(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(frm))
+        Finally
+            ' Mono's Dispose can throw laying out a button whose image list went first; the form
+            ' is left to the collector without its finalizer either way.
+            Try
+                frm.Dispose()
+            Catch ex As ArgumentOutOfRangeException
+            End Try
+            GC.SuppressFinalize(frm)
+        End Try
+    End Function
+
+#End Region
+
 #Region "File dialogs (added by part-app)"
 
     ''' <summary>
@@ -143,6 +178,11 @@ Public Module HostTest
     ''' types the file name in its File name box and clicks Open or Save.
     ''' </summary>
     Public Sub FileDialogAnswer(dlg As Form, fileName As String)
+        ' Mono shows the dialog's window before it has added its controls.
+        Dim Started As DateTime = DateTime.Now
+        While Not dlg.Controls.OfType(Of Label)().Any(Function(L) L.Text = "File name:") AndAlso (DateTime.Now - Started).TotalSeconds < 5
+            Threading.Thread.Sleep(10) : Application.DoEvents()
+        End While
         FileDialogListed(dlg)
         Dim NamLbl As Label = dlg.Controls.OfType(Of Label)().First(Function(L) L.Text = "File name:")
         Dim NamBox As ComboBox = dlg.Controls.OfType(Of ComboBox)().OrderBy(Function(C) Math.Abs(C.Top - NamLbl.Top)).First()
@@ -197,6 +237,34 @@ Public Module HostTest
             Tmr.Stop() : Tmr.Dispose()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' As WhileShown, but the window of type T is handed to drive only when its message loop first
+    ''' waits idle: a form whose Load or Shown pumps messages (DoEvents) is visible before they end,
+    ''' and WhileShown would drive it half loaded. Message boxes are answered as WhileShown answers them.
+    ''' </summary>
+    Public Function WhenIdle(Of T As Form)(act As Action, drive As Action(Of T)) As List(Of String)
+        Dim Before As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim Driven As Boolean = False
+        Dim OnIdle As EventHandler =
+            Sub(Snd, Arg)
+                If Driven Then Return
+                Dim Frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(F) F.Visible AndAlso Not Before.Contains(F))
+                If Frm Is Nothing Then Return
+                Driven = True
+                Try
+                    drive(Frm)
+                Finally
+                    If Frm.Visible Then Frm.Close()
+                End Try
+            End Sub
+        AddHandler Application.Idle, OnIdle
+        Try
+            Return WhileShown(Of MessageBoxFormPlaceholder)(act, Sub(F) F.Close())
+        Finally
+            RemoveHandler Application.Idle, OnIdle
+        End Try
+    End Function
 
     Private Function Browsers(ctl As Control) As List(Of WebBrowser)
         Dim Lst As New List(Of WebBrowser)

@@ -1,0 +1,333 @@
+Imports Teigha.DatabaseServices
+Imports Teigha.Geometry
+Imports Xunit
+Imports IcApp = IntelliCAD.ApplicationServices.Application
+
+''' <summary>Point jobs run through their dialogs: groups, reports, tables, edits of the drawing's points.</summary>
+Public Class PntFormTests
+
+    <Fact>
+    Public Sub PntGrpMgrAddsThePointsInAnElevationRangeToTheChosenGroup()
+        PntTest.DrawingWith("1,0,0,10,A", "2,0,10,12,B", "3,0,20,13,C", "4,0,30,20,D")
+        PntTest.Group("FENCE")
+        Dim PtsTxt As String = ""
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntGroupMgr)(Sub() IcApp.ShowModalDialog(New TorneTix.PntGroupMgr),
+            Sub(Frm)
+                Frm.GrpLst.SelectedItem = "FENCE"
+                Frm.CmdLst.SelectedItem = "Add Elevation Range"
+                Frm.FldOne.Text = "11" : Frm.FldTwo.Text = "13"
+                Frm.CmdBeg.PerformClick()
+                PtsTxt = Frm.GrpPts.Text
+                ' Mono validates every control as a form closes (.NET only the active one), and the
+                ' points box would write its range after the dialog's transaction has ended.
+                Frm.GrpPts.CausesValidation = False
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("2-3", PtsTxt)
+        Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
+        Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+            Assert.Equal("2-3", TorneTix.Points.GroupRange("FENCE"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PntGrpMgrCancelLeavesTheGroupsAsTheyWere()
+        PntTest.DrawingWith("1,0,0,10,A", "2,0,10,12,B")
+        PntTest.Group("FENCE", "1")
+        Dim PtsTxt As String = ""
+        HostTest.WhenIdle(Of TorneTix.PntGroupMgr)(Sub() IcApp.ShowModalDialog(New TorneTix.PntGroupMgr),
+            Sub(Frm)
+                Frm.GrpLst.SelectedItem = "FENCE"
+                Frm.CmdLst.SelectedItem = "Add All"
+                Frm.CmdBeg.PerformClick()
+                PtsTxt = Frm.GrpPts.Text
+                Frm.GrpPts.CausesValidation = False
+                Frm.Cancel.PerformClick()
+            End Sub)
+        Assert.Equal("1-2", PtsTxt)
+        Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
+        Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+            Assert.Equal("1", TorneTix.Points.GroupRange("FENCE"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PntEdtSprAppliesAnEditToTheSelectedRowsAndDeletesMarkedRows()
+        PntTest.DrawingWith("1,0,0,10,A", "2,0,10,12,B", "3,0,20,13,C")
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditSpread)(Sub() IcApp.ShowModalDialog(New TorneTix.PntEditSpread),
+            Sub(Frm)
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.WrkGrd.Rows
+                    Row.Selected = CStr(Row.Cells(0).Value) <> "3"
+                Next
+                Frm.ActLst.SelectedItem = "Add to Elevation"
+                Frm.ValOne.Text = "1.5"
+                Frm.CmdBeg.PerformClick()
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.WrkGrd.Rows
+                    Row.Selected = CStr(Row.Cells(0).Value) = "3"
+                Next
+                Frm.TbrDel.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1,0,0,11.5,A", "2,0,10,13.5,B"}, PntTest.Rows())
+    End Sub
+
+    <Fact>
+    Public Sub PntInqRepReportsTheGroupsPointsAndExportsTheTable()
+        PntTest.DrawingWith("2,110.5,210,11,TREE", "1,100,200,10.25,IP")
+        Dim OutNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(PntTest.TempFile("x.txt")), "report.csv")
+        Dim Msgs As New List(Of String)
+        HostTest.WithPagesLoaded(
+            Sub() Msgs = HostTest.WhenIdle(Of TorneTix.PntInqReport)(Sub() IcApp.ShowModalDialog(New TorneTix.PntInqReport),
+                Sub(Frm)
+                    HostFileDialog.FileDialogAnswered(Sub() Frm.TbrExp.PerformClick(), OutNam)
+                End Sub))
+        Assert.Empty(Msgs)
+        Assert.Equal({"Point,Northing,Easting,Elevation,Description", "1,100,200,10.25,IP", "2,110.5,210,11,TREE"}, IO.File.ReadAllLines(OutNam))
+    End Sub
+
+    <Fact>
+    Public Sub PntInqStkReportsTheAngleAndDistanceToEachPointFromAnOccupiedPoint()
+        PntTest.DrawingWith("1,0,0,10,OCC", "2,100,0,11,BS", "3,0,50,12,STAKE")
+        Dim Html As String = ""
+        Dim Msgs As New List(Of String)
+        HostTest.WithPagesLoaded(
+            Sub() Msgs = HostTest.WhenIdle(Of TorneTix.PntInqStakeout)(Sub() IcApp.ShowModalDialog(New TorneTix.PntInqStakeout),
+                Sub(Frm)
+                    Frm.OccNam.Text = "1" : Frm.BakNam.Text = "2"
+                    Frm.GenRep.PerformClick()
+                    ' The page the report writes and shows (SupExtWebBrowser.ReportGenerate).
+                    Html = IO.File.ReadAllText(IO.Path.GetTempPath() & "tempfile.htm")
+                End Sub))
+        Assert.Empty(Msgs)
+        ' Point 3 lies a right angle clockwise from the backsight, 50 from the occupied point.
+        Assert.Contains("&nbsp;90&#176;00&#39;00&quot;&nbsp;", Html)
+        Assert.Contains("&nbsp;50.000&nbsp;", Html)
+        Assert.Contains("STAKE", Html)
+        Assert.DoesNotContain("OCC", Html.Split({"Backsight:"}, StringSplitOptions.None).Last())
+    End Sub
+
+    <Fact>
+    Public Sub PntInqCmpListsThePointsWithinTheRadiusOfEachOther()
+        PntTest.DrawingWith("1,100,200,10,IP", "2,100.3,200.4,10.5,IP2", "3,500,500,0,FAR")
+        Dim Rows As New List(Of String)
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntInqCompare)(Sub() IcApp.ShowModalDialog(New TorneTix.PntInqCompare),
+            Sub(Frm)
+                Frm.GrpLst.SelectedItem = "_All Points"
+                Frm.FndRad.Text = "1"
+                Frm.GenRep.PerformClick()
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.WrkGrd.Rows
+                    Rows.Add(String.Join("|", Row.Cells.Cast(Of Windows.Forms.DataGridViewCell).Select(Function(C) CStr(C.Value))))
+                Next
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1|100.000|200.000|10.000|IP|||||", "2|100.300|200.400|10.500|IP2|0.400|0.300|0.500|53" & ChrW(176) & "07'48""|0.500"}, Rows)
+    End Sub
+
+    <Fact>
+    Public Sub PntEdtTrnShiftsTheGroupFromAReferenceToATargetPoint()
+        PntTest.DrawingWith("1,100,200,10,A", "2,150,260,15,B", "3,110,210,12,C")
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditTransform)(Sub() IcApp.ShowModalDialog(New TorneTix.PntEditTransform),
+            Sub(Frm)
+                Frm.TrnOpt.Checked = True : Frm.AdjElv.Checked = True
+                Frm.TrnRef.Text = "1" : Frm.TrnTar.Text = "2"
+                Frm.TrnPrc.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1,150,260,15,A", "2,200,320,20,B", "3,160,270,17,C"}, PntTest.Rows())
+    End Sub
+
+    <Fact>
+    Public Sub PntEdtTrnRotatesAboutAHubFromOnePointsDirectionToAnothers()
+        PntTest.DrawingWith("1,0,0,0,HUB", "2,10,0,0,REF", "3,0,10,0,TAR")
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditTransform)(Sub() IcApp.ShowModalDialog(New TorneTix.PntEditTransform),
+            Sub(Frm)
+                Frm.RotOpt.Checked = True
+                Frm.RotNum.Text = "1" : Frm.RefNum.Text = "2" : Frm.TarNum.Text = "3"
+                Frm.RotPrc.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        ' North turned to east: a quarter turn clockwise about point 1.
+        Assert.Equal({"1,0,0,0,HUB", "2,0,10,0,REF", "3,-10,0,0,TAR"}, PntTest.Rows())
+    End Sub
+
+    <Fact>
+    Public Sub PntEdtCluMergesEachClusterIntoItsLowestNumberedPoint()
+        PntTest.DrawingWith("1,0,0,10,A", "2,0,0.4,11,B", "3,50,50,0,C")
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditClusters)(Sub() IcApp.ShowModalDialog(New TorneTix.PntEditClusters),
+            Sub(Frm)
+                Frm.PntLow.Checked = True : Frm.CrdAvg.Checked = True : Frm.ElvAvg.Checked = True : Frm.DesCmb.Checked = True
+                ' Leaving the radius box (its Validated) builds the grid with these options.
+                Frm.FndRad.Text = "1"
+                Frm.ValidateChildren()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1,0,0.2,10.5,A B", "3,50,50,0,C"}, PntTest.Rows())
+    End Sub
+
+    ''' <summary>Makes a block of that name with the attribute tags and inserts it at each x,y,z with the values given.</summary>
+    Private Shared Sub InsertShots(name As String, tags As String(), ParamArray shots As Object())
+        Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
+        Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+            Dim Bt As BlockTable = CType(Trn.GetObject(Db.BlockTableId, OpenMode.ForWrite), BlockTable)
+            Dim Blk As New BlockTableRecord With {.Name = name}
+            Bt.Add(Blk) : Trn.AddNewlyCreatedDBObject(Blk, True)
+            Blk.AppendEntity(New DBPoint(Point3d.Origin))
+            Dim Defs As New List(Of AttributeDefinition)
+            For Each Tag As String In tags
+                Dim Def As New AttributeDefinition(Point3d.Origin, "", Tag, Tag, ObjectId.Null) With {.Height = 1}
+                Blk.AppendEntity(Def) : Trn.AddNewlyCreatedDBObject(Def, True) : Defs.Add(Def)
+            Next
+            Dim Ms As BlockTableRecord = CType(Trn.GetObject(Db.ModelSpaceId, OpenMode.ForWrite), BlockTableRecord)
+            For I As Integer = 0 To shots.Length - 1 Step 2
+                Dim Ref As New BlockReference(CType(shots(I), Point3d), Blk.ObjectId)
+                Ms.AppendEntity(Ref) : Trn.AddNewlyCreatedDBObject(Ref, True)
+                Dim Vals As String() = CType(shots(I + 1), String())
+                For J As Integer = 0 To Defs.Count - 1
+                    Dim Att As New AttributeReference()
+                    Att.SetAttributeFromBlock(Defs(J), Ref.BlockTransform)
+                    Att.TextString = Vals(J)
+                    Ref.AttributeCollection.AppendAttribute(Att) : Trn.AddNewlyCreatedDBObject(Att, True)
+                Next
+            Next
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PntCnvBlkTurnsAttributedInsertsIntoPointsAndErasesThem()
+        PntTest.DrawingWith()
+        InsertShots("SHOT", {"PNO", "ELV", "CODE"}, New Point3d(200, 100, 0), {"7", "EL 12.5", "IP"}, New Point3d(210, 110, 0), {"8", "13", "TREE"})
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntConvBlock)(Sub() IcApp.ShowModalDialog(New TorneTix.PntConvBlock),
+            Sub(Frm)
+                PntTest.Fit(Frm)
+                Frm.BlkPnt.Text = "PNO" : Frm.BlkElv.Text = "ELV" : Frm.BlkDes.Text = "CODE"
+                Frm.BlkObt.Checked = True : Frm.BlkDel.Checked = True
+                HostTest.Answer("ALL")
+                Frm.BlkSel.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"7,100,200,12.5,IP", "8,110,210,13,TREE"}, PntTest.Rows())
+        Assert.DoesNotContain(PntTest.Ents(Of BlockReference)(), Function(B) B.Name = "SHOT")
+    End Sub
+
+    <Fact>
+    Public Sub PntCnvTxtPlacesAPointOnEachNodeWithTheElevationOfTheNearestText()
+        PntTest.DrawingWith()
+        PntTest.AddEnt(New Circle(New Point3d(10, 10, 0), Vector3d.ZAxis, 0.5))
+        PntTest.AddEnt(New Circle(New Point3d(50, 50, 0), Vector3d.ZAxis, 0.5))
+        PntTest.AddEnt(New DBText() With {.Position = New Point3d(11, 11, 0), .Height = 1, .TextString = "101.25"})
+        PntTest.AddEnt(New DBText() With {.Position = New Point3d(51, 48, 0), .Height = 1, .TextString = "99.5"})
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntConvText)(Sub() IcApp.ShowModalDialog(New TorneTix.PntConvText),
+            Sub(Frm)
+                PntTest.Fit(Frm)
+                Frm.OthNod.Checked = True : Frm.TxtEl1.Checked = True : Frm.TxtDel.Checked = True
+                Frm.MaxDis.Text = "5"
+                HostTest.Answer("ALL")
+                Frm.GeoSel.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1,10,10,101.25,", "2,50,50,99.5,"}, PntTest.Rows())
+        Assert.Empty(PntTest.Ents(Of Circle)())
+        Assert.DoesNotContain(PntTest.Ents(Of DBText)(), Function(T) T.TextString = "99.5")
+    End Sub
+
+    <Fact>
+    Public Sub PntShpWrtWritesTheGroupAsAPointShapeWithItsTable()
+        PntTest.DrawingWith("1,100,200,10,IP", "2,110,210,11,TREE")
+        Dim ShpNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(PntTest.TempFile("x.txt")), "pts.shp")
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntShapeWrite)(Sub() IcApp.ShowModalDialog(New TorneTix.PntShapeWrite),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.ShpSel.PerformClick(), ShpNam)
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Using Rdr As New IO.BinaryReader(IO.File.OpenRead(ShpNam))
+            Dim Byt As Byte() = Rdr.ReadBytes(CInt(Rdr.BaseStream.Length))
+            Assert.Equal(100 + 2 * 28, Byt.Length)
+            Assert.Equal(1, BitConverter.ToInt32(Byt, 32))
+            ' The second record's point: shape type, then easting and northing.
+            Assert.Equal(1, BitConverter.ToInt32(Byt, 128 + 8))
+            Assert.Equal(210.0, BitConverter.ToDouble(Byt, 128 + 12))
+            Assert.Equal(110.0, BitConverter.ToDouble(Byt, 128 + 20))
+        End Using
+        Assert.Equal({"POINT", "NORTHING", "EASTING", "ELEVATION", "RAWDEPTION", "FULLDPTION"},
+                     DotNetSupp.GenDataTable.DbfFields(IO.Path.ChangeExtension(ShpNam, ".dbf")).Select(Function(F) F.FldNam))
+    End Sub
+
+    <Fact>
+    Public Sub PntShpRedPostsThePointsOfAShapeFileWithTheChosenFields()
+        PntTest.DrawingWith()
+        Dim ShpNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(PntTest.TempFile("x.txt")), "field.shp")
+        TorneTix.PointSupport.PntFileWrite(ShpNam, New List(Of TorneTix.SurveyPoint) From {
+            New TorneTix.SurveyPoint With {.Point = "31", .Northing = 100, .Easting = 200, .Elevation = 10.5, .RawDescription = "IP"},
+            New TorneTix.SurveyPoint With {.Point = "32", .Northing = 110, .Easting = 210, .Elevation = 11, .RawDescription = "MH"}})
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntShapeRead)(Sub() IcApp.ShowModalDialog(New TorneTix.PntShapeRead),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.ShpSel.PerformClick(), ShpNam)
+                Frm.PntFld.Text = "POINT" : Frm.DesFld.Text = "DESC"
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.ExtGrd.Rows : Row.Cells(0).Value = False : Next
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"31,100,200,10.5,IP", "32,110,210,11,MH"}, PntTest.Rows())
+    End Sub
+
+    <Fact>
+    Public Sub PntDrwAutConnectsThePointsOfACodeWithLinework()
+        PntTest.DrawingWith("1,0,0,10,FENCE", "2,0,10,11,TREE", "3,10,10,12,FENCE", "4,10,20,13,FENCE GATE")
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAutoDraw)(Sub() IcApp.ShowModalDialog(New TorneTix.PntAutoDraw),
+            Sub(Frm)
+                Frm.OptGrp.Checked = True : Frm.GrpLst.SelectedItem = "_All Points"
+                Frm.PrcMth.Text = "Generic Connect"
+                Frm.WrkGrd.Rows.Clear()
+                Dim Row As Integer = Frm.WrkGrd.Rows.Add()
+                For Each Cel As Windows.Forms.DataGridViewCell In Frm.WrkGrd.Rows(Row).Cells
+                    If Cel.Value Is Nothing Then Cel.Value = ""
+                Next
+                Frm.WrkGrd("ColFlt", Row).Value = False
+                Frm.WrkGrd("ColCod", Row).Value = "FENCE"
+                Frm.WrkGrd("ColDrw", Row).Value = "3DPoly"
+                Frm.WrkGrd("ColLay", Row).Value = "V-FENCE"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Pln As Polyline3d = Assert.Single(PntTest.Ents(Of Polyline3d)())
+        Assert.Equal("V-FENCE", Pln.Layer)
+        Dim Vtx As New List(Of Point3d)
+        Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
+        Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+            For Each VId As ObjectId In Pln : Vtx.Add(CType(Trn.GetObject(VId, OpenMode.ForRead), PolylineVertex3d).Position) : Next
+        End Using
+        Assert.Equal({New Point3d(0, 0, 10), New Point3d(10, 10, 12), New Point3d(20, 10, 13)}, Vtx)
+    End Sub
+
+    <Fact>
+    Public Sub PntAddTrvComputesTheTraverseAndPostsItsPointsAndLines()
+        PntTest.DrawingWith()
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddTraverse)(Sub() IcApp.ShowModalDialog(New TorneTix.PntAddTraverse),
+            Sub(Frm)
+                PntTest.Fit(Frm)
+                ' Columns: tag, occupied, shot code, angle type, backsight, horizontal angle, vertical angle,
+                ' slope distance, instrument and rod heights, stored point, N, E, Z, balanced N, E, Z, description.
+                Frm.WrkGrd.Rows.Add(New Object() {True, "", "SP", "", "", "", "", "", "", "", "1", "1000", "2000", "100", "", "", "", "CP"})
+                Frm.WrkGrd.Rows.Add(New Object() {True, "1", "TR", "AZ", "", "90", "", "100", "0", "0", "2", "", "", "", "", "", "", "TRV"})
+                Frm.WrkGrd.Rows.Add(New Object() {True, "2", "SS", "AR", "1", "90", "", "50", "1.5", "1.5", "3", "", "", "", "", "", "", "SHOT"})
+                Frm.CalCrd.PerformClick()
+                CType(Frm.TabPlt.Parent, Windows.Forms.TabControl).SelectedTab = Frm.TabPlt
+                Frm.PltBeg.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        ' The side shot turns a right angle clockwise from the backsight (west), so it runs north.
+        Assert.Equal({"1,1000,2000,100,CP", "2,1000,2100,100,TRV", "3,1050,2100,100,SHOT"}, PntTest.Rows())
+        Dim Lin As Polyline3d = Assert.Single(PntTest.Ents(Of Polyline3d)())
+        Assert.Equal("Traverse", Lin.Layer)
+    End Sub
+
+End Class

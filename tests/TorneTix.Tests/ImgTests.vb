@@ -198,7 +198,7 @@ Public Class ImgTests
     Public Sub ImgWmsGetRequestsTheMapOfTheWindowAndInsertsItThere()
         NewDrawingIn("UTM84-10N")
         Dim DirNam As String = DrawingInTempFolder()
-        Dim SrvObj = StartServer(Nothing, TempFile(".csv", "name,lat,lon" & vbLf & "Town Hall,45.0,-123.0" & vbLf & "Mill,45.01,-122.99" & vbLf), Nothing)
+        Dim SrvObj = StartServer(Nothing, PrjTest.TempFile(".csv", "name,lat,lon" & vbLf & "Town Hall,45.0,-123.0" & vbLf & "Mill,45.01,-122.99" & vbLf), Nothing)
         ' The server list the form reads (WebImgDat.xsd and .xml in the data folder), naming the stand-in.
         Using DatSet As New System.Data.DataSet("WebImgDat")
             Dim SrvTbl = DatSet.Tables.Add("WmsServers")

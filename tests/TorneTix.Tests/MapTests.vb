@@ -1,0 +1,63 @@
+Imports Teigha.DatabaseServices
+Imports Teigha.Geometry
+Imports Xunit
+Imports IcApp = IntelliCAD.ApplicationServices.Application
+
+''' <summary>GIS map file jobs (Map), run behind the licence check.</summary>
+Public Class MapTests
+
+    ''' <summary>Draws a polyline through the points with the host's PLINE.</summary>
+    Private Shared Sub Pline(ParamArray PntTxt As String())
+        HostTest.Answer(PntTxt)
+        HostTest.Answer("")
+        CadHost.HostCommands.Run("PLINE")
+    End Sub
+
+    <Fact>
+    Public Sub MapFilExpWritesPolylinesToAShapefileThatMapFilImpReadsIntoAnotherSystem()
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        Pline("500000,4982950.4", "500000,4983950.4")
+        Pline("500100,4982950.4", "500200,4983000", "500300,4982950.4")
+        RegSet("MapFilExp", "OptShp", True, "OptOth", False)
+        HostTest.WhileShown(Of MapExport)(
+            Sub() IcApp.ShowModalDialog(New MapExport()),
+            Sub(Frm)
+                HostTest.Answer("ALL")
+                Frm.ObjSel.PerformClick()
+                Frm.ShpPth.Text = DirNam : Frm.ShpBas.Text = "Roads"
+                Frm.Accept.PerformClick()
+            End Sub)
+        ' Open 2D lines go to one polyline shapefile, with the drawing's system beside it.
+        Dim ShpFil As String = IO.Path.Combine(DirNam, "Roads_L2.shp")
+        Assert.True(IO.File.Exists(ShpFil))
+        Assert.Equal(Project.WktInfo("UTM84-10N"), IO.File.ReadAllText(IO.Path.ChangeExtension(ShpFil, ".prj")))
+
+        NewDrawingIn("UTM84-11N")
+        RegSet("MapFilImp", "TbrInf", True, "TbrZom", False)
+        Dim RowTxt As String = ""
+        HostTest.WhileShown(Of MapImport)(
+            Sub()
+                ' Disposed when closed: an undisposed tool-strip text box fails in Mono's finalizer at unload.
+                Using Frm As New MapImport()
+                    IcApp.ShowModalDialog(Frm)
+                End Using
+            End Sub,
+            Sub(Frm)
+                HostTest.WhileShown(Of Windows.Forms.Form)(Sub() Frm.TbrOpn.PerformClick(), Sub(Dlg) ChooseFiles(Dlg, ShpFil))
+                RowTxt = String.Join("|", Frm.PrcGrd.Rows(0).Cells.Cast(Of Windows.Forms.DataGridViewCell)().Take(3).Select(Function(C) CStr(C.Value)))
+                Frm.Accept.PerformClick()
+            End Sub)
+        ' The file's system is read from its .prj; the lines come on a layer named for the file, in the drawing's system.
+        Assert.Equal("Roads_L2.shp|Roads_L2|UTM84-10N", RowTxt)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim PlnLst = Entities(Of Polyline)(Trn).OrderBy(Function(P) P.NumberOfVertices).ToList()
+            Assert.Equal({2, 3}, PlnLst.Select(Function(P) P.NumberOfVertices))
+            Assert.All(PlnLst, Sub(P) Assert.Equal("Roads_L2", P.Layer))
+            Assert.Equal(27108.2, PlnLst(0).GetPoint2dAt(0).X, 1)
+            Assert.Equal(27182.5, PlnLst(0).GetPoint2dAt(1).X, 1)
+            Trn.Commit()
+        End Using
+    End Sub
+
+End Class

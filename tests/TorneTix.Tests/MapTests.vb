@@ -60,4 +60,25 @@ Public Class MapTests
         End Using
     End Sub
 
+
+    <Fact>
+    Public Sub MapFilExtDrawsTheExtentsOfEachMapFileWithItsName()
+        HostTest.NewDrawing()
+        Dim BlnFil As String = PrjTest.TempFile(".bln", "3,1" & vbCrLf & "100,200" & vbCrLf & "150,260" & vbCrLf & "120,210" & vbCrLf &
+                                                         "2,1" & vbCrLf & "90,230" & vbCrLf & "95,240" & vbCrLf)
+        Dim OutTxt As String = HostTest.Echoed(
+            Sub() HostTest.WhileShown(Of Windows.Forms.Form)(Sub() GenCmdUtils.FileExtents(), Sub(Dlg) ChooseFiles(Dlg, BlnFil)))
+        AssertHas("\] Extents: 90\.000,200\.000 To 150\.000,260\.000", OutTxt)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            ' Only the outline and its label join the drawing, not the file's lines.
+            Dim Pln = Entities(Of Polyline)(Trn).Single()
+            Assert.True(Pln.Closed OrElse Pln.StartPoint.IsEqualTo(Pln.EndPoint))
+            Assert.Equal(New Point3d(90, 200, 0), Pln.GeometricExtents.MinPoint)
+            Assert.Equal(New Point3d(150, 260, 0), Pln.GeometricExtents.MaxPoint)
+            Dim Txt = Entities(Of MText)(Trn).Single()
+            Assert.Equal(IO.Path.GetFileName(BlnFil), Txt.Contents)
+            Assert.Equal(New Point3d(120, 230, 0), Txt.Location)
+            Trn.Commit()
+        End Using
+    End Sub
 End Class

@@ -81,4 +81,54 @@ Public Class MapTests
             Trn.Commit()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub MapFilPubPublishesTheLayersPolylinesToKmlThatMapFilImpReadsBack()
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        Pline("500000,4982950.4", "500000,4983950.4", "501000,4983950.4")
+        RegSet("MapFilPub", "OutKml", True, "OutLea", False, "OutGmp", False, "KmlAsc", True, "KmlZip", False, "GeoUsd", False, "GeoUsl", True, "LstSet", "", "ShoNow", False)
+        Dim KmlFil As String = ""
+        Dim Msgs = HostTest.WhileShown(Of MapPublish)(
+            Sub()
+                Using Frm As New MapPublish()
+                    IcApp.ShowModalDialog(Frm)
+                End Using
+            End Sub,
+            Sub(Frm)
+                KmlFil = Frm.FilNam.Text
+                ' Begin, geometry (the layers), KML options, finish.
+                For StpIdx As Integer = 1 To 4
+                    Frm.PrgFor.PerformClick()
+                Next
+            End Sub)
+        ' Beside the drawing, named for it.
+        Assert.Equal(DirNam, IO.Path.GetDirectoryName(KmlFil.Replace("\", "/")))
+        Assert.Equal(".kml", IO.Path.GetExtension(KmlFil))
+        Dim KmlTxt As String = IO.File.ReadAllText(KmlFil)
+        ' The line in longitude, latitude: on the central meridian at latitude 45, then 1 km north and east.
+        AssertHas("<coordinates>\s+-123,44\.99999\d*\s+-123,45\.0090\d*\s+-122\.98731\d*,45\.0090\d*\s+</coordinates>", KmlTxt)
+
+        NewDrawingIn("UTM84-10N")
+        HostTest.WhileShown(Of MapImport)(
+            Sub()
+                Using Frm As New MapImport()
+                    IcApp.ShowModalDialog(Frm)
+                End Using
+            End Sub,
+            Sub(Frm)
+                HostTest.WhileShown(Of Windows.Forms.Form)(Sub() Frm.TbrOpn.PerformClick(), Sub(Dlg) ChooseFiles(Dlg, KmlFil))
+                Frm.PrcGrd.Item(2, 0).Value = "LL84"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Pln = Entities(Of Polyline)(Trn).Single()
+            Assert.Equal(3, Pln.NumberOfVertices)
+            Assert.Equal(500000.0, Pln.GetPoint2dAt(0).X, 3)
+            Assert.Equal(4982950.4, Pln.GetPoint2dAt(0).Y, 3)
+            Assert.Equal(501000.0, Pln.GetPoint2dAt(2).X, 3)
+            Assert.Equal(4983950.4, Pln.GetPoint2dAt(2).Y, 3)
+            Trn.Commit()
+        End Using
+    End Sub
 End Class

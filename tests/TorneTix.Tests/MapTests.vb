@@ -131,4 +131,46 @@ Public Class MapTests
             Trn.Commit()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub MapShpManImportsTheShapefilesOfTheImportFolderWithTheirData()
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        IO.Directory.CreateDirectory(IO.Path.Combine(DirNam, "Import"))
+        ' The input: two lines written to a shapefile in the drawing's Import folder, then erased.
+        Pline("500000,4982950.4", "500000,4983950.4")
+        Pline("500100,4982950.4", "500200,4983000", "500300,4982950.4")
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim MapExp As New MapFile With {.Entities = Entities(Of Entity)(Trn)}
+            MapExp.Export(IO.Path.Combine(DirNam, "Import", "Roads.shp"))
+            For Each Ent As Entity In Entities(Of Entity)(Trn)
+                Ent.UpgradeOpen() : Ent.Erase()
+            Next
+            Trn.Commit()
+        End Using
+        Dim RowTxt As String = ""
+        HostTest.WhileShown(Of MapShapeMan)(
+            Sub()
+                ' Disposed when closed: an undisposed tool-strip text box fails in Mono's finalizer at unload.
+                Using Frm As New MapShapeMan()
+                    IcApp.ShowModalDialog(Frm)
+                End Using
+            End Sub,
+            Sub(Frm)
+                Frm.ImpFil.PerformClick()
+                Dim Row = Frm.ImpGrd.Rows(0)
+                RowTxt = CStr(Row.Cells(Frm.FilCol.Index).Value) & " " & CStr(Row.Cells(Frm.CntCol.Index).Value) & " " & CStr(Row.Cells(Frm.DrwCol.Index).Value)
+                Frm.ImpPrc.PerformClick()
+            End Sub)
+        Assert.Equal("ROADS_L2 2 Polyline2d", RowTxt)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim PlnLst = Entities(Of Polyline)(Trn).OrderBy(Function(P) P.NumberOfVertices).ToList()
+            Assert.Equal({2, 3}, PlnLst.Select(Function(P) P.NumberOfVertices))
+            Assert.Equal(New Point2d(500200, 4983000), PlnLst(1).GetPoint2dAt(1))
+            ' Each line carries its record of the file (the fields the export wrote) as its object data.
+            Dim DatDic = EntityData.GetDataDict(PlnLst(0).ObjectId, EntityData.TableList(PlnLst(0).ObjectId).Single())
+            Assert.Equal("0", DatDic("_ELEV_"))
+            Trn.Commit()
+        End Using
+    End Sub
 End Class

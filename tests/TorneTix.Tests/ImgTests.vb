@@ -254,4 +254,62 @@ Public Class ImgTests
             Trn.Commit()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ImgSymPlcPlacesACameraAtEachPhotosPositionLinkedToThePhoto()
+        NewDrawingIn("UTM84-10N")
+        Dim ImgFil As String = GpsJpeg("IMG_0042.jpg", 45, -123, 100)
+        Db().SaveAs(IO.Path.Combine(IO.Path.GetDirectoryName(ImgFil), "Site.dwg"), DwgVersion.Current)
+        For Each KeyVal As Object() In {({"BlkLay", "PHOTOS"}), ({"BlkScl", "2"}), ({"AddHyp", True}), ({"AddAtt", False}), ({"UseRel", True}), ({"NonIgn", True}), ({"NonCrd", False})}
+            DotNetSupp.GenRegistry.RegPutValue("MapWorks", "ImgSymPlc", CStr(KeyVal(0)), KeyVal(1))
+        Next
+        Dim RowTxt As String = ""
+        HostTest.WhileShown(Of ImgSymbols)(
+            Sub() IcApp.ShowModalDialog(New ImgSymbols()),
+            Sub(Frm)
+                HostTest.WhileShown(Of Windows.Forms.Form)(Sub() Frm.TbrLod.PerformClick(), Sub(Dlg) ChooseFiles(Dlg, ImgFil))
+                RowTxt = CStr(Frm.PrcGrd.Item("ImgIdn", 0).Value) & " " & CDbl(Frm.PrcGrd.Item("PntEas", 0).Value).ToString("0.0") & " " & CDbl(Frm.PrcGrd.Item("PntNor", 0).Value).ToString("0.0")
+                Frm.Accept.PerformClick()
+            End Sub)
+        ' The photo's number comes from its name, its place from its GPS position.
+        Assert.Equal("42 500000.0 4982950.4", RowTxt)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Cam = Entities(Of BlockReference)(Trn).Single()
+            Assert.Equal("GpsCamera", Cam.Name)
+            Assert.Equal("PHOTOS", Cam.Layer)
+            Assert.Equal(2.0, Cam.ScaleFactors.X, 6)
+            Assert.Equal(100.0, Cam.Position.Z, 6)
+            ' The link names the photo beside the drawing.
+            Assert.Equal("IMG_0042.jpg", IO.Path.GetFileName(Cam.Hyperlinks(0).Name.Replace("\", "/")))
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ImgGpsUpdRewritesThePhotoLinkedToEachCamera()
+        NewDrawingIn("UTM84-10N")
+        Dim ImgFil As String = GpsJpeg("IMG_0007.jpg", 44, -122, 0)
+        Db().SaveAs(IO.Path.Combine(IO.Path.GetDirectoryName(ImgFil), "Site.dwg"), DwgVersion.Current)
+        ' A camera block at latitude 45 on the zone's central meridian, linked to the photo beside the drawing.
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim BlkTbl = CType(Trn.GetObject(Db().BlockTableId, OpenMode.ForWrite), BlockTable)
+            Dim BlkDef As New BlockTableRecord With {.Name = "GpsCamera"}
+            BlkTbl.Add(BlkDef) : Trn.AddNewlyCreatedDBObject(BlkDef, True)
+            Dim Cam As New BlockReference(New Point3d(500000, 4982950.4, 0), BlkDef.ObjectId)
+            CadHost.HostCommands.AddToModelSpace(Cam)
+            Cam.Hyperlinks.Add(New HyperLink With {.Name = "IMG_0007.jpg", .Description = "IMG_0007"})
+            Trn.Commit()
+        End Using
+        Dim OutTxt As String = HostTest.Echoed(Sub()
+                                                   HostTest.Answer("ALL")
+                                                   ImgCmdUtils.GpsUpdate()
+                                               End Sub)
+        AssertHas("Total of \(1\) Images Updated\.", OutTxt)
+        ' The photo was kept aside, then written again (Mono's GDI+ writes no EXIF items, so the new
+        ' position cannot be read back here).
+        Assert.True(IO.File.Exists(ImgFil & ".bak"))
+        Using ImgBmp As New System.Drawing.Bitmap(ImgFil)
+            Assert.Equal(4, ImgBmp.Width)
+        End Using
+    End Sub
 End Class

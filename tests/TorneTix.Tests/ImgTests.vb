@@ -312,4 +312,43 @@ Public Class ImgTests
             Assert.Equal(4, ImgBmp.Width)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ImgThmRevListsTheFoldersPhotosAndShowsWhereOneWasTaken()
+        NewDrawingIn("UTM84-10N")
+        Dim ImgFil As String = GpsJpeg("IMG_0001.jpg", 45, -123, 100)
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "ImgThmRev", "LstFol", IO.Path.GetDirectoryName(ImgFil))
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "ImgThmRev", "ZomOpt", True)
+        ' The palette as the command makes it, shown.
+        Dim RevCtl As New ImgThumbReview()
+        Dim ThuRev As New IntelliCAD.Windows.PaletteSet("ImgThmRev", New Guid("FF118473-BAC8-425C-ADCC-B3FE4E71319E"))
+        ThuRev.Add("ImgThmRev", RevCtl)
+        ThuRev.Visible = True
+        Dim InfTxt As String, OutTxt As String
+        Try
+            Assert.Equal(1, RevCtl.FilGrd.RowCount)
+            ' A click on the thumbnail. The palette then brings the CAD window forward (AppActivate by its
+            ' caption), which has no window here: that fails once the view is moved.
+            Dim ClkErr As Exception = Nothing
+            OutTxt = HostTest.Echoed(Sub() ClkErr = Xunit.Record.Exception(
+                Sub() RevCtl.GetType().GetMethod("FilGrd_CellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(
+                          RevCtl, {RevCtl.FilGrd, New Windows.Forms.DataGridViewCellEventArgs(0, 0)})))
+            Assert.IsType(Of ArgumentException)(ClkErr.InnerException)
+            InfTxt = RevCtl.FilNam.Text & " " & RevCtl.LatVal.Text & " " & RevCtl.LonVal.Text & " " & RevCtl.AltVal.Text
+        Finally
+            ThuRev.Visible = False
+        End Try
+        Assert.Equal("IMG_0001.jpg 45°00'00"" N 123°00'00"" W 100.000", InfTxt)
+        ' The view is centred on the photo's place.
+        AssertHas("Zooming to \(500000(\.0+)?,4982950\.4", OutTxt)
+        Dim VueCtr As Point3d = CType(IcApp.GetSystemVariable("VIEWCTR"), Point3d)
+        Assert.Equal(500000.0, VueCtr.X, 2)
+    End Sub
+
+    <Fact>
+    Public Sub ImgPltRasSaysTheEngineDoesNotSupportIt()
+        HostTest.NewDrawing()
+        ' The command has no licence check: it only answers.
+        AssertHas("DS> CAD Engine does not support this command !!!", HostTest.Echoed(Sub() AppCommand.ImgPltRas()))
+    End Sub
 End Class

@@ -885,4 +885,236 @@ Public Class FigTests
         Assert.Matches("&nbsp;2\.000&nbsp;</font></td><td><font face='' size='2'>&nbsp;4\.000&nbsp;", Html)
     End Sub
 
+    <Fact>
+    Public Sub SummaryReportListsThePickedFiguresAndTheirSums()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        Dim Opn As ObjectId = Fig2d(False, 200, 0, 230, 40)
+        Dim Oth As ObjectId = Fig2d(True, 300, 0, 310, 0, 310, 10)
+        Dim Html As String = ""
+        HostTest.Answer(Hdl(Fig) & " " & Hdl(Opn))
+        Dim Msgs = HostTest.WhileShown(Of FigSumReport)(
+            Sub() HostTest.WithPagesLoaded(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigSumReport)),
+            Sub(Frm)
+                Frm.FigSel.PerformClick()
+                Frm.RepGen.PerformClick()
+                Html = IO.File.ReadAllText(IO.Path.GetTempPath() & "tempfile.htm")
+            End Sub)
+        Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
+        Dim Txt As String = System.Text.RegularExpressions.Regex.Replace(Html.Replace("&nbsp;", " "), "<[^>]*>", " ")
+        Txt = System.Text.RegularExpressions.Regex.Replace(Txt, "\s+", " ")
+        ' Plan area and length of the sloping rectangle, its 3D length; the open figure's length; the sums.
+        Assert.Contains(" " & Hdl(Fig) & " 5000.000 12.000 14.000 10.000 12.000 -2.000 4.000 1.333 0.800 0.800 300.000 300.120 ", Txt)
+        Assert.Contains(" " & Hdl(Opn) & " 0.000 5.000 5.000 5.000 5.000 0.000 0.000 0.000 0.000 0.000 50.000 50.000 ", Txt)
+        Assert.Contains(" {SUM} 5000.000 17.000 19.000 15.000 17.000 -2.000 4.000 1.333 0.800 0.800 350.000 350.120 ", Txt)
+        Assert.DoesNotContain(" " & Hdl(Oth) & " ", Txt)
+    End Sub
+
+    ''' <summary>
+    ''' Mono's grid adds a row before it sets the row's values, so a CellValueChanged handler sees the
+    ''' row's later cells empty (.NET sets the values first). New rows' cells start at 0 here, as
+    ''' those handlers find them on .NET.
+    ''' </summary>
+    Friend Shared Sub FilledRows(grd As Windows.Forms.DataGridView)
+        For Each Col As Windows.Forms.DataGridViewColumn In grd.Columns
+            Col.CellTemplate.Value = 0.0
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub LinkedOffsetsDrawTheOffsetsAndRedrawThemWhenChanged()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig2d(False, 0, 0, 100, 0)
+        HostTest.Answer(Hdl(Fig))
+        Dim Msgs = HostTest.WhileShown(Of FigLinkOffsets)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigLinkOffsets),
+            Sub(Frm)
+                Frm.FloDir.Text = "Normal"
+                FilledRows(Frm.WrkGrd)
+                Frm.FigLod.PerformClick()
+                Frm.WrkGrd.Rows.Add(5.0, 1.0, 0)
+                Frm.WrkGrd.Rows.Add(-3.0, 0.0, 0)
+                Frm.FigSav.PerformClick()
+            End Sub)
+        Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
+        Dim Ofs = HostTest.ModelSpaceIds().Where(Function(I) I <> Fig).ToList()
+        Assert.Equal(2, Ofs.Count)
+        ' A positive offset lies right of the figure's direction (south of it), here raised 1.
+        Near({New Point3d(0, -5, 6), New Point3d(100, -5, 6)}, Vtx(Ofs(0)))
+        Near({New Point3d(0, 3, 5), New Point3d(100, 3, 5)}, Vtx(Ofs(1)))
+        ' The figure keeps the links: loaded again it lists both; a changed row redraws its offset.
+        Dim Rows As New List(Of String)
+        HostTest.Answer(Hdl(Fig))
+        HostTest.WhileShown(Of FigLinkOffsets)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigLinkOffsets),
+            Sub(Frm)
+                FilledRows(Frm.WrkGrd)
+                Frm.FigLod.PerformClick()
+                For R As Integer = 0 To Frm.WrkGrd.RowCount - 2
+                    Rows.Add(Frm.WrkGrd.Item(0, R).Value.ToString() & "," & Frm.WrkGrd.Item(1, R).Value.ToString())
+                Next
+                Frm.WrkGrd.Item(0, 1).Value = -8.0
+                Frm.FigSav.PerformClick()
+            End Sub)
+        Assert.Equal({"5,1", "-3,0"}, Rows)
+        Dim Now = HostTest.ModelSpaceIds().Where(Function(I) I <> Fig).ToList()
+        Assert.Equal(2, Now.Count)
+        Assert.Contains(Now, Function(I) Vtx(I)(0).DistanceTo(New Point3d(0, 8, 5)) < 0.0001)
+        Assert.DoesNotContain(Now, Function(I) Vtx(I)(0).DistanceTo(New Point3d(0, 3, 5)) < 0.0001)
+    End Sub
+
+    <Theory>
+    <InlineData(True, 4)>
+    <InlineData(False, 5)>
+    Public Sub SubdivideSplitsAFourSidedFigureIntoCellsOrDividingLines(cells As Boolean, count As Integer)
+        HostTest.NewDrawing()
+        ' A skewed four-sided figure, its vertices not starting at the south-west corner.
+        Dim Fig As ObjectId = Fig2d(True, 120, 0, 120, 90, 0, 90, 0, 0)
+        HostTest.Answer(Hdl(Fig))
+        Dim Msgs = HostTest.WhileShown(Of FigSubdivide)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigSubdivide),
+            Sub(Frm)
+                Frm.BndPln.Checked = True
+                Frm.NumCol.Text = If(cells, "2", "3")
+                Frm.NumRow.Text = If(cells, "2", "4")
+                Frm.GenPln.Checked = cells
+                Frm.GenLin.Checked = Not cells
+                Frm.NorOri.Checked = True
+                Frm.SelObj.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
+        Dim Made = HostTest.ModelSpaceIds().Where(Function(I) I <> Fig).ToList()
+        Assert.Equal(count, Made.Count)
+        If cells Then
+            ' The south-west cell: columns run west to east, rows south to north.
+            Near({New Point3d(0, 0, 0), New Point3d(60, 0, 0), New Point3d(60, 45, 0), New Point3d(0, 45, 0)}, Vtx(Made(0)).Select(Function(P) New Point3d(P.X, P.Y, 0)).ToList())
+        Else
+            ' Two column lines at 40 and 80, three row lines at 22.5, 45 and 67.5.
+            Near({New Point3d(40, 0, 5), New Point3d(40, 90, 5)}, Vtx(Made(0)))
+            Near({New Point3d(0, 67.5, 5), New Point3d(120, 67.5, 5)}, Vtx(Made(4)))
+        End If
+    End Sub
+
+    <Fact>
+    Public Sub VertexFilletRoundsEachCornerOfAPolyline()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig2d(True, 0, 0, 100, 0, 100, 50, 0, 50)
+        HostTest.Answer(Hdl(Fig), "5", "0.1")
+        HostTest.Echoed(Sub() FigCmdUtils.VertexFillet())
+        Dim Pln = CType(Ent(Fig), Polyline)
+        Assert.Equal(8, Pln.NumberOfVertices)
+        ' The first corner too: the figure now starts where its arc begins, at (0, 5).
+        Assert.Equal(New Point2d(0, 5), Pln.GetPoint2dAt(0))
+        Assert.Equal(New Point2d(95, 0), Pln.GetPoint2dAt(2))
+        Assert.Equal(Math.Tan(Math.PI / 8), Pln.GetBulgeAt(2), 9)
+        Assert.Equal(New Point2d(100, 5), Pln.GetPoint2dAt(3))
+        Assert.Equal(5000 - (100 - 25 * Math.PI), Pln.Area, 6)
+    End Sub
+
+    <Fact>
+    Public Sub VertexFilletRoundsA3dFigureCornerWithArcPoints()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 5, 100, 0, 5, 100, 50, 5)
+        HostTest.Answer(Hdl(Fig), "10", "0.1")
+        HostTest.Echoed(Sub() FigCmdUtils.VertexFillet())
+        Dim Pts = Vtx(Fig)
+        Assert.Equal({Fig}, HostTest.ModelSpaceIds())
+        Near(New Point3d(0, 0, 5), Pts(0))
+        Near(New Point3d(90, 0, 5), Pts(1))
+        Near(New Point3d(100, 10, 5), Pts(Pts.Count - 2))
+        Near(New Point3d(100, 50, 5), Pts.Last())
+        Assert.True(Pts.Count > 4)
+        Assert.All(Pts.Skip(1).Take(Pts.Count - 2), Sub(P) Assert.Equal(10, P.DistanceTo(New Point3d(90, 10, 5)), 6))
+    End Sub
+
+    <Fact>
+    Public Sub SubdivideByPickedPointDividesTheEnclosingBoundary()
+        HostTest.NewDrawing()
+        Dim Sqr As ObjectId = Fig2d(True, 0, 0, 100, 0, 100, 100, 0, 100)
+        Dim Cut As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(40, 0, 5), New Point3d(40, 100, 5)))
+        HostTest.Answer("20,50", "")
+        Dim Msgs = HostTest.WhileShown(Of FigSubdivide)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigSubdivide),
+            Sub(Frm)
+                Frm.BndPik.Checked = True
+                Frm.NumCol.Text = "2"
+                Frm.NumRow.Text = "2"
+                Frm.GenPln.Checked = True
+                Frm.NorOri.Checked = True
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
+        ' The traced boundary (0,0)-(40,100) is divided into four cells and then erased.
+        Dim Made = HostTest.ModelSpaceIds().Where(Function(I) I <> Sqr AndAlso I <> Cut).ToList()
+        Assert.Equal(4, Made.Count)
+        Near({New Point3d(20, 50, 0), New Point3d(40, 50, 0), New Point3d(40, 100, 0), New Point3d(20, 100, 0)}, Vtx(Made(3)).Select(Function(P) New Point3d(P.X, P.Y, 0)).ToList())
+    End Sub
+
+    <Fact>
+    Public Sub FollowFeedsTheFigureVerticesBetweenEntryAndExitToThe3dPolyCommand()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        Dim OsMode = IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("OSMODE")
+        ' FFV is typed at 3DPOLY's second prompt, as the host runs a transparent command: it runs,
+        ' and what it sends to the command line is answered next.
+        Dim Ed = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Editor
+        Dim Ran As Boolean = False
+        Dim OnPnt As IntelliCAD.EditorInput.PointMonitorEventHandler =
+            Sub(S, E)
+                If Ran Then Return
+                Ran = True
+                FigCmdUtils.Follow()
+                CadHost.HostIO.RunPending()
+            End Sub
+        AddHandler Ed.PointMonitor, OnPnt
+        HostTest.Answer("500,500,0", Hdl(Fig), "100,0,12", "0,50,12", "")
+        Dim Out As String
+        Try
+            Out = HostTest.Echoed(Sub() CadHost.HostCommands.Run("3DPOLY"))
+        Finally
+            RemoveHandler Ed.PointMonitor, OnPnt
+        End Try
+        Assert.Contains("Following (AcDb3dPolyline) Object (3) Total Points.", Out)
+        Dim Ids = HostTest.ModelSpaceIds()
+        Near({New Point3d(500, 500, 0), New Point3d(100, 0, 12), New Point3d(100, 50, 14), New Point3d(0, 50, 12)}, Vtx(Ids.Last()))
+        Assert.Equal(OsMode, IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("OSMODE"))
+    End Sub
+
+    <Theory>
+    <InlineData("Distance", "30", 4)>
+    <InlineData("Vertices", "", 3)>
+    Public Sub BreakByDistanceOrAtEachVertexSplitsTheFigure(opt As String, val As String, pieces As Integer)
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig2d(False, 0, 0, 50, 0, 100, 0, 100, 10)
+        HostTest.Answer(Hdl(Fig), opt, val)
+        HostTest.Echoed(Sub() FigCmdUtils.Break())
+        Dim Ids = HostTest.ModelSpaceIds()
+        Assert.Equal(pieces, Ids.Count)
+        Near(New Point3d(0, 0, 5), Vtx(Ids(0)).First())
+        Near(New Point3d(100, 10, 5), Vtx(Ids.Last()).Last())
+    End Sub
+
+    <Fact>
+    Public Sub ConvertTo3dPolyKeepsThePolylinesArcsAndTheOriginalWhenDelobjIsOff()
+        HostTest.NewDrawing()
+        Dim Pln As New Polyline()
+        Pln.AddVertexAt(0, New Point2d(0, 0), 0.5, 0, 0)
+        Pln.AddVertexAt(1, New Point2d(20, 0), 0, 0, 0)
+        Pln.AddVertexAt(2, New Point2d(20, 20), 0, 0, 0)
+        Pln.Elevation = 7
+        Dim Fig As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        IntelliCAD.ApplicationServices.Core.Application.SetSystemVariable("DELOBJ", 0)
+        HostTest.Answer(Hdl(Fig), "3dPoly")
+        HostTest.Echoed(Sub() FigCmdUtils.Convert())
+        Dim Ids = HostTest.ModelSpaceIds()
+        Assert.Equal(2, Ids.Count)
+        Assert.IsType(Of Polyline3d)(Ent(Ids(1)))
+        Using Trn = Fig.Database.TransactionManager.StartTransaction()
+            Dim Dat = GenFigures.GetData(CType(Trn.GetObject(Ids(1), OpenMode.ForRead), Entity))
+            Assert.Equal({0.5, 0.0, 0.0}, Dat.Select(Function(V) V.Bulge))
+            Assert.Equal(New Point3d(20, 20, 7), Dat(2).Point)
+        End Using
+    End Sub
+
 End Class

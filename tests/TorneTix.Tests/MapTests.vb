@@ -1,0 +1,176 @@
+Imports Teigha.DatabaseServices
+Imports Teigha.Geometry
+Imports Xunit
+Imports IcApp = IntelliCAD.ApplicationServices.Application
+
+''' <summary>GIS map file jobs (Map), run behind the licence check.</summary>
+Public Class MapTests
+
+    ''' <summary>Draws a polyline through the points with the host's PLINE.</summary>
+    Private Shared Sub Pline(ParamArray PntTxt As String())
+        HostTest.Answer(PntTxt)
+        HostTest.Answer("")
+        CadHost.HostCommands.Run("PLINE")
+    End Sub
+
+    <Fact>
+    Public Sub MapFilExpWritesPolylinesToAShapefileThatMapFilImpReadsIntoAnotherSystem()
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        Pline("500000,4982950.4", "500000,4983950.4")
+        Pline("500100,4982950.4", "500200,4983000", "500300,4982950.4")
+        RegSet("MapFilExp", "OptShp", True, "OptOth", False)
+        HostTest.WhileShown(Of MapExport)(
+            Sub() IcApp.ShowModalDialog(New MapExport()),
+            Sub(Frm)
+                HostTest.Answer("ALL")
+                Frm.ObjSel.PerformClick()
+                Frm.ShpPth.Text = DirNam : Frm.ShpBas.Text = "Roads"
+                Frm.Accept.PerformClick()
+            End Sub)
+        ' Open 2D lines go to one polyline shapefile, with the drawing's system beside it.
+        Dim ShpFil As String = IO.Path.Combine(DirNam, "Roads_L2.shp")
+        Assert.True(IO.File.Exists(ShpFil))
+        Assert.Equal(Project.WktInfo("UTM84-10N"), IO.File.ReadAllText(IO.Path.ChangeExtension(ShpFil, ".prj")))
+
+        NewDrawingIn("UTM84-11N")
+        RegSet("MapFilImp", "TbrInf", True, "TbrZom", False)
+        Dim RowTxt As String = ""
+        HostTest.WhileShown(Of MapImport)(
+            Sub()
+                ' Disposed when closed: an undisposed tool-strip text box fails in Mono's finalizer at unload.
+                Using Frm As New MapImport()
+                    IcApp.ShowModalDialog(Frm)
+                End Using
+            End Sub,
+            Sub(Frm)
+                HostTest.WhileShown(Of Windows.Forms.Form)(Sub() Frm.TbrOpn.PerformClick(), Sub(Dlg) ChooseFiles(Dlg, ShpFil))
+                RowTxt = String.Join("|", Frm.PrcGrd.Rows(0).Cells.Cast(Of Windows.Forms.DataGridViewCell)().Take(3).Select(Function(C) CStr(C.Value)))
+                Frm.Accept.PerformClick()
+            End Sub)
+        ' The file's system is read from its .prj; the lines come on a layer named for the file, in the drawing's system.
+        Assert.Equal("Roads_L2.shp|Roads_L2|UTM84-10N", RowTxt)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim PlnLst = Entities(Of Polyline)(Trn).OrderBy(Function(P) P.NumberOfVertices).ToList()
+            Assert.Equal({2, 3}, PlnLst.Select(Function(P) P.NumberOfVertices))
+            Assert.All(PlnLst, Sub(P) Assert.Equal("Roads_L2", P.Layer))
+            Assert.Equal(27108.2, PlnLst(0).GetPoint2dAt(0).X, 1)
+            Assert.Equal(27182.5, PlnLst(0).GetPoint2dAt(1).X, 1)
+            Trn.Commit()
+        End Using
+    End Sub
+
+
+    <Fact>
+    Public Sub MapFilExtDrawsTheExtentsOfEachMapFileWithItsName()
+        HostTest.NewDrawing()
+        Dim BlnFil As String = PrjTest.TempFile(".bln", "3,1" & vbCrLf & "100,200" & vbCrLf & "150,260" & vbCrLf & "120,210" & vbCrLf &
+                                                         "2,1" & vbCrLf & "90,230" & vbCrLf & "95,240" & vbCrLf)
+        Dim OutTxt As String = HostTest.Echoed(
+            Sub() HostTest.WhileShown(Of Windows.Forms.Form)(Sub() GenCmdUtils.FileExtents(), Sub(Dlg) ChooseFiles(Dlg, BlnFil)))
+        AssertHas("\] Extents: 90\.000,200\.000 To 150\.000,260\.000", OutTxt)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            ' Only the outline and its label join the drawing, not the file's lines.
+            Dim Pln = Entities(Of Polyline)(Trn).Single()
+            Assert.True(Pln.Closed OrElse Pln.StartPoint.IsEqualTo(Pln.EndPoint))
+            Assert.Equal(New Point3d(90, 200, 0), Pln.GeometricExtents.MinPoint)
+            Assert.Equal(New Point3d(150, 260, 0), Pln.GeometricExtents.MaxPoint)
+            Dim Txt = Entities(Of MText)(Trn).Single()
+            Assert.Equal(IO.Path.GetFileName(BlnFil), Txt.Contents)
+            Assert.Equal(New Point3d(120, 230, 0), Txt.Location)
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MapFilPubPublishesTheLayersPolylinesToKmlThatMapFilImpReadsBack()
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        Pline("500000,4982950.4", "500000,4983950.4", "501000,4983950.4")
+        RegSet("MapFilPub", "OutKml", True, "OutLea", False, "OutGmp", False, "KmlAsc", True, "KmlZip", False, "GeoUsd", False, "GeoUsl", True, "LstSet", "", "ShoNow", False)
+        Dim KmlFil As String = ""
+        Dim Msgs = HostTest.WhileShown(Of MapPublish)(
+            Sub()
+                Using Frm As New MapPublish()
+                    IcApp.ShowModalDialog(Frm)
+                End Using
+            End Sub,
+            Sub(Frm)
+                KmlFil = Frm.FilNam.Text
+                ' Begin, geometry (the layers), KML options, finish.
+                For StpIdx As Integer = 1 To 4
+                    Frm.PrgFor.PerformClick()
+                Next
+            End Sub)
+        ' Beside the drawing, named for it.
+        Assert.Equal(DirNam, IO.Path.GetDirectoryName(KmlFil.Replace("\", "/")))
+        Assert.Equal(".kml", IO.Path.GetExtension(KmlFil))
+        Dim KmlTxt As String = IO.File.ReadAllText(KmlFil)
+        ' The line in longitude, latitude: on the central meridian at latitude 45, then 1 km north and east.
+        AssertHas("<coordinates>\s+-123,44\.99999\d*\s+-123,45\.0090\d*\s+-122\.98731\d*,45\.0090\d*\s+</coordinates>", KmlTxt)
+
+        NewDrawingIn("UTM84-10N")
+        HostTest.WhileShown(Of MapImport)(
+            Sub()
+                Using Frm As New MapImport()
+                    IcApp.ShowModalDialog(Frm)
+                End Using
+            End Sub,
+            Sub(Frm)
+                HostTest.WhileShown(Of Windows.Forms.Form)(Sub() Frm.TbrOpn.PerformClick(), Sub(Dlg) ChooseFiles(Dlg, KmlFil))
+                Frm.PrcGrd.Item(2, 0).Value = "LL84"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Pln = Entities(Of Polyline)(Trn).Single()
+            Assert.Equal(3, Pln.NumberOfVertices)
+            Assert.Equal(500000.0, Pln.GetPoint2dAt(0).X, 3)
+            Assert.Equal(4982950.4, Pln.GetPoint2dAt(0).Y, 3)
+            Assert.Equal(501000.0, Pln.GetPoint2dAt(2).X, 3)
+            Assert.Equal(4983950.4, Pln.GetPoint2dAt(2).Y, 3)
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MapShpManImportsTheShapefilesOfTheImportFolderWithTheirData()
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        IO.Directory.CreateDirectory(IO.Path.Combine(DirNam, "Import"))
+        ' The input: two lines written to a shapefile in the drawing's Import folder, then erased.
+        Pline("500000,4982950.4", "500000,4983950.4")
+        Pline("500100,4982950.4", "500200,4983000", "500300,4982950.4")
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim MapExp As New MapFile With {.Entities = Entities(Of Entity)(Trn)}
+            MapExp.Export(IO.Path.Combine(DirNam, "Import", "Roads.shp"))
+            For Each Ent As Entity In Entities(Of Entity)(Trn)
+                Ent.UpgradeOpen() : Ent.Erase()
+            Next
+            Trn.Commit()
+        End Using
+        Dim RowTxt As String = ""
+        HostTest.WhileShown(Of MapShapeMan)(
+            Sub()
+                ' Disposed when closed: an undisposed tool-strip text box fails in Mono's finalizer at unload.
+                Using Frm As New MapShapeMan()
+                    IcApp.ShowModalDialog(Frm)
+                End Using
+            End Sub,
+            Sub(Frm)
+                Frm.ImpFil.PerformClick()
+                Dim Row = Frm.ImpGrd.Rows(0)
+                RowTxt = CStr(Row.Cells(Frm.FilCol.Index).Value) & " " & CStr(Row.Cells(Frm.CntCol.Index).Value) & " " & CStr(Row.Cells(Frm.DrwCol.Index).Value)
+                Frm.ImpPrc.PerformClick()
+            End Sub)
+        Assert.Equal("ROADS_L2 2 Polyline2d", RowTxt)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim PlnLst = Entities(Of Polyline)(Trn).OrderBy(Function(P) P.NumberOfVertices).ToList()
+            Assert.Equal({2, 3}, PlnLst.Select(Function(P) P.NumberOfVertices))
+            Assert.Equal(New Point2d(500200, 4983000), PlnLst(1).GetPoint2dAt(1))
+            ' Each line carries its record of the file (the fields the export wrote) as its object data.
+            Dim DatDic = EntityData.GetDataDict(PlnLst(0).ObjectId, EntityData.TableList(PlnLst(0).ObjectId).Single())
+            Assert.Equal("0", DatDic("_ELEV_"))
+            Trn.Commit()
+        End Using
+    End Sub
+End Class

@@ -143,4 +143,12 @@ Public Class PntFileTests
                       "5,500,600,50,MH,MH,'" & Fol & "','more.txt',''"}, Lins.Skip(1).OrderBy(Function(L) L))
     End Sub
 
+    <Theory>
+    <InlineData("field.gsi", "*110001+0000000000000101 81..00+0000000000200500 82..06+0000000001000250 83..00-0000000000001500 71....+0000000000000IP")>
+    <InlineData("field.jxl", "<JOBFile><FieldBook><PointRecord><Name>101</Name><Code>IP</Code><Grid><North>100.025</North><East>200.5</East><Elevation>-1.5</Elevation></Grid></PointRecord><PointRecord><Name>102</Name><Deleted>true</Deleted><Grid><North>1</North><East>2</East></Grid></PointRecord></FieldBook></JOBFile>")>
+    Public Sub PointFileReadsTheSurveyorsFieldFormats(name As String, content As String)
+        Dim Pts As List(Of TorneTix.SurveyPoint) = TorneTix.PointSupport.PntFileRead(PntTest.TempFile(name, content))
+        Assert.Equal({"101|100.025|200.5|-1.5|IP"}, Pts.Select(Function(P) String.Join("|", P.Point, P.Northing, P.Easting, P.Elevation, P.RawDescription)))
+    End Sub
+
 End Class

@@ -215,12 +215,11 @@ Public Class ImgTests
         DotNetSupp.GenRegistry.RegPutValue("MapWorks", "AppGenSet", "DatFol", DirNam)
         DotNetSupp.GenRegistry.RegPutValue("MapWorks", "ImgWmsGet", "WmsMax", "400")
         Dim LayTxt As String = "", ImgSiz As String = ""
-        ' The user zooms to the area and picks it. The form takes the view as its window when it is
-        ' shown, which Mono does only once the pick shows it again: the view is the window here.
+        ' The form takes the view as its window when it is shown; the user then picks the window.
         SupExtEditor.ZoomWindow(SupExtEditor.ActEdt, New Point3d(499000, 4982000, 0), New Point3d(501000, 4984000, 0), 0)
-        Dim VueExt As Extents3d = SupExtPoint3d.Extents(SupExtEditor.CurrWindow(SupExtEditor.ActEdt))
+        Dim WinExt As New Extents3d(New Point3d(499000, 4982000, 0), New Point3d(501000, 4984000, 0))
         Try
-            HostTest.WhileShown(Of ImgWmsBuild)(
+            HostTest.WhenIdle(Of ImgWmsBuild)(
                 Sub()
                     ' Disposed when closed: an undisposed tool-strip text box fails in Mono's finalizer at unload.
                     Using Frm As New ImgWmsBuild()
@@ -242,15 +241,14 @@ Public Class ImgTests
             SrvObj.Stop()
         End Try
         Assert.Equal("places", LayTxt)
-        ' The view is wider than high: 400 pixels wide.
+        ' The window is square in the drawing: the image is WmsMax (400) pixels wide.
         AssertHas("^400x\d{2,3}$", ImgSiz)
         Using Trn = Db().TransactionManager.StartTransaction()
             Dim ImgExt = Entities(Of RasterImage)(Trn).Single().GeometricExtents
-            Assert.True(VueExt.MaxPoint.X - VueExt.MinPoint.X >= 2000.0)
-            Assert.Equal(VueExt.MinPoint.X, ImgExt.MinPoint.X, 3)
-            Assert.Equal(VueExt.MinPoint.Y, ImgExt.MinPoint.Y, 3)
-            Assert.Equal(VueExt.MaxPoint.X, ImgExt.MaxPoint.X, 3)
-            Assert.Equal(VueExt.MaxPoint.Y, ImgExt.MaxPoint.Y, 3)
+            Assert.Equal(WinExt.MinPoint.X, ImgExt.MinPoint.X, 3)
+            Assert.Equal(WinExt.MinPoint.Y, ImgExt.MinPoint.Y, 3)
+            Assert.Equal(WinExt.MaxPoint.X, ImgExt.MaxPoint.X, 3)
+            Assert.Equal(WinExt.MaxPoint.Y, ImgExt.MaxPoint.Y, 3)
             Trn.Commit()
         End Using
     End Sub

@@ -326,6 +326,39 @@ Partial Module FigCmdUtils
 
     SetCommandHelp(ActEdt, "")
 
+    Dim peo As New PromptEntityOptions(vbCrLf & "DS> Select Figure:")
+    Dim selRes As PromptEntityResult = ActEdt.GetEntity(peo)
+
+    If selRes.Status <> PromptStatus.OK Then Return
+
+    ' As in VertexEdit, OSMODE is saved, set to Endpoint for the vertex picks and restored at the end.
+    Dim varOsm As Short = IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("OSMODE")
+    EchoString(ActEdt, "DS> Osnap set to EndPoint ...", True)
+    IntelliCAD.ApplicationServices.Core.Application.SetSystemVariable("OSMODE", 1)
+
+    ' Each picked vertex is removed as it is picked; Enter or Cancel ends the picks.
+    Dim PtrRes As PromptPointResult
+    Do
+      Dim Opts As New PromptPointOptions(vbCrLf & "DS> Vertex to Delete:")
+      Opts.AllowNone = True
+      PtrRes = ActEdt.GetPoint(Opts)
+      If PtrRes.Status = PromptStatus.OK Then
+        Using Trans As Teigha.DatabaseServices.Transaction = ActDbs.TransactionManager.StartTransaction()
+          Dim CurEnt As Teigha.DatabaseServices.Entity = selRes.ObjectId.GetObject(Teigha.DatabaseServices.OpenMode.ForWrite)
+          Dim VtxLst As List(Of Vertex3d) = GenFigures.GetData(CurEnt)
+          ' The vertex is found by its plan position; a pick off every vertex removes nothing.
+          Dim VtxIdx As Integer = Vertex3dList.IndexOf(VtxLst, PtrRes.Value)
+          If VtxIdx >= 0 Then
+            VtxLst.RemoveAt(VtxIdx)
+            GenFigures.SetData(CurEnt, VtxLst)
+          End If
+          Trans.Commit()
+        End Using
+      End If
+    Loop While PtrRes.Status = PromptStatus.OK
+
+    IntelliCAD.ApplicationServices.Core.Application.SetSystemVariable("OSMODE", varOsm)
+
   End Sub
 
   '-------------------------------------------------------------------------------
@@ -458,6 +491,23 @@ Partial Module FigCmdUtils
               If DisRes.Status = PromptStatus.OK Then
                 GenRegistry.RegPutValue("MapWorks", "FigVtxEdt", "VerDis", DisRes.Value)
                 If DisRes.Value > 0.0 Then
+                  ' The vertices from the start vertex to the end vertex, both included and in
+                  ' either pick order, are raised by the distance.
+                  Using Trans As Teigha.DatabaseServices.Transaction = ActDbs.TransactionManager.StartTransaction()
+                    Dim CurEnt As Teigha.DatabaseServices.Entity = selRes.ObjectId.GetObject(Teigha.DatabaseServices.OpenMode.ForWrite)
+                    Dim VtxLst As List(Of Vertex3d) = GenFigures.GetData(CurEnt)
+                    Dim BegInt As Integer = Vertex3dList.IndexOf(VtxLst, PtrRes.Value)
+                    Dim EndInt As Integer = Vertex3dList.IndexOf(VtxLst, PtrR2.Value)
+                    If BegInt > EndInt Then GenSystem.SwapWith(BegInt, EndInt)
+                    If BegInt >= 0 Then
+                      For idx As Integer = BegInt To EndInt
+                        Dim VtxPnt As Teigha.Geometry.Point3d = VtxLst(idx).Point
+                        VtxLst(idx).Point = New Teigha.Geometry.Point3d(VtxPnt.X, VtxPnt.Y, VtxPnt.Z + DisRes.Value)
+                      Next
+                      GenFigures.SetData(CurEnt, VtxLst)
+                    End If
+                    Trans.Commit()
+                  End Using
                 Else
                   EchoString(ActEdt, "DS> Value Zero, Nothing to Do !!!", True)
                 End If

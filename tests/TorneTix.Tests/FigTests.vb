@@ -782,6 +782,28 @@ Public Class FigTests
         Near({New Point3d(0, 0, 10), New Point3d(100, 0, 12), New Point3d(100, 50, 14), New Point3d(0, 50, 12)}, Vtx(Fig))
     End Sub
 
+    <Fact>
+    Public Sub VertexEditRaisesTheVerticesBetweenThePicksInEitherOrder()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 10, 100, 0, 12, 100, 50, 14, 0, 50, 12, 0, 100, 11)
+        HostTest.Answer(Hdl(Fig), "0,50,12", "100,0,12", "Vertical", "2.5")
+        HostTest.Echoed(Sub() FigCmdUtils.VertexEdit())
+        Near({New Point3d(0, 0, 10), New Point3d(100, 0, 14.5), New Point3d(100, 50, 16.5), New Point3d(0, 50, 14.5), New Point3d(0, 100, 11)}, Vtx(Fig))
+    End Sub
+
+    <Fact>
+    Public Sub VertexDeleteRemovesEachPickedVertexUntilEnter()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Fig3d()
+        Dim OsMode = IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("OSMODE")
+        ' The third pick lies on no vertex and removes nothing.
+        HostTest.Answer(Hdl(Fig), "100,0", "0,50,12", "50,50", "")
+        HostTest.Echoed(Sub() FigCmdUtils.VertexDelete())
+        Near({New Point3d(0, 0, 10), New Point3d(100, 50, 14)}, Vtx(Fig))
+        Assert.True(CType(Ent(Fig), Polyline3d).Closed)
+        Assert.Equal(OsMode, IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("OSMODE"))
+    End Sub
+
     ''' <summary>Puts the entity on the layer (made when missing) and gives it the entity data fields.</summary>
     Friend Shared Sub Tag(id As ObjectId, lay As String, ParamArray fldVal As String())
         Using Trn = id.Database.TransactionManager.StartTransaction()

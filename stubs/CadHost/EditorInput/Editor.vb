@@ -446,9 +446,23 @@ Namespace IntelliCAD.EditorInput
 
 #Region "Screen"
 
-        ''' <summary>Redraws the drawing: the temporary vectors go.</summary>
+        ''' <summary>What the drawable overrules drew for each entity at the last regen.</summary>
+        Friend ReadOnly Drawn As New Dictionary(Of ObjectId, Teigha.GraphicsInterface.WorldDraw)
+
+        ''' <summary>
+        ''' Redraws the drawing: the temporary vectors go, and each entity of the layouts that a
+        ''' drawable overrule applies to is drawn through it.
+        ''' </summary>
         Public Sub Regen()
             Vectors.Clear()
+            Drawn.Clear()
+            For Each Ent As Entity In LayoutEntities()
+                Dim Ovr As Teigha.GraphicsInterface.DrawableOverrule = Teigha.Runtime.Overrule.Applied(Of Teigha.GraphicsInterface.DrawableOverrule)(Ent)
+                If Ovr Is Nothing Then Continue For
+                Dim Wd As New Teigha.GraphicsInterface.WorldDraw()
+                Ovr.WorldDraw(Ent, Wd)
+                Drawn(Ent.ObjectId) = Wd
+            Next
             Core.Application.UpdateScreen()
         End Sub
 

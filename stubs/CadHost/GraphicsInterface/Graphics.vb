@@ -9,10 +9,14 @@ Namespace Teigha.GraphicsInterface
         Public Property LineWeight As Integer = -1
     End Class
 
-    ''' <summary>The primitives drawn, kept as lines (from, to, color); nothing is on a screen here.</summary>
+    ''' <summary>
+    ''' The primitives drawn, kept as lines (from, to, color) and texts (position, direction, text,
+    ''' height, color); nothing is on a screen here.
+    ''' </summary>
     Partial Public Class WorldGeometry
         Private ReadOnly Traits As SubEntityTraits
         Friend ReadOnly Lines As New List(Of Tuple(Of Point3d, Point3d, Short))
+        Friend ReadOnly Texts As New List(Of Tuple(Of Point3d, Vector3d, String, Double, Short))
 
         Friend Sub New(traits As SubEntityTraits)
             Me.Traits = traits
@@ -20,6 +24,12 @@ Namespace Teigha.GraphicsInterface
 
         Public Function WorldLine(startPoint As Point3d, endPoint As Point3d) As Boolean
             Lines.Add(Tuple.Create(startPoint, endPoint, Traits.Color))
+            Return True
+        End Function
+
+        ''' <summary>A text along direction, its height the style's text size.</summary>
+        Public Function Text(position As Point3d, normal As Vector3d, direction As Vector3d, message As String, raw As Boolean, textStyle As TextStyle) As Boolean
+            Texts.Add(Tuple.Create(position, direction, message, textStyle.TextSize, Traits.Color))
             Return True
         End Function
     End Class

@@ -26,6 +26,19 @@ Namespace Teigha.Runtime
         Public Shared Sub RemoveOverrule(targetClass As RXClass, overrule As Overrule)
             Added.RemoveAll(Function(Kv) Kv.Key Is targetClass AndAlso Kv.Value Is overrule)
         End Sub
+
+        ''' <summary>
+        ''' The first overrule of type T added for the object's class or a class it derives from, while
+        ''' Overruling is on; else Nothing.
+        ''' </summary>
+        Friend Shared Function Applied(Of T As Overrule)(subject As Teigha.DatabaseServices.DBObject) As T
+            If Not Overruling Then Return Nothing
+            Dim Cls As RXClass = subject.GetRXClass()
+            For Each Kv As KeyValuePair(Of RXClass, Overrule) In Added
+                If TypeOf Kv.Value Is T AndAlso Cls.IsDerivedFrom(Kv.Key) Then Return DirectCast(Kv.Value, T)
+            Next
+            Return Nothing
+        End Function
     End Class
 
 End Namespace
@@ -38,6 +51,14 @@ Namespace Teigha.GraphicsInterface
 
         Protected Sub New()
         End Sub
+
+        ''' <summary>
+        ''' Draws the object into wd. The object's own graphics, which this base draws, are not kept
+        ''' here: wd holds what an overriding overrule adds.
+        ''' </summary>
+        Public Overridable Function WorldDraw(drawable As Drawable, wd As WorldDraw) As Boolean
+            Return True
+        End Function
     End Class
 
     ''' <summary>An overrule of the object snap points of objects.</summary>

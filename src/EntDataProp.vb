@@ -27,6 +27,31 @@ Public Class EntDataProp
                 '
                 For Each Oid As ObjectId In OidLst
                     Dim Ent = DirectCast(Oid.GetObject(OpenMode.ForWrite), Entity)
+                    ' Each row pairs a field of the table with a property; the checked button
+                    ' gives the direction. A row whose property the object lacks, or cannot
+                    ' take, is passed over for that object.
+                    Dim DatDic As Dictionary(Of String, String)
+                    If PrpDat.Checked Then
+                        DatDic = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+                    Else
+                        DatDic = EntityData.GetDataDict(Oid, TblNam.Text)
+                    End If
+                    For Each Row As DataGridViewRow In WrkGrd.Rows
+                        Dim FldNam As String = CStr(Row.Cells("DatFld").Value)
+                        Dim PrpNam As String = CStr(Row.Cells("ObjPrp").Value)
+                        If String.IsNullOrEmpty(FldNam) OrElse String.IsNullOrEmpty(PrpNam) Then Continue For
+                        Try
+                            If PrpDat.Checked Then
+                                DatDic(FldNam) = PropertyGet(Ent, PrpNam)
+                                Okay = True
+                            ElseIf DatDic.ContainsKey(FldNam) Then
+                                PropertySet(Ent, PrpNam, DatDic(FldNam))
+                                Okay = True
+                            End If
+                        Catch Ex As System.Exception
+                        End Try
+                    Next
+                    If PrpDat.Checked AndAlso DatDic.Count > 0 Then EntityData.SetDataDict(Oid, TblNam.Text, DatDic)
                     SupExtEditor.ProgressBump(SupExtEditor.ActEdt)
                 Next
                 '
@@ -41,6 +66,38 @@ Public Class EntDataProp
             MsgBox("Nothing to Do!", MsgBoxStyle.Exclamation, Text)
         End If
         '
+    End Sub
+    '
+    ''' <summary>
+    ''' The value of one of the properties the grid offers, as text: Color is the colour index, the
+    ''' Z ones the elevation of the start, end or position (NodeZ) point, the lengths those of the
+    ''' curve; any other is the entity's property of that name.
+    ''' </summary>
+    Private Function PropertyGet(Ent As Entity, PrpNam As String) As String
+        Select Case PrpNam
+            Case "Color" : Return Ent.ColorIndex.ToString
+            Case "EndPointZ" : Return DirectCast(Ent, Curve).EndPoint.Z.ToString
+            Case "Length2D" : Return SupExtCurve.Length2D(DirectCast(Ent, Curve)).ToString
+            Case "Length3D" : Return SupExtCurve.Length3D(DirectCast(Ent, Curve)).ToString
+            Case "NodeZ" : Return CType(CallByName(Ent, "Position", CallType.Get), Point3d).Z.ToString
+            Case "StartPointZ" : Return DirectCast(Ent, Curve).StartPoint.Z.ToString
+            Case Else : Return CallByName(Ent, PrpNam, CallType.Get).ToString
+        End Select
+    End Function
+    '
+    ''' <summary>
+    ''' Sets one of the properties the grid offers from text, as PropertyGet reads it; the lengths,
+    ''' which no entity has as properties, throw.
+    ''' </summary>
+    Private Sub PropertySet(Ent As Entity, PrpNam As String, PrpVal As String)
+        Select Case PrpNam
+            Case "Color" : Ent.ColorIndex = CInt(PrpVal)
+            Case "EndPointZ", "NodeZ", "StartPointZ"
+                Dim PntNam As String = If(PrpNam = "NodeZ", "Position", PrpNam.Substring(0, PrpNam.Length - 1))
+                Dim OldPnt As Point3d = CallByName(Ent, PntNam, CallType.Get)
+                CallByName(Ent, PntNam, CallType.Set, New Point3d(OldPnt.X, OldPnt.Y, CDbl(PrpVal)))
+            Case Else : CallByName(Ent, PrpNam, CallType.Set, PrpVal)
+        End Select
     End Sub
     '
     Private Sub Cancel_Click(sender As Object, e As EventArgs) Handles Cancel.Click

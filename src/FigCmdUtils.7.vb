@@ -135,6 +135,7 @@ Partial Module FigCmdUtils
                     AppOvrObj.DrwVtxSta = LabOprOpt.VtxSta.Checked
                     AppOvrObj.DrwVtxElv = LabOprOpt.VtxElv.Checked
                     AppOvrObj.DrwVtxLhl = LabOprOpt.VtxLhl.Checked
+                    AppOvrObj.DrwVtxOhl = LabOprOpt.VtxOhl.Checked
                     AppOvrObj.PrmMinLen = System.Convert.ToDouble(LabOprOpt.MinLen.Value)
                     AppOvrObj.PrcRefObj = LabOprOpt.RefObj.Checked
                     ' Record the new per-type state only now, after the add/remove calls above

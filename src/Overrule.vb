@@ -17,6 +17,105 @@ Imports System.Drawing
 Public Class RegenOverrule
     Inherits DrawableOverrule
 
+#Region "Override Functions"
+
+    ''' <summary>
+    ''' Draws the figure, then, while labelling is on, its annotations: each segment coloured by the
+    ''' colour range its slope falls in; on each segment at least PrmMinLen long, a direction arrow,
+    ''' the grade (percent) above it and the plan distance below it; at each vertex a tic cross and,
+    ''' stacked beside it, the station, the elevation and H or L marks for a local high or low
+    ''' (higher or lower than both neighbours) and for the figure's overall HIGH and LOW. Objects of
+    ''' other drawings (XRefs) are annotated only when PrcRefObj is set. Text is TEXTSIZE high.
+    ''' </summary>
+    Public Overrides Function WorldDraw(ByVal drawable As Drawable, ByVal wd As WorldDraw) As Boolean
+
+        Dim Result As Boolean = MyBase.WorldDraw(drawable, wd)
+        Dim FigEnt As Entity = TryCast(drawable, Entity)
+        If Not PrcAct OrElse FigEnt Is Nothing Then Return Result
+        If Not RefObj AndAlso FigEnt.Database IsNot SupExtDatabase.ActDbs Then Return Result
+
+        Dim VtxLst As List(Of Point3d) = Vertex3dList.Points(GenFigures.GetData(FigEnt))
+        If VtxLst.Count < 2 Then Return Result
+        Dim VtxCnt As Integer = VtxLst.Count
+        ' A closed figure gets its closing segment, from the last vertex back to the first.
+        Dim FigCrv As Curve = TryCast(FigEnt, Curve)
+        If (FigCrv IsNot Nothing AndAlso FigCrv.Closed) OrElse TypeOf FigEnt Is Face Then VtxLst.Add(VtxLst(0))
+
+        Dim TxtSty As New TextStyle
+        TxtSty.TextSize = SupExtDatabase.ActDbs.Textsize
+        Dim TxtHgt As Double = TxtSty.TextSize
+        Dim OldCol As Short = wd.SubEntityTraits.Color
+
+        For Idx As Integer = 0 To VtxLst.Count - 2
+            Dim BegPnt As Point3d = VtxLst(Idx)
+            Dim EndPnt As Point3d = VtxLst(Idx + 1)
+            Dim SegLen As Double = SupExtPoint3d.DistanceTo(BegPnt, EndPnt, False)
+            Dim SegSlp As Double = SupExtPoint3d.SlopeTo(BegPnt, EndPnt)
+            If SegCol Then
+                wd.SubEntityTraits.Color = SupExtColor.ClosestACI(RangeColor(SlpDic, SegSlp))
+                wd.Geometry.WorldLine(BegPnt, EndPnt)
+                wd.SubEntityTraits.Color = OldCol
+            End If
+            If SegLbl AndAlso SegLen > 0.0 AndAlso SegLen >= MinLen Then
+                Dim MidPnt As Point3d = SupExtPoint3d.HalfWayTo(BegPnt, EndPnt)
+                Dim SegDir As Vector3d = New Vector3d(EndPnt.X - BegPnt.X, EndPnt.Y - BegPnt.Y, 0.0).GetNormal()
+                If SegArr Then
+                    ' The arrow points along the segment, from its first vertex toward its next.
+                    Dim TipPnt As Point3d = MidPnt + SegDir * TxtHgt
+                    Dim BakVec As Vector3d = SegDir * -TxtHgt
+                    Dim SidVec As Vector3d = Vector3d.ZAxis.CrossProduct(SegDir) * (TxtHgt * 0.5)
+                    wd.Geometry.WorldLine(MidPnt - SegDir * TxtHgt, TipPnt)
+                    wd.Geometry.WorldLine(TipPnt, TipPnt + BakVec + SidVec)
+                    wd.Geometry.WorldLine(TipPnt, TipPnt + BakVec - SidVec)
+                End If
+                ' Labels read left to right, so a segment running west is labelled the other way.
+                Dim TxtDir As Vector3d = If(SegDir.X < 0.0, SegDir.Negate(), SegDir)
+                Dim TxtUpv As Vector3d = Vector3d.ZAxis.CrossProduct(TxtDir)
+                If SegGrd Then DrawLabel(wd, TxtSty, (SegSlp * 100.0).ToString("0.00") & "%", MidPnt + TxtUpv * (TxtHgt * 0.5), TxtDir)
+                If SegDis Then DrawLabel(wd, TxtSty, SegLen.ToString("0.00"), MidPnt - TxtUpv * (TxtHgt * 1.5), TxtDir)
+            End If
+        Next
+
+        If VtxLbl Then
+            Dim ElvMax As Double = VtxLst.Max(Function(P) P.Z)
+            Dim ElvMin As Double = VtxLst.Min(Function(P) P.Z)
+            Dim StaDis As Double = 0.0
+            For Idx As Integer = 0 To VtxCnt - 1
+                Dim VtxPnt As Point3d = VtxLst(Idx)
+                If Idx > 0 Then StaDis += SupExtPoint3d.DistanceTo(VtxLst(Idx - 1), VtxPnt, False)
+                If VtxTic Then
+                    wd.Geometry.WorldLine(VtxPnt + New Vector3d(-TxtHgt * 0.5, 0, 0), VtxPnt + New Vector3d(TxtHgt * 0.5, 0, 0))
+                    wd.Geometry.WorldLine(VtxPnt + New Vector3d(0, -TxtHgt * 0.5, 0), VtxPnt + New Vector3d(0, TxtHgt * 0.5, 0))
+                End If
+                Dim LabLst As New List(Of String)
+                If VtxSta Then LabLst.Add(GenFormat.FmtStation(StaDis))
+                If VtxElv Then LabLst.Add(VtxPnt.Z.ToString("0.00"))
+                If VtxLhl AndAlso Idx > 0 AndAlso Idx < VtxLst.Count - 1 Then
+                    If VtxPnt.Z > VtxLst(Idx - 1).Z AndAlso VtxPnt.Z > VtxLst(Idx + 1).Z Then LabLst.Add("H")
+                    If VtxPnt.Z < VtxLst(Idx - 1).Z AndAlso VtxPnt.Z < VtxLst(Idx + 1).Z Then LabLst.Add("L")
+                End If
+                If VtxOhl AndAlso ElvMax > ElvMin Then
+                    If VtxPnt.Z = ElvMax Then LabLst.Add("HIGH")
+                    If VtxPnt.Z = ElvMin Then LabLst.Add("LOW")
+                End If
+                For LabIdx As Integer = 0 To LabLst.Count - 1
+                    wd.Geometry.Text(VtxPnt + New Vector3d(TxtHgt, TxtHgt * (0.5 - 1.5 * LabIdx), 0), Vector3d.ZAxis, Vector3d.XAxis, LabLst(LabIdx), True, TxtSty)
+                Next
+            Next
+        End If
+
+        Return Result
+
+    End Function
+
+    ''' <summary>Draws the text centred on CenPnt along TxtDir, measured with ExtentsBox.</summary>
+    Private Shared Sub DrawLabel(wd As WorldDraw, TxtSty As TextStyle, TxtVal As String, CenPnt As Point3d, TxtDir As Vector3d)
+        Dim TxtBox As Extents2d = ExtentsBox(TxtSty, TxtVal, True, True, wd)
+        wd.Geometry.Text(CenPnt - TxtDir * (TxtBox.MaxPoint.X * 0.5), Vector3d.ZAxis, TxtDir, TxtVal, True, TxtSty)
+    End Sub
+
+#End Region
+
 #Region "Client Data Variables"
 
     ''' <summary>

@@ -421,6 +421,27 @@ Public Class PlcVolumes
 
       If PolLst.Count > 0 Then
          Dim StaTim As Date = Now
+         ' The net area at each elevation is the one ContourArea tabulates. Each slice between two
+         ' levels is taken as a frustum, h / 3 * (A1 + A2 + Sqrt(A1 * A2)), the true volume of a
+         ' uniformly tapering pit where the average end area overstates it. Areas of 3600 and 1600
+         ' two units apart give 2 / 3 * (3600 + 1600 + 2400) = 5066.67.
+         Dim ConAre As Generic.Dictionary(Of Double, AverageArea) = ElevAreaData(GrpOid, Nothing)
+         Dim PrvAre As Double, PrvElv As Double, TotVol As Double
+         For IdxElv As Integer = 0 To ElvAry.Count - 1
+            Dim WrkElv As Double = ElvAry(IdxElv)
+            Dim WrkAre As Double = ConAre(WrkElv).RecAre
+            Dim WrkRec As ContVolume = Nothing
+            WrkRec.StaDep = WrkElv - ElvAry(0)
+            If IdxElv > 0 Then
+               WrkRec.CmpThk = WrkElv - PrvElv
+               WrkRec.RecVol = WrkRec.CmpThk / 3.0 * (PrvAre + WrkAre + Math.Sqrt(PrvAre * WrkAre))
+               TotVol += WrkRec.RecVol
+               WrkRec.TotVol = TotVol
+            End If
+            ConVol.Add(WrkElv, WrkRec)
+            PrvAre = WrkAre
+            PrvElv = WrkElv
+         Next
       End If
 
       Return ConVol

@@ -268,25 +268,54 @@ Public Class EntDatTests
         Assert.Contains("DS> " & If(opt = "Present", 1, 2) & " Qualifying Objects Found.", HostTest.Echoed(Sub() EntDataCmds.Highlight()))
     End Sub
 
-    <Fact>
-    Public Sub EntDatPrpOffersTheFieldsAndPropertiesToPair()
-        HostTest.NewDrawing()
-        Dim Bnd As String = Square()
-        Give(Bnd, "LOT", "12", "ELEV", "5")
+    ''' <summary>
+    ''' Shows the exchange form, pairs the fields with the properties (field, property ...), selects
+    ''' the objects, picks the direction and clicks OK; returns the fields offered.
+    ''' </summary>
+    Private Shared Function Exchange(objs As String, toData As Boolean, ParamArray pairs As String()) As List(Of String)
         Dim Flds As New List(Of String)
-        Dim Okay As Boolean = True
+        Dim Okay As Boolean = False
         HostTest.ShownDriven(New EntDataProp, Sub(Frm)
                                    Flds.AddRange(Frm.DatFld.Items.Cast(Of String)())
-                                   Okay = Frm.Accept.Enabled
-                                   Frm.RowAdd.PerformClick()
-                                   Frm.WrkGrd(0, 0).Value = "ELEV"
-                                   Frm.WrkGrd(1, 0).Value = "Elevation"
-                                   HostTest.Answer(Bnd)
+                                   Okay = Not Frm.Accept.Enabled
+                                   For I As Integer = 0 To pairs.Length - 1 Step 2
+                                       Frm.RowAdd.PerformClick()
+                                       Frm.WrkGrd(0, I \ 2).Value = pairs(I)
+                                       Frm.WrkGrd(1, I \ 2).Value = pairs(I + 1)
+                                   Next
+                                   HostTest.Answer(objs)
                                    Frm.SelObj.PerformClick()
-                                   Okay = Not Okay AndAlso Frm.Accept.Enabled AndAlso Not Frm.TblNam.Enabled
+                                   Okay = Okay AndAlso Frm.Accept.Enabled AndAlso Not Frm.TblNam.Enabled
+                                   Frm.PrpDat.Checked = toData
+                                   Frm.DatPrp.Checked = Not toData
+                                   Frm.Accept.PerformClick()
                                End Sub)
-        Assert.Equal({"LOT", "ELEV"}, Flds)
         Assert.True(Okay)
+        Return Flds
+    End Function
+
+    <Fact>
+    Public Sub EntDatPrpSetsThePropertiesFromTheDataFields()
+        HostTest.NewDrawing()
+        Dim Bnd As String = Square()
+        Give(Bnd, "LOT", "12", "ELEV", "5", "COL", "3")
+        Dim Flds As List(Of String) = Exchange(Bnd, False, "ELEV", "Elevation", "LOT", "Radius", "COL", "Color")
+        Assert.Equal({"LOT", "ELEV", "COL"}, Flds)
+        Dim Pln As Polyline = LabData.Ents(Of Polyline)().Single()
+        ' A polyline has no radius: that row is passed over.
+        Assert.Equal(5.0, Pln.Elevation)
+        Assert.Equal(3, Pln.ColorIndex)
+    End Sub
+
+    <Fact>
+    Public Sub EntDatPrpWritesThePropertiesIntoTheDataFieldsOfEachObject()
+        HostTest.NewDrawing()
+        Dim Bnd As String = Square(), Dsc As String = Disc()
+        Give(Bnd, "LOT", "12", "ELEV", "5")
+        Give(Dsc, "LOT", "7", "ELEV", "1")
+        Exchange(Bnd & " " & Dsc, True, "ELEV", "Elevation", "LOT", "Radius")
+        ' The square has no radius and the disc no elevation: each keeps that field as it was.
+        Assert.Equal({"LOT=12,ELEV=0", "LOT=5,ELEV=1"}, Data())
     End Sub
 
 End Class

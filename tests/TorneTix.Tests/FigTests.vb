@@ -421,28 +421,53 @@ Public Class FigTests
         Assert.Matches("35\.70796\d*\s+20\s+10\s+0", Out)
     End Sub
 
+    ''' <summary>What the overrules drew for the entity at the last regen: its lines (from, to, colour) and its texts.</summary>
+    Private Shared Function Drawn(id As ObjectId, ByRef lines As List(Of Tuple(Of Point3d, Point3d, Short))) As List(Of String)
+        Dim Ed = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Editor
+        Const Flg As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim Drw = CType(Ed.GetType().GetField("Drawn", Flg).GetValue(Ed), Dictionary(Of ObjectId, Teigha.GraphicsInterface.WorldDraw))
+        lines = New List(Of Tuple(Of Point3d, Point3d, Short))
+        If Not Drw.ContainsKey(id) Then Return Nothing
+        Dim Geo = Drw(id).Geometry
+        lines.AddRange(CType(Geo.GetType().GetField("Lines", Flg).GetValue(Geo), IEnumerable(Of Tuple(Of Point3d, Point3d, Short))))
+        Return CType(Geo.GetType().GetField("Texts", Flg).GetValue(Geo), IEnumerable(Of Tuple(Of Point3d, Vector3d, String, Double, Short))).Select(Function(T) T.Item3).ToList()
+    End Function
+
     <Fact>
-    Public Sub LabelOverrulesTurnOnForTheCheckedTypesThenOff()
+    Public Sub LabelOverrulesDrawTheCheckedTypesLabelsThenTurnOff()
         HostTest.NewDrawing()
         If AppOvrObj Is Nothing Then AppOvrObj = New RegenOverrule
         AppOvrObj.PrcActTog = False
+        Dim Fig As ObjectId = Poly3d(0, 0, 10, 100, 0, 12, 100, 50, 17)
+        Dim Oth As ObjectId = Fig2d(False, 0, 0, 0, 100)
         Dim Msgs = HostTest.WhileShown(Of FigLabelOpt)(
             Sub() FigCmdUtils.Overrules(),
             Sub(Frm)
                 Frm.LabLin.Checked = True
                 Frm.LabPl3.Checked = True
                 Frm.LabPln.Checked = False
-                Frm.MinLen.Value = 2
+                Frm.DrwCol.Checked = True
+                Frm.VtxOhl.Checked = True
+                Frm.MinLen.Value = 60
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
-        Assert.True(AppOvrObj.PrcActTog)
         Assert.True(AppOvrObj.PrcLinObj AndAlso AppOvrObj.PrcPl3Obj AndAlso Not AppOvrObj.PrcPlnObj)
-        Assert.Equal(2.0, AppOvrObj.PrmMinLen)
-        Assert.True(Teigha.Runtime.Overrule.Overruling)
         Assert.True(CBool(DotNetSupp.GenRegistry.RegGetValue("MapWorks", "FigLabInf", "LabLin", False)))
+        Dim Lns As List(Of Tuple(Of Point3d, Point3d, Short)) = Nothing
+        ' Only the first segment reaches the minimum length for its grade and distance; every
+        ' vertex gets its station and elevation, the lowest and highest their marks.
+        Assert.Equal({"2.00%", "100.00", "0+00.00", "10.00", "LOW", "1+00.00", "12.00", "1+50.00", "17.00", "HIGH"}, Drawn(Fig, Lns))
+        ' Each segment is drawn in the colour of its slope's range (0.02 falls in the first), the
+        ' first one's arrow of three lines between them; then a tic cross a vertex.
+        Assert.Equal(2 + 3 + 6, Lns.Count)
+        Assert.Equal(Tuple.Create(New Point3d(0, 0, 10), New Point3d(100, 0, 12), CShort(SupExtColor.ClosestACI(Drawing.Color.FromArgb(96, 96, 96)))), Lns(0))
+        Assert.Equal(New Point3d(100, 50, 17), Lns(4).Item2)
+        Assert.Null(Drawn(Oth, Lns))
         Assert.Contains("Overrule Labels Turned Off", HostTest.Echoed(Sub() FigCmdUtils.Overrules()))
         Assert.False(AppOvrObj.PrcActTog)
+        Assert.Empty(Drawn(Fig, Lns))
+        Assert.Empty(Lns)
     End Sub
 
     <Fact>

@@ -82,6 +82,22 @@ Public Class PlcTests
     End Sub
 
     <Fact>
+    Public Sub PlcVolCalTrueVolumeTakesEachSliceAsAFrustum()
+        HostTest.NewDrawing()
+        Dim Low As String = Ring(30, 98), Mid As String = Ring(20, 100), Top As String = Ring(10, 102)
+        HostTest.Answer("Add", "Pond", Low & " " & Mid & " " & Top)
+        PlcCmdUtils.ContourGroup()
+        Dim Rows As New List(Of String)
+        HostTest.ShownDriven(New PlcVolumes, Sub(Frm)
+                                  Frm.GrpLst.Text = "Pond"
+                                  Frm.TbrMth.Text = "TrueVolume"
+                                  Rows = Cells(Frm.WrkGrd)
+                              End Sub)
+        ' The pit is a square frustum: 2 / 3 * (3600 + 1600 + 2400), then 2 / 3 * (1600 + 400 + 800).
+        Assert.Equal({"98||||", "100|2|2|5066.66666666667|5066.66666666667", "102|2|4|1866.66666666667|6933.33333333333"}, Rows)
+    End Sub
+
+    <Fact>
     Public Sub PlcDelIntErasesTheContoursBetweenTheMajorInterval()
         HostTest.NewDrawing()
         Ring(30, 98) : Ring(20, 100) : Ring(10, 102) : Ring(5, 110.0002)

@@ -265,7 +265,12 @@ Public Class PrjFormTests
         HostTest.NewDrawing()
         Dim FndTxt As New List(Of String)
         HostTest.WhileShown(Of PrjFindSystem)(
-            Sub() IcApp.ShowModalDialog(New PrjFindSystem()),
+            Sub()
+                ' Disposed when closed: an undisposed tool-strip text box fails in Mono's finalizer at unload.
+                Using Frm As New PrjFindSystem()
+                    IcApp.ShowModalDialog(Frm)
+                End Using
+            End Sub,
             Sub(Frm)
                 ' A UTM coordinate lies in every zone's area, the filter keeps the NAD83 ones.
                 Frm.HorTxt.Text = "500000" : Frm.VerTxt.Text = "4982950"
@@ -351,6 +356,7 @@ Public Class PrjFormTests
         RegSet("PrjCurTrk", "CrdAdd", "LL84", "CrdDec", "3", "CrdCom", False, "CrdEch", True, "CrdElv", False)
         ' The palette as the command makes it, shown.
         Dim TrkCtl As New PrjCursorTrack()
+        KeepFromFinalizer(TrkCtl)
         AppCommand.CurTrk = New IntelliCAD.Windows.PaletteSet("PrjCurTrk", New Guid("1CE6A13F-A2E3-473F-BEAC-980A4BB56CE6"))
         AppCommand.CurTrk.Add("PrjCurTrk", TrkCtl)
         AppCommand.CurTrk.Visible = True
@@ -373,5 +379,36 @@ Public Class PrjFormTests
         Assert.Equal({"UTM84-10N 4982950.400 500000.000", "LL84 45°00'00.000"" N 123°00'00.000"" W"}, RowTxt)
         AssertHas("UTM84-10N  N:4983950\.400  E:500000\.000", OutTxt)
         AssertHas("LL84  N:45\.009  E:-123\.000", OutTxt)
+    End Sub
+
+    <Fact>
+    Public Sub PrjGpsTrkGuidesToTheTargetAndReportsAPortThatCannotOpen()
+        NewDrawingIn("UTM84-10N")
+        RegSet("PrjGpsTrk", "ComPrt", "COM9", "BauRat", "4800", "GuiTog", False, "MrkTog", False, "AliTog", False, "SurTog", False, "TrkTog", False)
+        RegSet("AppGenSet", "UseAzi", False)
+        ' The palette as the command makes it, shown.
+        Dim GpsCtl As New PrjGpsTrack()
+        KeepFromFinalizer(GpsCtl)
+        AppCommand.GpsTrk = New IntelliCAD.Windows.PaletteSet("PrjGpsTrk", New Guid("02C4A2DA-CAF9-4DA2-82FC-CD714B2765A5"))
+        AppCommand.GpsTrk.Add("PrjGpsTrk", GpsCtl)
+        AppCommand.GpsTrk.Visible = True
+        Dim GuiTxt As String, Msgs As List(Of String), ActTag As String
+        Try
+            ' Guidance from the position to a target 100 units north-east.
+            GpsCtl.DirDistUpdate(New Point3d(1000, 1000, 0), New Point3d(1070.7107, 1070.7107, 0), Point3d.Origin, False)
+            GuiTxt = String.Join(" ", {"DirLab", "DisLab"}.Select(Function(CtlNam) AllControls(GpsCtl).Single(Function(C) C.Name = CtlNam).Text))
+            ' No serial GPS here: starting the tracking reports the port's error and stays stopped.
+            Msgs = HostTest.Answered(Sub() GpsCtl.GpsAct.PerformClick())
+            ActTag = CStr(GpsCtl.GpsAct.Tag)
+        Finally
+            ' Hidden, as the user closes it; its clock is stopped so later tests run without it.
+            AppCommand.GpsTrk.Visible = False
+            GpsCtl.MasTim.Enabled = False
+        End Try
+        AssertHas("^N ?45\D+0*0\D+0*0\D* ?E 100\.0$", GuiTxt)
+        ' (The port list holds the first four letters of each port name, "COM1" on Windows; the stored
+        ' COM9 is not among this machine's ports, so no port is chosen.)
+        Assert.Single(Msgs)
+        Assert.NotEqual("1", ActTag)
     End Sub
 End Class

@@ -200,4 +200,59 @@ Public Class PrjTests
         ' -123 degrees is 6 degrees west of zone 11's central meridian.
         Assert.Equal(27108.2, CDbl(ExtDic("UTM84-11N_Easting")), 1)
     End Sub
+
+    <Theory>
+    <InlineData("32611", "UTM84-11N")>
+    <InlineData("PROJCS[""NAD83 / UTM zone 10N"",GEOGCS[""NAD83""],PROJECTION[""Transverse_Mercator""],AUTHORITY[""EPSG"",""26910""]]", "UTM83-10")>
+    <InlineData("PROJCS[""WGS_1984_UTM_Zone_12N"",GEOGCS[""GCS_WGS_1984""],PROJECTION[""Transverse_Mercator""],UNIT[""Meter"",1.0]]", "UTM84-12N")>
+    <InlineData("WGS 84 / UTM zone 13N|WGS 84|", "UTM84-13N")>
+    <InlineData("Projection UTM" & vbCrLf & "Zone 14" & vbCrLf & "Datum NAD83" & vbCrLf & "Units METERS", "UTM83-14")>
+    <InlineData("Projection GEOGRAPHIC" & vbCrLf & "Datum WGS84", "LL84")>
+    <InlineData("Projection MERCATOR" & vbCrLf & "Datum WGS84", "")>
+    Public Sub ProjectionTextsNameTheSystemTheyDescribe(PrjTxt As String, SysCod As String)
+        Assert.Equal(SysCod, Project.EvaluatePrjString(PrjTxt))
+    End Sub
+
+    <Fact>
+    Public Sub ADrawingSystemStoredByEpsgNumberIsReadAsItsCodeAndAnUnknownCodeIsNoSystem()
+        HostTest.NewDrawing()
+        Assert.False(Project.SystemAssigned())
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Using XrcBuf As New ResultBuffer(New TypedValue(CInt(DxfCode.ExtendedDataAsciiString), "2.0A"), New TypedValue(CInt(DxfCode.ExtendedDataInteger32), 32610))
+                SupExtDatabase.XRecordSet(Db(), "MapWorks", "ProjCode", XrcBuf)
+            End Using
+            Trn.Commit()
+        End Using
+        Assert.Equal("UTM84-10N", Project.DwgCodeGet())
+        Assert.True(Project.SystemAssigned())
+        Assert.True(Project.DwgCodeSet("NOSUCH"))
+        Assert.Equal("NOSUCH", Project.DwgCodeGet())
+        Assert.False(Project.SystemAssigned())
+    End Sub
+
+    <Fact>
+    Public Sub HeightsFollowTheSystemsUnitsAndGeographicPointsKeepTheirHeight()
+        ' Metres to US survey feet: 100 m is 328.0833 ft.
+        Dim FtPnt As Point3d = Project.TransformPoint("UTM83-10", "CA83-IIIF", New Point3d(600000, 4200000, 100))
+        Assert.Equal(328.0833, FtPnt.Z, 4)
+        ' Latitude 37.9 on longitude -121.87: inside the California zone, in feet.
+        Assert.InRange(FtPnt.X, 6000000.0, 7000000.0)
+        Dim GeoPnt As Point3d = Project.TransformPoint("UTM84-10N", "LL84", New Point3d(500000, 4982950.4, 25))
+        Assert.Equal(-123.0, GeoPnt.X, 9)
+        Assert.Equal(45.0, GeoPnt.Y, 6)
+        Assert.Equal(25.0, GeoPnt.Z, 9)
+        ' Back again.
+        Dim BakPnt As Point3d = Project.TransformPoint("LL84", "UTM84-10N", GeoPnt)
+        Assert.Equal(500000.0, BakPnt.X, 4)
+        Assert.Equal(4982950.4, BakPnt.Y, 4)
+    End Sub
+
+    <Fact>
+    Public Sub AcWithNoDrawingSystemSendsNothing()
+        HostTest.NewDrawing()
+        CadHost.HostIO.Pending.Clear()
+        Dim OutTxt As String = HostTest.Echoed(Sub() PrjCmdUtils.AltCrdEntry())
+        AssertHas("Current Drawing System Not Assigned!", OutTxt)
+        Assert.Empty(CadHost.HostIO.Pending)
+    End Sub
 End Class

@@ -121,4 +121,23 @@ Friend Module PrjTest
         Next
     End Sub
 
+    ''' <summary>
+    ''' Keeps the palette's tool-strip boxes from Mono's finalizer: a palette stays for the session
+    ''' (its document handlers with it), and the finalizer of a tool-strip box left undisposed
+    ''' fails when the test domain unloads.
+    ''' </summary>
+    Friend Sub KeepFromFinalizer(Ctl As Windows.Forms.Control)
+        Dim ItmLst As New List(Of Windows.Forms.ToolStripItem)
+        For Each Bar As Windows.Forms.ToolStrip In AllControls(Ctl).OfType(Of Windows.Forms.ToolStrip)()
+            ItmLst.AddRange(Bar.Items.Cast(Of Windows.Forms.ToolStripItem)())
+        Next
+        Dim ItmIdx As Integer = 0
+        While ItmIdx < ItmLst.Count
+            Dim DrpItm = TryCast(ItmLst(ItmIdx), Windows.Forms.ToolStripDropDownItem)
+            If DrpItm IsNot Nothing Then ItmLst.AddRange(DrpItm.DropDownItems.Cast(Of Windows.Forms.ToolStripItem)())
+            If TypeOf ItmLst(ItmIdx) Is Windows.Forms.ToolStripControlHost Then GC.SuppressFinalize(ItmLst(ItmIdx))
+            ItmIdx += 1
+        End While
+    End Sub
+
 End Module

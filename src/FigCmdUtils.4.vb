@@ -124,7 +124,8 @@ Partial Module FigCmdUtils
                             rb.Add(New TypedValue(5006, lne1.ObjectId))
                             r = RunCommand(rb)
                         End Using
-                        If r = PromptStatus.OK Then
+                        ' RunCommand answers True (-1) when the command ran, False (0) when it failed.
+                        If r <> 0 Then
                             Using acTrn As Transaction = ActDbs.TransactionManager.StartTransaction
                                 Dim btr As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
                                 Dim oid As ObjectId = ObjectId.Null
@@ -274,8 +275,9 @@ Partial Module FigCmdUtils
             End If
         End If
 
-        ' This removes the entry and exit triangles, and it still runs when the exit pick is
-        ' cancelled.
+        ' This removes the entry and exit triangles and puts the user's snap mode back, and it
+        ' still runs when the exit pick is cancelled.
+        IntelliCAD.ApplicationServices.Application.SetSystemVariable("OSMODE", iOsMode)
         DrawClear(ActEdt)
 
     End Sub

@@ -585,17 +585,20 @@ Public Class SurTests
     End Sub
 
     <Fact>
-    Public Sub SurDisBlkRefusesToDrawWithNoSurfaceChosen()
+    Public Sub SurDisBlkOpensWithItsDisplayOptionsAndCancelCloses()
         HostTest.NewDrawing()
-        Dim Open As Boolean
-        Dim Msgs = HostTest.WhileShown(Of SurDisplayBlock)(
+        MakeTin("Shown", "0,0,10", "10,0,10", "10,10,20")
+        Dim Opts As String = Nothing, Open As Boolean = True
+        Dim Shown = HostTest.WhileShown(Of SurDisplayBlock)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDisplayBlock()),
             Sub(Frm)
-                HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+                Opts = String.Join(",", {Frm.BdrTog, Frm.FacTog, Frm.PntTog, Frm.MajTog, Frm.MinTog}.Select(Function(C) C.Text))
+                Frm.Cancel.PerformClick()
                 Open = Frm.Visible
             End Sub)
-        Assert.True(Open)
-        Assert.Empty(Ents(Of Entity)())
+        Assert.Empty(Shown)
+        Assert.False(Open)
+        Assert.Equal(5, Opts.Split(","c).Length)
     End Sub
 
     <Fact>
@@ -759,6 +762,461 @@ Public Class SurTests
         Assert.True(Grd.LoadFile(OutNam))
         ' A point off the lattice (5,5) is left out.
         Assert.Equal({1.0, 2.0, 3.0, 4.0, 5.0, 6.0}, {Grd.ElevationAt(0, 0), Grd.ElevationAt(0, 1), Grd.ElevationAt(0, 2), Grd.ElevationAt(1, 0), Grd.ElevationAt(1, 1), Grd.ElevationAt(1, 2)})
+    End Sub
+
+    <Fact>
+    Public Sub SurGrdVecProjectsEachAnchorAtItsSlopeDownToTheTargetSurface()
+        HostTest.NewDrawing()
+        MakeTin("A_Top", "0,0,20", "30,0,20", "30,30,20", "0,30,20")
+        MakeTin("B_Bottom", "0,0,10", "30,0,10", "30,30,10", "0,30,10")
+        HostTest.Answer("ANCHOR", "0,0", "SLOPE", "LENGTH", "ELEV", "", "")
+        CadHost.HostCommands.Run("BLOCK")
+        ' An anchor at (5,5) facing east, falling 50 %.
+        HostTest.Answer("ANCHOR", "5,5", "1", "0", "-50", "0", "0")
+        CadHost.HostCommands.Run("INSERT")
+        Dim AncId As ObjectId = HostTest.ModelSpaceIds().Last()
+        Dim Msgs = HostTest.WhileShown(Of SurGradeVecs)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGradeVecs()),
+            Sub(Frm)
+                Frm.BlkLst.Text = "ANCHOR"
+                Frm.PriLst.Text = "A_Top"
+                Frm.TarLst.Text = "B_Bottom"
+                Frm.DrwLst.Text = "Lines"
+                Frm.SetElv.Checked = True
+                HostTest.Answer(AncId.Handle.ToString(), "")
+                HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Vec As Line = Assert.Single(Ents(Of Line)())
+        Assert.Equal(New Point3d(5, 5, 20), Vec.StartPoint)
+        Assert.True(Vec.EndPoint.IsEqualTo(New Point3d(25, 5, 10), New Tolerance(0.000001, 0.000001)), Vec.EndPoint.ToString())
+        Using Trn = AncId.Database.TransactionManager.StartTransaction()
+            Dim Anc = DirectCast(Trn.GetObject(AncId, OpenMode.ForRead), BlockReference)
+            Dim Atts = SupExtBlockRef.GetAttributes(Anc)
+            Assert.Equal((Math.Sqrt(500)).ToString("0.000"), Atts("LENGTH"))
+            Assert.Equal("10.000", Atts("ELEV"))
+            Assert.Equal(20.0, Anc.Position.Z, 6)
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub SurGrdPthTracesAPathAtTheGradeAcrossTheSurface(byTriangles As Boolean)
+        HostTest.NewDrawing()
+        ' A plane rising 10 % northward: a 5 % path runs 60 degrees off north.
+        Dim Pts As New List(Of String)
+        For X As Integer = 0 To 40 Step 10
+            For Y As Integer = 0 To 40 Step 10
+                Pts.Add(X & "," & Y & "," & (100 + 0.1 * Y))
+            Next
+        Next
+        MakeTin("Slope", Pts.ToArray())
+        Dim Msgs = HostTest.WhileShown(Of SurGradePath)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGradePath()),
+            Sub(Frm)
+                Frm.MthTin.Checked = byTriangles
+                Frm.MthPol.Checked = Not byTriangles
+                Frm.PerGrd.Value = 5
+                Frm.HorVal.Value = 2
+                Frm.MaxVal.Value = 20
+                Frm.PanSwp.Checked = False
+                HostTest.Answer("5,5", "13.66,10", "")
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Pth As Polyline3d = Assert.Single(Ents(Of Polyline3d)())
+        Dim Vtx As List(Of Point3d)
+        Using Trn = Pth.ObjectId.Database.TransactionManager.StartTransaction()
+            Vtx = Pth.Cast(Of ObjectId)().Select(Function(V) DirectCast(Trn.GetObject(V, OpenMode.ForRead), PolylineVertex3d).Position).ToList()
+        End Using
+        Assert.True(Vtx.Count >= 3, Vtx.Count.ToString())
+        Assert.Equal(100.5, Vtx(0).Z, 6)
+        For I As Integer = 1 To Vtx.Count - 1
+            Dim Run As Double = New Point2d(Vtx(I).X, Vtx(I).Y).GetDistanceTo(New Point2d(Vtx(I - 1).X, Vtx(I - 1).Y))
+            Assert.InRange((Vtx(I).Z - Vtx(I - 1).Z) / Run * 100, 4.0, 6.0)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub SurSptAnnLabelsThePickedSpotsWithTheSurfaceElevation()
+        HostTest.NewDrawing()
+        MakeTin("Spot", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        ' The spot elevation block the command loads from the data folder.
+        Dim Fol As String = IO.Path.Combine(IO.Path.GetTempPath(), "SurTests", "Data")
+        IO.Directory.CreateDirectory(Fol)
+        Using Db As New Database(True, True)
+            Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+                Dim Ms = CType(Trn.GetObject(Db.ModelSpaceId, OpenMode.ForWrite), BlockTableRecord)
+                Dim Def As New AttributeDefinition(Point3d.Origin, "", "ZVALUE", "ZVALUE", Db.Textstyle) With {.Height = 1}
+                Ms.AppendEntity(Def)
+                Trn.AddNewlyCreatedDBObject(Def, True)
+                Trn.Commit()
+            End Using
+            Db.SaveAs(IO.Path.Combine(Fol, "SurSptElv.dwg"), DwgVersion.Current)
+        End Using
+        MapDefault.GenDatFol = Fol
+        Dim Msgs = HostTest.WhileShown(Of SurSpotAnno)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurSpotAnno()),
+            Sub(Frm)
+                Frm.GenSpt.Checked = True
+                Frm.MthRnd.Checked = True
+                HostTest.Answer("2,5", "8,2.5", "")
+                Frm.PikRnd.PerformClick()
+                Frm.DrwLay.Text = "SPOTS"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Spots = Ents(Of BlockReference)().Where(Function(B) B.Name = "SurSptElv").ToList()
+        Assert.Equal(2, Spots.Count)
+        Assert.Equal({15.0, 12.5}, Spots.Select(Function(B) Math.Round(B.Position.Z, 9)).ToArray())
+        Assert.Equal({"15.00", "12.50"}, Spots.Select(Function(B) SupExtBlockRef.GetAttributes(B)("ZVALUE")).ToArray())
+        Assert.True(Spots.All(Function(B) B.Layer = "SPOTS"))
+    End Sub
+
+    <Fact>
+    Public Sub SurTplDesSweepsTheTemplateAlongThePathAtTheInterval()
+        HostTest.NewDrawing()
+        MakeTin("Tpl", "0,0,10", "30,0,10", "30,20,10", "0,20,10")
+        ' The template: 5 each side of the path, its crown 0.2 up.
+        Dim Tpl As New Polyline()
+        For Each P In {New Point2d(-5, 0), New Point2d(0, 0.2), New Point2d(5, 0)}
+            Tpl.AddVertexAt(Tpl.NumberOfVertices, P, 0, 0, 0)
+        Next
+        Dim TplId As ObjectId = CadHost.HostCommands.AddToModelSpace(Tpl)
+        HostTest.Answer("ROAD", "0,0", "", TplId.Handle.ToString())
+        CadHost.HostCommands.Run("BLOCK")
+        Dim PthId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(0, 10, 10), New Point3d(20, 10, 12)}), False))
+        Dim Msgs = HostTest.WhileShown(Of SurTplDesign)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTplDesign()),
+            Sub(Frm)
+                Frm.SurNam.Text = "Tpl"
+                Frm.BlkLst.Text = "ROAD"
+                Frm.TarInt.Value = 10
+                Frm.GrpRes.Checked = False
+                HostTest.Answer(PthId.Handle.ToString())
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Secs = Ents(Of Polyline3d)().Where(Function(P) P.ObjectId <> PthId).ToList()
+        Assert.Equal(3, Secs.Count)
+        Using Trn = PthId.Database.TransactionManager.StartTransaction()
+            Dim Mid As List(Of Point3d) = Secs(1).Cast(Of ObjectId)().Select(Function(V) DirectCast(Trn.GetObject(V, OpenMode.ForRead), PolylineVertex3d).Position).ToList()
+            ' The section at 10 along the path: north 5, the crown, south 5.
+            Assert.Equal(3, Mid.Count)
+            Assert.True(Mid.Any(Function(P) P.IsEqualTo(New Point3d(10, 10, 11.2), New Tolerance(0.000001, 0.000001))), String.Join(" ", Mid))
+            Assert.True(Mid.Any(Function(P) P.IsEqualTo(New Point3d(10, 15, 11), New Tolerance(0.000001, 0.000001))), String.Join(" ", Mid))
+            Assert.True(Mid.Any(Function(P) P.IsEqualTo(New Point3d(10, 5, 11), New Tolerance(0.000001, 0.000001))), String.Join(" ", Mid))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SurWebElvAsksTheElevationServiceForTheGridPoints()
+        HostTest.NewDrawing()
+        Project.DwgCodeSet("UTM84-10N")
+        ' Elevations 100, 110, 120 from south to north, 0.01 degree apart, centred on 45 N 123 W.
+        Dim GrdFil As String = TempFile("WebElv.asc")
+        IO.File.WriteAllLines(GrdFil, {"ncols 3", "nrows 3", "xllcorner -123.015", "yllcorner 44.985", "cellsize 0.01", "120 120 120", "110 110 110", "100 100 100"})
+        Dim SrvObj = PrjTest.StartServer(GrdFil, Nothing, Nothing)
+        Dim Msgs As List(Of String)
+        Try
+            Msgs = HostTest.WhileShown(Of SurWebElev)(
+                Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurWebElev()),
+                Sub(Frm)
+                    Frm.GrdMth.Checked = True
+                    Frm.GrdSrv.SelectedIndex = 3
+                    Frm.GrdInt.Value = 20
+                    HostTest.Answer("499990,4982940", "500010,4982960")
+                    Frm.GrdPik.PerformClick()
+                    Frm.OutPts.Checked = True
+                    Frm.PntLay.Text = "WEBPTS"
+                    Frm.Accept.PerformClick()
+                End Sub)
+        Finally
+            SrvObj.Stop()
+        End Try
+        Assert.Empty(Msgs)
+        Dim Pts = Ents(Of DBPoint)().Select(Function(P) P.Position).ToList()
+        Assert.Equal(4, Pts.Count)
+        ' The point at 45 N 123 W is near (500000, 4982950): about 110 m, rising northward.
+        Assert.True(Pts.All(Function(P) Math.Abs(P.Z - 110) < 0.2), String.Join(" ", Pts))
+        Assert.True(Pts.Where(Function(P) P.Y > 4982950).Min(Function(P) P.Z) > Pts.Where(Function(P) P.Y < 4982950).Max(Function(P) P.Z))
+    End Sub
+
+    <Fact>
+    Public Sub SurShpRedMakesATinFromTheShapePointsAndTheirElevationField()
+        HostTest.NewDrawing()
+        Dim ShpNam As String = TempFile("Spots.shp")
+        Using Shp As New ShapeFile
+            Shp.Create(ShpNam, ShapeSupport.ShapeType.Point)
+            Shp.AddField("NAME", "C", 10)
+            Shp.AddField("ELEV", "N", 10, 2)
+            For Each P In {New Point3d(0, 0, 0), New Point3d(10, 0, 0), New Point3d(10, 10, 0), New Point3d(0, 10, 0)}
+                Shp.WritePoint(P)
+                Shp.WriteData(New Dictionary(Of String, String) From {{"NAME", "P"}, {"ELEV", (10 + P.Y).ToString()}})
+            Next
+        End Using
+        Dim Fields As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurShapeRead)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurShapeRead()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.ShpSel.PerformClick(), ShpNam)
+                Fields = Frm.PntCnt.Text & " " & String.Join(",", Frm.FldLst.Items.Cast(Of String)())
+                Frm.FldLst.Text = "ELEV"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("4 ELEV,NAME", Fields)
+        ' The surface takes the file's name.
+        Dim Tin As New TinSurface("TIN[Spots]EMB")
+        Assert.Equal(4, Tin.Points.Count)
+        Assert.Equal(15.0, Tin.ElevationAt(New Point3d(5, 5, 0)), 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurPltAllPlotsTheGridNodesAsPointsExaggeratedAboveTheBase()
+        HostTest.NewDrawing()
+        Dim GrdNam As String = TempFile("PltAll.asc")
+        IO.File.WriteAllLines(GrdNam, {"ncols 3", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "14 15 -9999", "11 12 13"})
+        Dim Base As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurPlotAll)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurPlotAll()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilSel.PerformClick(), GrdNam)
+                Base = Frm.VerBas.Text
+                Frm.DrwInt.Checked = True
+                Frm.DrwPts.PerformClick()
+                Frm.DrwPts.Checked = True
+                Frm.DrwExt.Checked = False
+                Frm.VerExg.Text = "2"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal("11.000", Base)
+        ' The null node is left out; the others stand twice as high above the lowest (11).
+        Dim Pts = Ents(Of DBPoint)().Select(Function(P) P.Position).OrderBy(Function(P) P.Z).ToList()
+        Assert.Equal({11.0, 13.0, 15.0, 17.0, 19.0}, Pts.Select(Function(P) P.Z).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub SurPadDesDaylightsAPadOntoTheSurfaceAtTheFillSlope()
+        HostTest.NewDrawing()
+        MakeTin("Ground", "0,0,10", "100,0,10", "100,100,10", "0,100,10")
+        ' A pad 5 above the ground: at 100 % its fill reaches the ground 5 out.
+        Dim PadId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(40, 40, 15), New Point3d(60, 40, 15), New Point3d(60, 60, 15), New Point3d(40, 60, 15)}), True))
+        Dim Out As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurPadDesign)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurPadDesign()),
+            Sub(Frm)
+                Frm.UseUni.Text = "Percent"
+                Frm.CutSlp.Text = "100" : Frm.FilSlp.Text = "100"
+                Frm.VecLen.Text = "50" : Frm.LinSpc.Text = "5" : Frm.AngSpc.Text = "30"
+                Frm.DrwLin.Checked = True
+                Frm.IntMod.Checked = False
+                Frm.CalVol.Checked = True
+                Frm.GrpRes.Checked = False
+                HostTest.Answer(PadId.Handle.ToString())
+                Out = HostTest.Echoed(Sub() Frm.Accept.PerformClick())
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Lines = Ents(Of Polyline3d)()
+        ' The daylight line: the longest, closed, on the ground all round 5 out from the pad.
+        Dim Bnd As Polyline3d = Lines.OrderByDescending(Function(P) P.Length).First()
+        Dim Vtx As List(Of Point3d)
+        Using Trn = Bnd.ObjectId.Database.TransactionManager.StartTransaction()
+            Vtx = Bnd.Cast(Of ObjectId)().Select(Function(V) DirectCast(Trn.GetObject(V, OpenMode.ForRead), PolylineVertex3d).Position).ToList()
+        End Using
+        Assert.True(Vtx.All(Function(P) Math.Abs(P.Z - 10) < 0.01), String.Join(" ", Vtx))
+        Assert.True(Vtx.All(Function(P) Math.Abs(New Vector2d(Math.Max(0, Math.Max(40 - P.X, P.X - 60)), Math.Max(0, Math.Max(40 - P.Y, P.Y - 60))).Length - 5) < 0.01), String.Join(" ", Vtx))
+        Assert.Contains("MinElv: 15.0", Out)
+    End Sub
+
+    <Fact>
+    Public Sub SurMasPtsFiltersTheFilesPointsByElevationIntoATin()
+        HostTest.NewDrawing()
+        Dim XyzNam As String = TempFile("Mass.xyz")
+        IO.File.WriteAllText(XyzNam, "0 0 10" & vbLf & "10 0 12" & vbLf & "10 10 14" & vbLf & "0 10 12" & vbLf & "5 5 99" & vbLf)
+        Dim Rows As Integer
+        Dim Msgs = HostTest.WhileShown(Of SurMassPoints)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMassPoints()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.TbrOpn.PerformClick(), XyzNam)
+                Rows = Frm.PrcGrd.Rows.Count
+                Frm.ElvApp.Checked = True
+                Frm.ElvMin.Value = 0 : Frm.ElvMax.Value = 50
+                Frm.OutTin.Checked = True
+                Frm.TinNam.Text = "Mass"
+                Frm.PrcTog.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(1, Rows)
+        ' The point at 99 is above the range.
+        Dim Tin As New TinSurface("TIN[Mass]EMB")
+        Assert.Equal(4, Tin.Points.Count)
+        Assert.Equal(14.0, Tin.Points.Max(Function(P) P.Z))
+    End Sub
+
+    <Theory>
+    <InlineData("Exterior", True)>
+    <InlineData("Interior", False)>
+    Public Sub SurTinMakTrimsTheTinToItsTaggedBoundary(tagAs As String, keepsInside As Boolean)
+        HostTest.NewDrawing()
+        Dim Pts As New List(Of String)
+        For X As Integer = 0 To 20 Step 10
+            For Y As Integer = 0 To 20 Step 10
+                Pts.Add(X & "," & Y & "," & (10 + X))
+            Next
+        Next
+        AddPoints(Pts.ToArray())
+        ' A boundary round the western half, tagged as the surface's outside or a hole.
+        Dim Bnd As New Polyline()
+        For Each P In {New Point2d(-1, -1), New Point2d(10.5, -1), New Point2d(10.5, 21), New Point2d(-1, 21)}
+            Bnd.AddVertexAt(Bnd.NumberOfVertices, P, 0, 0, 0)
+        Next
+        Bnd.Closed = True
+        CadHost.HostCommands.AddToModelSpace(Bnd)
+        HostTest.Answer("Assign", tagAs, "ALL", "eXit")
+        SurCmdUtils.TagFigures("BND")
+        Dim FilNam As String = TempFile("Bounded.mst")
+        Dim Msgs = HostTest.WhileShown(Of SurTinCreate)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTinCreate()),
+            Sub(Frm)
+                Frm.AppBnd.Checked = True
+                Frm.AppBrk.Checked = False
+                HostTest.Answer("ALL")
+                Frm.SrcSel.PerformClick()
+                Frm.StoExt.Checked = True
+                Frm.ExtFil.Text = FilNam
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Tin As New TinSurface()
+        Assert.True(Tin.LoadFile(FilNam))
+        Assert.Equal(keepsInside, Tin.ElevationAt(New Point3d(3, 10, 0)) > -32767)
+        Assert.Equal(Not keepsInside, Tin.ElevationAt(New Point3d(17, 10, 0)) > -32767)
+    End Sub
+
+    <Fact>
+    Public Sub SurTinMakMakesATaggedBreaklineAnEdge()
+        HostTest.NewDrawing()
+        ' A lozenge: the short diagonal (10,-3)-(10,3) lies in the valley at 5, the long one on the ridge at 10.
+        AddPoints("0,0,10", "10,-3,5", "20,0,10", "10,3,5")
+        Dim Rdg As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(0, 0, 10), New Point3d(20, 0, 10)}), False))
+        HostTest.Answer("Assign", "Hard", Rdg.Handle.ToString(), "eXit")
+        SurCmdUtils.TagFigures("BRK")
+        Dim Elv As New List(Of Double)
+        For Each AppBrk In {False, True}
+            Dim FilNam As String = TempFile("Break" & AppBrk & ".mst")
+            Dim Msgs = HostTest.WhileShown(Of SurTinCreate)(
+                Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTinCreate()),
+                Sub(Frm)
+                    Frm.AppBnd.Checked = False
+                    Frm.AppBrk.Checked = AppBrk
+                    HostTest.Answer("ALL")
+                    Frm.SrcSel.PerformClick()
+                    Frm.StoExt.Checked = True
+                    Frm.ExtFil.Text = FilNam
+                    Frm.Accept.PerformClick()
+                End Sub)
+            Assert.Empty(Msgs)
+            Dim Tin As New TinSurface()
+            Assert.True(Tin.LoadFile(FilNam))
+            Elv.Add(Tin.ElevationAt(New Point3d(10, 0, 0)))
+        Next
+        ' Without the breakline the middle lies in the valley; with it, on the ridge.
+        Assert.Equal({5.0, 10.0}, Elv.Select(Function(E) Math.Round(E, 6)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub SurMulPrcRefusesASurfaceNameTheDrawingHolds()
+        HostTest.NewDrawing()
+        MakeTin("Taken", "0,0,1", "10,0,1", "10,10,1")
+        Dim One As String = TempFile("MulTaken.xyz")
+        IO.File.WriteAllText(One, "0 0 5" & vbLf & "10 0 5" & vbLf & "10 10 5" & vbLf)
+        Dim Msgs As List(Of String) = Nothing, Open As Boolean
+        Dim Shown = HostTest.WhileShown(Of SurMultiProc)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMultiProc()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilAdd.PerformClick(), One)
+                Frm.PrcOne.Checked = True
+                Frm.WinChk.Checked = False
+                Frm.SurNam.Text = "taken"
+                Msgs = HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+                Open = Frm.Visible
+            End Sub)
+        Assert.Equal({"Designated Surface Already Exists!"}, Said(Msgs, Shown))
+        Assert.True(Open)
+        Assert.Equal(1.0, New TinSurface("TIN[Taken]EMB").Points.Max(Function(P) P.Z))
+    End Sub
+
+    <Fact>
+    Public Sub SurSolMakRefusesABaseNotBelowTheSurface()
+        HostTest.NewDrawing()
+        MakeTin("High", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        Dim Msgs As List(Of String) = Nothing
+        Dim Shown = HostTest.WhileShown(Of SurMakeSolid)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMakeSolid()),
+            Sub(Frm)
+                Frm.BasElv.Text = "15"
+                Msgs = HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+            End Sub)
+        Assert.Equal({"Base Elevation Must Be Below the Surface"}, Said(Msgs, Shown))
+        Assert.Empty(Ents(Of Solid3d)())
+    End Sub
+
+    <Fact>
+    Public Sub SurConGenRefusesAZeroInterval()
+        HostTest.NewDrawing()
+        MakeTin("Flat", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        Dim Msgs As List(Of String) = Nothing
+        Dim Shown = HostTest.WhileShown(Of SurContour)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurContour()),
+            Sub(Frm)
+                Frm.IntVal.Text = "0"
+                Msgs = HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+            End Sub)
+        Assert.Equal({"Contour Interval Must Not Be Zero"}, Said(Msgs, Shown))
+        Assert.Empty(Ents(Of Polyline)())
+    End Sub
+
+    ''' <summary>
+    ''' The texts of the message boxes a dialog's button showed, whichever of the two helpers
+    ''' answered them (the dialog's driver answers them as well, as "caption: text").
+    ''' </summary>
+    Private Shared Function Said(byButton As List(Of String), byDialog As List(Of String)) As String()
+        Return byButton.Concat(byDialog.Where(Function(M) Not M.StartsWith("unexpected")).Select(Function(M) M.Substring(M.IndexOf(": ") + 2))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub SurCnvSecProcessPlacesTheSectionLinesAlongTheAlignment()
+        HostTest.NewDrawing()
+        ' An alignment running east from (0,0), stationed from 0.
+        Dim Ali As New Polyline()
+        Ali.AddVertexAt(0, New Point2d(0, 0), 0, 0, 0)
+        Ali.AddVertexAt(1, New Point2d(100, 0), 0, 0, 0)
+        Dim AliId As ObjectId = CadHost.HostCommands.AddToModelSpace(Ali)
+        Using Trn = AliId.Database.TransactionManager.StartTransaction()
+            SupExtDatabase.RegAppAdd(AliId.Database, "DSMW_CENTAG")
+            Alignments.SetInfo(New Alignments.AlignInfo With {.HorOid = AliId, .AliNam = "CL", .AliDes = "", .BegSta = 0})
+            Trn.Commit()
+        End Using
+        ' A section drawn at (1000,1000): its reference mark says station 50, elevation 100.
+        HostTest.Answer("Tag", "1000,1000", "50", "100", "")
+        SurCmdUtils.SectToPlan()
+        Dim Sec As New Polyline()
+        For Each P In {New Point2d(990, 1000), New Point2d(1000, 1002), New Point2d(1010, 1000)}
+            Sec.AddVertexAt(Sec.NumberOfVertices, P, 0, 0, 0)
+        Next
+        Dim SecId As ObjectId = CadHost.HostCommands.AddToModelSpace(Sec)
+        Dim TagId As ObjectId = Ents(Of MText)().Single().ObjectId
+        HostTest.Answer("Process", AliId.Handle.ToString(), SecId.Handle.ToString() & " " & TagId.Handle.ToString(), "1")
+        SurCmdUtils.SectToPlan()
+        Dim Pln As Polyline3d = Ents(Of Polyline3d)().Single()
+        Using Trn = Pln.ObjectId.Database.TransactionManager.StartTransaction()
+            Dim Vtx = Pln.Cast(Of ObjectId)().Select(Function(V) DirectCast(Trn.GetObject(V, OpenMode.ForRead), PolylineVertex3d).Position).ToList()
+            ' Across the alignment at station 50: 10 to the left (north), on it, 10 to the right.
+            Assert.Equal({New Point3d(50, 10, 100), New Point3d(50, 0, 102), New Point3d(50, -10, 100)}, Vtx.Select(Function(P) New Point3d(Math.Round(P.X, 6), Math.Round(P.Y, 6), Math.Round(P.Z, 6))).ToArray())
+        End Using
     End Sub
 
 End Class

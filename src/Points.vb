@@ -131,8 +131,11 @@ Public Module Points
         End If
       Next MdlOid
       ' Turns the highest numeric name into the first free number. A highest name of 57 gives 58,
-      ' and a drawing with no numeric names starts at 1.
+      ' and a drawing with no numeric names starts at 1, unless SetNext stored a higher number.
       NxtNam = IIf(NxtNam = 0, 1, NxtNam + 1)
+      Using NxtBuf As ResultBuffer = SupExtDatabase.XRecordGet(ActDbs(), "MapWorks", "PntNext")
+        If NxtBuf IsNot Nothing Then NxtNam = Math.Max(NxtNam, CInt(NxtBuf.AsArray(0).Value))
+      End Using
       ' Point Creation 
       Dim OldPro As Short = 0
       Dim CurCnt As Integer = 0
@@ -529,7 +532,8 @@ Public Module Points
   End Function
 
   ''' <summary>
-  ''' Highest numeric point name plus one, or 1 when none exist. Tags are compared uppercased here.
+  ''' Highest numeric point name plus one, or 1 when none exist, or the number SetNext stored when
+  ''' that is higher. Tags are compared uppercased here.
   ''' </summary>
   Public Function GetNext() As Integer
     Dim Current As Long = 0
@@ -551,6 +555,9 @@ Public Module Points
         End If
       End If
     Next MdlOid
+    Using NxtBuf As ResultBuffer = SupExtDatabase.XRecordGet(ActDbs(), "MapWorks", "PntNext")
+      If NxtBuf IsNot Nothing Then Current = Math.Max(Current, CLng(NxtBuf.AsArray(0).Value) - 1)
+    End Using
     Return Current + 1
   End Function
 
@@ -874,7 +881,14 @@ Public Module Points
   Public Sub SetLabelParm(ByVal SvyPnt As SurveyPoint, ByVal NewLoc As Point3d, ByVal NewRot As Double)
   End Sub
 
+  ''' <summary>
+  ''' Keeps the number in the drawing (record "PntNext" of the "MapWorks" dictionary). GetNext and
+  ''' the "&lt;Auto&gt;" numbering of Add start from it while no numeric point name reaches it.
+  ''' </summary>
   Public Sub SetNext(ByVal SetVal As Integer)
+    Using NxtBuf As New ResultBuffer(New TypedValue(CInt(DxfCode.Int32), SetVal))
+      SupExtDatabase.XRecordSet(ActDbs(), "MapWorks", "PntNext", NxtBuf)
+    End Using
   End Sub
 
   ''' <summary>

@@ -115,6 +115,20 @@ Public Class PntInqTests
     End Sub
 
     <Fact>
+    Public Sub PntSetNxtNumbersTheFollowingAddsFromTheSetNumber()
+        PntTest.DrawingWith("1,100,100,100.5,A", "2,100,140,102.5,B")
+        HostTest.Answer("500")
+        TorneTix.PntCmdUtils.SetNext()
+        ' The prompts that offer the next number (GetNext) offer the set one.
+        HostTest.Answer("")
+        Assert.Contains("DS> Set Number <500>: ", HostTest.Echoed(Sub() TorneTix.PntCmdUtils.SetNext()))
+        ' And the adds that number "<Auto>" points start from it.
+        HostTest.Answer("1", "2", "", "1")
+        TorneTix.PntCmdUtils.Interp()
+        Assert.Equal({"1,100,100,100.5,A", "2,100,140,102.5,B", "500,100,110,101,", "501,100,130,102,"}, PntTest.Rows())
+    End Sub
+
+    <Fact>
     Public Sub PN2AndPN3SendTheNamedPointsCoordinatesToTheCommandLine()
         PntTest.DrawingWith("1,100,200,10,A", "2,110,205,11,B", "3,120,210,12,C")
         CadHost.HostIO.Pending.Clear()

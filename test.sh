@@ -24,7 +24,10 @@ setsid bash -c "HOME='$TESTHOME' xvfb-run -a -n $((100 + RANDOM % 800)) mono '$R
 PGID=$!
 tail -f "$OUT" --pid=$PGID &
 TAILPID=$!
+STARTED=$SECONDS
 while kill -0 $PGID 2>/dev/null; do
+  # A test that never ends stops the run after 30 minutes (the suite takes about one).
+  if [ $((SECONDS - STARTED)) -gt 1800 ]; then kill -- -$PGID 2>/dev/null; echo "(the test run took over 30 minutes and was stopped)"; break; fi
   if grep -qE '^\s*Finished:\s+TorneTix.Tests' "$OUT"; then
     for _ in $(seq 30); do kill -0 $PGID 2>/dev/null || break; sleep 1; done
     kill -- -$PGID 2>/dev/null

@@ -40,21 +40,48 @@ Public Class LibraryTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub LidarWriterHandsItsPointsToTheLazToolInTheLayoutItNames()
-        ' SaveAs packs the points with LasZipCli.exe, unpacked from SupportExec.bin beside the DLL;
-        ' the first commit ships neither, so the tool cannot start and no file is written.
+    <Theory>
+    <InlineData(False, False)>
+    <InlineData(True, True)>
+    Public Sub ALasFileLidarWriterSavesReadsBackThroughLidarReader(HasInt As Boolean, HasCol As Boolean)
+        ' SaveAs hands its text file to LasZipCli.exe, unpacked from SupportExec.bin beside the DLL.
         HostTest.NewDrawing()
-        Dim LazFil As String = TempFile("cloud.laz")
+        Dim LasFil As String = TempFile("writer.las")
+        Dim PntArr As Double()() = {New Double() {2000.5, 5000.25, 101.125, 2, 300, 10, 200, 30}, New Double() {2004, 5010.75, 99.5, 6, 40, 255, 0, 128}}
         Using LidWrt As New LidarWriter
             LidWrt.CommandEcho = False
-            LidWrt.SetPoint(2000.5, 5000.25, 101.125) : LidWrt.SetClass(2) : LidWrt.AddPoint()
-            LidWrt.SetPoint(2004.0, 5010.75, 99.5) : LidWrt.SetClass(6) : LidWrt.AddPoint()
-            Assert.Equal(2UI, LidWrt.PointCount)
-            Assert.Throws(Of ComponentModel.Win32Exception)(Sub() LidWrt.SaveAs(LazFil))
+            LidWrt.HasIntensity = HasInt : LidWrt.HasColor = HasCol
+            For Each Pnt As Double() In PntArr
+                LidWrt.SetPoint(Pnt(0), Pnt(1), Pnt(2)) : LidWrt.SetClass(CInt(Pnt(3)))
+                LidWrt.SetIntensity(CShort(Pnt(4))) : LidWrt.SetColor(CInt(Pnt(5)), CInt(Pnt(6)), CInt(Pnt(7)))
+                LidWrt.AddPoint()
+            Next
+            Assert.True(LidWrt.SaveAs(LasFil))
         End Using
-        ' The tool's input, "-iparse xyzc": easting, northing, elevation, class.
-        Assert.Equal({"2000.5,5000.25,101.125,2", "2004,5010.75,99.5,6"}, IO.File.ReadAllLines(IO.Path.Combine(IO.Path.GetTempPath(), "tempfile.txt")))
+        Using LidRdr As New LidarReader
+            Assert.True(LidRdr.Open(LasFil))
+            Assert.Equal(2UI, LidRdr.PointCount)
+            For Each Pnt As Double() In PntArr
+                LidRdr.GetPoint()
+                Assert.Equal(New Double() {Pnt(0), Pnt(1), Pnt(2), Pnt(3)}, New Double() {LidRdr.Easting, LidRdr.Northing, LidRdr.Elevation, LidRdr.Classification})
+                Assert.Equal(If(HasInt, CInt(Pnt(4)), 0), CInt(LidRdr.Intensity))
+                Assert.Equal(If(HasCol, New Integer() {Pnt(5), Pnt(6), Pnt(7)}, New Integer() {0, 0, 0}), New Integer() {LidRdr.Color.R, LidRdr.Color.G, LidRdr.Color.B})
+            Next
+            LidRdr.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LidarWriterSaveAsLazFailsWithoutAFile()
+        ' The LAS zip tool's replacement writes uncompressed LAS only: it ends with an error, and SaveAs
+        ' finds no file.
+        HostTest.NewDrawing()
+        Dim LazFil As String = TempFile("writer.laz")
+        Using LidWrt As New LidarWriter
+            LidWrt.CommandEcho = False
+            LidWrt.SetPoint(2000.5, 5000.25, 101.125) : LidWrt.AddPoint()
+            Assert.False(LidWrt.SaveAs(LazFil))
+        End Using
         Assert.False(IO.File.Exists(LazFil))
     End Sub
 

@@ -42,6 +42,9 @@ Public Module PipCmdUtils
             Dim mlin As Mline = aids(i).GetObject(OpenMode.ForRead)
             Dim pnt1 As Point3d = mlin.VertexAt(0)
             Dim pnt2 As Point3d = mlin.VertexAt(1)
+            ' The chain is joined in plan, so pipes meeting at a structure join whatever their
+            ' elevations there.
+            segs1.Add(New Segment(pnt1, pnt2, 0.0))
           Next
           ' Only the first chain returned by JoinVectors is walked, so pipes outside it add no
           ' vertices.
@@ -54,6 +57,19 @@ Public Module PipCmdUtils
               Dim mlin As Mline = aids(j).GetObject(OpenMode.ForRead)
               Dim pnt1 As Point3d = mlin.VertexAt(0)
               Dim pnt2 As Point3d = mlin.VertexAt(1)
+              ' The pipe's ends take the chosen elevation from its inverts: the outer bottom is a
+              ' wall below, the centre an inner radius (size less wall, as the 3D pipe is drawn)
+              ' above, the obvert an inner diameter above, the outer top a wall above that.
+              Dim pip As NetPipe = ComPipes.PipeGetInfo(mlin)
+              Dim ofs As Double = 0.0
+              Select Case flg
+                Case "B" : ofs = -pip.PipThk
+                Case "C" : ofs = pip.PipSiz - pip.PipThk
+                Case "O" : ofs = 2.0 * (pip.PipSiz - pip.PipThk)
+                Case "T" : ofs = 2.0 * pip.PipSiz - pip.PipThk
+              End Select
+              pnt1 = SupExtPoint3d.Flattened(pnt1, pip.BegElv + ofs)
+              pnt2 = SupExtPoint3d.Flattened(pnt2, pip.EndElv + ofs)
               Dim seg2 As New Segment(pnt1, pnt2, 0.0)
               ' A result of -1 means the pipe runs against the span; reversing it lets the branch
               ' below handle both directions the same way.
@@ -81,6 +97,10 @@ Public Module PipCmdUtils
               End If
             Next
           Next
+          ' The chain is drawn as a 3D polyline through the pipes at the chosen elevation.
+          If pnts.Count > 1 Then
+            SupExtBlockRec.Add3dPolyline(SupExtDatabase.ModelSpace(SupExtDatabase.ActDbs, OpenMode.ForWrite), Vertex3dList.Points(pnts))
+          End If
           aTrans.Commit()
         End Using
 
@@ -190,6 +210,9 @@ Public Module PipCmdUtils
               If (odRes.Status = IntelliCAD.EditorInput.PromptStatus.OK) Then
                 For Each aid As ObjectId In aids
                   SupExt.RegPutValue("MapWorks", "PipSegPrp", "NewDia", odRes.Value)
+                  ' The pipe's size is its multiline's scale (PipeAdd2D, PipeGetInfo).
+                  Dim mlin As Mline = aid.GetObject(OpenMode.ForWrite)
+                  mlin.Scale = odRes.Value
                 Next
               End If
 
@@ -213,6 +236,18 @@ Public Module PipCmdUtils
                   Dim Pcnt As Double = DotNetSupp.GenDouble.DivideBy(odRes.Value, 100.0)
 
                   For Each aid As ObjectId In aids
+                    ' The pipe falls from its begin to its end by the slope over its plan length,
+                    ' the fixed end keeping its elevation: a slope of 1 on a pipe 400 long with
+                    ' Begin fixed at 100.5 puts its end at 96.5.
+                    Dim mlin As Mline = aid.GetObject(OpenMode.ForWrite)
+                    Dim fal As Double = Pcnt * SupExtMath.Distance(mlin.VertexAt(0), mlin.VertexAt(1), False)
+                    Dim xda As Dictionary(Of String, String) = SupExtEntity.GetExtended(mlin, "DSMW_XDATA")
+                    If sPOR1.StringResult = "Begin" Then
+                      xda("ENDELV") = (CDbl(xda("BEGELV")) - fal).ToString
+                    Else
+                      xda("BEGELV") = (CDbl(xda("ENDELV")) + fal).ToString
+                    End If
+                    SupExtEntity.SetExtended(mlin, xda, "DSMW_XDATA")
                   Next
 
                 End If

@@ -143,37 +143,98 @@ Public Class PipTests
     End Sub
 
 
-    ' PipConFea, PipSegPrp and PipStrRen are unfinished in the first commit: their selections
-    ' (ComPipes.PipesSelect, ComPipes.StructuresSelect) hand back no objects, and the bodies that
-    ' would chain, resize or rename the parts are empty. These tests hold what they do answer.
-
     <Fact>
-    Public Sub ConnectFindsNoPipesToChain()
+    Public Sub ConnectDrawsTheChainOfPipesAtTheChosenElevation()
         HostTest.NewDrawing()
         ImportNetwork()
-        HostTest.Answer("ALL")
+        HostTest.Answer("ALL", "Obvert")
         Dim Out As String = HostTest.Echoed(Sub() PipCmdUtils.Connect())
-        Assert.Contains("DS> Insufficient number of pipes selected !!!", Out)
+        Assert.Contains("DS> Total of [2] pipes found.", Out)
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            Dim Pln As Polyline3d = HostTest.ModelSpaceIds().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of Polyline3d)().Single()
+            Dim Vtx As New List(Of String)
+            For Each VId As ObjectId In Pln
+                Dim Pos As Point3d = CType(Trn.GetObject(VId, OpenMode.ForRead), PolylineVertex3d).Position
+                Vtx.Add(Pos.X.ToString("0.00") & "," & Pos.Y.ToString("0.00") & "," & Pos.Z.ToString("0.###"))
+            Next
+            ' The obverts, an inner diameter (twice the size, no wall) above the inverts: C1 from 100.5 to 98
+            ' with size 1.5, C2 from 98 to 96 with size 2; at J2 the step from C1's end up to C2's start
+            ' is kept by a second vertex beside the first.
+            Assert.Equal(New List(Of String) From {"1000.00,2000.00,103.5", "1400.00,2000.00,101", "1400.00,2000.00,102", "1800.00,2000.00,100"}, Vtx)
+            Trn.Commit()
+        End Using
     End Sub
 
     <Fact>
-    Public Sub SegmentPropertiesFindNoPipesToChange()
+    Public Sub SegmentPropertiesSetTheDiameterOfThePipes()
         HostTest.NewDrawing()
         ImportNetwork()
-        Dim Before As List(Of NetPipe) = Nothing, Strs As List(Of NetStructure) = Nothing
-        NetworkParts(Before, Strs)
         HostTest.Answer("ALL", "Diameter", "3")
         Dim Out As String = HostTest.Echoed(Sub() PipCmdUtils.SegmentProps())
-        Assert.DoesNotContain("pipes found", Out)
-        Dim After As List(Of NetPipe) = Nothing
-        NetworkParts(After, Strs)
-        Assert.Equal(Before.Select(Function(P) P.PipSiz), After.Select(Function(P) P.PipSiz))
+        Assert.Contains("DS> Total of [2] pipes found.", Out)
+        Dim Pips As List(Of NetPipe) = Nothing, Strs As List(Of NetStructure) = Nothing
+        NetworkParts(Pips, Strs)
+        Assert.Equal({3.0, 3.0}, Pips.Select(Function(P) P.PipSiz))
+    End Sub
+
+    <Theory>
+    <InlineData("Begin", "C1 100.5 96.5", "C2 98 94")>
+    <InlineData("End", "C1 102 98", "C2 100 96")>
+    Public Sub SegmentPropertiesSlopeThePipesFromTheFixedEnd(fix As String, c1 As String, c2 As String)
+        HostTest.NewDrawing()
+        ImportNetwork()
+        ' One percent over the 400 of each pipe.
+        HostTest.Answer("ALL", "Slope", "1", fix)
+        PipCmdUtils.SegmentProps()
+        Dim Pips As List(Of NetPipe) = Nothing, Strs As List(Of NetStructure) = Nothing
+        NetworkParts(Pips, Strs)
+        Assert.Equal(New List(Of String) From {c1, c2},
+                     Pips.Select(Function(P) P.PipNam & " " & Math.Round(P.BegElv, 6) & " " & Math.Round(P.EndElv, 6)).OrderBy(Function(S) S).ToList())
+    End Sub
+
+    ''' <summary>Each pipe's name with the names of the structures it joins.</summary>
+    Private Shared Function PipeEnds() As List(Of String)
+        Dim Pips As List(Of NetPipe) = Nothing, Strs As List(Of NetStructure) = Nothing
+        NetworkParts(Pips, Strs)
+        Return Pips.Select(Function(P) P.PipNam & " " & P.BegStr & "-" & P.EndStr).OrderBy(Function(S) S).ToList()
+    End Function
+
+    <Fact>
+    Public Sub RenameNamesTheStructuresInTheOrderPicked()
+        HostTest.NewDrawing()
+        ImportNetwork()
+        Dim Pips As List(Of NetPipe) = Nothing, Strs As List(Of NetStructure) = Nothing
+        NetworkParts(Pips, Strs)
+        Dim Hnd As Func(Of String, String) = Function(N) Strs.First(Function(S) S.StrNam = N).StrOid.Handle.Value.ToString("X")
+        HostTest.Answer(Hnd("O1") & " " & Hnd("J1") & " " & Hnd("J2"), "Picked", "MH", "10")
+        Dim Out As String = HostTest.Echoed(Sub() StrCmdUtils.Rename())
+        Assert.Contains("DS> [3] Structures Renamed.", Out)
+        NetworkParts(Pips, Strs)
+        Assert.Equal(New List(Of String) From {"MH10", "MH11", "MH12"}, Strs.Select(Function(S) S.StrNam).OrderBy(Function(S) S).ToList())
+        Assert.Equal(New List(Of String) From {"C1 MH11-MH12", "C2 MH12-MH10"}, PipeEnds())
     End Sub
 
     <Fact>
-    Public Sub RenameFindsNoStructuresToRename()
+    Public Sub RenameNamesTheStructuresByStationAlongAnAlignment()
         HostTest.NewDrawing()
         ImportNetwork()
+        ' An alignment running from beyond the outfall back up the network.
+        Dim Ali As New Polyline()
+        Ali.AddVertexAt(0, New Point2d(1900, 2010), 0, 0, 0)
+        Ali.AddVertexAt(1, New Point2d(900, 2010), 0, 0, 0)
+        Dim AliHnd As String = CadHost.HostCommands.AddToModelSpace(Ali).Handle.Value.ToString("X")
+        HostTest.Answer("ALL", "Station", AliHnd, "", "")
+        StrCmdUtils.Rename()
+        Assert.Equal(New List(Of String) From {"C1 S3-S2", "C2 S2-S1"}, PipeEnds())
+    End Sub
+
+    <Fact>
+    Public Sub RenameNeedsTwoStructures()
+        HostTest.NewDrawing()
+        ImportNetwork()
+        Dim Pips As List(Of NetPipe) = Nothing, Strs As List(Of NetStructure) = Nothing
+        NetworkParts(Pips, Strs)
+        HostTest.Answer(Strs(0).StrOid.Handle.Value.ToString("X"))
         Dim Out As String = HostTest.Echoed(Sub() StrCmdUtils.Rename())
         Assert.Contains("DS> Insufficient number of structures selected !!!", Out)
     End Sub

@@ -247,7 +247,24 @@ Module ComSections
         Return RetLst
     End Function
 
+    ''' <summary>
+    ''' Automatic fits the view to its sections: its limits become their extents (Minimal rounds
+    ''' them instead, Specified takes them typed). Switched off, the view is left as it is for the
+    ''' limits the caller sets next.
+    ''' </summary>
     Public Sub ViewSetAutoStatus(ByVal VueOid As ObjectId, ByVal NewSta As Boolean)
+        If NewSta Then
+            Dim VueDat As SectViewData = ViewGetParameters(VueOid)
+            Dim PntLst As New List(Of Point2d)
+            For Each SecPnts As List(Of Point2d) In ViewGetPoints(VueOid)
+                PntLst.AddRange(SecPnts)
+            Next
+            If PntLst.Count > 0 Then
+                VueDat.OfsLft = PntLst.Min(Function(P) P.X) : VueDat.OfsRgt = PntLst.Max(Function(P) P.X)
+                VueDat.ElvMin = PntLst.Min(Function(P) P.Y) : VueDat.ElvMax = PntLst.Max(Function(P) P.Y)
+                ViewSetParameters(VueDat)
+            End If
+        End If
     End Sub
     ''' <summary>
     ''' The offset and elevation limits come only from Line entities in the block definition: X
@@ -281,8 +298,28 @@ Module ComSections
 
         Return RetVal
     End Function
+    ''' <summary>
+    ''' The points of each section drawn in the view (DrawView's polylines), as offset and real
+    ''' elevation: the vertical exaggeration kept in the block's comments ("key,scale", DrawInit)
+    ''' is taken off about the block's origin, the grid's lower left.
+    ''' </summary>
     Public Function ViewGetPoints(ByVal VueOid As ObjectId) As List(Of List(Of Point2d))
         Dim RetVal As New List(Of List(Of Point2d))
+        Dim TmpVue As BlockReference = VueOid.GetObject(OpenMode.ForRead)
+        Dim TmpRcr As BlockTableRecord = TmpVue.BlockTableRecord.GetObject(OpenMode.ForRead)
+        Dim VerScl As Double = If(TmpRcr.Comments.Contains(","), DotNetSupp.GenStrings.ToDouble(TmpRcr.Comments.Split(","c)(1)), 1.0)
+        For Each TmpOid As ObjectId In TmpRcr
+            Dim TmpEnt As Entity = TmpOid.GetObject(OpenMode.ForRead)
+            If TypeOf TmpEnt Is Polyline Then
+                Dim TmpPln As Polyline = TmpEnt
+                Dim SecPnts As New List(Of Point2d)
+                For VtxInd As Integer = 0 To TmpPln.NumberOfVertices - 1
+                    Dim VtxPnt As Point2d = TmpPln.GetPoint2dAt(VtxInd)
+                    SecPnts.Add(New Point2d(VtxPnt.X, TmpRcr.Origin.Y + (VtxPnt.Y - TmpRcr.Origin.Y) / VerScl))
+                Next
+                RetVal.Add(SecPnts)
+            End If
+        Next
         Return RetVal
     End Function
     Public Function ViewGetSelection(Optional ByVal GetAll As Boolean = False) As List(Of SectViewData)
@@ -307,8 +344,67 @@ Module ComSections
         End If
         Return ViwLst
     End Function
+    ''' <summary>
+    ''' Draws the view again as SecGenVue draws it (DrawInit, DrawGrid, DrawLabel, DrawView) over the
+    ''' new offset and elevation limits: the grid keeps its intervals, layer and text height, read
+    ''' from its lines, the station label its text and layer, and the sections their points, colour
+    ''' and linetype.
+    ''' </summary>
     Public Sub ViewSetParameters(ByVal DatRec As SectViewData)
-
+        Dim TmpVue As BlockReference = DatRec.OidVal.GetObject(OpenMode.ForWrite)
+        Dim TmpRcr As BlockTableRecord = TmpVue.BlockTableRecord.GetObject(OpenMode.ForRead)
+        Dim BlkNam As String = TmpRcr.Name
+        Dim VerScl As Double = If(TmpRcr.Comments.Contains(","), DotNetSupp.GenStrings.ToDouble(TmpRcr.Comments.Split(","c)(1)), 1.0)
+        ' The grid's vertical lines stand at its offsets and its horizontal lines at its (scaled)
+        ' elevations; the horizontal lines start half a text height left of the first offset.
+        Dim XPos As New SortedSet(Of Double), YPos As New SortedSet(Of Double)
+        Dim TekXmn As Double = Double.MaxValue
+        Dim GrdLay As String = "0", TxtLay As String = "0"
+        Dim StaTxt As String = BlkNam.Substring(BlkNam.LastIndexOf(" ") + 1)
+        Dim StaLab As MText = Nothing
+        For Each TmpOid As ObjectId In TmpRcr
+            Dim TmpEnt As Entity = TmpOid.GetObject(OpenMode.ForRead)
+            If TypeOf TmpEnt Is Line Then
+                Dim TmpLin As Line = TmpEnt
+                GrdLay = TmpLin.Layer
+                If TmpLin.StartPoint.X = TmpLin.EndPoint.X Then
+                    XPos.Add(TmpLin.StartPoint.X)
+                Else
+                    YPos.Add(TmpLin.StartPoint.Y)
+                    TekXmn = Math.Min(TekXmn, TmpLin.StartPoint.X)
+                End If
+            ElseIf TypeOf TmpEnt Is MText AndAlso CType(TmpEnt, MText).Contents = StaTxt Then
+                StaLab = TmpEnt
+                TxtLay = StaLab.Layer
+            End If
+        Next
+        Dim HorInt As Double = If(XPos.Count > 1, XPos.ElementAt(1) - XPos.Min, 1.0)
+        Dim VerInt As Double = If(YPos.Count > 1, (YPos.ElementAt(1) - YPos.Min) / VerScl, 1.0)
+        Dim TxtHgt As Double = If(XPos.Count > 0 AndAlso YPos.Count > 0, (XPos.Min - TekXmn) * 2.0, 1.0)
+        ' The sections, read before DrawInit empties the block.
+        Dim SecPnts As List(Of List(Of Point2d)) = ViewGetPoints(DatRec.OidVal)
+        Dim SecCol As New List(Of Integer), SecLtp As New List(Of String), SecSrc As New List(Of ObjectId)
+        For Each TmpOid As ObjectId In TmpRcr
+            Dim TmpEnt As Entity = TmpOid.GetObject(OpenMode.ForRead)
+            If TypeOf TmpEnt Is Polyline Then
+                SecCol.Add(SupExtEntity.ColorShown(TmpEnt))
+                SecLtp.Add(SupExtEntity.LtypeShown(TmpEnt))
+                Dim XdaBuf As ResultBuffer = TmpEnt.GetXDataForApplication("DSMW_HANDREF")
+                SecSrc.Add(If(XdaBuf Is Nothing, ObjectId.Null, SupExtObjectId.ObjMix2Oid(XdaBuf.AsArray()(1).Value)))
+            End If
+        Next
+        Dim BegPnt As New Point3d(DatRec.OfsLft, DatRec.ElvMin, 0.0)
+        Dim EndPnt As New Point3d(DatRec.OfsRgt, DatRec.ElvMax, 0.0)
+        ComDrawing.DrawInit(BlkNam, VerScl)
+        ComDrawing.DrawSetParms(GrdLay, TxtLay, TxtHgt)
+        ComDrawing.DrawGrid(BlkNam, BegPnt, EndPnt, New Point3d(HorInt, VerInt, 0.0))
+        If StaLab IsNot Nothing Then
+            ComDrawing.DrawLabel(BlkNam, StaTxt, New Point3d(0, BegPnt.Y - (TxtHgt * 3.5), 0.0), TxtHgt * 2, 2, 0.0)
+        End If
+        For SecInd As Integer = 0 To SecPnts.Count - 1
+            ComDrawing.DrawView(BlkNam, SecPnts(SecInd), SecCol(SecInd), SecSrc(SecInd), SecLtp(SecInd))
+        Next
+        SupExtEntity.Update(TmpVue)
     End Sub
 
     Public Function ChooseSeriesName(ByVal AliOid As ObjectId) As String

@@ -195,6 +195,55 @@ Public Class SecTests
     End Sub
 
 
+    ''' <summary>The inserted view of the station: its handle, and its grid's offset and elevation range (its lines' ends) with the section's ends.</summary>
+    Private Shared Function ViewGrid(sta As String, ByRef hnd As String) As String
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Ref As BlockReference = HostTest.ModelSpaceIds().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of BlockReference).First(Function(R) R.Name = "Road-001 " & sta)
+            hnd = Ref.Handle.Value.ToString("X")
+            Dim Btr As BlockTableRecord = Trn.GetObject(Ref.BlockTableRecord, OpenMode.ForRead)
+            Dim Ents = Btr.Cast(Of ObjectId).Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).ToList()
+            Dim Across = Ents.OfType(Of Line).Where(Function(L) L.StartPoint.X = L.EndPoint.X).Select(Function(L) L.StartPoint.X).ToList()
+            Dim Up = Ents.OfType(Of Line).Where(Function(L) L.StartPoint.Y = L.EndPoint.Y).Select(Function(L) L.StartPoint.Y).ToList()
+            Dim Pln As Polyline = Ents.OfType(Of Polyline).Single()
+            Dim Lab As MText = Ents.OfType(Of MText).Single(Function(T) T.Contents = sta)
+            Return String.Join(" ", {Across.Min(), Across.Max(), Up.Min(), Up.Max()}.Select(Function(V) V.ToString("0.###"))) &
+                   " | " & Pln.GetPoint2dAt(0).ToString() & " " & Pln.GetPoint2dAt(Pln.NumberOfVertices - 1).ToString() &
+                   " | " & Lab.Location.Y.ToString("0.###")
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub SecVueSizRedrawsTheSelectedViewOverTheLimitsGiven()
+        Views()
+        InsertViews()
+        Dim Hnd As String = Nothing, Other As String = ViewGrid("11+00.00", Hnd)
+        ViewGrid("10+50.00", Hnd)
+        HostTest.Answer(Hnd, "Specified", "-40", "40", "90", "110")
+        SecCmdUtils.ViewResize()
+        ' The grid from -40 to 40 and 90 to 110, the section kept, the station label 3.5 text heights (0.5) below.
+        Assert.Equal("-40 40 90 110 | (-20,102) (30,97) | 88.25", ViewGrid("10+50.00", Hnd))
+        Assert.Equal(Other, ViewGrid("11+00.00", Hnd))
+    End Sub
+
+    <Theory>
+    <InlineData("Minimal", "-20 30 95 105 ", "93.25")>
+    <InlineData("Automatic", "-20 30 97 ", "95.25")>
+    Public Sub SecVueSizFitsTheViewToItsSection(mth As String, grid As String, label As String)
+        Views()
+        InsertViews()
+        Dim Hnd As String = Nothing
+        ViewGrid("10+50.00", Hnd)
+        HostTest.Answer(Hnd, "Specified", "-40", "40", "90", "110")
+        SecCmdUtils.ViewResize()
+        ' Minimal: the section's extents rounded out to 5; Automatic: the extents themselves (a grid
+        ' line each 1 from the lowest point, 97).
+        HostTest.Answer(Hnd, mth, "5")
+        SecCmdUtils.ViewResize()
+        Dim Grd As String = ViewGrid("10+50.00", Hnd)
+        Assert.StartsWith(grid, Grd)
+        Assert.EndsWith(" | (-20,102) (30,97) | " & label, Grd)
+    End Sub
+
     <Fact>
     Public Sub SecConPtsJoinsThePointsAcrossTheAlignmentIntoSections()
         HostTest.NewDrawing()

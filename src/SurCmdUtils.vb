@@ -1552,6 +1552,17 @@ Public Module SurCmdUtils
                         Dim Ext3d As New Extents3d : Ext3d.AddPoint(PR2.Value) : Ext3d.AddPoint(PR3.Value)
                         Dim PntList As New List(Of Point3d) : Dim OidList As New List(Of ObjectId)
                         Dim DefDec As Integer = Application.GetSystemVariable("LUPREC")
+                        ' The tags show the TIN's points inside the window, kept by their index in
+                        ' the TIN so the edited elevations go back to them. As with Boundary, only
+                        ' surfaces keyed "TIN[" are edited.
+                        Dim Tin As New TinSurface : Dim PntDic As New Dictionary(Of Integer, Point3d)
+                        Using T As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+                           Dim SurNam As String = Surfaces.KeyName(SurInfo.SurNam)
+                           If SurNam.StartsWith("TIN[") Then
+                              Tin.LoadTin(SurNam, False) : PntDic = Tin.GetIndexed(Ext3d) : PntList.AddRange(PntDic.Values)
+                           End If
+                           T.Commit()
+                        End Using
                         Using T As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                            Dim Btbr As BlockTableRecord = SupExtDatabase.ModelSpace(SupExtDatabase.ActDbs(), OpenMode.ForWrite)
                            For Each Pnt As Point3d In PntList
@@ -1585,6 +1596,16 @@ Public Module SurCmdUtils
                            End If
                         Loop
                         Using T As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+                           ' Each tag's elevation goes back to its TIN point, and the TIN is saved.
+                           If PntDic.Count > 0 Then
+                              Dim IdxLst As New List(Of Integer)(PntDic.Keys)
+                              For N As Integer = 0 To OidList.Count - 1
+                                 Dim TxtE As Teigha.DatabaseServices.MText = OidList(N).GetObject(OpenMode.ForRead)
+                                 Dim Pnt As Point3d = PntDic(IdxLst(N))
+                                 PntDic(IdxLst(N)) = New Point3d(Pnt.X, Pnt.Y, TxtE.Location.Z)
+                              Next
+                              Tin.PutIndexed(PntDic) : Tin.SaveTin("")
+                           End If
                            ' Tags created for this edit are erased when the selection loop ends.
                            SupExtDatabase.ObjectErase(SupExtDatabase.ActDbs(), OidList)
                            T.Commit()

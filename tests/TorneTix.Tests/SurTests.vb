@@ -173,6 +173,21 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub SurPntEdtTagsTheTinPointsInTheWindowAndKeepsTheElevationsEdited()
+        HostTest.NewDrawing()
+        MakeTin("EG", "0,0,10", "10,0,12", "10,10,14", "0,10,12", "5,5,20")
+        ' The tag of the one point in the window is the next object drawn.
+        Dim TagHnd As String = (CadHost.HostCommands.AddToModelSpace(New DBPoint(New Point3d(50, 50, 0))).Handle.Value + 1).ToString("X")
+        HostTest.Answer("Tags", "2,2", "8,8", TagHnd, "30", "")
+        Dim Out As String = HostTest.Echoed(Sub() SurCmdUtils.PointEdit())
+        Assert.Contains("DS> New Elevation <20>: 30", Out)
+        Dim Tin As New TinSurface("TIN[EG]EMB")
+        Assert.Equal({10.0, 12.0, 12.0, 14.0, 30.0}, Tin.Points.Select(Function(P) P.Z).OrderBy(Function(Z) Z).ToArray())
+        ' The tags are gone once the editing ends.
+        Assert.Empty(Ents(Of MText)())
+    End Sub
+
+    <Fact>
     Public Sub SurCnvSecTagWritesStationAndElevationMarks()
         HostTest.NewDrawing()
         HostTest.Answer("Tag", "5,5", "1000", "100", "5,9", "", "")
@@ -585,20 +600,36 @@ Public Class SurTests
     End Sub
 
     <Fact>
-    Public Sub SurDisBlkOpensWithItsDisplayOptionsAndCancelCloses()
+    Public Sub SurDisBlkDrawsTheTickedObjectsOfTheSurfaceOnTheirLayers()
         HostTest.NewDrawing()
-        MakeTin("Shown", "0,0,10", "10,0,10", "10,10,20")
-        Dim Opts As String = Nothing, Open As Boolean = True
-        Dim Shown = HostTest.WhileShown(Of SurDisplayBlock)(
+        MakeTin("Shown", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        ' Something already on the points' layer, which Empty clears.
+        Dim Old As New DBPoint(New Point3d(50, 50, 0)) With {.Layer = "0"}
+        Dim OldId As ObjectId = CadHost.HostCommands.AddToModelSpace(Old)
+        Dim Msgs = HostTest.WhileShown(Of SurDisplayBlock)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDisplayBlock()),
             Sub(Frm)
-                Opts = String.Join(",", {Frm.BdrTog, Frm.FacTog, Frm.PntTog, Frm.MajTog, Frm.MinTog}.Select(Function(C) C.Text))
-                Frm.Cancel.PerformClick()
-                Open = Frm.Visible
+                Assert.Equal({"Shown"}, Frm.SurLst.Items.Cast(Of String)().ToArray())
+                Assert.True(Frm.Accept.Enabled)
+                Frm.SurLst.SelectedIndex = 0
+                Frm.BdrTog.Checked = True
+                Frm.FacTog.Checked = True : Frm.FacLay.Text = "Faces"
+                Frm.PntTog.Checked = True : Frm.PntLay.Text = "0" : Frm.PntEmp.Checked = True
+                Frm.MinTog.Checked = True
+                Frm.Accept.PerformClick()
             End Sub)
-        Assert.Empty(Shown)
-        Assert.False(Open)
-        Assert.Equal(5, Opts.Split(","c).Length)
+        Assert.Empty(Msgs)
+        Assert.True(OldId.IsErased)
+        Assert.Equal(4, Ents(Of DBPoint)().Where(Function(P) P.Layer = "0").Count())
+        Assert.Equal(2, Ents(Of Face)().Where(Function(F) F.Layer = "Faces").Count())
+        Dim Bdr As Polyline3d = Ents(Of Polyline3d)().Single()
+        Assert.Equal("Shown_BOUNDS", Bdr.Layer)
+        ' The minor contours, every 2 between the majors every 10 (the default interval), across
+        ' the surface rising northward.
+        Dim Minor = Ents(Of Polyline)()
+        Assert.True(Minor.All(Function(P) P.Layer = "Shown_CONTMIN"))
+        Assert.Equal({12.0, 14.0, 16.0, 18.0}, Minor.Select(Function(P) P.Elevation).Distinct().OrderBy(Function(Z) Z).ToArray())
+        Assert.All(Minor, Sub(P) Assert.Equal(P.Elevation - 10, P.GetPoint2dAt(0).Y, 6))
     End Sub
 
     <Fact>

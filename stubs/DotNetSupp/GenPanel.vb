@@ -210,7 +210,7 @@ Public Module GenPanel
         Dim OldImg As Image = WrkPan.BackgroundImage
         ' At the same size the shown image is drawn over and the panel drawn at once, with no new
         ' paint asked for: a Paint handler that redraws the panel would otherwise repaint for ever.
-        If OldImg IsNot Nothing AndAlso OldImg.Size = NewBmp.Size Then
+        If OldImg IsNot Nothing AndAlso NewBmp IsNot Nothing AndAlso OldImg.Size = NewBmp.Size Then
             Using OldGra As Graphics = Graphics.FromImage(OldImg)
                 OldGra.DrawImageUnscaled(NewBmp, 0, 0)
             End Using

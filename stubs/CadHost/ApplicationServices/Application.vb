@@ -146,14 +146,29 @@ Namespace IntelliCAD.ApplicationServices
             Docs.Add(Doc)
             ' The new drawing is current while its DocumentCreated handlers run (they read its variables).
             ActDoc = Doc
-            RaiseEvent DocumentCreated(Me, New DocumentCollectionEventArgs(Doc))
-            RaiseEvent DocumentBecameCurrent(Me, New DocumentCollectionEventArgs(Doc))
+            Notify(DocumentCreatedEvent, Doc)
+            Notify(DocumentBecameCurrentEvent, Doc)
+        End Sub
+
+        ''' <summary>
+        ''' Calls each handler of a document event. A handler that fails is reported on the command
+        ''' line, as the host reports an add-in's error, and the others still run.
+        ''' </summary>
+        Private Sub Notify(handlers As DocumentCollectionEventHandler, doc As Document)
+            If handlers Is Nothing Then Return
+            For Each Hnd As DocumentCollectionEventHandler In handlers.GetInvocationList()
+                Try
+                    Hnd(Me, New DocumentCollectionEventArgs(doc))
+                Catch Ex As System.Exception
+                    CadHost.HostIO.Write(vbLf & "Error in a document event handler (" & Hnd.Method.DeclaringType.Name & "." & Hnd.Method.Name & "): " & Ex.Message & vbLf)
+                End Try
+            Next
         End Sub
 
         ''' <summary>Takes the document away; the active one becomes the last left, or none.</summary>
         Friend Sub CloseDocument(doc As Document)
             If Not Docs.Contains(doc) Then Return
-            RaiseEvent DocumentToBeDestroyed(Me, New DocumentCollectionEventArgs(doc))
+            Notify(DocumentToBeDestroyedEvent, doc)
             Docs.Remove(doc)
             If ActDoc Is doc Then
                 ActDoc = Nothing
@@ -175,7 +190,7 @@ Namespace IntelliCAD.ApplicationServices
                 If value Is ActDoc Then Return
                 ActDoc = value
                 If value IsNot Nothing Then
-                    RaiseEvent DocumentBecameCurrent(Me, New DocumentCollectionEventArgs(value))
+                    Notify(DocumentBecameCurrentEvent, value)
                 End If
             End Set
         End Property

@@ -190,25 +190,28 @@ Public Module GenSystem
 #End Region
 
     ''' <summary>
-    ''' The hardware address of the first operational network adapter that has one (loopback and
-    ''' tunnels skipped), as 12 hex digits; "" when there is none.
+    ''' The machine key: the hardware address of the first operational network adapter that has one
+    ''' (loopback and tunnels skipped), as 12 hex digits, also put on the clipboard ready to paste
+    ''' (GMGETKEY says so); "" when there is none.
     ''' </summary>
     Public Function GetMacAddress() As String
+        Dim MacStr As String = ""
         Try
             For Each NetInt As NetworkInterface In NetworkInterface.GetAllNetworkInterfaces
                 If NetInt.NetworkInterfaceType = NetworkInterfaceType.Loopback OrElse NetInt.NetworkInterfaceType = NetworkInterfaceType.Tunnel Then Continue For
-                Dim MacStr As String = NetInt.GetPhysicalAddress.ToString
-                If MacStr.Length > 0 AndAlso NetInt.OperationalStatus = OperationalStatus.Up Then Return MacStr
+                If NetInt.GetPhysicalAddress.ToString.Length > 0 AndAlso NetInt.OperationalStatus = OperationalStatus.Up Then MacStr = NetInt.GetPhysicalAddress.ToString : Exit For
             Next
-            For Each NetInt As NetworkInterface In NetworkInterface.GetAllNetworkInterfaces
-                If NetInt.NetworkInterfaceType = NetworkInterfaceType.Loopback Then Continue For
-                Dim MacStr As String = NetInt.GetPhysicalAddress.ToString
-                If MacStr.Length > 0 Then Return MacStr
-            Next
+            If MacStr.Length = 0 Then
+                For Each NetInt As NetworkInterface In NetworkInterface.GetAllNetworkInterfaces
+                    If NetInt.NetworkInterfaceType = NetworkInterfaceType.Loopback Then Continue For
+                    If NetInt.GetPhysicalAddress.ToString.Length > 0 Then MacStr = NetInt.GetPhysicalAddress.ToString : Exit For
+                Next
+            End If
         Catch WrkExp As NetworkInformationException
             Return ""
         End Try
-        Return ""
+        If MacStr.Length > 0 Then Clipboard.SetText(MacStr)
+        Return MacStr
     End Function
 
 End Module

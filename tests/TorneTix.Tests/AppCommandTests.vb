@@ -141,12 +141,14 @@ Public Class AppCommandTests
     End Sub
 
     <Fact>
-    Public Sub GMGETKEYShowsTheMachineKey()
+    Public Sub GMGETKEYShowsTheMachineKeyAndCopiesIt()
         HostTest.NewDrawing()
         Dim MacAdd As String = DotNetSupp.GenSystem.GetMacAddress()
+        Windows.Forms.Clipboard.Clear()
         Dim Msgs As List(Of String) = HostTest.Answered(Sub() AppCommand.GMGETKEY())
         If MacAdd.Length > 0 Then
             Assert.Equal({MacAdd & ": Key Copied To Clipboard ... Ready To Paste"}, Msgs)
+            Assert.Equal(MacAdd, Windows.Forms.Clipboard.GetText())
         Else
             Assert.Equal({": Unable To Obtain Key ... Failed !!!"}, Msgs)
         End If

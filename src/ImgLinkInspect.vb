@@ -21,7 +21,8 @@ Public Class ImgLinkInspect
     Private ExtLst As New List(Of String)(New String() {"BMP", "EMF", "GIF", "JPG", "PNG", "TIF", "TIFF", "WMF"})
 
     Private Sub DocCreated(ByVal sender As Object, ByVal e As DocumentCollectionEventArgs)
-
+        ' The cursor of the drawing now active is watched for objects linked to images.
+        AddHandler ActEdt.PointMonitor, AddressOf HoverCallBack
     End Sub
 
     Private Sub ImgClr_Click(sender As Object, e As EventArgs) Handles ImgClr.Click
@@ -30,8 +31,32 @@ Public Class ImgLinkInspect
         If PicBox.Image Is Nothing = False Then PicBox.Image.Dispose() : PicBox.Image = Nothing
     End Sub
 
+    ''' <summary>
+    ''' Shows the image the object under the cursor links to: its first hyperlink naming an image
+    ''' file (ExtLst) that exists, a relative link being taken from the drawing's folder.
+    ''' </summary>
     Private Sub HoverCallBack(ByVal sender As System.Object, ByVal e As PointMonitorEventArgs)
-
+        Dim FulSubPath() As FullSubentityPath = e.Context.GetPickedEntities()
+        If FulSubPath.Length = 0 Then Return
+        Using CurTrn As Transaction = ActDbs.TransactionManager.StartTransaction()
+            Dim CurEnt As Entity = FulSubPath(0).GetObjectIds()(0).GetObject(OpenMode.ForRead)
+            For Each HypLnk As HyperLink In CurEnt.Hyperlinks
+                Dim FilNam As String = HypLnk.Name
+                If Not IO.Path.IsPathRooted(FilNam) Then FilNam = IO.Path.Combine(Prefix(ActEdt), FilNam)
+                If ExtLst.Contains(IO.Path.GetExtension(FilNam).TrimStart("."c).ToUpper) AndAlso IO.File.Exists(FilNam) Then
+                    If Not FilLbl.Text.Equals(FilNam) Then
+                        ImgClr_Click(Nothing, Nothing)
+                        ' Read through a copy so the file is not held open while it is shown.
+                        Using ImgStr As New IO.MemoryStream(IO.File.ReadAllBytes(FilNam))
+                            PicBox.Image = New Bitmap(Image.FromStream(ImgStr))
+                        End Using
+                        FilLbl.Text = FilNam
+                    End If
+                    Exit For
+                End If
+            Next
+            CurTrn.Commit()
+        End Using
     End Sub
 
     Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles Me.Load

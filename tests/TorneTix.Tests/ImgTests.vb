@@ -349,4 +349,34 @@ Public Class ImgTests
         ' The command has no licence check: it only answers.
         AssertHas("DS> CAD Engine does not support this command !!!", HostTest.Echoed(Sub() AppCommand.ImgPltRas()))
     End Sub
+
+    <Fact>
+    Public Sub ImgLnkInsShowsTheImageLinkedToTheObjectUnderTheCursor()
+        HostTest.NewDrawing()
+        Dim ImgFil As String = PngFile("Linked.png", 4, 3)
+        Dim CirOid As ObjectId = CadHost.HostCommands.AddToModelSpace(New Circle(New Point3d(10, 10, 0), Vector3d.ZAxis, 2))
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim CirEnt As Entity = Trn.GetObject(CirOid, OpenMode.ForWrite)
+            CirEnt.Hyperlinks.Add(New HyperLink With {.Name = ImgFil})
+            Trn.Commit()
+        End Using
+        ' The palette as the command builds it.
+        Dim Pal As New IntelliCAD.Windows.PaletteSet("ImgLnkIns", New Guid("DC9210A5-BF76-4053-9A8D-D5D906111573"))
+        Dim Ins As New ImgLinkInspect
+        Pal.Add("ImgLnkIns", Ins)
+        Pal.Visible = True
+        Try
+            ' The cursor rests on the circle while a point is asked for.
+            HostTest.Answer("12,10")
+            SupExtEditor.ActEdt.GetPoint(vbLf & "Point: ")
+            Assert.Equal(ImgFil, Ins.FilLbl.Text)
+            Assert.Equal(New Drawing.Size(4, 3), Ins.PicBox.Image.Size)
+        Finally
+            Pal.Visible = False
+            ' The inspector follows the drawings as long as its window lives; this test's window goes now.
+            Dim Flg As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+            RemoveHandler IntelliCAD.ApplicationServices.Core.Application.DocumentManager.DocumentCreated, DirectCast([Delegate].CreateDelegate(GetType(IntelliCAD.ApplicationServices.DocumentCollectionEventHandler), Ins, GetType(ImgLinkInspect).GetMethod("DocCreated", Flg)), IntelliCAD.ApplicationServices.DocumentCollectionEventHandler)
+            RemoveHandler SupExtEditor.ActEdt.PointMonitor, DirectCast([Delegate].CreateDelegate(GetType(IntelliCAD.EditorInput.PointMonitorEventHandler), Ins, GetType(ImgLinkInspect).GetMethod("HoverCallBack", Flg)), IntelliCAD.EditorInput.PointMonitorEventHandler)
+        End Try
+    End Sub
 End Class

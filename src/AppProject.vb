@@ -374,13 +374,67 @@ Public Class AppProject
 
     Private Sub SurClr_Click(sender As Object, e As EventArgs) Handles SurClr.Click
 
+        Dim ObjNam As String = PrjTre.SelectedNode.Text
+
+        Using fLck As DocumentLock = ActDoc().LockDocument
+            Using fTrn As Transaction = ActDbs().TransactionManager.StartTransaction
+
+                ' A surface's graphics are the contents of the geometry block named after it
+                ' (DoDrawables); its references stay in the drawing.
+                EmptyContents(BlockRecByName(ActDbs, ObjNam, OpenMode.ForWrite))
+
+                fTrn.Commit()
+            End Using
+        End Using
+
     End Sub
 
     Private Sub SurCon_Click(sender As Object, e As EventArgs) Handles SurCon.Click
 
+        Dim ObjNam As String = PrjTre.SelectedNode.Text
+
+        Using fLck As DocumentLock = ActDoc().LockDocument
+            Using fTrn As Transaction = ActDbs().TransactionManager.StartTransaction
+
+                ' The contours are added to the surface's geometry block at the levels and on the
+                ' layers DoDrawables uses: every SurDrwInt over the surface's elevations, major
+                ' every five intervals.
+                Dim BlkRec As BlockTableRecord = BlockRecByName(ActDbs, ObjNam, OpenMode.ForWrite)
+                Dim SurExt As Teigha.DatabaseServices.Extents3d = Surfaces.Extents(ObjNam)
+                Dim ConInt As Single = MapDefault.SurDrwInt
+                Dim MajLyr As ObjectId = LayerAdd(ActDbs, ObjNam & "_CONTMAJ", 5)
+                Dim MinLyr As ObjectId = LayerAdd(ActDbs, ObjNam & "_CONTMIN", 8)
+                For CotVal As Double = GenDouble.RoundBy(SurExt.MinPoint.Z, -ConInt) To GenDouble.RoundBy(SurExt.MaxPoint.Z, +ConInt) Step ConInt
+                    For Each PntLst As List(Of Teigha.Geometry.Point3d) In Surfaces.Contours(ObjNam, CotVal)
+                        BlkRec.AddLwPolyline(PntLst).LayerId = IIf(Math.Abs(Math.Round(CotVal, 3) Mod (ConInt * 5)) < 0.0001, MajLyr, MinLyr)
+                    Next
+                Next
+
+                fTrn.Commit()
+            End Using
+        End Using
+
     End Sub
 
     Private Sub SurTri_Click(sender As Object, e As EventArgs) Handles SurTri.Click
+
+        Dim ObjNam As String = PrjTre.SelectedNode.Text
+
+        Using fLck As DocumentLock = ActDoc().LockDocument
+            Using fTrn As Transaction = ActDbs().TransactionManager.StartTransaction
+
+                ' The TIN's triangles are added to the surface's geometry block as faces on the
+                ' layer DoDrawables uses. Extents loads the surface that GetTriangles reads.
+                Dim BlkRec As BlockTableRecord = BlockRecByName(ActDbs, ObjNam, OpenMode.ForWrite)
+                Dim TriLyr As ObjectId = LayerAdd(ActDbs, ObjNam & "_TRIANGLES", 9)
+                Surfaces.Extents(ObjNam)
+                For Each TriEnt As Triangle In Surfaces.GetTriangles(ObjNam)
+                    BlkRec.AddFace(TriEnt.PointA, TriEnt.PointB, TriEnt.PointC, TriEnt.PointC).LayerId = TriLyr
+                Next
+
+                fTrn.Commit()
+            End Using
+        End Using
 
     End Sub
 

@@ -113,14 +113,73 @@ Public Class DwgTests
             ImportPoints(MorFil)
             Assert.Equal({"1", "2", "3", "10"}, Tre.PrjTre.Nodes("Drawing").Nodes("PointRoot").Nodes.Cast(Of TreeNode)().Select(Function(N) N.Text).ToArray())
         Finally
-            Pal.Visible = False
-            ' The tree follows the drawings as long as its window lives; this test's window goes now.
-            Dim Flg As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-            Dim DocMgr = IntelliCAD.ApplicationServices.Application.DocumentManager
-            RemoveHandler DocMgr.DocumentBecameCurrent, DirectCast([Delegate].CreateDelegate(GetType(IntelliCAD.ApplicationServices.DocumentCollectionEventHandler), Tre, GetType(AppProject).GetMethod("DocActivated", Flg)), IntelliCAD.ApplicationServices.DocumentCollectionEventHandler)
-            RemoveHandler DocMgr.DocumentToBeDestroyed, DirectCast([Delegate].CreateDelegate(GetType(IntelliCAD.ApplicationServices.DocumentCollectionEventHandler), Tre, GetType(AppProject).GetMethod("DocToBeDestroyed", Flg)), IntelliCAD.ApplicationServices.DocumentCollectionEventHandler)
-            RemoveHandler IntelliCAD.ApplicationServices.Core.Application.SystemVariableChanged, DirectCast([Delegate].CreateDelegate(GetType(IntelliCAD.ApplicationServices.SystemVariableChangedEventHandler), Tre, GetType(AppProject).GetMethod("SysVarChanged", Flg)), IntelliCAD.ApplicationServices.SystemVariableChangedEventHandler)
+            CloseTree(Pal, Tre)
         End Try
+    End Sub
+
+    ''' <summary>Hides the tree and unhooks it: it follows the drawings as long as its window lives.</summary>
+    Private Shared Sub CloseTree(Pal As IntelliCAD.Windows.PaletteSet, Tre As AppProject)
+        Pal.Visible = False
+        Dim Flg As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim DocMgr = IntelliCAD.ApplicationServices.Application.DocumentManager
+        RemoveHandler DocMgr.DocumentBecameCurrent, DirectCast([Delegate].CreateDelegate(GetType(IntelliCAD.ApplicationServices.DocumentCollectionEventHandler), Tre, GetType(AppProject).GetMethod("DocActivated", Flg)), IntelliCAD.ApplicationServices.DocumentCollectionEventHandler)
+        RemoveHandler DocMgr.DocumentToBeDestroyed, DirectCast([Delegate].CreateDelegate(GetType(IntelliCAD.ApplicationServices.DocumentCollectionEventHandler), Tre, GetType(AppProject).GetMethod("DocToBeDestroyed", Flg)), IntelliCAD.ApplicationServices.DocumentCollectionEventHandler)
+        RemoveHandler IntelliCAD.ApplicationServices.Core.Application.SystemVariableChanged, DirectCast([Delegate].CreateDelegate(GetType(IntelliCAD.ApplicationServices.SystemVariableChangedEventHandler), Tre, GetType(AppProject).GetMethod("SysVarChanged", Flg)), IntelliCAD.ApplicationServices.SystemVariableChangedEventHandler)
+    End Sub
+
+    ''' <summary>
+    ''' Makes a TIN rising northward from 10 to 30 over a 10 x 10 square, opens the tree on its
+    ''' node and clicks the item of the surface context menu.
+    ''' </summary>
+    Private Shared Sub ClickOnSurface(surNam As String, item As Func(Of AppProject, ToolStripItem))
+        HostTest.NewDrawing()
+        Surfaces.QuickMakeTin(New List(Of Teigha.Geometry.Point3d) From {New Teigha.Geometry.Point3d(0, 0, 10), New Teigha.Geometry.Point3d(10, 0, 10), New Teigha.Geometry.Point3d(10, 10, 30), New Teigha.Geometry.Point3d(0, 10, 30)}, surNam)
+        Dim Pal As New IntelliCAD.Windows.PaletteSet("DwgPrjTre", New Guid("256EDE1B-A412-458C-8069-3117C2B152B3"))
+        Dim Tre As New AppProject
+        Pal.Add("DwgPrjTre", Tre)
+        Pal.Visible = True
+        Try
+            Dim SurRot As TreeNode = Tre.PrjTre.Nodes("Drawing").Nodes("SurfRoot")
+            SurRot.Expand()
+            Tre.PrjTre.SelectedNode = SurRot.Nodes(surNam)
+            item(Tre).PerformClick()
+        Finally
+            CloseTree(Pal, Tre)
+        End Try
+    End Sub
+
+    ''' <summary>The entities of the surface's geometry block.</summary>
+    Private Shared Function BlockEnts(surNam As String) As List(Of Teigha.DatabaseServices.Entity)
+        Using Trn = SupExtDatabase.ActDbs().TransactionManager.StartTransaction()
+            Dim BlkRec = SupExtDatabase.BlockRecByName(SupExtDatabase.ActDbs(), surNam)
+            Return BlkRec.Cast(Of Teigha.DatabaseServices.ObjectId)().Select(Function(Id) DirectCast(Trn.GetObject(Id, Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.Entity)).ToList()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub DwgPrjTreClearAllGraphicsEmptiesTheSurfacesGeometryBlock()
+        ClickOnSurface("PrjClr", Function(T) T.SurClr)
+        Assert.Empty(BlockEnts("PrjClr"))
+    End Sub
+
+    <Fact>
+    Public Sub DwgPrjTreAddContoursAddsTheContoursToTheSurfacesGeometryBlock()
+        ClickOnSurface("PrjCon", Function(T) T.SurCon)
+        ' Every 2 (the default interval) between 10 and 30; 20 is a major one, at five intervals.
+        Dim Cons = BlockEnts("PrjCon").OfType(Of Teigha.DatabaseServices.Polyline)().OrderBy(Function(P) P.Elevation).ToList()
+        Assert.Equal({12.0, 14.0, 16.0, 18.0, 20.0, 22.0, 24.0, 26.0, 28.0}, Cons.Select(Function(P) P.Elevation).ToArray())
+        Assert.Equal({"PrjCon_CONTMAJ"}, Cons.Where(Function(P) P.Elevation = 20).Select(Function(P) P.Layer).ToArray())
+        Assert.True(Cons.Where(Function(P) P.Elevation <> 20).All(Function(P) P.Layer = "PrjCon_CONTMIN"))
+        ' The bounds drawn with the surface stay.
+        Assert.NotEmpty(BlockEnts("PrjCon").OfType(Of Teigha.DatabaseServices.Line)())
+    End Sub
+
+    <Fact>
+    Public Sub DwgPrjTreAddTrianglesAddsTheTinsFacesToTheSurfacesGeometryBlock()
+        ClickOnSurface("PrjTri", Function(T) T.SurTri)
+        Dim Facs = BlockEnts("PrjTri").OfType(Of Teigha.DatabaseServices.Face)().ToList()
+        Assert.Equal(2, Facs.Count)
+        Assert.True(Facs.All(Function(F) F.Layer = "PrjTri_TRIANGLES"))
     End Sub
 
 End Class

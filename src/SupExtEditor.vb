@@ -3156,6 +3156,9 @@ Public Module SupExtEditor
     ''' <param name="CurEdt">The Active Editor Object</param>
     Public Sub ZoomPrevious(ByVal CurEdt As Editor)
 
+        ' The host's ZOOM Previous runs once the calling command has ended.
+        SendCommand(CurEdt, "_.ZOOM _P ", False, True, False)
+
     End Sub
 
     ''' <summary> Zoom to a specific centric window </summary>

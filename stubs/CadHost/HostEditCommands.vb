@@ -1,4 +1,4 @@
-' Stand-in for the CAD host (not the real host API): the host's FILLET and -BOUNDARY commands, which
+' Stand-in for the CAD host (not the real host API): the host's FILLET, -BOUNDARY and ZOOM commands, which
 ' the add-in runs through the command line.
 Imports Teigha.DatabaseServices
 Imports Teigha.Geometry
@@ -133,6 +133,17 @@ Namespace CadHost
                 If Col.Count = 0 Then Console.WriteLine(vbLf & "Valid hatch boundary not found.")
                 For Each Ent As Entity In Col : AddToModelSpace(Ent) : Next
             Loop
+        End Sub
+
+        ''' <summary>ZOOM, its Previous option only: the view shown before the last view change comes back.</summary>
+        Private Sub Zoom()
+            Dim Ed As Editor = Doc.Editor
+            Dim Opt As New PromptKeywordOptions(vbLf & "Zoom [Previous]: ")
+            Opt.Keywords.Add("Previous")
+            If Ed.GetKeywords(Opt).Status <> PromptStatus.OK Then Return
+            If Ed.PrvViews.Count = 0 Then Console.WriteLine(vbLf & "No previous view saved.") : Return
+            Dim Vw As ViewTableRecord = Ed.PrvViews.Pop()
+            Ed.ViewCenter = New Point3d(Vw.CenterPoint.X, Vw.CenterPoint.Y, 0) : Ed.ViewHeight = Vw.Height : Ed.ViewTwist = Vw.ViewTwist
         End Sub
 
     End Module

@@ -115,7 +115,7 @@ Namespace CadHost
             End Get
         End Property
 
-        Private ReadOnly Names As String() = {"LINE", "ARC", "ERASE", "PLINE", "3DPOLY", "CIRCLE", "POINT", "TEXT", "BLOCK", "INSERT", "LIST", "NEW", "SETVAR", "FILLET", "BOUNDARY"}
+        Private ReadOnly Names As String() = {"LINE", "ARC", "ERASE", "PLINE", "3DPOLY", "CIRCLE", "POINT", "TEXT", "BLOCK", "INSERT", "LIST", "NEW", "SETVAR", "FILLET", "BOUNDARY", "ZOOM"}
 
         ''' <summary>Runs a host command between the document's command events; False when the name is not one.</summary>
         Public Function Run(name As String) As Boolean
@@ -140,6 +140,7 @@ Namespace CadHost
                     Case "SETVAR" : SetVar()
                     Case "FILLET" : Fillet()
                     Case "BOUNDARY" : TraceBoundaries()
+                    Case "ZOOM" : Zoom()
                 End Select
             Finally
                 CurDoc.OnCommandEnded(Nam)

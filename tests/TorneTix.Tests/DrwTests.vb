@@ -195,6 +195,24 @@ Public Class DrwTests
     End Sub
 
     <Fact>
+    Public Sub DrwThiPolShowsTheViewAgainOnceItHasEnded()
+        PntTest.DrawingWith("1,10,10,0", "2,10,30,0", "3,30,20,0", "4,25,40,0")
+        Dim Bnd As String = LabData.Add(LabData.Pline(True, 0, 0, 50, 0, 50, 50, 0, 50))
+        LabData.View(200, 100, 400)
+        Dim Ed = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Editor
+        Dim Bef As ViewTableRecord = Ed.GetCurrentView()
+        ' With Polygons on, the job zooms to the boundary to trace the polygons.
+        HostTest.Answer("Polygons", Bnd, "All")
+        DrwCmdUtils.ThiessenPolygons()
+        ' What the job sent to the command line runs once it has ended, as the host runs it.
+        Dim Snt As String() = CadHost.HostIO.Pending.ToArray()
+        CadHost.HostIO.Pending.Clear()
+        CadHost.HostCommands.Execute(Snt(0), Snt.Skip(1).ToArray())
+        Dim Aft As ViewTableRecord = Ed.GetCurrentView()
+        Assert.Equal({Bef.CenterPoint.X, Bef.CenterPoint.Y, Bef.Height}, {Aft.CenterPoint.X, Aft.CenterPoint.Y, Aft.Height})
+    End Sub
+
+    <Fact>
     Public Sub DrwTxtAloSpellsTheTextAlongTheLine()
         HostTest.NewDrawing()
         Dim Lin As String = LabData.Add(LabData.Pline(False, 0, 0, 100, 0))

@@ -25,6 +25,8 @@ Namespace IntelliCAD.EditorInput
         Friend Property ViewCenter As Point3d = New Point3d(5, 5, 0)
         Friend Property ViewHeight As Double = 10.0
         Friend Property ViewTwist As Double
+        ''' <summary>The views shown before, the last on top: ZOOM Previous brings them back.</summary>
+        Friend ReadOnly PrvViews As New Stack(Of ViewTableRecord)
 
         ''' <summary>The user coordinate system: identity unless set.</summary>
         Public Property CurrentUserCoordinateSystem As Matrix3d = Matrix3d.Identity

@@ -300,6 +300,7 @@ Namespace IntelliCAD.EditorInput
             Dim Scr As Point2d = CType(ApplicationServices.Core.Application.GetSystemVariable("SCREENSIZE"), Point2d)
             Dim Asp As Double = Scr.X / Math.Max(1, Scr.Y)
             Dim Hgt As Double = Math.Max(value.Height, value.Width / Asp)
+            PrvViews.Push(GetCurrentView())
             If Hgt > 0 Then ViewHeight = Hgt
             ViewCenter = New Point3d(value.CenterPoint.X, value.CenterPoint.Y, 0)
             ViewTwist = value.ViewTwist

@@ -412,4 +412,31 @@ Public Class AliTests
         Assert.Equal(5, Lines.Length)
     End Sub
 
+    <Fact>
+    Public Sub AliDetRepListsTheVerticesAndThePointsByStationAndOffset()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = Road()
+        SurveyPoints(New Point3d(50, 7, 3))
+        Dim Html As String = ""
+        HostTest.Answer(AliId.Handle.ToString())
+        Dim Msgs = HostTest.WhileShown(Of AliDetReport)(
+            Sub() HostTest.WithPagesLoaded(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliDetReport)),
+            Sub(Frm)
+                Dim Kept = FigTests.DocumentTextKept(Frm.WebWin)
+                Frm.AliPik.PerformClick()
+                Frm.GenRep.PerformClick()
+                Html = Kept()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Txt As String = System.Text.RegularExpressions.Regex.Replace(Html.Replace("&nbsp;", " "), "<[^>]*>", " ")
+        Txt = System.Text.RegularExpressions.Regex.Replace(Txt, "\s+", " ")
+        ' The vertices by station, northing and easting; the arc's data; the point's station, offset, elevation.
+        Assert.Contains(" 10+00.00 0.000 0.000 ", Txt)
+        Assert.Contains(" 11+00.00 0.000 100.000 ", Txt)
+        Assert.Contains(" 12+57.08 100.000 200.000 ", Txt)
+        Assert.Contains(" ArcLen: 157.080 Delta: 90°00'00"" Radius: 100.000 ", Txt)
+        Assert.Contains(" Total Distance: 257.080 ", Txt)
+        Assert.Contains(" 1 10+50.00 -7.000 3.000 P ", Txt)
+    End Sub
+
 End Class

@@ -21,26 +21,10 @@ Public Class AliLabEdges
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
         Dim IntVal As Double = GenStrings.ToDouble(StaInt.Text)
         Dim WidVal As Double = GenStrings.ToDouble(OfsMax.Text)
-        If Not AliInf.ValAli Then
-            MsgBox("No Alignment Selected", MsgBoxStyle.Exclamation, Text)
-        ElseIf EdgLst.CheckedItems.Count = 0 Then
-            MsgBox("No Edges Selected", MsgBoxStyle.Exclamation, Text)
-        ElseIf IntVal <= 0 OrElse WidVal <= 0 Then
-            MsgBox("Interval and Search Width Must Be Positive", MsgBoxStyle.Exclamation, Text)
-        Else
+        If AliSample.InpValid(Me, "Edges", AliInf, EdgLst, IntVal, WidVal) Then
             Dim LabCnt As Integer = 0
             Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
                 Dim BlkRec As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
-                ' Stations outside the alignment are clipped to its ends.
-                Dim BegVal As Double = Math.Max(AliInf.BegSta, GenStrings.ToDouble(BegSta.Text))
-                Dim EndVal As Double = Math.Min(AliInf.EndSta, GenStrings.ToDouble(EndSta.Text))
-                Dim StaLst As New List(Of Double)
-                Dim CurSta As Double = BegVal
-                While CurSta < EndVal - 0.000001
-                    StaLst.Add(CurSta)
-                    CurSta += IntVal
-                End While
-                StaLst.Add(EndVal)
                 ' Each edge as its detailed vertex list, arcs included.
                 Dim EdgPts As New List(Of List(Of Point3d))
                 For Each EdgNam As String In EdgLst.CheckedItems
@@ -48,13 +32,9 @@ Public Class AliLabEdges
                     EdgPts.Add(SupExtEntity.Points(EdgEnt, -1.0))
                 Next
                 Dim LabOids As New List(Of ObjectId)
-                For Each StaVal As Double In StaLst
-                    Dim LftNor As Double, LftEas As Double, RgtNor As Double, RgtEas As Double
-                    Alignments.PointLocation(AliInf.HorOid, StaVal, -WidVal, LftNor, LftEas)
-                    Alignments.PointLocation(AliInf.HorOid, StaVal, WidVal, RgtNor, RgtEas)
-                    Dim NrmLst As New List(Of Point3d)({New Point3d(LftEas, LftNor, 0), New Point3d(RgtEas, RgtNor, 0)})
+                For Each NrmLst As List(Of Point3d) In AliSample.StaNormals(AliInf, BegSta.Text, EndSta.Text, IntVal, WidVal).Values
                     For Each VtxLst As List(Of Point3d) In EdgPts
-                        For Each HitPnt As Point3d In Crossings(NrmLst, VtxLst)
+                        For Each HitPnt As Point3d In SecSampleObjects.Crossings(NrmLst, VtxLst)
                             Dim HitSta As Double, HitOfs As Double
                             If Alignments.StationOffset(AliInf.HorOid, HitPnt.Y, HitPnt.X, HitSta, HitOfs) Then
                                 ' [ST,n] and [OF,n] in the leader format become the station (0+00
@@ -93,85 +73,20 @@ Public Class AliLabEdges
         End If
     End Sub
 
-    ''' <summary>
-    ''' Loads the alignment, its station range and its related figures, all checked.
-    ''' </summary>
     Private Sub AliLst_SelectedIndexChanged(sender As Object, e As EventArgs) Handles AliLst.SelectedIndexChanged
-        EdgDic.Clear()
-        EdgLst.Items.Clear()
-        Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
-            AliInf = Alignments.GetInfo(AliLst.Text)
-            If AliInf.ValAli Then
-                For Each EdgPar As KeyValuePair(Of String, ObjectId) In Alignments.RelatedFigures(AliInf.HorOid)
-                    EdgDic.Add(EdgPar.Key, EdgPar.Value)
-                    EdgLst.Items.Add(EdgPar.Key, True)
-                Next
-            End If
-        End Using
-        BegSta.Text = AliInf.BegSta.ToString("0.00")
-        EndSta.Text = AliInf.EndSta.ToString("0.00")
+        AliInf = AliSample.AliLoad(AliLst.Text, EdgDic, EdgLst, BegSta, EndSta)
     End Sub
 
     Private Sub AliPik_Click(sender As Object, e As EventArgs) Handles AliPik.Click
-        FormHide(ActEdt, Me, False)
-        Dim PntOpt As New PromptEntityOptions(vbLf & "DS> Select Alignment: ")
-        PntOpt.SetRejectMessage(vbLf & "DS> Selection Error !")
-        Dim EntRes As PromptEntityResult = ActEdt.GetEntity(PntOpt)
-        If EntRes.Status = PromptStatus.OK Then
-            Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
-                Dim PikInf As Alignments.AlignInfo = Alignments.GetInfo(EntRes.ObjectId)
-                If PikInf.ValAli Then
-                    AliLst.Text = PikInf.AliNam
-                    EchoString(ActEdt, "DS> Alignment: " & PikInf.AliNam & " (" & PikInf.BegSta.ToString("0.00") & " > " & PikInf.EndSta.ToString("0.00") & ")", True)
-                End If
-            End Using
-        End If
-        FormShow(ActEdt, Me, False)
+        AliSample.AliPick(Me, AliLst)
     End Sub
 
     Private Sub Cancel_Click(sender As Object, e As EventArgs) Handles Cancel.Click
         Close()
     End Sub
 
-    ''' <summary>
-    ''' Where the line crosses the vertex path in plan, each once, with the elevation of the path:
-    ''' crossings inside a segment and vertices lying on the line.
-    ''' </summary>
-    Private Function Crossings(LinLst As List(Of Point3d), VtxLst As List(Of Point3d)) As List(Of Point3d)
-        Dim HitLst As New List(Of Point3d)
-        For VtxIdx As Integer = 0 To VtxLst.Count - 1
-            Dim NewLst As New List(Of Point3d)
-            If SupExtPoint3d.IsOnLine(LinLst, VtxLst(VtxIdx)) Then NewLst.Add(VtxLst(VtxIdx))
-            If VtxIdx < VtxLst.Count - 1 Then NewLst.AddRange(SupExtPoint3d.PntIntersects(LinLst, VtxLst(VtxIdx), VtxLst(VtxIdx + 1), New List(Of Integer)({1, 3, 4})))
-            For Each HitPnt As Point3d In NewLst
-                If Not HitLst.Exists(Function(OldPnt) SupExtPoint3d.FuzzEquals(OldPnt, HitPnt, False)) Then HitLst.Add(HitPnt)
-            Next
-        Next
-        Return HitLst
-    End Function
-
-    ''' <summary>
-    ''' Adds picked lines, arcs and polylines to the edges, checked, under their figure names.
-    ''' </summary>
     Private Sub EdgSel_Click(sender As Object, e As EventArgs) Handles EdgSel.Click
-        FormHide(ActEdt, Me, False)
-        Dim FltLst As New List(Of TypedValue)
-        FltLst.Add(New TypedValue(DxfCode.Start, "ARC,LINE,LWPOLYLINE,POLYLINE"))
-        EchoString(ActEdt, "DS> Select Edges ...", True)
-        Dim SelRes As PromptSelectionResult = ActEdt.GetSelection(New SelectionFilter(FltLst.ToArray))
-        If SelRes.Status = PromptStatus.OK Then
-            Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
-                For Each SelOid As ObjectId In SelRes.Value.GetObjectIds
-                    If Not SelOid.Equals(AliInf.HorOid) AndAlso Not EdgDic.ContainsValue(SelOid) Then
-                        Dim EdgNam As String = GenFigures.GetNameDesc(SelOid.GetObject(OpenMode.ForRead)).Item1
-                        If EdgDic.ContainsKey(EdgNam) Then EdgNam &= " (" & SelOid.Handle.ToString & ")"
-                        EdgDic.Add(EdgNam, SelOid)
-                        EdgLst.Items.Add(EdgNam, True)
-                    End If
-                Next
-            End Using
-        End If
-        FormShow(ActEdt, Me, False)
+        AliSample.FigPick(Me, "Edges", AliInf, EdgDic, EdgLst)
     End Sub
 
     Private Sub MainForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
@@ -180,15 +95,7 @@ Public Class AliLabEdges
     End Sub
 
     Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles Me.Load
-        If SupExtEditor.DarkTheme(ActEdt) Then GenForms.SetDark(Me, AppUseBlu)
-        If Not Debugger.IsAttached Then Text = "MapWorks " & Text
-        StaInt.Text = CStr(GenRegistry.RegGetValue("MapWorks", ObjKey, "StaInt", "50.00"))
-        OfsMax.Text = CStr(GenRegistry.RegGetValue("MapWorks", ObjKey, "OfsMax", "100.00"))
-        Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
-            AliLst.Items.AddRange(Alignments.GetList.ToArray)
-        End Using
-        ' Selecting the first name raises SelectedIndexChanged, which loads the alignment.
-        If AliLst.Items.Count > 0 Then AliLst.SelectedIndex = 0
+        AliSample.FormPrep(Me, ObjKey, "50.00", StaInt, OfsMax, AliLst)
     End Sub
 
     Private Sub ShoHlp_Click(sender As Object, e As EventArgs) Handles ShoHlp.Click

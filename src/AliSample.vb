@@ -25,14 +25,20 @@ Public Class AliSample
         End If
     End Sub
 
-    ''' <summary>
-    ''' Loads the alignment, its station range and its related figures, all checked.
-    ''' </summary>
     Private Sub AliLst_SelectedIndexChanged(sender As Object, e As EventArgs) Handles AliLst.SelectedIndexChanged
+        AliInf = AliLoad(AliLst.Text, FigDic, FigLst, BegSta, EndSta)
+    End Sub
+
+    ''' <summary>
+    ''' Loads the named alignment, its station range and its related figures, all checked (this form
+    ''' and AliLabEdges).
+    ''' </summary>
+    Friend Shared Function AliLoad(AliNam As String, FigDic As Dictionary(Of String, ObjectId), FigLst As CheckedListBox, BegSta As TextBox, EndSta As TextBox) As Alignments.AlignInfo
+        Dim AliInf As Alignments.AlignInfo
         FigDic.Clear()
         FigLst.Items.Clear()
         Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
-            AliInf = Alignments.GetInfo(AliLst.Text)
+            AliInf = Alignments.GetInfo(AliNam)
             If AliInf.ValAli Then
                 For Each FigPar As KeyValuePair(Of String, ObjectId) In Alignments.RelatedFigures(AliInf.HorOid)
                     FigDic.Add(FigPar.Key, FigPar.Value)
@@ -42,10 +48,18 @@ Public Class AliSample
         End Using
         BegSta.Text = AliInf.BegSta.ToString("0.00")
         EndSta.Text = AliInf.EndSta.ToString("0.00")
-    End Sub
+        Return AliInf
+    End Function
 
     Private Sub AliPik_Click(sender As Object, e As EventArgs) Handles AliPik.Click
-        FormHide(ActEdt, Me, False)
+        AliPick(Me, AliLst)
+    End Sub
+
+    ''' <summary>
+    ''' Names the picked alignment in the form's list (this form and AliLabEdges).
+    ''' </summary>
+    Friend Shared Sub AliPick(FrmObj As Form, AliLst As ComboBox)
+        FormHide(ActEdt, FrmObj, False)
         Dim PntOpt As New PromptEntityOptions(vbLf & "DS> Select Alignment: ")
         PntOpt.SetRejectMessage(vbLf & "DS> Selection Error !")
         Dim EntRes As PromptEntityResult = ActEdt.GetEntity(PntOpt)
@@ -58,38 +72,26 @@ Public Class AliSample
                 End If
             End Using
         End If
-        FormShow(ActEdt, Me, False)
+        FormShow(ActEdt, FrmObj, False)
     End Sub
 
     Private Sub Cancel_Click(sender As Object, e As EventArgs) Handles Cancel.Click
         Close()
     End Sub
 
-    ''' <summary>
-    ''' Where the line crosses the vertex path in plan, each once, with the elevation of the path:
-    ''' crossings inside a segment and vertices lying on the line.
-    ''' </summary>
-    Private Function Crossings(LinLst As List(Of Point3d), VtxLst As List(Of Point3d)) As List(Of Point3d)
-        Dim HitLst As New List(Of Point3d)
-        For VtxIdx As Integer = 0 To VtxLst.Count - 1
-            Dim NewLst As New List(Of Point3d)
-            If SupExtPoint3d.IsOnLine(LinLst, VtxLst(VtxIdx)) Then NewLst.Add(VtxLst(VtxIdx))
-            If VtxIdx < VtxLst.Count - 1 Then NewLst.AddRange(SupExtPoint3d.PntIntersects(LinLst, VtxLst(VtxIdx), VtxLst(VtxIdx + 1), New List(Of Integer)({1, 3, 4})))
-            For Each HitPnt As Point3d In NewLst
-                If Not HitLst.Exists(Function(OldPnt) SupExtPoint3d.FuzzEquals(OldPnt, HitPnt, False)) Then HitLst.Add(HitPnt)
-            Next
-        Next
-        Return HitLst
-    End Function
+    Private Sub FigSel_Click(sender As Object, e As EventArgs) Handles FigSel.Click
+        FigPick(Me, "Figures", AliInf, FigDic, FigLst)
+    End Sub
 
     ''' <summary>
-    ''' Adds picked lines, arcs and polylines to the figures, checked, under their figure names.
+    ''' Adds picked lines, arcs and polylines to the figures (AliLabEdges: the edges), checked, under
+    ''' their figure names.
     ''' </summary>
-    Private Sub FigSel_Click(sender As Object, e As EventArgs) Handles FigSel.Click
-        FormHide(ActEdt, Me, False)
+    Friend Shared Sub FigPick(FrmObj As Form, FigTxt As String, AliInf As Alignments.AlignInfo, FigDic As Dictionary(Of String, ObjectId), FigLst As CheckedListBox)
+        FormHide(ActEdt, FrmObj, False)
         Dim FltLst As New List(Of TypedValue)
         FltLst.Add(New TypedValue(DxfCode.Start, "ARC,LINE,LWPOLYLINE,POLYLINE"))
-        EchoString(ActEdt, "DS> Select Figures ...", True)
+        EchoString(ActEdt, "DS> Select " & FigTxt & " ...", True)
         Dim SelRes As PromptSelectionResult = ActEdt.GetSelection(New SelectionFilter(FltLst.ToArray))
         If SelRes.Status = PromptStatus.OK Then
             Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
@@ -103,8 +105,25 @@ Public Class AliSample
                 Next
             End Using
         End If
-        FormShow(ActEdt, Me, False)
+        FormShow(ActEdt, FrmObj, False)
     End Sub
+
+    ''' <summary>
+    ''' Tells what is missing for a run (this form and AliLabEdges): an alignment, a checked figure
+    ''' (or edge), a positive interval and search width.
+    ''' </summary>
+    Friend Shared Function InpValid(FrmObj As Form, FigTxt As String, AliInf As Alignments.AlignInfo, FigLst As CheckedListBox, IntVal As Double, WidVal As Double) As Boolean
+        If Not AliInf.ValAli Then
+            MsgBox("No Alignment Selected", MsgBoxStyle.Exclamation, FrmObj.Text)
+        ElseIf FigLst.CheckedItems.Count = 0 Then
+            MsgBox("No " & FigTxt & " Selected", MsgBoxStyle.Exclamation, FrmObj.Text)
+        ElseIf IntVal <= 0 OrElse WidVal <= 0 Then
+            MsgBox("Interval and Search Width Must Be Positive", MsgBoxStyle.Exclamation, FrmObj.Text)
+        Else
+            Return True
+        End If
+        Return False
+    End Function
 
     Private Sub MainForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         GenRegistry.RegPutValue("MapWorks", ObjKey, "StaInt", StaInt.Text)
@@ -112,9 +131,17 @@ Public Class AliSample
     End Sub
 
     Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles Me.Load
-        If SupExtEditor.DarkTheme(ActEdt) Then GenForms.SetDark(Me, AppUseBlu)
-        If Not Debugger.IsAttached Then Text = "MapWorks " & Text
-        StaInt.Text = CStr(GenRegistry.RegGetValue("MapWorks", ObjKey, "StaInt", "25.00"))
+        FormPrep(Me, ObjKey, "25.00", StaInt, OfsMax, AliLst)
+    End Sub
+
+    ''' <summary>
+    ''' Loads the interval (StaDef when none is saved), the search width and the alignments (this form
+    ''' and AliLabEdges).
+    ''' </summary>
+    Friend Shared Sub FormPrep(FrmObj As Form, ObjKey As String, StaDef As String, StaInt As TextBox, OfsMax As TextBox, AliLst As ComboBox)
+        If SupExtEditor.DarkTheme(ActEdt) Then GenForms.SetDark(FrmObj, AppUseBlu)
+        If Not Debugger.IsAttached Then FrmObj.Text = "MapWorks " & FrmObj.Text
+        StaInt.Text = CStr(GenRegistry.RegGetValue("MapWorks", ObjKey, "StaInt", StaDef))
         OfsMax.Text = CStr(GenRegistry.RegGetValue("MapWorks", ObjKey, "OfsMax", "100.00"))
         Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
             AliLst.Items.AddRange(Alignments.GetList.ToArray)
@@ -128,6 +155,30 @@ Public Class AliSample
     End Sub
 
     ''' <summary>
+    ''' The alignment's normal, from the left end to the right end, at each station of the interval
+    ''' (this form and AliLabEdges); stations outside the alignment are clipped to its ends.
+    ''' </summary>
+    Friend Shared Function StaNormals(AliInf As Alignments.AlignInfo, BegTxt As String, EndTxt As String, IntVal As Double, WidVal As Double) As Dictionary(Of Double, List(Of Point3d))
+        Dim BegVal As Double = Math.Max(AliInf.BegSta, GenStrings.ToDouble(BegTxt))
+        Dim EndVal As Double = Math.Min(AliInf.EndSta, GenStrings.ToDouble(EndTxt))
+        Dim StaLst As New List(Of Double)
+        Dim CurSta As Double = BegVal
+        While CurSta < EndVal - 0.000001
+            StaLst.Add(CurSta)
+            CurSta += IntVal
+        End While
+        StaLst.Add(EndVal)
+        Dim NrmDic As New Dictionary(Of Double, List(Of Point3d))
+        For Each StaVal As Double In StaLst
+            Dim LftNor As Double, LftEas As Double, RgtNor As Double, RgtEas As Double
+            Alignments.PointLocation(AliInf.HorOid, StaVal, -WidVal, LftNor, LftEas)
+            Alignments.PointLocation(AliInf.HorOid, StaVal, WidVal, RgtNor, RgtEas)
+            NrmDic.Add(StaVal, New List(Of Point3d)({New Point3d(LftEas, LftNor, 0), New Point3d(RgtEas, RgtNor, 0)}))
+        Next
+        Return NrmDic
+    End Function
+
+    ''' <summary>
     ''' Fills the table: a Station column, then an Offset and an Elev column per checked figure.
     ''' Offsets are negative left of the alignment; of several crossings the one nearest the
     ''' alignment is taken, and a figure not crossing within the search width leaves its cells blank.
@@ -135,16 +186,7 @@ Public Class AliSample
     Private Sub TbrCal_Click(sender As Object, e As EventArgs) Handles TbrCal.Click
         Dim IntVal As Double = GenStrings.ToDouble(StaInt.Text)
         Dim WidVal As Double = GenStrings.ToDouble(OfsMax.Text)
-        If Not AliInf.ValAli Then
-            MsgBox("No Alignment Selected", MsgBoxStyle.Exclamation, Text)
-            Exit Sub
-        ElseIf FigLst.CheckedItems.Count = 0 Then
-            MsgBox("No Figures Selected", MsgBoxStyle.Exclamation, Text)
-            Exit Sub
-        ElseIf IntVal <= 0 OrElse WidVal <= 0 Then
-            MsgBox("Interval and Search Width Must Be Positive", MsgBoxStyle.Exclamation, Text)
-            Exit Sub
-        End If
+        If Not InpValid(Me, "Figures", AliInf, FigLst, IntVal, WidVal) Then Exit Sub
         Dim SmpTbl As New DataTable
         SmpTbl.Columns.Add("Station", GetType(Double))
         Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
@@ -155,28 +197,14 @@ Public Class AliSample
                 SmpTbl.Columns.Add(FigNam & " Offset", GetType(Double))
                 SmpTbl.Columns.Add(FigNam & " Elev", GetType(Double))
             Next
-            ' Stations outside the alignment are clipped to its ends.
-            Dim BegVal As Double = Math.Max(AliInf.BegSta, GenStrings.ToDouble(BegSta.Text))
-            Dim EndVal As Double = Math.Min(AliInf.EndSta, GenStrings.ToDouble(EndSta.Text))
-            Dim StaLst As New List(Of Double)
-            Dim CurSta As Double = BegVal
-            While CurSta < EndVal - 0.000001
-                StaLst.Add(CurSta)
-                CurSta += IntVal
-            End While
-            StaLst.Add(EndVal)
-            For Each StaVal As Double In StaLst
-                Dim LftNor As Double, LftEas As Double, RgtNor As Double, RgtEas As Double
-                Alignments.PointLocation(AliInf.HorOid, StaVal, -WidVal, LftNor, LftEas)
-                Alignments.PointLocation(AliInf.HorOid, StaVal, WidVal, RgtNor, RgtEas)
-                Dim LftPnt As New Point3d(LftEas, LftNor, 0)
-                Dim NrmLst As New List(Of Point3d)({LftPnt, New Point3d(RgtEas, RgtNor, 0)})
+            For Each StaPar As KeyValuePair(Of Double, List(Of Point3d)) In StaNormals(AliInf, BegSta.Text, EndSta.Text, IntVal, WidVal)
+                Dim LftPnt As Point3d = StaPar.Value(0)
                 Dim SmpRow As DataRow = SmpTbl.Rows.Add()
-                SmpRow(0) = StaVal
+                SmpRow(0) = StaPar.Key
                 For FigIdx As Integer = 0 To FigPts.Count - 1
                     Dim BstOfs As Double = Double.MaxValue
                     Dim BstElv As Double = 0.0
-                    For Each HitPnt As Point3d In Crossings(NrmLst, FigPts(FigIdx))
+                    For Each HitPnt As Point3d In SecSampleObjects.Crossings(StaPar.Value, FigPts(FigIdx))
                         ' The normal runs from the left end to the right end, so the distance
                         ' from its left end less the width is the signed offset.
                         Dim HitOfs As Double = SupExtMath.Distance(LftPnt, HitPnt, False) - WidVal

@@ -153,7 +153,7 @@ Public Class SecSampleObjects
     ''' Where the line crosses the vertex path in plan, each once, with the elevation of the path:
     ''' crossings inside a segment and vertices lying on the line.
     ''' </summary>
-    Private Function Crossings(LinLst As List(Of Teigha.Geometry.Point3d), VtxLst As List(Of Teigha.Geometry.Point3d)) As List(Of Teigha.Geometry.Point3d)
+    Friend Shared Function Crossings(LinLst As List(Of Teigha.Geometry.Point3d), VtxLst As List(Of Teigha.Geometry.Point3d)) As List(Of Teigha.Geometry.Point3d)
         Dim HitLst As New List(Of Teigha.Geometry.Point3d)
         For VtxIdx As Integer = 0 To VtxLst.Count - 1
             Dim NewLst As New List(Of Teigha.Geometry.Point3d)

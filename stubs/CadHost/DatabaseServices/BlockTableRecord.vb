@@ -5,37 +5,10 @@ Namespace Teigha.DatabaseServices
 
     ''' <summary>Steps through the entity ids of a block.</summary>
     Partial Public Class BlockTableRecordEnumerator
-        Implements IEnumerator(Of ObjectId)
-
-        Private ReadOnly Ids As List(Of ObjectId)
-        Private Pos As Integer = -1
+        Inherits HostEnumerator(Of ObjectId)
 
         Friend Sub New(ids As List(Of ObjectId))
-            Me.Ids = ids
-        End Sub
-
-        Public ReadOnly Property Current As ObjectId Implements IEnumerator(Of ObjectId).Current
-            Get
-                Return Ids(Pos)
-            End Get
-        End Property
-
-        Private ReadOnly Property CurrentObject As Object Implements IEnumerator.Current
-            Get
-                Return Ids(Pos)
-            End Get
-        End Property
-
-        Public Function MoveNext() As Boolean Implements IEnumerator.MoveNext
-            Pos += 1
-            Return Pos < Ids.Count
-        End Function
-
-        Public Sub Reset() Implements IEnumerator.Reset
-            Pos = -1
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
+            MyBase.New(ids)
         End Sub
     End Class
 

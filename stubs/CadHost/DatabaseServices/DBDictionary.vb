@@ -18,57 +18,37 @@ Namespace Teigha.DatabaseServices
 
     ''' <summary>Steps through the live entries of a dictionary, in the order they were added.</summary>
     Partial Public Class DbDictionaryEnumerator
-        Implements IEnumerator(Of DBDictionaryEntry), IDictionaryEnumerator
-
-        Private ReadOnly Entries As List(Of DBDictionaryEntry)
-        Private Pos As Integer = -1
+        Inherits HostEnumerator(Of DBDictionaryEntry)
+        Implements IDictionaryEnumerator
 
         Friend Sub New(entries As List(Of DBDictionaryEntry))
-            Me.Entries = entries
+            MyBase.New(entries)
         End Sub
 
-        Public ReadOnly Property Current As DBDictionaryEntry Implements IEnumerator(Of DBDictionaryEntry).Current
-            Get
-                Return Entries(Pos)
-            End Get
-        End Property
-
         ''' <summary>The current entry as a DictionaryEntry, for non-generic callers.</summary>
-        Private ReadOnly Property CurrentObject As Object Implements IEnumerator.Current
+        Protected Overrides ReadOnly Property CurrentObject As Object
             Get
-                Return CType(Entries(Pos), DictionaryEntry)
+                Return CType(Current, DictionaryEntry)
             End Get
         End Property
 
         Public ReadOnly Property Entry As DictionaryEntry Implements IDictionaryEnumerator.Entry
             Get
-                Return Entries(Pos)
+                Return Current
             End Get
         End Property
 
         Public ReadOnly Property Key As Object Implements IDictionaryEnumerator.Key
             Get
-                Return Entries(Pos).Key
+                Return Current.Key
             End Get
         End Property
 
         Public ReadOnly Property Value As Object Implements IDictionaryEnumerator.Value
             Get
-                Return Entries(Pos).Value
+                Return Current.Value
             End Get
         End Property
-
-        Public Function MoveNext() As Boolean Implements IEnumerator.MoveNext
-            Pos += 1
-            Return Pos < Entries.Count
-        End Function
-
-        Public Sub Reset() Implements IEnumerator.Reset
-            Pos = -1
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-        End Sub
     End Class
 
     ''' <summary>

@@ -189,37 +189,10 @@ Namespace Teigha.DatabaseServices
 
     ''' <summary>Steps through the values of a result buffer.</summary>
     Partial Public Class ResultBufferEnumerator
-        Implements IEnumerator(Of TypedValue)
-
-        Private ReadOnly Vals As List(Of TypedValue)
-        Private Pos As Integer = -1
+        Inherits HostEnumerator(Of TypedValue)
 
         Friend Sub New(vals As List(Of TypedValue))
-            Me.Vals = vals
-        End Sub
-
-        Public ReadOnly Property Current As TypedValue Implements IEnumerator(Of TypedValue).Current
-            Get
-                Return Vals(Pos)
-            End Get
-        End Property
-
-        Private ReadOnly Property CurrentObject As Object Implements IEnumerator.Current
-            Get
-                Return Vals(Pos)
-            End Get
-        End Property
-
-        Public Function MoveNext() As Boolean Implements IEnumerator.MoveNext
-            Pos += 1
-            Return Pos < Vals.Count
-        End Function
-
-        Public Sub Reset() Implements IEnumerator.Reset
-            Pos = -1
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
+            MyBase.New(vals)
         End Sub
     End Class
 

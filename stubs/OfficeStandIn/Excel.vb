@@ -8,18 +8,14 @@ Imports System.Text
 
 Namespace Excel
 
-    ''' <summary>
-    ''' Excel's Application object. Each instance made stays in Running until Quit, as a started
-    ''' Excel stays in the running object table (Mono's GetObject does not look there).
-    ''' </summary>
+    ''' <summary>Excel's Application object.</summary>
     <ComVisible(True), ProgId("Excel.Application")>
     Public Class Application
+        Inherits OfficeApp(Of Application)
 
         ''' <summary>xlCalculationAutomatic and xlCalculationManual.</summary>
         Public Const XlCalcAut As Integer = -4105
         Public Const XlCalcMan As Integer = -4135
-
-        Private Shared ReadOnly RunLst As New List(Of Application)
 
         Public ReadOnly Property Workbooks As Workbooks
         Public Property Visible As Boolean = False
@@ -28,25 +24,7 @@ Namespace Excel
 
         Public Sub New()
             Workbooks = New Workbooks(Me)
-            SyncLock RunLst
-                RunLst.Add(Me)
-            End SyncLock
         End Sub
-
-        ''' <summary>The instances made and not yet quit, oldest first.</summary>
-        Public Shared ReadOnly Property Running As Application()
-            Get
-                SyncLock RunLst
-                    Return RunLst.ToArray
-                End SyncLock
-            End Get
-        End Property
-
-        Public ReadOnly Property Application As Application
-            Get
-                Return Me
-            End Get
-        End Property
 
         ''' <summary>Nothing when no workbook is open.</summary>
         Public ReadOnly Property ActiveWorkbook As Workbook
@@ -86,12 +64,6 @@ Namespace Excel
             End Get
         End Property
 
-        Public Sub Quit()
-            SyncLock RunLst
-                RunLst.Remove(Me)
-            End SyncLock
-        End Sub
-
         Private Function OpenBook() As Workbook
             If ActiveWorkbook Is Nothing Then Throw ExcelError("Method failed: no workbook is open.")
             Return ActiveWorkbook
@@ -105,14 +77,14 @@ Namespace Excel
     End Class
 
     Public Class Workbooks
-        Implements IEnumerable
+        Inherits OfficeItems(Of Workbook)
 
         Private ReadOnly AppObj As Application
-        Private ReadOnly BokLst As New List(Of Workbook)
         Private BokNum As Integer = 0
         Friend Active As Workbook
 
         Friend Sub New(OwnApp As Application)
+            MyBase.New(Function(B) B.Name, Function() Application.ExcelError("Subscript out of range."))
             AppObj = OwnApp
         End Sub
 
@@ -120,39 +92,15 @@ Namespace Excel
         Public Function Add(Optional Template As Object = Nothing) As Workbook
             BokNum += 1
             Dim NewBok As New Workbook(AppObj, "Book" & BokNum)
-            BokLst.Add(NewBok)
+            ItmLst.Add(NewBok)
             Active = NewBok
             Return NewBok
         End Function
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return BokLst.Count
-            End Get
-        End Property
-
-        ''' <summary>By 1-based position or by name.</summary>
-        Default Public ReadOnly Property Item(Index As Object) As Workbook
-            Get
-                If TypeOf Index Is String Then
-                    Dim Fnd = BokLst.Find(Function(B) String.Equals(B.Name, CStr(Index), StringComparison.OrdinalIgnoreCase))
-                    If Fnd Is Nothing Then Throw Application.ExcelError("Subscript out of range.")
-                    Return Fnd
-                End If
-                Dim Idx As Integer = CInt(Index)
-                If Idx < 1 OrElse Idx > BokLst.Count Then Throw Application.ExcelError("Subscript out of range.")
-                Return BokLst(Idx - 1)
-            End Get
-        End Property
-
         Friend Sub Remove(OldBok As Workbook)
-            BokLst.Remove(OldBok)
-            If Active Is OldBok Then Active = If(BokLst.Count > 0, BokLst(BokLst.Count - 1), Nothing)
+            ItmLst.Remove(OldBok)
+            If Active Is OldBok Then Active = If(ItmLst.Count > 0, ItmLst(ItmLst.Count - 1), Nothing)
         End Sub
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return BokLst.ToArray.GetEnumerator
-        End Function
 
     End Class
 
@@ -214,12 +162,12 @@ Namespace Excel
     End Class
 
     Public Class Sheets
-        Implements IEnumerable
+        Inherits OfficeItems(Of Worksheet)
 
         Private ReadOnly BokObj As Workbook
-        Private ReadOnly SheLst As New List(Of Worksheet)
 
         Friend Sub New(OwnBok As Workbook)
+            MyBase.New(Function(S) S.Name, Function() Application.ExcelError("Subscript out of range."))
             BokObj = OwnBok
         End Sub
 
@@ -232,45 +180,21 @@ Namespace Excel
             Dim NewShe As New Worksheet(BokObj, "Sheet" & BokObj.SheNum)
             Dim InsIdx As Integer
             If TypeOf Before Is Worksheet Then
-                InsIdx = SheLst.IndexOf(DirectCast(Before, Worksheet))
+                InsIdx = ItmLst.IndexOf(DirectCast(Before, Worksheet))
             ElseIf TypeOf After Is Worksheet Then
-                InsIdx = SheLst.IndexOf(DirectCast(After, Worksheet)) + 1
+                InsIdx = ItmLst.IndexOf(DirectCast(After, Worksheet)) + 1
             ElseIf BokObj.Active IsNot Nothing Then
-                InsIdx = SheLst.IndexOf(BokObj.Active)
+                InsIdx = ItmLst.IndexOf(BokObj.Active)
             Else
-                InsIdx = SheLst.Count
+                InsIdx = ItmLst.Count
             End If
-            SheLst.Insert(Math.Max(0, InsIdx), NewShe)
+            ItmLst.Insert(Math.Max(0, InsIdx), NewShe)
             BokObj.Active = NewShe
             Return NewShe
         End Function
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return SheLst.Count
-            End Get
-        End Property
-
-        ''' <summary>By 1-based position or by name (any case).</summary>
-        Default Public ReadOnly Property Item(Index As Object) As Worksheet
-            Get
-                If TypeOf Index Is String Then
-                    Dim Fnd = SheLst.Find(Function(S) String.Equals(S.Name, CStr(Index), StringComparison.OrdinalIgnoreCase))
-                    If Fnd Is Nothing Then Throw Application.ExcelError("Subscript out of range.")
-                    Return Fnd
-                End If
-                Dim Idx As Integer = CInt(Index)
-                If Idx < 1 OrElse Idx > SheLst.Count Then Throw Application.ExcelError("Subscript out of range.")
-                Return SheLst(Idx - 1)
-            End Get
-        End Property
-
         Friend Function IndexOf(SheObj As Worksheet) As Integer
-            Return SheLst.IndexOf(SheObj) + 1
-        End Function
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return SheLst.ToArray.GetEnumerator
+            Return ItmLst.IndexOf(SheObj) + 1
         End Function
 
     End Class

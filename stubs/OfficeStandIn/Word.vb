@@ -8,39 +8,17 @@ Imports System.Text
 
 Namespace Word
 
-    ''' <summary>
-    ''' Word's Application object. Each instance made stays in Running until Quit, as a started
-    ''' Word stays in the running object table (Mono's Marshal.GetActiveObject does not look there).
-    ''' </summary>
+    ''' <summary>Word's Application object.</summary>
     <ComVisible(True), ProgId("Word.Application")>
     Public Class Application
-
-        Private Shared ReadOnly RunLst As New List(Of Application)
+        Inherits OfficeApp(Of Application)
 
         Public ReadOnly Property Documents As Documents
         Public Property Visible As Boolean = False
 
         Public Sub New()
             Documents = New Documents(Me)
-            SyncLock RunLst
-                RunLst.Add(Me)
-            End SyncLock
         End Sub
-
-        ''' <summary>The instances made and not yet quit, oldest first.</summary>
-        Public Shared ReadOnly Property Running As Application()
-            Get
-                SyncLock RunLst
-                    Return RunLst.ToArray
-                End SyncLock
-            End Get
-        End Property
-
-        Public ReadOnly Property Application As Application
-            Get
-                Return Me
-            End Get
-        End Property
 
         ''' <summary>Fails as Word's does when no document is open.</summary>
         Public ReadOnly Property ActiveDocument As Document
@@ -56,12 +34,6 @@ Namespace Word
             End Get
         End Property
 
-        Public Sub Quit(Optional SaveChanges As Object = Nothing)
-            SyncLock RunLst
-                RunLst.Remove(Me)
-            End SyncLock
-        End Sub
-
         Friend Shared Function NoDocument() As COMException
             Return WordError(4248, "This command is not available because no document is open.")
         End Function
@@ -74,14 +46,14 @@ Namespace Word
     End Class
 
     Public Class Documents
-        Implements IEnumerable
+        Inherits OfficeItems(Of Document)
 
         Private ReadOnly AppObj As Application
-        Private ReadOnly DocLst As New List(Of Document)
         Private DocNum As Integer = 0
         Friend Active As Document
 
         Friend Sub New(OwnApp As Application)
+            MyBase.New(Function(D) D.Name, Function() Application.WordError(5941, "The requested member of the collection does not exist."))
             AppObj = OwnApp
         End Sub
 
@@ -89,39 +61,15 @@ Namespace Word
         Public Function Add(Optional Template As Object = Nothing, Optional NewTemplate As Object = Nothing, Optional DocumentType As Object = Nothing, Optional Visible As Object = Nothing) As Document
             DocNum += 1
             Dim NewDoc As New Document(AppObj, "Document" & DocNum)
-            DocLst.Add(NewDoc)
+            ItmLst.Add(NewDoc)
             Active = NewDoc
             Return NewDoc
         End Function
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return DocLst.Count
-            End Get
-        End Property
-
-        ''' <summary>By 1-based position or by name.</summary>
-        Default Public ReadOnly Property Item(Index As Object) As Document
-            Get
-                If TypeOf Index Is String Then
-                    Dim Fnd = DocLst.Find(Function(D) String.Equals(D.Name, CStr(Index), StringComparison.OrdinalIgnoreCase))
-                    If Fnd Is Nothing Then Throw Application.WordError(5941, "The requested member of the collection does not exist.")
-                    Return Fnd
-                End If
-                Dim Idx As Integer = CInt(Index)
-                If Idx < 1 OrElse Idx > DocLst.Count Then Throw Application.WordError(5941, "The requested member of the collection does not exist.")
-                Return DocLst(Idx - 1)
-            End Get
-        End Property
-
         Friend Sub Remove(OldDoc As Document)
-            DocLst.Remove(OldDoc)
-            If Active Is OldDoc Then Active = If(DocLst.Count > 0, DocLst(DocLst.Count - 1), Nothing)
+            ItmLst.Remove(OldDoc)
+            If Active Is OldDoc Then Active = If(ItmLst.Count > 0, ItmLst(ItmLst.Count - 1), Nothing)
         End Sub
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return DocLst.ToArray.GetEnumerator
-        End Function
 
     End Class
 

@@ -292,20 +292,11 @@ Public Class AliTests
         Assert.Equal({"BP:10+00.00", "EP:12+57.08", "PC:11+00.00", "PT:12+57.08"}, Labels)
     End Sub
 
-    ''' <summary>Writes the lines to a file of that name in a fresh temp folder; returns its full name.</summary>
-    Friend Shared Function TempFile(Nam As String, ParamArray Lines As String()) As String
-        Dim Fol As String = IO.Path.Combine(IO.Path.GetTempPath(), "TorneTixAli" & Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(Fol)
-        Dim FilNam As String = IO.Path.Combine(Fol, Nam)
-        IO.File.WriteAllLines(FilNam, Lines)
-        Return FilNam
-    End Function
-
     <Fact>
     Public Sub AliPntImpPostsPointsReadByStationAndOffset()
         HostTest.NewDrawing()
         Road()
-        Dim FilNam As String = TempFile("stakes.csv", "Point,Station,Offset,Elev,Desc", "101,1050,-6,12.5,EP", "102,1125,4,13,", "", "103," & (1100 + 25 * Math.PI).ToString(Globalization.CultureInfo.InvariantCulture) & ",10,14,BC")
+        Dim FilNam As String = HostTest.TempFile("stakes.csv", "Point,Station,Offset,Elev,Desc", "101,1050,-6,12.5,EP", "102,1125,4,13,", "", "103," & (1100 + 25 * Math.PI).ToString(Globalization.CultureInfo.InvariantCulture) & ",10,14,BC")
         Dim Nor As Double = 0, Eas As Double = 0
         HostTest.WhileShown(Of AliPntImport)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliPntImport),
@@ -394,7 +385,7 @@ Public Class AliTests
         HostTest.NewDrawing()
         Dim AliId As ObjectId = Road()
         RightEdge(AliId)
-        Dim FilNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(TempFile("x.txt")), "sample.csv")
+        Dim FilNam As String = HostTest.TempFile("sample.csv")
         HostTest.WhileShown(Of AliSample)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliSample),
             Sub(Frm)

@@ -28,9 +28,9 @@ Public Class DrwTests
         LabData.Add(LabData.Pline(False, 10, 10, 30, 10))
         HostTest.Answer("ALL", "2")
         DrwCmdUtils.BufferZone()
-        Dim Plns As List(Of Polyline) = LabData.Ents(Of Polyline)()
+        Dim Plns As List(Of Polyline) = HostTest.Ents(Of Polyline)()
         Assert.Equal(2, Plns.Count)
-        Assert.Empty(LabData.Ents(Of Region)())
+        Assert.Empty(HostTest.Ents(Of Region)())
         Dim Ext As Extents3d = Plns(1).GeometricExtents
         Assert.Equal("8,8", Pnt(Ext.MinPoint))
         Assert.Equal("32,12", Pnt(Ext.MaxPoint))
@@ -43,7 +43,7 @@ Public Class DrwTests
         LabData.Add(LabData.Pline(False, 0, 0, 10, 1, 20, -1, 30, 0))
         HostTest.Answer("ALL")
         DrwCmdUtils.BestFitLine()
-        Dim Fit As Polyline = LabData.Ents(Of Polyline)()(1)
+        Dim Fit As Polyline = HostTest.Ents(Of Polyline)()(1)
         ' y = 0.3 - 0.02 x over the run of the points.
         Assert.Equal({"0,0.3", "30,-0.3"}, {Pnt(Fit.StartPoint), Pnt(Fit.EndPoint)})
     End Sub
@@ -56,7 +56,7 @@ Public Class DrwTests
                                   Frm.HghEas.Text = "1200" : Frm.HghNor.Text = "5100"
                                   Frm.Accept.PerformClick()
                               End Sub)
-        Dim Grd As BlockReference = LabData.Ents(Of BlockReference)().Single()
+        Dim Grd As BlockReference = HostTest.Ents(Of BlockReference)().Single()
         Assert.Equal(New Point3d(1000, 5000, 0), Grd.Position)
         Dim Parts As List(Of String) = BlockParts(Grd)
         ' Three eastings and two northings, labelled on each side, with a tick at each crossing and the outer box.
@@ -72,7 +72,7 @@ Public Class DrwTests
         HostTest.NewDrawing()
         Dim Msgs As List(Of String) = HostTest.ShownDriven(New DrwMapGrid, Sub(Frm) Frm.Accept.PerformClick())
         Assert.Contains(Msgs, Function(M) M.EndsWith("No Grid Window Designated"))
-        Assert.Empty(LabData.Ents(Of Entity)())
+        Assert.Empty(HostTest.Ents(Of Entity)())
     End Sub
 
     <Fact>
@@ -82,7 +82,7 @@ Public Class DrwTests
         LabData.Add(LabData.Pline(False, 100, 20, 0, 10))
         HostTest.Answer("ALL", "Sampling", "4")
         DrwCmdUtils.PolylineMidway()
-        Dim Mid As Polyline = LabData.Ents(Of Polyline)()(2)
+        Dim Mid As Polyline = HostTest.Ents(Of Polyline)()(2)
         ' The second line runs the other way and is turned to pair the samples.
         Assert.Equal({"0,5", "25,6.25", "50,7.5", "75,8.75", "100,10"}, Enumerable.Range(0, Mid.NumberOfVertices).Select(Function(I) Pnt(Mid.GetPoint3dAt(I))))
     End Sub
@@ -94,7 +94,7 @@ Public Class DrwTests
         LabData.Add(LabData.Pline(False, 0, 10, 100, 20))
         HostTest.Answer("ALL", "Triangulation")
         DrwCmdUtils.PolylineMidway()
-        Dim Mid As Polyline = LabData.Ents(Of Polyline)()(2)
+        Dim Mid As Polyline = HostTest.Ents(Of Polyline)()(2)
         Assert.Equal({"100,10", "50,5", "0,5"}, Enumerable.Range(0, Mid.NumberOfVertices).Select(Function(I) Pnt(Mid.GetPoint3dAt(I))))
     End Sub
 
@@ -103,7 +103,7 @@ Public Class DrwTests
         HostTest.NewDrawing()
         HostTest.Answer("Single", "0,0", "45,0")
         DrwParkMod.Parking()
-        Dim Blk As BlockReference = LabData.Ents(Of BlockReference)().Single()
+        Dim Blk As BlockReference = HostTest.Ents(Of BlockReference)().Single()
         Assert.True(Blk.Name.StartsWith("*U"))
         Assert.Equal("Stalls=5,Style=Single,Length=19.0,Width=9.0,Area=405.000",
                      String.Join(",", SupExtEntity.GetExtended(Blk, "DSMW_XDATA").Select(Function(Kv) Kv.Key & "=" & Kv.Value)))
@@ -128,7 +128,7 @@ Public Class DrwTests
                                                                                   End Sub)
         Dlg.Dispose()
         Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
-        Dim Dat As Dictionary(Of String, String) = SupExtEntity.GetExtended(LabData.Ents(Of BlockReference)().Single(), "DSMW_XDATA")
+        Dim Dat As Dictionary(Of String, String) = SupExtEntity.GetExtended(HostTest.Ents(Of BlockReference)().Single(), "DSMW_XDATA")
         Assert.Equal({"4", "20.0", "10.0"}, {Dat("Stalls"), Dat("Length"), Dat("Width")})
     End Sub
 
@@ -148,7 +148,7 @@ Public Class DrwTests
                                      Frm.Accept.PerformClick()
                                  End Sub)
         Assert.Equal("AcDbPolyline [" & Top & "] AcDbPolyline [" & Toe & "]", Sel)
-        Dim Lins As List(Of Line) = LabData.Ents(Of Line)()
+        Dim Lins As List(Of Line) = HostTest.Ents(Of Line)()
         ' Every second line stops halfway (50%).
         Assert.Equal({30.0, 15.0, 30.0, 15.0, 30.0, 15.0}, Lins.Select(Function(L) Math.Round(L.Length, 6)))
         Assert.Equal({0.0, 20.0, 40.0, 60.0, 80.0, 100.0}, Lins.Select(Function(L) Math.Round(L.StartPoint.X, 6)))
@@ -170,7 +170,7 @@ Public Class DrwTests
         Assert.Equal(2, Msgs.Count)
         Assert.EndsWith("Select the Top and Toe of Slope", Msgs(0))
         Assert.EndsWith("Top and Toe of Slope Must Differ", Msgs(1))
-        Assert.Empty(LabData.Ents(Of Line)())
+        Assert.Empty(HostTest.Ents(Of Line)())
     End Sub
 
     <Fact>
@@ -181,7 +181,7 @@ Public Class DrwTests
         HostTest.Answer(Bnd, "All")
         DrwCmdUtils.ThiessenPolygons()
         Dim Sites As Point3d() = {New Point3d(10, 10, 0), New Point3d(30, 10, 0), New Point3d(20, 30, 0), New Point3d(40, 25, 0)}
-        Dim Lins As List(Of Line) = LabData.Ents(Of Line)()
+        Dim Lins As List(Of Line) = HostTest.Ents(Of Line)()
         Assert.Equal(5, Lins.Count)
         For Each Lin As Line In Lins
             ' Each edge lies halfway between its two nearest points, and stays inside the boundary.
@@ -206,7 +206,7 @@ Public Class DrwTests
                                                                                            Frm.TxtHgt.Value = 2
                                                                                            Frm.Accept.PerformClick()
                                                                                        End Sub)
-        Dim Blk As BlockReference = LabData.Ents(Of BlockReference)().Single()
+        Dim Blk As BlockReference = HostTest.Ents(Of BlockReference)().Single()
         Assert.Equal(New Point3d(10, 0, 0), Blk.Position)
         Assert.Equal("TAO", LabData.UpdCode(Blk))
         Dim Parts As List(Of String) = BlockParts(Blk)

@@ -4,15 +4,9 @@ Imports Xunit
 ''' <summary>The drawing's LandXML exchange and project tree, run as their commands call them after the licence check.</summary>
 Public Class DwgTests
 
-    Private Shared Function TempFile(name As String) As String
-        Dim Fil As String = IO.Path.Combine(IO.Path.GetTempPath(), "DwgTests_" & name)
-        IO.File.Delete(Fil)
-        Return Fil
-    End Function
-
     ''' <summary>A LandXML file of three points, two of them in group "Fence".</summary>
     Private Shared Function PointsXml() As String
-        Dim Fil As String = TempFile("pnts.xml")
+        Dim Fil As String = TempName("pnts.xml")
         IO.File.WriteAllText(Fil,
             "<?xml version='1.0'?>" & vbLf &
             "<LandXML xmlns='http://www.landxml.org/schema/LandXML-1.2' version='1.2'>" & vbLf &
@@ -71,7 +65,7 @@ Public Class DwgTests
         ' A drawing in metres: the file's Units name them.
         Project.DwgCodeSet("UTM84-11N")
         ImportPoints(PointsXml())
-        Dim OutFil As String = TempFile("out.xml")
+        Dim OutFil As String = TempName("out.xml")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of AppXmlExport)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AppXmlExport),
             Sub(Frm)
@@ -107,7 +101,7 @@ Public Class DwgTests
             Assert.Equal({"1", "2", "3"}, Tre.PrjTre.Nodes("Drawing").Nodes("PointRoot").Nodes.Cast(Of TreeNode)().Select(Function(N) N.Text).ToArray())
             Assert.Equal("(3) Points", Tre.StaLbl.Text)
             ' An import sets USERS4, and the tree reloads its points.
-            Dim MorFil As String = TempFile("more.xml")
+            Dim MorFil As String = TempName("more.xml")
             IO.File.WriteAllText(MorFil, "<LandXML xmlns='http://www.landxml.org/schema/LandXML-1.2'><Application name='Test'/>" &
                                  "<CgPoints><CgPoint name='10'>100 200 3</CgPoint></CgPoints></LandXML>")
             ImportPoints(MorFil)

@@ -29,7 +29,7 @@ Public Class EntDatTests
     ''' <summary>The entity data fields of each model-space entity, as "NAME=value,NAME=value" ("-" for none).</summary>
     Private Shared Function Data() As List(Of String)
         Dim Res As New List(Of String)
-        For Each Ent As Entity In LabData.Ents(Of Entity)()
+        For Each Ent As Entity In HostTest.Ents(Of Entity)()
             Dim Rbf As ResultBuffer = Ent.GetXDataForApplication("DSMW_XDATA")
             If Rbf Is Nothing Then Res.Add("-") : Continue For
             Res.Add(String.Join(",", Rbf.AsArray().Where(Function(Tv) Tv.TypeCode = 1000).Select(Function(Tv) CStr(Tv.Value).Replace("¦", "="))))
@@ -52,7 +52,7 @@ Public Class EntDatTests
         Give(Lin, "NAME", "Main St", "ELEV", "12.5")
         HostTest.Answer(Lin, "30,1", "60,-1")
         EntDataCmds.Break()
-        Assert.Equal({30.0, 30.0, 40.0}, LabData.Ents(Of Line)().Select(Function(L) Math.Round(L.Length, 6)))
+        Assert.Equal({30.0, 30.0, 40.0}, HostTest.Ents(Of Line)().Select(Function(L) Math.Round(L.Length, 6)))
         Assert.Equal({"NAME=Main St,ELEV=12.5", "NAME=Main St,ELEV=12.5", "NAME=Main St,ELEV=12.5"}, Data())
     End Sub
 
@@ -87,7 +87,7 @@ Public Class EntDatTests
             Dim Lt As LayerTable = CType(Trn.GetObject(Db.LayerTableId, OpenMode.ForWrite), LayerTable)
             Dim Lay As New LayerTableRecord() With {.Name = "OWNER"}
             Lt.Add(Lay) : Trn.AddNewlyCreatedDBObject(Lay, True)
-            CType(Trn.GetObject(LabData.Ents(Of DBText)().Single().ObjectId, OpenMode.ForWrite), DBText).Layer = "OWNER"
+            CType(Trn.GetObject(HostTest.Ents(Of DBText)().Single().ObjectId, OpenMode.ForWrite), DBText).Layer = "OWNER"
             Trn.Commit()
         End Using
         LabData.View(50, 50, 300)
@@ -145,7 +145,7 @@ Public Class EntDatTests
                                    Frm.ObjSel.PerformClick()
                                    Frm.Accept.PerformClick()
                                End Sub)
-        Dim Txt As MText = LabData.Ents(Of MText)().Single()
+        Dim Txt As MText = HostTest.Ents(Of MText)().Single()
         Assert.Equal("Lot 12 Smith", Txt.Contents)
         Assert.Equal(2.5, Txt.TextHeight)
         Assert.Equal(New Point3d(50, 50, 0), Txt.Location)
@@ -163,9 +163,9 @@ Public Class EntDatTests
         ' The fields are listed sorted: 1 ELEV, 2 NAME.
         HostTest.Answer("ALL", "1")
         Assert.Contains("Total of (2) Objects Elevated", HostTest.Echoed(Sub() EntDataCmds.Elevate()))
-        Assert.Equal(12.5, LabData.Ents(Of Line)()(0).StartPoint.Z)
-        Assert.Equal(7, LabData.Ents(Of Circle)().Single().Center.Z)
-        Assert.Equal(3, LabData.Ents(Of Line)()(1).StartPoint.Z)
+        Assert.Equal(12.5, HostTest.Ents(Of Line)()(0).StartPoint.Z)
+        Assert.Equal(7, HostTest.Ents(Of Circle)().Single().Center.Z)
+        Assert.Equal(3, HostTest.Ents(Of Line)()(1).StartPoint.Z)
     End Sub
 
     <Fact>
@@ -175,8 +175,8 @@ Public Class EntDatTests
         Give(Pln, "NAME", "Main St")
         HostTest.Answer(Pln)
         EntDataCmds.Explode()
-        Assert.Empty(LabData.Ents(Of Polyline)())
-        Assert.Equal(2, LabData.Ents(Of Line)().Count)
+        Assert.Empty(HostTest.Ents(Of Polyline)())
+        Assert.Equal(2, HostTest.Ents(Of Line)().Count)
         Assert.Equal({"NAME=Main St", "NAME=Main St"}, Data())
     End Sub
 
@@ -251,7 +251,7 @@ Public Class EntDatTests
                                     Frm.Accept.PerformClick()
                                 End Sub)
         Assert.Equal({"LOT", "OWNER"}, Flds)
-        Dim Txt As MText = LabData.Ents(Of MText)().Single()
+        Dim Txt As MText = HostTest.Ents(Of MText)().Single()
         Assert.Equal("Lot 12\PSmith", Txt.Contents)
         Assert.Equal(New Point3d(50, 50, 0), Txt.Location)
     End Sub
@@ -301,7 +301,7 @@ Public Class EntDatTests
         Give(Bnd, "LOT", "12", "ELEV", "5", "COL", "3")
         Dim Flds As List(Of String) = Exchange(Bnd, False, "ELEV", "Elevation", "LOT", "Radius", "COL", "Color")
         Assert.Equal({"LOT", "ELEV", "COL"}, Flds)
-        Dim Pln As Polyline = LabData.Ents(Of Polyline)().Single()
+        Dim Pln As Polyline = HostTest.Ents(Of Polyline)().Single()
         ' A polyline has no radius: that row is passed over.
         Assert.Equal(5.0, Pln.Elevation)
         Assert.Equal(3, Pln.ColorIndex)

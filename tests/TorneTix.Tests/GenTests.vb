@@ -6,10 +6,6 @@ Imports Xunit
 ''' <summary>The general tools (Gen and Obj menus), run as their commands call them after the licence check.</summary>
 Public Class GenTests
 
-    Private Shared Function Db() As Database
-        Return IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
-    End Function
-
     ''' <summary>Adds entities to model space and returns their ids.</summary>
     Private Shared Function AddAll(ParamArray ents As Entity()) As List(Of ObjectId)
         Dim Ids As New List(Of ObjectId)
@@ -33,21 +29,11 @@ Public Class GenTests
         End Using
     End Function
 
-    Private Shared Sub Near(expected As Point3d, actual As Point3d)
-        Assert.True(expected.DistanceTo(actual) < 0.000001, "expected " & expected.ToString() & ", got " & actual.ToString())
-    End Sub
-
-    Private Shared Function TempFile(name As String) As String
-        Dim Fil As String = IO.Path.Combine(IO.Path.GetTempPath(), "GenTests_" & name)
-        IO.File.Delete(Fil)
-        Return Fil
-    End Function
-
     <Fact>
     Public Sub GenPntExpWritesSelectedPointsThatPointImportReadsBack()
         HostTest.NewDrawing()
         AddAll(New DBPoint(New Point3d(1.5, 2, 3)), New DBPoint(New Point3d(-4, 5.25, 0)), New Line(Point3d.Origin, New Point3d(9, 9, 0)))
-        Dim Fil As String = TempFile("exp.txt")
+        Dim Fil As String = TempName("exp.txt")
         HostTest.Answer("ALL")
         HostTest.WhileShown(Of Form)(Sub() GenCmdUtils.PointExport(), Sub(Dlg) HostTest.FileDialogAnswer(Dlg, Fil))
         ' A .txt file is space separated; the line is not a point and stays out.
@@ -64,7 +50,7 @@ Public Class GenTests
     <Fact>
     Public Sub GenPntImpSkipsLinesThatAreNotCoordinates()
         HostTest.NewDrawing()
-        Dim Fil As String = TempFile("imp.csv")
+        Dim Fil As String = TempName("imp.csv")
         IO.File.WriteAllLines(Fil, {"X,Y,Z", "10,20,5", "", "30;40", "note line"})
         Dim Out As String = HostTest.Echoed(Sub() HostTest.WhileShown(Of Form)(Sub() GenCmdUtils.PointImport(), Sub(Dlg) HostTest.FileDialogAnswer(Dlg, Fil)))
         Dim Ids As List(Of ObjectId) = HostTest.ModelSpaceIds()
@@ -153,7 +139,7 @@ Public Class GenTests
     <Fact>
     Public Sub TrmFxlCmdDefinesTheLibraryLayersWithTheirColours()
         HostTest.NewDrawing()
-        Dim Fil As String = TempFile("lib.fxl")
+        Dim Fil As String = TempName("lib.fxl")
         IO.File.WriteAllText(Fil,
             "<?xml version=""1.0""?>" &
             "<FeatureLibrary xmlns=""http://trimble.com/schema/fxl""><LayerDefinitions>" &
@@ -189,10 +175,10 @@ Public Class GenTests
     <Fact>
     Public Sub TrmFxlCmdRefusesAFileThatIsNotXml()
         HostTest.NewDrawing()
-        Dim Fil As String = TempFile("bad.fxl")
+        Dim Fil As String = TempName("bad.fxl")
         IO.File.WriteAllText(Fil, "CODE,LAYER" & vbLf & "TR,TREES")
         Dim Out As String = HostTest.Echoed(Sub() HostTest.WhileShown(Of Form)(Sub() GenCmdUtils.TrimbleFXL(), Sub(Dlg) HostTest.FileDialogAnswer(Dlg, Fil)))
-        Assert.Contains("[GenTests_bad.fxl] Is Not A Feature Library !!!", Out)
+        Assert.Contains("[bad.fxl] Is Not A Feature Library !!!", Out)
     End Sub
 
     ''' <summary>The table's data rows (below the title and header rows), cell texts joined by "|".</summary>
@@ -358,17 +344,17 @@ Public Class GenTests
     <Fact>
     Public Sub MapFilExtDrawsTheExtentsOfAMapFile()
         HostTest.NewDrawing()
-        Dim Fil As String = TempFile("roads.bln")
+        Dim Fil As String = TempName("roads.bln")
         IO.File.WriteAllText(Fil, "3,0" & vbLf & "2,1" & vbLf & "12,1" & vbLf & "12,6" & vbLf)
         Dim Out As String = HostTest.Echoed(Sub() HostTest.WhileShown(Of Form)(Sub() GenCmdUtils.FileExtents(), Sub(Dlg) HostTest.FileDialogAnswer(Dlg, Fil)))
-        Assert.Contains("DS> [GenTests_roads.bln] Extents: 2.000,1.000 To 12.000,6.000", Out)
+        Assert.Contains("DS> [roads.bln] Extents: 2.000,1.000 To 12.000,6.000", Out)
         ' Only the rectangle and its name join the drawing, not the file's objects.
         Dim Ids As List(Of ObjectId) = HostTest.ModelSpaceIds()
         Assert.Equal(2, Ids.Count)
         Dim Rct As Polyline = Read(Of Polyline)(Ids(0))
         Assert.True(Rct.Closed)
         Assert.Equal(50.0, Rct.Area, 6)
-        Assert.Equal("GenTests_roads.bln", Read(Of MText)(Ids(1)).Contents)
+        Assert.Equal("roads.bln", Read(Of MText)(Ids(1)).Contents)
         Near(New Point3d(7, 3.5, 0), Read(Of MText)(Ids(1)).Location)
     End Sub
 

@@ -6,13 +6,6 @@ Imports Xunit
 ''' <summary>Borehole commands (module 64), run behind the licence check as the commands run them.</summary>
 Public Class GeoTests
 
-    ''' <summary>A new empty folder under the temporary folder, for a test's files.</summary>
-    Friend Shared Function TempDir() As String
-        Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "TorneTixGeo", Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(Dir)
-        Return Dir
-    End Function
-
     ''' <summary>
     ''' Three boreholes in a header and a geology file (CSV): BH1 at (1000,5000) collar 100, BH2 at
     ''' (1100,5000) collar 98, BH3 at (1050,5100) collar 99; each with topsoil, clay and sand strata

@@ -142,6 +142,47 @@ Public Module HostTest
         Return Ids
     End Function
 
+    ''' <summary>The drawing open in the editor.</summary>
+    Public Function Db() As Teigha.DatabaseServices.Database
+        Return IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+    End Function
+
+    ''' <summary>The model-space entities of type T, in drawing order (read after their transaction ends).</summary>
+    Public Function Ents(Of T As Teigha.DatabaseServices.Entity)() As List(Of T)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Lst As List(Of T) = ModelSpaceIds().Select(Function(Id) Trn.GetObject(Id, Teigha.DatabaseServices.OpenMode.ForRead)).OfType(Of T)().ToList()
+            Trn.Commit()
+            Return Lst
+        End Using
+    End Function
+
+    ''' <summary>Asserts the point lies within 1e-6 of the expected one.</summary>
+    Public Sub Near(expected As Teigha.Geometry.Point3d, actual As Teigha.Geometry.Point3d)
+        Xunit.Assert.True(expected.DistanceTo(actual) < 0.000001, "expected " & expected.ToString() & ", got " & actual.ToString())
+    End Sub
+
+    ''' <summary>A new empty folder under the temporary folder, for a test's files.</summary>
+    Public Function TempDir() As String
+        Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "TorneTixTests", Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(Dir)
+        Return Dir
+    End Function
+
+    ''' <summary>A file of that name in a new temp folder, holding the lines (with none, no file is made); returns its full name.</summary>
+    Public Function TempFile(name As String, ParamArray lines As String()) As String
+        Dim FilNam As String = IO.Path.Combine(TempDir(), name)
+        If lines.Length > 0 Then IO.File.WriteAllLines(FilNam, lines)
+        Return FilNam
+    End Function
+
+    ''' <summary>A file name in the tests' folder of the temp folder, with no file there yet (files named so sit side by side).</summary>
+    Public Function TempName(name As String) As String
+        Dim FilNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "TorneTixTests", name)
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FilNam))
+        If IO.File.Exists(FilNam) Then IO.File.Delete(FilNam)
+        Return FilNam
+    End Function
+
 #Region "Forms that pump messages while they load (added by part-lab)"
 
     ''' <summary>

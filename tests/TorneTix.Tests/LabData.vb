@@ -82,21 +82,6 @@ Public Module LabData
         Return Pln
     End Function
 
-    ''' <summary>The model-space entities of a kind, in drawing order.</summary>
-    Public Function Ents(Of T As Entity)() As List(Of T)
-        Dim Res As New List(Of T)
-        Dim Ids As List(Of ObjectId) = HostTest.ModelSpaceIds()
-        If Ids.Count = 0 Then Return Res
-        Using Trn As Transaction = Ids(0).Database.TransactionManager.StartTransaction()
-            For Each Id As ObjectId In Ids
-                Dim Ent As T = TryCast(Trn.GetObject(Id, OpenMode.ForRead), T)
-                If Ent IsNot Nothing Then Res.Add(Ent)
-            Next
-            Trn.Commit()
-        End Using
-        Return Res
-    End Function
-
     ''' <summary>A block reference's attributes, tag to text.</summary>
     Public Function Atts(br As BlockReference) As Dictionary(Of String, String)
         Dim Res As New Dictionary(Of String, String)

@@ -8,16 +8,10 @@ Imports Xunit
 ''' </summary>
 Public Class LibraryTests
 
-    Private Shared Function TempFile(name As String) As String
-        Dim Fil As String = IO.Path.Combine(IO.Path.GetTempPath(), "LibraryTests_" & name)
-        IO.File.Delete(Fil)
-        Return Fil
-    End Function
-
     <Fact>
     Public Sub ALasFileTheProjectWritesReadsBackThroughLidarReader()
         HostTest.NewDrawing()
-        Dim LasFil As String = TempFile("cloud.las")
+        Dim LasFil As String = TempName("cloud.las")
         Dim PntLst As New List(Of CloudSupport.CloudPoint) From {
             New CloudSupport.CloudPoint(2, 5000.25, 2000.5, 101.125),
             New CloudSupport.CloudPoint(6, 5010.75, 2004.0, 99.5),
@@ -46,7 +40,7 @@ Public Class LibraryTests
     Public Sub ALasFileLidarWriterSavesReadsBackThroughLidarReader(HasInt As Boolean, HasCol As Boolean)
         ' SaveAs hands its text file to LasZipCli.exe, unpacked from SupportExec.bin beside the DLL.
         HostTest.NewDrawing()
-        Dim LasFil As String = TempFile("writer.las")
+        Dim LasFil As String = TempName("writer.las")
         Dim PntArr As Double()() = {New Double() {2000.5, 5000.25, 101.125, 2, 300, 10, 200, 30}, New Double() {2004, 5010.75, 99.5, 6, 40, 255, 0, 128}}
         Using LidWrt As New LidarWriter
             LidWrt.CommandEcho = False
@@ -76,7 +70,7 @@ Public Class LibraryTests
         ' The LAS zip tool's replacement writes uncompressed LAS only: it ends with an error, and SaveAs
         ' finds no file.
         HostTest.NewDrawing()
-        Dim LazFil As String = TempFile("writer.laz")
+        Dim LazFil As String = TempName("writer.laz")
         Using LidWrt As New LidarWriter
             LidWrt.CommandEcho = False
             LidWrt.SetPoint(2000.5, 5000.25, 101.125) : LidWrt.AddPoint()
@@ -101,7 +95,7 @@ Public Class LibraryTests
     <Fact>
     Public Sub AGeoTiffGridLoadsThroughGridFile()
         HostTest.NewDrawing()
-        Dim TifFil As String = TempFile("grid.tif")
+        Dim TifFil As String = TempName("grid.tif")
         ' Two rows of three 32-bit float cells, 10 units square, the top-left corner at (1000, 2020).
         Dim Rows As Single()() = {New Single() {1, 2, 3}, New Single() {4, 5, 6}}
         ' LibTiff writes the GeoTIFF tags once it knows them.
@@ -145,7 +139,7 @@ Public Class LibraryTests
 
     <Fact>
     Public Sub ComSqlLiteReadsATableItWrote()
-        Dim DbFil As String = TempFile("roads.sqlite")
+        Dim DbFil As String = TempName("roads.sqlite")
         Dim DatSet As New DataSet("roads")
         Dim Tbl As DataTable = DatSet.Tables.Add("Roads")
         Tbl.Columns.Add("Name", GetType(String))
@@ -155,7 +149,7 @@ Public Class LibraryTests
         Tbl.Rows.Add("Main", 4, 1500.25)
         ComSqlLite.PutSqlDataSet(DbFil, DatSet)
         Dim RedSet As DataSet = ComSqlLite.GetSqlDataSet(DbFil)
-        Assert.Equal("LibraryTests_roads", RedSet.DataSetName)
+        Assert.Equal("roads", RedSet.DataSetName)
         Dim RedTbl As DataTable = RedSet.Tables("Roads")
         Assert.Equal({"Name", "Lanes", "Length"}, RedTbl.Columns.Cast(Of DataColumn)().Select(Function(C) C.ColumnName).ToArray())
         Assert.Equal(GetType(Integer), RedTbl.Columns("Lanes").DataType)
@@ -163,10 +157,6 @@ Public Class LibraryTests
         Assert.Equal("O'Neil Street", RedTbl.Rows(0)("Name"))
         Assert.Equal(4, RedTbl.Rows(1)("Lanes"))
         Assert.Equal(1500.25, CDbl(RedTbl.Rows(1)("Length")), 6)
-    End Sub
-
-    Private Shared Sub Near(expected As Point3d, actual As Point3d)
-        Assert.True(expected.DistanceTo(actual) < 0.000001, "expected " & expected.ToString() & ", got " & actual.ToString())
     End Sub
 
 End Class

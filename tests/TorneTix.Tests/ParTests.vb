@@ -219,13 +219,6 @@ Public Class ParTests
     End Sub
 
 
-    ''' <summary>A new empty folder under the temporary folder, for a test's files.</summary>
-    Friend Shared Function TempDir() As String
-        Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "TorneTixPar", Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(Dir)
-        Return Dir
-    End Function
-
     ''' <summary>Parcels 12 and 7 written to a shapefile by ParShpWrt, parcel 12 with an owner stored as extended data.</summary>
     Friend Shared Function WriteParcelShapes(shpFil As String) As String
         TwoParcels()

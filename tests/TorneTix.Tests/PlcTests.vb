@@ -18,7 +18,7 @@ Public Class PlcTests
 
     ''' <summary>Each polyline as "elevation layer".</summary>
     Private Shared Function Contours() As List(Of String)
-        Return LabData.Ents(Of Polyline)().Select(Function(P) P.Elevation.ToString(Globalization.CultureInfo.InvariantCulture) & " " & P.Layer).ToList()
+        Return HostTest.Ents(Of Polyline)().Select(Function(P) P.Elevation.ToString(Globalization.CultureInfo.InvariantCulture) & " " & P.Layer).ToList()
     End Function
 
     ''' <summary>A grid's rows, their cells joined by "|".</summary>
@@ -78,7 +78,7 @@ Public Class PlcTests
                               End Sub)
         ' Average end areas: (3600 + 1600) / 2 * 2 = 5200, then (1600 + 400) / 2 * 2 = 2000.
         Assert.Equal({"98|3600|||||", "100|1600|2600|2|2|5200|5200", "102|400|1000|2|4|2000|7200"}, Rows)
-        Assert.Equal(New Point3d(0, 200, 0), LabData.Ents(Of BlockReference)().Single().Position)
+        Assert.Equal(New Point3d(0, 200, 0), HostTest.Ents(Of BlockReference)().Single().Position)
     End Sub
 
     <Fact>
@@ -152,9 +152,9 @@ Public Class PlcTests
                                     Frm.SelPol.PerformClick()
                                     Frm.Accept.PerformClick()
                                 End Sub)
-        Assert.Equal({"102", "100"}, LabData.Ents(Of Polyline)().Select(Function(P) P.Linetype))
+        Assert.Equal({"102", "100"}, HostTest.Ents(Of Polyline)().Select(Function(P) P.Linetype))
         Using Trn As Transaction = HostTest.ModelSpaceIds()(0).Database.TransactionManager.StartTransaction()
-            Dim Ltp As LinetypeTableRecord = CType(Trn.GetObject(LabData.Ents(Of Polyline)()(0).LinetypeId, OpenMode.ForRead), LinetypeTableRecord)
+            Dim Ltp As LinetypeTableRecord = CType(Trn.GetObject(HostTest.Ents(Of Polyline)()(0).LinetypeId, OpenMode.ForRead), LinetypeTableRecord)
             Assert.Equal("-----102-----", Ltp.AsciiDescription)
             Assert.Equal(3, Ltp.NumDashes)
         End Using
@@ -210,7 +210,7 @@ Public Class PlcTests
                                 End Sub)
         Assert.Equal("<ELEV>", Elv)
         Assert.Equal({"100 CONTMAJ", "110 CONTMIN"}, Contours())
-        Assert.Equal(New Point3d(50, 50, 100), LabData.Ents(Of Polyline)()(0).GetPoint3dAt(2))
+        Assert.Equal(New Point3d(50, 50, 100), HostTest.Ents(Of Polyline)()(0).GetPoint3dAt(2))
     End Sub
 
 End Class

@@ -14,8 +14,8 @@ Public Class PntCnvTests
         HostTest.Answer(CirHnd & " " & NodHnd & " " & LinHnd)
         TorneTix.PntCmdUtils.ConvertNodes()
         Assert.Equal({"1,60,50,0,", "2,80,70,5,"}, PntTest.Rows())
-        Assert.Empty(PntTest.Ents(Of Circle)())
-        Assert.Single(PntTest.Ents(Of Line)())
+        Assert.Empty(HostTest.Ents(Of Circle)())
+        Assert.Single(HostTest.Ents(Of Line)())
     End Sub
 
     <Fact>
@@ -38,7 +38,7 @@ Public Class PntCnvTests
         PntTest.DrawingWith("1,0,0,5,A", "2,0,10,5,B", "3,10,10,5,C")
         HostTest.Answer("Polyline", "1", "2", "3", "")
         TorneTix.PntCmdUtils.DrawLinear()
-        Dim Pln As Polyline = Assert.Single(PntTest.Ents(Of Polyline)())
+        Dim Pln As Polyline = Assert.Single(HostTest.Ents(Of Polyline)())
         Assert.Equal(3, Pln.NumberOfVertices)
         Assert.Equal(New Point2d(10, 10), Pln.GetPoint2dAt(2))
         Assert.Equal(5.0, Pln.Elevation)
@@ -49,7 +49,7 @@ Public Class PntCnvTests
         PntTest.DrawingWith("1,0,0,5,A", "2,30,40,8,B")
         HostTest.Answer("Line", "1", "2")
         TorneTix.PntCmdUtils.DrawLinear()
-        Dim Lin As Line = Assert.Single(PntTest.Ents(Of Line)())
+        Dim Lin As Line = Assert.Single(HostTest.Ents(Of Line)())
         Assert.Equal(New Point3d(0, 0, 5), Lin.StartPoint)
         Assert.Equal(New Point3d(40, 30, 8), Lin.EndPoint)
     End Sub
@@ -77,7 +77,7 @@ Public Class PntCnvTests
         HostTest.Answer(PrxHnd)
         TorneTix.PntCmdUtils.ConvertExplode()
         Assert.Equal({"105,100,200,12.34,IP"}, PntTest.Rows())
-        Assert.Empty(PntTest.Ents(Of ProxyEntity)())
+        Assert.Empty(HostTest.Ents(Of ProxyEntity)())
     End Sub
 
 End Class

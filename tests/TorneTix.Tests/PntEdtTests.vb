@@ -7,7 +7,7 @@ Public Class PntEdtTests
 
     ''' <summary>The point's block reference, read after its transaction ends.</summary>
     Private Function Block(num As String) As BlockReference
-        Return PntTest.Ents(Of BlockReference)().First(Function(B) B.ObjectId = PntTest.DrawingPoints().First(Function(P) P.Point = num).ObjectId)
+        Return HostTest.Ents(Of BlockReference)().First(Function(B) B.ObjectId = PntTest.DrawingPoints().First(Function(P) P.Point = num).ObjectId)
     End Function
 
     ''' <summary>The point's attribute of that tag.</summary>

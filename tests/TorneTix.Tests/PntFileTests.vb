@@ -7,7 +7,7 @@ Public Class PntFileTests
     <Fact>
     Public Sub PntFilCnvWritesEachFileInTheChosenFormatBesideIt()
         HostTest.NewDrawing()
-        Dim SrcNam As String = PntTest.TempFile("field.txt", "1 5000 3000 101.5 CURB", "2 5010 3010 102 IP")
+        Dim SrcNam As String = HostTest.TempFile("field.txt", "1 5000 3000 101.5 CURB", "2 5010 3010 102 IP")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileConvert)(
             Sub() PntTest.Shown(New TorneTix.PntFileConvert),
             Sub(Frm)
@@ -24,8 +24,8 @@ Public Class PntFileTests
     <Fact>
     Public Sub PntFilCmbMergesFilesByPointNumberTheLaterFileWinning()
         HostTest.NewDrawing()
-        Dim OneNam As String = PntTest.TempFile("one.txt", "1,100,200,10,A", "2,110,210,11,B")
-        Dim TwoNam As String = PntTest.TempFile("two.txt", "2,111,211,12,B2", "3,120,220,13,C")
+        Dim OneNam As String = HostTest.TempFile("one.txt", "1,100,200,10,A", "2,110,210,11,B")
+        Dim TwoNam As String = HostTest.TempFile("two.txt", "2,111,211,12,B2", "3,120,220,13,C")
         Dim OutNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(OneNam), "all.txt")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileCombine)(
             Sub() PntTest.Shown(New TorneTix.PntFileCombine),
@@ -42,8 +42,8 @@ Public Class PntFileTests
     <Fact>
     Public Sub PntFilCmpListsTheDifferencesBetweenTwoFiles()
         HostTest.NewDrawing()
-        Dim PriNam As String = PntTest.TempFile("pri.txt", "1,100,200,10,A", "2,110,210,11,B")
-        Dim SecNam As String = PntTest.TempFile("sec.txt", "1,100,200,10,A", "2,113,214,11.5,B", "9,1,2,3,X")
+        Dim PriNam As String = HostTest.TempFile("pri.txt", "1,100,200,10,A", "2,110,210,11,B")
+        Dim SecNam As String = HostTest.TempFile("sec.txt", "1,100,200,10,A", "2,113,214,11.5,B", "9,1,2,3,X")
         Dim Rows As New List(Of String)
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileCompare)(
             Sub() PntTest.Shown(New TorneTix.PntFileCompare),
@@ -78,7 +78,7 @@ Public Class PntFileTests
     <Fact>
     Public Sub PntFilTxtReadsChosenFieldsOfADelimitedFileAndSavesAPointFile()
         HostTest.NewDrawing()
-        Dim SrcNam As String = PntTest.TempFile("shots.csv", "East,North,Elev,Id,Code", "3000.5,5000.25,101.5,7,CURB", "3010,5010,102,8,IP")
+        Dim SrcNam As String = HostTest.TempFile("shots.csv", "East,North,Elev,Id,Code", "3000.5,5000.25,101.5,7,CURB", "3010,5010,102,8,IP")
         Dim OutNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(SrcNam), "shots.txt")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileText)(
             Sub() PntTest.Shown(New TorneTix.PntFileText),
@@ -98,7 +98,7 @@ Public Class PntFileTests
     <Fact>
     Public Sub PntFilTxtCutsFixedWidthColumnsAndNumbersRowsWithoutAPointColumn()
         HostTest.NewDrawing()
-        Dim SrcNam As String = PntTest.TempFile("fixed.prn", "  5000.25   3000.50  101.50", "  5010.00   3010.00  102.00")
+        Dim SrcNam As String = HostTest.TempFile("fixed.prn", "  5000.25   3000.50  101.50", "  5010.00   3010.00  102.00")
         Dim Rows As New List(Of String)
         HostTest.WhileShown(Of TorneTix.PntFileText)(
             Sub() PntTest.Shown(New TorneTix.PntFileText),
@@ -120,7 +120,7 @@ Public Class PntFileTests
     <Fact>
     Public Sub PntFilHarCollectsThePointsOfTheDrawingsAndPointFilesOfAFolderIntoACsv()
         PntTest.DrawingWith("1,100,200,10,IP", "2,110,210,11,TREE")
-        Dim TxtNam As String = PntTest.TempFile("more.txt", "5,500,600,50,MH")
+        Dim TxtNam As String = HostTest.TempFile("more.txt", "5,500,600,50,MH")
         Dim Fol As String = IO.Path.GetDirectoryName(TxtNam)
         IntelliCAD.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Database.SaveAs(IO.Path.Combine(Fol, "site.dwg"), Teigha.DatabaseServices.DwgVersion.Current)
         HostTest.NewDrawing()
@@ -147,7 +147,7 @@ Public Class PntFileTests
     <InlineData("field.gsi", "*110001+0000000000000101 81..00+0000000000200500 82..06+0000000001000250 83..00-0000000000001500 71....+0000000000000IP")>
     <InlineData("field.jxl", "<JOBFile><FieldBook><PointRecord><Name>101</Name><Code>IP</Code><Grid><North>100.025</North><East>200.5</East><Elevation>-1.5</Elevation></Grid></PointRecord><PointRecord><Name>102</Name><Deleted>true</Deleted><Grid><North>1</North><East>2</East></Grid></PointRecord></FieldBook></JOBFile>")>
     Public Sub PointFileReadsTheSurveyorsFieldFormats(name As String, content As String)
-        Dim Pts As List(Of TorneTix.SurveyPoint) = TorneTix.PointSupport.PntFileRead(PntTest.TempFile(name, content))
+        Dim Pts As List(Of TorneTix.SurveyPoint) = TorneTix.PointSupport.PntFileRead(HostTest.TempFile(name, content))
         Assert.Equal({"101|100.025|200.5|-1.5|IP"}, Pts.Select(Function(P) String.Join("|", P.Point, P.Northing, P.Easting, P.Elevation, P.RawDescription)))
     End Sub
 

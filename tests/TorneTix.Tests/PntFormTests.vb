@@ -76,7 +76,7 @@ Public Class PntFormTests
     <Fact>
     Public Sub PntInqRepReportsTheGroupsPointsAndExportsTheTable()
         PntTest.DrawingWith("2,110.5,210,11,TREE", "1,100,200,10.25,IP")
-        Dim OutNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(PntTest.TempFile("x.txt")), "report.csv")
+        Dim OutNam As String = HostTest.TempFile("report.csv")
         Dim Msgs As New List(Of String)
         HostTest.WithPagesLoaded(
             Sub() Msgs = HostTest.WhenIdle(Of TorneTix.PntInqReport)(Sub() PntTest.Shown(New TorneTix.PntInqReport),
@@ -213,7 +213,7 @@ Public Class PntFormTests
             End Sub)
         Assert.Empty(Msgs)
         Assert.Equal({"7,100,200,12.5,IP", "8,110,210,13,TREE"}, PntTest.Rows())
-        Assert.DoesNotContain(PntTest.Ents(Of BlockReference)(), Function(B) B.Name = "SHOT")
+        Assert.DoesNotContain(HostTest.Ents(Of BlockReference)(), Function(B) B.Name = "SHOT")
     End Sub
 
     <Fact>
@@ -234,14 +234,14 @@ Public Class PntFormTests
             End Sub)
         Assert.Empty(Msgs)
         Assert.Equal({"1,10,10,101.25,", "2,50,50,99.5,"}, PntTest.Rows())
-        Assert.Empty(PntTest.Ents(Of Circle)())
-        Assert.DoesNotContain(PntTest.Ents(Of DBText)(), Function(T) T.TextString = "99.5")
+        Assert.Empty(HostTest.Ents(Of Circle)())
+        Assert.DoesNotContain(HostTest.Ents(Of DBText)(), Function(T) T.TextString = "99.5")
     End Sub
 
     <Fact>
     Public Sub PntShpWrtWritesTheGroupAsAPointShapeWithItsTable()
         PntTest.DrawingWith("1,100,200,10,IP", "2,110,210,11,TREE")
-        Dim ShpNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(PntTest.TempFile("x.txt")), "pts.shp")
+        Dim ShpNam As String = HostTest.TempFile("pts.shp")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntShapeWrite)(Sub() PntTest.Shown(New TorneTix.PntShapeWrite),
             Sub(Frm)
                 HostFileDialog.FileDialogAnswered(Sub() Frm.ShpSel.PerformClick(), ShpNam)
@@ -264,7 +264,7 @@ Public Class PntFormTests
     <Fact>
     Public Sub PntShpRedPostsThePointsOfAShapeFileWithTheChosenFields()
         PntTest.DrawingWith()
-        Dim ShpNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(PntTest.TempFile("x.txt")), "field.shp")
+        Dim ShpNam As String = HostTest.TempFile("field.shp")
         TorneTix.PointSupport.PntFileWrite(ShpNam, New List(Of TorneTix.SurveyPoint) From {
             New TorneTix.SurveyPoint With {.Point = "31", .Northing = 100, .Easting = 200, .Elevation = 10.5, .RawDescription = "IP"},
             New TorneTix.SurveyPoint With {.Point = "32", .Northing = 110, .Easting = 210, .Elevation = 11, .RawDescription = "MH"}})
@@ -298,7 +298,7 @@ Public Class PntFormTests
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
-        Dim Pln As Polyline3d = Assert.Single(PntTest.Ents(Of Polyline3d)())
+        Dim Pln As Polyline3d = Assert.Single(HostTest.Ents(Of Polyline3d)())
         Assert.Equal("V-FENCE", Pln.Layer)
         Dim Vtx As New List(Of Point3d)
         Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
@@ -326,7 +326,7 @@ Public Class PntFormTests
         Assert.Empty(Msgs)
         ' The side shot turns a right angle clockwise from the backsight (west), so it runs north.
         Assert.Equal({"1,1000,2000,100,CP", "2,1000,2100,100,TRV", "3,1050,2100,100,SHOT"}, PntTest.Rows())
-        Dim Lin As Polyline3d = Assert.Single(PntTest.Ents(Of Polyline3d)())
+        Dim Lin As Polyline3d = Assert.Single(HostTest.Ents(Of Polyline3d)())
         Assert.Equal("Traverse", Lin.Layer)
     End Sub
 
@@ -334,7 +334,7 @@ Public Class PntFormTests
     Public Sub PntInqTblInsertsThePointTableTemplateFilledWithTheGroup()
         PntTest.DrawingWith("2,110,210,11,TREE", "1,100,200,10.5,IP")
         ' The point table template the add-in loads from its data folder: title, headings, one data row.
-        Dim DatFol As String = IO.Path.GetDirectoryName(PntTest.TempFile("x.txt"))
+        Dim DatFol As String = HostTest.TempDir()
         Using TplDbs As New Database(True, True)
             Using Trn As Transaction = TplDbs.TransactionManager.StartTransaction()
                 Dim Ms As BlockTableRecord = CType(Trn.GetObject(TplDbs.ModelSpaceId, OpenMode.ForWrite), BlockTableRecord)
@@ -356,7 +356,7 @@ Public Class PntFormTests
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
-        Dim Tab As Table = Assert.Single(PntTest.Ents(Of Table)())
+        Dim Tab As Table = Assert.Single(HostTest.Ents(Of Table)())
         Dim Txt As New List(Of String)
         For Row As Integer = 0 To Tab.Rows.Count - 1
             Txt.Add(String.Join("|", Enumerable.Range(0, 4).Select(Function(Col) Tab.Cells(Row, Col).TextString)))

@@ -34,7 +34,7 @@ Public Class PntInqTests
     <Fact>
     Public Sub PntInqHypLinksThePointsToTheImagesNamedInTheirDescriptions()
         PntTest.DrawingWith("1,0,0,0,TREE-0042", "2,0,10,0,TREE-0043")
-        Dim ImgFil As String = PntTest.TempFile("0042.jpg", "image")
+        Dim ImgFil As String = HostTest.TempFile("0042.jpg", "image")
         Dim ImgFol As String = IO.Path.GetDirectoryName(ImgFil)
         DotNetSupp.GenRegistry.RegPutValue("MapWorks", "PntHypDes", "ImgFol", ImgFol)
         HostTest.Answer("Extension", "Jpg", "Relative", "No", "", "All")
@@ -84,7 +84,7 @@ Public Class PntInqTests
         PntTest.DrawingWith("1,0,0,0,A", "2,0,30,0,B", "3,0,10,0,C")
         HostTest.Answer("All", "-1,0")
         TorneTix.PntCmdUtils.LabelNear()
-        Dim Dims As List(Of AlignedDimension) = PntTest.Ents(Of AlignedDimension)()
+        Dim Dims As List(Of AlignedDimension) = HostTest.Ents(Of AlignedDimension)()
         Assert.Equal(2, Dims.Count)
         Assert.Equal({New Point3d(0, 0, 0), New Point3d(10, 0, 0)}, Dims.Select(Function(D) D.XLine1Point))
         Assert.Equal({New Point3d(10, 0, 0), New Point3d(30, 0, 0)}, Dims.Select(Function(D) D.XLine2Point))
@@ -95,7 +95,7 @@ Public Class PntInqTests
         PntTest.DrawingWith("1,0,0,0,A", "2,0,10,0,B", "3,10,10,0,C", "4,10,0,0,D", "5,5,5,0,E")
         HostTest.Answer("All", "Graham")
         TorneTix.PntCmdUtils.Shrink()
-        Dim Hul As Polyline3d = Assert.Single(PntTest.Ents(Of Polyline3d)())
+        Dim Hul As Polyline3d = Assert.Single(HostTest.Ents(Of Polyline3d)())
         Assert.True(Hul.Closed)
         Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
         Dim Vtx As New List(Of Point3d)

@@ -22,15 +22,6 @@ Public Module PntTest
             End Sub
     End Sub
 
-    ''' <summary>Writes the lines to a file of that name in a fresh temp folder; returns its full name.</summary>
-    Public Function TempFile(name As String, ParamArray lines As String()) As String
-        Dim Fol As String = IO.Path.Combine(IO.Path.GetTempPath(), "TorneTixPnt" & Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(Fol)
-        Dim FilNam As String = IO.Path.Combine(Fol, name)
-        IO.File.WriteAllLines(FilNam, lines)
-        Return FilNam
-    End Function
-
     ''' <summary>A new drawing holding the points "P,N,E,Z,D" posted by Points.Add.</summary>
     Public Sub DrawingWith(ParamArray rows As String())
         HostTest.NewDrawing()
@@ -126,16 +117,6 @@ Public Module PntTest
         Return CadHost.HostCommands.AddToModelSpace(ent).Handle.Value.ToString("X")
     End Function
 
-    ''' <summary>The model-space entities of type T (read after their transaction ends).</summary>
-    Public Function Ents(Of T As Entity)() As List(Of T)
-        Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
-        Using Trn As Transaction = Db.TransactionManager.StartTransaction()
-            Dim Lst As List(Of T) = HostTest.ModelSpaceIds().Select(Function(Id) Trn.GetObject(Id, OpenMode.ForRead)).OfType(Of T)().ToList()
-            Trn.Commit()
-            Return Lst
-        End Using
-    End Function
-
 End Module
 
 ''' <summary>Survey point jobs, run as their commands run them after the licence check.</summary>
@@ -144,7 +125,7 @@ Public Class PntTests
     <Fact>
     Public Sub PntFilImpPostsThePointsOfAFile()
         HostTest.NewDrawing()
-        Dim FilNam As String = PntTest.TempFile("survey.csv", "1,100,200,10.5,IP", "2,110.25,205,11,TREE OAK", "# comment")
+        Dim FilNam As String = HostTest.TempFile("survey.csv", "1,100,200,10.5,IP", "2,110.25,205,11,TREE OAK", "# comment")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileImport)(
             Sub() PntTest.Shown(New TorneTix.PntFileImport),
             Sub(Frm)
@@ -186,7 +167,7 @@ Public Class PntTests
     <Fact>
     Public Sub PntFilExpWritesTheGroupRoundedToTheDecimals()
         PntTest.DrawingWith("1,100.123,200.456,10.789,IP", "2,110,205,11,TREE")
-        Dim OutNam As String = PntTest.TempFile("out.txt")
+        Dim OutNam As String = HostTest.TempFile("out.txt")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileExport)(
             Sub() PntTest.Shown(New TorneTix.PntFileExport),
             Sub(Frm)
@@ -202,7 +183,7 @@ Public Class PntTests
     <Fact>
     Public Sub PntFilVueShowsThePointsOfAFile()
         HostTest.NewDrawing()
-        Dim FilNam As String = PntTest.TempFile("view.txt", "Point Northing Easting Elevation", "10 5000.5 3000.25 101.5 CURB", "11 5010 3010 102")
+        Dim FilNam As String = HostTest.TempFile("view.txt", "Point Northing Easting Elevation", "10 5000.5 3000.25 101.5 CURB", "11 5010 3010 102")
         Dim Cells As New List(Of String)
         Dim CntTxt As String = ""
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileView)(

@@ -24,10 +24,6 @@ Friend Module PrjTest
         Assert.True(System.Text.RegularExpressions.Regex.IsMatch(Txt, Pat), "Pattern " & Pat & " not in:" & vbLf & Txt)
     End Sub
 
-    Friend Function Db() As Database
-        Return IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
-    End Function
-
     ''' <summary>Saves the drawing into a new temp folder, so the file dialogs open there; returns the folder.</summary>
     Friend Function DrawingInTempFolder() As String
         Dim DirNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "PrjTests" & Guid.NewGuid().ToString("N"))

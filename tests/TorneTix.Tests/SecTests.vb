@@ -357,7 +357,7 @@ Public Class SecTests
         Dim AliId As ObjectId = AliTests.Road()
         SampleLines()
         Ground()
-        Dim FilNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(AliTests.TempFile("x.txt")), "Road.geo")
+        Dim FilNam As String = HostTest.TempFile("Road.geo")
         HostTest.Answer(AliId.Handle.ToString(), "")
         HostFileDialog.FileDialogAnswered(Sub() SecCmdUtils.HecRasExport(), FilNam)
         Dim Txt As String = IO.File.ReadAllText(FilNam).Replace(vbCrLf, vbLf)
@@ -393,7 +393,7 @@ Public Class SecTests
                 Return CadHost.HostCommands.AddToModelSpace(Bnk)
             End Function
         Dim North As ObjectId = Bank(15), South As ObjectId = Bank(-15)
-        Dim FilNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(AliTests.TempFile("x.txt")), "Banks.geo")
+        Dim FilNam As String = HostTest.TempFile("Banks.geo")
         HostTest.Answer(AliId.Handle.ToString(), North.Handle.ToString() & " " & South.Handle.ToString())
         HostFileDialog.FileDialogAnswered(Sub() SecCmdUtils.HecRasExport(), FilNam)
         Dim Txt As String = IO.File.ReadAllText(FilNam).Replace(vbCrLf, vbLf)
@@ -408,7 +408,7 @@ Public Class SecTests
     <Fact>
     Public Sub SecHecImpDrawsTheRiverAndBuildsItsWaterSurface()
         HostTest.NewDrawing()
-        Dim FilNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(AliTests.TempFile("x.txt")), "Creek.RASexport.sdf")
+        Dim FilNam As String = HostTest.TempFile("Creek.RASexport.sdf")
         Dim Sdf As New List(Of String) From {
             "# RAS export file", "", "BEGIN HEADER:", "UNITS: METRIC", "NUMBER OF PROFILES: 1", "PROFILE NAMES:", "PF 1", "END HEADER:", "",
             "BEGIN STREAM NETWORK:", "ENDPOINT: 200, 0, 0, 1", "ENDPOINT: 0, 0, 0, 2", "", "REACH:", "STREAM ID: Creek", "REACH ID: Upper",
@@ -484,7 +484,7 @@ Public Class SecTests
         SampleLines()
         ' Ground (class 2) half a unit beside the sample at 1050, every 5 across; trees (class 5)
         ' there too; and ground far from any sample.
-        Dim LasNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(AliTests.TempFile("x.txt")), "scan.las")
+        Dim LasNam As String = HostTest.TempFile("scan.las")
         Dim Pts As New List(Of Double())
         For Y As Double = -30 To 20 Step 5
             Pts.Add({50.5, Y, 100 + Y / 10, 2})
@@ -530,7 +530,7 @@ Public Class SecTests
     <Fact>
     Public Sub SecQuiRevListsTheViewsAndWritesOneToADrawing()
         Views()
-        Dim FilNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(AliTests.TempFile("x.txt")), "Road-001 10+50.00.dwg")
+        Dim FilNam As String = HostTest.TempFile("Road-001 10+50.00.dwg")
         Assert.Equal(SupExtEditor.ProductEnum.IntelliCAD, SupExtEditor.ProductType(SupExtEditor.ActEdt))
         HostTest.WhileShown(Of SecReview)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecReview),

@@ -26,7 +26,7 @@ Public Class SurLidTests
     Public Sub SurLidCrpKeepsThePointsInsideTheBoundary()
         HostTest.NewDrawing()
         Dim LasNam As String = WriteLas("Crop.las", Sample)
-        Dim OutNam As String = TempFile("Crop-Crp.las")
+        Dim OutNam As String = TempName("Crop-Crp.las")
         Dim Bnd As New Polyline()
         For Each P In {New Point2d(-1, -1), New Point2d(6, -1), New Point2d(6, 11), New Point2d(-1, 11)}
             Bnd.AddVertexAt(Bnd.NumberOfVertices, P, 0, 0, 0)
@@ -59,7 +59,7 @@ Public Class SurLidTests
     Public Sub SurLidSclScalesThePointsAboutTheBasePoint()
         HostTest.NewDrawing()
         Dim LasNam As String = WriteLas("Scale.las", Sample)
-        Dim OutNam As String = TempFile("Scale-Scl.las")
+        Dim OutNam As String = TempName("Scale-Scl.las")
         HostTest.Answer("10,10,0", "2")
         HostFileDialog.FileDialogAnswered(Sub() SurLidarUtils.Scale(), LasNam, OutNam)
         Dim Pts = ReadLas(OutNam)
@@ -87,7 +87,7 @@ Public Class SurLidTests
 
     ''' <summary>Writes the points as a LAS file of the temp folder.</summary>
     Friend Shared Function WriteLas(name As String, ParamArray pts As CloudSupport.CloudPoint()) As String
-        Dim FilNam As String = TempFile(name)
+        Dim FilNam As String = TempName(name)
         Using Cld As New CloudFile
             Cld.AddList(pts.ToList())
             Cld.Export(FilNam)
@@ -104,26 +104,6 @@ Public Class SurLidTests
             End If
             Rdr.Close()
         End Using
-        Return Res
-    End Function
-
-    ''' <summary>A file name in the temp folder, with no file there yet.</summary>
-    Private Shared Function TempFile(name As String) As String
-        Dim FilNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "SurLidTests", name)
-        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FilNam))
-        If IO.File.Exists(FilNam) Then IO.File.Delete(FilNam)
-        Return FilNam
-    End Function
-
-    ''' <summary>The model-space entities of the type.</summary>
-    Private Shared Function Ents(Of T As Entity)() As List(Of T)
-        Dim Res As New List(Of T)
-        For Each Id In HostTest.ModelSpaceIds()
-            Using Trn = Id.Database.TransactionManager.StartTransaction()
-                Dim Ent = TryCast(Trn.GetObject(Id, OpenMode.ForRead), T)
-                If Ent IsNot Nothing Then Res.Add(Ent)
-            End Using
-        Next
         Return Res
     End Function
 
@@ -174,7 +154,7 @@ Public Class SurLidTests
     Public Sub SurLidExtWritesThePointsOfTheListedClasses()
         HostTest.NewDrawing()
         Dim LasNam As String = WriteLas("Extract.las", LidPnt(1, 0, 0, 1), LidPnt(2, 1, 0, 2), LidPnt(5, 2, 0, 3), LidPnt(6, 3, 0, 4), LidPnt(9, 4, 0, 5))
-        Dim OutNam As String = TempFile("Extract-Ext.las")
+        Dim OutNam As String = TempName("Extract-Ext.las")
         HostTest.Answer("2,5-6")
         HostFileDialog.FileDialogAnswered(Sub() SurLidarUtils.ExtractOpts(), LasNam, OutNam)
         Assert.Equal({2S, 5S, 6S}, ReadLas(OutNam).Select(Function(P) P.C).OrderBy(Function(C) C).ToArray())
@@ -185,7 +165,7 @@ Public Class SurLidTests
         HostTest.NewDrawing()
         Dim One As String = WriteLas("ComA.las", Sample)
         Dim Two As String = WriteLas("ComB.las", LidPnt(2, 100, 0, 1), LidPnt(2, 130, 20, 2))
-        Dim OutNam As String = TempFile("ComA-Com.las")
+        Dim OutNam As String = TempName("ComA-Com.las")
         HostFileDialog.FileDialogAnswered(Sub() SurLidarUtils.CombineFiles(), """" & One & """ """ & Two & """", OutNam)
         Dim Pts = ReadLas(OutNam)
         Assert.Equal(8, Pts.Count)
@@ -211,7 +191,7 @@ Public Class SurLidTests
     Public Sub SurLidRotRotatesThePointsInPlanAboutTheBasePoint()
         HostTest.NewDrawing()
         Dim LasNam As String = WriteLas("Rotate.las", Sample)
-        Dim OutNam As String = TempFile("Rotate-Rot.las")
+        Dim OutNam As String = TempName("Rotate-Rot.las")
         HostTest.Answer("10,10", "90")
         HostFileDialog.FileDialogAnswered(Sub() SurLidarUtils.Rotate(), LasNam, OutNam)
         Dim Pts = ReadLas(OutNam)
@@ -226,7 +206,7 @@ Public Class SurLidTests
         Project.DwgCodeSet("UTM84-10N")
         ' A point at 45 N 123 W, on the zone's central meridian.
         Dim LasNam As String = WriteLas("Geo.las", LidPnt(2, -123, 45, 100))
-        Dim OutNam As String = TempFile("Geo-Prj.las")
+        Dim OutNam As String = TempName("Geo-Prj.las")
         HostTest.Answer("LL84", "")
         HostFileDialog.FileDialogAnswered(Sub() SurLidarUtils.ProjectTo(), LasNam, OutNam)
         Dim Pnt = Assert.Single(ReadLas(OutNam))
@@ -240,7 +220,7 @@ Public Class SurLidTests
         HostTest.NewDrawing()
         Project.DwgCodeSet("UTM84-10N")
         Dim LasNam As String = WriteLas("Gnd.las", LidPnt(1, 1, 1, 10), LidPnt(1, 2, 2, 10.2), LidPnt(2, 3, 3, 15), LidPnt(1, 11, 1, 11), LidPnt(6, 12, 2, 20))
-        Dim OutNam As String = TempFile("Gnd-Gnd.las")
+        Dim OutNam As String = TempName("Gnd-Gnd.las")
         HostTest.Answer("10", "0.5", "30")
         HostFileDialog.FileDialogAnswered(Sub() SurLidarUtils.ClassGround(), LasNam, OutNam)
         ' The tree once called ground (15) becomes unclassified; the building keeps its class.
@@ -251,7 +231,7 @@ Public Class SurLidTests
     Public Sub SurLidColColoursThePointsOnTheImageWithItsPixels()
         HostTest.NewDrawing()
         ' A picture of ten pixels, red on the left half and blue on the right, over (0,0)-(10,10).
-        Dim PngNam As String = TempFile("Colours.png")
+        Dim PngNam As String = TempName("Colours.png")
         Using Bmp As New System.Drawing.Bitmap(10, 1)
             For I As Integer = 0 To 9
                 Bmp.SetPixel(I, 0, If(I < 5, System.Drawing.Color.FromArgb(255, 0, 0), System.Drawing.Color.FromArgb(0, 0, 255)))
@@ -274,7 +254,7 @@ Public Class SurLidTests
             Trn.Commit()
         End Using
         Dim LasNam As String = WriteLas("Colour.las", LidPnt(2, 2, 5, 1), LidPnt(2, 8, 5, 2), LidPnt(2, 20, 20, 3))
-        Dim OutNam As String = TempFile("Colour-Col.las")
+        Dim OutNam As String = TempName("Colour-Col.las")
         HostTest.Answer(ImgId.Handle.ToString())
         HostFileDialog.FileDialogAnswered(Sub() SurLidarUtils.ColorByImage(), LasNam, OutNam)
         Dim Pts = ReadLas(OutNam).OrderBy(Function(P) P.X).ToList()

@@ -55,7 +55,7 @@ Public Class SurTests
     Public Sub SurExpPtsWritesTheSelectedObjectsPointsWithoutDuplicatesOrZeros()
         HostTest.NewDrawing()
         AddPoints("1,2,3", "4,5,6", "1,2,3", "7,8,0")
-        Dim FilNam As String = TempFile("SurExpPts.csv")
+        Dim FilNam As String = TempName("SurExpPts.csv")
         HostTest.Answer("ALL")
         HostFileDialog.FileDialogAnswered(Sub() SurCmdUtils.ExportPts(), FilNam)
         Assert.Equal({"1,2,3", "4,5,6"}, IO.File.ReadAllLines(FilNam))
@@ -69,14 +69,6 @@ Public Class SurTests
             CadHost.HostCommands.AddToModelSpace(New DBPoint(Pnt))
         Next
     End Sub
-
-    ''' <summary>A file name in the temp folder, with no file there yet.</summary>
-    Private Shared Function TempFile(name As String) As String
-        Dim FilNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "SurTests", name)
-        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FilNam))
-        If IO.File.Exists(FilNam) Then IO.File.Delete(FilNam)
-        Return FilNam
-    End Function
 
     <Fact>
     Public Sub SurDrwBndDrawsTheOutlineOfTheSurface()
@@ -210,18 +202,6 @@ Public Class SurTests
         Surfaces.QuickMakeTin(Pts, name)
     End Sub
 
-    ''' <summary>The model-space entities of the type.</summary>
-    Private Shared Function Ents(Of T As Entity)() As List(Of T)
-        Dim Res As New List(Of T)
-        For Each Id In HostTest.ModelSpaceIds()
-            Using Trn = Id.Database.TransactionManager.StartTransaction()
-                Dim Ent = TryCast(Trn.GetObject(Id, OpenMode.ForRead), T)
-                If Ent IsNot Nothing Then Res.Add(Ent)
-            End Using
-        Next
-        Return Res
-    End Function
-
     ''' <summary>The arguments of a LISP call: strings and points.</summary>
     Private Shared Function LispArgs(ParamArray atoms As Object()) As ResultBuffer
         Dim Args As New ResultBuffer()
@@ -234,9 +214,9 @@ Public Class SurTests
     <Fact>
     Public Sub SurFilImpImportsTinAndGridFilesAsSurfacesNamedForTheFiles()
         HostTest.NewDrawing()
-        Dim TinNam As String = TempFile("ImpTin.ts")
+        Dim TinNam As String = TempName("ImpTin.ts")
         IO.File.WriteAllLines(TinNam, {"GOCAD TSurf 1", "VRTX 1 0 0 10", "VRTX 2 10 0 10", "VRTX 3 10 10 20", "VRTX 4 0 10 20", "TRGL 1 2 3", "TRGL 1 3 4", "END"})
-        Dim GrdNam As String = TempFile("ImpGrd.asc")
+        Dim GrdNam As String = TempName("ImpGrd.asc")
         IO.File.WriteAllLines(GrdNam, {"ncols 3", "nrows 2", "xllcorner 100", "yllcorner 200", "cellsize 10", "NODATA_value -9999", "1 2 3", "4 5 6"})
         HostFileDialog.FileDialogAnswered(Sub() SurCmdUtils.Import(), """" & TinNam & """ """ & GrdNam & """")
         Dim Nams = Surfaces.GetNameDict()
@@ -253,7 +233,7 @@ Public Class SurTests
     Public Sub SurTinGrdSamplesTheTinIntoAGridFile()
         HostTest.NewDrawing()
         MakeTin("EG", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
-        Dim FilNam As String = TempFile("SurTinGrd.asc")
+        Dim FilNam As String = TempName("SurTinGrd.asc")
         HostTest.Answer("5", "0,0", "10,10")
         HostFileDialog.FileDialogAnswered(Sub() SurCmdUtils.TinToGrid(), FilNam)
         Dim Grd As New GridSurface()
@@ -353,7 +333,7 @@ Public Class SurTests
         HostTest.NewDrawing()
         MakeTin("ManA", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
         MakeTin("ManB", "0,0,1", "10,0,1", "10,10,2", "0,10,2", "5,5,3")
-        Dim FilNam As String = TempFile("ManB.ts")
+        Dim FilNam As String = TempName("ManB.ts")
         Dim Rows As String = Nothing, Stats As Integer, Left As Integer
         Dim Msgs = HostTest.WhileShown(Of SurManager)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurManager()),
@@ -379,7 +359,7 @@ Public Class SurTests
     <Fact>
     Public Sub SurMulPrcMakesOneSurfaceForEachFile()
         HostTest.NewDrawing()
-        Dim One As String = TempFile("MulOne.xyz"), Two As String = TempFile("MulTwo.xyz")
+        Dim One As String = TempName("MulOne.xyz"), Two As String = TempName("MulTwo.xyz")
         IO.File.WriteAllText(One, "0 0 1" & vbLf & "10 0 1" & vbLf & "10 10 1" & vbLf & "0 10 1" & vbLf)
         IO.File.WriteAllText(Two, "0 0 2" & vbLf & "10 0 2" & vbLf & "10 10 2" & vbLf)
         Dim Msgs = HostTest.WhileShown(Of SurMultiProc)(
@@ -398,7 +378,7 @@ Public Class SurTests
     <Fact>
     Public Sub SurMulPrcKeepsOnlyThePointsInTheWindowForTheNamedSurface()
         HostTest.NewDrawing()
-        Dim One As String = TempFile("MulWin.xyz")
+        Dim One As String = TempName("MulWin.xyz")
         IO.File.WriteAllText(One, "0 0 1" & vbLf & "10 0 1" & vbLf & "10 10 1" & vbLf & "0 10 1" & vbLf & "50 50 9" & vbLf)
         Dim Msgs = HostTest.WhileShown(Of SurMultiProc)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMultiProc()),
@@ -434,7 +414,7 @@ Public Class SurTests
     <Fact>
     Public Sub SurVolCalTakesAGridSurfaceAsTheBase()
         HostTest.NewDrawing()
-        Dim GrdNam As String = TempFile("VolGrd.asc")
+        Dim GrdNam As String = TempName("VolGrd.asc")
         IO.File.WriteAllLines(GrdNam, {"ncols 3", "nrows 3", "xllcorner -2.5", "yllcorner -2.5", "cellsize 5", "NODATA_value -9999", "12 12 12", "12 12 12", "12 12 12"})
         Dim Db = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
         Using Trn = Db.TransactionManager.StartTransaction()
@@ -481,7 +461,7 @@ Public Class SurTests
         HostTest.NewDrawing()
         MakeTin("ExpTin", "0,0,10", "10,0,12", "10,10,14", "0,10,12", "5,5,20")
         ImportGrid("ExpGrd", "ncols 2", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "3 4", "1 2")
-        Dim Fol As String = IO.Path.GetDirectoryName(TempFile("ExpTin.xml"))
+        Dim Fol As String = IO.Path.GetDirectoryName(TempName("ExpTin.xml"))
         IO.File.Delete(IO.Path.Combine(Fol, "ExpGrd.asc"))
         Dim Msgs = HostTest.WhileShown(Of SurFileExport)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurFileExport()),
@@ -506,7 +486,7 @@ Public Class SurTests
 
     ''' <summary>Imports an ESRI ASCII grid of the lines as a surface stored in the drawing.</summary>
     Private Shared Sub ImportGrid(name As String, ParamArray lines As String())
-        Dim GrdNam As String = TempFile(name & ".asc")
+        Dim GrdNam As String = TempName(name & ".asc")
         IO.File.WriteAllLines(GrdNam, lines)
         Dim Db = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
         Using Trn = Db.TransactionManager.StartTransaction()
@@ -659,9 +639,9 @@ Public Class SurTests
     <Fact>
     Public Sub SurFilCvtConvertsATinFileToAGridFile()
         HostTest.NewDrawing()
-        Dim TinNam As String = TempFile("CvtTin.ts")
+        Dim TinNam As String = TempName("CvtTin.ts")
         IO.File.WriteAllLines(TinNam, {"GOCAD TSurf 1", "VRTX 1 0 0 10", "VRTX 2 10 0 10", "VRTX 3 10 10 20", "VRTX 4 0 10 20", "TRGL 1 2 3", "TRGL 1 3 4", "END"})
-        Dim GrdNam As String = TempFile("CvtGrd.asc")
+        Dim GrdNam As String = TempName("CvtGrd.asc")
         Dim Msgs = HostTest.WhileShown(Of SurConvert)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurConvert()),
             Sub(Frm)
@@ -722,7 +702,7 @@ Public Class SurTests
     <Fact>
     Public Sub SurGrdEdtChangesTheSelectedCellsAndSavesTheGrid()
         HostTest.NewDrawing()
-        Dim SrcNam As String = TempFile("EdtSrc.asc"), OutNam As String = TempFile("EdtOut.asc")
+        Dim SrcNam As String = TempName("EdtSrc.asc"), OutNam As String = TempName("EdtOut.asc")
         IO.File.WriteAllLines(SrcNam, {"ncols 3", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "4 5 6", "1 2 3"})
         Dim Shown As String = Nothing
         Dim Msgs = HostTest.WhileShown(Of SurGridEdit)(
@@ -774,7 +754,7 @@ Public Class SurTests
     Public Sub SurGrdRecWritesTheLatticePointsAsAGridFile()
         HostTest.NewDrawing()
         AddPoints("0,0,1", "10,0,2", "20,0,3", "0,10,4", "10,10,5", "20,10,6", "5,5,99")
-        Dim OutNam As String = TempFile("Recon.asc")
+        Dim OutNam As String = TempName("Recon.asc")
         Dim Counts As String = Nothing
         Dim Msgs = HostTest.WhileShown(Of SurGridRecon)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridRecon()),
@@ -946,7 +926,7 @@ Public Class SurTests
         HostTest.NewDrawing()
         Project.DwgCodeSet("UTM84-10N")
         ' Elevations 100, 110, 120 from south to north, 0.01 degree apart, centred on 45 N 123 W.
-        Dim GrdFil As String = TempFile("WebElv.asc")
+        Dim GrdFil As String = TempName("WebElv.asc")
         IO.File.WriteAllLines(GrdFil, {"ncols 3", "nrows 3", "xllcorner -123.015", "yllcorner 44.985", "cellsize 0.01", "120 120 120", "110 110 110", "100 100 100"})
         Dim SrvObj = PrjTest.StartServer(GrdFil, Nothing, Nothing)
         Dim Msgs As List(Of String)
@@ -977,7 +957,7 @@ Public Class SurTests
     <Fact>
     Public Sub SurShpRedMakesATinFromTheShapePointsAndTheirElevationField()
         HostTest.NewDrawing()
-        Dim ShpNam As String = TempFile("Spots.shp")
+        Dim ShpNam As String = TempName("Spots.shp")
         Using Shp As New ShapeFile
             Shp.Create(ShpNam, ShapeSupport.ShapeType.Point)
             Shp.AddField("NAME", "C", 10)
@@ -1007,7 +987,7 @@ Public Class SurTests
     <Fact>
     Public Sub SurPltAllPlotsTheGridNodesAsPointsExaggeratedAboveTheBase()
         HostTest.NewDrawing()
-        Dim GrdNam As String = TempFile("PltAll.asc")
+        Dim GrdNam As String = TempName("PltAll.asc")
         IO.File.WriteAllLines(GrdNam, {"ncols 3", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "14 15 -9999", "11 12 13"})
         Dim Base As String = Nothing
         Dim Msgs = HostTest.WhileShown(Of SurPlotAll)(
@@ -1065,7 +1045,7 @@ Public Class SurTests
     <Fact>
     Public Sub SurMasPtsFiltersTheFilesPointsByElevationIntoATin()
         HostTest.NewDrawing()
-        Dim XyzNam As String = TempFile("Mass.xyz")
+        Dim XyzNam As String = TempName("Mass.xyz")
         IO.File.WriteAllText(XyzNam, "0 0 10" & vbLf & "10 0 12" & vbLf & "10 10 14" & vbLf & "0 10 12" & vbLf & "5 5 99" & vbLf)
         Dim Rows As Integer
         Dim Msgs = HostTest.WhileShown(Of SurMassPoints)(
@@ -1108,7 +1088,7 @@ Public Class SurTests
         CadHost.HostCommands.AddToModelSpace(Bnd)
         HostTest.Answer("Assign", tagAs, "ALL", "eXit")
         SurCmdUtils.TagFigures("BND")
-        Dim FilNam As String = TempFile("Bounded.mst")
+        Dim FilNam As String = TempName("Bounded.mst")
         Dim Msgs = HostTest.WhileShown(Of SurTinCreate)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTinCreate()),
             Sub(Frm)
@@ -1137,7 +1117,7 @@ Public Class SurTests
         SurCmdUtils.TagFigures("BRK")
         Dim Elv As New List(Of Double)
         For Each AppBrk In {False, True}
-            Dim FilNam As String = TempFile("Break" & AppBrk & ".mst")
+            Dim FilNam As String = TempName("Break" & AppBrk & ".mst")
             Dim Msgs = HostTest.WhileShown(Of SurTinCreate)(
                 Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTinCreate()),
                 Sub(Frm)
@@ -1162,7 +1142,7 @@ Public Class SurTests
     Public Sub SurMulPrcRefusesASurfaceNameTheDrawingHolds()
         HostTest.NewDrawing()
         MakeTin("Taken", "0,0,1", "10,0,1", "10,10,1")
-        Dim One As String = TempFile("MulTaken.xyz")
+        Dim One As String = TempName("MulTaken.xyz")
         IO.File.WriteAllText(One, "0 0 5" & vbLf & "10 0 5" & vbLf & "10 10 5" & vbLf)
         Dim Msgs As List(Of String) = Nothing, Open As Boolean
         Dim Shown = HostTest.WhileShown(Of SurMultiProc)(

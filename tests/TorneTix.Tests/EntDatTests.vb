@@ -56,6 +56,18 @@ Public Class EntDatTests
         Assert.Equal({"NAME=Main St,ELEV=12.5", "NAME=Main St,ELEV=12.5", "NAME=Main St,ELEV=12.5"}, Data())
     End Sub
 
+    ''' <summary>Picks the boundary in EntDataCont with the option set, accepts, and returns the boundary's data.</summary>
+    Private Shared Function Contained(bnd As String, setOpt As Action(Of EntDataCont)) As String
+        LabData.View(50, 50, 300)
+        HostTest.ShownDriven(New EntDataCont, Sub(Frm)
+                                   setOpt(Frm)
+                                   HostTest.Answer(bnd)
+                                   Frm.ObjSel.PerformClick()
+                                   Frm.Accept.PerformClick()
+                               End Sub)
+        Return Data()(0)
+    End Function
+
     <Fact>
     Public Sub EntDatConWritesTextsInsideEachBoundaryIntoItsFields()
         HostTest.NewDrawing()
@@ -64,15 +76,8 @@ Public Class EntDatTests
         LabData.Add(New DBText() With {.Position = New Point3d(10, 60, 0), .TextString = "Lot 4", .Height = 2})
         LabData.Add(New DBText() With {.Position = New Point3d(10, 40, 0), .TextString = "Smith", .Height = 2})
         LabData.Add(New DBText() With {.Position = New Point3d(10, 140, 0), .TextString = "Outside", .Height = 2})
-        LabData.View(50, 50, 300)
         ' Stacked text: the texts from the top down fill the checked fields in their order.
-        HostTest.ShownDriven(New EntDataCont, Sub(Frm)
-                                   Frm.OptSta.Checked = True
-                                   HostTest.Answer(Bnd)
-                                   Frm.ObjSel.PerformClick()
-                                   Frm.Accept.PerformClick()
-                               End Sub)
-        Assert.Equal("NAME=Lot 4,OWNER=Smith", Data()(0))
+        Assert.Equal("NAME=Lot 4,OWNER=Smith", Contained(Bnd, Sub(Frm) Frm.OptSta.Checked = True))
     End Sub
 
     <Fact>
@@ -90,14 +95,7 @@ Public Class EntDatTests
             CType(Trn.GetObject(HostTest.Ents(Of DBText)().Single().ObjectId, OpenMode.ForWrite), DBText).Layer = "OWNER"
             Trn.Commit()
         End Using
-        LabData.View(50, 50, 300)
-        HostTest.ShownDriven(New EntDataCont, Sub(Frm)
-                                   Frm.OptLay.Checked = True
-                                   HostTest.Answer(Bnd)
-                                   Frm.ObjSel.PerformClick()
-                                   Frm.Accept.PerformClick()
-                               End Sub)
-        Assert.Equal("NAME=,OWNER=Smith", Data()(0))
+        Assert.Equal("NAME=,OWNER=Smith", Contained(Bnd, Sub(Frm) Frm.OptLay.Checked = True))
     End Sub
 
     <Fact>

@@ -79,6 +79,16 @@ Public Class FigTests
         Return CadHost.HostCommands.AddToModelSpace(Pln)
     End Function
 
+    ''' <summary>An open polyline at the elevation through the points and bulges (x, y, bulge triples).</summary>
+    Private Shared Function Arced(elv As Double, ParamArray xyb As Double()) As ObjectId
+        Dim Pln As New Polyline()
+        For I As Integer = 0 To xyb.Length \ 3 - 1
+            Pln.AddVertexAt(I, New Point2d(xyb(3 * I), xyb(3 * I + 1)), xyb(3 * I + 2), 0, 0)
+        Next
+        Pln.Elevation = elv
+        Return CadHost.HostCommands.AddToModelSpace(Pln)
+    End Function
+
     ''' <summary>An open 3D polyline through the points (x, y, z triples).</summary>
     Friend Shared Function Poly3d(ParamArray xyz As Double()) As ObjectId
         Dim Pts As New Point3dCollection()
@@ -409,11 +419,7 @@ Public Class FigTests
     <Fact>
     Public Sub OutputListsStationsCoordinatesAndArcRadius()
         HostTest.NewDrawing()
-        Dim Pln As New Polyline()
-        Pln.AddVertexAt(0, New Point2d(0, 0), 1, 0, 0)
-        Pln.AddVertexAt(1, New Point2d(10, 0), 0, 0, 0)
-        Pln.AddVertexAt(2, New Point2d(10, 20), 0, 0, 0)
-        Dim Fig As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        Dim Fig As ObjectId = Arced(0, 0, 0, 1, 10, 0, 0, 10, 20, 0)
         HostTest.Answer(Hdl(Fig), "List")
         Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.Output())
         Assert.Matches("(?m)^\s*5\s*$", Out)
@@ -500,11 +506,7 @@ Public Class FigTests
     <Fact>
     Public Sub RemoveArcsReplacesTheArcByChordsWithinTheMiddleOrdinate()
         HostTest.NewDrawing()
-        Dim Pln As New Polyline()
-        Pln.AddVertexAt(0, New Point2d(0, 0), 1, 0, 0)
-        Pln.AddVertexAt(1, New Point2d(20, 0), 0, 0, 0)
-        Pln.AddVertexAt(2, New Point2d(20, 20), 0, 0, 0)
-        Dim Fig As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        Dim Fig As ObjectId = Arced(0, 0, 0, 1, 20, 0, 0, 20, 20, 0)
         HostTest.Answer(Hdl(Fig), "0.25")
         HostTest.Echoed(Sub() FigCmdUtils.RemoveArcs())
         Dim Res = CType(Ent(Fig), Polyline)
@@ -552,11 +554,7 @@ Public Class FigTests
     <Fact>
     Public Sub ReverseKeepsTheArcOfAPolylineOnItsSegment()
         HostTest.NewDrawing()
-        Dim Pln As New Polyline()
-        Pln.AddVertexAt(0, New Point2d(0, 0), 0, 0, 0)
-        Pln.AddVertexAt(1, New Point2d(10, 0), 1, 0, 0)
-        Pln.AddVertexAt(2, New Point2d(20, 0), 0, 0, 0)
-        Dim Fig As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        Dim Fig As ObjectId = Arced(0, 0, 0, 0, 10, 0, 1, 20, 0, 0)
         HostTest.Answer(Hdl(Fig))
         HostTest.Echoed(Sub() FigCmdUtils.Reverse())
         Dim Res = CType(Ent(Fig), Polyline)
@@ -1145,12 +1143,7 @@ Public Class FigTests
     <Fact>
     Public Sub ConvertTo3dPolyKeepsThePolylinesArcsAndTheOriginalWhenDelobjIsOff()
         HostTest.NewDrawing()
-        Dim Pln As New Polyline()
-        Pln.AddVertexAt(0, New Point2d(0, 0), 0.5, 0, 0)
-        Pln.AddVertexAt(1, New Point2d(20, 0), 0, 0, 0)
-        Pln.AddVertexAt(2, New Point2d(20, 20), 0, 0, 0)
-        Pln.Elevation = 7
-        Dim Fig As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln)
+        Dim Fig As ObjectId = Arced(7, 0, 0, 0.5, 20, 0, 0, 20, 20, 0)
         IntelliCAD.ApplicationServices.Core.Application.SetSystemVariable("DELOBJ", 0)
         HostTest.Answer(Hdl(Fig), "3dPoly")
         HostTest.Echoed(Sub() FigCmdUtils.Convert())

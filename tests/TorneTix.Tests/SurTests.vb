@@ -1067,6 +1067,29 @@ Public Class SurTests
         Assert.Equal(14.0, Tin.Points.Max(Function(P) P.Z))
     End Sub
 
+    ''' <summary>
+    ''' Makes a TIN of all the drawing's points with SurTinCreate, applying the tagged boundaries and
+    ''' breaklines as told, stored in a file of that name; returns the file's TIN.
+    ''' </summary>
+    Private Shared Function MadeTin(name As String, appBnd As Boolean, appBrk As Boolean) As TinSurface
+        Dim FilNam As String = TempName(name)
+        Dim Msgs = HostTest.WhileShown(Of SurTinCreate)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTinCreate()),
+            Sub(Frm)
+                Frm.AppBnd.Checked = appBnd
+                Frm.AppBrk.Checked = appBrk
+                HostTest.Answer("ALL")
+                Frm.SrcSel.PerformClick()
+                Frm.StoExt.Checked = True
+                Frm.ExtFil.Text = FilNam
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Tin As New TinSurface()
+        Assert.True(Tin.LoadFile(FilNam))
+        Return Tin
+    End Function
+
     <Theory>
     <InlineData("Exterior", True)>
     <InlineData("Interior", False)>
@@ -1088,21 +1111,7 @@ Public Class SurTests
         CadHost.HostCommands.AddToModelSpace(Bnd)
         HostTest.Answer("Assign", tagAs, "ALL", "eXit")
         SurCmdUtils.TagFigures("BND")
-        Dim FilNam As String = TempName("Bounded.mst")
-        Dim Msgs = HostTest.WhileShown(Of SurTinCreate)(
-            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTinCreate()),
-            Sub(Frm)
-                Frm.AppBnd.Checked = True
-                Frm.AppBrk.Checked = False
-                HostTest.Answer("ALL")
-                Frm.SrcSel.PerformClick()
-                Frm.StoExt.Checked = True
-                Frm.ExtFil.Text = FilNam
-                Frm.Accept.PerformClick()
-            End Sub)
-        Assert.Empty(Msgs)
-        Dim Tin As New TinSurface()
-        Assert.True(Tin.LoadFile(FilNam))
+        Dim Tin As TinSurface = MadeTin("Bounded.mst", True, False)
         Assert.Equal(keepsInside, Tin.ElevationAt(New Point3d(3, 10, 0)) > -32767)
         Assert.Equal(Not keepsInside, Tin.ElevationAt(New Point3d(17, 10, 0)) > -32767)
     End Sub
@@ -1117,22 +1126,7 @@ Public Class SurTests
         SurCmdUtils.TagFigures("BRK")
         Dim Elv As New List(Of Double)
         For Each AppBrk In {False, True}
-            Dim FilNam As String = TempName("Break" & AppBrk & ".mst")
-            Dim Msgs = HostTest.WhileShown(Of SurTinCreate)(
-                Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTinCreate()),
-                Sub(Frm)
-                    Frm.AppBnd.Checked = False
-                    Frm.AppBrk.Checked = AppBrk
-                    HostTest.Answer("ALL")
-                    Frm.SrcSel.PerformClick()
-                    Frm.StoExt.Checked = True
-                    Frm.ExtFil.Text = FilNam
-                    Frm.Accept.PerformClick()
-                End Sub)
-            Assert.Empty(Msgs)
-            Dim Tin As New TinSurface()
-            Assert.True(Tin.LoadFile(FilNam))
-            Elv.Add(Tin.ElevationAt(New Point3d(10, 0, 0)))
+            Elv.Add(MadeTin("Break" & AppBrk & ".mst", False, AppBrk).ElevationAt(New Point3d(10, 0, 0)))
         Next
         ' Without the breakline the middle lies in the valley; with it, on the ridge.
         Assert.Equal({5.0, 10.0}, Elv.Select(Function(E) Math.Round(E, 6)).ToArray())
@@ -1164,14 +1158,7 @@ Public Class SurTests
     Public Sub SurSolMakRefusesABaseNotBelowTheSurface()
         HostTest.NewDrawing()
         MakeTin("High", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
-        Dim Msgs As List(Of String) = Nothing
-        Dim Shown = HostTest.WhileShown(Of SurMakeSolid)(
-            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMakeSolid()),
-            Sub(Frm)
-                Frm.BasElv.Text = "15"
-                Msgs = HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
-            End Sub)
-        Assert.Equal({"Base Elevation Must Be Below the Surface"}, Said(Msgs, Shown))
+        Assert.Equal({"Base Elevation Must Be Below the Surface"}, Refusal(Of SurMakeSolid)(Sub(Frm) Frm.BasElv.Text = "15", Function(Frm) Frm.Accept))
         Assert.Empty(Ents(Of Solid3d)())
     End Sub
 
@@ -1179,16 +1166,21 @@ Public Class SurTests
     Public Sub SurConGenRefusesAZeroInterval()
         HostTest.NewDrawing()
         MakeTin("Flat", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
-        Dim Msgs As List(Of String) = Nothing
-        Dim Shown = HostTest.WhileShown(Of SurContour)(
-            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurContour()),
-            Sub(Frm)
-                Frm.IntVal.Text = "0"
-                Msgs = HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
-            End Sub)
-        Assert.Equal({"Contour Interval Must Not Be Zero"}, Said(Msgs, Shown))
+        Assert.Equal({"Contour Interval Must Not Be Zero"}, Refusal(Of SurContour)(Sub(Frm) Frm.IntVal.Text = "0", Function(Frm) Frm.Accept))
         Assert.Empty(Ents(Of Polyline)())
     End Sub
+
+    ''' <summary>Shows the dialog, sets its fields, presses the button, and returns what the message boxes said (Said).</summary>
+    Private Shared Function Refusal(Of T As {Windows.Forms.Form, New})(setFld As Action(Of T), btn As Func(Of T, Windows.Forms.Button)) As String()
+        Dim Msgs As List(Of String) = Nothing
+        Dim Shown = HostTest.WhileShown(Of T)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New T()),
+            Sub(Frm)
+                setFld(Frm)
+                Msgs = HostFileDialog.FileDialogAnswered(Sub() btn(Frm).PerformClick())
+            End Sub)
+        Return Said(Msgs, Shown)
+    End Function
 
     ''' <summary>
     ''' The texts of the message boxes a dialog's button showed, whichever of the two helpers

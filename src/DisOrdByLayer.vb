@@ -454,6 +454,7 @@ Public Class DisOrdByLayer
     End Sub
 
     Private Sub AddNam_Enter(sender As Object, e As EventArgs) Handles AddNam.Enter
+        Me.AddNam.SelectAll()
     End Sub
 
 End Class

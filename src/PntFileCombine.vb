@@ -147,6 +147,11 @@ Public Class PntFileCombine
     ''' <param name="sender">Unused control object sender</param>
     ''' <param name="e">Unused event arguments</param>
     Private Sub OrdRev_Click(sender As Object, e As EventArgs) Handles OrdRev.Click
+        ' The whole list is turned over, so the merge order, and which file wins a shared name, reverses.
+        For RowIdx As Integer = PrcGrd.Rows.Count - 2 To 0 Step -1
+            Dim MovRow As DataGridViewRow = PrcGrd.Rows(RowIdx)
+            PrcGrd.Rows.RemoveAt(RowIdx) : PrcGrd.Rows.Add(MovRow)
+        Next
     End Sub
 
     ''' <summary>

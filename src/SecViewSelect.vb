@@ -122,5 +122,8 @@ Public Class SecViewSelect
     End Sub
 
     Private Sub DocToBeDestroyed(ByVal sender As Object, ByVal e As DocumentCollectionEventArgs)
+        ' The last drawing closing leaves no views to list, so the panel is disabled until
+        ' DocCreated enables it again.
+        If IntelliCAD.ApplicationServices.Core.Application.DocumentManager.Count = 1 Then Me.Enabled = False
     End Sub
 End Class

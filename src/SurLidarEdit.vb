@@ -525,7 +525,7 @@ Public Class SurLidarEdit
     End Sub
 
     Private Sub HisLod_Click(sender As System.Object, e As System.EventArgs) Handles HisLod.Click
-
+        GenDataGrid.FileLoad(HisGrd, "Lidar Edit History File (*.leh)", "")
     End Sub
 
     Private Sub HisPrt_Click(sender As System.Object, e As System.EventArgs) Handles HisPrt.Click
@@ -538,7 +538,6 @@ Public Class SurLidarEdit
 
     Private Sub HisSav_Click(sender As System.Object, e As System.EventArgs) Handles HisSav.Click
         GenDataGrid.FileSave(HisGrd, "Lidar Edit History File (*.leh)")
-        GenDataGrid.FileLoad(HisGrd, "Lidar Edit History File (*.leh)", "")
     End Sub
 
     Private Sub HisTbl_Click(sender As System.Object, e As System.EventArgs) Handles HisTbl.Click

@@ -262,4 +262,19 @@ Public Class DrwTests
         Assert.Equal({"ROAD", "TREE"}, Checked)
     End Sub
 
+    <Fact>
+    Public Sub ObjOrdLaySelectsTheNewOrderNameWhenItsBoxIsEntered()
+        HostTest.NewDrawing()
+        Dim Txt As String = "", Sel As String = ""
+        HostTest.ShownDriven(New DisOrdByLayer, Sub(Frm)
+                                     ' Entered again after its selection was cleared.
+                                     Frm.AddNam.Focus() : Frm.LayLst.Focus()
+                                     Frm.AddNam.SelectionLength = 0
+                                     Frm.AddNam.Focus()
+                                     Txt = Frm.AddNam.Text : Sel = Frm.AddNam.SelectedText
+                                 End Sub)
+        Assert.NotEqual("", Txt)
+        Assert.Equal(Txt, Sel)
+    End Sub
+
 End Class

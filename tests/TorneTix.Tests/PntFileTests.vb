@@ -40,6 +40,28 @@ Public Class PntFileTests
     End Sub
 
     <Fact>
+    Public Sub PntFilCmbReverseTurnsTheListOverSoTheFirstFileWins()
+        HostTest.NewDrawing()
+        Dim OneNam As String = PntTest.TempFile("one.txt", "1,100,200,10,A", "2,110,210,11,B")
+        Dim TwoNam As String = PntTest.TempFile("two.txt", "2,111,211,12,B2", "3,120,220,13,C")
+        Dim OutNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(OneNam), "rev.txt")
+        Dim Names As New List(Of String)
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileCombine)(
+            Sub() PntTest.Shown(New TorneTix.PntFileCombine),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.PrcAdd.PerformClick(), OneNam)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.PrcAdd.PerformClick(), TwoNam)
+                Frm.OrdRev.PerformClick()
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.PrcGrd.Rows : Names.Add(CStr(Row.Cells(0).Value)) : Next
+                Frm.OutFil.Text = OutNam
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"two.txt", "one.txt"}, Names)
+        Assert.Equal({"2,110,210,11,B", "3,120,220,13,C", "1,100,200,10,A"}, IO.File.ReadAllLines(OutNam))
+    End Sub
+
+    <Fact>
     Public Sub PntFilCmpListsTheDifferencesBetweenTwoFiles()
         HostTest.NewDrawing()
         Dim PriNam As String = PntTest.TempFile("pri.txt", "1,100,200,10,A", "2,110,210,11,B")

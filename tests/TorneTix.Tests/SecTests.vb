@@ -550,4 +550,24 @@ Public Class SecTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SecVueSelIsDisabledWhenTheLastDrawingCloses()
+        HostTest.NewDrawing()
+        Dim Pal As New IntelliCAD.Windows.PaletteSet("SecVueSel", New Guid("6B94FC73-5E7F-46B4-9F99-32EFB38F7BD6"))
+        Dim Sel As New SecViewSelect
+        Dim Ena As Boolean
+        Try
+            Pal.Add("SelVueSel", Sel)
+            Pal.Visible = True
+            IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.CloseAndDiscard()
+            Ena = Sel.Enabled
+        Finally
+            ' A drawing again for the tests that follow; the panel's DocCreated enables it.
+            CadHost.HostCommands.NewDrawing()
+            Pal.Visible = False
+        End Try
+        Assert.False(Ena)
+        Assert.True(Sel.Enabled)
+    End Sub
+
 End Class

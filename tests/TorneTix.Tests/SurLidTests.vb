@@ -311,4 +311,28 @@ Public Class SurLidTests
         Assert.True(Pts.All(Function(P) P.XData IsNot Nothing))
     End Sub
 
+    <Fact>
+    Public Sub SurLidEdtSavesTheHistoryAndOpensItAgain()
+        HostTest.NewDrawing()
+        Dim HisNam As String = TempFile("Edit.leh")
+        Dim Pal As New IntelliCAD.Windows.PaletteSet("SurLidEdt", New Guid("A515518E-6847-4603-9422-6DA10870940E"))
+        Dim LidCtl As New SurLidarEdit()
+        Pal.Add("SurLidEdt", LidCtl)
+        Pal.Visible = True
+        Dim Titles As List(Of String)
+        Dim Rows As String()
+        Try
+            LidCtl.HisGrd.Rows.Add(New Object() {"ELV", "10.5", "11", "09"})
+            Titles = HostFileDialog.FileDialogAnswered(Sub() LidCtl.HisSav.PerformClick(), HisNam)
+            LidCtl.HisGrd.Rows.Clear()
+            HostFileDialog.FileDialogAnswered(Sub() LidCtl.HisLod.PerformClick(), HisNam)
+            Rows = LidCtl.HisGrd.Rows.Cast(Of Windows.Forms.DataGridViewRow)().Where(Function(R) Not R.IsNewRow).Select(Function(R) String.Join("|", R.Cells.Cast(Of Windows.Forms.DataGridViewCell)().Select(Function(C) CStr(C.Value)))).ToArray()
+        Finally
+            Pal.Visible = False
+        End Try
+        ' Saving asks only for the file to write.
+        Assert.Equal({"Specify Output File"}, Titles)
+        Assert.Equal({"ELV|10.5|11|09"}, Rows)
+    End Sub
+
 End Class

@@ -42,8 +42,8 @@ Public Class PntFileTests
     <Fact>
     Public Sub PntFilCmbReverseTurnsTheListOverSoTheFirstFileWins()
         HostTest.NewDrawing()
-        Dim OneNam As String = PntTest.TempFile("one.txt", "1,100,200,10,A", "2,110,210,11,B")
-        Dim TwoNam As String = PntTest.TempFile("two.txt", "2,111,211,12,B2", "3,120,220,13,C")
+        Dim OneNam As String = HostTest.TempFile("one.txt", "1,100,200,10,A", "2,110,210,11,B")
+        Dim TwoNam As String = HostTest.TempFile("two.txt", "2,111,211,12,B2", "3,120,220,13,C")
         Dim OutNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(OneNam), "rev.txt")
         Dim Names As New List(Of String)
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileCombine)(

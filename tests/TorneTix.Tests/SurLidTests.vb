@@ -294,7 +294,7 @@ Public Class SurLidTests
     <Fact>
     Public Sub SurLidEdtSavesTheHistoryAndOpensItAgain()
         HostTest.NewDrawing()
-        Dim HisNam As String = TempFile("Edit.leh")
+        Dim HisNam As String = HostTest.TempFile("Edit.leh")
         Dim Pal As New IntelliCAD.Windows.PaletteSet("SurLidEdt", New Guid("A515518E-6847-4603-9422-6DA10870940E"))
         Dim LidCtl As New SurLidarEdit()
         Pal.Add("SurLidEdt", LidCtl)

@@ -398,8 +398,7 @@ Partial Public Class MapShapeMan
         GenRegistry.RegPutValue("MapWorks", ObjKey, "VerSpl", VerSpl.Panel1.Width)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "ImpFol", ImpFol.Text)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "ImpHyp", ImpHyp.Checked)
-        ' ImpGrp text is stored under the key "ImpTri", so the loading side must read that key.
-        GenRegistry.RegPutValue("MapWorks", ObjKey, "ImpTri", ImpGrp.Text)
+        GenRegistry.RegPutValue("MapWorks", ObjKey, "ImpGrp", ImpGrp.Checked)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "ImpUpd", ImpUpd.Checked)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "ExpChd", ExpChd.Checked)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "ExpChp", ExpChp.Checked)

@@ -173,4 +173,28 @@ Public Class MapTests
             Trn.Commit()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub MapShpManKeepsTheGroupChoiceForTheNextTime()
+        HostTest.NewDrawing()
+        Dim Shown As Func(Of Boolean, Boolean) =
+            Function(SetTo)
+                Dim WasChk As Boolean
+                HostTest.WhileShown(Of MapShapeMan)(
+                    Sub()
+                        Using Frm As New MapShapeMan()
+                            IcApp.ShowModalDialog(Frm)
+                        End Using
+                    End Sub,
+                    Sub(Frm)
+                        WasChk = Frm.ImpGrp.Checked
+                        Frm.ImpGrp.Checked = SetTo
+                        Frm.Close()
+                    End Sub)
+                Return WasChk
+            End Function
+        Shown(False)
+        Assert.False(Shown(True))
+        Assert.True(Shown(True))
+    End Sub
 End Class

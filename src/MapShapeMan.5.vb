@@ -208,7 +208,7 @@ Partial Public Class MapShapeMan
         '
         SupExtDataGrid.SendToWord(RevGrd, True)
     End Sub
-    Private Sub VueReg_Click(sender As Object, e As EventArgs)
+    Private Sub VueReg_Click(sender As Object, e As EventArgs) Handles VueReg.Click
         RedrawAll(DwgVue)
     End Sub
     Private Sub VueExt_Click(sender As Object, e As EventArgs)

@@ -241,6 +241,7 @@ Public Class PntAddObjects
         PrcEnd.Checked = CBool(GenRegistry.RegGetValue("MapWorks", ObjKey, "PrcEnd", False))
         PrcVtx.Checked = CBool(GenRegistry.RegGetValue("MapWorks", ObjKey, "PrcVtx", True))
         PrcGeo.Checked = CBool(GenRegistry.RegGetValue("MapWorks", ObjKey, "PrcGeo", False))
+        PrcInt.Checked = CBool(GenRegistry.RegGetValue("MapWorks", ObjKey, "PrcInt", False))
         PtsInt.Checked = CBool(GenRegistry.RegGetValue("MapWorks", ObjKey, "PtsInt", False))
         PntDes.Text = GenRegistry.RegGetValue("MapWorks", ObjKey, "PntDes", "")
         DesExc.Text = GenRegistry.RegGetValue("MapWorks", ObjKey, "DesExc", "")

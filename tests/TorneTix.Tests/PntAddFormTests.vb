@@ -113,6 +113,24 @@ Public Class PntAddFormTests
     End Sub
 
     <Fact>
+    Public Sub PntAddObjKeepsThePointsAlongAtChoiceForTheNextOpening()
+        PntTest.DrawingWith()
+        HostTest.WhileShown(Of TorneTix.PntAddObjects)(
+            Sub() PntTest.Shown(New TorneTix.PntAddObjects),
+            Sub(Frm)
+                Frm.PtsAlo.Checked = True : Frm.PrcInt.Checked = True
+            End Sub)
+        Dim IntChk As Boolean = False, VtxChk As Boolean = True
+        HostTest.WhileShown(Of TorneTix.PntAddObjects)(
+            Sub() PntTest.Shown(New TorneTix.PntAddObjects),
+            Sub(Frm)
+                IntChk = Frm.PrcInt.Checked : VtxChk = Frm.PrcVtx.Checked
+            End Sub)
+        Assert.True(IntChk)
+        Assert.False(VtxChk)
+    End Sub
+
+    <Fact>
     Public Sub PntAddDifAddsPointsAtTheDifferenceToTheSurface()
         PntTest.DrawingWith("1,20,20,98,A", "2,50,60,103.5,B")
         TorneTix.Surfaces.QuickMakeTin(New List(Of Point3d) From {New Point3d(0, 0, 100), New Point3d(100, 0, 100), New Point3d(100, 100, 100), New Point3d(0, 100, 100)}, "PNTDIF")

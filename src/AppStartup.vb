@@ -60,6 +60,9 @@ Public Class AppStartup : Implements Teigha.Runtime.IExtensionApplication
             Application.LoadPartialMenu(AppDir & MnuNam & MnuExt)
         End If                                                                      '*** Loading MapWorks Partial Menu ***
 
+        Points.FullDescRead(Points.DesDic, GenDatFol & "\default.drt")
+        Points.AutoFormatRead(Points.AutDic, GenDatFol & "\default.aft")             '*** Loading Point Tables Saved by the Settings Dialog ***
+
         AddHandler Application.DocumentManager.DocumentCreated, AddressOf DocCreated
         AddHandler Application.DocumentManager.DocumentBecameCurrent, AddressOf DocActivated
         AddHandler Application.DocumentManager.DocumentToBeDestroyed, AddressOf DocDestroyed

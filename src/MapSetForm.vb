@@ -213,6 +213,8 @@ Public Class MapSetForm
     ' The object is assigned only after every value is copied in, so the grid first displays the
     ' loaded defaults.
     PrpGrd.SelectedObject = SetObj
+    DesReg.Checked = GenRegistry.RegGetValue("MapWorks", "AppPntSet", "DesReg", False)
+    AutTog.Checked = GenRegistry.RegGetValue("MapWorks", "AppPntSet", "PntFmt", False)
     '----- Add the description replacement table
     If Points.DesDic.Count > 0 Then
       For Each DesRec In Points.DesDic

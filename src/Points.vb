@@ -226,6 +226,7 @@ Public Module Points
       Next SvyPnt
       If PntLst.Count > 1 Then Call ProgressStop(ActEdt())
       ' Point Formatting 
+      PntFmt = GenRegistry.RegGetValue("MapWorks", "AppPntSet", "PntFmt", False)
       If PntFmt AndAlso AutDic.Count > 0 Then
         ProgressInit(ActEdt(), "Formatting:", PntGrpOid.Count)
         For Each PntBlkOid As ObjectId In PntGrpOid
@@ -1067,6 +1068,7 @@ Public Module Points
       ' "TREE" entry turns "TR 5" into "TREE 5" before the next key is tried. Literal mode is
       ' case-sensitive and regex mode ignores case. An empty table returns the input unchanged.
       Dim RepStr As String = RawDes
+      DesReg = GenRegistry.RegGetValue("MapWorks", "AppPntSet", "DesReg", False)
       If Not DesReg Then
         ' Direct Word Replacement  
         For Each KeyVal As KeyValuePair(Of String, String) In DesDic

@@ -26,4 +26,33 @@ Public Class AppStartupTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub InitializeReadsTheSavedPointTablesThatTheSettingsDialogShows()
+        HostTest.NewDrawing()
+        ' What the settings dialog saved in an earlier session: its switches and its two default tables.
+        MapDefault.GenDatFol = HostTest.TempDir()
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "AppPntSet", "PntFmt", True)
+        Points.FullDescWrite(New Dictionary(Of String, String) From {{"CL", "CENTER LINE"}}, MapDefault.GenDatFol & "\default.drt")
+        Points.AutoFormatWrite(New Dictionary(Of String, Points.PointFormat) From {{"TR*", New Points.PointFormat With {.VisSta = "", .InsLay = "TREES", .InsCol = "", .PntLay = "", .ElvLay = "", .DesLay = "", .SclFac = 1}}}, MapDefault.GenDatFol & "\default.aft")
+        Points.DesDic.Clear() : Points.AutDic.Clear()
+        Dim AutChk As Boolean, DesChk As Boolean = True, DrtRow As String = "", AutRow As String = ""
+        Try
+            HostTest.Echoed(Sub() CadHost.PlugIn.Current = New CadHost.PlugIn(GetType(AppStartup).Assembly.Location))
+            HostTest.WhileShown(Of MapSetForm)(
+                Sub() AppCommand.AppSetDia(),
+                Sub(Frm)
+                    AutChk = Frm.AutTog.Checked : DesChk = Frm.DesReg.Checked
+                    DrtRow = Frm.DrtGrd(0, 0).Value & "|" & Frm.DrtGrd(1, 0).Value
+                    AutRow = Frm.AutGrd.Rows(0).Cells("AutFnd").Value & "|" & Frm.AutGrd.Rows(0).Cells("AutIns").Value
+                    Frm.Cancel.PerformClick()
+                End Sub)
+        Finally
+            Points.DesDic.Clear() : Points.AutDic.Clear()
+        End Try
+        Assert.True(AutChk)
+        Assert.False(DesChk)
+        Assert.Equal("CL|CENTER LINE", DrtRow)
+        Assert.Equal("TR*|TREES", AutRow)
+    End Sub
+
 End Class

@@ -200,4 +200,54 @@ Public Class PntTests
         Assert.Equal({"10|5000.5|3000.25|101.5|CURB", "11|5010|3010|102|"}, Cells)
     End Sub
 
+    <Fact>
+    Public Sub PntFilImpFormatsThePointsByTheSettingsAutoFormatTable()
+        HostTest.NewDrawing()
+        Dim FilNam As String = HostTest.TempFile("survey.csv", "1,100,200,10.5,IP", "2,110,205,11,OAK TREE")
+        Try
+            ' The settings dialog turns auto formatting on and adds a rule: words like TR* go on layer TREES.
+            HostTest.WhileShown(Of TorneTix.MapSetForm)(
+                Sub() TorneTix.AppCommand.AppSetDia(),
+                Sub(Frm)
+                    CType(Frm.PrpGrd.SelectedObject, TorneTix.MapSetClass).GenDatFolValue = HostTest.TempDir()
+                    Frm.AutTog.Checked = True
+                    Frm.AutGrd.Rows.Add("TR*", "", "TREES", "", "", "", "", "1", "0")
+                    Frm.Accept.PerformClick()
+                End Sub)
+            Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileImport)(
+                Sub() PntTest.Shown(New TorneTix.PntFileImport),
+                Sub(Frm)
+                    Frm.PrcGrd.Rows.Add(New Object() {IO.Path.GetFileName(FilNam), IO.Path.GetDirectoryName(FilNam) & "\"})
+                    Frm.Accept.Enabled = True
+                    Frm.Accept.PerformClick()
+                End Sub)
+            Assert.Empty(Msgs)
+            Assert.Equal({"1:0", "2:TREES"}, PntTest.DrawingPoints().Select(Function(P) P.Point & ":" & P.Layer))
+        Finally
+            TorneTix.Points.AutDic.Clear()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PntInqLstListsTheDescriptionsReplacedByTheSettingsRegexTable()
+        PntTest.DrawingWith("1,100,200,10,TR 12", "2,110,205,11,FH")
+        Try
+            ' The settings dialog turns regular expressions on and adds a pattern no literal text matches.
+            HostTest.WhileShown(Of TorneTix.MapSetForm)(
+                Sub() TorneTix.AppCommand.AppSetDia(),
+                Sub(Frm)
+                    CType(Frm.PrpGrd.SelectedObject, TorneTix.MapSetClass).GenDatFolValue = HostTest.TempDir()
+                    Frm.DesReg.Checked = True
+                    Frm.DrtGrd.Rows.Add("^tr (\d+)$", "TREE $1 IN")
+                    Frm.Accept.PerformClick()
+                End Sub)
+            HostTest.Answer("Numbers", "1", "2")
+            Dim Echo As String = HostTest.Echoed(Sub() TorneTix.PntCmdUtils.List())
+            Assert.Contains("1  100.0000  200.0000  10.0000  TREE 12 IN", Echo)
+            Assert.Contains("2  110.0000  205.0000  11.0000  FH", Echo)
+        Finally
+            TorneTix.Points.DesDic.Clear()
+        End Try
+    End Sub
+
 End Class

@@ -155,6 +155,8 @@ Module ComDrawing
                                 If NewVal.IsValid Then SlpTpl = NewVal
                                 NewVal = InputBox("Enter Vertex Template String", "Vertex Template", VtxTpl)
                                 If NewVal.IsValid Then VtxTpl = NewVal
+                                GenRegistry.RegPutValue("MapWorks", ObjKey, "SlpTpl", SlpTpl)
+                                GenRegistry.RegPutValue("MapWorks", ObjKey, "VtxTpl", VtxTpl)
                             Case "Vertices"
                                 Dim OsmVal As Short = Application.GetSystemVariable("OSMODE")
                                 SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Osnap Temporarily Set to EndPoint ...", True)

@@ -90,6 +90,7 @@ Public Class GenSymMan
 
     Private Sub SclFac_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SclFac.SelectedIndexChanged
         If Application.DocumentManager.Count = 0 Then Exit Sub
+        GenRegistry.RegPutValue("MapWorks", ObjKey, "SclFac", SclFac.Text)
         FillGrid()
     End Sub
 

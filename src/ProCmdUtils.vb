@@ -79,7 +79,7 @@ Module ProCmdUtils
                         pKeyOpt2.Keywords.Add("Csv")
                         pKeyOpt2.Keywords.Add("dXf")
                         pKeyOpt2.Keywords.Add("dWg")
-                        pKeyOpt2.Keywords.Default = RegGetValue("MapWorks", strKey, "OutOpt", "dXf")
+                        pKeyOpt2.Keywords.Default = RegGetValue("MapWorks", strKey, "FilTyp", "dXf")
                         Dim pKeyRes2 As PromptResult = ActEdt.GetKeywords(pKeyOpt2)
                         If pKeyRes2.Status = PromptStatus.OK Or pKeyRes2.Status = PromptStatus.Keyword Then
                             strFileTyp = pKeyRes2.StringResult

@@ -695,12 +695,12 @@ Public Module PrjCmdUtils
 		ptA.Keywords.Add("Add")
 		ptA.Keywords.Add("Convert")
 		ptA.Keywords.Add("List")
-		' The default comes from the registry, but this command never writes the choice back.
 		ptA.Keywords.Default = RegGetValue("MapWorks", "PrjGeoLoc", "PriMth", "Add")
 		Dim resA As PromptResult = ActEdt.GetKeywords(ptA)
 
 		' Check the Promptstatus
 		If resA.Status = PromptStatus.OK Then
+			RegPutValue("MapWorks", "PrjGeoLoc", "PriMth", resA.StringResult)
 			' Branch to corresponding code
 			Select Case resA.StringResult
 				Case "Add"

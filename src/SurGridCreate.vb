@@ -345,6 +345,8 @@ Public Class SurGridCreate
         GenRegistry.RegPutValue("MapWorks", ObjKey, "CelSiz", CelSiz.Text)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "AppBnd", AppBnd.Checked)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "AppBrk", AppBrk.Checked)
+        GenRegistry.RegPutValue("MapWorks", ObjKey, "SngDwg", SngDwg.Checked)
+        GenRegistry.RegPutValue("MapWorks", ObjKey, "SngExt", SngExt.Checked)
     End Sub
 
     '-----------------------------------------------------------------------	

@@ -154,9 +154,11 @@ Public Class SurLidarEdit
     End Sub
 
     Private Sub MainForm_HandleDestroyed(sender As Object, e As System.EventArgs) Handles MyBase.HandleDestroyed
-        ' Tolerance and plot limit are stored when the panel's handle is destroyed and read back
-        ' on load.
+        ' Class method, tolerance and plot limit are stored when the panel's handle is destroyed
+        ' and read back on load.
+        GenRegistry.RegPutValue("MapWorks", ObjKey, "ClsCol", ClsCol.Checked)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "CbcTol", CbcTol.Text)
+        GenRegistry.RegPutValue("MapWorks", ObjKey, "ClsElv", ClsElv.Checked)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "PntMax", PntMax.Text)
     End Sub
 

@@ -318,6 +318,23 @@ Public Class GenTests
     End Sub
 
     <Fact>
+    Public Sub GenSymManKeepsTheThumbnailScaleForItsNextPanel()
+        HostTest.NewDrawing()
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "GenSymMan", "SymFol", HostTest.TempDir())
+        Dim SclTxt As String = Nothing
+        For Each Pas As Integer In {1, 2}
+            Dim Pal As New IntelliCAD.Windows.PaletteSet("GenSymMan", New Guid("FEE01BD8-7EB6-472D-BB41-7F6F4C9A38A5"))
+            Dim Sym As New GenSymMan
+            Pal.Add("SymbolMan", Sym)
+            Pal.Visible = True
+            If Pas = 1 Then Sym.SclFac.SelectedItem = "1.5" Else SclTxt = Sym.SclFac.Text
+            Pal.Visible = False
+            Sym.Dispose()
+        Next
+        Assert.Equal("1.5", SclTxt)
+    End Sub
+
+    <Fact>
     Public Sub GenLtpManMakesATextLinetype()
         HostTest.NewDrawing()
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of GenLtpMan)(

@@ -93,6 +93,19 @@ Public Class PrjTests
     End Sub
 
     <Fact>
+    Public Sub PrjMrkCmdOffersTheLastOptionAgain()
+        HostTest.NewDrawing()
+        Dim OutTxt As String = HostTest.Echoed(
+            Sub()
+                HostTest.Answer("List", "")
+                PrjCmdUtils.GeoMrkCmds()
+                HostTest.Answer("", "")
+                PrjCmdUtils.GeoMrkCmds()
+            End Sub)
+        AssertHas("Select GeoMarkers[\s\S]*Select GeoMarkers", OutTxt)
+    End Sub
+
+    <Fact>
     Public Sub PrjSlpTilDrawsOneOutlineAndLabelPerTile()
         NewDrawingIn("UTM84-10N")
         ' A 2 km square near latitude 45 on the central meridian, at zoom 10 (tiles about 28 km wide).

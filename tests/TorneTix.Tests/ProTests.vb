@@ -60,28 +60,59 @@ Public Class ProTests
         End Using
     End Sub
 
+    ''' <summary>The texts in the profile block of the reference.</summary>
+    Private Shared Function ViewTexts(RefId As ObjectId) As List(Of String)
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Ref As BlockReference = Trn.GetObject(RefId, OpenMode.ForRead)
+            Dim Btr As BlockTableRecord = Trn.GetObject(Ref.BlockTableRecord, OpenMode.ForRead)
+            Return Btr.Cast(Of ObjectId).Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of MText).Select(Function(T) T.Contents).ToList()
+        End Using
+    End Function
+
+    ''' <summary>The answer that picks the profile's view polyline inside the reference.</summary>
+    Private Shared Function ViewPick(RefId As ObjectId) As String
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Ref As BlockReference = Trn.GetObject(RefId, OpenMode.ForRead)
+            Dim Btr As BlockTableRecord = Trn.GetObject(Ref.BlockTableRecord, OpenMode.ForRead)
+            Return Btr.Cast(Of ObjectId).First(Function(I) TypeOf Trn.GetObject(I, OpenMode.ForRead) Is Polyline).Handle.ToString() & " 525,505"
+        End Using
+    End Function
+
     <Fact>
     Public Sub ProLabSlpLabelsTheGradesOfTheProfileFromThe3dSource()
         HostTest.NewDrawing()
-        Dim PthId As ObjectId = Path()
-        Profile(PthId)
+        Profile(Path())
         Dim RefId As ObjectId = HostTest.ModelSpaceIds().Last()
-        Dim PlnId As ObjectId
-        Using Trn = Db.TransactionManager.StartTransaction()
-            Dim Ref As BlockReference = Trn.GetObject(RefId, OpenMode.ForRead)
-            Dim Btr As BlockTableRecord = Trn.GetObject(Ref.BlockTableRecord, OpenMode.ForRead)
-            PlnId = Btr.Cast(Of ObjectId).First(Function(I) TypeOf Trn.GetObject(I, OpenMode.ForRead) Is Polyline)
-        End Using
         ' The view's first and last vertices lie at (500,500) and about (580.3,506) in the drawing.
-        HostTest.Answer(PlnId.Handle.ToString() & " 525,505", "Slopes", "500,500", "580,506", "eXit")
+        HostTest.Answer(ViewPick(RefId), "Slopes", "500,500", "580,506", "eXit")
         ComDrawing.AddLabels()
-        Using Trn = Db.TransactionManager.StartTransaction()
-            Dim Ref As BlockReference = Trn.GetObject(RefId, OpenMode.ForRead)
-            Dim Btr As BlockTableRecord = Trn.GetObject(Ref.BlockTableRecord, OpenMode.ForRead)
-            Dim Labs = Btr.Cast(Of ObjectId).Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of MText).Select(Function(T) T.Contents).ToList()
-            Assert.Contains("10.0%", Labs)
-            Assert.Contains("6.7%", Labs)
-        End Using
+        Dim Labs = ViewTexts(RefId)
+        Assert.Contains("10.0%", Labs)
+        Assert.Contains("6.7%", Labs)
+    End Sub
+
+    <Fact>
+    Public Sub ProLabSlpKeepsTheTemplatesForItsNextRun()
+        HostTest.NewDrawing()
+        Profile(Path())
+        Dim RefId As ObjectId = HostTest.ModelSpaceIds().Last()
+        ' Each template input box is answered with the slope in degrees.
+        Dim Tmr As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler Tmr.Tick, Sub()
+                                 Dim Box As Windows.Forms.Form = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().FirstOrDefault(Function(F) F.GetType() Is GetType(Windows.Forms.Form) AndAlso F.Visible)
+                                 If Box Is Nothing Then Return
+                                 Box.Controls.OfType(Of Windows.Forms.TextBox)().Single().Text = "[DegSlp,1] deg"
+                                 Box.AcceptButton.PerformClick()
+                             End Sub
+        HostTest.Answer(ViewPick(RefId), "Templates", "eXit")
+        Tmr.Start()
+        ComDrawing.AddLabels()
+        Tmr.Dispose()
+        HostTest.Answer(ViewPick(RefId), "Slopes", "500,500", "580,506", "eXit")
+        ComDrawing.AddLabels()
+        ' Grades of 10 % and 6.7 %.
+        Assert.Contains("5.7 deg", ViewTexts(RefId))
+        Assert.Contains("3.8 deg", ViewTexts(RefId))
     End Sub
 
     ''' <summary>A line across the path at x, on the layer, drawn as a polyline at the elevation.</summary>
@@ -154,6 +185,16 @@ Public Class ProTests
         HostTest.Answer("Type", "Csv", "Proceed", Id.Handle.ToString())
         HostFileDialog.FileDialogAnswered(Sub() ProCmdUtils.ExportFile(), FilNam)
         Assert.Equal({"Station,Elevation", "0,100", "50,105", "80,103"}, IO.File.ReadAllLines(FilNam))
+    End Sub
+
+    <Fact>
+    Public Sub ProExpFilOffersTheChosenTypeAgain()
+        HostTest.NewDrawing()
+        Dim Id As ObjectId = ProfileLine()
+        Dim FilNam As String = HostTest.TempFile("profile.csv")
+        HostTest.Answer("Type", "Csv", "Type", "", "Proceed", Id.Handle.ToString())
+        HostFileDialog.FileDialogAnswered(Sub() ProCmdUtils.ExportFile(), FilNam)
+        Assert.Equal("Station,Elevation", IO.File.ReadAllLines(FilNam).First())
     End Sub
 
 

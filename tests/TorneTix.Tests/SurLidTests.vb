@@ -292,6 +292,22 @@ Public Class SurLidTests
     End Sub
 
     <Fact>
+    Public Sub SurLidEdtKeepsTheClassMethodForItsNextPanel()
+        HostTest.NewDrawing()
+        Dim ElvChk As Boolean = False
+        For Each Pas As Integer In {1, 2}
+            Dim Pal As New IntelliCAD.Windows.PaletteSet("SurLidEdt", New Guid("A515518E-6847-4603-9422-6DA10870940E"))
+            Dim LidCtl As New SurLidarEdit()
+            Pal.Add("SurLidEdt", LidCtl)
+            Pal.Visible = True
+            If Pas = 1 Then LidCtl.ClsElv.Checked = True Else ElvChk = LidCtl.ClsElv.Checked AndAlso Not LidCtl.ClsCol.Checked
+            Pal.Visible = False
+            LidCtl.Dispose()
+        Next
+        Assert.True(ElvChk)
+    End Sub
+
+    <Fact>
     Public Sub SurLidEdtSavesTheHistoryAndOpensItAgain()
         HostTest.NewDrawing()
         Dim HisNam As String = HostTest.TempFile("Edit.leh")

@@ -529,6 +529,19 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub SurGrdMakKeepsTheChosenTargetForItsNextOpening()
+        HostTest.NewDrawing()
+        HostTest.WhileShown(Of SurGridCreate)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridCreate()),
+            Sub(Frm) Frm.SngExt.Checked = True)
+        Dim ExtChk As Boolean = False
+        HostTest.WhileShown(Of SurGridCreate)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridCreate()),
+            Sub(Frm) ExtChk = Frm.SngExt.Checked AndAlso Not Frm.SngDwg.Checked)
+        Assert.True(ExtChk)
+    End Sub
+
+    <Fact>
     Public Sub SurDatRepReportsTheFacesAreasBySlopeRange()
         HostTest.NewDrawing()
         ' A flat triangle and one sloping 50 %, each 50 in plan.

@@ -284,7 +284,7 @@ Public Class FigSumReport
     FlgFld.Add("FigSlpOvr¦0¦OvrSlope")
     FlgFld.Add("FigSlpWgt¦0¦WgtSlope")
     FlgFld.Add("FigVtxCnt¦0¦Vertices")
-    FlgFld.Add("FigVtxClk¦0¦Clockwise")
+    FlgFld.Add("FigVtxDir¦0¦Clockwise")
     '...add any missing
     For Each DefFld As String In FlgFld
       Dim DefLst As New List(Of String)(DefFld.Split("¦"c))

@@ -955,6 +955,35 @@ Public Class FigTests
         Assert.DoesNotContain(" " & Hdl(Oth) & " ", Txt)
     End Sub
 
+    <Fact>
+    Public Sub SummaryReportShowsWhetherEachFigureTurnsClockwise()
+        HostTest.NewDrawing()
+        Dim Ccw As ObjectId = Fig2d(True, 0, 0, 10, 0, 10, 10)
+        Dim Clk As ObjectId = Fig2d(True, 20, 0, 20, 10, 30, 10)
+        Dim Html As String = ""
+        HostTest.Answer(Hdl(Ccw) & " " & Hdl(Clk))
+        Dim Msgs = HostTest.WhileShown(Of FigSumReport)(
+            Sub() HostTest.WithPagesLoaded(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigSumReport)),
+            Sub(Frm)
+                ' Only the Clockwise field is ticked; the saved ticks are put back before closing.
+                Dim Tck = Frm.FldGrd.Rows.Cast(Of Windows.Forms.DataGridViewRow)().Select(Function(R) R.Cells(1).Value).ToList()
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.FldGrd.Rows
+                    Row.Cells(1).Value = CStr(Row.Cells(2).Value) = "Clockwise"
+                Next
+                Frm.FigSel.PerformClick()
+                Frm.RepGen.PerformClick()
+                Html = IO.File.ReadAllText(IO.Path.GetTempPath() & "tempfile.htm")
+                For I As Integer = 0 To Tck.Count - 1
+                    Frm.FldGrd.Rows(I).Cells(1).Value = Tck(I)
+                Next
+            End Sub)
+        Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
+        Dim Txt As String = System.Text.RegularExpressions.Regex.Replace(Html.Replace("&nbsp;", " "), "<[^>]*>", " ")
+        Txt = System.Text.RegularExpressions.Regex.Replace(Txt, "\s+", " ")
+        Assert.Contains(" " & Hdl(Ccw) & " False ", Txt)
+        Assert.Contains(" " & Hdl(Clk) & " True ", Txt)
+    End Sub
+
     ''' <summary>
     ''' Mono's grid adds a row before it sets the row's values, so a CellValueChanged handler sees the
     ''' row's later cells empty (.NET sets the values first). New rows' cells start at 0 here, as

@@ -341,6 +341,10 @@ Partial Public Class PntEditTransform
         SupExtDataGrid.SendToBrowser(ResGrd)
     End Sub
 
+    Private Sub TbrMtx_Click(sender As Object, e As EventArgs) Handles TbrMtx.Click
+        SupExtDataGrid.SendToMtext(ResGrd)
+    End Sub
+
     Private Sub TbrTbl_Click(sender As Object, e As EventArgs) Handles TbrTbl.Click
         SendToTable(ResGrd)
     End Sub

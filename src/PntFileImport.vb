@@ -296,6 +296,10 @@ Public Class PntFileImport
         GenDataGrid.MoveRowsToTop(PrcGrd)
     End Sub
 
+    Private Sub TbrBot_Click(sender As Object, e As EventArgs) Handles TbrBot.Click
+        GenDataGrid.MoveRowsToBottom(PrcGrd)
+    End Sub
+
     Private Sub WinPik_Click(sender As Object, e As EventArgs) Handles WinPik.Click
         ' The dialog is hidden so the user can pick points in the drawing.
         ActEdt.FormHide(Me)

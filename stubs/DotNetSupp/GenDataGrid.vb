@@ -548,6 +548,8 @@ Public Module GenDataGrid
     Private Sub MoveRow(ByVal WrkGrd As DataGridView, ByVal OldIdx As Integer, ByVal NewIdx As Integer)
         If OldIdx = NewIdx Then Exit Sub
         Dim MovRow As DataGridViewRow = WrkGrd.Rows(OldIdx)
+        ' Mono's grid fails to move the current cell off a removed current row; SelectRows sets it again.
+        WrkGrd.CurrentCell = Nothing
         WrkGrd.Rows.RemoveAt(OldIdx)
         WrkGrd.Rows.Insert(NewIdx, MovRow)
     End Sub

@@ -140,6 +140,25 @@ Public Class PntFormTests
     End Sub
 
     <Fact>
+    Public Sub PntEdtTrnSendsItsResultsToTheDrawingAsText()
+        PntTest.DrawingWith("1,100,200,10,A", "2,150,260,15,B")
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditTransform)(Sub() PntTest.Shown(New TorneTix.PntEditTransform),
+            Sub(Frm)
+                Frm.TrnOpt.Checked = True
+                Frm.TrnRef.Text = "1" : Frm.TrnTar.Text = "2"
+                Frm.TrnPrc.PerformClick()
+                HostTest.Answer("0,0")
+                Frm.TbrMtx.PerformClick()
+                Frm.Close()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim MtxEnt As MText = HostTest.Ents(Of MText)().Single()
+        Assert.Equal(New Point3d(0, 0, 0), MtxEnt.Location)
+        ' A row a point, its columns split by tabs: the number, then its old coordinates.
+        Assert.StartsWith("1" & vbTab & "100" & vbTab & "200" & vbTab & "10", MtxEnt.Contents.Split({"\P"}, StringSplitOptions.None)(0))
+    End Sub
+
+    <Fact>
     Public Sub PntEdtTrnRotatesAboutAHubFromOnePointsDirectionToAnothers()
         PntTest.DrawingWith("1,0,0,0,HUB", "2,10,0,0,REF", "3,0,10,0,TAR")
         Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditTransform)(Sub() PntTest.Shown(New TorneTix.PntEditTransform),

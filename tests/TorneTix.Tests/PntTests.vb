@@ -138,6 +138,28 @@ Public Class PntTests
     End Sub
 
     <Fact>
+    Public Sub PntFilImpMovesTheChosenFileToTheBottomOfTheList()
+        HostTest.NewDrawing()
+        Dim Names As New List(Of String)
+        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileImport)(
+            Sub() PntTest.Shown(New TorneTix.PntFileImport),
+            Sub(Frm)
+                For Each FilNam As String In {"a.txt", "b.txt", "c.txt"}
+                    Frm.PrcGrd.Rows.Add(New Object() {FilNam, "C:\"})
+                Next
+                Frm.PrcGrd.ClearSelection()
+                Frm.PrcGrd.Rows(0).Selected = True
+                Frm.TbrBot.PerformClick()
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.PrcGrd.Rows
+                    If Not Row.IsNewRow Then Names.Add(CStr(Row.Cells(0).Value))
+                Next
+                Frm.Close()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"b.txt", "c.txt", "a.txt"}, Names)
+    End Sub
+
+    <Fact>
     Public Sub PntInqLstListsTheChosenPoints()
         PntTest.DrawingWith("1,100,200,10.5,IP", "2,110.25,205,11,TREE", "3,120,210,12,FENCE")
         HostTest.Answer("Numbers", "2", "3")

@@ -361,7 +361,7 @@ Partial Public Class MapShapeMan
             For Each Row As DataGridViewRow In RevGrd.Rows
                 ' The header and Tag both hold the zero-based record position. Tag stays with the
                 ' row when the grid is re-sorted, while Index changes.
-                Row.HeaderCell.Value = Row.Index
+                Row.HeaderCell.Value = Row.Index.ToString
                 Row.Tag = Row.Index
             Next
             RevGrd.ResumeLayout()

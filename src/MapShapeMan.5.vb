@@ -211,7 +211,19 @@ Partial Public Class MapShapeMan
     Private Sub VueReg_Click(sender As Object, e As EventArgs) Handles VueReg.Click
         RedrawAll(DwgVue)
     End Sub
-    Private Sub VueExt_Click(sender As Object, e As EventArgs)
+    ''' <summary>
+    ''' Sets the view back to the extents of the shown file's records, padded by 2.5 as the file
+    ''' was first shown, and redraws it.
+    ''' </summary>
+    Private Sub VueExt_Click(sender As Object, e As EventArgs) Handles VueExt.Click
+        If RevExt.Count > 0 Then
+            Dim AllExt As Teigha.DatabaseServices.Extents2d = RevExt(0)
+            For Each RecExt As Teigha.DatabaseServices.Extents2d In RevExt
+                AllExt.AddPoint(RecExt.MinPoint) : AllExt.AddPoint(RecExt.MaxPoint)
+            Next
+            SetWindow(DwgVue, AllExt.MinPoint.X - 2.5, AllExt.MinPoint.Y - 2.5, AllExt.MaxPoint.X + 2.5, AllExt.MaxPoint.Y + 2.5)
+        End If
+        RedrawAll(DwgVue)
     End Sub
     Private Function TranslateDict() As Dictionary(Of String, String)
         '

@@ -405,6 +405,37 @@ Public Class PntEditSpread
         Next Cnt
     End Sub
 
+    ''' <summary>
+    ''' Selects the rows whose northing and easting are those of another row, and clears the rest.
+    ''' </summary>
+    Private Sub SelDup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelDup.Click
+        For Cnt As Integer = 0 To WrkGrd.RowCount - 1
+            Dim DupLoc As Boolean = False
+            For Cn2 As Integer = 0 To WrkGrd.RowCount - 1
+                If Cn2 <> Cnt AndAlso CDbl(WrkGrd.Item(NorCol, Cn2).Value) = CDbl(WrkGrd.Item(NorCol, Cnt).Value) _
+                              AndAlso CDbl(WrkGrd.Item(EasCol, Cn2).Value) = CDbl(WrkGrd.Item(EasCol, Cnt).Value) Then
+                    DupLoc = True
+                    Exit For
+                End If
+            Next Cn2
+            WrkGrd.Rows(Cnt).Selected = DupLoc
+        Next Cnt
+    End Sub
+
+    ''' <summary>
+    ''' Asks for point numbers as Points.RangeList reads them ("1-10,15,CP1"), selects their rows and
+    ''' clears the rest. An empty answer (Cancel) leaves the selection as it was.
+    ''' </summary>
+    Private Sub SelRng_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelRng.Click
+        Dim RngStr As String = InputBox("Number Range:", Text)
+        If GenStrings.IsValid(RngStr) Then
+            Dim RngLst As List(Of String) = Points.RangeList(RngStr)
+            For Cnt As Integer = 0 To WrkGrd.RowCount - 1
+                WrkGrd.Rows(Cnt).Selected = GenStrings.Contains(RngLst, CStr(WrkGrd.Item(PntCol, Cnt).Value))
+            Next Cnt
+        End If
+    End Sub
+
     Private Sub ShoHlp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShoHlp.Click
         ShowHelp(ActEdt, ObjKey)
     End Sub

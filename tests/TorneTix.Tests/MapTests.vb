@@ -197,4 +197,53 @@ Public Class MapTests
         Assert.False(Shown(True))
         Assert.True(Shown(True))
     End Sub
+
+    <Fact>
+    Public Sub MapShpManZoomExtentsShowsTheWholeReviewedFileAgain()
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        Pline("500000,4982950.4", "500100,4983000", "500300,4982950.4")
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim MapExp As New MapFile With {.Entities = Entities(Of Entity)(Trn)}
+            MapExp.Export(IO.Path.Combine(DirNam, "Roads.shp"))
+            Trn.Commit()
+        End Using
+        ' The pixels of the review view not in its background colour.
+        Dim Drawn As Func(Of Windows.Forms.Panel, Integer) =
+            Function(Vue)
+                Dim Bmp As Drawing.Bitmap = CType(Vue.BackgroundImage, Drawing.Bitmap)
+                Dim Cnt As Integer = 0
+                For X As Integer = 0 To Bmp.Width - 1
+                    For Y As Integer = 0 To Bmp.Height - 1
+                        If Bmp.GetPixel(X, Y).ToArgb() <> Vue.BackColor.ToArgb() Then Cnt += 1
+                    Next
+                Next
+                Return Cnt
+            End Function
+        Dim Shown, Away, Back As Integer
+        HostTest.WhileShown(Of MapShapeMan)(
+            Sub()
+                Using Frm As New MapShapeMan()
+                    IcApp.ShowModalDialog(Frm)
+                End Using
+            End Sub,
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.TabRev
+                ' Mono lays the tab out with the view split at its top; a user drags the splitter down.
+                Frm.RevSpl.SplitterDistance = 300
+                ' The folder dialog opens in the drawing's folder.
+                HostTest.WhileShown(Of Windows.Forms.Form)(Sub() Frm.RevFol.PerformClick(), AddressOf ClickOk)
+                Frm.RevFil.SelectedIndex = 0
+                Shown = Drawn(Frm.DwgVue)
+                ' A window away from the file, as a zoom elsewhere leaves it.
+                DotNetSupp.GenPanel.SetWindow(Frm.DwgVue, 0, 0, 10, 10)
+                DotNetSupp.GenPanel.RedrawAll(Frm.DwgVue)
+                Away = Drawn(Frm.DwgVue)
+                Frm.VueExt.PerformClick()
+                Back = Drawn(Frm.DwgVue)
+            End Sub)
+        Assert.True(Shown > 0)
+        Assert.Equal(0, Away)
+        Assert.Equal(Shown, Back)
+    End Sub
 End Class

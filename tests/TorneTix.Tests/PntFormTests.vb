@@ -74,6 +74,47 @@ Public Class PntFormTests
     End Sub
 
     <Fact>
+    Public Sub PntEdtSprSelectsTheRowsOfPointsSharingALocation()
+        PntTest.DrawingWith("1,0,0,10,A", "2,0,10,12,B", "3,0,0,13,C", "4,5,5,0,D")
+        Dim SelNum As New List(Of String)
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditSpread)(Sub() PntTest.Shown(New TorneTix.PntEditSpread),
+            Sub(Frm)
+                Frm.WrkGrd.Rows(1).Selected = True
+                Frm.SelDup.PerformClick()
+                SelNum = Frm.WrkGrd.Rows.Cast(Of Windows.Forms.DataGridViewRow)().Where(Function(R) R.Selected).Select(Function(R) CStr(R.Cells(0).Value)).OrderBy(Function(N) N).ToList()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"1", "3"}, SelNum)
+    End Sub
+
+    <Fact>
+    Public Sub PntEdtSprSelectsTheRowsOfTheNumbersTyped()
+        PntTest.DrawingWith("1,0,0,10,A", "2,0,10,12,B", "3,0,20,13,C", "4,5,5,0,D", "CP1,9,9,0,E")
+        Dim SelNum As New List(Of String)
+        Dim Frm As New TorneTix.PntEditSpread
+        ' The InputBox is answered here: WhileShown would answer it with an empty text.
+        Dim Tmr As New Windows.Forms.Timer With {.Interval = 20}
+        AddHandler Tmr.Tick,
+            Sub()
+                Dim InpFrm = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().FirstOrDefault(Function(F) F.Visible AndAlso F.GetType() Is GetType(Windows.Forms.Form))
+                If InpFrm Is Nothing Then Return
+                Tmr.Stop()
+                InpFrm.Controls.OfType(Of Windows.Forms.TextBox)().Single().Text = "2-3,CP1"
+                InpFrm.Controls.OfType(Of Windows.Forms.Button)().First(Function(B) B.Text = "OK").PerformClick()
+            End Sub
+        AddHandler Frm.Shown, Sub() Frm.BeginInvoke(New Action(
+            Sub()
+                Tmr.Start()
+                Frm.SelRng.PerformClick()
+                SelNum = Frm.WrkGrd.Rows.Cast(Of Windows.Forms.DataGridViewRow)().Where(Function(R) R.Selected).Select(Function(R) CStr(R.Cells(0).Value)).OrderBy(Function(N) N).ToList()
+                Frm.Close()
+            End Sub))
+        PntTest.Shown(Frm)
+        Tmr.Dispose()
+        Assert.Equal({"2", "3", "CP1"}, SelNum)
+    End Sub
+
+    <Fact>
     Public Sub PntInqRepReportsTheGroupsPointsAndExportsTheTable()
         PntTest.DrawingWith("2,110.5,210,11,TREE", "1,100,200,10.25,IP")
         Dim OutNam As String = HostTest.TempFile("report.csv")

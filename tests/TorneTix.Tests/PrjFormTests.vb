@@ -7,6 +7,22 @@ Imports IcApp = IntelliCAD.ApplicationServices.Application
 Public Class PrjFormTests
 
     <Fact>
+    Public Sub PrjExlPrcFindsNoRunningExcel()
+        NewDrawingIn("UTM84-10N")
+        Dim Msgs As List(Of String) = Nothing
+        HostTest.WhileShown(Of PrjExcelParse)(
+            Sub() IcApp.ShowModalDialog(New PrjExcelParse()),
+            Sub(Frm)
+                Frm.SrcTxt.Text = "UTM84-10N" : Frm.TarTxt.Text = "LL84"
+                Frm.SrcNor.Text = "B" : Frm.SrcEas.Text = "A" : Frm.TarNor.Text = "D" : Frm.TarEas.Text = "C"
+                Frm.RowBeg.Text = "2" : Frm.RowEnd.Text = "3"
+                Msgs = HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
+            End Sub)
+        ' The job attaches to a running Excel only (GetObject), which Mono never finds: the code's own message.
+        Assert.Equal({"Excel Does Not Appear Ready"}, Msgs)
+    End Sub
+
+    <Fact>
     Public Sub PrjAltGrdDrawsTheLatitudeAndLongitudeLinesCrossingTheWindow()
         NewDrawingIn("UTM84-10N")
         RegSet("PrjAltGrd", "CrdLft", True, "CrdBot", True, "CrdTop", False, "CrdRgt", False, "DrwTic", False, "LayNam", "ALT-GRID", "LayLok", False)

@@ -47,8 +47,8 @@ Public Class PrjTests
                                                End Sub)
         Assert.Contains("Planar Coordinate Data:", OutTxt)
         Assert.Contains("distance of 1000.000", OutTxt)
-        ' 1000 m of grid northing on the central meridian is 1000.4 m on the sphere (scale 0.9996).
-        AssertHas("Spherical Approximation: \w+ .* distance of 100[01]\.\d", OutTxt)
+        ' 1000 m of grid northing on the central meridian spans 0.009003 degrees of latitude: 1001.0 m on the 6371 km sphere.
+        AssertHas("Spherical Approximation: \w+ .* distance of 1001\.0 ", OutTxt)
     End Sub
 
     <Fact>
@@ -115,7 +115,8 @@ Public Class PrjTests
             Dim PlnLst = Entities(Of Polyline)(Trn)
             Dim TxtLst = Entities(Of MText)(Trn)
             Dim TilCnt As Integer = PlnLst.Count
-            Assert.InRange(TilCnt, 1, 4)
+            ' The square lies inside tile 162/368 (longitudes -123.047 to -122.695, latitudes 44.840 to 45.089).
+            Assert.Equal(1, TilCnt)
             Assert.Equal(TilCnt, TxtLst.Count)
             ' Column 162 of 1024 at zoom 10 holds longitude -123; each outline holds the picked square's corner.
             Assert.Contains(TxtLst, Function(M) M.Contents.Contains("COL: 162") AndAlso M.Contents.Contains("LEV: 10"))

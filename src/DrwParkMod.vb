@@ -236,9 +236,9 @@ Public Module DrwParkMod
                                 ' \ 9 = 11. Math.Round uses banker's rounding, so a width of 8.5
                                 ' becomes 8. A width that rounds to 0 makes the division throw.
                                 Dim stall_count As Integer = Math.Round(the_distance_dbl) \ Math.Round(Default_StallWidth)
-                                ' Area is picked length times stall width, for example 100 × 9 =
-                                ' 900. The Double style doubles both area and count.
-                                Dim stall_area_dbl As Double = the_distance_dbl * Default_StallWidth
+                                ' Area is picked length times stall length, for example 100 × 19 =
+                                ' 1900. The Double style doubles both area and count.
+                                Dim stall_area_dbl As Double = the_distance_dbl * Default_StallLength
 
                                 If The_Prompt_Result.StringResult = "Double" Then
                                     stall_count = stall_count * 2

@@ -105,12 +105,13 @@ Public Class DrwTests
         DrwParkMod.Parking()
         Dim Blk As BlockReference = HostTest.Ents(Of BlockReference)().Single()
         Assert.True(Blk.Name.StartsWith("*U"))
-        Assert.Equal("Stalls=5,Style=Single,Length=19.0,Width=9.0,Area=405.000",
+        ' The area: the 45 picked along the curb by the stall length, 19.
+        Assert.Equal("Stalls=5,Style=Single,Length=19.0,Width=9.0,Area=855.000",
                      String.Join(",", SupExtEntity.GetExtended(Blk, "DSMW_XDATA").Select(Function(Kv) Kv.Key & "=" & Kv.Value)))
         ' The curb line and a stall line every stall width.
         Assert.Contains("open vertices 2 (36,0,0) (36,-19,0) length 19", BlockParts(Blk))
         HostTest.Answer("Report", "ALL", "List")
-        Assert.Matches("5\s+Single\s+19.0\s+9.0\s+405.000", HostTest.Echoed(Sub() DrwParkMod.Parking()))
+        Assert.Matches("5\s+Single\s+19.0\s+9.0\s+855.000", HostTest.Echoed(Sub() DrwParkMod.Parking()))
     End Sub
 
     <Fact>

@@ -98,7 +98,7 @@ Public Class PipTests
         PipCmdUtils.Draw3DGeom()
         Assert.Equal(New List(Of String) From {"Solid3d C1", "Solid3d C2", "Solid3d J1", "Solid3d J2", "Solid3d O1"}, Parts3D())
         Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
-            ' Structure J1: a cylinder 4 across from its sump at 100 up to its rim at 108.
+            ' Structure J1: from its sump at 100 up to its rim at 108; ComPipes draws the size (4) as the cylinder's radius.
             Dim J1 As Solid3d = HostTest.ModelSpaceIds().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of Solid3d)().First(Function(S) S.GeometricExtents.MinPoint.X < 1000)
             Assert.True(J1.GeometricExtents.MinPoint.IsEqualTo(New Point3d(996, 1996, 100), New Tolerance(0.001, 0.001)))
             Assert.True(J1.GeometricExtents.MaxPoint.IsEqualTo(New Point3d(1004, 2004, 108), New Tolerance(0.001, 0.001)))

@@ -230,7 +230,7 @@ Public Module Points
       If PntFmt AndAlso AutDic.Count > 0 Then
         ProgressInit(ActEdt(), "Formatting:", PntGrpOid.Count)
         For Each PntBlkOid As ObjectId In PntGrpOid
-          Dim PntBlkRef As BlockReference = DirectCast(DbsTrn.GetObject(PntBlkOid, OpenMode.ForRead, False, True), BlockReference)
+          Dim PntBlkRef As BlockReference = DirectCast(DbsTrn.GetObject(PntBlkOid, OpenMode.ForWrite, False, True), BlockReference)
           Dim AttColl As AttributeCollection = PntBlkRef.AttributeCollection
           If AttColl.Count > 0 Then
             Dim PntDesVal As String = ""

@@ -12,8 +12,11 @@ fi
 export MONO_IOMAP=all
 dotnet build TorneTix.sln -nologo -v:q
 RUNNER="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
-OUT=$(mktemp)
 set +e
+# Mono may fail natively (libgdiplus) part-way through a run, or hang there: such a run, one that never
+# reaches its last test, is run once more.
+for ATTEMPT in 1 2; do
+OUT=$(mktemp)
 # A fresh HOME for the run: Mono keeps the registry (the add-in's settings) under $HOME/.mono.
 TESTHOME=$(mktemp -d)
 # The TeamCity reporter prints each test as it ends, so the results are known even when Mono fails
@@ -28,6 +31,8 @@ STARTED=$SECONDS
 while kill -0 $PGID 2>/dev/null; do
   # A test that never ends stops the run after 30 minutes (the suite takes about one).
   if [ $((SECONDS - STARTED)) -gt 1800 ]; then kill -- -$PGID 2>/dev/null; echo "(the test run took over 30 minutes and was stopped)"; break; fi
+  # Ten minutes without a line from the runner: Mono hangs.
+  if [ $(( $(date +%s) - $(stat -c %Y "$OUT") )) -gt 600 ]; then kill -- -$PGID 2>/dev/null; echo "(the test run printed nothing for ten minutes and was stopped)"; break; fi
   if grep -qE '^\s*Finished:\s+TorneTix.Tests' "$OUT"; then
     for _ in $(seq 30); do kill -0 $PGID 2>/dev/null || break; sleep 1; done
     kill -- -$PGID 2>/dev/null
@@ -38,6 +43,10 @@ done
 wait $PGID 2>/dev/null
 sleep 1; kill $TAILPID 2>/dev/null
 RC=$(cat "$OUT.rc" 2>/dev/null || echo 1)
+if grep -qE '^\s*Finished:\s+TorneTix.Tests' "$OUT" || [ $ATTEMPT -eq 2 ]; then break; fi
+echo "(the run ended before its last test; running the tests again)"
+rm -rf "$OUT" "$OUT.rc" "$TESTHOME"
+done
 set -e
 SUMMARY=$(grep -E '^\s*=== TEST EXECUTION SUMMARY ===' -A3 "$OUT" | grep -E 'Total:' | tail -1 || true)
 TOTAL=$(echo "$SUMMARY" | sed -nE 's/.*Total: ([0-9]+).*/\1/p'); TOTAL=${TOTAL:-0}

@@ -52,6 +52,9 @@ SUMMARY=$(grep -E '^\s*=== TEST EXECUTION SUMMARY ===' -A3 "$OUT" | grep -E 'Tot
 TOTAL=$(echo "$SUMMARY" | sed -nE 's/.*Total: ([0-9]+).*/\1/p'); TOTAL=${TOTAL:-0}
 FAILED=$(echo "$SUMMARY" | sed -nE 's/.*Failed: ([0-9]+).*/\1/p'); FAILED=${FAILED:-0}
 SKIPPED=$(echo "$SUMMARY" | sed -nE 's/.*Skipped: ([0-9]+).*/\1/p'); SKIPPED=${SKIPPED:-0}
+ERRORS=$(echo "$SUMMARY" | sed -nE 's/.*Errors: ([0-9]+).*/\1/p'); ERRORS=${ERRORS:-0}
+# With the summary printed, the results decide: the runner may still be stopped, or fail, on its way out.
+if [ -n "$SUMMARY" ]; then RC=$ERRORS; fi
 if [ -z "$SUMMARY" ] && grep -qE '^\s*Finished:\s+TorneTix.Tests' "$OUT"; then
   TOTAL=$(grep -c '##teamcity\[testFinished' "$OUT" || true)
   FAILED=$(grep -c '##teamcity\[testFailed' "$OUT" || true)

@@ -294,11 +294,18 @@ Module ComPipes
   End Function
 
   Function PipesSelect(ByVal CurEdt As IntelliCAD.EditorInput.Editor) As Generic.List(Of TD.ObjectId)
-    PipesSelect = New Generic.List(Of TD.ObjectId)
-
     ' The pipes of a network are the multilines PipeAdd2D marks with the PP2 xdata.
+    Return UpdateSelect("MLINE", Pip2Ds)
+  End Function
+
+  ''' <summary>
+  ''' The picked objects of the type whose DSMW_UPDATE xdata carries the code, in the order picked.
+  ''' </summary>
+  Private Function UpdateSelect(ByVal EntTyp As String, ByVal UpdCod As String) As Generic.List(Of TD.ObjectId)
+    UpdateSelect = New Generic.List(Of TD.ObjectId)
+
     Dim SelFltLst As New Generic.List(Of TD.TypedValue)
-    SelFltLst.Add(New TD.TypedValue(0, "MLINE"))
+    SelFltLst.Add(New TD.TypedValue(0, EntTyp))
     SelFltLst.Add(New TD.TypedValue(1001, "DSMW_UPDATE"))
     Dim SelFilter As New IntelliCAD.EditorInput.SelectionFilter(SelFltLst.ToArray)
     Dim SelResult As IntelliCAD.EditorInput.PromptSelectionResult = ActEdt.GetSelection(SelFilter)
@@ -307,7 +314,7 @@ Module ComPipes
         For Each SelId As TD.ObjectId In SelResult.Value.GetObjectIds
           Dim SelEnt As TD.Entity = SelId.GetObject(TD.OpenMode.ForRead)
           Dim XdaArr As Array = SelEnt.GetXDataForApplication("DSMW_UPDATE").AsArray
-          If XdaArr.Length > 1 AndAlso CStr(CType(XdaArr(1), TD.TypedValue).Value) = Pip2Ds Then PipesSelect.Add(SelId)
+          If XdaArr.Length > 1 AndAlso CStr(CType(XdaArr(1), TD.TypedValue).Value) = UpdCod Then UpdateSelect.Add(SelId)
         Next
         CurTrn.Commit()
       End Using
@@ -440,26 +447,9 @@ Module ComPipes
   End Function
 
   Function StructuresSelect(ByVal CurEdt As IntelliCAD.EditorInput.Editor) As Generic.List(Of TD.ObjectId)
-    StructuresSelect = New Generic.List(Of TD.ObjectId)
-
     ' The structures of a network are the inserts StructureAdd2D marks with the PS2 xdata, kept in
     ' the order they were picked.
-    Dim SelFltLst As New Generic.List(Of TD.TypedValue)
-    SelFltLst.Add(New TD.TypedValue(0, "INSERT"))
-    SelFltLst.Add(New TD.TypedValue(1001, "DSMW_UPDATE"))
-    Dim SelFilter As New IntelliCAD.EditorInput.SelectionFilter(SelFltLst.ToArray)
-    Dim SelResult As IntelliCAD.EditorInput.PromptSelectionResult = ActEdt.GetSelection(SelFilter)
-    If SelResult.Status = IntelliCAD.EditorInput.PromptStatus.OK Then
-      Using CurTrn As TD.Transaction = ActDbs.TransactionManager.StartTransaction
-        For Each SelId As TD.ObjectId In SelResult.Value.GetObjectIds
-          Dim SelEnt As TD.Entity = SelId.GetObject(TD.OpenMode.ForRead)
-          Dim XdaArr As Array = SelEnt.GetXDataForApplication("DSMW_UPDATE").AsArray
-          If XdaArr.Length > 1 AndAlso CStr(CType(XdaArr(1), TD.TypedValue).Value) = Str2Ds Then StructuresSelect.Add(SelId)
-        Next
-        CurTrn.Commit()
-      End Using
-    End If
-
+    Return UpdateSelect("INSERT", Str2Ds)
   End Function
 
   Sub Remove3D(ByVal RefLst As Generic.List(Of TD.ObjectId))

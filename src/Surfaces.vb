@@ -384,18 +384,7 @@ Public Module Surfaces
 
 		Extents = New Extents3d
 
-		If SurNam.Equals(CurNam) = False Then
-			Dim NamDic As Dictionary(Of String, String) = GetNameDict()
-			If NamDic.ContainsKey(SurNam) Then
-				Dim ActKey As String = KeyName(SurNam)
-				If NamDic.Item(SurNam).Equals("GRID") Then
-					CurGrd.LoadGrid(ActKey)
-				ElseIf NamDic.Item(SurNam).Equals("TIN") Then
-					CurTin.LoadTin(ActKey, False)
-				End If
-				CurNam = SurNam
-			End If
-		End If
+		CheckSetCurrent(SurNam)
 
 		If CurTin.IsValid Then
 			Extents = CurTin.Extents

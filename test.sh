@@ -31,6 +31,8 @@ STARTED=$SECONDS
 while kill -0 $PGID 2>/dev/null; do
   # A test that never ends stops the run after 30 minutes (the suite takes about one).
   if [ $((SECONDS - STARTED)) -gt 1800 ]; then kill -- -$PGID 2>/dev/null; echo "(the test run took over 30 minutes and was stopped)"; break; fi
+  # Mono's native crash reporter may hang after a crash: the run is stopped at once.
+  if grep -q '^Got a SIG' "$OUT"; then sleep 5; kill -- -$PGID 2>/dev/null; echo "(Mono crashed natively and the run was stopped)"; break; fi
   # Ten minutes without a line from the runner: Mono hangs.
   if [ $(( $(date +%s) - $(stat -c %Y "$OUT") )) -gt 600 ]; then kill -- -$PGID 2>/dev/null; echo "(the test run printed nothing for ten minutes and was stopped)"; break; fi
   if grep -qE '^\s*Finished:\s+TorneTix.Tests' "$OUT"; then

@@ -139,8 +139,8 @@ Public Class GridSurface
     ''' <summary>
     ''' Sizes the grid so TarSiz cells span the box, then recentres the extents on the box
     ''' centre. For a box from (0,0), 100 wide and 95 high, with TarSiz 10: NumCol = CInt(11) =
-    ''' 11 and NumRow = CInt(10.5) = 10, as CInt rounds halves to even. X becomes -5 to 105 and
-    ''' Y -2.5 to 97.5. All nodes start null.
+    ''' 11 and NumRow = CInt(10.5) = 10, as CInt rounds halves to even. X becomes 0 to 100 and
+    ''' Y 2.5 to 92.5. All nodes start null.
     ''' </summary>
     Public Sub New(SurNam As String, BoxExt As Extents3d, TarSiz As Double)
         Dim CloLoc As Point3d
@@ -155,10 +155,10 @@ Public Class GridSurface
         _NumCol = CInt((BoxExt.Width() / TarSiz) + 1.0)
         _CelHgt = TarSiz
         _CelWid = TarSiz
-        CloRow = BoxExt.Center.Y - (_NumRow * TarSiz * 0.5)
-        FarRow = BoxExt.Center.Y + (_NumRow * TarSiz * 0.5)
-        CloCol = BoxExt.Center.X - (_NumCol * TarSiz * 0.5)
-        FarCol = BoxExt.Center.X + (_NumCol * TarSiz * 0.5)
+        CloRow = BoxExt.Center.Y - ((_NumRow - 1) * TarSiz * 0.5)
+        FarRow = BoxExt.Center.Y + ((_NumRow - 1) * TarSiz * 0.5)
+        CloCol = BoxExt.Center.X - ((_NumCol - 1) * TarSiz * 0.5)
+        FarCol = BoxExt.Center.X + ((_NumCol - 1) * TarSiz * 0.5)
         CloLoc = New Point3d(CloCol, CloRow, BoxExt.MinPoint.Z)
         FarLoc = New Point3d(FarCol, FarRow, BoxExt.MaxPoint.Z)
         NewExt = New Extents3d(CloLoc, FarLoc)

@@ -242,6 +242,11 @@ Public Class SurTests
         Assert.Equal(3, Grd.NumRow)
         ' The TIN rises 1 a unit northward.
         Assert.Equal(15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
+        ' The corner nodes stand at the window's corners.
+        Assert.Equal(New Point2d(0, 0), Grd.Extents.MinPoint.To2D())
+        Assert.Equal(New Point2d(10, 10), Grd.Extents.MaxPoint.To2D())
+        Assert.Equal(10.0, Grd.ElevationAt(0, 0), 6)
+        Assert.Equal(20.0, Grd.ElevationAt(2, 2), 6)
     End Sub
 
     <Fact>

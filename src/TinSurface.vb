@@ -433,22 +433,22 @@ Public Class TinSurface
                             APtCnt = 0
                         ElseIf AxsOne <= 0 And AxsTwo <= 0 And AxsTre <= 0 Then
                             APtCnt = 0
-                        ElseIf Math.Sign(AxsOne) <> Math.Sign(AxsTwo) AndAlso _
-                                Math.Sign(AxsOne) <> Math.Sign(AxsTre) Then
+                        ElseIf (AxsOne >= 0) <> (AxsTwo >= 0) AndAlso _
+                                (AxsOne >= 0) <> (AxsTre >= 0) Then
                             XPos = PntOne.X - (AxsOne * (PntTre.X - PntOne.X) / (AxsTre - AxsOne))
                             YPos = PntOne.Y - (AxsOne * (PntTre.Y - PntOne.Y) / (AxsTre - AxsOne))
                             XEnd = PntOne.X - (AxsOne * (PntTwo.X - PntOne.X) / (AxsTwo - AxsOne))
                             YEnd = PntOne.Y - (AxsOne * (PntTwo.Y - PntOne.Y) / (AxsTwo - AxsOne))
                             APtCnt = 2
-                        ElseIf Math.Sign(AxsTwo) <> Math.Sign(AxsOne) AndAlso _
-                                Math.Sign(AxsTwo) <> Math.Sign(AxsTre) Then
+                        ElseIf (AxsTwo >= 0) <> (AxsOne >= 0) AndAlso _
+                                (AxsTwo >= 0) <> (AxsTre >= 0) Then
                             XPos = PntTwo.X - (AxsTwo * (PntTre.X - PntTwo.X) / (AxsTre - AxsTwo))
                             YPos = PntTwo.Y - (AxsTwo * (PntTre.Y - PntTwo.Y) / (AxsTre - AxsTwo))
                             XEnd = PntTwo.X - (AxsTwo * (PntOne.X - PntTwo.X) / (AxsOne - AxsTwo))
                             YEnd = PntTwo.Y - (AxsTwo * (PntOne.Y - PntTwo.Y) / (AxsOne - AxsTwo))
                             APtCnt = 2
-                        ElseIf Math.Sign(AxsTre) <> Math.Sign(AxsOne) AndAlso _
-                                Math.Sign(AxsTre) <> Math.Sign(AxsTwo) Then
+                        ElseIf (AxsTre >= 0) <> (AxsOne >= 0) AndAlso _
+                                (AxsTre >= 0) <> (AxsTwo >= 0) Then
                             XPos = PntTre.X - (AxsTre * (PntOne.X - PntTre.X) / (AxsOne - AxsTre))
                             YPos = PntTre.Y - (AxsTre * (PntOne.Y - PntTre.Y) / (AxsOne - AxsTre))
                             XEnd = PntTre.X - (AxsTre * (PntTwo.X - PntTre.X) / (AxsTwo - AxsTre))

@@ -314,6 +314,31 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub SurConGenDrawsAContourThroughVerticesAtItsLevelAsOneLine()
+        HostTest.NewDrawing()
+        ' The plane z = 100 + 0.1x + 0.05y: the 110 contour runs through the vertices (100,0), (75,50) and (50,100).
+        Dim Pts As New List(Of String)
+        For X As Integer = 0 To 100 Step 25
+            For Y As Integer = 0 To 100 Step 25
+                Pts.Add(X & "," & Y & "," & (100 + 0.1 * X + 0.05 * Y))
+            Next
+        Next
+        MakeTin("Pln", Pts.ToArray())
+        Dim Msgs = HostTest.WhileShown(Of SurContour)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurContour()),
+            Sub(Frm)
+                Frm.IntVal.Text = "5"
+                Frm.LowElv.Text = "110"
+                Frm.HghElv.Text = "110"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Con = Assert.Single(Ents(Of Polyline)())
+        Assert.Equal(110.0, Con.Elevation, 6)
+        Assert.Equal(Math.Sqrt(50 * 50 + 100 * 100), Con.Length, 3)
+    End Sub
+
+    <Fact>
     Public Sub SurSolMakMakesTheSolidUnderTheSurfaceDownToTheBase()
         HostTest.NewDrawing()
         MakeTin("SolSur", "0,0,10", "10,0,10", "10,10,20", "0,10,20")

@@ -145,7 +145,7 @@ Partial Public Class PntAddTraverse
                     'New Point
                     Sur = New SurveyPoint
                     Sur.Point = WrkGrd("StoPnt", C).Value.ToString
-                    Sur.Northing = Val(WrkGrd("RawNor", C).FormattedValue)
+                    Sur.Northing = Val(WrkGrd("RawNor", C).Value)
                     Sur.Easting = Val(WrkGrd("RawEas", C).Value)
                     Sur.Elevation = Val(WrkGrd("RawElv", C).Value)
                     Sur.RawDescription = WrkGrd("PntDes", C).FormattedValue
@@ -162,7 +162,7 @@ Partial Public Class PntAddTraverse
 
                     'Update Point
                     Sur = PntNew(Idx)
-                    Sur.Northing = Val(WrkGrd("RawNor", C).FormattedValue)
+                    Sur.Northing = Val(WrkGrd("RawNor", C).Value)
                     Sur.Easting = Val(WrkGrd("RawEas", C).Value)
                     Sur.Elevation = Val(WrkGrd("RawElv", C).Value)
                     Sur.RawDescription = WrkGrd("PntDes", C).FormattedValue

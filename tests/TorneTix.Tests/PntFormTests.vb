@@ -391,6 +391,24 @@ Public Class PntFormTests
     End Sub
 
     <Fact>
+    Public Sub PntAddTrvPostsTheComputedNorthingUnrounded()
+        PntTest.DrawingWith()
+        HostTest.WhileShown(Of TorneTix.PntAddTraverse)(Sub() PntTest.Shown(New TorneTix.PntAddTraverse),
+            Sub(Frm)
+                PntTest.Fit(Frm)
+                Frm.WrkGrd.Rows.Add(New Object() {True, "", "SP", "", "", "", "", "", "", "", "1", "1000", "2000", "100", "", "", "", "CP"})
+                Frm.WrkGrd.Rows.Add(New Object() {True, "1", "TR", "AZ", "", "30", "", "100", "0", "0", "2", "", "", "", "", "", "", "TRV"})
+                Frm.CalCrd.PerformClick()
+                CType(Frm.TabPlt.Parent, Windows.Forms.TabControl).SelectedTab = Frm.TabPlt
+                Frm.PltBeg.PerformClick()
+            End Sub)
+        ' The grid shows 1086.603; the point stands at 1000 + 100 cos 30 = 1086.60254.
+        Dim Pnt As TorneTix.SurveyPoint = PntTest.DrawingPoints().First(Function(P) P.Point = "2")
+        Assert.Equal(1000 + 100 * Math.Cos(Math.PI / 6), Pnt.Northing, 6)
+        Assert.Equal(2050, Pnt.Easting, 6)
+    End Sub
+
+    <Fact>
     Public Sub PntInqTblInsertsThePointTableTemplateFilledWithTheGroup()
         PntTest.DrawingWith("2,110,210,11,TREE", "1,100,200,10.5,IP")
         ' The point table template the add-in loads from its data folder: title, headings, one data row.

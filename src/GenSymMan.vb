@@ -9,7 +9,7 @@ Public Class GenSymMan
     Private IsInit As Boolean = True
 
     Private ObjKey As String = "GenSymMan"
-    Private SymFol As String = CType(GenRegistry.RegGetValue("MapWorks", ObjKey, "SymFol", ""), String)
+    Private SymFol As String = CType(GenRegistry.RegGetValue("MapWorks", "AppGenSet", "SymFol", ""), String)
 
 #End Region
 
@@ -51,7 +51,7 @@ Public Class GenSymMan
             If GenStrings.IsValid(SymFol) Then frm.SelectedPath = SymFol
             If frm.ShowDialog = DialogResult.OK Then
                 SymFol = frm.SelectedPath
-                GenRegistry.RegPutValue("MapWorks", ObjKey, "SymFol", SymFol)
+                GenRegistry.RegPutValue("MapWorks", "AppGenSet", "SymFol", SymFol)
                 StaLab.Text = SymFol
                 WebLod.Enabled = True
                 FillList()

@@ -289,8 +289,8 @@ Public Class GenTests
         Using SymDb As New Database(True, False)
             SymDb.SaveAs(DwgFil, DwgVersion.Current)
         End Using
-        Dim OldFol As String = CStr(DotNetSupp.GenRegistry.RegGetValue("MapWorks", "GenSymMan", "SymFol", ""))
-        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "GenSymMan", "SymFol", SymFol)
+        Dim OldFol As String = CStr(DotNetSupp.GenRegistry.RegGetValue("MapWorks", "AppGenSet", "SymFol", ""))
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "AppGenSet", "SymFol", SymFol)
         Dim Pal As New IntelliCAD.Windows.PaletteSet("GenSymMan", New Guid("FEE01BD8-7EB6-472D-BB41-7F6F4C9A38A5"))
         Dim Sym As New GenSymMan
         Try
@@ -313,14 +313,35 @@ Public Class GenTests
             Pal.Visible = False
             ' Disposed while the process is alive: Mono's finalizer of a tool strip's combo box can fail.
             Sym.Dispose()
-            DotNetSupp.GenRegistry.RegPutValue("MapWorks", "GenSymMan", "SymFol", OldFol)
+            DotNetSupp.GenRegistry.RegPutValue("MapWorks", "AppGenSet", "SymFol", OldFol)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub GenSymManListsTheSymbolFolderSetInTheSettings()
+        HostTest.NewDrawing()
+        Dim SymFol As String = HostTest.TempDir()
+        IO.Directory.CreateDirectory(IO.Path.Combine(SymFol, "Signs"))
+        HostTest.WhileShown(Of MapSetForm)(Sub() AppCommand.AppSetDia(),
+            Sub(Frm)
+                CType(Frm.PrpGrd.SelectedObject, MapSetClass).GenSymFolValue = SymFol
+                Frm.Accept.PerformClick()
+            End Sub)
+        Dim Pal As New IntelliCAD.Windows.PaletteSet("GenSymMan", New Guid("FEE01BD8-7EB6-472D-BB41-7F6F4C9A38A5"))
+        Dim Sym As New GenSymMan
+        Pal.Add("SymbolMan", Sym)
+        Pal.Visible = True
+        Dim StaTxt As String = Sym.StaLab.Text, Fols As String() = Sym.FolLst.Items.Cast(Of String)().ToArray()
+        Pal.Visible = False
+        Sym.Dispose()
+        Assert.Equal(SymFol, StaTxt)
+        Assert.Equal({"Signs"}, Fols)
     End Sub
 
     <Fact>
     Public Sub GenSymManKeepsTheThumbnailScaleForItsNextPanel()
         HostTest.NewDrawing()
-        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "GenSymMan", "SymFol", HostTest.TempDir())
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "AppGenSet", "SymFol", HostTest.TempDir())
         Dim SclTxt As String = Nothing
         For Each Pas As Integer In {1, 2}
             Dim Pal As New IntelliCAD.Windows.PaletteSet("GenSymMan", New Guid("FEE01BD8-7EB6-472D-BB41-7F6F4C9A38A5"))

@@ -271,7 +271,7 @@ Public Module SupExtBlockRec
         ' Reads six values by position, items 0 to 5, so WldLst needs at least six entries.
         ' The image is placed twice: first at the raw insert values so its corners can be
         ' found, then at the point derived from those corners.
-        Dim ActTrn As Transaction = SupExtDatabase.ActDbs.TransactionManager.TopTransaction
+        Dim ActTrn As Transaction = BlkRec.Database.TransactionManager.TopTransaction
         Dim ScaX As Double = WldLst.Item(0)
         Dim ScaY As Double = WldLst.Item(1)
         Dim RotX As Double = WldLst.Item(2)

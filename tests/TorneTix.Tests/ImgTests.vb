@@ -55,6 +55,30 @@ Public Class ImgTests
     End Sub
 
 
+    <Fact>
+    Public Sub ImgWldCmdDrawingsWritesADrawingHoldingEachImage()
+        HostTest.NewDrawing()
+        Dim ImgOne As String = PngFile("North.png", 4, 2)
+        Dim ImgTwo As String = IO.Path.Combine(IO.Path.GetDirectoryName(ImgOne), "South.png")
+        IO.File.Copy(ImgOne, ImgTwo)
+        For Each ImgFil As String In {ImgOne, ImgTwo}
+            IO.File.WriteAllText(IO.Path.ChangeExtension(ImgFil, ".pgw"), "0.5" & vbCrLf & "0" & vbCrLf & "0" & vbCrLf & "-0.5" & vbCrLf & "1000.25" & vbCrLf & "2000.75" & vbCrLf)
+        Next
+        HostTest.Answer("Drawings")
+        HostTest.WhileShown(Of Windows.Forms.Form)(Sub() ImgCmdUtils.WorldCommand(), Sub(Dlg) ChooseFiles(Dlg, ImgOne, ImgTwo))
+        For Each ImgFil As String In {ImgOne, ImgTwo}
+            Using OutDb As New Database(False, True)
+                OutDb.ReadDwgFile(IO.Path.ChangeExtension(ImgFil, ".dwg"), IO.FileShare.Read, True, "")
+                Using Trn = OutDb.TransactionManager.StartTransaction()
+                    Dim Ms As BlockTableRecord = Trn.GetObject(SymbolUtilityServices.GetBlockModelSpaceId(OutDb), OpenMode.ForRead)
+                    Dim Img As RasterImage = Ms.Cast(Of ObjectId).Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of RasterImage).Single()
+                    Dim ImgDef As RasterImageDef = Trn.GetObject(Img.ImageDefId, OpenMode.ForRead)
+                    Assert.Equal(ImgFil, ImgDef.SourceFileName.Replace("\", "/"))
+                End Using
+            End Using
+        Next
+    End Sub
+
     ''' <summary>Inserts the image through the world-file job, as a user places an image.</summary>
     Private Shared Sub InsertWithWorldFile(ImgFil As String, ParamArray WldVal As String())
         IO.File.WriteAllText(IO.Path.ChangeExtension(ImgFil, ".pgw"), String.Join(vbCrLf, WldVal) & vbCrLf)

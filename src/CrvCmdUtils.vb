@@ -359,10 +359,10 @@ Public Module CrvCmdUtils
                         ptBis = SupExtPoint3d.HalfWayTo(ptEnd1, ptEnd2)
                     Else
                         '... The Lines Do Intersect, Bisect The Angle
-                        If Math.Abs(SupExtMath.Azimuth(ptEnd1, ptCep1) - SupExtMath.Azimuth(ptEnd1, ptVtx)) > 1 Then
+                        If Math.Abs(SupExtMath.Azimuth(ptEnd1, ptCep1) - SupExtMath.Azimuth(ptTop1, ptVtx)) > 1 Then
                             Call DotNetSupp.GenSystem.SwapWith(ptEnd1, ptCep1)
                         End If
-                        If Math.Abs(SupExtMath.Azimuth(ptEnd2, ptCep2) - SupExtMath.Azimuth(ptEnd2, ptVtx)) > 1 Then
+                        If Math.Abs(SupExtMath.Azimuth(ptEnd2, ptCep2) - SupExtMath.Azimuth(ptTop2, ptVtx)) > 1 Then
                             Call DotNetSupp.GenSystem.SwapWith(ptEnd2, ptCep2)
                         End If
 

@@ -490,7 +490,7 @@ Partial Module FigCmdUtils
 
               If DisRes.Status = PromptStatus.OK Then
                 GenRegistry.RegPutValue("MapWorks", "FigVtxEdt", "VerDis", DisRes.Value)
-                If DisRes.Value > 0.0 Then
+                If DisRes.Value <> 0.0 Then
                   ' The vertices from the start vertex to the end vertex, both included and in
                   ' either pick order, are raised by the distance.
                   Using Trans As Teigha.DatabaseServices.Transaction = ActDbs.TransactionManager.StartTransaction()

@@ -124,8 +124,7 @@ Partial Module FigCmdUtils
                             rb.Add(New TypedValue(5006, lne1.ObjectId))
                             r = RunCommand(rb)
                         End Using
-                        ' RunCommand answers True (-1) when the command ran, False (0) when it failed.
-                        If r <> 0 Then
+                        If r = PromptStatus.OK Then
                             Using acTrn As Transaction = ActDbs.TransactionManager.StartTransaction
                                 Dim btr As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
                                 Dim oid As ObjectId = ObjectId.Null

@@ -224,7 +224,7 @@ Public Class FigSubdivide
                             SupExtMath.PntIntDirDir(ObjCrv00(1), ObjCrv01(1), ObjCrv10(0), ObjCrv11(0), ObjPnt) 'Get Point Intersection
                             ObjLst(3) = ObjPnt
 
-                            SupExtBlockRec.AddLwPolyline(ObjSpc, ObjLst, Nothing)
+                            SupExtBlockRec.AddLwPolyline(ObjSpc, ObjLst, Nothing).Closed = True
                         Next IdxCol
 
                     Next IdxRow

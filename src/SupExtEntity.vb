@@ -734,7 +734,7 @@ Public Module SupExtEntity
                             ' Same rounding as for lines. A 7-unit span with TarSeg 2 gives
                             ' CInt(3.5) = 4 steps of 1.75.
                             Dim SegDst As Double = SegLen / CInt(SegLen / TarSeg)
-                            For NewLen As Double = CurLen + SegDst To CurLen + SegLen Step SegDst
+                            For NewLen As Double = CurLen + SegDst To CurLen + SegLen - SegDst / 2 Step SegDst
                                 'add a point if no mapping at current length
                                 If Not DrvPts.ContainsKey(NewLen) Then
                                     DrvPts.Add(NewLen, CType(TmpPl3, Curve).GetPointAtDist(NewLen))

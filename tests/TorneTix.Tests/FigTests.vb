@@ -728,6 +728,18 @@ Public Class FigTests
               New Point3d(0, 50, 12), New Point3d(0, 25, 11)}, Pts)
     End Sub
 
+    <Fact>
+    Public Sub VertexDensifyEndsTheClosingSpanOfATriangleWithoutASecondStartVertex()
+        HostTest.NewDrawing()
+        Dim Pts As New Point3dCollection({New Point3d(0, 0, 10), New Point3d(60, 0, 12), New Point3d(30, 50, 14)})
+        Dim Fig As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, Pts, True))
+        HostTest.Answer(Hdl(Fig), "20")
+        HostTest.Echoed(Sub() FigCmdUtils.VertexDensify())
+        Near({New Point3d(0, 0, 10), New Point3d(20, 0, 10 + 2 / 3), New Point3d(40, 0, 11 + 1 / 3), New Point3d(60, 0, 12),
+              New Point3d(50, 50 / 3, 12 + 2 / 3), New Point3d(40, 100 / 3, 13 + 1 / 3), New Point3d(30, 50, 14),
+              New Point3d(20, 100 / 3, 12 + 2 / 3), New Point3d(10, 50 / 3, 11 + 1 / 3)}, Vtx(Fig))
+    End Sub
+
     <Theory>
     <InlineData("Distance", "40", "", 1, 40, 0, 14)>
     <InlineData("Picked", "100,25,26", "100,0", 2, 100, 25, 26)>
@@ -805,13 +817,15 @@ Public Class FigTests
         Near({New Point3d(0, 0, 10), New Point3d(100, 0, 12), New Point3d(100, 50, 14), New Point3d(0, 50, 12)}, Vtx(Fig))
     End Sub
 
-    <Fact>
-    Public Sub VertexEditRaisesTheVerticesBetweenThePicksInEitherOrder()
+    <Theory>
+    <InlineData(2.5)>
+    <InlineData(-2)>
+    Public Sub VertexEditRaisesOrLowersTheVerticesBetweenThePicksInEitherOrder(dis As Double)
         HostTest.NewDrawing()
         Dim Fig As ObjectId = Poly3d(0, 0, 10, 100, 0, 12, 100, 50, 14, 0, 50, 12, 0, 100, 11)
-        HostTest.Answer(Hdl(Fig), "0,50,12", "100,0,12", "Vertical", "2.5")
+        HostTest.Answer(Hdl(Fig), "0,50,12", "100,0,12", "Vertical", dis.ToString(Globalization.CultureInfo.InvariantCulture))
         HostTest.Echoed(Sub() FigCmdUtils.VertexEdit())
-        Near({New Point3d(0, 0, 10), New Point3d(100, 0, 14.5), New Point3d(100, 50, 16.5), New Point3d(0, 50, 14.5), New Point3d(0, 100, 11)}, Vtx(Fig))
+        Near({New Point3d(0, 0, 10), New Point3d(100, 0, 12 + dis), New Point3d(100, 50, 14 + dis), New Point3d(0, 50, 12 + dis), New Point3d(0, 100, 11)}, Vtx(Fig))
     End Sub
 
     <Fact>
@@ -1061,6 +1075,7 @@ Public Class FigTests
         Dim Made = HostTest.ModelSpaceIds().Where(Function(I) I <> Fig).ToList()
         Assert.Equal(count, Made.Count)
         If cells Then
+            Assert.All(Made, Sub(I) Assert.True(CType(Ent(I), Polyline).Closed))
             ' The south-west cell: columns run west to east, rows south to north.
             Near({New Point3d(0, 0, 0), New Point3d(60, 0, 0), New Point3d(60, 45, 0), New Point3d(0, 45, 0)}, Vtx(Made(0)).Select(Function(P) New Point3d(P.X, P.Y, 0)).ToList())
         Else
@@ -1100,6 +1115,29 @@ Public Class FigTests
         Near(New Point3d(100, 50, 5), Pts.Last())
         Assert.True(Pts.Count > 4)
         Assert.All(Pts.Skip(1).Take(Pts.Count - 2), Sub(P) Assert.Equal(10, P.DistanceTo(New Point3d(90, 10, 5)), 6))
+    End Sub
+
+    <Fact>
+    Public Sub VertexFilletTakesNoArcFromAFilletThatFailed()
+        HostTest.NewDrawing()
+        Dim Fig As ObjectId = Poly3d(0, 0, 5, 100, 0, 5, 100, 50, 5)
+        ' The stand-in's FILLET only prints its refusals: here the host ends FILLET with an error,
+        ' after FILLET drew its arc.
+        Dim Doc = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument
+        Dim OnEnd As IntelliCAD.ApplicationServices.CommandEventHandler =
+            Sub(S, E)
+                If E.GlobalCommandName = "FILLET" Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.InvalidInput)
+            End Sub
+        AddHandler Doc.CommandEnded, OnEnd
+        HostTest.Answer(Hdl(Fig), "10", "0.1")
+        Try
+            HostTest.Echoed(Sub() FigCmdUtils.VertexFillet())
+        Finally
+            RemoveHandler Doc.CommandEnded, OnEnd
+            ' The failed command's name is taken off CMDNAMES, as its end would have done.
+            Doc.OnCommandEnded("FILLET")
+        End Try
+        Near({New Point3d(0, 0, 5), New Point3d(90, 0, 5), New Point3d(100, 10, 5), New Point3d(100, 50, 5)}, Vtx(Fig))
     End Sub
 
     <Fact>

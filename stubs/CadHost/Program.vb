@@ -686,7 +686,9 @@ Namespace CadHost
             If TypeOf value Is String Then Return """" & CStr(value) & """"
             If TypeOf value Is Double Then Return Fmt(CDbl(value))
             If TypeOf value Is ResultBuffer Then
-                Return "(" & String.Join(" ", DirectCast(value, ResultBuffer).AsArray().Select(Function(Tv) Show(Tv.Value))) & ")"
+                ' A T atom carries no value; a buffer of one value returns that value itself.
+                Dim Vals As String() = DirectCast(value, ResultBuffer).AsArray().Select(Function(Tv) If(Tv.TypeCode = LispDataType.T_atom, "T", Show(Tv.Value))).ToArray()
+                Return If(Vals.Length = 1, Vals(0), "(" & String.Join(" ", Vals) & ")")
             End If
             If TypeOf value Is Point3d Then
                 Dim P As Point3d = DirectCast(value, Point3d)

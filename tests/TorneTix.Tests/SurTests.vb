@@ -52,6 +52,17 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub DsmwMakeTinTypedAtTheCommandLinePrintsTWhenItBuildsTheTin()
+        If CadHost.PlugIn.Current Is Nothing Then HostTest.Echoed(Sub() CadHost.PlugIn.Current = New CadHost.PlugIn(GetType(AppCommand).Assembly.Location))
+        HostTest.NewDrawing()
+        Dim FilNam As String = HostTest.TempFile("pts.xyz", "0 0 10", "10 0 12", "10 10 14", "0 10 12", "5 5 20")
+        ' The lines as CadHost.exe reads them: the host prints what the function returns.
+        Dim Lisp = Function(Fil As String) HostTest.Echoed(Sub() CadHost.PlugIn.Current.RunLisp("(dsmw_maketin ""x"" """ & Fil & """ ""y"" ""EG"" (-1 -1 0) (11 11 0))")).Trim().Split(ChrW(10)).Last()
+        Assert.Equal("T", Lisp(FilNam))
+        Assert.Equal("nil", Lisp("/no/such.xyz"))
+    End Sub
+
+    <Fact>
     Public Sub SurExpPtsWritesTheSelectedObjectsPointsWithoutDuplicatesOrZeros()
         HostTest.NewDrawing()
         AddPoints("1,2,3", "4,5,6", "1,2,3", "7,8,0")

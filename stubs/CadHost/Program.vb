@@ -698,6 +698,23 @@ Namespace CadHost
         End Function
     End Module
 
+    ''' <summary>
+    ''' The host's main window, shown for the whole session with the caption the add-in brings forward
+    ''' (AppActivate). The command line stays the console.
+    ''' </summary>
+    Public Class MainWindow
+        Inherits Windows.Forms.Form
+
+        Private Shared Win As MainWindow
+
+        ''' <summary>Shows the main window, once a session.</summary>
+        Public Shared Sub Open()
+            If Win IsNot Nothing Then Return
+            Win = New MainWindow With {.Text = "IntelliCAD"}
+            Win.Show()
+        End Sub
+    End Class
+
     Public Module Program
         ''' <summary>
         ''' Runs the session in an application domain of its own. The real host is a native program, so
@@ -718,6 +735,7 @@ Namespace CadHost
         ''' <summary>Loads the plug-in and reads the command lines until QUIT or the end of input.</summary>
         Private Sub Session()
             HostIO.UseConsole = True
+            MainWindow.Open()
             Dim Plg As New PlugIn(CStr(AppDomain.CurrentDomain.GetData("PlugIn")))
             Do
                 HostIO.RunPending()

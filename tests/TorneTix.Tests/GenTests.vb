@@ -302,11 +302,8 @@ Public Class GenTests
             Assert.Equal("Oak", CStr(Sym.FilGrd(1, 0).Value))
             ' A double-click on the preview brings the CAD window forward and inserts the drawing
             ' through the command line.
-            Dim CadWin As New Form With {.Text = "IntelliCAD"}
-            CadWin.Show()
             Dim DblClk As Reflection.MethodInfo = GetType(GenSymMan).GetMethod("FilGrd_CellContentDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
             DblClk.Invoke(Sym, New Object() {Sym.FilGrd, New DataGridViewCellEventArgs(0, 0)})
-            CadWin.Close()
             Assert.Equal({"_-Insert", DwgFil.Replace("\", "/")}, CadHost.HostIO.Pending.ToArray())
         Finally
             CadHost.HostIO.Pending.Clear()

@@ -19,6 +19,8 @@ Public Module HostTest
         ' The markers drawn on screen go with the drawing, as the add-in's DocDestroyed handler clears them.
         SupExtEditor.DrawClear(SupExtEditor.ActEdt())
         CadHost.HostCommands.NewDrawing()
+        ' The host's main window, open for the whole run as CadHost.exe opens it for its session.
+        CadHost.MainWindow.Open()
     End Sub
 
     ''' <summary>Queues the answers the next prompts take, in order.</summary>

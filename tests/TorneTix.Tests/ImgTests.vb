@@ -325,13 +325,11 @@ Public Class ImgTests
         Dim InfTxt As String, OutTxt As String
         Try
             Assert.Equal(1, RevCtl.FilGrd.RowCount)
-            ' A click on the thumbnail. The palette then brings the CAD window forward (AppActivate by its
-            ' caption), which has no window here: that fails once the view is moved.
-            Dim ClkErr As Exception = Nothing
-            OutTxt = HostTest.Echoed(Sub() ClkErr = Xunit.Record.Exception(
+            ' A click on the thumbnail. The palette moves the view, brings the CAD window forward (AppActivate by
+            ' its caption) and marks the photo's place.
+            OutTxt = HostTest.Echoed(
                 Sub() RevCtl.GetType().GetMethod("FilGrd_CellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(
-                          RevCtl, {RevCtl.FilGrd, New Windows.Forms.DataGridViewCellEventArgs(0, 0)})))
-            Assert.IsType(Of ArgumentException)(ClkErr.InnerException)
+                          RevCtl, {RevCtl.FilGrd, New Windows.Forms.DataGridViewCellEventArgs(0, 0)}))
             InfTxt = RevCtl.FilNam.Text & " " & RevCtl.LatVal.Text & " " & RevCtl.LonVal.Text & " " & RevCtl.AltVal.Text
         Finally
             ThuRev.Visible = False

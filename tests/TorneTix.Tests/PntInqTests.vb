@@ -132,14 +132,11 @@ Public Class PntInqTests
     Public Sub PN2AndPN3SendTheNamedPointsCoordinatesToTheCommandLine()
         PntTest.DrawingWith("1,100,200,10,A", "2,110,205,11,B", "3,120,210,12,C")
         CadHost.HostIO.Pending.Clear()
-        ' The host's own window, which AppActivate brings to the front (the stand-in shows none).
-        Using CadWin As New Windows.Forms.Form With {.Text = "IntelliCAD", .ShowInTaskbar = False}
-            CadWin.Show()
-            HostTest.Answer("1,3")
-            TorneTix.PntCmdUtils.TransCmd(2)
-            HostTest.Answer("2")
-            TorneTix.PntCmdUtils.TransCmd(3)
-        End Using
+        ' Each brings the host's window to the front (AppActivate) and sends the coordinates to its command line.
+        HostTest.Answer("1,3")
+        TorneTix.PntCmdUtils.TransCmd(2)
+        HostTest.Answer("2")
+        TorneTix.PntCmdUtils.TransCmd(3)
         Assert.Equal({"200,100", "210,120", "205,110,11"}, CadHost.HostIO.Pending)
         CadHost.HostIO.Pending.Clear()
     End Sub

@@ -454,16 +454,27 @@ Namespace CadHost
             End Using
         End Sub
 
-        ''' <summary>INSERT: the block's name, insertion point, scale, rotation in degrees, then each attribute's value.</summary>
+        ''' <summary>
+        ''' INSERT: the block's name (or a drawing file, inserted as the block named after it), insertion
+        ''' point, scale, rotation in degrees, then each attribute's value.
+        ''' </summary>
         Private Sub InsertBlock()
             Dim Ed As Editor = Doc.Editor
             Dim Db As Database = Doc.Database
             Dim Nam As PromptResult = Ed.GetString(New PromptStringOptions(vbLf & "Enter block name: "))
             If Nam.Status <> PromptStatus.OK OrElse Nam.StringResult = "" Then Return
+            Dim BlkNam As String = Nam.StringResult
             Using Trn As Transaction = Db.TransactionManager.StartTransaction()
                 Dim Bt As BlockTable = Trn.GetObject(Db.BlockTableId, OpenMode.ForRead)
-                If Not Bt.Has(Nam.StringResult) Then Console.WriteLine(vbLf & "Block " & Nam.StringResult & " not found.") : Return
-                Dim Btr As BlockTableRecord = Trn.GetObject(Bt(Nam.StringResult), OpenMode.ForRead)
+                If IO.File.Exists(BlkNam) Then
+                    Using SrcDb As New Database(False, True)
+                        SrcDb.ReadDwgFile(BlkNam, IO.FileShare.Read, True, "")
+                        BlkNam = IO.Path.GetFileNameWithoutExtension(BlkNam)
+                        Db.Insert(BlkNam, SrcDb, True)
+                    End Using
+                End If
+                If Not Bt.Has(BlkNam) Then Console.WriteLine(vbLf & "Block " & BlkNam & " not found.") : Return
+                Dim Btr As BlockTableRecord = Trn.GetObject(Bt(BlkNam), OpenMode.ForRead)
                 Dim Pos As PromptPointResult = Ed.GetPoint(New PromptPointOptions(vbLf & "Specify insertion point: "))
                 If Pos.Status <> PromptStatus.OK Then Return
                 Dim SclOpt As New PromptDoubleOptions(vbLf & "Specify scale factor: ") With {.AllowZero = False}
@@ -749,7 +760,7 @@ Namespace CadHost
                     If Not Plg.RunLisp(Inp) Then Console.WriteLine("; error: no function definition: " & Inp.Trim("("c, ")"c).Split(" "c)(0).ToUpperInvariant())
                     Continue Do
                 End If
-                Dim Nam As String = Inp.Split(" "c)(0)
+                Dim Nam As String = Inp.Split(" "c)(0).TrimStart("_"c, "."c, "-"c, "'"c)
                 If Nam.Equals("QUIT", StringComparison.OrdinalIgnoreCase) OrElse Nam.Equals("EXIT", StringComparison.OrdinalIgnoreCase) Then Exit Do
                 If HostCommands.Run(Nam) Then Continue Do
                 If Plg.RunCommand(Nam) Then Continue Do

@@ -304,7 +304,13 @@ Public Class GenTests
             ' through the command line.
             Dim DblClk As Reflection.MethodInfo = GetType(GenSymMan).GetMethod("FilGrd_CellContentDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
             DblClk.Invoke(Sym, New Object() {Sym.FilGrd, New DataGridViewCellEventArgs(0, 0)})
-            Assert.Equal({"_-Insert", DwgFil.Replace("\", "/")}, CadHost.HostIO.Pending.ToArray())
+            Dim Sent As String() = CadHost.HostIO.Pending.ToArray()
+            Assert.Equal({"_-Insert", DwgFil.Replace("\", "/")}, Sent)
+            ' The host runs what was sent: the symbol's drawing goes in as block Oak, at the point then given.
+            HostTest.Echoed(Sub() CadHost.HostCommands.Execute(Sent(0), {Sent(1), "5,5", "", ""}))
+            Dim Ref As BlockReference = Assert.Single(HostTest.Ents(Of BlockReference)())
+            Assert.Equal("Oak", Ref.Name)
+            HostTest.Near(New Point3d(5, 5, 0), Ref.Position)
         Finally
             CadHost.HostIO.Pending.Clear()
             Pal.Visible = False

@@ -454,16 +454,27 @@ Namespace CadHost
             End Using
         End Sub
 
-        ''' <summary>INSERT: the block's name, insertion point, scale, rotation in degrees, then each attribute's value.</summary>
+        ''' <summary>
+        ''' INSERT: the block's name (or a drawing file, inserted as the block named after it), insertion
+        ''' point, scale, rotation in degrees, then each attribute's value.
+        ''' </summary>
         Private Sub InsertBlock()
             Dim Ed As Editor = Doc.Editor
             Dim Db As Database = Doc.Database
             Dim Nam As PromptResult = Ed.GetString(New PromptStringOptions(vbLf & "Enter block name: "))
             If Nam.Status <> PromptStatus.OK OrElse Nam.StringResult = "" Then Return
+            Dim BlkNam As String = Nam.StringResult
             Using Trn As Transaction = Db.TransactionManager.StartTransaction()
                 Dim Bt As BlockTable = Trn.GetObject(Db.BlockTableId, OpenMode.ForRead)
-                If Not Bt.Has(Nam.StringResult) Then Console.WriteLine(vbLf & "Block " & Nam.StringResult & " not found.") : Return
-                Dim Btr As BlockTableRecord = Trn.GetObject(Bt(Nam.StringResult), OpenMode.ForRead)
+                If IO.File.Exists(BlkNam) Then
+                    Using SrcDb As New Database(False, True)
+                        SrcDb.ReadDwgFile(BlkNam, IO.FileShare.Read, True, "")
+                        BlkNam = IO.Path.GetFileNameWithoutExtension(BlkNam)
+                        Db.Insert(BlkNam, SrcDb, True)
+                    End Using
+                End If
+                If Not Bt.Has(BlkNam) Then Console.WriteLine(vbLf & "Block " & BlkNam & " not found.") : Return
+                Dim Btr As BlockTableRecord = Trn.GetObject(Bt(BlkNam), OpenMode.ForRead)
                 Dim Pos As PromptPointResult = Ed.GetPoint(New PromptPointOptions(vbLf & "Specify insertion point: "))
                 If Pos.Status <> PromptStatus.OK Then Return
                 Dim SclOpt As New PromptDoubleOptions(vbLf & "Specify scale factor: ") With {.AllowZero = False}
@@ -686,7 +697,9 @@ Namespace CadHost
             If TypeOf value Is String Then Return """" & CStr(value) & """"
             If TypeOf value Is Double Then Return Fmt(CDbl(value))
             If TypeOf value Is ResultBuffer Then
-                Return "(" & String.Join(" ", DirectCast(value, ResultBuffer).AsArray().Select(Function(Tv) Show(Tv.Value))) & ")"
+                ' A T atom carries no value; a buffer of one value returns that value itself.
+                Dim Vals As String() = DirectCast(value, ResultBuffer).AsArray().Select(Function(Tv) If(Tv.TypeCode = LispDataType.T_atom, "T", Show(Tv.Value))).ToArray()
+                Return If(Vals.Length = 1, Vals(0), "(" & String.Join(" ", Vals) & ")")
             End If
             If TypeOf value Is Point3d Then
                 Dim P As Point3d = DirectCast(value, Point3d)
@@ -695,6 +708,23 @@ Namespace CadHost
             Return Convert.ToString(value, Globalization.CultureInfo.InvariantCulture)
         End Function
     End Module
+
+    ''' <summary>
+    ''' The host's main window, shown for the whole session with the caption the add-in brings forward
+    ''' (AppActivate). The command line stays the console.
+    ''' </summary>
+    Public Class MainWindow
+        Inherits Windows.Forms.Form
+
+        Private Shared Win As MainWindow
+
+        ''' <summary>Shows the main window, once a session.</summary>
+        Public Shared Sub Open()
+            If Win IsNot Nothing Then Return
+            Win = New MainWindow With {.Text = "IntelliCAD"}
+            Win.Show()
+        End Sub
+    End Class
 
     Public Module Program
         ''' <summary>
@@ -716,6 +746,7 @@ Namespace CadHost
         ''' <summary>Loads the plug-in and reads the command lines until QUIT or the end of input.</summary>
         Private Sub Session()
             HostIO.UseConsole = True
+            MainWindow.Open()
             Dim Plg As New PlugIn(CStr(AppDomain.CurrentDomain.GetData("PlugIn")))
             Do
                 HostIO.RunPending()
@@ -729,7 +760,7 @@ Namespace CadHost
                     If Not Plg.RunLisp(Inp) Then Console.WriteLine("; error: no function definition: " & Inp.Trim("("c, ")"c).Split(" "c)(0).ToUpperInvariant())
                     Continue Do
                 End If
-                Dim Nam As String = Inp.Split(" "c)(0)
+                Dim Nam As String = Inp.Split(" "c)(0).TrimStart("_"c, "."c, "-"c, "'"c)
                 If Nam.Equals("QUIT", StringComparison.OrdinalIgnoreCase) OrElse Nam.Equals("EXIT", StringComparison.OrdinalIgnoreCase) Then Exit Do
                 If HostCommands.Run(Nam) Then Continue Do
                 If Plg.RunCommand(Nam) Then Continue Do

@@ -102,6 +102,10 @@ Public Class PipTests
             Dim J1 As Solid3d = HostTest.ModelSpaceIds().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of Solid3d)().First(Function(S) S.GeometricExtents.MinPoint.X < 1000)
             Assert.True(J1.GeometricExtents.MinPoint.IsEqualTo(New Point3d(996, 1996, 100), New Tolerance(0.001, 0.001)))
             Assert.True(J1.GeometricExtents.MaxPoint.IsEqualTo(New Point3d(1004, 2004, 108), New Tolerance(0.001, 0.001)))
+            ' Pipe C1 (the solid of radius 1.5), downhill from J1 (x 1000, invert 100.5) to J2 (x 1400, invert 98).
+            Dim C1 As Solid3d = HostTest.ModelSpaceIds().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of Solid3d)().Single(Function(S) Math.Abs(S.GeometricExtents.MaxPoint.Y - 2001.5) < 0.01)
+            Assert.True(C1.GeometricExtents.MinPoint.IsEqualTo(New Point3d(1000, 1998.5, 96.5), New Tolerance(0.02, 0.02)))
+            Assert.True(C1.GeometricExtents.MaxPoint.IsEqualTo(New Point3d(1400, 2001.5, 102), New Tolerance(0.02, 0.02)))
             Trn.Commit()
         End Using
         ' Drawn again with thickness, deleting the existing: the solids give way to circles.

@@ -65,12 +65,12 @@ Namespace Teigha.DatabaseServices
             Return S
         End Function
 
-        ''' <summary>The plane normal of curves: of their first arc, else of three points not in line, else world Z; turned towards +Z.</summary>
+        ''' <summary>The plane normal of curves: that of their first arc (a polyline's own normal for its arcs), else of three points not in line turned towards +Z, else world Z.</summary>
         Private Shared Function PlaneNormal(crvs As List(Of Curve)) As Vector3d
             Dim Pts As New List(Of Point3d)
             For Each Crv In crvs
                 For Each S As CrvSeg In Crv.CrvSegs()
-                    If S.IsArc Then Return Upward(S.FrameNormal)
+                    If S.IsArc Then Return If(TypeOf Crv Is Polyline, DirectCast(Crv, Polyline).Normal, If(TypeOf Crv Is Polyline2d, DirectCast(Crv, Polyline2d).Normal, S.FrameNormal))
                     Pts.Add(PntAdd(S.P0, Scale3(S.U, S.T0))) : Pts.Add(PntAdd(S.P0, Scale3(S.U, S.T1)))
                 Next
             Next

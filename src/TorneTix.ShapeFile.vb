@@ -552,6 +552,7 @@ Public Class ShapeFile
 
         Dim DatTxt As String = ""
         For Each ItmFld As GenDataTable.DataField In _FldLst
+            Dim DatLen As Integer = DatTxt.Length
             For Each keyVal As KeyValuePair(Of String, String) In DatDic
                 ' Keys match field names regardless of case; the first match wins.
                 If keyVal.Key.ToUpper = ItmFld.FldNam.ToUpper Then
@@ -585,6 +586,8 @@ Public Class ShapeFile
                     Exit For
                 End If
             Next
+            ' A field with no value in the dictionary is left blank, so the fields after it keep their places.
+            If DatTxt.Length = DatLen Then DatTxt &= StrDup(ItmFld.FldLen, " ")
         Next
         ' A space marks the record as not deleted.
         GenBinary.WriteString(_DbfWrt, " ", 0, False)

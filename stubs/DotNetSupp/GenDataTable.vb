@@ -44,7 +44,7 @@ Public Module GenDataTable
 
     ''' <summary>
     ''' One field per key, typed from all its values: whole numbers give N with no decimals,
-    ''' other numbers N with the most decimals seen, True/False values L, dates D, anything
+    ''' other numbers F with the most decimals seen, True/False values L, dates D, anything
     ''' else C as long as the longest value (1 to 254).
     ''' </summary>
     Public Function FieldAnalyze(ByVal ValDic As Dictionary(Of String, List(Of String))) As List(Of DataField)
@@ -82,8 +82,8 @@ Public Module GenDataTable
 
     ''' <summary>
     ''' One field per table column, named through the translation dictionary (source name to output
-    ''' name) when it lists the column. With AnaVal the type comes from the values, otherwise from
-    ''' the column's data type (lengths always from the values).
+    ''' name) when it lists the column, the name cut to 10 characters. With AnaVal the type comes
+    ''' from the values, otherwise from the column's data type (lengths always from the values).
     ''' </summary>
     Public Function FieldAnalyzeTable(ByVal SrcTbl As DataTable, ByVal TrnDic As Dictionary(Of String, String), Optional ByVal AnaVal As Boolean = True) As List(Of DataField)
         Dim RetLst As New List(Of DataField)
@@ -91,6 +91,7 @@ Public Module GenDataTable
         For Each SrcCol As DataColumn In SrcTbl.Columns
             Dim OutNam As String = SrcCol.ColumnName
             If TrnDic IsNot Nothing AndAlso TrnDic.ContainsKey(OutNam) Then OutNam = TrnDic(OutNam)
+            If OutNam.Length > 10 Then OutNam = OutNam.Substring(0, 10)
             Dim ValLst As List(Of String) = ColumnValues(SrcTbl, SrcCol)
             Dim DatFld As DataField = AnalyzeValues(OutNam, ValLst)
             If Not AnaVal Then
@@ -127,7 +128,7 @@ Public Module GenDataTable
             If UseLst.Any(Function(CurVal) CurVal.ToUpperInvariant.Contains("E")) Then
                 RetFld.FldTyp = "F" : RetFld.FldLen = 20 : RetFld.FldDec = 10
             Else
-                RetFld.FldTyp = "N"
+                RetFld.FldTyp = If(DecMax > 0, "F", "N")
                 RetFld.FldDec = Math.Min(15, DecMax)
                 RetFld.FldLen = Math.Min(20, Math.Max(1, IntMax + If(DecMax > 0, DecMax + 1, 0)))
             End If

@@ -19,6 +19,7 @@ Public Class MapTests
         Dim DirNam As String = DrawingInTempFolder()
         Pline("500000,4982950.4", "500000,4983950.4")
         Pline("500100,4982950.4", "500200,4983000", "500300,4982950.4")
+        CadHost.HostCommands.AddToModelSpace(New DBPoint(New Point3d(500050, 4983000, 12.5)))
         RegSet("MapFilExp", "OptShp", True, "OptOth", False)
         HostTest.WhileShown(Of MapExport)(
             Sub() IcApp.ShowModalDialog(New MapExport()),
@@ -32,6 +33,11 @@ Public Class MapTests
         Dim ShpFil As String = IO.Path.Combine(DirNam, "Roads_L2.shp")
         Assert.True(IO.File.Exists(ShpFil))
         Assert.Equal(Project.WktInfo("UTM84-10N"), IO.File.ReadAllText(IO.Path.ChangeExtension(ShpFil, ".prj")))
+        ' The point goes to a point shapefile (one point is flat), its elevation with its decimals in the .dbf.
+        Using PntShp As New ShapeFile
+            PntShp.Open(IO.Path.Combine(DirNam, "Roads_N2.shp"))
+            Assert.Equal("12.5", PntShp.ReadData(0)("_ELEV_"))
+        End Using
 
         NewDrawingIn("UTM84-11N")
         RegSet("MapFilImp", "TbrInf", True, "TbrZom", False)
@@ -171,6 +177,40 @@ Public Class MapTests
             Dim DatDic = EntityData.GetDataDict(PlnLst(0).ObjectId, EntityData.TableList(PlnLst(0).ObjectId).Single())
             Assert.Equal("0", DatDic("_ELEV_"))
             Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MapShpManExportsAGroupToAShapefileWithItsPropertyFields()
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        IO.Directory.CreateDirectory(IO.Path.Combine(DirNam, "Export"))
+        Pline("500100,4982950.4", "500200,4983000", "500300,4982950.4")
+        ' A group named with its shape type: 3, polylines.
+        Using Trn = Db().TransactionManager.StartTransaction()
+            SupExtGroup.AddObjectIds(SupExtGroup.GroupAdd("ROADS (3)"), Entities(Of Polyline)(Trn).Select(Function(P) P.ObjectId).ToList())
+            Trn.Commit()
+        End Using
+        HostTest.WhileShown(Of MapShapeMan)(
+            Sub()
+                Using Frm As New MapShapeMan()
+                    IcApp.ShowModalDialog(Frm)
+                End Using
+            End Sub,
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.TabExp
+                Frm.ExpCbo.Text = "Group Name"
+                Frm.ExpCol.PerformClick()
+                Frm.ExpPrc.PerformClick()
+            End Sub)
+        ' The polyline's properties, all checked at first, are its fields, their names cut to dBase's 10 characters.
+        Using Shp As New ShapeFile
+            Shp.Open(IO.Path.Combine(DirNam, "Export", "ROADS.shp"))
+            Assert.Equal(1UI, Shp.Count)
+            Assert.Equal({"Handle", "Area", "Closed", "ConstantWi", "Elevation", "Length", "NumberOfVe", "Plinegen", "Thickness", "Layer"}, Shp.FieldList.Select(Function(F) F.FldNam))
+            Dim RecDic As Dictionary(Of String, String) = Shp.ReadData(0)
+            Assert.Equal("223.25017357183", RecDic("Length"))
+            Assert.Equal("0", RecDic("Layer"))
         End Using
     End Sub
 

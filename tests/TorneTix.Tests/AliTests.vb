@@ -272,10 +272,7 @@ Public Class AliTests
     Public Sub AliStaCenMarksStationsAndLabelsTheCurvePoints()
         HostTest.NewDrawing()
         Dim AliId As ObjectId = Road()
-        MakeBlock("AliMajCen", "MAJOR", "MINOR")
-        MakeBlock("AliMinMrk")
-        MakeBlock("AliStaLin", "LABEL")
-        MakeBlock("AliStaOfs", "STATION", "OFFSET")
+        ' The marker blocks come from the data folder the build ships.
         HostTest.WhileShown(Of AliStation)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New AliStation),
             Sub(Frm)

@@ -195,6 +195,22 @@ Public Class ImgTests
     End Sub
 
     <Fact>
+    Public Sub ImgWmsGetOpensWithTheShippedServerList()
+        NewDrawingIn("UTM84-10N")
+        Dim SrvCnt As Integer = -1
+        Dim Msgs = HostTest.WhenIdle(Of ImgWmsBuild)(
+            Sub()
+                Using Frm As New ImgWmsBuild()
+                    IcApp.ShowModalDialog(Frm)
+                End Using
+            End Sub,
+            Sub(Frm) SrvCnt = Frm.WmsSrv.Items.Count)
+        Assert.Empty(Msgs)
+        ' The list the build ships (Data\WebImgDat.xsd and .xml) names no server: the user adds them to it.
+        Assert.Equal(0, SrvCnt)
+    End Sub
+
+    <Fact>
     Public Sub ImgWmsGetRequestsTheMapOfTheWindowAndInsertsItThere()
         NewDrawingIn("UTM84-10N")
         Dim DirNam As String = DrawingInTempFolder()

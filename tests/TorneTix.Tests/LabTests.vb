@@ -4,7 +4,7 @@ Imports Xunit
 
 ''' <summary>
 ''' Label commands (Lab*), run as their commands call them behind the licence check, with the label
-''' blocks in the data folder (LabData).
+''' blocks the build ships in the data folder (Data beside TorneTix.dll).
 ''' </summary>
 Public Class LabTests
 
@@ -12,7 +12,7 @@ Public Class LabTests
 
     <Fact>
     Public Sub LabCrdPntPlacesCoordinateBlocksWhoseFieldsShowTheirPosition()
-        HostTest.NewDrawing() : LabData.Use()
+        HostTest.NewDrawing()
         HostTest.Answer("100.5,200.25", "20,30", "")
         MapLabels.CoordBlock()
         Dim Blks As List(Of BlockReference) = HostTest.Ents(Of BlockReference)()
@@ -25,7 +25,7 @@ Public Class LabTests
 
     <Fact>
     Public Sub LabCrdLeaDrawsALeaderWithTheCoordinatesOfItsStart()
-        HostTest.NewDrawing() : LabData.Use()
+        HostTest.NewDrawing()
         HostTest.Answer("100.5,200.25", "110,210")
         MapLabels.LeaderTools("LC1")
         Assert.Equal("N:200.25\PE:100.50", HostTest.Ents(Of MText)().Single().Contents)
@@ -36,7 +36,7 @@ Public Class LabTests
 
     <Fact>
     Public Sub LabSegLeaLabelsTheLineOrArcUnderTheLeaderStart()
-        HostTest.NewDrawing() : LabData.Use()
+        HostTest.NewDrawing()
         LabData.Add(New Line(New Point3d(10, 10, 0), New Point3d(40, 50, 0)))
         LabData.Add(New Arc(New Point3d(100, 100, 0), 50, 0, Math.PI / 2))
         HostTest.Answer("22,26", "30,26")
@@ -51,7 +51,7 @@ Public Class LabTests
 
     <Fact>
     Public Sub LabCrvOneLabelsThePickedArcFromItsFarEnd()
-        HostTest.NewDrawing() : LabData.Use()
+        HostTest.NewDrawing()
         Dim Arc As String = LabData.Add(New Arc(New Point3d(100, 100, 0), 50, 0, Math.PI / 2))
         HostTest.Answer(Arc & " 143.30127,125", "")
         MapLabels.CrvLabOne()
@@ -64,7 +64,7 @@ Public Class LabTests
 
     <Fact>
     Public Sub LabCrvPikLabelsTheArcThroughThreePickedPoints()
-        HostTest.NewDrawing() : LabData.Use()
+        HostTest.NewDrawing()
         HostTest.Answer("150,100", "100,150", Far & "," & Far, "")
         MapLabels.CrvLabPik()
         Dim Lab As BlockReference = HostTest.Ents(Of BlockReference)().Single()
@@ -74,7 +74,7 @@ Public Class LabTests
 
     <Fact>
     Public Sub LabLinTblTagsSegmentsThenTabulatesTheirBearingsAndDistances()
-        HostTest.NewDrawing() : LabData.Use()
+        HostTest.NewDrawing()
         Dim Pln As String = LabData.Add(LabData.Pline(False, 0, 0, 30, 40, 60, 40))
         LabData.View(30, 20, 100)
         HostTest.Answer("Add", Pln & " 15,20", Pln & " 45,40", "")
@@ -93,7 +93,7 @@ Public Class LabTests
 
     <Fact>
     Public Sub LabCrvTblTabulatesArcsAndPolylineArcSegments()
-        HostTest.NewDrawing() : LabData.Use()
+        HostTest.NewDrawing()
         Dim Arc As String = LabData.Add(New Arc(New Point3d(100, 100, 0), 50, 0, Math.PI / 2))
         Dim Pln As Polyline = LabData.Pline(False, 0, 0, 20, 0, 20, 20)
         Pln.SetBulgeAt(0, 1.0)
@@ -112,7 +112,7 @@ Public Class LabTests
 
     <Fact>
     Public Sub LineCurveTableRenumbersStatusesAndChecksTags()
-        HostTest.NewDrawing() : LabData.Use()
+        HostTest.NewDrawing()
         Dim Pln As String = LabData.Add(LabData.Pline(False, 0, 0, 30, 40, 60, 40))
         HostTest.Answer("Add", Pln & " 15,20", Pln & " 45,40", "")
         MapLabels.LineCurveTable("L")
@@ -131,7 +131,7 @@ Public Class LabTests
     <InlineData("24,32", "N 36°52'12"" E")>
     <InlineData("6,8", "S 36°52'12"" W")>
     Public Sub LabDirOneReadsTheSegmentTowardTheEndNearestThePick(pick As String, bearing As String)
-        HostTest.NewDrawing() : LabData.Use()
+        HostTest.NewDrawing()
         Dim Lin As String = LabData.Add(New Line(New Point3d(0, 0, 0), New Point3d(30, 40, 0)))
         HostTest.Answer(Lin & " " & pick, "")
         MapLabels.DirDisOne()
@@ -144,7 +144,7 @@ Public Class LabTests
 
     <Fact>
     Public Sub LabDirTwoLabelsTheBearingAndDistanceBetweenTwoPicks()
-        HostTest.NewDrawing() : LabData.Use()
+        HostTest.NewDrawing()
         HostTest.Answer("0,0", "30,40", "60,40", "0,0", "")
         MapLabels.DirDisTwo()
         Dim Labs As List(Of BlockReference) = HostTest.Ents(Of BlockReference)()
@@ -154,7 +154,7 @@ Public Class LabTests
 
     <Fact>
     Public Sub LabFigDimDimensionsEachSegmentOfTheFigures()
-        HostTest.NewDrawing() : LabData.Use()
+        HostTest.NewDrawing()
         Dim Pln As String = LabData.Add(LabData.Pline(False, 0, 0, 30, 40, 60, 40))
         HostTest.Answer(Pln, "")
         MapLabels.DimFigureDist()
@@ -165,7 +165,7 @@ Public Class LabTests
 
     <Fact>
     Public Sub LabLinObjLabelsLongSegmentsTagsShortOnesAndLabelsTheArea()
-        HostTest.NewDrawing() : LabData.Use()
+        HostTest.NewDrawing()
         Dim Pln As String = LabData.Add(LabData.Pline(True, 0, 0, 100, 0, 100, 10, 0, 10))
         HostTest.Answer(Pln, "")
         MapLabels.Objects()
@@ -181,7 +181,7 @@ Public Class LabTests
 
     <Fact>
     Public Sub LabLinObjLabelsLongArcsAndTagsShortOnes()
-        HostTest.NewDrawing() : LabData.Use()
+        HostTest.NewDrawing()
         Dim Pln As Polyline = LabData.Pline(False, 0, 0, 40, 0, 50, 0)
         Pln.SetBulgeAt(0, 1.0)
         Pln.SetBulgeAt(1, 0.2)
@@ -198,7 +198,7 @@ Public Class LabTests
 
     <Fact>
     Public Sub LabPerOfsDimensionsThePerpendicularFromEachVertexToTheTarget()
-        HostTest.NewDrawing() : LabData.Use()
+        HostTest.NewDrawing()
         Dim Trg As String = LabData.Add(LabData.Pline(False, 0, 0, 100, 0))
         Dim Obj As String = LabData.Add(LabData.Pline(False, 10, 20, 50, 30))
         HostTest.Answer(Trg, Obj, "")
@@ -210,7 +210,7 @@ Public Class LabTests
 
     <Fact>
     Public Sub LabPlnPrmLabelsTheAreaOfClosedFiguresOnly()
-        HostTest.NewDrawing() : LabData.Use()
+        HostTest.NewDrawing()
         Dim Cls As String = LabData.Add(LabData.Pline(True, 0, 0, 100, 0, 100, 50, 0, 50))
         Dim Opn As String = LabData.Add(LabData.Pline(False, 0, 100, 100, 100))
         HostTest.Answer(Cls & " " & Opn, "")
@@ -225,7 +225,7 @@ Public Class LabTests
 
     <Fact>
     Public Sub LabSlpPrmLabelsThePickedSegmentsSlope()
-        HostTest.NewDrawing() : LabData.Use()
+        HostTest.NewDrawing()
         Dim Lin As String = LabData.Add(New Line(New Point3d(0, 0, 10), New Point3d(30, 40, 12)))
         HostTest.Answer("Segments", Lin & " 24,32", "")
         MapLabels.SlopeLabel()
@@ -236,7 +236,7 @@ Public Class LabTests
 
     <Fact>
     Public Sub LabSlpPrmAllLabelsEveryStraightSegmentOfTheFigures()
-        HostTest.NewDrawing() : LabData.Use()
+        HostTest.NewDrawing()
         Dim Pln As String = LabData.Add(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(0, 0, 0), New Point3d(100, 0, -5), New Point3d(100, 50, -5)}), False))
         HostTest.Answer("All", Pln, "")
         MapLabels.SlopeLabel()

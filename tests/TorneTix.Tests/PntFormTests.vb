@@ -393,21 +393,7 @@ Public Class PntFormTests
     <Fact>
     Public Sub PntInqTblInsertsThePointTableTemplateFilledWithTheGroup()
         PntTest.DrawingWith("2,110,210,11,TREE", "1,100,200,10.5,IP")
-        ' The point table template the add-in loads from its data folder: title, headings, one data row.
-        Dim DatFol As String = HostTest.TempDir()
-        Using TplDbs As New Database(True, True)
-            Using Trn As Transaction = TplDbs.TransactionManager.StartTransaction()
-                Dim Ms As BlockTableRecord = CType(Trn.GetObject(TplDbs.ModelSpaceId, OpenMode.ForWrite), BlockTableRecord)
-                Dim Tbl As New Table()
-                Tbl.SetSize(3, 4)
-                Dim Hdr As String() = {"POINT", "NORTHING", "EASTING", "DESCRIPTION"}
-                For Col As Integer = 0 To 3 : Tbl.Cells(1, Col).TextString = Hdr(Col) : Next
-                Ms.AppendEntity(Tbl)
-                Trn.Commit()
-            End Using
-            TplDbs.SaveAs(IO.Path.Combine(DatFol, "PntTblStd.dwg"), DwgVersion.Current)
-        End Using
-        TorneTix.MapDefault.GenDatFol = DatFol
+        ' The point table template (PntTblStd) comes from the data folder the build ships.
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntInqTable)(Sub() PntTest.Shown(New TorneTix.PntInqTable),
             Sub(Frm)
                 Frm.GrpLst.SelectedItem = "_All Points"
@@ -419,9 +405,9 @@ Public Class PntFormTests
         Dim Tab As Table = Assert.Single(HostTest.Ents(Of Table)())
         Dim Txt As New List(Of String)
         For Row As Integer = 0 To Tab.Rows.Count - 1
-            Txt.Add(String.Join("|", Enumerable.Range(0, 4).Select(Function(Col) Tab.Cells(Row, Col).TextString)))
+            Txt.Add(String.Join("|", Enumerable.Range(0, 5).Select(Function(Col) Tab.Cells(Row, Col).TextString)))
         Next
-        Assert.Equal({"Control|||", "POINT|NORTHING|EASTING|DESCRIPTION", "1|100.0000|200.0000|IP", "2|110.0000|210.0000|TREE"}, Txt)
+        Assert.Equal({"Control||||", "POINT|NORTHING|EASTING|ELEVATION|DESCRIPTION", "1|100.0000|200.0000|10.5000|IP", "2|110.0000|210.0000|11.0000|TREE"}, Txt)
     End Sub
 
 End Class

@@ -427,4 +427,34 @@ Public Class PrjFormTests
         Assert.Single(Msgs)
         Assert.NotEqual("1", ActTag)
     End Sub
+
+    <Fact>
+    Public Sub PrjGpsTrkMarksThePositionWithTheShippedMarkerBlock()
+        NewDrawingIn("UTM84-10N")
+        RegSet("PrjGpsTrk", "GuiTog", False, "MrkTog", True, "AliTog", False, "SurTog", False, "TrkTog", False)
+        Dim GpsCtl As New PrjGpsTrack()
+        KeepFromFinalizer(GpsCtl)
+        AppCommand.GpsTrk = New IntelliCAD.Windows.PaletteSet("PrjGpsTrk", New Guid("02C4A2DA-CAF9-4DA2-82FC-CD714B2765A5"))
+        AppCommand.GpsTrk.Add("PrjGpsTrk", GpsCtl)
+        AppCommand.GpsTrk.Visible = True
+        Try
+            ' No serial GPS here: the position a fix from the port would give.
+            GetType(PrjGpsTrack).GetField("CurPnt", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(GpsCtl, New Point3d(500000, 4982950, 0))
+            AllControls(GpsCtl).Single(Function(C) C.Name = "MrkNam").Text = "7"
+            AllControls(GpsCtl).Single(Function(C) C.Name = "MrkDes").Text = "Gate"
+            GpsCtl.MrkPos.PerformClick()
+        Finally
+            AppCommand.GpsTrk.Visible = False
+            GpsCtl.MasTim.Enabled = False
+        End Try
+        ' The marker block (GeoPosMrk) comes from the data folder the build ships.
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Mrk As BlockReference = Entities(Of BlockReference)(Trn).Single()
+            Assert.Equal("GeoPosMrk", Mrk.Name)
+            Assert.Equal(New Point3d(500000, 4982950, 0), Mrk.Position)
+            Dim Atts As Dictionary(Of String, String) = SupExtBlockRef.GetAttributes(Mrk)
+            Assert.Equal("7", Atts("NAME")) : Assert.Equal("Gate", Atts("NOTES"))
+            Trn.Commit()
+        End Using
+    End Sub
 End Class

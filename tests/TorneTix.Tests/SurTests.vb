@@ -866,20 +866,7 @@ Public Class SurTests
     Public Sub SurSptAnnLabelsThePickedSpotsWithTheSurfaceElevation()
         HostTest.NewDrawing()
         MakeTin("Spot", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
-        ' The spot elevation block the command loads from the data folder.
-        Dim Fol As String = IO.Path.Combine(IO.Path.GetTempPath(), "SurTests", "Data")
-        IO.Directory.CreateDirectory(Fol)
-        Using Db As New Database(True, True)
-            Using Trn As Transaction = Db.TransactionManager.StartTransaction()
-                Dim Ms = CType(Trn.GetObject(Db.ModelSpaceId, OpenMode.ForWrite), BlockTableRecord)
-                Dim Def As New AttributeDefinition(Point3d.Origin, "", "ZVALUE", "ZVALUE", Db.Textstyle) With {.Height = 1}
-                Ms.AppendEntity(Def)
-                Trn.AddNewlyCreatedDBObject(Def, True)
-                Trn.Commit()
-            End Using
-            Db.SaveAs(IO.Path.Combine(Fol, "SurSptElv.dwg"), DwgVersion.Current)
-        End Using
-        MapDefault.GenDatFol = Fol
+        ' The spot elevation block (SurSptElv) comes from the data folder the build ships.
         Dim Msgs = HostTest.WhileShown(Of SurSpotAnno)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurSpotAnno()),
             Sub(Frm)
@@ -891,11 +878,13 @@ Public Class SurTests
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
-        Dim Spots = Ents(Of BlockReference)().Where(Function(B) B.Name = "SurSptElv").ToList()
+        Dim Spots = Ents(Of BlockReference)().Where(Function(B) SupExtBlockRef.EffectiveName(B) = "SurSptElv").ToList()
         Assert.Equal(2, Spots.Count)
         Assert.Equal({15.0, 12.5}, Spots.Select(Function(B) Math.Round(B.Position.Z, 9)).ToArray())
         Assert.Equal({"15.00", "12.50"}, Spots.Select(Function(B) SupExtBlockRef.GetAttributes(B)("ZVALUE")).ToArray())
         Assert.True(Spots.All(Function(B) B.Layer = "SPOTS"))
+        ' The block's visibility follows the sign of the elevation.
+        Assert.True(Spots.All(Function(B) B.DynamicBlockReferencePropertyCollection.Cast(Of DynamicBlockReferenceProperty)().Single().Value.ToString() = "Positive"))
     End Sub
 
     <Fact>

@@ -90,7 +90,7 @@ Partial Class PntAddObjects
         Me.PrcLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100!))
         Me.PrcLyo.Controls.Add(Me.ObjRes, 1, 0)
         Me.PrcLyo.Controls.Add(Me.ObjSel, 0, 0)
-        Me.PrcLyo.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.PrcLyo.Dock = System.Windows.Forms.DockStyle.Top
         Me.PrcLyo.Location = New System.Drawing.Point(3, 16)
         Me.PrcLyo.Name = "PrcLyo"
         Me.PrcLyo.RowCount = 1
@@ -143,7 +143,7 @@ Partial Class PntAddObjects
         Me.ProLyo.Controls.Add(Me.PrcVtx, 1, 1)
         Me.ProLyo.Controls.Add(Me.PrcEnd, 1, 2)
         Me.ProLyo.Controls.Add(Me.PrcGeo, 1, 3)
-        Me.ProLyo.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ProLyo.Dock = System.Windows.Forms.DockStyle.Top
         Me.ProLyo.Location = New System.Drawing.Point(3, 16)
         Me.ProLyo.Name = "ProLyo"
         Me.ProLyo.RowCount = 6
@@ -310,7 +310,7 @@ Partial Class PntAddObjects
         Me.PntLyo.Controls.Add(Me.IntNum, 3, 0)
         Me.PntLyo.Controls.Add(Me.Label8, 0, 3)
         Me.PntLyo.Controls.Add(Me.DesExc, 1, 3)
-        Me.PntLyo.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.PntLyo.Dock = System.Windows.Forms.DockStyle.Top
         Me.PntLyo.Location = New System.Drawing.Point(6, 16)
         Me.PntLyo.Name = "PntLyo"
         Me.PntLyo.RowCount = 5
@@ -508,7 +508,7 @@ Partial Class PntAddObjects
         Me.OptLyo.Controls.Add(Me.Label7, 0, 0)
         Me.OptLyo.Controls.Add(Me.Label6, 2, 0)
         Me.OptLyo.Controls.Add(Me.DisDis, 1, 0)
-        Me.OptLyo.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.OptLyo.Dock = System.Windows.Forms.DockStyle.Top
         Me.OptLyo.Location = New System.Drawing.Point(3, 16)
         Me.OptLyo.Name = "OptLyo"
         Me.OptLyo.RowCount = 1

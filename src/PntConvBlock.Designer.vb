@@ -163,7 +163,7 @@ Partial Class PntConvBlock
         Me.PrmLyo.Controls.Add(Me.BlkLst, 1, 0)
         Me.PrmLyo.Controls.Add(Me.PntLxy, 0, 3)
         Me.PrmLyo.Controls.Add(Me.BlkPos, 1, 3)
-        Me.PrmLyo.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.PrmLyo.Dock = System.Windows.Forms.DockStyle.Top
         Me.PrmLyo.Location = New System.Drawing.Point(3, 16)
         Me.PrmLyo.Name = "PrmLyo"
         Me.PrmLyo.RowCount = 7
@@ -375,7 +375,7 @@ Partial Class PntConvBlock
         Me.OptLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.OptLyo.Controls.Add(Me.BlkDel, 0, 1)
         Me.OptLyo.Controls.Add(Me.BlkObt, 0, 0)
-        Me.OptLyo.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.OptLyo.Dock = System.Windows.Forms.DockStyle.Top
         Me.OptLyo.Location = New System.Drawing.Point(3, 16)
         Me.OptLyo.Name = "OptLyo"
         Me.OptLyo.RowCount = 2

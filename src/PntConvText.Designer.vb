@@ -84,7 +84,7 @@ Partial Class PntConvText
         Me.ProLyo.Controls.Add(Me.TxtNot, 0, 2)
         Me.ProLyo.Controls.Add(Me.TxtBet, 0, 0)
         Me.ProLyo.Controls.Add(Me.TxtDel, 0, 1)
-        Me.ProLyo.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ProLyo.Dock = System.Windows.Forms.DockStyle.Top
         Me.ProLyo.Location = New System.Drawing.Point(3, 16)
         Me.ProLyo.Name = "ProLyo"
         Me.ProLyo.RowCount = 3
@@ -152,7 +152,7 @@ Partial Class PntConvText
         Me.PrmLyo.Controls.Add(Me.TxtLng, 0, 2)
         Me.PrmLyo.Controls.Add(Me.TxtFlo, 1, 1)
         Me.PrmLyo.Controls.Add(Me.OthFlo, 1, 2)
-        Me.PrmLyo.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.PrmLyo.Dock = System.Windows.Forms.DockStyle.Top
         Me.PrmLyo.Location = New System.Drawing.Point(3, 16)
         Me.PrmLyo.Name = "PrmLyo"
         Me.PrmLyo.RowCount = 4

@@ -17,7 +17,8 @@ Public Class PntGroupMgr
     Private GrdRea As Boolean = False
     ''' <summary>
     ''' Only True after WrkGrd_SelectionChanged has rebuilt the point text. Until then
-    ''' GrpPts_Validating writes nothing.
+    ''' GrpPts_Validating writes nothing. Accept and Cancel set it False before they end the
+    ''' transaction, as closing the form may validate the point text again.
     ''' </summary>
     Private TxtRea As Boolean = False
     ''' <summary>
@@ -28,11 +29,13 @@ Public Class PntGroupMgr
     Private ObjKey As String = "PntGrpMgr"
 
     Private Sub Accept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Accept.Click
+        TxtRea = False
         TrnAct.Commit()
         Close()
     End Sub
 
     Private Sub Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel.Click
+        TxtRea = False
         TrnAct.Abort()
         Close()
     End Sub

@@ -169,7 +169,7 @@ Public Class SecGenerate
             End If
             '
             AliTrn.Commit()
-            SecGrd.Sort(SecGrd.Columns(1), System.ComponentModel.ListSortDirection.Ascending)
+            SecGrd.Sort(Comparer(Of Object).Create(Function(RowOne, RowTwo) CDbl(RowOne.Cells(1).Value).CompareTo(CDbl(RowTwo.Cells(1).Value))))
             Call CalcRange()
         End Using
     End Sub

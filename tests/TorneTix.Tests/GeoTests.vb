@@ -86,23 +86,12 @@ Public Class GeoTests
         Return Tbl
     End Function
 
-    ''' <summary>
-    ''' The strata editor as GeoStrEdt makes it, its grid's columns not sized to their cells: Mono's
-    ''' DataGridView fails to bind a table (its DataSource, set in Load) while it sizes columns to all
-    ''' cells and shows the row for adding.
-    ''' </summary>
-    Friend Shared Function MonoStrataEditor() As GeoStrataEditor
-        Dim Frm As New GeoStrataEditor
-        Frm.PrcGrd.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
-        Return Frm
-    End Function
-
     <Fact>
     Public Sub StrataEditorSavesTheTableAndOpensItAgain()
         HostTest.NewDrawing()
         Dim CstFil As String = IO.Path.Combine(TempDir(), "codes.cst")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of GeoStrataEditor)(
-            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(MonoStrataEditor()),
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GeoStrataEditor),
             Sub(Frm)
                 Dim Tbl As DataTable = Frm.PrcGrd.DataSource
                 For Each Row As DataRow In StrataTable().Rows : Tbl.ImportRow(Row) : Next
@@ -113,7 +102,7 @@ Public Class GeoTests
         Assert.Equal(CstFil, MapDefault.GeoCstFil)
         Dim Rows As New List(Of String)
         HostTest.WhileShown(Of GeoStrataEditor)(
-            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(MonoStrataEditor()),
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GeoStrataEditor),
             Sub(Frm)
                 For Each Row As DataRow In CType(Frm.PrcGrd.DataSource, DataTable).Rows
                     Rows.Add(String.Join("|", Row.ItemArray.Select(Function(V) System.Convert.ToString(V, Globalization.CultureInfo.InvariantCulture))))

@@ -307,6 +307,27 @@ Public Module HostTest
         End Try
     End Function
 
+    ''' <summary>
+    ''' Runs the action and returns the first exception that the windows' message loop caught
+    ''' meanwhile (Mono's loop prints one and ends the windows). Only the first is taken: the loop
+    ''' treats any later one itself, as a window that fails as it closes would be closed again and again.
+    ''' </summary>
+    Public Function LoopErrors(act As Action) As List(Of String)
+        Dim Errs As New List(Of String)
+        Dim OnErr As Threading.ThreadExceptionEventHandler = Nothing
+        OnErr = Sub(Snd, Arg)
+                    RemoveHandler Application.ThreadException, OnErr
+                    Errs.Add(Arg.Exception.GetType().Name & ": " & Arg.Exception.Message)
+                End Sub
+        AddHandler Application.ThreadException, OnErr
+        Try
+            act()
+        Finally
+            RemoveHandler Application.ThreadException, OnErr
+        End Try
+        Return Errs
+    End Function
+
     Private Function Browsers(ctl As Control) As List(Of WebBrowser)
         Dim Lst As New List(Of WebBrowser)
         For Each Sub1 As Control In ctl.Controls

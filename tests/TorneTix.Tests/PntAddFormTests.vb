@@ -96,18 +96,22 @@ Public Class PntAddFormTests
             Pln.AddVertexAt(Pln.NumberOfVertices, Xy, 0, 0, 0)
         Next
         Dim PlnHnd As String = PntTest.AddEnt(Pln)
+        Dim Hgt As New List(Of Integer)
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddObjects)(
             Sub() PntTest.Shown(New TorneTix.PntAddObjects),
             Sub(Frm)
                 Assert.Equal("2", Frm.BegNum.Text)
-                PntTest.Fit(Frm)
+                Hgt.Add(Frm.Height)
                 HostTest.Answer(PlnHnd)
                 Frm.ObjSel.PerformClick()
+                Hgt.Add(Frm.Height)
                 Frm.PtsAlo.Checked = True : Frm.PrcVtx.Checked = True
                 Frm.PntElv.Text = "3" : Frm.PntDes.Text = "MH 7+"
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
+        ' The pick hides the form and shows it again as it was.
+        Assert.Equal(Hgt(0), Hgt(1))
         ' The vertex on point 1 is not added again.
         Assert.Equal({"1,0,0,0,A", "2,0,10,3,MH 7", "3,10,10,3,MH 8"}, PntTest.Rows())
     End Sub

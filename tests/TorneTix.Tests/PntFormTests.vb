@@ -11,18 +11,18 @@ Public Class PntFormTests
         PntTest.DrawingWith("1,0,0,10,A", "2,0,10,12,B", "3,0,20,13,C", "4,0,30,20,D")
         PntTest.Group("FENCE")
         Dim PtsTxt As String = ""
-        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntGroupMgr)(Sub() PntTest.Shown(New TorneTix.PntGroupMgr),
-            Sub(Frm)
-                Frm.GrpLst.SelectedItem = "FENCE"
-                Frm.CmdLst.SelectedItem = "Add Elevation Range"
-                Frm.FldOne.Text = "11" : Frm.FldTwo.Text = "13"
-                Frm.CmdBeg.PerformClick()
-                PtsTxt = Frm.GrpPts.Text
-                ' Mono validates every control as a form closes (.NET only the active one), and the
-                ' points box would write its range after the dialog's transaction has ended.
-                Frm.GrpPts.CausesValidation = False
-                Frm.Accept.PerformClick()
-            End Sub)
+        Dim Msgs As List(Of String) = Nothing
+        Dim Errs As List(Of String) = HostTest.LoopErrors(
+            Sub() Msgs = HostTest.WhenIdle(Of TorneTix.PntGroupMgr)(Sub() PntTest.Shown(New TorneTix.PntGroupMgr),
+                Sub(Frm)
+                    Frm.GrpLst.SelectedItem = "FENCE"
+                    Frm.CmdLst.SelectedItem = "Add Elevation Range"
+                    Frm.FldOne.Text = "11" : Frm.FldTwo.Text = "13"
+                    Frm.CmdBeg.PerformClick()
+                    PtsTxt = Frm.GrpPts.Text
+                    Frm.Accept.PerformClick()
+                End Sub))
+        Assert.Empty(Errs)
         Assert.Empty(Msgs)
         Assert.Equal("2-3", PtsTxt)
         Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
@@ -36,15 +36,16 @@ Public Class PntFormTests
         PntTest.DrawingWith("1,0,0,10,A", "2,0,10,12,B")
         PntTest.Group("FENCE", "1")
         Dim PtsTxt As String = ""
-        HostTest.WhenIdle(Of TorneTix.PntGroupMgr)(Sub() PntTest.Shown(New TorneTix.PntGroupMgr),
-            Sub(Frm)
-                Frm.GrpLst.SelectedItem = "FENCE"
-                Frm.CmdLst.SelectedItem = "Add All"
-                Frm.CmdBeg.PerformClick()
-                PtsTxt = Frm.GrpPts.Text
-                Frm.GrpPts.CausesValidation = False
-                Frm.Cancel.PerformClick()
-            End Sub)
+        Dim Errs As List(Of String) = HostTest.LoopErrors(
+            Sub() HostTest.WhenIdle(Of TorneTix.PntGroupMgr)(Sub() PntTest.Shown(New TorneTix.PntGroupMgr),
+                Sub(Frm)
+                    Frm.GrpLst.SelectedItem = "FENCE"
+                    Frm.CmdLst.SelectedItem = "Add All"
+                    Frm.CmdBeg.PerformClick()
+                    PtsTxt = Frm.GrpPts.Text
+                    Frm.Cancel.PerformClick()
+                End Sub))
+        Assert.Empty(Errs)
         Assert.Equal("1-2", PtsTxt)
         Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
         Using Trn As Transaction = Db.TransactionManager.StartTransaction()
@@ -262,16 +263,20 @@ Public Class PntFormTests
     Public Sub PntCnvBlkTurnsAttributedInsertsIntoPointsAndErasesThem()
         PntTest.DrawingWith()
         InsertShots("SHOT", {"PNO", "ELV", "CODE"}, New Point3d(200, 100, 0), {"7", "EL 12.5", "IP"}, New Point3d(210, 110, 0), {"8", "13", "TREE"})
+        Dim Hgt As New List(Of Integer)
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntConvBlock)(Sub() PntTest.Shown(New TorneTix.PntConvBlock),
             Sub(Frm)
-                PntTest.Fit(Frm)
                 Frm.BlkPnt.Text = "PNO" : Frm.BlkElv.Text = "ELV" : Frm.BlkDes.Text = "CODE"
                 Frm.BlkObt.Checked = True : Frm.BlkDel.Checked = True
+                Hgt.Add(Frm.Height)
                 HostTest.Answer("ALL")
                 Frm.BlkSel.PerformClick()
+                Hgt.Add(Frm.Height)
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
+        ' The pick hides the form and shows it again as it was.
+        Assert.Equal(Hgt(0), Hgt(1))
         Assert.Equal({"7,100,200,12.5,IP", "8,110,210,13,TREE"}, PntTest.Rows())
         Assert.DoesNotContain(HostTest.Ents(Of BlockReference)(), Function(B) B.Name = "SHOT")
     End Sub
@@ -283,16 +288,20 @@ Public Class PntFormTests
         PntTest.AddEnt(New Circle(New Point3d(50, 50, 0), Vector3d.ZAxis, 0.5))
         PntTest.AddEnt(New DBText() With {.Position = New Point3d(11, 11, 0), .Height = 1, .TextString = "101.25"})
         PntTest.AddEnt(New DBText() With {.Position = New Point3d(51, 48, 0), .Height = 1, .TextString = "99.5"})
+        Dim Hgt As New List(Of Integer)
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntConvText)(Sub() PntTest.Shown(New TorneTix.PntConvText),
             Sub(Frm)
-                PntTest.Fit(Frm)
                 Frm.OthNod.Checked = True : Frm.TxtEl1.Checked = True : Frm.TxtDel.Checked = True
                 Frm.MaxDis.Text = "5"
+                Hgt.Add(Frm.Height)
                 HostTest.Answer("ALL")
                 Frm.GeoSel.PerformClick()
+                Hgt.Add(Frm.Height)
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
+        ' The pick hides the form and shows it again as it was.
+        Assert.Equal(Hgt(0), Hgt(1))
         Assert.Equal({"1,10,10,101.25,", "2,50,50,99.5,"}, PntTest.Rows())
         Assert.Empty(HostTest.Ents(Of Circle)())
         Assert.DoesNotContain(HostTest.Ents(Of DBText)(), Function(T) T.TextString = "99.5")
@@ -373,7 +382,6 @@ Public Class PntFormTests
         PntTest.DrawingWith()
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddTraverse)(Sub() PntTest.Shown(New TorneTix.PntAddTraverse),
             Sub(Frm)
-                PntTest.Fit(Frm)
                 ' Columns: tag, occupied, shot code, angle type, backsight, horizontal angle, vertical angle,
                 ' slope distance, instrument and rod heights, stored point, N, E, Z, balanced N, E, Z, description.
                 Frm.WrkGrd.Rows.Add(New Object() {True, "", "SP", "", "", "", "", "", "", "", "1", "1000", "2000", "100", "", "", "", "CP"})

@@ -49,15 +49,6 @@ Public Module PntTest
     End Sub
 
     ''' <summary>
-    ''' Gives an auto-sized form a screen-sized height. Mono lays some of them out far taller than
-    ''' the screen, and such a window fails its repaint (GDI+) when it is shown again after a pick in
-    ''' the drawing, which ends the run's windows.
-    ''' </summary>
-    Public Sub Fit(frm As Windows.Forms.Form)
-        If frm.Height > 600 Then frm.AutoSize = False : frm.Height = 600
-    End Sub
-
-    ''' <summary>
     ''' Shows the form as its command does (Application.ShowModalDialog), then disposes it: a dialog
     ''' left to Mono's finalizer can end the whole run when the test domain unloads.
     ''' </summary>

@@ -98,13 +98,8 @@ Public Class SecTests
         SampleLines()
         Ground()
         SampleSurface(AliId)
-        ' Mono's DataGridView sorts a column whose values are numbers by parsing their formatted
-        ' text, which the station format (0+00.00) makes unreadable: the form's station column is
-        ' shown unformatted here so its sort on load works as it does on .NET.
-        Dim GenFrm As New SecGenerate
-        GenFrm.SecSta.DefaultCellStyle.Format = ""
         HostTest.WhileShown(Of SecGenerate)(
-            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(GenFrm),
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecGenerate()),
             Sub(Frm)
                 Frm.HorInt.Text = "10" : Frm.VerInt.Text = "1" : Frm.VerScl.Text = "1"
                 Frm.Accept.PerformClick()

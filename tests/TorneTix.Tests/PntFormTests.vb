@@ -403,7 +403,6 @@ Public Class PntFormTests
         PntTest.DrawingWith()
         HostTest.WhileShown(Of TorneTix.PntAddTraverse)(Sub() PntTest.Shown(New TorneTix.PntAddTraverse),
             Sub(Frm)
-                PntTest.Fit(Frm)
                 Frm.WrkGrd.Rows.Add(New Object() {True, "", "SP", "", "", "", "", "", "", "", "1", "1000", "2000", "100", "", "", "", "CP"})
                 Frm.WrkGrd.Rows.Add(New Object() {True, "1", "TR", "AZ", "", "30", "", "100", "0", "0", "2", "", "", "", "", "", "", "TRV"})
                 Frm.CalCrd.PerformClick()

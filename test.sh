@@ -17,13 +17,15 @@ set +e
 # reaches its last test, is run once more.
 for ATTEMPT in 1 2; do
 OUT=$(mktemp)
-# A fresh HOME for the run: Mono keeps the registry (the add-in's settings) under $HOME/.mono.
+# A fresh HOME for the run: Mono keeps the registry (the add-in's settings) under $HOME/.mono. It is the
+# run's temp folder too (TMPDIR), so the tests' files go with it: a temp folder that kept every run's files
+# grew until the file dialogs that open in it (SurMulPrc) stalled listing it.
 TESTHOME=$(mktemp -d)
 # The TeamCity reporter prints each test as it ends, so the results are known even when Mono fails
 # while unloading the tests' domain after the last test (a GDI+ finalizer).
 # The runner runs in its own process group; once it prints "Finished" it has 30 s to end, or the group
 # is stopped (Mono may hang or fail while tearing down forms after the last test).
-setsid bash -c "HOME='$TESTHOME' xvfb-run -a -n $((100 + RANDOM % 800)) mono '$RUNNER' tests/TorneTix.Tests/bin/Debug/net48/TorneTix.Tests.dll -noshadow -parallel none -teamcity > '$OUT' 2>&1; echo \$? > '$OUT.rc'" &
+setsid bash -c "HOME='$TESTHOME' TMPDIR='$TESTHOME' xvfb-run -a -n $((100 + RANDOM % 800)) mono '$RUNNER' tests/TorneTix.Tests/bin/Debug/net48/TorneTix.Tests.dll -noshadow -parallel none -teamcity > '$OUT' 2>&1; echo \$? > '$OUT.rc'" &
 PGID=$!
 tail -f "$OUT" --pid=$PGID &
 TAILPID=$!

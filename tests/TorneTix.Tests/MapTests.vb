@@ -155,13 +155,7 @@ Public Class MapTests
             Trn.Commit()
         End Using
         Dim RowTxt As String = ""
-        HostTest.WhileShown(Of MapShapeMan)(
-            Sub()
-                ' Disposed when closed: an undisposed tool-strip text box fails in Mono's finalizer at unload.
-                Using Frm As New MapShapeMan()
-                    IcApp.ShowModalDialog(Frm)
-                End Using
-            End Sub,
+        HostTest.WhileShown(Of MapShapeMan)(Sub() PntTest.Shown(New MapShapeMan()),
             Sub(Frm)
                 Frm.ImpFil.PerformClick()
                 Dim Row = Frm.ImpGrd.Rows(0)
@@ -191,12 +185,7 @@ Public Class MapTests
             SupExtGroup.AddObjectIds(SupExtGroup.GroupAdd("ROADS (3)"), Entities(Of Polyline)(Trn).Select(Function(P) P.ObjectId).ToList())
             Trn.Commit()
         End Using
-        HostTest.WhileShown(Of MapShapeMan)(
-            Sub()
-                Using Frm As New MapShapeMan()
-                    IcApp.ShowModalDialog(Frm)
-                End Using
-            End Sub,
+        HostTest.WhileShown(Of MapShapeMan)(Sub() PntTest.Shown(New MapShapeMan()),
             Sub(Frm)
                 Frm.TabCon.SelectedTab = Frm.TabExp
                 Frm.ExpCbo.Text = "Group Name"
@@ -220,12 +209,7 @@ Public Class MapTests
         Dim Shown As Func(Of Boolean, Boolean) =
             Function(SetTo)
                 Dim WasChk As Boolean
-                HostTest.WhileShown(Of MapShapeMan)(
-                    Sub()
-                        Using Frm As New MapShapeMan()
-                            IcApp.ShowModalDialog(Frm)
-                        End Using
-                    End Sub,
+                HostTest.WhileShown(Of MapShapeMan)(Sub() PntTest.Shown(New MapShapeMan()),
                     Sub(Frm)
                         WasChk = Frm.ImpGrp.Checked
                         Frm.ImpGrp.Checked = SetTo
@@ -261,12 +245,7 @@ Public Class MapTests
                 Return Cnt
             End Function
         Dim Shown, Away, Back As Integer
-        HostTest.WhileShown(Of MapShapeMan)(
-            Sub()
-                Using Frm As New MapShapeMan()
-                    IcApp.ShowModalDialog(Frm)
-                End Using
-            End Sub,
+        HostTest.WhileShown(Of MapShapeMan)(Sub() PntTest.Shown(New MapShapeMan()),
             Sub(Frm)
                 Frm.TabCon.SelectedTab = Frm.TabRev
                 ' Mono lays the tab out with the view split at its top; a user drags the splitter down.

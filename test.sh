@@ -3,11 +3,11 @@
 # Prints "N passed, N failed" and exits non-zero on any failure.
 set -euo pipefail
 cd "$(dirname "$0")"
-if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null; then
+if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command -v ogr2ogr >/dev/null; then
   export DEBIAN_FRONTEND=noninteractive
   SUDO=""; [ "$(id -u)" = 0 ] || SUDO="sudo"
   $SUDO apt-get update -qq
-  $SUDO apt-get install -y -qq mono-complete xvfb >/dev/null
+  $SUDO apt-get install -y -qq mono-complete xvfb gdal-bin >/dev/null
 fi
 export MONO_IOMAP=all
 dotnet build TorneTix.sln -nologo -v:q

@@ -551,11 +551,14 @@ Public Class ShapeFile
 
 
         Dim DatTxt As String = ""
+        Dim UsdKey As New List(Of String)
         For Each ItmFld As GenDataTable.DataField In _FldLst
             Dim DatLen As Integer = DatTxt.Length
             For Each keyVal As KeyValuePair(Of String, String) In DatDic
-                ' Keys match field names regardless of case; the first match wins.
-                If keyVal.Key.ToUpper = ItmFld.FldNam.ToUpper Then
+                ' Keys match field names regardless of case, by their first 10 characters (the dBase
+                ' limit names are cut to); each key fills one field, the first unused match.
+                If Left(keyVal.Key, 10).ToUpper = ItmFld.FldNam.ToUpper AndAlso Not UsdKey.Contains(keyVal.Key) Then
+                    UsdKey.Add(keyVal.Key)
                     Dim tmpTxt As String = ""
                     Select Case ItmFld.FldTyp
                         Case "C"
@@ -641,20 +644,21 @@ Public Class ShapeFile
             GenBinary.WriteDouble(_ShpWrt, PntLoc.Y, 1)
             _ConLst.Add(10)
         ElseIf _ShpTyp = ShapeSupport.ShapeType.PointZ Then
-            GenBinary.WriteInt32(_ShpWrt, 14, GenBinary.EndianEnum.VB6_Big)
+            ' 18 words is 36 bytes: shape type, X, Y, Z and M.
+            GenBinary.WriteInt32(_ShpWrt, 18, GenBinary.EndianEnum.VB6_Big)
             GenBinary.WriteInt32(_ShpWrt, _ShpTyp, 1)
             GenBinary.WriteDouble(_ShpWrt, PntLoc.X, 1)
             GenBinary.WriteDouble(_ShpWrt, PntLoc.Y, 1)
             GenBinary.WriteDouble(_ShpWrt, PntLoc.Z, 1)
             GenBinary.WriteDouble(_ShpWrt, _MeaVal, 1)
-            _ConLst.Add(14)
+            _ConLst.Add(18)
         ElseIf _ShpTyp = ShapeSupport.ShapeType.PointM Then '21
-            GenBinary.WriteInt32(_ShpWrt, 12, GenBinary.EndianEnum.VB6_Big)
+            GenBinary.WriteInt32(_ShpWrt, 14, GenBinary.EndianEnum.VB6_Big)
             GenBinary.WriteInt32(_ShpWrt, _ShpTyp, 1)
             GenBinary.WriteDouble(_ShpWrt, PntLoc.X, 1)
             GenBinary.WriteDouble(_ShpWrt, PntLoc.Y, 1)
             GenBinary.WriteDouble(_ShpWrt, _MeaVal, 1)
-            _ConLst.Add(12)
+            _ConLst.Add(14)
         End If
         ' Every point widens the extents Dispose writes into the headers.
         _ExtBox.AddPoint(PntLoc)

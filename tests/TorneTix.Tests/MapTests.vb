@@ -66,6 +66,45 @@ Public Class MapTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub MapFilExpWritesPointsAtDifferentHeightsToAPointZShapefileThatReadsBack()
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        CadHost.HostCommands.AddToModelSpace(New DBPoint(New Point3d(500050, 4983000, 12.5)))
+        CadHost.HostCommands.AddToModelSpace(New DBPoint(New Point3d(500150, 4983100, 20)))
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim MapExp As New MapFile With {.Entities = Entities(Of Entity)(Trn)}
+            MapExp.Export(IO.Path.Combine(DirNam, "Spots.shp"))
+            Trn.Commit()
+        End Using
+        ' Each record gives its content length, so the reader steps from one point to the next.
+        Using Shp As New ShapeFile
+            Shp.Open(IO.Path.Combine(DirNam, "Spots_N3.shp"))
+            Assert.Equal(2UI, Shp.Count)
+            Assert.Equal(New Point3d(500150, 4983100, 20), Shp.ReadPoint(1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MapFilExpWritesEntityDataFieldsPastTenCharactersWithTheirValues()
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        Pline("500000,4982950.4", "500000,4983950.4")
+        Dim PlnId As ObjectId = HostTest.ModelSpaceIds().Single()
+        FigTests.Tag(PlnId, "0", "SURFACE_TYPE", "Gravel", "SURFACE_TYPE_2", "Paved")
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim MapExp As New MapFile With {.Entities = Entities(Of Entity)(Trn)}
+            MapExp.Export(IO.Path.Combine(DirNam, "Roads.shp"))
+            Trn.Commit()
+        End Using
+        ' Both names are cut to SURFACE_TY, dBase's 10 characters; each field holds its own value.
+        Using Shp As New ShapeFile
+            Shp.Open(IO.Path.Combine(DirNam, "Roads_L2.shp"))
+            Assert.Equal({"SURFACE_TY", "SURFACE_TY"}, Shp.FieldList.Take(2).Select(Function(F) F.FldNam))
+        End Using
+        Assert.Contains(" GravelPaved", IO.File.ReadAllText(IO.Path.Combine(DirNam, "Roads_L2.dbf")))
+    End Sub
+
 
     <Fact>
     Public Sub MapFilExtDrawsTheExtentsOfEachMapFileWithItsName()
@@ -200,6 +239,9 @@ Public Class MapTests
             Dim RecDic As Dictionary(Of String, String) = Shp.ReadData(0)
             Assert.Equal("223.25017357183", RecDic("Length"))
             Assert.Equal("0", RecDic("Layer"))
+            ' Fields past 10 characters hold the values of the properties they are cut from.
+            Assert.Equal("0", RecDic("ConstantWi"))
+            Assert.Equal("3", RecDic("NumberOfVe"))
         End Using
     End Sub
 

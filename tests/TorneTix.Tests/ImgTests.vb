@@ -219,42 +219,24 @@ Public Class ImgTests
     End Sub
 
     <Fact>
-    Public Sub ImgWmsGetOpensWithTheShippedServerList()
-        NewDrawingIn("UTM84-10N")
-        Dim SrvCnt As Integer = -1
-        Dim Msgs = HostTest.WhenIdle(Of ImgWmsBuild)(
-            Sub()
-                Using Frm As New ImgWmsBuild()
-                    IcApp.ShowModalDialog(Frm)
-                End Using
-            End Sub,
-            Sub(Frm) SrvCnt = Frm.WmsSrv.Items.Count)
-        Assert.Empty(Msgs)
-        ' The list the build ships (Data\WebImgDat.xsd and .xml) names no server: the user adds them to it.
-        Assert.Equal(0, SrvCnt)
-    End Sub
-
-    <Fact>
     Public Sub ImgWmsGetRequestsTheMapOfTheWindowAndInsertsItThere()
         NewDrawingIn("UTM84-10N")
         Dim DirNam As String = DrawingInTempFolder()
         Dim SrvObj = StartServer(Nothing, PrjTest.TempFile(".csv", "name,lat,lon" & vbLf & "Town Hall,45.0,-123.0" & vbLf & "Mill,45.01,-122.99" & vbLf), Nothing)
-        ' The server list the form reads (WebImgDat.xsd and .xml in the data folder), naming the stand-in.
-        Using DatSet As New System.Data.DataSet("WebImgDat")
-            Dim SrvTbl = DatSet.Tables.Add("WmsServers")
-            For Each ColNam As String In {"Key", "Desc", "GetCap", "GetMap"} : SrvTbl.Columns.Add(ColNam, GetType(String)) : Next
-            For Each ColNam As String In {"Enabled", "Cache"} : SrvTbl.Columns.Add(ColNam, GetType(Boolean)) : Next
-            Dim PasTbl = DatSet.Tables.Add("Passwords")
-            For Each ColNam As String In {"Server", "Username", "Password"} : PasTbl.Columns.Add(ColNam, GetType(String)) : Next
-            SrvTbl.Rows.Add("Stand-in", "Local map images", SrvObj.BaseUrl & "wms?SERVICE=WMS&REQUEST=GetCapabilities&VERSION=1.1.1",
+        ' The server list the build ships (Data\WebImgDat.xsd and .xml, naming no server), with the stand-in added.
+        Dim ShpDat As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(AppCommand).Assembly.Location), "Data")
+        IO.File.Copy(IO.Path.Combine(ShpDat, "WebImgDat.xsd"), IO.Path.Combine(DirNam, "WebImgDat.xsd"))
+        Using DatSet As New System.Data.DataSet()
+            DatSet.ReadXmlSchema(IO.Path.Combine(ShpDat, "WebImgDat.xsd"))
+            DatSet.ReadXml(IO.Path.Combine(ShpDat, "WebImgDat.xml"))
+            DatSet.Tables("WmsServers").Rows.Add("Stand-in", "Local map images", SrvObj.BaseUrl & "wms?SERVICE=WMS&REQUEST=GetCapabilities&VERSION=1.1.1",
                             SrvObj.BaseUrl & "wms?SERVICE=WMS&REQUEST=GetMap&VERSION=1.1.1&SRS=EPSG:4326&BBOX=[x1],[y1],[x2],[y2]&LAYERS=[LayStr]&STYLES=&WIDTH=[ImgWid]&HEIGHT=[ImgHgt]&FORMAT=image/png",
                             True, False)
-            DatSet.WriteXmlSchema(IO.Path.Combine(DirNam, "WebImgDat.xsd"))
             DatSet.WriteXml(IO.Path.Combine(DirNam, "WebImgDat.xml"))
         End Using
         DotNetSupp.GenRegistry.RegPutValue("MapWorks", "AppGenSet", "DatFol", DirNam)
         DotNetSupp.GenRegistry.RegPutValue("MapWorks", "ImgWmsGet", "WmsMax", "400")
-        Dim LayTxt As String = "", ImgSiz As String = ""
+        Dim SrvLst As String = "", LayTxt As String = "", ImgSiz As String = ""
         ' The form takes the view as its window when it is shown; the user then picks the window.
         SupExtEditor.ZoomWindow(SupExtEditor.ActEdt, New Point3d(499000, 4982000, 0), New Point3d(501000, 4984000, 0), 0)
         Dim WinExt As New Extents3d(New Point3d(499000, 4982000, 0), New Point3d(501000, 4984000, 0))
@@ -267,6 +249,7 @@ Public Class ImgTests
                     End Using
                 End Sub,
                 Sub(Frm)
+                    SrvLst = String.Join(",", Frm.WmsSrv.Items.Cast(Of Object)())
                     HostTest.Answer("499000,4982000", "501000,4984000")
                     Frm.WinPik.PerformClick()
                     Frm.WmsSrv.SelectedItem = "Stand-in"
@@ -280,6 +263,7 @@ Public Class ImgTests
         Finally
             SrvObj.Stop()
         End Try
+        Assert.Equal("Stand-in", SrvLst)
         Assert.Equal("places", LayTxt)
         ' The window is square in the drawing: the image is WmsMax (400) pixels wide.
         AssertHas("^400x\d{2,3}$", ImgSiz)

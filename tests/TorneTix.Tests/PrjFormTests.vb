@@ -172,7 +172,6 @@ Public Class PrjFormTests
     <Fact>
     Public Sub PrjCnvLlcConvertsLatitudeLongitudeLinesIntoDrawingPoints()
         NewDrawingIn("UTM84-10N")
-        PointSymbols()
         RegSet("PrjGenCfg", "LstSrc", "", "LstTar", "")
         Dim GrdTxt As String = ""
         HostTest.WhileShown(Of PrjCnvLatLon)(

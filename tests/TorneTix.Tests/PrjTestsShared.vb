@@ -54,39 +54,14 @@ Friend Module PrjTest
         Btn.PerformClick()
     End Sub
 
-    ''' <summary>Posts survey points "P,N,E,Z" through Points.Add.</summary>
+    ''' <summary>Posts survey points "P,N,E,Z" through Points.Add (the symbol from Points beside TorneTix.dll).</summary>
     Friend Sub AddSurveyPoints(ParamArray Rows As String())
-        PointSymbols()
         Dim PntLst As List(Of SurveyPoint) = Rows.Select(Function(Row) Row.Split(","c)).Select(
             Function(Fld) New SurveyPoint With {.Point = Fld(0), .Northing = CDbl(Fld(1)), .Easting = CDbl(Fld(2)), .Elevation = CDbl(Fld(3)), .RawDescription = ""}).ToList()
         Using Trn As Transaction = Db().TransactionManager.StartTransaction()
             Points.Add(PntLst, False)
             Trn.Commit()
         End Using
-    End Sub
-
-    ''' <summary>
-    ''' Makes the point folder a temp folder holding the point symbol drawing the point jobs load (a
-    ''' node and the POINT, ELEVATION, DESCRIPTION attributes).
-    ''' </summary>
-    Friend Sub PointSymbols()
-        Dim SymFol As String = IO.Path.Combine(IO.Path.GetTempPath(), "PrjTestsPntSym")
-        Dim SymFil As String = IO.Path.Combine(SymFol, "SurveyPoint.dwg")
-        If Not IO.File.Exists(SymFil) Then
-            IO.Directory.CreateDirectory(SymFol)
-            Using SymDbs As New Database(True, True)
-                Using Trn As Transaction = SymDbs.TransactionManager.StartTransaction()
-                    Dim Ms As BlockTableRecord = CType(Trn.GetObject(SymDbs.ModelSpaceId, OpenMode.ForWrite), BlockTableRecord)
-                    Ms.AppendEntity(New DBPoint(Point3d.Origin))
-                    For Each TagNam As String In {"POINT", "ELEVATION", "DESCRIPTION"}
-                        Ms.AppendEntity(New AttributeDefinition(Point3d.Origin, "", TagNam, TagNam, ObjectId.Null) With {.Height = 1})
-                    Next
-                    Trn.Commit()
-                End Using
-                SymDbs.SaveAs(SymFil, DwgVersion.Current)
-            End Using
-        End If
-        MapDefault.GenPntFol = SymFol
     End Sub
 
     ''' <summary>

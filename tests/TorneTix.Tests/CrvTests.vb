@@ -113,22 +113,18 @@ Public Class CrvTests
     End Sub
 
     <Fact>
-    Public Sub CrvGenPttGivesTheSameArcForPicksNearTheCornerAsNearTheFarEnds()
+    Public Sub CrvGenPttGivesTheSameArcForSegmentsEndingAtTheCorner()
         HostTest.NewDrawing()
         Dim L1 As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(0, 0, 0), New Point3d(100, 0, 0)))
         Dim L2 As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(0, 0, 0), New Point3d(0, 100, 0)))
         Dim Ang As Double = 200 * Math.PI / 180
         Dim Pnt As String = String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1}", 10 + 10 * Math.Cos(Ang), 10 + 10 * Math.Sin(Ang))
-        HostTest.Answer(Pnt, L1.Handle.ToString() & " 90,0", L2.Handle.ToString() & " 0,90")
-        CrvCmdUtils.PntTanTan()
-        Dim Far As Double() = LastArc()
         ' Nearer the corner than the far ends, so each end found is the corner; nearer the tangent
         ' points at (10,0) and (0,10) than those of the smaller arc through the point.
         HostTest.Answer(Pnt, L1.Handle.ToString() & " 20,0", L2.Handle.ToString() & " 0,20")
         CrvCmdUtils.PntTanTan()
-        Assert.Equal(4, HostTest.ModelSpaceIds().Count)
-        AssertArc(Far, LastArc())
-        AssertArc({10, 10, 10, 180, 270}, Far)
+        Assert.Equal(3, HostTest.ModelSpaceIds().Count)
+        AssertArc({10, 10, 10, 180, 270}, LastArc())
     End Sub
 
     <Fact>

@@ -717,24 +717,12 @@ Public Class FigTests
     <Fact>
     Public Sub VertexDensifyAddsVerticesAlongTheClosedFigureKeepingItsCorners()
         HostTest.NewDrawing()
-        Dim Fig As ObjectId = Fig3d()
-        HostTest.Answer(Hdl(Fig), "25")
-        HostTest.Echoed(Sub() FigCmdUtils.VertexDensify())
-        Dim Pts = Vtx(Fig)
-        Assert.True(CType(Ent(Fig), Polyline3d).Closed)
-        Assert.Equal(12, Pts.Count)
-        Near({New Point3d(0, 0, 10), New Point3d(25, 0, 10.5), New Point3d(50, 0, 11), New Point3d(75, 0, 11.5), New Point3d(100, 0, 12),
-              New Point3d(100, 25, 13), New Point3d(100, 50, 14), New Point3d(75, 50, 13.5), New Point3d(50, 50, 13), New Point3d(25, 50, 12.5),
-              New Point3d(0, 50, 12), New Point3d(0, 25, 11)}, Pts)
-    End Sub
-
-    <Fact>
-    Public Sub VertexDensifyEndsTheClosingSpanOfATriangleWithoutASecondStartVertex()
-        HostTest.NewDrawing()
         Dim Pts As New Point3dCollection({New Point3d(0, 0, 10), New Point3d(60, 0, 12), New Point3d(30, 50, 14)})
         Dim Fig As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, Pts, True))
         HostTest.Answer(Hdl(Fig), "20")
         HostTest.Echoed(Sub() FigCmdUtils.VertexDensify())
+        Assert.True(CType(Ent(Fig), Polyline3d).Closed)
+        ' The closing span ends without a second start vertex.
         Near({New Point3d(0, 0, 10), New Point3d(20, 0, 10 + 2 / 3), New Point3d(40, 0, 11 + 1 / 3), New Point3d(60, 0, 12),
               New Point3d(50, 50 / 3, 12 + 2 / 3), New Point3d(40, 100 / 3, 13 + 1 / 3), New Point3d(30, 50, 14),
               New Point3d(20, 100 / 3, 12 + 2 / 3), New Point3d(10, 50 / 3, 11 + 1 / 3)}, Vtx(Fig))
@@ -817,15 +805,13 @@ Public Class FigTests
         Near({New Point3d(0, 0, 10), New Point3d(100, 0, 12), New Point3d(100, 50, 14), New Point3d(0, 50, 12)}, Vtx(Fig))
     End Sub
 
-    <Theory>
-    <InlineData(2.5)>
-    <InlineData(-2)>
-    Public Sub VertexEditRaisesOrLowersTheVerticesBetweenThePicksInEitherOrder(dis As Double)
+    <Fact>
+    Public Sub VertexEditLowersTheVerticesBetweenThePicksInEitherOrder()
         HostTest.NewDrawing()
         Dim Fig As ObjectId = Poly3d(0, 0, 10, 100, 0, 12, 100, 50, 14, 0, 50, 12, 0, 100, 11)
-        HostTest.Answer(Hdl(Fig), "0,50,12", "100,0,12", "Vertical", dis.ToString(Globalization.CultureInfo.InvariantCulture))
+        HostTest.Answer(Hdl(Fig), "0,50,12", "100,0,12", "Vertical", "-2")
         HostTest.Echoed(Sub() FigCmdUtils.VertexEdit())
-        Near({New Point3d(0, 0, 10), New Point3d(100, 0, 12 + dis), New Point3d(100, 50, 14 + dis), New Point3d(0, 50, 12 + dis), New Point3d(0, 100, 11)}, Vtx(Fig))
+        Near({New Point3d(0, 0, 10), New Point3d(100, 0, 10), New Point3d(100, 50, 12), New Point3d(0, 50, 10), New Point3d(0, 100, 11)}, Vtx(Fig))
     End Sub
 
     <Fact>

@@ -384,7 +384,7 @@ Public Class PntFormTests
             Sub(Frm)
                 ' Columns: tag, occupied, shot code, angle type, backsight, horizontal angle, vertical angle,
                 ' slope distance, instrument and rod heights, stored point, N, E, Z, balanced N, E, Z, description.
-                Frm.WrkGrd.Rows.Add(New Object() {True, "", "SP", "", "", "", "", "", "", "", "1", "1000", "2000", "100", "", "", "", "CP"})
+                Frm.WrkGrd.Rows.Add(New Object() {True, "", "SP", "", "", "", "", "", "", "", "1", "1000.0004", "2000", "100", "", "", "", "CP"})
                 Frm.WrkGrd.Rows.Add(New Object() {True, "1", "TR", "AZ", "", "90", "", "100", "0", "0", "2", "", "", "", "", "", "", "TRV"})
                 Frm.WrkGrd.Rows.Add(New Object() {True, "2", "SS", "AR", "1", "90", "", "50", "1.5", "1.5", "3", "", "", "", "", "", "", "SHOT"})
                 Frm.CalCrd.PerformClick()
@@ -394,25 +394,10 @@ Public Class PntFormTests
         Assert.Empty(Msgs)
         ' The side shot turns a right angle clockwise from the backsight (west), so it runs north.
         Assert.Equal({"1,1000,2000,100,CP", "2,1000,2100,100,TRV", "3,1050,2100,100,SHOT"}, PntTest.Rows())
+        ' The grid shows 1050.000; the point stands at the computed 1050.0004.
+        Assert.Equal(1050.0004, PntTest.DrawingPoints().First(Function(P) P.Point = "3").Northing, 6)
         Dim Lin As Polyline3d = Assert.Single(HostTest.Ents(Of Polyline3d)())
         Assert.Equal("Traverse", Lin.Layer)
-    End Sub
-
-    <Fact>
-    Public Sub PntAddTrvPostsTheComputedNorthingUnrounded()
-        PntTest.DrawingWith()
-        HostTest.WhileShown(Of TorneTix.PntAddTraverse)(Sub() PntTest.Shown(New TorneTix.PntAddTraverse),
-            Sub(Frm)
-                Frm.WrkGrd.Rows.Add(New Object() {True, "", "SP", "", "", "", "", "", "", "", "1", "1000", "2000", "100", "", "", "", "CP"})
-                Frm.WrkGrd.Rows.Add(New Object() {True, "1", "TR", "AZ", "", "30", "", "100", "0", "0", "2", "", "", "", "", "", "", "TRV"})
-                Frm.CalCrd.PerformClick()
-                CType(Frm.TabPlt.Parent, Windows.Forms.TabControl).SelectedTab = Frm.TabPlt
-                Frm.PltBeg.PerformClick()
-            End Sub)
-        ' The grid shows 1086.603; the point stands at 1000 + 100 cos 30 = 1086.60254.
-        Dim Pnt As TorneTix.SurveyPoint = PntTest.DrawingPoints().First(Function(P) P.Point = "2")
-        Assert.Equal(1000 + 100 * Math.Cos(Math.PI / 6), Pnt.Northing, 6)
-        Assert.Equal(2050, Pnt.Easting, 6)
     End Sub
 
     <Fact>

@@ -68,6 +68,40 @@ Public Class MapTests
 
 
     <Fact>
+    Public Sub MapFilImpDrawsTheFeaturesOfAMapInfoTabThroughTab2Tab()
+        HostTest.NewDrawing()
+        ' A line, an area and a point with a field, written by GDAL as a MapInfo .tab in UTM zone 10.
+        Dim CsvFil As String = HostTest.TempFile("Feat.csv", "WKT,KIND", """LINESTRING (500000 4982950.5,500100 4983000,500200 4982950.5)"",Road",
+                                                  """POLYGON ((500000 4982000,500050 4982000,500050 4982040,500000 4982000))"",Lot", """POINT (500020.5 4982500.25)"",Well")
+        Dim TabFil As String = IO.Path.ChangeExtension(CsvFil, ".tab")
+        Assert.Equal(0, SurFileTests.Gdal("ogr2ogr", "-f ""MapInfo File"" -a_srs EPSG:26910 -oo KEEP_GEOM_COLUMNS=NO """ & TabFil & """ """ & CsvFil & """"))
+        RegSet("MapFilImp", "TbrInf", True, "TbrZom", False)
+        HostTest.WhileShown(Of MapImport)(
+            Sub()
+                Using Frm As New MapImport()
+                    IcApp.ShowModalDialog(Frm)
+                End Using
+            End Sub,
+            Sub(Frm)
+                HostTest.WhileShown(Of Windows.Forms.Form)(Sub() Frm.TbrOpn.PerformClick(), Sub(Dlg) ChooseFiles(Dlg, TabFil))
+                Frm.Accept.PerformClick()
+            End Sub)
+        ' On a layer named for the file, each with its field.
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim PlnLst = Entities(Of Polyline)(Trn).OrderBy(Function(P) P.NumberOfVertices).ToList()
+            Assert.Equal({3, 4}, PlnLst.Select(Function(P) P.NumberOfVertices))
+            Assert.All(PlnLst, Sub(P) Assert.Equal("Feat", P.Layer))
+            Assert.Equal(New Point2d(500100, 4983000), PlnLst(0).GetPoint2dAt(1))
+            Assert.Equal(New Point2d(500050, 4982040), PlnLst(1).GetPoint2dAt(2))
+            Assert.Equal("Road", SupExtEntity.GetExtended(PlnLst(0))("KIND"))
+            Dim Pnt = Entities(Of DBPoint)(Trn).Single()
+            Assert.Equal(New Point3d(500020.5, 4982500.25, 0), Pnt.Position)
+            Assert.Equal("Well", SupExtEntity.GetExtended(Pnt)("KIND"))
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MapFilExtDrawsTheExtentsOfEachMapFileWithItsName()
         HostTest.NewDrawing()
         Dim BlnFil As String = PrjTest.TempFile(".bln", "3,1" & vbCrLf & "100,200" & vbCrLf & "150,260" & vbCrLf & "120,210" & vbCrLf &

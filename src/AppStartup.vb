@@ -66,6 +66,7 @@ Public Class AppStartup : Implements Teigha.Runtime.IExtensionApplication
         AddHandler Application.DocumentManager.DocumentCreated, AddressOf DocCreated
         AddHandler Application.DocumentManager.DocumentBecameCurrent, AddressOf DocActivated
         AddHandler Application.DocumentManager.DocumentToBeDestroyed, AddressOf DocDestroyed
+        AddHandler Core.Application.SystemVariableChanged, AddressOf SysVarChanged
         AppOvrObj = New RegenOverrule : AddDocEvents(Application.DocumentManager.MdiActiveDocument) '*** Loading Event Handlers ***
 
         Dim CadNam As String = IIf("MapWorks".StartsWith("C3D"), "Civil3D", ProductName(ActEdt))

@@ -55,4 +55,18 @@ Public Class AppStartupTests
         Assert.Equal("TR*|TREES", AutRow)
     End Sub
 
+    ''' <summary>SETVAR typed at the host with the add-in loaded (dynamic update on, as the settings start).</summary>
+    <Fact>
+    Public Sub SetvarTextsizeRescalesThePointsAndLuprecReformatsTheirElevations()
+        If CadHost.PlugIn.Current Is Nothing Then HostTest.Echoed(Sub() CadHost.PlugIn.Current = New CadHost.PlugIn(GetType(AppStartup).Assembly.Location))
+        PntTest.DrawingWith("1,100,200,10.12345")
+        HostTest.Answer("TEXTSIZE", "2.5", "LUPREC", "2")
+        HostTest.Echoed(Sub() Array.ForEach({"SETVAR", "SETVAR"}, Sub(Cmd) CadHost.HostCommands.Run(Cmd)))
+        Using Trn As Teigha.DatabaseServices.Transaction = HostTest.Db().TransactionManager.StartTransaction()
+            Dim Pnt As Teigha.DatabaseServices.BlockReference = Trn.GetObject(Points.GetAll().Single().ObjectId, Teigha.DatabaseServices.OpenMode.ForRead)
+            Assert.Equal(2.5, Pnt.ScaleFactors.X, 6)
+            Assert.Equal("10.12", LabData.Atts(Pnt)("ELEVATION"))
+        End Using
+    End Sub
+
 End Class

@@ -585,6 +585,7 @@ Public Class PrjGpsTrack
 
         REM *** Update Alignment and Surface List
         AddHandler Application.DocumentManager.DocumentBecameCurrent, AddressOf DocActivated
+        AddHandler Application.SystemVariableChanged, AddressOf SysVarChanged
 
         REM *** Round Button Edges
         GpsAct.Region = New System.Drawing.Region(New Rectangle(4, 4, GpsAct.Width - 8, GpsAct.Height - 8))

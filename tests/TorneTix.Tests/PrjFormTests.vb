@@ -429,6 +429,34 @@ Public Class PrjFormTests
     End Sub
 
     <Fact>
+    Public Sub PrjGpsTrkTakesTheDrawingSystemAssignedWhileItIsOpen()
+        HostTest.NewDrawing()
+        RegSet("PrjGpsTrk", "ComPrt", "COM9", "GuiTog", False, "MrkTog", False, "AliTog", False, "SurTog", False, "TrkTog", False)
+        Dim GpsCtl As New PrjGpsTrack()
+        KeepFromFinalizer(GpsCtl)
+        AppCommand.GpsTrk = New IntelliCAD.Windows.PaletteSet("PrjGpsTrk", New Guid("02C4A2DA-CAF9-4DA2-82FC-CD714B2765A5"))
+        AppCommand.GpsTrk.Add("PrjGpsTrk", GpsCtl)
+        AppCommand.GpsTrk.Visible = True
+        Dim Msgs As List(Of String)
+        Try
+            ' PrjDwgSys assigns the system with the panel open.
+            HostTest.WhileShown(Of PrjDwgSysSet)(
+                Sub() IcApp.ShowModalDialog(New PrjDwgSysSet()),
+                Sub(Frm)
+                    Frm.SysNam.Text = "UTM84-10N"
+                    Frm.ValidateChildren()
+                    Frm.Accept.PerformClick()
+                End Sub)
+            ' Connecting now goes on to the port, which this machine lacks.
+            Msgs = HostTest.Answered(Sub() GpsCtl.GpsAct.PerformClick())
+        Finally
+            AppCommand.GpsTrk.Visible = False
+            GpsCtl.MasTim.Enabled = False
+        End Try
+        Assert.DoesNotContain("Current Drawing System Not Assigned!", Assert.Single(Msgs))
+    End Sub
+
+    <Fact>
     Public Sub PrjGpsTrkMarksThePositionWithTheShippedMarkerBlock()
         NewDrawingIn("UTM84-10N")
         RegSet("PrjGpsTrk", "GuiTog", False, "MrkTog", True, "AliTog", False, "SurTog", False, "TrkTog", False)

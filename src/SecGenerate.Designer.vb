@@ -134,6 +134,7 @@ Partial Class SecGenerate
         Me.SecSta.HeaderText = "Station"
         Me.SecSta.Name = "SecSta"
         Me.SecSta.ReadOnly = True
+        Me.SecSta.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Programmatic
         '
         'SerNam
         '

@@ -169,9 +169,22 @@ Public Class SecGenerate
             End If
             '
             AliTrn.Commit()
-            SecGrd.Sort(Comparer(Of Object).Create(Function(RowOne, RowTwo) CDbl(RowOne.Cells(1).Value).CompareTo(CDbl(RowTwo.Cells(1).Value))))
+            Call SortStations(System.ComponentModel.ListSortDirection.Ascending)
             Call CalcRange()
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' Sorts the rows by station value, not by its formatted text (0+00.00), which Mono's grid would parse.
+    ''' </summary>
+    Private Sub SortStations(SrtDir As System.ComponentModel.ListSortDirection)
+        Dim SrtSgn As Integer = If(SrtDir = System.ComponentModel.ListSortDirection.Ascending, 1, -1)
+        SecGrd.Sort(Comparer(Of Object).Create(Function(RowOne, RowTwo) SrtSgn * CDbl(RowOne.Cells(1).Value).CompareTo(CDbl(RowTwo.Cells(1).Value))))
+        SecSta.HeaderCell.SortGlyphDirection = If(SrtSgn = 1, SortOrder.Ascending, SortOrder.Descending)
+    End Sub
+
+    Private Sub SecGrd_ColumnHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles SecGrd.ColumnHeaderMouseClick
+        If e.ColumnIndex = SecSta.Index Then Call SortStations(If(SecSta.HeaderCell.SortGlyphDirection = SortOrder.Ascending, System.ComponentModel.ListSortDirection.Descending, System.ComponentModel.ListSortDirection.Ascending))
     End Sub
 
     Private Sub HorInt_Validated(sender As Object, e As EventArgs) Handles HorInt.Validated

@@ -132,6 +132,34 @@ Public Class SecTests
     End Sub
 
     <Fact>
+    Public Sub SecGenVueSortsItsStationsByValueOnLoadAndOnAHeaderClick()
+        HostTest.NewDrawing()
+        ' Road from station 900: 9+00.00 and 9+50.00 come first by value, last as text.
+        HostTest.Answer("Road", "900", AliTests.TangentArc().Handle.ToString())
+        AliCmdUtils.ConvertEnts()
+        Dim AliId As ObjectId = HostTest.ModelSpaceIds().Last()
+        SampleLines()
+        Ground()
+        SampleSurface(AliId)
+        Dim Stas As New List(Of String)
+        HostTest.WhileShown(Of SecGenerate)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecGenerate()),
+            Sub(Frm)
+                Dim Col As Func(Of String) = Function() String.Join(" ", Frm.SecGrd.Rows.Cast(Of Windows.Forms.DataGridViewRow).Select(Function(R) R.Cells(1).FormattedValue))
+                Stas.Add(Col())
+                ' A click on the Station header (the mouse pressed and let go over it) turns the order round.
+                Dim Hdr As Drawing.Rectangle = Frm.SecGrd.GetCellDisplayRectangle(1, -1, False)
+                Dim Arg As New Windows.Forms.MouseEventArgs(Windows.Forms.MouseButtons.Left, 1, Hdr.X + Hdr.Width \ 2, Hdr.Y + Hdr.Height \ 2, 0)
+                For Each Evt As String In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+                    GetType(Windows.Forms.DataGridView).GetMethod(Evt, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Frm.SecGrd, {Arg})
+                Next
+                Stas.Add(Col())
+                Frm.Cancel.PerformClick()
+            End Sub)
+        Assert.Equal({"9+00.00 9+50.00 10+00.00 10+50.00 11+00.00 11+50.00", "11+50.00 11+00.00 10+50.00 10+00.00 9+50.00 9+00.00"}, Stas)
+    End Sub
+
+    <Fact>
     Public Sub SecInsMulPlacesTheViewsInAColumn()
         Views()
         InsertViews()

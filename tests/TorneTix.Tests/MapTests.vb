@@ -265,4 +265,86 @@ Public Class MapTests
         Assert.Equal(0, Away)
         Assert.Equal(Shown, Back)
     End Sub
+
+    ''' <summary>Runs a GDAL program (Debian's gdal-bin) and returns what it printed.</summary>
+    Private Shared Function Gdal(ExeNam As String, ArgStr As String) As String
+        Using Prc As Diagnostics.Process = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo(ExeNam, ArgStr) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim OutTxt As String = Prc.StandardOutput.ReadToEnd()
+            Prc.WaitForExit()
+            Assert.Equal(0, Prc.ExitCode)
+            Return OutTxt
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub MapFilGdbExportsPointsLinesAndClosedLinesWithTheirDataToAFileGdb()
+        NewDrawingIn("UTM84-10N")
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Ms As BlockTableRecord = Trn.GetObject(Db().ModelSpaceId, OpenMode.ForWrite)
+            Dim Pnt As Entity = Trn.GetObject(Ms.AddPoint(New Point3d(500050, 4983000, 12.5)), OpenMode.ForWrite)
+            SupExtEntity.SetExtended(Pnt, New Dictionary(Of String, String) From {{"NAME", "Well"}, {"DEPTH", "30.5"}})
+            Dim Lin As Entity = Ms.AddLwPolyline(New List(Of Point3d) From {New Point3d(500000, 4982950.4, 0), New Point3d(500000, 4983950.4, 0)})
+            Dim Lot As Entity = Ms.AddLwPolyline(New List(Of Point3d) From {New Point3d(500100, 4983000, 5), New Point3d(500200, 4983000, 5), New Point3d(500200, 4983100, 5), New Point3d(500100, 4983000, 5)})
+            SupExtEntity.SetExtended(Lot, New Dictionary(Of String, String) From {{"OWNER", "Smith"}})
+            ' Tables are named for the layer and the type: SURVEY_PT, SURVEY_PL, SURVEY_PG.
+            Dim LayId As ObjectId = SupExtDatabase.LayerAdd(Db(), "Survey")
+            Pnt.LayerId = LayId : Lin.LayerId = LayId : Lot.LayerId = LayId
+            Trn.Commit()
+        End Using
+        Dim GdbFol As String = IO.Path.Combine(HostTest.TempDir(), "Survey.gdb")
+        ' Driven once its load, which unpacks the helpers, is over.
+        HostTest.ShownDriven(New MapFileGdb(),
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.ExpPag
+                HostTest.Answer("ALL")
+                Frm.ExpSel.PerformClick()
+                Frm.FilFol.Text = GdbFol
+                Frm.Accept.PerformClick()
+            End Sub)
+        ' One feature class a table, in the drawing's system, with the entity data as fields.
+        Dim PntInf As String = Gdal("ogrinfo", "-ro -al """ & GdbFol & """ SURVEY_PT")
+        AssertHas("Geometry: 3D Point\s+Feature Count: 1\s", PntInf)
+        AssertHas("ID\[""EPSG"",32610\]\]\s", PntInf)
+        AssertHas("NAME \(String\) = Well\s+DEPTH \(Real\) = 30.5\s+POINT Z \(500050 4983000 12.5\)", PntInf)
+        AssertHas("Geometry: 3D Multi Line String\s+Feature Count: 1\s[\s\S]*LINESTRING Z \(\(500000.0* 4982950.4\d* 0,500000.0* 4983950.4\d* 0\)\)", Gdal("ogrinfo", "-ro -al """ & GdbFol & """ SURVEY_PL"))
+        AssertHas("Geometry: 3D Multi Polygon\s+Feature Count: 1\s[\s\S]*OWNER \(String\) = Smith\s+MULTIPOLYGON Z \(\(\(500100 4983000 5,", Gdal("ogrinfo", "-ro -al """ & GdbFol & """ SURVEY_PG"))
+    End Sub
+
+    <Fact>
+    Public Sub MapFilGdbImportsAFileGdbThatOgr2OgrWroteFromGeoJsonWithItsData()
+        Dim DirNam As String = HostTest.TempDir()
+        Dim GdbFol As String = IO.Path.Combine(DirNam, "Site.gdb")
+        ' A point and a polygon in UTM zone 10N, each a feature class of the .gdb.
+        For Each LayDat As String() In {({"Gates", "{""type"":""Point"",""coordinates"":[500050,4983000,12.5]}", "{""NAME"":""North"",""WIDTH"":4.5}"}),
+                                        ({"Lots", "{""type"":""Polygon"",""coordinates"":[[[500100,4983000,5],[500200,4983000,5],[500200,4983100,5],[500100,4983000,5]]]}", "{""OWNER"":""Smith""}"})}
+            Dim JsnFil As String = IO.Path.Combine(DirNam, LayDat(0) & ".geojson")
+            IO.File.WriteAllText(JsnFil, "{""type"":""FeatureCollection"",""features"":[{""type"":""Feature"",""geometry"":" & LayDat(1) & ",""properties"":" & LayDat(2) & "}]}")
+            Gdal("ogr2ogr", "-overwrite -f OpenFileGDB """ & GdbFol & """ """ & JsnFil & """ -nln " & LayDat(0) & " -a_srs EPSG:32610")
+        Next
+        NewDrawingIn("UTM84-10N")
+        Dim RowTxt As String = ""
+        HostTest.ShownDriven(New MapFileGdb(),
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.ImpPag
+                Frm.FilFol.Text = GdbFol
+                ' The folder dialog opens at the folder typed; its OK reads the .gdb.
+                HostTest.WhileShown(Of Windows.Forms.Form)(Sub() Frm.FilSel.PerformClick(), AddressOf ClickOk)
+                RowTxt = String.Join(" | ", Frm.ImpGrd.Rows.Cast(Of Windows.Forms.DataGridViewRow)().Select(Function(R) String.Join(" ", R.Cells.Cast(Of Windows.Forms.DataGridViewCell)().Skip(1).Select(Function(C) CStr(C.Value)))).OrderBy(Function(T) T))
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Equal("Gates Point 32610 UTM84-10N | Lots Polygon 32610 UTM84-10N", RowTxt)
+        ' Each on a layer named for its feature class, with its fields as entity data.
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Pnt As DBPoint = Entities(Of DBPoint)(Trn).Single()
+            HostTest.Near(New Point3d(500050, 4983000, 12.5), Pnt.Position)
+            Assert.Equal("Gates", Pnt.Layer)
+            Assert.Equal("NAME=North WIDTH=4.5", String.Join(" ", SupExtEntity.GetExtended(Pnt, "DSMW_XDATA").Select(Function(Kv) Kv.Key & "=" & Kv.Value)))
+            Dim Lot As Polyline = Entities(Of Polyline)(Trn).Single()
+            Assert.True(Lot.Closed)
+            Assert.Equal({"500100,4983000", "500200,4983000", "500200,4983100"}, Enumerable.Range(0, Lot.NumberOfVertices).Select(Function(I) Lot.GetPoint2dAt(I).X & "," & Lot.GetPoint2dAt(I).Y).OrderBy(Function(T) T))
+            Assert.Equal(5.0, Lot.Elevation)
+            Assert.Equal("Smith", SupExtEntity.GetExtended(Lot, "DSMW_XDATA")("OWNER"))
+            Trn.Commit()
+        End Using
+    End Sub
 End Class

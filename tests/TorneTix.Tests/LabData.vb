@@ -35,6 +35,19 @@ Public Module LabData
         Return Res
     End Function
 
+    ''' <summary>A block reference's attributes.</summary>
+    Public Function AttRefs(br As BlockReference) As List(Of AttributeReference)
+        Using Trn As Transaction = br.Database.TransactionManager.StartTransaction()
+            Return br.AttributeCollection.Cast(Of ObjectId)().Select(Function(Id) CType(Trn.GetObject(Id, OpenMode.ForRead), AttributeReference)).ToList()
+        End Using
+    End Function
+
+    ''' <summary>The middle of an entity's extents (of a text: the middle of its box).</summary>
+    Public Function Centre(ent As Entity) As Point3d
+        Dim Ext As Extents3d = ent.GeometricExtents
+        Return Ext.MinPoint + (Ext.MaxPoint - Ext.MinPoint) / 2
+    End Function
+
     ''' <summary>The texts of the block a reference shows, joined in drawing order.</summary>
     Public Function BlockText(br As BlockReference) As String
         Dim Res As String = ""
@@ -63,6 +76,16 @@ Public Module LabData
             Res.Add(String.Join("|", Cel))
         Next
         Return Res
+    End Function
+
+    ''' <summary>The texts of a table below its title that run past the right edge of their column.</summary>
+    Public Function Overflows(tbl As Table) As List(Of String)
+        Dim Parts As New DBObjectCollection()
+        tbl.Explode(Parts)
+        Dim Edg As New List(Of Double), X As Double = tbl.Position.X
+        For C As Integer = 0 To tbl.Columns.Count - 1 : X += tbl.Columns(C).Width : Edg.Add(X) : Next
+        Dim Top As Double = tbl.Position.Y - tbl.Rows(0).Height
+        Return Parts.OfType(Of MText)().Where(Function(M) M.Location.Y < Top AndAlso M.GeometricExtents.MaxPoint.X > Edg.First(Function(E) E > M.Location.X)).Select(Function(M) M.Contents).ToList()
     End Function
 
     ''' <summary>Shows the drawing around a centre, as a user sees what is labelled.</summary>

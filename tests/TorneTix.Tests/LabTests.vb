@@ -85,7 +85,10 @@ Public Class LabTests
         Assert.Equal({"L1", "L2"}, Tags.Select(Function(B) LabData.Atts(B)("TAGATT")))
         Assert.Equal(53.1301, Tags(0).Rotation * 180 / Math.PI, 4)
         Dim Tbl As Table = HostTest.Ents(Of Table)().Single()
-        Assert.Equal({"LINE TABLE||", "LINE|BEARING|DISTANCE", "L1|N 36°52'12"" E|50.0000", "L2|N 90°00'00"" E|30.0000"}, LabData.Rows(Tbl))
+        Assert.Equal({"LINE TABLE|LINE TABLE|LINE TABLE", "LINE|BEARING|DISTANCE", "L1|N 36°52'12"" E|50.0000", "L2|N 90°00'00"" E|30.0000"}, LabData.Rows(Tbl))
+        Assert.Empty(LabData.Overflows(Tbl))
+        ' Each tag's text centres on its circle.
+        HostTest.Near(Tags(0).Position, LabData.Centre(LabData.AttRefs(Tags(0)).Single()))
         ' One table of a kind to a drawing.
         HostTest.Answer("Table")
         Assert.Contains("Table Already Exists", HostTest.Echoed(Sub() MapLabels.LineCurveTable("L")))
@@ -105,9 +108,11 @@ Public Class LabTests
         MapLabels.LineCurveTable("C")
         ' The arc's chord runs from (150,100) to (100,150), so its tag is turned to read upright.
         Assert.Equal(315, HostTest.Ents(Of BlockReference)().First().Rotation * 180 / Math.PI, 4)
-        Assert.Equal({"CURVE TABLE|||||", "CURVE|RADIUS|LENGTH|DELTA|BEARING|CHORD",
+        Dim Tbl As Table = HostTest.Ents(Of Table)().Single()
+        Assert.Equal({String.Join("|", Enumerable.Repeat("CURVE TABLE", 6)), "CURVE|RADIUS|LENGTH|DELTA|BEARING|CHORD",
                       "C1|50.0000|78.5398|90°00'00""|N 45°00'00"" W|70.7107",
-                      "C2|10.0000|31.4159|180°00'00""|N 90°00'00"" E|20.0000"}, LabData.Rows(HostTest.Ents(Of Table)().Single()))
+                      "C2|10.0000|31.4159|180°00'00""|N 90°00'00"" E|20.0000"}, LabData.Rows(Tbl))
+        Assert.Empty(LabData.Overflows(Tbl))
     End Sub
 
     <Fact>
@@ -140,6 +145,11 @@ Public Class LabTests
         Assert.Equal(bearing, LabData.Atts(Lab)("TOPLINE"))
         Assert.Equal("50.00", LabData.Atts(Lab)("BOTLINE"))
         Assert.Equal("DD1", LabData.UpdCode(Lab))
+        ' Both lines centre on the segment and read left to right, the label pointing south-west too.
+        For Each Att As AttributeReference In LabData.AttRefs(Lab)
+            Assert.Equal(0, (LabData.Centre(Att) - Lab.Position).DotProduct(New Vector3d(0.6, 0.8, 0)), 9)
+            Assert.True(Math.Cos(Att.Rotation) > 0, Att.Rotation.ToString())
+        Next
     End Sub
 
     <Fact>

@@ -929,6 +929,31 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub SurSptAnnPointsTheSlopeArrowDownThePlane()
+        HostTest.NewDrawing()
+        MakeTin("Slope", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
+        Dim Msgs = HostTest.WhileShown(Of SurSpotAnno)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurSpotAnno()),
+            Sub(Frm)
+                Frm.GenSlp.Checked = True
+                Frm.MthRnd.Checked = True
+                HostTest.Answer("5,5", "")
+                Frm.PikRnd.PerformClick()
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Arr As BlockReference = Ents(Of BlockReference)().Single(Function(B) B.Name = "SurSlpArr")
+        Assert.Equal("-100.0%", SupExtBlockRef.GetAttributes(Arr)("LABEL"))
+        ' The plane falls southward: the arrow's head, where its three lines meet, lies south of the spot.
+        Dim Parts As New DBObjectCollection()
+        Arr.Explode(Parts)
+        Dim Ends As List(Of Point3d) = Parts.OfType(Of Line)().SelectMany(Function(L) {L.StartPoint, L.EndPoint}).ToList()
+        Dim Tip As Point3d = Ends.First(Function(P) Ends.FindAll(Function(Q) Q.DistanceTo(P) < 0.000001).Count = 3)
+        Assert.Equal(5, Tip.X, 6)
+        Assert.True(Tip.Y < 5, Tip.ToString())
+    End Sub
+
+    <Fact>
     Public Sub SurTplDesSweepsTheTemplateAlongThePathAtTheInterval()
         HostTest.NewDrawing()
         MakeTin("Tpl", "0,0,10", "30,0,10", "30,20,10", "0,20,10")

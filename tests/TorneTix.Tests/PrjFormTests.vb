@@ -142,6 +142,21 @@ Public Class PrjFormTests
     End Sub
 
     <Fact>
+    Public Sub ComSysSelectDrawsNoCoastlineAcrossTheMapFromTheDateLine()
+        NewDrawingIn("UTM84-10N")
+        Dim Cnt As Integer = -1
+        HostTest.WhenIdle(Of ComSysSelect)(Sub() Project.SelectSystem(""),
+            Sub(Sel)
+                ' The Norwegian Sea north of Iceland, which no coastline crosses.
+                DotNetSupp.GenPanel.SetWindow(Sel.DwgVue, -8, 66, 4, 74)
+                DotNetSupp.GenPanel.RedrawAll(Sel.DwgVue)
+                Dim Bmp As Drawing.Bitmap = CType(Sel.DwgVue.BackgroundImage, Drawing.Bitmap)
+                Cnt = Enumerable.Range(0, Bmp.Width * Bmp.Height).Count(Function(I) Bmp.GetPixel(I Mod Bmp.Width, I \ Bmp.Width).ToArgb() <> Sel.DwgVue.BackColor.ToArgb())
+            End Sub)
+        Assert.Equal(0, Cnt)
+    End Sub
+
+    <Fact>
     Public Sub PrjBlkPlcInsertsABlockAtEachLatitudeLongitudeOfTheFile()
         NewDrawingIn("UTM84-10N")
         Dim CsvFil As String = PrjTest.TempFile(".csv", "NAME,LONGITUDE,LATITUDE,ELEVATION" & vbLf & "Gauge,-123,45,100" & vbLf)

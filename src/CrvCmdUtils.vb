@@ -418,8 +418,8 @@ Public Module CrvCmdUtils
                 ' lies nearer the spot where that segment was picked.
                 If SupExtMath.Distance(ptTop1, ptOutA, False) < SupExtMath.Distance(ptTop1, ptOutB, False) Then
                     ptTruCen = ptCenA
-                    ptTruFin = ptTanA
-                    ptTruEnd = ptOutA
+                    ptTruFin = ptOutA
+                    ptTruEnd = ptTanA
                     dblTruRad = SupExtMath.Distance(ptCenA, ptTanA, False)
                 Else
                     ptTruCen = ptCenB

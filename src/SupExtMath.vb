@@ -306,9 +306,9 @@ Public Module SupExtMath
                 IntTyp = 1
             ElseIf D12 < 0.0 OrElse D12 > 1.0 OrElse D13 < 0.0 OrElse D13 > 1.0 Then
                 IntTyp = 2
-            ElseIf RetPnt.X = BasPt2.X AndAlso RetPnt.Y = BasPt2.Y Then
+            ElseIf RetPnt = New Point3d(BasPt2.X, BasPt2.Y, 0.0) Then
                 IntTyp = 3
-            ElseIf RetPnt.X = PrjPt2.X AndAlso RetPnt.Y = PrjPt2.Y Then
+            ElseIf RetPnt = New Point3d(PrjPt2.X, PrjPt2.Y, 0.0) Then
                 IntTyp = 4
             End If
         End If

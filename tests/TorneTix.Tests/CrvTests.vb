@@ -132,6 +132,27 @@ Public Class CrvTests
     End Sub
 
     <Fact>
+    Public Sub CrvGenPttTakesSegmentsMeetingAtTheirCornerAsCrossingWhenPickedNearTheFarEnds()
+        HostTest.NewDrawing()
+        Dim L1 As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(10, 10, 0), New Point3d(110, 10, 0)))
+        Dim L2 As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(10, 10, 0), New Point3d(10, -90, 0)))
+        ' The far end reflected through the midpoint lands on the corner only to rounding.
+        HostTest.Answer("11.2061476,-3.1595971", L1.Handle.ToString() & " 70,10", L2.Handle.ToString() & " 10,-50")
+        CrvCmdUtils.PntTanTan()
+        AssertArc({30, -10, 20, 90, 180}, LastArc())
+    End Sub
+
+    <Fact>
+    Public Sub CrvGenPttDrawsTheOtherCircleBetweenItsTangentPoints()
+        HostTest.NewDrawing()
+        Dim L1 As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(10, 10, 0), New Point3d(30, 10, 0)))
+        Dim L2 As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(10, 10, 0), New Point3d(10, 30, 0)))
+        HostTest.Answer("11.2061476,23.1595971", L1.Handle.ToString() & " 15,10", L2.Handle.ToString() & " 10,15")
+        CrvCmdUtils.PntTanTan()
+        AssertArc({18.7314894, 18.7314894, 8.7314894, 180, 270}, LastArc())
+    End Sub
+
+    <Fact>
     Public Sub CrvCalDiaSolvesTheCurveFromDeltaAndRadius()
         HostTest.NewDrawing()
         Dim Vals As New Dictionary(Of String, String)

@@ -428,10 +428,11 @@ Public Class TinSurface
                         AxsTre = (ElvTre - CotVal)
                         APtCnt = -1
                         ' When every vertex is on the same side of the level, or on it, the level
-                        ' only touches a vertex or edge and no segment is made.
+                        ' only touches a vertex or edge and no segment is made, but for an edge on
+                        ' the level, drawn from the triangle whose third vertex is below it.
                         If AxsOne >= 0 And AxsTwo >= 0 And AxsTre >= 0 Then
                             APtCnt = 0
-                        ElseIf AxsOne <= 0 And AxsTwo <= 0 And AxsTre <= 0 Then
+                        ElseIf AxsOne <= 0 And AxsTwo <= 0 And AxsTre <= 0 And PntExp.FindAll(Function(E) E = CotVal).Count < 2 Then
                             APtCnt = 0
                         ElseIf (AxsOne >= 0) <> (AxsTwo >= 0) AndAlso _
                                 (AxsOne >= 0) <> (AxsTre >= 0) Then

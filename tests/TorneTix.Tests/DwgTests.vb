@@ -159,11 +159,11 @@ Public Class DwgTests
     <Fact>
     Public Sub DwgPrjTreAddContoursAddsTheContoursToTheSurfacesGeometryBlock()
         ClickOnSurface("PrjCon", Function(T) T.SurCon)
-        ' Every 2 (the default interval) between 10 and 30; 20 is a major one, at five intervals.
+        ' Every 2 (the default interval) above 10, 30 along the top edge (no triangle lies below the bottom edge at 10); 20 and 30 are major, at five intervals.
         Dim Cons = BlockEnts("PrjCon").OfType(Of Teigha.DatabaseServices.Polyline)().OrderBy(Function(P) P.Elevation).ToList()
-        Assert.Equal({12.0, 14.0, 16.0, 18.0, 20.0, 22.0, 24.0, 26.0, 28.0}, Cons.Select(Function(P) P.Elevation).ToArray())
-        Assert.Equal({"PrjCon_CONTMAJ"}, Cons.Where(Function(P) P.Elevation = 20).Select(Function(P) P.Layer).ToArray())
-        Assert.True(Cons.Where(Function(P) P.Elevation <> 20).All(Function(P) P.Layer = "PrjCon_CONTMIN"))
+        Assert.Equal({12.0, 14.0, 16.0, 18.0, 20.0, 22.0, 24.0, 26.0, 28.0, 30.0}, Cons.Select(Function(P) P.Elevation).ToArray())
+        Assert.Equal({"PrjCon_CONTMAJ", "PrjCon_CONTMAJ"}, Cons.Where(Function(P) P.Elevation Mod 10 = 0).Select(Function(P) P.Layer).ToArray())
+        Assert.True(Cons.Where(Function(P) P.Elevation Mod 10 <> 0).All(Function(P) P.Layer = "PrjCon_CONTMIN"))
         ' The bounds drawn with the surface stay.
         Assert.NotEmpty(BlockEnts("PrjCon").OfType(Of Teigha.DatabaseServices.Line)())
     End Sub

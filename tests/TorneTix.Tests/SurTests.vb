@@ -324,14 +324,17 @@ Public Class SurTests
         Assert.Equal(10.0, Cons(1).Length, 6)
     End Sub
 
-    <Fact>
-    Public Sub SurConGenDrawsAContourThroughVerticesAtItsLevelAsOneLine()
+    <Theory>
+    <InlineData(0.05, 110, 111.80339887)>
+    <InlineData(0.0, 105, 100.0)>
+    Public Sub SurConGenDrawsAContourThroughVerticesAtItsLevelAsOneLine(ySlope As Double, level As Double, length As Double)
         HostTest.NewDrawing()
         ' The plane z = 100 + 0.1x + 0.05y: the 110 contour runs through the vertices (100,0), (75,50) and (50,100).
+        ' The plane z = 100 + 0.1x: the 105 contour runs along the TIN edges joining (50,0) to (50,100).
         Dim Pts As New List(Of String)
         For X As Integer = 0 To 100 Step 25
             For Y As Integer = 0 To 100 Step 25
-                Pts.Add(X & "," & Y & "," & (100 + 0.1 * X + 0.05 * Y))
+                Pts.Add(X & "," & Y & "," & (100 + 0.1 * X + ySlope * Y))
             Next
         Next
         MakeTin("Pln", Pts.ToArray())
@@ -339,14 +342,14 @@ Public Class SurTests
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurContour()),
             Sub(Frm)
                 Frm.IntVal.Text = "5"
-                Frm.LowElv.Text = "110"
-                Frm.HghElv.Text = "110"
+                Frm.LowElv.Text = level.ToString()
+                Frm.HghElv.Text = level.ToString()
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
         Dim Con = Assert.Single(Ents(Of Polyline)())
-        Assert.Equal(110.0, Con.Elevation, 6)
-        Assert.Equal(Math.Sqrt(50 * 50 + 100 * 100), Con.Length, 3)
+        Assert.Equal(level, Con.Elevation, 6)
+        Assert.Equal(length, Con.Length, 3)
     End Sub
 
     <Fact>

@@ -262,7 +262,7 @@ Public Class SurGridCreate
     Private Sub CelSiz_Validated(sender As System.Object,
             e As System.EventArgs) Handles CelSiz.Validated
 
-        ' The estimate needs extents, which only a drawing object selection sets.
+        ' The estimate needs extents, which a source selection or file sets.
         If SupExtPoint3d.IsValid(MinPnt) = True AndAlso SupExtPoint3d.IsValid(MaxPnt) = True Then
             Dim CelSizDbl As Double = GenStrings.ToDouble(CelSiz.Text)
 
@@ -494,6 +494,10 @@ Public Class SurGridCreate
 
             If SrcFil.ShowDialog() = DialogResult.OK Then
                 SrcInf.Text = SrcFil.FileName
+                Dim ObjTin As New TinSurface()
+                ObjTin.LoadFile(SrcInf.Text)
+                MinPnt = ObjTin.Extents.MinPoint
+                MaxPnt = ObjTin.Extents.MaxPoint
             End If
         End If
 

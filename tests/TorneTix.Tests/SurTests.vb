@@ -573,6 +573,28 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub SurGrdMakGridsATriangulationFileOverItsExtents()
+        HostTest.NewDrawing()
+        ' The plane z = 100 + 0.5x over (0,0)-(80,60).
+        Dim FilNam As String = HostTest.TempFile("GrdSrc.ts", "GOCAD TSurf 1", "VRTX 1 0 0 100", "VRTX 2 80 0 140", "VRTX 3 80 60 140", "VRTX 4 0 60 100", "TRGL 1 2 3", "TRGL 1 3 4", "END")
+        HostTest.WhileShown(Of SurGridCreate)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridCreate()),
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.SngPag
+                Frm.SngTin.Checked = True
+                HostFileDialog.FileDialogAnswered(Sub() Frm.SrcSel.PerformClick(), FilNam)
+                Frm.CelSiz.Text = "20"
+                Frm.SngDwg.Checked = True
+                Frm.SngNam.Text = "GrdTs"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadGrid("GRD[GrdTs]EMB"))
+        HostTest.Near(New Point3d(80, 60, 0), New Point3d(Grd.Extents.MaxPoint.X, Grd.Extents.MaxPoint.Y, 0))
+        Assert.Equal(120.0, Grd.ElevationAt(New Point3d(40, 40, 0)), 6)
+    End Sub
+
+    <Fact>
     Public Sub SurGrdMakKeepsTheChosenTargetForItsNextOpening()
         HostTest.NewDrawing()
         HostTest.WhileShown(Of SurGridCreate)(

@@ -1030,8 +1030,7 @@ Public Module Surfaces
 			Dim TinSur As TinSurface = New TinSurface
 			TinSur.Name = SurNam
 			TinSur.SetPoints(PntLst)
-			TinSur.Build(True)
-			TinSur.SaveTin(SurNam)
+			QuickMakeTin = TinSur.Build(True) AndAlso TinSur.SaveTin(SurNam)
 			TinSur.DoDrawables()
 
 			ActTrn.Commit()
@@ -1039,8 +1038,6 @@ Public Module Surfaces
 		End Using
 
 		CadApp.SetSystemVariable("USERS4", "Surfaces")
-
-		Return True
 
 	End Function
 

@@ -63,6 +63,16 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub DsmwMakeTinPrintsNilWhenTooFewPointsMakeNoSurface()
+        If CadHost.PlugIn.Current Is Nothing Then HostTest.Echoed(Sub() CadHost.PlugIn.Current = New CadHost.PlugIn(GetType(AppCommand).Assembly.Location))
+        HostTest.NewDrawing()
+        Dim FilNam As String = HostTest.TempFile("two.xyz", "0 0 10", "10 0 12", "50 50 30")
+        Dim Out As String = HostTest.Echoed(Sub() CadHost.PlugIn.Current.RunLisp("(dsmw_maketin ""x"" """ & FilNam & """ ""y"" ""EG"" (-1 -1 0) (11 11 0))"))
+        Assert.Equal("nil", Out.Trim().Split(ChrW(10)).Last())
+        Assert.False(New TinSurface("TIN[EG]EMB").IsValid)
+    End Sub
+
+    <Fact>
     Public Sub SurExpPtsWritesTheSelectedObjectsPointsWithoutDuplicatesOrZeros()
         HostTest.NewDrawing()
         AddPoints("1,2,3", "4,5,6", "1,2,3", "7,8,0")

@@ -63,6 +63,16 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub DsmwMakeTinPrintsNilWhenTooFewPointsMakeNoSurface()
+        If CadHost.PlugIn.Current Is Nothing Then HostTest.Echoed(Sub() CadHost.PlugIn.Current = New CadHost.PlugIn(GetType(AppCommand).Assembly.Location))
+        HostTest.NewDrawing()
+        Dim FilNam As String = HostTest.TempFile("two.xyz", "0 0 10", "10 0 12", "50 50 30")
+        Dim Out As String = HostTest.Echoed(Sub() CadHost.PlugIn.Current.RunLisp("(dsmw_maketin ""x"" """ & FilNam & """ ""y"" ""EG"" (-1 -1 0) (11 11 0))"))
+        Assert.Equal("nil", Out.Trim().Split(ChrW(10)).Last())
+        Assert.False(New TinSurface("TIN[EG]EMB").IsValid)
+    End Sub
+
+    <Fact>
     Public Sub SurExpPtsWritesTheSelectedObjectsPointsWithoutDuplicatesOrZeros()
         HostTest.NewDrawing()
         AddPoints("1,2,3", "4,5,6", "1,2,3", "7,8,0")
@@ -324,14 +334,17 @@ Public Class SurTests
         Assert.Equal(10.0, Cons(1).Length, 6)
     End Sub
 
-    <Fact>
-    Public Sub SurConGenDrawsAContourThroughVerticesAtItsLevelAsOneLine()
+    <Theory>
+    <InlineData(0.05, 110, 111.80339887)>
+    <InlineData(0.0, 105, 100.0)>
+    Public Sub SurConGenDrawsAContourThroughVerticesAtItsLevelAsOneLine(ySlope As Double, level As Double, length As Double)
         HostTest.NewDrawing()
         ' The plane z = 100 + 0.1x + 0.05y: the 110 contour runs through the vertices (100,0), (75,50) and (50,100).
+        ' The plane z = 100 + 0.1x: the 105 contour runs along the TIN edges joining (50,0) to (50,100).
         Dim Pts As New List(Of String)
         For X As Integer = 0 To 100 Step 25
             For Y As Integer = 0 To 100 Step 25
-                Pts.Add(X & "," & Y & "," & (100 + 0.1 * X + 0.05 * Y))
+                Pts.Add(X & "," & Y & "," & (100 + 0.1 * X + ySlope * Y))
             Next
         Next
         MakeTin("Pln", Pts.ToArray())
@@ -339,14 +352,14 @@ Public Class SurTests
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurContour()),
             Sub(Frm)
                 Frm.IntVal.Text = "5"
-                Frm.LowElv.Text = "110"
-                Frm.HghElv.Text = "110"
+                Frm.LowElv.Text = level.ToString()
+                Frm.HghElv.Text = level.ToString()
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
         Dim Con = Assert.Single(Ents(Of Polyline)())
-        Assert.Equal(110.0, Con.Elevation, 6)
-        Assert.Equal(Math.Sqrt(50 * 50 + 100 * 100), Con.Length, 3)
+        Assert.Equal(level, Con.Elevation, 6)
+        Assert.Equal(length, Con.Length, 3)
     End Sub
 
     <Fact>
@@ -567,6 +580,28 @@ Public Class SurTests
         Assert.True(Grd.LoadGrid("GRD[GrdMak]EMB"))
         ' The centre of the plane, by either method (the inverse distances there are symmetric).
         Assert.Equal(15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
+    End Sub
+
+    <Fact>
+    Public Sub SurGrdMakGridsATriangulationFileOverItsExtents()
+        HostTest.NewDrawing()
+        ' The plane z = 100 + 0.5x over (0,0)-(80,60).
+        Dim FilNam As String = HostTest.TempFile("GrdSrc.ts", "GOCAD TSurf 1", "VRTX 1 0 0 100", "VRTX 2 80 0 140", "VRTX 3 80 60 140", "VRTX 4 0 60 100", "TRGL 1 2 3", "TRGL 1 3 4", "END")
+        HostTest.WhileShown(Of SurGridCreate)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridCreate()),
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.SngPag
+                Frm.SngTin.Checked = True
+                HostFileDialog.FileDialogAnswered(Sub() Frm.SrcSel.PerformClick(), FilNam)
+                Frm.CelSiz.Text = "20"
+                Frm.SngDwg.Checked = True
+                Frm.SngNam.Text = "GrdTs"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadGrid("GRD[GrdTs]EMB"))
+        HostTest.Near(New Point3d(80, 60, 0), New Point3d(Grd.Extents.MaxPoint.X, Grd.Extents.MaxPoint.Y, 0))
+        Assert.Equal(120.0, Grd.ElevationAt(New Point3d(40, 40, 0)), 6)
     End Sub
 
     <Fact>

@@ -96,56 +96,29 @@ Public Class CrvTests
         Assert.Empty(HostTest.ModelSpaceIds())
     End Sub
 
-    <Fact>
-    Public Sub CrvGenPttFitsThroughAPointTangentToTwoSegments()
+    ''' <summary>
+    ''' CrvGenPtt through a point, tangent to two segments (start and end of each, a pick on each), and the arc
+    ''' expected: centre, radius, start and end angles. The cases: segments apart from their corner, the arc from the
+    ''' tangent point on the second round to the one on the first; segments ending at the corner, picked
+    ''' near it; segments meeting at the corner picked near their far ends, whose reflected ends meet the corner
+    ''' only to rounding; the other circle, drawn between its tangent points.
+    ''' </summary>
+    <Theory>
+    <InlineData("20,0 100,0", "0,20 0,100", "0.6030737921,6.5797985667", "25,0", "0,25", 10, 10, 10, 180, 270)>
+    <InlineData("0,0 100,0", "0,0 0,100", "0.6030737921,6.5797985667", "20,0", "0,20", 10, 10, 10, 180, 270)>
+    <InlineData("10,10 110,10", "10,10 10,-90", "11.2061476,-3.1595971", "70,10", "10,-50", 30, -10, 20, 90, 180)>
+    <InlineData("10,10 30,10", "10,10 10,30", "11.2061476,23.1595971", "15,10", "10,15", 18.7314894, 18.7314894, 8.7314894, 180, 270)>
+    Public Sub CrvGenPttFitsThroughAPointTangentToTwoSegments(LinOne As String, LinTwo As String, Pnt As String, PckOne As String, PckTwo As String, CenX As Double, CenY As Double, Rad As Double, StaAng As Double, EndAng As Double)
         HostTest.NewDrawing()
-        Dim L1 As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(20, 0, 0), New Point3d(100, 0, 0)))
-        Dim L2 As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(0, 20, 0), New Point3d(0, 100, 0)))
-        ' A point of the circle of radius 10 about (10,10), which touches both lines.
-        Dim Ang As Double = 200 * Math.PI / 180
-        HostTest.Answer(String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1}", 10 + 10 * Math.Cos(Ang), 10 + 10 * Math.Sin(Ang)), L1.Handle.ToString() & " 25,0", L2.Handle.ToString() & " 0,25")
-        CrvCmdUtils.PntTanTan()
-        Dim Res As Double() = LastArc()
-        ' From the tangent point on the second line round to the one on the first.
-        For I As Integer = 0 To 4
-            Assert.Equal({10.0, 10, 10, 180, 270}(I), Res(I), 6)
+        Dim Ids As New List(Of String)
+        For Each Lin As String In {LinOne, LinTwo}
+            Dim Xy As Double() = Lin.Split(" "c, ","c).Select(Function(V) Double.Parse(V, Globalization.CultureInfo.InvariantCulture)).ToArray()
+            Ids.Add(CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(Xy(0), Xy(1), 0), New Point3d(Xy(2), Xy(3), 0))).Handle.ToString())
         Next
-    End Sub
-
-    <Fact>
-    Public Sub CrvGenPttGivesTheSameArcForSegmentsEndingAtTheCorner()
-        HostTest.NewDrawing()
-        Dim L1 As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(0, 0, 0), New Point3d(100, 0, 0)))
-        Dim L2 As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(0, 0, 0), New Point3d(0, 100, 0)))
-        Dim Ang As Double = 200 * Math.PI / 180
-        Dim Pnt As String = String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1}", 10 + 10 * Math.Cos(Ang), 10 + 10 * Math.Sin(Ang))
-        ' Nearer the corner than the far ends, so each end found is the corner; nearer the tangent
-        ' points at (10,0) and (0,10) than those of the smaller arc through the point.
-        HostTest.Answer(Pnt, L1.Handle.ToString() & " 20,0", L2.Handle.ToString() & " 0,20")
+        HostTest.Answer(Pnt, Ids(0) & " " & PckOne, Ids(1) & " " & PckTwo)
         CrvCmdUtils.PntTanTan()
         Assert.Equal(3, HostTest.ModelSpaceIds().Count)
-        AssertArc({10, 10, 10, 180, 270}, LastArc())
-    End Sub
-
-    <Fact>
-    Public Sub CrvGenPttTakesSegmentsMeetingAtTheirCornerAsCrossingWhenPickedNearTheFarEnds()
-        HostTest.NewDrawing()
-        Dim L1 As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(10, 10, 0), New Point3d(110, 10, 0)))
-        Dim L2 As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(10, 10, 0), New Point3d(10, -90, 0)))
-        ' The far end reflected through the midpoint lands on the corner only to rounding.
-        HostTest.Answer("11.2061476,-3.1595971", L1.Handle.ToString() & " 70,10", L2.Handle.ToString() & " 10,-50")
-        CrvCmdUtils.PntTanTan()
-        AssertArc({30, -10, 20, 90, 180}, LastArc())
-    End Sub
-
-    <Fact>
-    Public Sub CrvGenPttDrawsTheOtherCircleBetweenItsTangentPoints()
-        HostTest.NewDrawing()
-        Dim L1 As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(10, 10, 0), New Point3d(30, 10, 0)))
-        Dim L2 As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(10, 10, 0), New Point3d(10, 30, 0)))
-        HostTest.Answer("11.2061476,23.1595971", L1.Handle.ToString() & " 15,10", L2.Handle.ToString() & " 10,15")
-        CrvCmdUtils.PntTanTan()
-        AssertArc({18.7314894, 18.7314894, 8.7314894, 180, 270}, LastArc())
+        AssertArc({CenX, CenY, Rad, StaAng, EndAng}, LastArc())
     End Sub
 
     <Fact>

@@ -13,6 +13,22 @@ Public Class MapTests
         CadHost.HostCommands.Run("PLINE")
     End Sub
 
+    ''' <summary>MapFilImp as its command shows it: the file chosen in its dialog, the rows set by Before, then Accept.</summary>
+    Private Shared Sub ImportFile(FilNam As String, Optional Before As Action(Of MapImport) = Nothing)
+        HostTest.WhileShown(Of MapImport)(
+            Sub()
+                ' Disposed when closed: an undisposed tool-strip text box fails in Mono's finalizer at unload.
+                Using Frm As New MapImport()
+                    IcApp.ShowModalDialog(Frm)
+                End Using
+            End Sub,
+            Sub(Frm)
+                HostTest.WhileShown(Of Windows.Forms.Form)(Sub() Frm.TbrOpn.PerformClick(), Sub(Dlg) ChooseFiles(Dlg, FilNam))
+                If Before IsNot Nothing Then Before(Frm)
+                Frm.Accept.PerformClick()
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub MapFilExpWritesPolylinesToAShapefileThatMapFilImpReadsIntoAnotherSystem()
         NewDrawingIn("UTM84-10N")
@@ -42,18 +58,7 @@ Public Class MapTests
         NewDrawingIn("UTM84-11N")
         RegSet("MapFilImp", "TbrInf", True, "TbrZom", False)
         Dim RowTxt As String = ""
-        HostTest.WhileShown(Of MapImport)(
-            Sub()
-                ' Disposed when closed: an undisposed tool-strip text box fails in Mono's finalizer at unload.
-                Using Frm As New MapImport()
-                    IcApp.ShowModalDialog(Frm)
-                End Using
-            End Sub,
-            Sub(Frm)
-                HostTest.WhileShown(Of Windows.Forms.Form)(Sub() Frm.TbrOpn.PerformClick(), Sub(Dlg) ChooseFiles(Dlg, ShpFil))
-                RowTxt = String.Join("|", Frm.PrcGrd.Rows(0).Cells.Cast(Of Windows.Forms.DataGridViewCell)().Take(3).Select(Function(C) CStr(C.Value)))
-                Frm.Accept.PerformClick()
-            End Sub)
+        ImportFile(ShpFil, Sub(Frm) RowTxt = String.Join("|", Frm.PrcGrd.Rows(0).Cells.Cast(Of Windows.Forms.DataGridViewCell)().Take(3).Select(Function(C) CStr(C.Value))))
         ' The file's system is read from its .prj; the lines come on a layer named for the file, in the drawing's system.
         Assert.Equal("Roads_L2.shp|Roads_L2|UTM84-10N", RowTxt)
         Using Trn = Db().TransactionManager.StartTransaction()
@@ -115,16 +120,7 @@ Public Class MapTests
         Dim TabFil As String = IO.Path.ChangeExtension(CsvFil, ".tab")
         Assert.Equal(0, SurFileTests.Gdal("ogr2ogr", "-f ""MapInfo File"" -a_srs EPSG:26910 -oo KEEP_GEOM_COLUMNS=NO """ & TabFil & """ """ & CsvFil & """"))
         RegSet("MapFilImp", "TbrInf", True, "TbrZom", False)
-        HostTest.WhileShown(Of MapImport)(
-            Sub()
-                Using Frm As New MapImport()
-                    IcApp.ShowModalDialog(Frm)
-                End Using
-            End Sub,
-            Sub(Frm)
-                HostTest.WhileShown(Of Windows.Forms.Form)(Sub() Frm.TbrOpn.PerformClick(), Sub(Dlg) ChooseFiles(Dlg, TabFil))
-                Frm.Accept.PerformClick()
-            End Sub)
+        ImportFile(TabFil)
         ' On a layer named for the file, each with its field.
         Using Trn = Db().TransactionManager.StartTransaction()
             Dim PlnLst = Entities(Of Polyline)(Trn).OrderBy(Function(P) P.NumberOfVertices).ToList()
@@ -189,17 +185,7 @@ Public Class MapTests
         AssertHas("<coordinates>\s+-123,44\.99999\d*\s+-123,45\.0090\d*\s+-122\.98731\d*,45\.0090\d*\s+</coordinates>", KmlTxt)
 
         NewDrawingIn("UTM84-10N")
-        HostTest.WhileShown(Of MapImport)(
-            Sub()
-                Using Frm As New MapImport()
-                    IcApp.ShowModalDialog(Frm)
-                End Using
-            End Sub,
-            Sub(Frm)
-                HostTest.WhileShown(Of Windows.Forms.Form)(Sub() Frm.TbrOpn.PerformClick(), Sub(Dlg) ChooseFiles(Dlg, KmlFil))
-                Frm.PrcGrd.Item(2, 0).Value = "LL84"
-                Frm.Accept.PerformClick()
-            End Sub)
+        ImportFile(KmlFil, Sub(Frm) Frm.PrcGrd.Item(2, 0).Value = "LL84")
         Using Trn = Db().TransactionManager.StartTransaction()
             Dim Pln = Entities(Of Polyline)(Trn).Single()
             Assert.Equal(3, Pln.NumberOfVertices)

@@ -1,5 +1,5 @@
-' Part of the replacements of DemZip.exe and Tab2Tab.exe (not the real tools), written from their callers:
-' runs one of GDAL's programs (Debian's gdal-bin), which do the format work.
+' Part of the replacements of DemZip.exe, Tab2Tab.exe, FileGDBEXP.exe and FileGDBIMP.exe (not the real tools),
+' written from their callers: runs one of GDAL's programs (Debian's gdal-bin), which do the format work.
 Imports System.IO
 
 Public Module GdalTool
@@ -20,6 +20,12 @@ Public Module GdalTool
             Console.Error.WriteLine(PrgNam & " (GDAL, Debian's gdal-bin) could not be started: " & Ex.Message)
             Return 1
         End Try
+    End Function
+
+    ''' <summary>Writes the reason on standard error and returns the exit code 1.</summary>
+    Public Function Fail(ByVal ErrStr As String) As Integer
+        Console.Error.WriteLine(ErrStr)
+        Return 1
     End Function
 
 End Module

@@ -10,8 +10,7 @@ Namespace DemZip
 
         Function Main(Args As String()) As Integer
             If Args.Length <> 4 OrElse Args(0) <> "-i" OrElse Args(2) <> "-o" Then
-                Console.Error.WriteLine("DemZip: usage: DemZip.exe -i <grid file> -o <file.asc>")
-                Return 1
+                Return Fail("DemZip: usage: DemZip.exe -i <grid file> -o <file.asc>")
             End If
             ' GDAL_PAM_ENABLED NO: no .aux.xml is left beside the written grid.
             Return GdalTool.Run("gdal_translate", "-q", "--config", "GDAL_PAM_ENABLED", "NO", "-of", "AAIGrid", Args(1), Args(3))

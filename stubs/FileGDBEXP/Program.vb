@@ -59,8 +59,8 @@ Namespace FileGDBEXP
           ' The field types, for GDAL's CSV reader.
           File.WriteAllText(Path.ChangeExtension(CsvFil, ".csvt"), "WKT" & String.Concat(ColLst.Select(Function(C) "," & CsvType(C.DataType))))
           Dim EpsCod As Integer = If(IsDBNull(PrjRow("EpsCod")), 0, PrjRow("EpsCod"))
-          Dim ExtCod As Integer = Ogr2Ogr("-overwrite -f OpenFileGDB " & Q(GdbFol) & " " & Q(CsvFil) & " -oo KEEP_GEOM_COLUMNS=NO -lco GEOMETRY_NAME=SHAPE" &
-                                          " -nln " & Q(TblNam) & " -nlt " & GeoTyp & "Z" & If(EpsCod > 0, " -a_srs EPSG:" & EpsCod, ""))
+          Dim ExtCod As Integer = GdalTool.Run("ogr2ogr", {"-overwrite", "-f", "OpenFileGDB", GdbFol, CsvFil, "-oo", "KEEP_GEOM_COLUMNS=NO", "-lco", "GEOMETRY_NAME=SHAPE",
+                                          "-nln", TblNam, "-nlt", GeoTyp & "Z"}.Concat(If(EpsCod > 0, {"-a_srs", "EPSG:" & EpsCod}, {})).ToArray)
           File.Delete(CsvFil)
           File.Delete(Path.ChangeExtension(CsvFil, ".csvt"))
           If ExtCod <> 0 Then Return Fail("FileGDBEXP: ogr2ogr could not write table " & TblNam & " to " & GdbFol)

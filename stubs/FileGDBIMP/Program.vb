@@ -22,7 +22,7 @@ Namespace FileGDBIMP
       Dim CsvFol As String = DatFil & "_gdb"
       Try
         If Directory.Exists(CsvFol) Then Directory.Delete(CsvFol, True)
-        If Ogr2Ogr("-f CSV " & Q(CsvFol) & " " & Q(GdbFol) & " -lco GEOMETRY=AS_WKT -lco CREATE_CSVT=YES") <> 0 Then Return Fail("FileGDBIMP: ogr2ogr could not read " & GdbFol)
+        If GdalTool.Run("ogr2ogr", "-f", "CSV", CsvFol, GdbFol, "-lco", "GEOMETRY=AS_WKT", "-lco", "CREATE_CSVT=YES") <> 0 Then Return Fail("FileGDBIMP: ogr2ogr could not read " & GdbFol)
         Dim DatSet As New DataSet(Path.GetFileNameWithoutExtension(GdbFol.TrimEnd("\"c, "/"c)))
         Dim PrjTbl As DataTable = DatSet.Tables.Add("_ALLPRJ_")
         PrjTbl.Columns.Add("TblNam", GetType(String))

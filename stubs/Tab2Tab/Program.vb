@@ -9,8 +9,7 @@ Namespace Tab2Tab
 
         Function Main(Args As String()) As Integer
             If Args.Length <> 2 Then
-                Console.Error.WriteLine("Tab2Tab: usage: Tab2Tab.exe <file.tab> <file.mif>")
-                Return 1
+                Return Fail("Tab2Tab: usage: Tab2Tab.exe <file.tab> <file.mif>")
             End If
             Return GdalTool.Run("ogr2ogr", "-f", "MapInfo File", Args(1), Args(0))
         End Function

@@ -32,8 +32,8 @@ Public Class SurGridCreate
     Private PntLst As New List(Of Point3d)
 
     ''' <summary>
-    ''' Extents of the last drawing selection. They size the single-mode grid and the cell count
-    ''' estimate.
+    ''' Extents of the last drawing selection or of the chosen triangulation file. They size the
+    ''' single-mode grid and the cell count estimate.
     ''' </summary>
     Private MinPnt As Point3d
     Private MaxPnt As Point3d

@@ -307,7 +307,7 @@ Public Class AppStartup : Implements Teigha.Runtime.IExtensionApplication
                                     For Each AttObj As Object In CurBlk.AttributeCollection
                                         Dim AttOid As ObjectId = CType(AttObj, ObjectId)
                                         Dim CurAtr As Teigha.DatabaseServices.AttributeReference = AttOid.GetObject(OpenMode.ForWrite)
-                                        Dim AtrAzi As Double = DotNetSupp.GenMath.Math2Azimuth(CType(CurAtr, DBText).Rotation())
+                                        Dim AtrAzi As Double = DotNetSupp.GenMath.Math2Azimuth(CurBlk.Rotation)
                                         Dim ChaHgt As Double = NewSiz - CType(CurAtr, DBText).Height
                                         If CurAtr.Tag = "TOPLINE" Then
                                             CType(CurAtr, DBText).AlignmentPoint = PntPolar(CType(CurAtr, DBText).AlignmentPoint, (AtrAzi + 270), ChaHgt, Double.MinValue)

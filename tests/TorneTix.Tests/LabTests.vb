@@ -135,7 +135,7 @@ Public Class LabTests
     <Theory>
     <InlineData("24,32", "N 36°52'12"" E")>
     <InlineData("6,8", "S 36°52'12"" W")>
-    Public Sub LabDirOneReadsTheSegmentTowardTheEndNearestThePick(pick As String, bearing As String)
+    Public Sub LabDirOneReadsTheSegmentTowardTheEndNearestThePickAndTextsizeMovesItsLinesApart(pick As String, bearing As String)
         HostTest.NewDrawing()
         Dim Lin As String = LabData.Add(New Line(New Point3d(0, 0, 0), New Point3d(30, 40, 0)))
         HostTest.Answer(Lin & " " & pick, "")
@@ -150,6 +150,13 @@ Public Class LabTests
             Assert.Equal(0, (LabData.Centre(Att) - Lab.Position).DotProduct(New Vector3d(0.6, 0.8, 0)), 9)
             Assert.True(Math.Cos(Att.Rotation) > 0, Att.Rotation.ToString())
         Next
+        ' SETVAR TEXTSIZE, typed at the host with the add-in loaded, grows the text: each line moves away from the segment.
+        Dim Sides As Func(Of Double()) = Function() LabData.AttRefs(Lab).Select(Function(A) (LabData.Centre(A) - Lab.Position).DotProduct(New Vector3d(-0.8, 0.6, 0))).ToArray()
+        Dim Before As Double() = Sides()
+        If CadHost.PlugIn.Current Is Nothing Then HostTest.Echoed(Sub() CadHost.PlugIn.Current = New CadHost.PlugIn(GetType(AppStartup).Assembly.Location))
+        HostTest.Answer("TEXTSIZE", "0.5")
+        HostTest.Echoed(Sub() CadHost.HostCommands.Run("SETVAR"))
+        Assert.All(Before.Zip(Sides(), Function(Bef, Aft) Aft / Bef), Sub(Grw) Assert.True(Grw > 1, Grw.ToString()))
     End Sub
 
     <Fact>

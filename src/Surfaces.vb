@@ -18,7 +18,7 @@ Public Module Surfaces
 
 	''' <summary>
 	''' Caches the last surface loaded by name. Methods taking a name reload only when it differs
-	''' from CurNam. Contours, GetTriangleAt and GetTriangles use whatever is loaded.
+	''' from CurNam. Contours and GetTriangles use whatever is loaded.
 	''' </summary>
 	Private CurNam As String = ""
 	''' <summary>
@@ -253,13 +253,13 @@ Public Module Surfaces
 	''' ----------------------------------------------------------------------------------------------------
 	Public Function ElevAtPoint(ByVal ChkPnt As Point3d, ByVal SurNam As String) As Double
 
-		' This value is returned when neither the TIN nor the grid holder is valid.
+		' This value is returned when the name is not a surface in the drawing or its holder is not valid.
 		ElevAtPoint = -32767.0
 
 		' CurNam is compared case-sensitively while NamDic lookups ignore case, so a name
 		' differing only in case causes a reload.
+		Dim NamDic As Dictionary(Of String, String) = GetNameDict()
 		If SurNam.Equals(CurNam) = False Then
-			Dim NamDic As Dictionary(Of String, String) = GetNameDict()
 			If NamDic.ContainsKey(SurNam) Then
 				Dim ActKey As String = KeyName(SurNam)
 				If NamDic.Item(SurNam).Equals("GRID") Then
@@ -271,11 +271,13 @@ Public Module Surfaces
 			End If
 		End If
 
-		' The TIN holder is tested first, so it wins whenever both hold a valid surface.
-		If CurTin.IsValid Then
-			ElevAtPoint = CurTin.ElevationAt(ChkPnt)
-		ElseIf CurGrd.IsValid Then
-			ElevAtPoint = CurGrd.ElevationAt(ChkPnt)
+		' The holder is chosen by the named surface's type.
+		If NamDic.ContainsKey(SurNam) Then
+			If NamDic.Item(SurNam).Equals("TIN") AndAlso CurTin.IsValid Then
+				ElevAtPoint = CurTin.ElevationAt(ChkPnt)
+			ElseIf NamDic.Item(SurNam).Equals("GRID") AndAlso CurGrd.IsValid Then
+				ElevAtPoint = CurGrd.ElevationAt(ChkPnt)
+			End If
 		End If
 
 	End Function
@@ -386,10 +388,14 @@ Public Module Surfaces
 
 		CheckSetCurrent(SurNam)
 
-		If CurTin.IsValid Then
-			Extents = CurTin.Extents
-		ElseIf CurGrd.IsValid Then
-			Extents = CurGrd.Extents
+		' The holder is chosen by the named surface's type; a name not in the drawing gives empty extents.
+		Dim NamDic As Dictionary(Of String, String) = GetNameDict()
+		If NamDic.ContainsKey(SurNam) Then
+			If NamDic.Item(SurNam).Equals("TIN") AndAlso CurTin.IsValid Then
+				Extents = CurTin.Extents
+			ElseIf NamDic.Item(SurNam).Equals("GRID") AndAlso CurGrd.IsValid Then
+				Extents = CurGrd.Extents
+			End If
 		End If
 
 	End Function
@@ -689,11 +695,14 @@ Public Module Surfaces
 
 		GetTriangleAt = Nothing
 
-		' SurNam is not used; the triangle comes from the TIN already loaded. With only a grid
-		' loaded, Nothing is returned.
-		If CurTin.IsValid Then
-			GetTriangleAt = CurTin.FindTriangleAtXY(ChkPnt.X, ChkPnt.Y)
-		ElseIf CurGrd.IsValid Then
+		CheckSetCurrent(SurNam)
+
+		' A grid has no triangles, so a grid surface, like a name not in the drawing, gives Nothing.
+		Dim NamDic As Dictionary(Of String, String) = GetNameDict()
+		If NamDic.ContainsKey(SurNam) Then
+			If NamDic.Item(SurNam).Equals("TIN") AndAlso CurTin.IsValid Then
+				GetTriangleAt = CurTin.FindTriangleAtXY(ChkPnt.X, ChkPnt.Y)
+			End If
 		End If
 
 	End Function

@@ -726,6 +726,29 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub SurDrpObjDrapesOnTheNamedGridAfterATinInTheSameSession()
+        HostTest.NewDrawing()
+        MakeTin("tin", "0,0,10", "40,0,10", "40,20,30", "0,20,30")
+        ImportGrid("grd", "ncols 4", "nrows 3", "xllcorner 100", "yllcorner 200", "cellsize 10", "NODATA_value -9999", "7 8 9 10", "4 5 6 7", "1 2 3 4")
+        For Each Sur In {"tin", "grd"}
+            CadHost.HostCommands.AddToModelSpace(New DBPoint(If(Sur = "tin", New Point3d(20, 10, 0), New Point3d(125, 215, 0))))
+            Assert.Empty(HostTest.WhileShown(Of SurDrape)(
+                Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDrape()),
+                Sub(Frm)
+                    HostTest.Answer("ALL")
+                    Frm.SelObj.PerformClick()
+                    Frm.SurNam.Text = Sur
+                    Frm.Accept.PerformClick()
+                End Sub))
+        Next
+        ' Each point is draped on the surface named, the TIN point left off the grid as it was.
+        Assert.Equal({20.0, 6.0}, HostTest.Ents(Of DBPoint)().Select(Function(P) P.Position.Z).ToArray())
+        ' The grid's nodes sit at the cell centres; a grid has no triangles, even where the TIN has one.
+        Assert.Equal(New Point3d(105, 205, 1), Surfaces.Extents("grd").MinPoint)
+        Assert.Null(Surfaces.GetTriangleAt(New Point3d(20, 10, 0), "grd"))
+    End Sub
+
+    <Fact>
     Public Sub SurFilCvtConvertsATinFileToAGridFile()
         HostTest.NewDrawing()
         Dim TinNam As String = TempName("CvtTin.ts")

@@ -594,8 +594,26 @@ Public Class GridSurface
             Next
         Next
     End Function
+    ''' <summary>
+    ''' Each cell is split along its SW-NE diagonal as in ElevationAt, and a triangle with a null
+    ''' corner is skipped. Of the hits ahead of PriPnt along the ray through SecPnt, the nearest
+    ''' wins. Point3d.Origin is returned when there is none.
+    ''' </summary>
     Public Function Intersection(PriPnt As Point3d, SecPnt As Point3d) As Point3d
-        Return Point3d.Origin
+        Intersection = Point3d.Origin
+        Dim RayDir As Vector3d = PriPnt.GetVectorTo(SecPnt), MinDis As Double = Double.MaxValue, CurPnt As Point3d
+        For Row As Long = 0 To _NumRow - 2
+            For Col As Long = 0 To _NumCol - 2
+                Dim BotLef As Point3d = NodeLocation(Row, Col), TopRig As Point3d = NodeLocation(Row + 1, Col + 1)
+                For Each CnrPnt As Point3d In {NodeLocation(Row + 1, Col), NodeLocation(Row, Col + 1)}
+                    If {BotLef.Z, TopRig.Z, CnrPnt.Z}.Contains(_NulVal) Then Continue For
+                    If RayPlaneIntersect(PriPnt, SecPnt, BotLef, CnrPnt, TopRig, CurPnt) = 1 Then
+                        Dim CurDis As Double = PriPnt.GetVectorTo(CurPnt).DotProduct(RayDir)
+                        If CurDis >= 0 AndAlso CurDis < MinDis Then MinDis = CurDis : Intersection = CurPnt
+                    End If
+                Next
+            Next
+        Next
     End Function
     ''' <summary>
     ''' On success, the header replaces the grid parameters and a copy of the read array

@@ -848,8 +848,8 @@ Public Module Surfaces
 		' This starts at the origin, which is the failure result given in the summary.
 		Intersection = New Point3d
 
+		Dim NamDic As Dictionary(Of String, String) = GetNameDict()
 		If SurNam.Equals(CurNam) = False Then
-			Dim NamDic As Dictionary(Of String, String) = GetNameDict()
 			If NamDic.ContainsKey(SurNam) Then
 				Dim ActKey As String = KeyName(SurNam)
 				If NamDic.Item(SurNam).Equals("GRID") Then
@@ -861,10 +861,11 @@ Public Module Surfaces
 			End If
 		End If
 
-		If CurTin IsNot Nothing Then
-			Intersection = CurTin.Intersection(PriPnt, SecPnt)
-		ElseIf CurGrd IsNot Nothing Then
+		' An unknown name finds neither type and keeps the origin.
+		If NamDic.TryGetValue(SurNam).Equals("GRID") Then
 			Intersection = CurGrd.Intersection(PriPnt, SecPnt)
+		ElseIf NamDic.TryGetValue(SurNam).Equals("TIN") Then
+			Intersection = CurTin.Intersection(PriPnt, SecPnt)
 		End If
 
 	End Function

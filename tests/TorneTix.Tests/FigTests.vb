@@ -491,16 +491,24 @@ Public Class FigTests
         Near({New Point3d(30, 2, 5), New Point3d(30, 0, 5)}, Vtx(Lns(0)))
     End Sub
 
-    <Fact>
-    Public Sub ProjectDrawsASlopeLineFromTheBaseToTheSurface()
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub ProjectDrawsASlopeLineFromTheBaseToTheSurface(onGrid As Boolean)
         HostTest.NewDrawing()
-        PlaneTin(100, 0.1)
-        Dim Bas As ObjectId = Poly3d(0, 0, 95, 0, 100, 95)
-        HostTest.Answer(Hdl(Bas), "30", "100,50", "")
+        If onGrid Then
+            ' Nodes at -150 to 250 every 100, all at 50.
+            SurTests.ImportGrid("EG", {"ncols 5", "nrows 5", "xllcorner -200", "yllcorner -200", "cellsize 100", "NODATA_value -9999"}.Concat(Enumerable.Repeat("50 50 50 50 50", 5)).ToArray())
+            Surfaces.Deactivate()
+        Else
+            PlaneTin(50)
+        End If
+        Dim Bas As ObjectId = Poly3d(0, 0, 44, 0, 100, 44)
+        HostTest.Answer(Hdl(Bas), "20", "100,40", "")
         HostTest.Echoed(Sub() FigCmdUtils.Project())
         Dim Prj = HostTest.ModelSpaceIds().Where(Function(I) I <> Bas AndAlso TypeOf Ent(I) Is Polyline3d).ToList()
         Assert.Single(Prj)
-        Near({New Point3d(0, 50, 95), New Point3d(25, 50, 102.5)}, Vtx(Prj(0)))
+        Near({New Point3d(0, 40, 44), New Point3d(30, 40, 50)}, Vtx(Prj(0)))
     End Sub
 
     <Fact>

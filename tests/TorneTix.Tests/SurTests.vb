@@ -539,7 +539,7 @@ Public Class SurTests
     End Sub
 
     ''' <summary>Imports an ESRI ASCII grid of the lines as a surface stored in the drawing.</summary>
-    Private Shared Sub ImportGrid(name As String, ParamArray lines As String())
+    Friend Shared Sub ImportGrid(name As String, ParamArray lines As String())
         Dim GrdNam As String = TempName(name & ".asc")
         IO.File.WriteAllLines(GrdNam, lines)
         Dim Db = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database

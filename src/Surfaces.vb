@@ -272,12 +272,10 @@ Public Module Surfaces
 		End If
 
 		' The holder is chosen by the named surface's type.
-		If NamDic.ContainsKey(SurNam) Then
-			If NamDic.Item(SurNam).Equals("TIN") AndAlso CurTin.IsValid Then
-				ElevAtPoint = CurTin.ElevationAt(ChkPnt)
-			ElseIf NamDic.Item(SurNam).Equals("GRID") AndAlso CurGrd.IsValid Then
-				ElevAtPoint = CurGrd.ElevationAt(ChkPnt)
-			End If
+		If NamDic.TryGetValue(SurNam).Equals("TIN") AndAlso CurTin.IsValid Then
+			ElevAtPoint = CurTin.ElevationAt(ChkPnt)
+		ElseIf NamDic.TryGetValue(SurNam).Equals("GRID") AndAlso CurGrd.IsValid Then
+			ElevAtPoint = CurGrd.ElevationAt(ChkPnt)
 		End If
 
 	End Function
@@ -390,12 +388,10 @@ Public Module Surfaces
 
 		' The holder is chosen by the named surface's type; a name not in the drawing gives empty extents.
 		Dim NamDic As Dictionary(Of String, String) = GetNameDict()
-		If NamDic.ContainsKey(SurNam) Then
-			If NamDic.Item(SurNam).Equals("TIN") AndAlso CurTin.IsValid Then
-				Extents = CurTin.Extents
-			ElseIf NamDic.Item(SurNam).Equals("GRID") AndAlso CurGrd.IsValid Then
-				Extents = CurGrd.Extents
-			End If
+		If NamDic.TryGetValue(SurNam).Equals("TIN") AndAlso CurTin.IsValid Then
+			Extents = CurTin.Extents
+		ElseIf NamDic.TryGetValue(SurNam).Equals("GRID") AndAlso CurGrd.IsValid Then
+			Extents = CurGrd.Extents
 		End If
 
 	End Function
@@ -698,11 +694,8 @@ Public Module Surfaces
 		CheckSetCurrent(SurNam)
 
 		' A grid has no triangles, so a grid surface, like a name not in the drawing, gives Nothing.
-		Dim NamDic As Dictionary(Of String, String) = GetNameDict()
-		If NamDic.ContainsKey(SurNam) Then
-			If NamDic.Item(SurNam).Equals("TIN") AndAlso CurTin.IsValid Then
-				GetTriangleAt = CurTin.FindTriangleAtXY(ChkPnt.X, ChkPnt.Y)
-			End If
+		If GetNameDict().TryGetValue(SurNam).Equals("TIN") AndAlso CurTin.IsValid Then
+			GetTriangleAt = CurTin.FindTriangleAtXY(ChkPnt.X, ChkPnt.Y)
 		End If
 
 	End Function
@@ -871,10 +864,10 @@ Public Module Surfaces
 		End If
 
 		' An unknown name finds neither type and keeps the origin.
-		If NamDic.TryGetValue(SurNam).Equals("GRID") Then
-			Intersection = CurGrd.Intersection(PriPnt, SecPnt)
-		ElseIf NamDic.TryGetValue(SurNam).Equals("TIN") Then
+		If NamDic.TryGetValue(SurNam).Equals("TIN") Then
 			Intersection = CurTin.Intersection(PriPnt, SecPnt)
+		ElseIf NamDic.TryGetValue(SurNam).Equals("GRID") Then
+			Intersection = CurGrd.Intersection(PriPnt, SecPnt)
 		End If
 
 	End Function

@@ -118,7 +118,7 @@ Public Class MapTests
         Dim CsvFil As String = HostTest.TempFile("Feat.csv", "WKT,KIND", """LINESTRING (500000 4982950.5,500100 4983000,500200 4982950.5)"",Road",
                                                   """POLYGON ((500000 4982000,500050 4982000,500050 4982040,500000 4982000))"",Lot", """POINT (500020.5 4982500.25)"",Well")
         Dim TabFil As String = IO.Path.ChangeExtension(CsvFil, ".tab")
-        Assert.Equal(0, SurFileTests.Gdal("ogr2ogr", "-f ""MapInfo File"" -a_srs EPSG:26910 -oo KEEP_GEOM_COLUMNS=NO """ & TabFil & """ """ & CsvFil & """"))
+        SurFileTests.Gdal("ogr2ogr", "-f ""MapInfo File"" -a_srs EPSG:26910 -oo KEEP_GEOM_COLUMNS=NO """ & TabFil & """ """ & CsvFil & """")
         RegSet("MapFilImp", "TbrInf", True, "TbrZom", False)
         ImportFile(TabFil)
         ' On a layer named for the file, each with its field.
@@ -328,16 +328,6 @@ Public Class MapTests
         Assert.Equal(Shown, Back)
     End Sub
 
-    ''' <summary>Runs a GDAL program (Debian's gdal-bin) and returns what it printed.</summary>
-    Private Shared Function Gdal(ExeNam As String, ArgStr As String) As String
-        Using Prc As Diagnostics.Process = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo(ExeNam, ArgStr) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            Dim OutTxt As String = Prc.StandardOutput.ReadToEnd()
-            Prc.WaitForExit()
-            Assert.Equal(0, Prc.ExitCode)
-            Return OutTxt
-        End Using
-    End Function
-
     <Fact>
     Public Sub MapFilGdbExportsPointsLinesAndClosedLinesWithTheirDataToAFileGdb()
         NewDrawingIn("UTM84-10N")
@@ -364,12 +354,12 @@ Public Class MapTests
                 Frm.Accept.PerformClick()
             End Sub)
         ' One feature class a table, in the drawing's system, with the entity data as fields.
-        Dim PntInf As String = Gdal("ogrinfo", "-ro -al """ & GdbFol & """ SURVEY_PT")
+        Dim PntInf As String = SurFileTests.Gdal("ogrinfo", "-ro -al """ & GdbFol & """ SURVEY_PT")
         AssertHas("Geometry: 3D Point\s+Feature Count: 1\s", PntInf)
         AssertHas("ID\[""EPSG"",32610\]\]\s", PntInf)
         AssertHas("NAME \(String\) = Well\s+DEPTH \(Real\) = 30.5\s+POINT Z \(500050 4983000 12.5\)", PntInf)
-        AssertHas("Geometry: 3D Multi Line String\s+Feature Count: 1\s[\s\S]*LINESTRING Z \(\(500000.0* 4982950.4\d* 0,500000.0* 4983950.4\d* 0\)\)", Gdal("ogrinfo", "-ro -al """ & GdbFol & """ SURVEY_PL"))
-        AssertHas("Geometry: 3D Multi Polygon\s+Feature Count: 1\s[\s\S]*OWNER \(String\) = Smith\s+MULTIPOLYGON Z \(\(\(500100 4983000 5,", Gdal("ogrinfo", "-ro -al """ & GdbFol & """ SURVEY_PG"))
+        AssertHas("Geometry: 3D Multi Line String\s+Feature Count: 1\s[\s\S]*LINESTRING Z \(\(500000.0* 4982950.4\d* 0,500000.0* 4983950.4\d* 0\)\)", SurFileTests.Gdal("ogrinfo", "-ro -al """ & GdbFol & """ SURVEY_PL"))
+        AssertHas("Geometry: 3D Multi Polygon\s+Feature Count: 1\s[\s\S]*OWNER \(String\) = Smith\s+MULTIPOLYGON Z \(\(\(500100 4983000 5,", SurFileTests.Gdal("ogrinfo", "-ro -al """ & GdbFol & """ SURVEY_PG"))
     End Sub
 
     <Fact>
@@ -381,7 +371,7 @@ Public Class MapTests
                                         ({"Lots", "{""type"":""Polygon"",""coordinates"":[[[500100,4983000,5],[500200,4983000,5],[500200,4983100,5],[500100,4983000,5]]]}", "{""OWNER"":""Smith""}"})}
             Dim JsnFil As String = IO.Path.Combine(DirNam, LayDat(0) & ".geojson")
             IO.File.WriteAllText(JsnFil, "{""type"":""FeatureCollection"",""features"":[{""type"":""Feature"",""geometry"":" & LayDat(1) & ",""properties"":" & LayDat(2) & "}]}")
-            Gdal("ogr2ogr", "-overwrite -f OpenFileGDB """ & GdbFol & """ """ & JsnFil & """ -nln " & LayDat(0) & " -a_srs EPSG:32610")
+            SurFileTests.Gdal("ogr2ogr", "-overwrite -f OpenFileGDB """ & GdbFol & """ """ & JsnFil & """ -nln " & LayDat(0) & " -a_srs EPSG:32610")
         Next
         NewDrawingIn("UTM84-10N")
         Dim RowTxt As String = ""

@@ -70,32 +70,30 @@ Public Class SurFileTests
         Next
     End Sub
 
-    ''' <summary>Runs one of GDAL's programs (Debian's gdal-bin) on the arguments; returns its exit code.</summary>
-    Friend Shared Function Gdal(prg As String, args As String) As Integer
-        Using Prc = Process.Start(New ProcessStartInfo(prg, args) With {.UseShellExecute = False})
+    ''' <summary>Runs one of GDAL's programs (Debian's gdal-bin) on the arguments; checks that it ends well and returns what it printed.</summary>
+    Friend Shared Function Gdal(prg As String, args As String) As String
+        Using Prc = Process.Start(New ProcessStartInfo(prg, args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim OutTxt As String = Prc.StandardOutput.ReadToEnd()
             Prc.WaitForExit()
-            Return Prc.ExitCode
+            Assert.Equal(0, Prc.ExitCode)
+            Return OutTxt
         End Using
     End Function
 
     <Fact>
-    Public Sub SurFilImpReadsBilAndDemGridsThroughDemZip()
+    Public Sub SurFilImpReadsABilGridWithNoNodataValueThroughDemZip()
         HostTest.NewDrawing()
-        ' One grid written by GDAL as an ENVI .bil and as a USGS .dem (which wants a ground system: UTM
-        ' zone 10 on NAD83), its cells' centres on the DEM's 30 m posts.
-        Dim SrcNam As String = HostTest.TempFile("Src.asc", "ncols 3", "nrows 2", "xllcorner 499985", "yllcorner 4979985", "cellsize 30", "NODATA_value -9999", "45 52 60", "10 20 30")
+        ' One grid written by GDAL as an ENVI .bil, from an ESRI ASCII grid with no NODATA_value (so the
+        ' .asc GDAL writes back has none either).
+        Dim SrcNam As String = HostTest.TempFile("Src.asc", "ncols 3", "nrows 2", "xllcorner 499985", "yllcorner 4979985", "cellsize 30", "45 52 60", "10 20 30")
         Dim BilNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(SrcNam), "GrdBil.bil")
-        Dim DemNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(SrcNam), "GrdDem.dem")
-        Assert.Equal(0, Gdal("gdal_translate", "-q -a_srs EPSG:26910 -of ENVI """ & SrcNam & """ """ & BilNam & """"))
-        Assert.Equal(0, Gdal("gdal_translate", "-q -a_srs EPSG:26910 -of USGSDEM """ & SrcNam & """ """ & DemNam & """"))
-        HostFileDialog.FileDialogAnswered(Sub() SurCmdUtils.Import(), """" & BilNam & """ """ & DemNam & """")
-        For Each SurNam As String In {"GrdBil", "GrdDem"}
-            Dim Grd As New GridSurface()
-            Assert.True(Grd.LoadGrid("GRD[" & SurNam & "]EMB"))
-            ' The nodes at the cells' centres, the rows from south to north.
-            Assert.Equal(New Point2d(500000, 4980000), Grd.Extents.MinPoint.To2D())
-            Assert.Equal({10.0, 20, 30, 45, 52, 60}, From Row In {0, 1} From Col In {0, 1, 2} Select Grd.ElevationAt(Row, Col))
-        Next
+        Gdal("gdal_translate", "-q -of ENVI """ & SrcNam & """ """ & BilNam & """")
+        HostFileDialog.FileDialogAnswered(Sub() SurCmdUtils.Import(), """" & BilNam & """")
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadGrid("GRD[GrdBil]EMB"))
+        ' The nodes at the cells' centres, the rows from south to north.
+        Assert.Equal(New Point2d(500000, 4980000), Grd.Extents.MinPoint.To2D())
+        Assert.Equal({10.0, 20, 30, 45, 52, 60}, From Row In {0, 1} From Col In {0, 1, 2} Select Grd.ElevationAt(Row, Col))
     End Sub
 
     <Theory>

@@ -17,10 +17,12 @@ Imports SupExtAutoCAD
 Public Module Surfaces
 
 	''' <summary>
-	''' Caches the last surface loaded by name. Methods taking a name reload only when it differs
-	''' from CurNam. Contours and GetTriangles use whatever is loaded.
+	''' Caches the last surface loaded by name and its type (TIN or GRID), which picks the holder that
+	''' answers for it. Methods taking a name reload only when it differs from CurNam. Contours and
+	''' GetTriangles use whatever is loaded.
 	''' </summary>
 	Private CurNam As String = ""
+	Private CurTyp As String = ""
 	''' <summary>
 	''' TIN and grid are held separately. Deactivate replaces both with empty instances.
 	''' </summary>
@@ -54,6 +56,7 @@ Public Module Surfaces
 			End If
 
 			CurNam = SurNam
+			CurTyp = NamDic.Item(SurNam)
 
 		End If
 
@@ -175,6 +178,7 @@ Public Module Surfaces
 		CurTin = New TinSurface
 		CurGrd = New GridSurface
 		CurNam = ""
+		CurTyp = ""
 
 	End Sub
 
@@ -253,13 +257,13 @@ Public Module Surfaces
 	''' ----------------------------------------------------------------------------------------------------
 	Public Function ElevAtPoint(ByVal ChkPnt As Point3d, ByVal SurNam As String) As Double
 
-		' This value is returned when the name is not a surface in the drawing or its holder is not valid.
+		' This value is returned when the current surface's holder is not valid.
 		ElevAtPoint = -32767.0
 
 		' CurNam is compared case-sensitively while NamDic lookups ignore case, so a name
 		' differing only in case causes a reload.
-		Dim NamDic As Dictionary(Of String, String) = GetNameDict()
 		If SurNam.Equals(CurNam) = False Then
+			Dim NamDic As Dictionary(Of String, String) = GetNameDict()
 			If NamDic.ContainsKey(SurNam) Then
 				Dim ActKey As String = KeyName(SurNam)
 				If NamDic.Item(SurNam).Equals("GRID") Then
@@ -268,13 +272,13 @@ Public Module Surfaces
 					CurTin.LoadTin(ActKey, False)
 				End If
 				CurNam = SurNam
+				CurTyp = NamDic.Item(SurNam)
 			End If
 		End If
 
-		' The holder is chosen by the named surface's type.
-		If NamDic.TryGetValue(SurNam).Equals("TIN") AndAlso CurTin.IsValid Then
+		If CurTyp = "TIN" AndAlso CurTin.IsValid Then
 			ElevAtPoint = CurTin.ElevationAt(ChkPnt)
-		ElseIf NamDic.TryGetValue(SurNam).Equals("GRID") AndAlso CurGrd.IsValid Then
+		ElseIf CurTyp = "GRID" AndAlso CurGrd.IsValid Then
 			ElevAtPoint = CurGrd.ElevationAt(ChkPnt)
 		End If
 
@@ -306,6 +310,7 @@ Public Module Surfaces
 					CurTin.LoadTin(ActKey, False)
 				End If
 				CurNam = SurNam
+				CurTyp = NamDic.Item(SurNam)
 			End If
 
 			Dim ChkElv As Double = 0.0
@@ -386,11 +391,9 @@ Public Module Surfaces
 
 		CheckSetCurrent(SurNam)
 
-		' The holder is chosen by the named surface's type; a name not in the drawing gives empty extents.
-		Dim NamDic As Dictionary(Of String, String) = GetNameDict()
-		If NamDic.TryGetValue(SurNam).Equals("TIN") AndAlso CurTin.IsValid Then
+		If CurTyp = "TIN" AndAlso CurTin.IsValid Then
 			Extents = CurTin.Extents
-		ElseIf NamDic.TryGetValue(SurNam).Equals("GRID") AndAlso CurGrd.IsValid Then
+		ElseIf CurTyp = "GRID" AndAlso CurGrd.IsValid Then
 			Extents = CurGrd.Extents
 		End If
 
@@ -693,8 +696,8 @@ Public Module Surfaces
 
 		CheckSetCurrent(SurNam)
 
-		' A grid has no triangles, so a grid surface, like a name not in the drawing, gives Nothing.
-		If GetNameDict().TryGetValue(SurNam).Equals("TIN") AndAlso CurTin.IsValid Then
+		' A grid has no triangles, so a grid surface gives Nothing.
+		If CurTyp = "TIN" AndAlso CurTin.IsValid Then
 			GetTriangleAt = CurTin.FindTriangleAtXY(ChkPnt.X, ChkPnt.Y)
 		End If
 
@@ -850,8 +853,8 @@ Public Module Surfaces
 		' This starts at the origin, which is the failure result given in the summary.
 		Intersection = New Point3d
 
-		Dim NamDic As Dictionary(Of String, String) = GetNameDict()
 		If SurNam.Equals(CurNam) = False Then
+			Dim NamDic As Dictionary(Of String, String) = GetNameDict()
 			If NamDic.ContainsKey(SurNam) Then
 				Dim ActKey As String = KeyName(SurNam)
 				If NamDic.Item(SurNam).Equals("GRID") Then
@@ -860,13 +863,13 @@ Public Module Surfaces
 					CurTin.LoadTin(ActKey, False)
 				End If
 				CurNam = SurNam
+				CurTyp = NamDic.Item(SurNam)
 			End If
 		End If
 
-		' An unknown name finds neither type and keeps the origin.
-		If NamDic.TryGetValue(SurNam).Equals("TIN") Then
+		If CurTyp = "TIN" Then
 			Intersection = CurTin.Intersection(PriPnt, SecPnt)
-		ElseIf NamDic.TryGetValue(SurNam).Equals("GRID") Then
+		ElseIf CurTyp = "GRID" Then
 			Intersection = CurGrd.Intersection(PriPnt, SecPnt)
 		End If
 
@@ -1306,6 +1309,7 @@ Public Module Surfaces
                     CurTin.LoadTin(ActKey, False)
                 End If
                 CurNam = SurNam
+                CurTyp = NamDic.Item(SurNam)
             End If
         End If
 

@@ -487,7 +487,7 @@ Public Module SupExtMath
 
                 InsTyp = IIf(SetFlg, 1, 2)
             Else
-                Dim AngVal1, AngVal2, AngVal3, AngTot As Double
+                Dim AngTot As Double
                 Dim AniDeg As Double
                 Dim DifDeg As Double
                 Dim VecOne As Point3d
@@ -500,13 +500,11 @@ Public Module SupExtMath
                 SupExtPoint3d.Normalize(VecTwo)
                 VecThr = New Point3d(TriPt3.X - UseX, TriPt3.Y - UseY, TriPt3.Z - UseZ)
                 SupExtPoint3d.Normalize(VecThr)
-                AngVal1 = VecOne.X * VecTwo.X + VecOne.Y * VecTwo.Y + VecOne.Z * VecTwo.Z
-                AngVal2 = VecTwo.X * VecThr.X + VecTwo.Y * VecThr.Y + VecTwo.Z * VecThr.Z
-                AngVal3 = VecThr.X * VecOne.X + VecThr.Y * VecOne.Y + VecThr.Z * VecOne.Z
 
                 ' The three angles seen from a point inside the triangle, in its plane, sum to 360
-                ' degrees. Outside, they sum to less.
-                AngTot = ArcCosine(AngVal1) + ArcCosine(AngVal2) + ArcCosine(AngVal3)
+                ' degrees. Outside, they sum to less. Each angle is taken from both the cross and the
+                ' dot product, so a point on an edge (one angle of 180 degrees) sums to 360 as well.
+                AngTot = VecOne.GetAsVector.GetAngleTo(VecTwo.GetAsVector) + VecTwo.GetAsVector.GetAngleTo(VecThr.GetAsVector) + VecThr.GetAsVector.GetAngleTo(VecOne.GetAsVector)
                 AniDeg = AngTot * (180 / Math.PI)
                 DifDeg = Math.Abs(AniDeg - 360.0)
 

@@ -719,8 +719,10 @@ Public Module Surfaces
 
 		GetTriangles = New List(Of Triangle)
 
-		' SurNam is not used. The list stays empty unless a TIN is loaded.
-		If CurTin IsNot Nothing Then
+		CheckSetCurrent(SurNam)
+
+		' A grid has no triangles, so a grid surface gives an empty list.
+		If CurTyp = "TIN" AndAlso CurTin IsNot Nothing Then
 			If CurTin.IsValid Then
 				GetTriangles = CurTin.GetTrianglesBasic
 			ElseIf CurGrd.IsValid Then

@@ -378,6 +378,21 @@ Public Class FigTests
     End Sub
 
     <Fact>
+    Public Sub MarkSurfaceShowsASymbolWhereEachSpanMeetsTheGridEvenOnATriangleEdge()
+        HostTest.NewDrawing()
+        ' Nodes at -100 to 200 every 100 on the plane z = 50 + 0.1x.
+        SurTests.ImportGrid("EG", {"ncols 4", "nrows 4", "xllcorner -150", "yllcorner -150", "cellsize 100", "NODATA_value -9999"}.Concat(Enumerable.Repeat("40 50 60 70", 4)).ToArray())
+        Surfaces.Deactivate()
+        Dim Fig As ObjectId = Poly3d(0, 0, 40, 100, 0, 70, 200, 100, 60)
+        Dim Oth As ObjectId = Poly3d(100, 0, 70, 200, 60, 60)
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigMrkTmp", "SymTyp", "Dot")
+        HostTest.Answer(Hdl(Fig) & " " & Hdl(Oth), "Surface")
+        HostTest.Echoed(Sub() FigCmdUtils.Mark())
+        ' (150,50) lies on the diagonal the cell's two triangles share.
+        Assert.Equal({New Point2d(50, 0), New Point2d(150, 50), New Point2d(150, 30)}, MarkerCenters())
+    End Sub
+
+    <Fact>
     Public Sub MarkVerticesShowsASymbolOnEachVertexOfTheClosedFigure()
         HostTest.NewDrawing()
         Dim Fig As ObjectId = Fig3d()

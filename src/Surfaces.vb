@@ -18,8 +18,8 @@ Public Module Surfaces
 
 	''' <summary>
 	''' Caches the last surface loaded by name and its type (TIN or GRID), which picks the holder that
-	''' answers for it. Methods taking a name reload only when it differs from CurNam. Contours and
-	''' GetTriangles use whatever is loaded.
+	''' answers for it. Methods taking a name reload only when it differs from CurNam. Contours uses
+	''' whatever is loaded.
 	''' </summary>
 	Private CurNam As String = ""
 	Private CurTyp As String = ""

@@ -699,6 +699,18 @@ Public Class SurTests
         Assert.True(Minor.All(Function(P) P.Layer = "Shown_CONTMIN"))
         Assert.Equal({12.0, 14.0, 16.0, 18.0}, Minor.Select(Function(P) P.Elevation).Distinct().OrderBy(Function(Z) Z).ToArray())
         Assert.All(Minor, Sub(P) Assert.Equal(P.Elevation - 10, P.GetPoint2dAt(0).Y, 6))
+        ' A grid shown next has its nodes and no faces, though the TIN just shown is still held.
+        ImportGrid("slopeg", "ncols 2", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "5 6", "7 8")
+        Assert.Empty(HostTest.WhileShown(Of SurDisplayBlock)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDisplayBlock()),
+            Sub(Frm)
+                Frm.SurLst.SelectedItem = "slopeg"
+                Frm.FacTog.Checked = True : Frm.FacLay.Text = "GridFaces"
+                Frm.PntTog.Checked = True : Frm.PntLay.Text = "GridPoints"
+                Frm.Accept.PerformClick()
+            End Sub))
+        Assert.Equal(4, Ents(Of DBPoint)().Where(Function(P) P.Layer = "GridPoints").Count())
+        Assert.Empty(Ents(Of Face)().Where(Function(F) F.Layer = "GridFaces"))
     End Sub
 
     <Fact>

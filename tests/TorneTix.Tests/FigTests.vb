@@ -491,24 +491,28 @@ Public Class FigTests
         Near({New Point3d(30, 2, 5), New Point3d(30, 0, 5)}, Vtx(Lns(0)))
     End Sub
 
+    ' The ray along the TIN's edge (0,0)-(-50,-50), and along the grid cell's diagonal
+    ' (0,100)-(100,200), meets the surface on that edge, which counts as inside both triangles.
     <Theory>
-    <InlineData(False)>
-    <InlineData(True)>
-    Public Sub ProjectDrawsASlopeLineFromTheBaseToTheSurface(onGrid As Boolean)
+    <InlineData(False, "100,40", 40, 30, 40)>
+    <InlineData(True, "100,40", 40, 30, 40)>
+    <InlineData(False, "-110,-110", 0, -21.2132, -21.2132)>
+    <InlineData(True, "100,200", 100, 21.2132, 121.2132)>
+    Public Sub ProjectDrawsASlopeLineFromTheBaseToTheSurface(onGrid As Boolean, dir As String, y0 As Double, x1 As Double, y1 As Double)
         HostTest.NewDrawing()
         If onGrid Then
-            ' Nodes at -150 to 250 every 100, all at 50.
-            SurTests.ImportGrid("EG", {"ncols 5", "nrows 5", "xllcorner -200", "yllcorner -200", "cellsize 100", "NODATA_value -9999"}.Concat(Enumerable.Repeat("50 50 50 50 50", 5)).ToArray())
+            ' Nodes at -100 to 300 every 100, all at 50.
+            SurTests.ImportGrid("EG", {"ncols 5", "nrows 5", "xllcorner -150", "yllcorner -150", "cellsize 100", "NODATA_value -9999"}.Concat(Enumerable.Repeat("50 50 50 50 50", 5)).ToArray())
             Surfaces.Deactivate()
         Else
             PlaneTin(50)
         End If
         Dim Bas As ObjectId = Poly3d(0, 0, 44, 0, 100, 44)
-        HostTest.Answer(Hdl(Bas), "20", "100,40", "")
+        HostTest.Answer(Hdl(Bas), "20", dir, "")
         HostTest.Echoed(Sub() FigCmdUtils.Project())
         Dim Prj = HostTest.ModelSpaceIds().Where(Function(I) I <> Bas AndAlso TypeOf Ent(I) Is Polyline3d).ToList()
         Assert.Single(Prj)
-        Near({New Point3d(0, 40, 44), New Point3d(30, 40, 50)}, Vtx(Prj(0)))
+        Near({New Point3d(0, y0, 44), New Point3d(x1, y1, 50)}, Vtx(Prj(0)))
     End Sub
 
     <Fact>

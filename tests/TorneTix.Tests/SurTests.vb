@@ -1147,11 +1147,20 @@ Public Class SurTests
         Assert.Equal({11.0, 13.0, 15.0, 17.0, 19.0}, Pts.Select(Function(P) P.Z).ToArray())
     End Sub
 
-    <Fact>
-    Public Sub SurPadDesDaylightsAPadOntoTheSurfaceAtTheFillSlope()
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub SurPadDesDaylightsAPadOntoTheSurfaceAtTheFillSlope(onGrid As Boolean)
         HostTest.NewDrawing()
-        MakeTin("Ground", "0,0,10", "100,0,10", "100,100,10", "0,100,10")
-        ' A pad 5 above the ground: at 100 % its fill reaches the ground 5 out.
+        ' The ground: a flat TIN at 10, or a grid z = 10 + 0.05x with nodes (cell centres) every 10 from 0 to 100,
+        ' where the toe rays at y 40, 50 and 60 run along grid lines.
+        Dim Rise As Double = If(onGrid, 0.05, 0)
+        If onGrid Then
+            ImportGrid("Slope", {"ncols 11", "nrows 11", "xllcorner -5", "yllcorner -5", "cellsize 10", "NODATA_value -9999"}.Concat(Enumerable.Repeat("10 10.5 11 11.5 12 12.5 13 13.5 14 14.5 15", 11)).ToArray())
+        Else
+            MakeTin("Ground", "0,0,10", "100,0,10", "100,100,10", "0,100,10")
+        End If
+        ' A pad at 15: at 100 % its fill falls 1 for each 1 out.
         Dim PadId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(40, 40, 15), New Point3d(60, 40, 15), New Point3d(60, 60, 15), New Point3d(40, 60, 15)}), True))
         Dim Out As String = Nothing
         Dim Msgs = HostTest.WhileShown(Of SurPadDesign)(
@@ -1169,46 +1178,18 @@ Public Class SurTests
             End Sub)
         Assert.Empty(Msgs)
         Dim Lines = Ents(Of Polyline3d)()
-        ' The daylight line: the longest, closed, on the ground all round 5 out from the pad.
+        ' The daylight line: the longest, closed, on the ground all round, as far out from the pad as it falls.
         Dim Bnd As Polyline3d = Lines.OrderByDescending(Function(P) P.Length).First()
         Dim Vtx As List(Of Point3d)
         Using Trn = Bnd.ObjectId.Database.TransactionManager.StartTransaction()
             Vtx = Bnd.Cast(Of ObjectId)().Select(Function(V) DirectCast(Trn.GetObject(V, OpenMode.ForRead), PolylineVertex3d).Position).ToList()
         End Using
-        Assert.True(Vtx.All(Function(P) Math.Abs(P.Z - 10) < 0.01), String.Join(" ", Vtx))
-        Assert.True(Vtx.All(Function(P) Math.Abs(New Vector2d(Math.Max(0, Math.Max(40 - P.X, P.X - 60)), Math.Max(0, Math.Max(40 - P.Y, P.Y - 60))).Length - 5) < 0.01), String.Join(" ", Vtx))
+        Assert.True(Vtx.All(Function(P) Math.Abs(P.Z - (10 + Rise * P.X)) < 0.01), String.Join(" ", Vtx))
+        Assert.True(Vtx.All(Function(P) Math.Abs(15 - New Vector2d(Math.Max(0, Math.Max(40 - P.X, P.X - 60)), Math.Max(0, Math.Max(40 - P.Y, P.Y - 60))).Length - P.Z) < 0.01), String.Join(" ", Vtx))
+        ' The east toe, the rays on the grid lines too (not left at their tips, x 110).
+        Dim EasX As Double = 60 + (5 - 60 * Rise) / (1 + Rise)
+        Assert.Equal({40.0, 45, 50, 55, 60}, Vtx.Where(Function(P) Math.Abs(P.X - EasX) < 0.0001).Select(Function(P) P.Y).OrderBy(Function(Y) Y).ToArray())
         Assert.Contains("MinElv: 15.0", Out)
-    End Sub
-
-    <Fact>
-    Public Sub SurPadDesDaylightsAPadOntoAGridAlongItsGridLines()
-        HostTest.NewDrawing()
-        ' z = 10 + 0.05x, nodes (cell centres) every 10 from 0 to 100: the toe rays at y 40, 50 and 60 run along grid lines.
-        ImportGrid("Slope", {"ncols 11", "nrows 11", "xllcorner -5", "yllcorner -5", "cellsize 10", "NODATA_value -9999"}.Concat(Enumerable.Repeat("10 10.5 11 11.5 12 12.5 13 13.5 14 14.5 15", 11)).ToArray())
-        Dim PadId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(40, 40, 15), New Point3d(60, 40, 15), New Point3d(60, 60, 15), New Point3d(40, 60, 15)}), True))
-        Dim Msgs = HostTest.WhileShown(Of SurPadDesign)(
-            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurPadDesign()),
-            Sub(Frm)
-                Frm.UseUni.Text = "Percent"
-                Frm.CutSlp.Text = "50" : Frm.FilSlp.Text = "50"
-                Frm.VecLen.Text = "50" : Frm.LinSpc.Text = "5" : Frm.AngSpc.Text = "30"
-                Frm.DrwLin.Checked = True
-                Frm.IntMod.Checked = False
-                Frm.CalVol.Checked = False
-                Frm.GrpRes.Checked = False
-                HostTest.Answer(PadId.Handle.ToString())
-                Frm.Accept.PerformClick()
-            End Sub)
-        Assert.Empty(Msgs)
-        Dim Bnd As Polyline3d = Ents(Of Polyline3d)().OrderByDescending(Function(P) P.Length).First()
-        Dim Vtx As List(Of Point3d)
-        Using Trn = Bnd.ObjectId.Database.TransactionManager.StartTransaction()
-            Vtx = Bnd.Cast(Of ObjectId)().Select(Function(V) DirectCast(Trn.GetObject(V, OpenMode.ForRead), PolylineVertex3d).Position).ToList()
-        End Using
-        ' Every toe point is on the ground at 50 % below the pad, the east ones on the grid lines too (not left at their tips, x 110).
-        Assert.True(Vtx.All(Function(P) Math.Abs(P.Z - (10 + 0.05 * P.X)) < 0.01), String.Join(" ", Vtx))
-        Assert.True(Vtx.All(Function(P) Math.Abs(15 - 0.5 * New Vector2d(Math.Max(0, Math.Max(40 - P.X, P.X - 60)), Math.Max(0, Math.Max(40 - P.Y, P.Y - 60))).Length - P.Z) < 0.01), String.Join(" ", Vtx))
-        Assert.Equal({40.0, 45, 50, 55, 60}, Vtx.Where(Function(P) Math.Abs(P.X - 63.6364) < 0.0001).Select(Function(P) P.Y).OrderBy(Function(Y) Y).ToArray())
     End Sub
 
     <Fact>

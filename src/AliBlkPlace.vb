@@ -52,15 +52,15 @@ Public Class AliBlkPlace
                         ' Station, offset, scale and rotation must hold numeric text. The row
                         ' defaults leave station and offset empty, which does not convert to
                         ' Double.
-                        Dim InsSta As Double = CType(WrkGrd.Item(1, CurPos).Value, Double)
-                        Dim InsOff As Double = CType(WrkGrd.Item(2, CurPos).Value, Double)
+                        Dim InsSta As Double = If("".Equals(WrkGrd.Item(1, CurPos).Value), Double.NaN, CType(WrkGrd.Item(1, CurPos).Value, Double))
+                        Dim InsOff As Double = If("".Equals(WrkGrd.Item(2, CurPos).Value), Double.NaN, CType(WrkGrd.Item(2, CurPos).Value, Double))
                         Dim InsScl As Double = CType(WrkGrd.Item(3, CurPos).Value, Double)
                         Dim InsRot As Double = CType(WrkGrd.Item(4, CurPos).Value, Double)
                         Dim InsLay As String = CType(WrkGrd.Item(5, CurPos).Value, String)
                         Dim InsAtt As String = CType(WrkGrd.Item(6, CurPos).Value, String)
                         ' A row whose station and offset this call rejects is skipped without a
                         ' message.
-                        If PointLocation(AliInf.HorOid, InsSta, InsOff, LatSta, LatOff) Then    ' Found Alignment
+                        If Not Double.IsNaN(InsSta) AndAlso Not Double.IsNaN(InsOff) AndAlso PointLocation(AliInf.HorOid, InsSta, InsOff, LatSta, LatOff) Then    ' Found Alignment
                             Dim InsLoc As New Point3d(LatOff, LatSta, 0)
                             Dim BlkNew As ObjectId = CurBlkTbl(BlkNam)
                             Dim CurBlkDef As BlockTableRecord = CType(BlkNew.GetObject(OpenMode.ForRead, False), BlockTableRecord)
@@ -89,8 +89,8 @@ Public Class AliBlkPlace
                                                         ' the scale and rotation above must already be set.
                                                         CurAttRef.SetAttributeFromBlock(CurAttDef, CurBlkRef.BlockTransform)
                                                         For Each CurAtt As String In CurAtts
-                                                            Dim TmpAtt() As String = CurAtt.Split(CChr(":"))
-                                                            If TmpAtt(0).ToUpper = CurAttRef.Tag.ToUpper Then CurAttRef.TextString = TmpAtt(1)
+                                                            Dim TmpAtt() As String = CurAtt.Split(New Char() {CChr(":")}, 2)
+                                                            If TmpAtt.Length > 1 AndAlso TmpAtt(0).ToUpper = CurAttRef.Tag.ToUpper Then CurAttRef.TextString = TmpAtt(1)
                                                         Next
                                                         CurBlkRef.AttributeCollection.AppendAttribute(CurAttRef)
                                                         CurTrn.AddNewlyCreatedDBObject(CurAttRef, True)

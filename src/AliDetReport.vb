@@ -99,8 +99,9 @@ Public Class AliDetReport
         If PtsRes.Status = PromptStatus.OK Then
             Dim PntOid As ObjectId = PtsRes.ObjectId
             Using MyTrans As Transaction = ActDbs.TransactionManager.StartTransaction()
-                AliInf = GetInfo(PntOid)
-                If AliInf.HorOid.IsValid Then
+                Dim PikInf As AlignInfo = GetInfo(PntOid)
+                If PikInf.HorOid.IsValid Then
+                    AliInf = PikInf
                     ' Setting the list text selects the matching item, which raises
                     ' SelectedIndexChanged and rebuilds the report. An invalid pick changes
                     ' nothing.

@@ -89,7 +89,7 @@ Partial Class AliProperties
     Me.PrmLyo.ColumnCount = 2
     Me.PrmLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
     Me.PrmLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-    Me.PrmLyo.Controls.Add(Me.AliDes, 0, 1)
+    Me.PrmLyo.Controls.Add(Me.AliDes, 1, 1)
     Me.PrmLyo.Controls.Add(Me.LblNam, 0, 0)
     Me.PrmLyo.Controls.Add(Me.AliNam, 1, 0)
     Me.PrmLyo.Controls.Add(Me.LblSta, 0, 2)

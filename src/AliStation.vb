@@ -77,13 +77,12 @@ Public Class AliStation
                 ' holds the true begin station, then the stepped stations, then the true end
                 ' station.
                 For StaEnd As Double = BegSta To EndSta Step MinVal
-                    StaBnd.Add(StaEnd)
+                    If StaEnd <> AliInf.BegSta AndAlso StaEnd <> AliInf.EndSta Then StaBnd.Add(StaEnd)
                 Next
                 StaBnd.Add(AliInf.EndSta)
                 For Each AliPos As Double In StaBnd
                     ' The final entry is moved to the curve's full length, so the last distance
-                    ' passed to GetPointAtDist equals TotLen rather than a stored end station. Any
-                    ' earlier entry with the same value is moved too.
+                    ' passed to GetPointAtDist equals TotLen rather than a stored end station.
                     If AliPos = StaBnd(StaBnd.Count - 1) Then AliPos = AliInf.TotLen + AliInf.BegSta
                     ' This is the distance from the curve start. With BegSta 1000, station 1150 is
                     ' 150 along.
@@ -374,8 +373,9 @@ Public Class AliStation
         If AliRes.Status = PromptStatus.OK Then
             Dim AliOid As ObjectId = AliRes.ObjectId
             Using tr As Transaction = ActDbs.TransactionManager.StartTransaction
-                AliInf = GetInfo(AliOid)
-                If AliInf.HorOid.IsValid = True Then
+                Dim PikInf As Alignments.AlignInfo = GetInfo(AliOid)
+                If PikInf.HorOid.IsValid = True Then
+                    AliInf = PikInf
                     ' When the name is in the list this selects it, and the index-changed handler
                     ' then reloads AliInf by name.
                     AliLst.Text = AliInf.AliNam
@@ -463,7 +463,7 @@ Public Class AliStation
     End Sub
 
     Private Sub TblCpy_Click(sender As Object, e As EventArgs) Handles TbrCpy.Click
-        GenDataGrid.RowDelete(WrkGrd)
+        GenDataGrid.SendToClipboard(WrkGrd)
     End Sub
 
     Private Sub TblExl_Click(sender As Object, e As EventArgs) Handles TbrExl.Click

@@ -283,7 +283,7 @@ Public Class AliTests
                 Frm.Accept.PerformClick()
             End Sub)
         Dim Majors = Inserts("AliMajCen").Select(Function(R) R.Value("MAJOR") & "+" & R.Value("MINOR")).ToList()
-        Assert.Equal({"10+00", "10+00", "11+00", "12+00"}, Majors)
+        Assert.Equal({"10+00", "11+00", "12+00"}, Majors)
         Assert.Equal(4, Inserts("AliMinMrk").Count)
         Dim Labels = Inserts("AliStaLin").Select(Function(R) R.Value("LABEL")).OrderBy(Function(T) T).ToList()
         Assert.Equal({"BP:10+00.00", "EP:12+57.08", "PC:11+00.00", "PT:12+57.08"}, Labels)

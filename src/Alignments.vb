@@ -88,7 +88,7 @@ Module Alignments
         '
         GetDictionary = New Dictionary(Of String, ObjectId)(StringComparer.OrdinalIgnoreCase)
         For Each KvPair As KeyValuePair(Of String, ObjectId) In TmpDic
-            GetDictionary.Add(KvPair.Key, KvPair.Value)
+            If Not GetDictionary.ContainsKey(KvPair.Key) Then GetDictionary.Add(KvPair.Key, KvPair.Value)
         Next
 
     End Function
@@ -354,7 +354,7 @@ Module Alignments
                 SW.WriteLine("<?xml version=" & DotNetSupp.GenStrings.InQuotes("1.0", Chr(34)) & "?>")
                 SW.WriteLine("<LandXML xmlns=" & DotNetSupp.GenStrings.InQuotes("http://www.landxml.org/schema/LandXML-1.2", Chr(34)) & " xmlns:xsi=" & DotNetSupp.GenStrings.InQuotes("http://www.w3.org/2001/XMLSchema-instance", Chr(34)) & " xsi:schemaLocation=" & DotNetSupp.GenStrings.InQuotes("http://www.landxml.org/schema/LandXML-1.0/LandXML-1.0.Xsd", Chr(34)) & " version=" & DotNetSupp.GenStrings.InQuotes("1.0", Chr(34)) & " date=" & DotNetSupp.GenStrings.InQuotes("2005-03-01", Chr(34)) & " time=" & DotNetSupp.GenStrings.InQuotes("15:12:52", Chr(34)) & " readOnly=" & DotNetSupp.GenStrings.InQuotes("false", Chr(34)) & " language=" & DotNetSupp.GenStrings.InQuotes("English", Chr(34)) & ">")
                 SW.WriteLine(StrDup(2, " ") & "<Alignments>")
-                SW.WriteLine(StrDup(4, " ") & "<Alignment name='" & AliNam & "' staStart='" & BegSta.ToString & "' length='" & Vertex3dList.Length(VtxLst).ToString & "'>")
+                SW.WriteLine(StrDup(4, " ") & "<Alignment name='" & System.Security.SecurityElement.Escape(AliNam) & "' staStart='" & BegSta.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' length='" & Vertex3dList.Length(VtxLst).ToString(System.Globalization.CultureInfo.InvariantCulture) & "'>")
                 SW.WriteLine(StrDup(6, " ") & "<CoordGeom>")
                 ' Each segment needs its end vertex, so the loop stops one short. Fewer than two
                 ' vertices give an empty CoordGeom.
@@ -366,17 +366,17 @@ Module Alignments
                     ' Line, otherwise an arc with centre and rotation.
                     If VtxBlg.Equals(0) = True Then
                         SW.WriteLine(StrDup(8, " ") & "<Line>")
-                        SW.WriteLine(StrDup(10, " ") & "<Start>" & VtxBeg.Y.ToString("F8") & " " & VtxBeg.X.ToString("F8") & "</Start>")
-                        SW.WriteLine(StrDup(10, " ") & "<End>" & VtxEnd.Y.ToString("F8") & " " & VtxEnd.X.ToString("F8") & "</End>")
+                        SW.WriteLine(StrDup(10, " ") & "<Start>" & VtxBeg.Y.ToString("F8", System.Globalization.CultureInfo.InvariantCulture) & " " & VtxBeg.X.ToString("F8", System.Globalization.CultureInfo.InvariantCulture) & "</Start>")
+                        SW.WriteLine(StrDup(10, " ") & "<End>" & VtxEnd.Y.ToString("F8", System.Globalization.CultureInfo.InvariantCulture) & " " & VtxEnd.X.ToString("F8", System.Globalization.CultureInfo.InvariantCulture) & "</End>")
                         SW.WriteLine(StrDup(8, " ") & "</Line>")
                     Else
                         ' The bulge sign sets the direction; in polyline convention a negative
                         ' bulge runs clockwise.
                         Using Arc As CircularArc3d = CircularArcBy.ChordBulge(VtxBeg.To2D.To3D, VtxEnd.To2D.To3D, VtxBlg, ExtCircularArc.ArcDirFromBulge(VtxBlg))
-                            SW.WriteLine(StrDup(8, " ") & "<Curve rot='" & IIf(Arc.Clockwise, "cw", "ccw") & "' radius='" & Arc.Radius.ToString & "' crvType='arc'>")
-                            SW.WriteLine(StrDup(10, " ") & "<Start>" & VtxBeg.Y.ToString("F8") & " " & VtxBeg.X.ToString("F8") & "</Start>")
-                            SW.WriteLine(StrDup(10, " ") & "<Center>" & Arc.Center.Y.ToString("F8") & " " & Arc.Center.X.ToString("F8") & "</Center>")
-                            SW.WriteLine(StrDup(10, " ") & "<End>" & VtxEnd.Y.ToString("F8") & " " & VtxEnd.X.ToString("F8") & "</End>")
+                            SW.WriteLine(StrDup(8, " ") & "<Curve rot='" & IIf(Arc.Clockwise, "cw", "ccw") & "' radius='" & Arc.Radius.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' crvType='arc'>")
+                            SW.WriteLine(StrDup(10, " ") & "<Start>" & VtxBeg.Y.ToString("F8", System.Globalization.CultureInfo.InvariantCulture) & " " & VtxBeg.X.ToString("F8", System.Globalization.CultureInfo.InvariantCulture) & "</Start>")
+                            SW.WriteLine(StrDup(10, " ") & "<Center>" & Arc.Center.Y.ToString("F8", System.Globalization.CultureInfo.InvariantCulture) & " " & Arc.Center.X.ToString("F8", System.Globalization.CultureInfo.InvariantCulture) & "</Center>")
+                            SW.WriteLine(StrDup(10, " ") & "<End>" & VtxEnd.Y.ToString("F8", System.Globalization.CultureInfo.InvariantCulture) & " " & VtxEnd.X.ToString("F8", System.Globalization.CultureInfo.InvariantCulture) & "</End>")
                             SW.WriteLine(StrDup(8, " ") & "</Curve>")
                         End Using
                     End If
@@ -384,10 +384,10 @@ Module Alignments
                 SW.WriteLine(StrDup(6, " ") & "</CoordGeom>")
                 ' The profile is written only when there is one PVI per horizontal vertex.
                 If PviLst IsNot Nothing AndAlso PviLst.Count = VtxLst.Count Then
-                    SW.WriteLine(StrDup(4, " ") & "<Profile name='" & AliNam & "'>")
-                    SW.WriteLine(StrDup(6, " ") & "<ProfAlign name='PVI List - " & AliNam & "'>")
+                    SW.WriteLine(StrDup(4, " ") & "<Profile name='" & System.Security.SecurityElement.Escape(AliNam) & "'>")
+                    SW.WriteLine(StrDup(6, " ") & "<ProfAlign name='PVI List - " & System.Security.SecurityElement.Escape(AliNam) & "'>")
                     For Each PviPnt As Point2d In PviLst
-                        SW.WriteLine(StrDup(8, " ") & "<PVI>" & PviPnt.X.ToString & " " & PviPnt.Y.ToString & "</PVI>")
+                        SW.WriteLine(StrDup(8, " ") & "<PVI>" & PviPnt.X.ToString(System.Globalization.CultureInfo.InvariantCulture) & " " & PviPnt.Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "</PVI>")
                     Next
                     SW.WriteLine(StrDup(6, " ") & "</ProfAlign>")
                     SW.WriteLine(StrDup(4, " ") & "</Profile>")

@@ -265,7 +265,7 @@ Partial Public Class AppCommand
                               Dim pth As New Point3d(PntSnp.X + 0.1, PntSnp.Y + 0.1, PntSnp.Z)
                               Dim exn As New Extents3d(ptl, pth)
                               Dim crsList As New List(Of TypedValue)
-                              crsList.Add(New TypedValue(DxfCode.Start, "ARC,LINE,POLYLINE"))
+                              crsList.Add(New TypedValue(DxfCode.Start, "ARC,LINE,LWPOLYLINE,POLYLINE"))
                               Dim crsFilter As New IntelliCAD.EditorInput.SelectionFilter(crsList.ToArray)
                               Dim crsRes As IntelliCAD.EditorInput.PromptSelectionResult =
                                   SupExtEditor.ActEdt.SelectCrossingWindow(exn.MinPoint, exn.MaxPoint, crsFilter)
@@ -406,7 +406,11 @@ Partial Public Class AppCommand
 #Else
                   Dim CurEnt = Obj
 #End If
-                  Dim XArr = Obj.GetXDataForApplication("DSMW_FEALNKOFS").AsArray
+                  Dim XRbf = Obj.GetXDataForApplication("DSMW_FEALNKOFS")
+
+                  If XRbf Is Nothing Then Exit Select
+
+                  Dim XArr = XRbf.AsArray
 
                   If XArr Is Nothing Then Exit Select
 
@@ -915,7 +919,7 @@ Partial Public Class AppCommand
                   If Alignments.StationOffset(AliOid, SymBlk.Y, SymBlk.X, CurSta, CurOff) = True Then
 
                       Dim CurStr = CurSta.ToString(MapDefault.AliStaFmt)
-                      Dim OffStr As String = CurOff.ToString(GenFormat.FormatStr(SupExtDatabase.ActDbs.Lunits))
+                      Dim OffStr As String = CurOff.ToString(GenFormat.FormatStr(SupExtDatabase.ActDbs.Luprec))
 
                       If TypeOf (Obj) Is BlockReference Then
 

@@ -257,7 +257,7 @@ Module AliCmdUtils
                             If strMod = "Block" Then
                                 Dim dtnInserts As New Dictionary(Of String, String)
                                 dtnInserts.Add("STATION", dblSta.ToString(MapDefault.AliStaFmt))
-                                dtnInserts.Add("OFFSET", dblOfs.ToString(DotNetSupp.GenFormat.FormatStr(ActDbs.Lunits, False)))
+                                dtnInserts.Add("OFFSET", dblOfs.ToString(DotNetSupp.GenFormat.FormatStr(ActDbs.Luprec, False)))
                                 Dim brcIns As BlockTableRecord = BlockRecByName(ActDbs, strNam, OpenMode.ForWrite)
                                 Dim brfInst As BlockReference = SupExtBlockRec.AddInsert(btrMod, brcIns, _
                                         pnt3Test, ActDbs.Textsize, 0, dtnInserts)

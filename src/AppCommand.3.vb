@@ -599,8 +599,8 @@ Public Shared Sub EntDatFlt()
 
         If AppLicense.SysLicValidate(1) = False Then Exit Sub
 
-        ' The palette is built, styled and shown only on the first call. Later calls leave an
-        ' existing palette as it is.
+        ' The palette is built and styled only on the first call. Visible is set on every call,
+        ' so running the command again shows a palette that the user has closed.
         If FltEdt Is Nothing Then
 
             FltEdt = New _
@@ -624,6 +624,8 @@ Public Shared Sub EntDatFlt()
             DrwFrm.Dock = DockStyle.Fill
 
         End If
+
+        FltEdt.Visible = True
 
     End Sub
 

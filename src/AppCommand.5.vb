@@ -63,9 +63,9 @@ Partial Public Class AppCommand
                 Dim bComStr As String
                 ' This builds the text "X,Y,Z" followed by a carriage return, which submits the
                 ' point as if the user had typed it. For example, X=1000.5, Y=2000.25, Z=10 gives
-                ' "1000.5,2000.25,10" and then Enter. The conversion uses default ToString
+                ' "1000.5,2000.25,10" and then Enter. The conversion uses invariant-culture
                 ' formatting.
-                bComStr = (AppSupport.AppLstGps.X).ToString & "," & (AppSupport.AppLstGps.Y).ToString & "," & (AppSupport.AppLstGps.Z).ToString & vbCr
+                bComStr = (AppSupport.AppLstGps.X).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & (AppSupport.AppLstGps.Y).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & (AppSupport.AppLstGps.Z).ToString(System.Globalization.CultureInfo.InvariantCulture) & vbCr
                 ' The text goes to the active editor's command line. It has to go there, not to a
                 ' new command, so that it reaches the prompt that LGP interrupted.
                 SupExtEditor.SendCommand(SupExtEditor.ActEdt, bComStr, False, True, True)

@@ -464,7 +464,7 @@ Module AliCmdUtils
                             Dim strComd As String = ""
                             ' The point goes to the command line as X,Y text, so easting comes
                             ' first, and the trailing return ends the input.
-                            strComd += dblEas.ToString + "," + dblNor.ToString
+                            strComd += dblEas.ToString(System.Globalization.CultureInfo.InvariantCulture) + "," + dblNor.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             strComd += vbCr
                             SendCommand(ActEdt, strComd, False, True, True)
                         End If

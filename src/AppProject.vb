@@ -30,6 +30,7 @@ Public Class AppProject
 
         AddHandler Application.DocumentManager.DocumentBecameCurrent, AddressOf DocActivated
         AddHandler Application.DocumentManager.DocumentToBeDestroyed, AddressOf DocToBeDestroyed
+        AddHandler Application.DocumentManager.DocumentCreated, AddressOf DocCreated
         AddHandler Application.SystemVariableChanged, AddressOf SysVarChanged
 
         ' DocumentBecameCurrent fires only on later switches, so the tree for the current drawing
@@ -144,6 +145,9 @@ Public Class AppProject
         ElseIf e.Node.SelectedImageKey.StartsWith("Surf") Then
             PrjTre.ContextMenuStrip = SurMnu
 
+        Else
+            PrjTre.ContextMenuStrip = Nothing
+
         End If
 
     End Sub
@@ -240,7 +244,7 @@ Public Class AppProject
                         End If
 
                         Dim PntLst As New List(Of String)
-                        Dim PntObj As New Dictionary(Of String, ObjectId)
+                        Dim PntObj As New Dictionary(Of String, List(Of ObjectId))
                         ' The setting is a comma-separated list of attribute tags, and any of them
                         ' can carry the point name.
                         Dim PntAtr As New List(Of String)(MapDefault.PntAttNam.Split(","c))
@@ -252,11 +256,13 @@ Public Class AppProject
                                 For Each fAtId As ObjectId In IsPnt.AttributeCollection
                                     Dim IsAtt As AttributeReference = fAtId.GetObject(OpenMode.ForRead)
                                     If PntAtr.Contains(IsAtt.Tag) Then
-                                        PntLst.Add(IsAtt.TextString)
-                                        ' Dictionary.Add throws on a name already seen, so two
-                                        ' point blocks with the same name text stop the branch
-                                        ' from filling.
-                                        PntObj.Add(IsAtt.TextString, IsPnt.ObjectId)
+                                        ' Point blocks sharing the same name text are kept
+                                        ' together under that name, so each still gets a node.
+                                        If Not PntObj.ContainsKey(IsAtt.TextString) Then
+                                            PntLst.Add(IsAtt.TextString)
+                                            PntObj.Add(IsAtt.TextString, New List(Of ObjectId))
+                                        End If
+                                        PntObj.Item(IsAtt.TextString).Add(IsPnt.ObjectId)
                                         ' Only the first attribute whose tag is in the list names
                                         ' the point. Blocks with no such attribute get no node.
                                         Exit For
@@ -271,8 +277,10 @@ Public Class AppProject
                         For Each PntNam As String In PntLst
                             ' The node key is the block's handle string. The point context menu
                             ' turns it back into an ObjectId.
-                            PntNod.Nodes.Add(PntObj.Item(PntNam).Handle.ToString, _
-                                             PntNam, "Point", "Point")
+                            For Each PntOid As ObjectId In PntObj.Item(PntNam)
+                                PntNod.Nodes.Add(PntOid.Handle.ToString, _
+                                                 PntNam, "Point", "Point")
+                            Next
                         Next
 
                         StaLbl.Text = "(" & PntNod.Nodes.Count & ") Points"

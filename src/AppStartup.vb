@@ -30,6 +30,7 @@ Public Class AppStartup : Implements Teigha.Runtime.IExtensionApplication
             AppReg.SetValue("LOADER", AppExe, RegistryValueKind.String)         'Set Application Registry Executable
             AppReg.SetValue("LOADCTRLS", 2, RegistryValueKind.DWord)            'Set Application Registry Command to 2 (cctypeManaged)
             AppReg.SetValue("MANAGED", 1, RegistryValueKind.DWord)              'Set Application Registry Execution to Managed (versus UnManaged)
+            AppReg.Close()
             Dim RegMsg As String = vbCr & "*** MapWorks Registered for Autoloading ***" & vbCrLf
             Application.DocumentManager.MdiActiveDocument.Editor.WriteMessage(RegMsg)
         Else
@@ -39,6 +40,7 @@ Public Class AppStartup : Implements Teigha.Runtime.IExtensionApplication
                 Dim RegMsg As String = vbCr & "*** MapWorks Autoloading Registration Updated ***" & vbCrLf
                 Application.DocumentManager.MdiActiveDocument.Editor.WriteMessage(RegMsg)
             End If
+            AppReg.Close()
         End If                                                                      '*** Registry Setting for AutoLoading ***
 
         Dim MnuNam As String = "MapWorks"

@@ -130,6 +130,7 @@ Public Module AppSupport
     ' child fills the pipe buffer.
     Dim CltTxt As String = Exe.StandardOutput.ReadToEnd()
     Exe.WaitForExit()
+    Exe.Dispose()
     If GenStrings.IsValid(CltTxt) Then
       ' This assumes every line, including the last, ends in CR LF. Dropping the final pair stops
       ' the split from yielding an empty last item. For example, "A\r\nB\r\n" becomes "A\r\nB",
@@ -158,6 +159,7 @@ Public Module AppSupport
     ' This is read before waiting for the same reason as in DbGetFieldList.
     Dim CltTxt As String = Exe.StandardOutput.ReadToEnd()
     Exe.WaitForExit()
+    Exe.Dispose()
     If GenStrings.IsValid(CltTxt) Then
       ' The trailing CR LF is trimmed and lines are split as in DbGetFieldList.
       CltTxt = CltTxt.Substring(0, CltTxt.Length - 2)

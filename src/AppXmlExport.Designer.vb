@@ -219,7 +219,7 @@ Partial Class AppXmlExport
         '
         Me.FrmLyo.ColumnCount = 1
         Me.FrmLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.FrmLyo.Controls.Add(Me.SurFrm, 0, 2)
+        Me.FrmLyo.Controls.Add(Me.SurFrm, 0, 3)
         Me.FrmLyo.Controls.Add(Me.BtnLyo, 0, 5)
         Me.FrmLyo.Controls.Add(Me.AliFrm, 0, 0)
         Me.FrmLyo.Controls.Add(Me.PrmFrm, 0, 4)

@@ -41,14 +41,14 @@ Public Class AppXmlExport
                 Dim Obj As PrjDatRec = SystemDetails("")
 
                 ' False overwrites any existing file rather than appending to it.
-                Using fw As StreamWriter = New StreamWriter(FilNam.Text, False, Encoding.Default)
+                Using fw As StreamWriter = New StreamWriter(FilNam.Text, False, New UTF8Encoding(False))
                     fw.WriteLine("<?xml version='1.0'?>")
                     fw.WriteLine($"<LandXML xmlns='http://www.landxml.org/schema/LandXML-1.2' xmlns:xsi='http://www.w3.org/2001/XMLSchema-instance' " &
                                  $"xsi:schemaLocation='http://www.landxml.org/schema/LandXML-1.2 http://www.landxml.org/schema/LandXML-1.2/LandXML-1.2.xsd' " &
-                                     $"date='2020-06-29' time='18:14:22' version='1.2' language='English' readOnly='false'>")
+                                     $"date='{Beg.ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture)}' time='{Beg.ToString("HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)}' version='1.2' language='English' readOnly='false'>")
 
                     ' The project name is the output file name without its extension.
-                    fw.WriteLine($"<Project name='{Path.GetFileNameWithoutExtension(FilNam.Text)}'/>")
+                    fw.WriteLine($"<Project name='{System.Security.SecurityElement.Escape(Path.GetFileNameWithoutExtension(FilNam.Text))}'/>")
                     fw.WriteLine($"{StrDup(2, " ")}<Units>")
 
                     ' UniVal 2 writes Imperial units and 6 writes Metric. Any other value leaves
@@ -57,7 +57,7 @@ Public Class AppXmlExport
                         Case 2
                             fw.WriteLine($"{StrDup(4, " ")}<Imperial linearUnit='foot' areaUnit='squareFoot' volumeUnit='cubicYard' angularUnit='decimal degrees' directionUnit='decimal degrees' temperatureUnit='fahrenheit' pressureUnit='inHG'/>")
                         Case 6
-                            fw.WriteLine($"{StrDup(4, " ")}<Metric linearUnit='meter' areaUnit='squareMeter' volumeUnit='cubicMeter' angularUnit='decimal degrees' directionUnit='decimal degrees' temperatureUnit='fahrenheit' pressureUnit='inHG'/>")
+                            fw.WriteLine($"{StrDup(4, " ")}<Metric linearUnit='meter' areaUnit='squareMeter' volumeUnit='cubicMeter' angularUnit='decimal degrees' directionUnit='decimal degrees' temperatureUnit='celsius' pressureUnit='milliBars'/>")
                     End Select
 
                     fw.WriteLine($"{StrDup(2, " ")}</Units>")
@@ -87,7 +87,7 @@ Public Class AppXmlExport
                             ' bulges.
                             Dim pl3d = Vertex3dList.Points(Pts)
 
-                            fw.WriteLine($"{StrDup(4, " ")}<Alignment name='{Key}' staStart='{AliObj.BegSta.ToString}' length='{AliObj.TotLen.ToString}'>")
+                            fw.WriteLine($"{StrDup(4, " ")}<Alignment name='{System.Security.SecurityElement.Escape(Key)}' staStart='{AliObj.BegSta.ToString(System.Globalization.CultureInfo.InvariantCulture)}' length='{AliObj.TotLen.ToString(System.Globalization.CultureInfo.InvariantCulture)}'>")
                             fw.WriteLine($"{StrDup(6, " ")}<CoordGeom>")
 
                             ' Each segment runs from point Pt to point Pt+1. The bulge stored on
@@ -103,8 +103,8 @@ Public Class AppXmlExport
                                         fw.WriteLine($"{StrDup(8, " ")}<Line>")
                                         ' LandXML gives coordinates as northing then easting, so Y
                                         ' is written before X, with eight decimals.
-                                        fw.WriteLine($"{StrDup(10, " ")}<Start>{pt0.Y.ToString("F8")} {pt0.X.ToString("F8")}</Start>")
-                                        fw.WriteLine($"{StrDup(10, " ")}<End>{pt1.Y.ToString("F8")} {pt1.X.ToString("F8")}</End>")
+                                        fw.WriteLine($"{StrDup(10, " ")}<Start>{pt0.Y.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)} {pt0.X.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)}</Start>")
+                                        fw.WriteLine($"{StrDup(10, " ")}<End>{pt1.Y.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)} {pt1.X.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)}</End>")
                                         fw.WriteLine($"{StrDup(8, " ")}</Line>")
 
                                     Case False
@@ -112,10 +112,10 @@ Public Class AppXmlExport
                                         ' and the bulge sign gives its direction. It is disposed
                                         ' after each segment.
                                         Using Arc = CircularArcBy.ChordBulge(pt0, pt1, Pts(Pt).Bulge, ArcDirFromBulge(Pts(Pt).Bulge))
-                                            fw.WriteLine($"{StrDup(8, " ")}<Curve rot='{IIf(ExtCircularArc.Clockwise(Arc), "cw", "ccw")}' radius='{Arc.Radius.ToString}' crvType='arc'>")
-                                            fw.WriteLine($"{StrDup(10, " ")}<Start>{pt0.Y.ToString("F8")} {pt0.X.ToString("F8")}</Start>")
-                                            fw.WriteLine($"{StrDup(10, " ")}<Center>{Arc.Center.Y.ToString("F8")} {Arc.Center.X.ToString("F8")}</Center>")
-                                            fw.WriteLine($"{StrDup(10, " ")}<End>{pt1.Y.ToString("F8")} {pt1.X.ToString("F8")}</End>")
+                                            fw.WriteLine($"{StrDup(8, " ")}<Curve rot='{IIf(ExtCircularArc.Clockwise(Arc), "cw", "ccw")}' radius='{Arc.Radius.ToString(System.Globalization.CultureInfo.InvariantCulture)}' crvType='arc'>")
+                                            fw.WriteLine($"{StrDup(10, " ")}<Start>{pt0.Y.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)} {pt0.X.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)}</Start>")
+                                            fw.WriteLine($"{StrDup(10, " ")}<Center>{Arc.Center.Y.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)} {Arc.Center.X.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)}</Center>")
+                                            fw.WriteLine($"{StrDup(10, " ")}<End>{pt1.Y.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)} {pt1.X.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)}</End>")
                                             fw.WriteLine($"{StrDup(8, " ")}</Curve>")
                                         End Using
 
@@ -137,7 +137,7 @@ Public Class AppXmlExport
                             Dim Pts As List(Of Vertex3d) = GenFigures.GetData(prc.PlnObj)
                             Dim pl3d = Vertex3dList.Points(Pts)
 
-                            fw.WriteLine($"{StrDup(4, " ")}<Parcel name='{Key}' area='{prc.AreVal.ToString}' desc='{prc.DesVal}'>")
+                            fw.WriteLine($"{StrDup(4, " ")}<Parcel name='{System.Security.SecurityElement.Escape(Key)}' area='{prc.AreVal.ToString(System.Globalization.CultureInfo.InvariantCulture)}' desc='{System.Security.SecurityElement.Escape(prc.DesVal)}'>")
                             fw.WriteLine($"{StrDup(6, " ")}<CoordGeom>")
 
                             ' Parcels wrap instead: the loop writes Count segments, and the last
@@ -150,16 +150,16 @@ Public Class AppXmlExport
                                 Select Case Pts.Item(Pt).Bulge.Equals(0.0)
                                     Case True
                                         fw.WriteLine($"{StrDup(8, " ")}<Line>")
-                                        fw.WriteLine($"{StrDup(10, " ")}<Start>{pt0.Y.ToString("F8")} {pt0.X.ToString("F8")}</Start>")
-                                        fw.WriteLine($"{StrDup(10, " ")}<End>{pt1.Y.ToString("F8")} {pt1.X.ToString("F8")}</End>")
+                                        fw.WriteLine($"{StrDup(10, " ")}<Start>{pt0.Y.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)} {pt0.X.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)}</Start>")
+                                        fw.WriteLine($"{StrDup(10, " ")}<End>{pt1.Y.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)} {pt1.X.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)}</End>")
                                         fw.WriteLine($"{StrDup(8, " ")}</Line>")
 
                                     Case False
                                         Using Arc = CircularArcBy.ChordBulge(pt0, pt1, Pts(Pt).Bulge, ArcDirFromBulge(Pts(Pt).Bulge))
-                                            fw.WriteLine($"{StrDup(8, " ")}<Curve rot='{IIf(ExtCircularArc.Clockwise(Arc), "cw", "ccw")}' radius='{Arc.Radius.ToString}' crvType='arc'>")
-                                            fw.WriteLine($"{StrDup(10, " ")}<Start>{pt0.Y.ToString("F8")} {pt0.X.ToString("F8")}</Start>")
-                                            fw.WriteLine($"{StrDup(10, " ")}<Center>{Arc.Center.Y.ToString("F8")} {Arc.Center.X.ToString("F8")}</Center>")
-                                            fw.WriteLine($"{StrDup(10, " ")}<End>{pt1.Y.ToString("F8")} {pt1.X.ToString("F8")}</End>")
+                                            fw.WriteLine($"{StrDup(8, " ")}<Curve rot='{IIf(ExtCircularArc.Clockwise(Arc), "cw", "ccw")}' radius='{Arc.Radius.ToString(System.Globalization.CultureInfo.InvariantCulture)}' crvType='arc'>")
+                                            fw.WriteLine($"{StrDup(10, " ")}<Start>{pt0.Y.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)} {pt0.X.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)}</Start>")
+                                            fw.WriteLine($"{StrDup(10, " ")}<Center>{Arc.Center.Y.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)} {Arc.Center.X.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)}</Center>")
+                                            fw.WriteLine($"{StrDup(10, " ")}<End>{pt1.Y.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)} {pt1.X.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)}</End>")
                                             fw.WriteLine($"{StrDup(8, " ")}</Curve>")
                                         End Using
 
@@ -206,7 +206,7 @@ Public Class AppXmlExport
 
                                 ' Apostrophes are removed from the code because the attribute is
                                 ' quoted with single quotes.
-                                fw.WriteLine($"{StrDup(4, " ")}<CgPoint name='{Pnt.Point}' code='{Pnt.RawDescription.Replace("'", "")}'>{Pnt.Northing.ToString("F8")} {Pnt.Easting.ToString("F8")} {Pnt.Elevation.ToString("F6")}</CgPoint>")
+                                fw.WriteLine($"{StrDup(4, " ")}<CgPoint name='{System.Security.SecurityElement.Escape(Pnt.Point)}' code='{System.Security.SecurityElement.Escape(Pnt.RawDescription.Replace("'", ""))}'>{Pnt.Northing.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)} {Pnt.Easting.ToString("F8", System.Globalization.CultureInfo.InvariantCulture)} {Pnt.Elevation.ToString("F6", System.Globalization.CultureInfo.InvariantCulture)}</CgPoint>")
                             End If
                         Next
 
@@ -217,10 +217,10 @@ Public Class AppXmlExport
                         ' appear in the unnamed block above.
                         For Each Key As String In PntLst.SelectedItems
                             If Not Key.ToUpper.Equals("_ALL POINTS") Then
-                                fw.WriteLine($"{StrDup(2, " ")}<CgPoints name='{Key}'>")
+                                fw.WriteLine($"{StrDup(2, " ")}<CgPoints name='{System.Security.SecurityElement.Escape(Key)}'>")
 
                                 For Each Str As String In RangeList(GroupRange(Key))
-                                    fw.WriteLine($"{StrDup(4, " ")}<CgPoint pntRef='{Str}'></CgPoint>")
+                                    fw.WriteLine($"{StrDup(4, " ")}<CgPoint pntRef='{System.Security.SecurityElement.Escape(Str)}'></CgPoint>")
                                 Next
 
                                 fw.WriteLine($"{StrDup(2, " ")}</CgPoints>")
@@ -248,19 +248,19 @@ Public Class AppXmlExport
                                 Dim Pts As List(Of Point3d) = tin.Points
                                 Dim Tri As List(Of TinSupport.TinTriangle) = tin.GetTriangleIds
 
-                                fw.WriteLine($"{StrDup(4, " ")}<Surface name='{Key}' desc='{tin.Description}'>")
+                                fw.WriteLine($"{StrDup(4, " ")}<Surface name='{System.Security.SecurityElement.Escape(Key)}' desc='{System.Security.SecurityElement.Escape(tin.Description)}'>")
                                 fw.WriteLine($"{StrDup(6, " ")}<SourceData>")
                                 fw.WriteLine($"{StrDup(6, " ")}</SourceData>")
                                 ' The elevation range is taken from the Z values of the surface
                                 ' extents.
-                                fw.WriteLine($"{StrDup(6, " ")}<Definition surfType='TIN' elevMax='{Ext.MaxPoint.Z.ToString}' elevMin='{Ext.MinPoint.Z.ToString}'>")
+                                fw.WriteLine($"{StrDup(6, " ")}<Definition surfType='TIN' elevMax='{Ext.MaxPoint.Z.ToString(System.Globalization.CultureInfo.InvariantCulture)}' elevMin='{Ext.MinPoint.Z.ToString(System.Globalization.CultureInfo.InvariantCulture)}'>")
                                 fw.WriteLine($"{StrDup(8, " ")}<Pnts>")
 
                                 For Pntx As Integer = 0 To Pts.Count - 1
                                     Dim Ptx As Point3d = Pts.Item(Pntx)
                                     ' Vertices are written in Y X Z order, to match the
                                     ' northing-first layout.
-                                    Dim Pty As String = $"{Ptx.Y} {Ptx.X} {Ptx.Z}"
+                                    Dim Pty As String = FormattableString.Invariant($"{Ptx.Y} {Ptx.X} {Ptx.Z}")
 
                                     ' LandXML point ids here are 1-based, so list index 0 is
                                     ' written as id '1'.

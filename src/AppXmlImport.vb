@@ -80,14 +80,14 @@ Public Class AppXmlImport
                 Dim FilApp As String = ""
                 Dim AppNod As XmlNode = MainNode.SelectNodes(".//" & LxmlNs & ":Application", [NameSpace])(0)
                 '
-                If AppNod.Attributes.Count > 0 Then
+                If AppNod IsNot Nothing AndAlso AppNod.Attributes.Count > 0 Then
                     '
                     FilApp = SupExtXmlFile.TryFetch(AppNod.Attributes, "desc", "")
                     Dim FilVrs As String = SupExtXmlFile.TryFetch(AppNod.Attributes, "version", "")
                 End If
                 '
                 Dim PntLst As New List(Of SurveyPoint)
-                If PntTog.Checked Then
+                If PntTog.Checked OrElse ParTog.Checked Then
                     ' PntGrp maps a group name, taken from the parent CgPoints, to the point names
                     ' it lists. The groups are written only after Points.Add.
                     Dim PntGrp As New Dictionary(Of String, List(Of String))
@@ -95,7 +95,7 @@ Public Class AppXmlImport
                     Dim PgpNod As XmlNodeList = MainNode.SelectNodes(".//" & LxmlNs & ":CgPoints", [NameSpace])
                     For Each IteNod As XmlNode In PgpNod
 
-                        Dim PntNod As XmlNodeList = IteNod.SelectNodes(".//" & LxmlNs & ":CgPoint", [NameSpace])
+                        Dim PntNod As XmlNodeList = IteNod.SelectNodes(LxmlNs & ":CgPoint", [NameSpace])
 
                         For Each IntNod As XmlNode In PntNod
 
@@ -142,9 +142,9 @@ Public Class AppXmlImport
                         Next
                     Next
                     '
-                    Call Points.Add(PntLst, False, "")
+                    If PntTog.Checked Then Call Points.Add(PntLst, False, "")
                     '
-                    If PntGrp.Count > 0 Then
+                    If PntTog.Checked AndAlso PntGrp.Count > 0 Then
                         '
                         For Each CpgPnk In PntGrp
                             Call Points.GroupAdd(CpgPnk.Key)
@@ -241,7 +241,7 @@ Public Class AppXmlImport
                             ' desc and staStart are read without a fallback. When either is
                             ' missing, the import stops and nothing is committed.
                             AliInf.AliDes = IteElm.Attributes.GetNamedItem("desc").Value
-                            AliInf.BegSta = IteElm.Attributes.GetNamedItem("staStart").Value
+                            AliInf.BegSta = GenStrings.ToDouble(IteElm.Attributes.GetNamedItem("staStart").Value)
                             AliInf.HorOid = AliObj.ObjectId
                             '
                             Call Alignments.SetInfo(AliInf)
@@ -285,7 +285,7 @@ Public Class AppXmlImport
                                     Dim StrObj As New NetStructure
                                     '
                                     StrObj.StrNam = JunStr.Attributes.GetNamedItem("name").Value
-                                    StrObj.StrDes = JunStr.Attributes.GetNamedItem("desc").Value
+                                    StrObj.StrDes = SupExtXmlFile.TryFetch(JunStr.Attributes, "desc", "")
                                     StrObj.SmpElv = JunStr.Attributes.GetNamedItem("elevSump").Value
                                     '
                                     Dim JunCir As XmlNode = JunStr.SelectNodes(".//" & LxmlNs & ":CircStruct", [NameSpace])(0)
@@ -337,7 +337,7 @@ Public Class AppXmlImport
                                     Dim PipObj As New NetPipe
                                     '
                                     PipObj.PipNam = JunPip.Attributes.GetNamedItem("name").Value
-                                    PipObj.PipDes = JunPip.Attributes.GetNamedItem("desc").Value
+                                    PipObj.PipDes = SupExtXmlFile.TryFetch(JunPip.Attributes, "desc", "")
                                     PipObj.BegStr = JunPip.Attributes.GetNamedItem("refStart").Value
                                     PipObj.EndStr = JunPip.Attributes.GetNamedItem("refEnd").Value
                                     '
@@ -514,7 +514,7 @@ Public Class AppXmlImport
                             ' Parcel names are prefixed with the family name. For example, family
                             ' "Lots" and parcel "12" give "Lots 12". A name already listed is
                             ' replaced by a date-time key.
-                            OptNam = FmyNam & " " & IIf(ParNam.Contains(OptNam.ToUpper), GenDateTime.DateTimeKey(Nothing), OptNam)
+                            OptNam = FmyNam & " " & IIf(ParNam.Contains((FmyNam & " " & OptNam).ToUpper), GenDateTime.DateTimeKey(Nothing), OptNam)
                             Dim OptDes As String = SupExtXmlFile.TryFetch(IteElm.Attributes, "desc", "")
                             Parcels.AddByName(OptNam, OptDes)
                             Parcels.ObjectAdd(OptNam, ParObj.ObjectId)
@@ -778,7 +778,7 @@ Public Class AppXmlImport
                                         ' A PntList2D holds northing and easting pairs, and the
                                         ' height comes from the elev attribute. For example, "100
                                         ' 200 110 210" gives (200,100) and (210,110).
-                                        Dim LstPnt2 As New List(Of String)(LstCrd.InnerText.Split(" "c))
+                                        Dim LstPnt2 As New List(Of String)(LstCrd.InnerText.Trim.Split(" "c))
 
                                         For PntIdx As Int32 = 1 To (LstPnt2.Count / 2)
                                             '

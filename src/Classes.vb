@@ -224,7 +224,7 @@ Public Class ExtCurveX : Implements IDisposable
     Public Function SolveAlong(ByVal DesMio As Double) As List(Of Point3d)
         Dim Pnts As New List(Of Point3d)
         If Not PtsSol Then Return Pnts
-        Dim Dlt As Double = (Radius * 2) * GenMath.ArcCosine((Radius - DesMio) / Radius)
+        Dim Dlt As Double = GenConvert.Rad2Deg(2 * GenMath.ArcCosine((Radius - DesMio) / Radius))
         ' The azimuth range is unwrapped so the loop runs one way without crossing 0/360. This
         ' changes the EndAzi field itself.
         If ClkWis Then
@@ -420,7 +420,8 @@ Public Class Segment
                                                      ExtCircularArc.ArcDirFromBulge(CmpSeg.BulFac))
                     'Note OK ONE POINT OF SHARED INSERTION
                     'See BulgeCh 9 Ex 3 for multiple shared insertions
-                    Return SupExtPoint3d.To2D(Arc1.IntersectWith(Arc2)(0))
+                    Dim Pnts As Point3d() = Arc1.IntersectWith(Arc2)
+                    If Pnts IsNot Nothing Then IntersectPoint = SupExtPoint3d.To2D(Pnts(0))
                 End Using
             End Using
         End If
@@ -549,7 +550,7 @@ Public Class Segment
             If BulFac = 0 Then Return SupExtPoint3d.DistanceTo(_BegPnt, _EndPnt, False)
             Using Arc As New CircularArc2d(SupExtPoint3d.To2D(_BegPnt), SupExtPoint3d.To2D(MidPnt),
                                            SupExtPoint3d.To2D(_EndPnt))
-                Return Arc.GetLength(0, 1)
+                Return Arc.GetLength(Arc.StartAngle, Arc.EndAngle)
             End Using
         End Get
     End Property
@@ -558,7 +559,7 @@ Public Class Segment
         Get
             If BulFac = 0 Then Return SupExtPoint3d.DistanceTo(_BegPnt, _EndPnt, True)
             Using Arc As New CircularArc3d(_BegPnt, MidPnt, _EndPnt)
-                Return Arc.GetLength(0, 1, 0.00000001)
+                Return Arc.GetLength(Arc.StartAngle, Arc.EndAngle, 0.00000001)
             End Using
         End Get
     End Property

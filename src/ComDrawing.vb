@@ -33,6 +33,8 @@ Module ComDrawing
 
     Public Sub AddLabels()
         SupExtEditor.SetCommandHelp(SupExtEditor.ActEdt, "")
+        ProPln = Nothing
+        SrcAct = False
 
         ' Templates use placeholders of the form [Name,Decimals]. The defaults apply only when
         ' nothing has been saved under this key.
@@ -178,10 +180,10 @@ Module ComDrawing
                                             Vtx2Ind = Vtx1Ind
                                             Vtx1Ind = SwpInt
                                         End If
-                                        ' Labels the vertices from the lower pick up to the vertex
-                                        ' before the higher one. For example, picks at 2 and 5
-                                        ' label 2, 3 and 4.
-                                        For EndInd As Integer = Vtx1Ind To Vtx2Ind - 1
+                                        ' Labels the vertices from the lower pick up to and
+                                        ' including the higher one. For example, picks at 2 and 5
+                                        ' label 2, 3, 4 and 5.
+                                        For EndInd As Integer = Vtx1Ind To Vtx2Ind
                                             GenVertexLabel(ProPln.GetPoint3dAt(EndInd))
                                         Next
                                     End If

@@ -208,11 +208,14 @@ Module ComSections
         Dim SelFil As New SelectionFilter(TypLst.ToArray)
         Dim PmpSel As PromptSelectionResult = SupExtEditor.ActEdt.SelectAll(New SelectionFilter(TypLst.ToArray))
         If PmpSel.Value IsNot Nothing Then
+            Dim AliInf As Alignments.AlignInfo = Alignments.GetInfo(AliOid)
             For Each TmpOid As ObjectId In PmpSel.Value.GetObjectIds
                 Dim TmpEnt As Entity = TmpOid.GetObject(OpenMode.ForRead)
                 Dim TmpRea As Array = TmpEnt.GetXDataForApplication("DSMW_SECSMP").AsArray
                 If TmpRea.Length > 0 Then
-                    DotNetSupp.GenStrings.CheckAdd(RetLst, CType(TmpRea(3), TypedValue).Value)
+                    If AliInf.HorOid = SupExtObjectId.ObjMix2Oid(CType(TmpRea(2), TypedValue).Value) Then
+                        DotNetSupp.GenStrings.CheckAdd(RetLst, CType(TmpRea(3), TypedValue).Value)
+                    End If
                 End If
             Next
         End If

@@ -125,6 +125,10 @@ Module ComSqlLite
               Next
             End If
             SQLString += QuoteName(DatCol.ColumnName) + " char(" + FldLen.ToString() + ")"
+          ElseIf DatCol.DataType Is GetType(Boolean) Then
+            SQLString += QuoteName(DatCol.ColumnName) + " boolean"
+          Else
+            SQLString += QuoteName(DatCol.ColumnName)
           End If
           DatColLst &= IIf(DatColLst.Length > 0, ",", "")
           DatColLst += QuoteName(DatCol.ColumnName) ' For Insert Command
@@ -139,9 +143,14 @@ Module ComSqlLite
               SQLString = "Insert into " + QuoteName(TabNam) + " (" + DatColLst + ") values("
               For ColIdx As Integer = 0 To DatTab.Columns.Count - 1
                 SQLString &= IIf(ColIdx > 0, ",", "")
-                ' Every value goes in as a quoted text literal with single quotes doubled, so
+                ' Every non-null value goes in as a quoted text literal with single quotes doubled, so
                 ' O'Neil is written as 'O''Neil'.
-                SQLString += "'" + DatTab.Rows(RowIdx)(ColIdx).ToString.Replace("'", "''") + "'"
+                Dim ColVal As Object = DatTab.Rows(RowIdx)(ColIdx)
+                If ColVal Is DBNull.Value OrElse ColVal Is Nothing Then
+                  SQLString += "NULL"
+                Else
+                  SQLString += "'" + System.Convert.ToString(ColVal, System.Globalization.CultureInfo.InvariantCulture).Replace("'", "''") + "'"
+                End If
               Next
               SQLString += ")"
               ' One command object is reused for every row by replacing its text.

@@ -209,6 +209,11 @@ Public Module ComSurFileIO
         EchoString(ActEdt, "DS> Writing Triangulation File ... ", False)
         DoEvents()
         Dim TinFil As New TinFile
+        TinFil.Creator = TinHed.CreNam
+        TinFil.Description = TinHed.DesStr
+        TinFil.ProjectCode = TinHed.PrjCod.ToString
+        ' A header without a date keeps the file object's own, the time of writing.
+        If TinHed.DatTim <> Nothing Then TinFil.DateTime = TinHed.DatTim
         Dim MinPnt As New Point3d(TinHed.EasMin, TinHed.NorMin, TinHed.ElvMin)
         Dim MaxPnt As New Point3d(TinHed.EasMax, TinHed.NorMax, TinHed.ElvMax)
         TinFil.Extents = New Extents3d(MinPnt, MaxPnt)

@@ -134,7 +134,7 @@ Public Class ComSysSelect
             ' Setting the text raises SelectedIndexChanged, which fills the grid before the search
             ' below runs.
             CatLst.Text = Project.FindCategory(Me.PasVal.Text)
-            For I As Integer = 1 To WrkGrd.RowCount - 1
+            For I As Integer = 0 To WrkGrd.RowCount - 1
                 If WrkGrd.Rows(I).Cells(0).Value = Me.PasVal.Text Then
                     WrkGrd.CurrentCell = WrkGrd.Item(0, I)
                     WrkGrd.Rows(I).Selected = True
@@ -165,9 +165,9 @@ Public Class ComSysSelect
                 Me.LatMax.Text = DotNetSupp.GenFormat.FmtDmsAng(Rec.GeoMax.Y, 0)
                 Me.LonMax.Text = DotNetSupp.GenFormat.FmtDmsAng(Rec.GeoMax.X, 0)
 
-                ' A nonzero sum means projected extents are stored. When all four are zero, the
+                ' Any nonzero value means projected extents are stored. When all four are zero, the
                 ' extents are derived from the geographic corners.
-                If Rec.CrdMin.Y + Rec.CrdMax.Y + Rec.CrdMin.X + Rec.CrdMax.X > 0 Then
+                If Rec.CrdMin.Y <> 0 OrElse Rec.CrdMax.Y <> 0 OrElse Rec.CrdMin.X <> 0 OrElse Rec.CrdMax.X <> 0 Then
                     Me.NorMin.Text = Rec.CrdMin.Y.ToString("n0")
                     Me.EasMin.Text = Rec.CrdMin.X.ToString("n0")
                     Me.NorMax.Text = Rec.CrdMax.Y.ToString("n0")
@@ -252,6 +252,7 @@ Public Class ComSysSelect
 
     Private Sub WktSho_Click(sender As Object, e As System.EventArgs) Handles WktSho.Click
 
+        If WrkGrd.CurrentCell Is Nothing Then Exit Sub
         Dim Wkt As String = Project.WktInfo(CType(WrkGrd.Rows(WrkGrd.CurrentCell.RowIndex).Cells(0).Value, String))
 
         If DotNetSupp.GenStrings.IsValid(Wkt) Then
@@ -268,6 +269,7 @@ Public Class ComSysSelect
 
     Private Sub XmlSho_Click(sender As Object, e As System.EventArgs) Handles XmlSho.Click
 
+        If WrkGrd.CurrentCell Is Nothing Then Exit Sub
         Dim Xml As String = Project.XmlInfo(CType(WrkGrd.Rows(WrkGrd.CurrentCell.RowIndex).Cells(0).Value, String))
 
         If DotNetSupp.GenStrings.IsValid(Xml) Then
@@ -275,7 +277,7 @@ Public Class ComSysSelect
             Dim FulNam As String = IO.Path.GetTempPath & "tempfile.xml"
             IO.File.WriteAllText(FulNam, Xml)
             ' The XML is opened explicitly in Internet Explorer instead of its associated program.
-            Diagnostics.Process.Start("iexplore.exe", FulNam)
+            Diagnostics.Process.Start("iexplore.exe", """" & FulNam & """")
 
         End If
 

@@ -215,7 +215,7 @@ Public Class CrvCalcDia
              New Single() {0, -1, 0, 0, 0},
              New Single() {0, 0, -1, 0, 0},
              New Single() {0, 0, 0, 1, 0},
-             New Single() {1, 1, 1, 1, 1}})
+             New Single() {1, 1, 1, 0, 1}})
 
             ' The dark picture is built from InitialImage, not from the designer's
             ' BackgroundImage.
@@ -228,8 +228,10 @@ Public Class CrvCalcDia
                 CrvVue.BackColor = Color.Black
                 CrvVue.BackgroundImageLayout = ImageLayout.Center
                 CrvVue.BackgroundImage = CType(NewBit.Clone, Image)
+                Att.Dispose()
 
             End Using
+            NewBit.Dispose()
 
 
             LabLen.BackColor = Color.Black

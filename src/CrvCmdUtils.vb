@@ -241,7 +241,7 @@ Public Module CrvCmdUtils
                 ' Every point gets the same weight of 1, keeping the two lists the same length
                 ' with one weight per point.
                 Call lstWgts.Add(1)
-            ElseIf ppor.Status = PromptStatus.None Then
+            Else
                 Exit Do
             End If
         Loop

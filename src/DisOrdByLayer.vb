@@ -17,6 +17,13 @@ Public Class DisOrdByLayer
 
             SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Storing XRecord Dictionary ... ", False)
             GenSystem.DoEvents()
+            Dim NodObj As DBDictionary = CType(Trn.GetObject(SupExtDatabase.ActDbs.NamedObjectsDictionaryId, OpenMode.ForRead), DBDictionary)
+            If NodObj.Contains(DicNam) Then
+                Dim OrdDic As DBDictionary = CType(Trn.GetObject(NodObj.GetAt(DicNam), OpenMode.ForRead), DBDictionary)
+                For Each OldKey As String In SupExtDatabase.XRecordKeys(SupExtDatabase.ActDbs, DicNam)
+                    If Not WrkDic.ContainsKey(OldKey) Then Trn.GetObject(OrdDic.GetAt(OldKey), OpenMode.ForWrite).Erase()
+                Next
+            End If
             For Each PtrDic As KeyValuePair(Of String, String) In WrkDic
                 Dim DicKey As String = PtrDic.Key
                 ' Each preset is held as one comma-joined string, so layer names are split back
@@ -89,6 +96,15 @@ Public Class DisOrdByLayer
         Me.Close()
     End Sub
 
+    Private Sub PresetStore(DicKey As String, LayTxt As String)
+        Using RzsBuf As New ResultBuffer
+            For Each PtrLst As String In LayTxt.Split(","c)
+                RzsBuf.Add(New TypedValue(DxfCode.ExtendedDataLayerName, PtrLst))
+            Next
+            SupExtDatabase.XRecordSet(SupExtDatabase.ActDbs, DicNam, DicKey, RzsBuf)
+        End Using
+    End Sub
+
     Private Sub CnvOld_Click(sender As Object, e As EventArgs) Handles CnvOld.Click
         Dim ActDoc As Teigha.DatabaseServices.Database = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
         Using Trn As Teigha.DatabaseServices.Transaction = ActDoc.TransactionManager.StartTransaction
@@ -118,11 +134,12 @@ Public Class DisOrdByLayer
                                 Else
                                     WrkDic(LayNam) = LayTxt
                                 End If
+                                PresetStore(LayNam, LayTxt)
                         End Select
                     Next
                 End If
-                ' The old entry goes away when this transaction commits, but the converted presets
-                ' reach the drawing only when OK writes WrkDic.
+                ' The old entry goes away when this transaction commits, and the converted presets
+                ' are written to the drawing as they are read.
                 NodObj.Remove(OldOne)
                 ListRefresh()
             ElseIf NodObj.Contains(OldTwo) Then
@@ -130,7 +147,7 @@ Public Class DisOrdByLayer
                 If LstDic.Count > 0 Then
                     For Each PtrDic As String In LstDic
                         OrdLst.Items.Add(PtrDic)
-                        Dim RzsLst As ResultBuffer = SupExtDatabase.XRecordGet(SupExtDatabase.ActDbs, OldTwo, PtrDic)
+                        Using RzsLst As ResultBuffer = SupExtDatabase.XRecordGet(SupExtDatabase.ActDbs, OldTwo, PtrDic)
                         If RzsLst IsNot Nothing Then
                             Dim TypLst() As TypedValue = RzsLst.AsArray
                             ' Only records whose first value is "2.0" are converted. The remaining
@@ -141,9 +158,11 @@ Public Class DisOrdByLayer
                                     LayTxt &= IIf(GenStrings.IsValid(LayTxt), ",", "")
                                     LayTxt &= TypLst(CtrTyp).Value
                                 Next
-                                WrkDic.Add(PtrDic, LayTxt)
+                                WrkDic(PtrDic) = LayTxt
+                                PresetStore(PtrDic, LayTxt)
                             End If
                         End If
+                        End Using
                     Next
                     NodObj.Remove(OldTwo)
                     ListRefresh()
@@ -319,7 +338,7 @@ Public Class DisOrdByLayer
             Dim LstDic As List(Of String) = SupExtDatabase.XRecordKeys(SupExtDatabase.ActDbs, DicNam)
             If LstDic.Count > 0 Then
                 For Each PtrDic As String In LstDic
-                    Dim RzsLst As ResultBuffer = SupExtDatabase.XRecordGet(SupExtDatabase.ActDbs, DicNam, PtrDic)
+                    Using RzsLst As ResultBuffer = SupExtDatabase.XRecordGet(SupExtDatabase.ActDbs, DicNam, PtrDic)
 
                     If RzsLst IsNot Nothing Then
                         ' ListRefresh clears OrdLst and rebuilds it from WrkDic, so these direct
@@ -332,6 +351,7 @@ Public Class DisOrdByLayer
                         Next
                         Me.WrkDic.Add(PtrDic, LayTxt)
                     End If
+                    End Using
                 Next
                 ListRefresh()
             End If
@@ -379,7 +399,8 @@ Public Class DisOrdByLayer
     End Sub
 
     Private Sub OrdDel_Click(sender As Object, e As EventArgs) Handles OrdDel.Click
-        ' This removes the preset only from WrkDic. OK writes back just the presets that remain.
+        ' This removes the preset only from WrkDic. OK writes back the presets that remain and
+        ' erases the others from the drawing.
         Me.WrkDic.Remove(Me.OrdLst.Text)
         ListRefresh()
     End Sub
@@ -430,7 +451,7 @@ Public Class DisOrdByLayer
         Next
         ' The checked layers are saved in list order, which becomes the stacking order applied by
         ' OK. The change is kept in memory only until OK.
-        WrkDic(OrdLst.Text) = WrkTxt
+        If OrdLst.SelectedIndex > -1 Then WrkDic(OrdLst.Text) = WrkTxt
     End Sub
 
     Private Sub SelAll_Click(sender As Object, e As EventArgs) Handles SelAll.Click

@@ -679,8 +679,8 @@ Module DrwCmdUtils
 
                            ' The distances run 0, d, 2d, ... up to the full length, with d =
                            ' length / Div. For length 10 and Div 4 they are 0, 2.5, 5, 7.5, 10.
-                           For LenIdx As Double = PlinOneDivision To PlinOneLength - PlinOneDivision Step PlinOneDivision
-                              PlinOneParametersList.Add(LenIdx)
+                           For DivIdx As Integer = 1 To Div - 1
+                              PlinOneParametersList.Add(GenInteger.ToDouble(DivIdx) * PlinOneDivision)
                            Next
 
                            PlinOneParametersList.Add(PlinOneLength)
@@ -693,8 +693,8 @@ Module DrwCmdUtils
                            Dim PlinTwoParametersList As List(Of Double) = New List(Of Double)
                            PlinTwoParametersList.Add(0.0)
 
-                           For LenIdx As Double = PlinTwoDivision To PlinTwoLength - PlinTwoDivision Step PlinTwoDivision
-                              PlinTwoParametersList.Add(LenIdx)
+                           For DivIdx As Integer = 1 To Div - 1
+                              PlinTwoParametersList.Add(GenInteger.ToDouble(DivIdx) * PlinTwoDivision)
                            Next
 
                            PlinTwoParametersList.Add(PlinTwoLength)
@@ -1352,6 +1352,19 @@ Module DrwCmdUtils
 
                      ' The sort runs before the summary rows are added, so the totals stay at the
                      ' bottom.
+                     AddHandler grdView.SortCompare, Sub(s As Object, e As DataGridViewSortCompareEventArgs)
+                                                        Dim n1 As Boolean = TypeOf e.CellValue1 Is Integer
+                                                        Dim n2 As Boolean = TypeOf e.CellValue2 Is Integer
+                                                        If n1 AndAlso n2 Then
+                                                           e.SortResult = CInt(e.CellValue1).CompareTo(CInt(e.CellValue2))
+                                                        ElseIf n1 <> n2 Then
+                                                           e.SortResult = If(n1, -1, 1)
+                                                        Else
+                                                           e.SortResult = String.Compare(System.Convert.ToString(e.CellValue1), System.Convert.ToString(e.CellValue2))
+                                                        End If
+                                                        e.Handled = True
+                                                     End Sub
+
                      grdView.Sort(grdView.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
 
                      grdView.Rows.Add("", TotPolArea, "", "Total of Rows")

@@ -87,6 +87,7 @@ Public Class DrwMapGrid
             ' Grid lines start at SWEast itself, not at a rounded multiple of the interval, and
             ' step toward NEEast. If SWEast is greater than NEEast while the step is positive, the
             ' loop body never runs.
+            If HorDrw.Checked = True Then
             For X = SWEast To NEEast Step XInt
                 ' Entity coordinates are relative to the south-west corner because the block is
                 ' inserted at (SWEast, SWNorth). Labels still print the absolute X and Y values.
@@ -155,9 +156,11 @@ Public Class DrwMapGrid
                     End Using
                 End If
             Next
+            End If
 
             'Draw horizontal gridlines
 
+            If VerDrw.Checked = True Then
             For Y = SWNorth To NENorth Step YInt
                 beg2 = Y - SWNorth
                 end2 = Y - SWNorth
@@ -211,6 +214,7 @@ Public Class DrwMapGrid
                     End Using
                 End If
             Next
+            End If
 
             'Draw outer box
             If IntTic.Checked = True Then

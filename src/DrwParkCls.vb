@@ -100,9 +100,12 @@ Public Class DrwParkCls
 		' Show that we are running in debug mode (testing)
 		If Not Debugger.IsAttached Then Me.Text = "MapWorks " & Me.Text
 
-        ' Applied at every load, so Load and Save are always disabled while this dialog is shown.
-        FilLod.Enabled = False
-        FilSav.Enabled = False
+        ' Applied at every load, so Load and Save are always enabled while this dialog is shown.
+        ' They keep the dialog open: the designer gave them the Cancel result, which closed it.
+        FilLod.Enabled = True
+        FilSav.Enabled = True
+        FilLod.DialogResult = System.Windows.Forms.DialogResult.None
+        FilSav.DialogResult = System.Windows.Forms.DialogResult.None
 
 	End Sub
 

@@ -77,6 +77,7 @@ Public Module DrwParkMod
                             Default_StallWidth = The_Dialog.StaWid.Value
                             Default_StripeWidth = The_Dialog.StrWid.Value
                         End If
+                        The_Dialog.Dispose()
                         The_Dialog = Nothing
                     Case "REPORT"
                         SupExtEditor.ActEdt.WriteMessage(vbLf & "DS> Select Parking Blocks ...")

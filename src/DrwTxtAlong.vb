@@ -53,7 +53,7 @@ Public Module DrwTxtAlong
                 ''Read existing XData
                 Br = Nothing
                 Ent = EntRes.ObjectId.GetObject(OpenMode.ForWrite)
-                If TypeOf Ent Is BlockReference Then
+                If TypeOf Ent Is BlockReference AndAlso Ent.GetXDataForApplication("DSMW_UPDATE") IsNot Nothing Then
                     ' The XData is read by position, so the order must match what is written
                     ' below: 1 tag, 2 text, 3 side, 4 spacing, 5 height, 6 style handle, 7 reverse
                     ' flag, 8 offset.
@@ -65,7 +65,7 @@ Public Module DrwTxtAlong
                     Dlg.SpcFac.Value = CDec(CType(DatAra(4), TypedValue).Value)
                     Dlg.TxtHgt.Value = CDec(CType(DatAra(5), TypedValue).Value)
                     Dim TxtSty As ObjectId = ObjMix2Oid(CType(DatAra(6), TypedValue).Value.ToString)
-                    Txs = ActDbs.Textstyle.GetObject(OpenMode.ForRead)
+                    Txs = TxtSty.GetObject(OpenMode.ForRead)
                     Dlg.TxtSty.Text = Txs.Name
                     Dlg.TxtRev.Checked = CBool(CType(DatAra(7), TypedValue).Value)
                     Dlg.VerOfs.Value = CDec(CType(DatAra(8), TypedValue).Value)
@@ -90,7 +90,7 @@ Public Module DrwTxtAlong
                 If Dlg.DialogResult = DialogResult.OK Then
 
                     ''Edit or open BlockReference
-                    If TypeOf Ent Is BlockReference Then
+                    If TypeOf Ent Is BlockReference AndAlso Ent.GetXDataForApplication("DSMW_UPDATE") IsNot Nothing Then
                         Br = CType(Ent, BlockReference)
                     Else
                         Pin = EntRes.PickedPoint

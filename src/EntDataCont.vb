@@ -83,7 +83,7 @@ Public Class EntDataCont
                                             XtdRec.FldVal = DatKvp.Value
                                             XtdDat.Add(XtdRec)
                                         Next
-                                    Case "AcDbMtext"
+                                    Case "AcDbMText"
                                         Dim MTxt As MText = SelId.GetObject(OpenMode.ForRead)
                                         Dim TxtPos As Point3d = MTxt.Location
                                         ' Y is kept so that stacked text can be ordered top to
@@ -169,7 +169,7 @@ Public Class EntDataCont
                             For Each FldTxt As TxtRec In XtdDat
                                 ' Record names not found in this table are ignored. If two records
                                 ' carry the same name, the later one in XtdDat wins.
-                                If EntDic.ContainsKey(FldTxt.FldNam) Then
+                                If FldTxt.FldNam IsNot Nothing AndAlso EntDic.ContainsKey(FldTxt.FldNam) Then
                                     'Got a field to update
                                     EntDic.Item(FldTxt.FldNam) = FldTxt.FldVal
                                     DatFnd = True
@@ -232,7 +232,7 @@ Public Class EntDataCont
     ''' Same swap as MovUpp, done with the item below.
     ''' </summary>
     Private Sub MovDnn_Click(sender As Object, e As EventArgs) Handles MovDnn.Click
-        If FldLst.SelectedIndex < FldLst.Items.Count - 1 Then
+        If FldLst.SelectedIndex >= 0 AndAlso FldLst.SelectedIndex < FldLst.Items.Count - 1 Then
             'Swap the current CheckState with the OneBelow state
             Dim ChkSta As Boolean = FldLst.GetItemChecked(FldLst.SelectedIndex + 1)
             'Move it up above ...

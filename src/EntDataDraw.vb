@@ -254,13 +254,13 @@ Public Class EntDataDraw
                                  If GenStrings.IsValid(PrcRot) Then
                                     If PrcRot = "{ANGLE}" Then
                                        If PrcPts.Count >= 2 Then
-                                          MtxNew.Rotation = Rad2Deg(AngleMath(PrcPts(0), PrcPts(1)))
+                                          MtxNew.Rotation = AngleMath(PrcPts(0), PrcPts(1))
                                        End If
                                     Else
                                        If PrcRot.Length > 2 And PrcRot.StartsWith("[") And PrcRot.EndsWith("]") Then
-                                          MtxNew.Rotation = CDbl(DatDic(Mid(PrcRot, 2, Len(PrcRot) - 2)))
+                                          MtxNew.Rotation = Deg2Rad(CDbl(DatDic(Mid(PrcRot, 2, Len(PrcRot) - 2))))
                                        Else
-                                          MtxNew.Rotation = CDbl(PrcRot)
+                                          MtxNew.Rotation = Deg2Rad(CDbl(PrcRot))
                                        End If
                                     End If
                                  End If
@@ -541,7 +541,7 @@ Public Class EntDataDraw
                            If ColIdx = 0 Then
                               PrcGrd.Item(ColIdx, RowIdx).Value = IIf(LinLst(0) = "Y", True, False)
                            Else
-                              PrcGrd.Item(ColIdx, RowIdx).Value = ""
+                              If ColIdx <= 5 Or Not SrmTyp.EndsWith("1.0") Then PrcGrd.Item(ColIdx, RowIdx).Value = ""
                               ' Version 1.0 files have one fewer column. Fields from index 5 on
                               ' shift one place right and Rotate stays blank, so field 5 lands in
                               ' Layer.

@@ -48,6 +48,9 @@ Public Class EntDataFloat
     ' This removes the handler added in MainForm_Load. It also stores the sync setting so the next
     ' load can restore it.
     RemoveHandler IntelliCAD.ApplicationServices.Core.Application.DocumentManager.DocumentCreated, New DocumentCollectionEventHandler(AddressOf DocCreated)
+    For Each PrcDoc As IntelliCAD.ApplicationServices.Document In IntelliCAD.ApplicationServices.Core.Application.DocumentManager
+      RemoveHandler PrcDoc.ImpliedSelectionChanged, New System.EventHandler(AddressOf SelChanged)
+    Next
     DotNetSupp.GenRegistry.RegPutValue("MapWorks", ObjKey, "SynAtt", SynAtt.Checked)
   End Sub
 
@@ -125,7 +128,7 @@ Public Class EntDataFloat
       Dim AttNdx As Integer = -1
       For I As Integer = 0 To WrkGrd.Rows.Count - 1
         ' The check ignores case to match the comparer used when saving.
-        If WrkGrd.Item(0, I).Value.ToString.ToUpper = AttNew.ToUpper Then AttNdx = I : Exit For
+        If WrkGrd.Item(0, I).Value.ToString.Trim.ToUpper = AttNew.Trim.ToUpper Then AttNdx = I : Exit For
       Next
       If AttNdx = -1 Then
         WrkGrd.Rows.Add(New Object() {AttNew, ""})
@@ -152,9 +155,12 @@ Public Class EntDataFloat
     If DotNetSupp.GenStrings.IsValid(AttNew) Then
       Dim AttNdx As Integer = -1
       For I As Integer = 0 To WrkGrd.Rows.Count - 1
-        If WrkGrd.Item(0, I).Value.ToString.ToUpper = AttNew.ToUpper Then AttNdx = I : Exit For
+        If WrkGrd.Item(0, I).Value.ToString.Trim.ToUpper = AttNew.Trim.ToUpper Then AttNdx = I : Exit For
       Next
-      If AttNdx = -1 Then
+      If AttNdx = -1 AndAlso WrkGrd.CurrentRow Is Nothing Then
+        WrkGrd.Rows.Add(New Object() {AttNew, ""})
+        WrkGrd.FirstDisplayedScrollingRowIndex = WrkGrd.RowCount - 1
+      ElseIf AttNdx = -1 Then
         ' Inserting at the current index pushes the current row down by one, so the new row sits
         ' at CurrentRow.Index - 1.
         WrkGrd.Rows.Insert(WrkGrd.CurrentRow.Index, 1)

@@ -347,7 +347,7 @@ Public Class EntDataGrid
                 For Ndx As Integer = 0 To CelCnt - 1
                     RowNdx = WrkGrd.SelectedCells.Item(Ndx).RowIndex
                     ColNdx = WrkGrd.SelectedCells.Item(Ndx).ColumnIndex
-                    OldVal = CDbl(WrkGrd.Item(ColNdx, RowNdx).Value)
+                    If Not Double.TryParse(System.Convert.ToString(WrkGrd.Item(ColNdx, RowNdx).Value), OldVal) Then Continue For
 
                     Select Case CmeTyp
                         Case "ADD" : NewVal = OldVal + CmeVal
@@ -525,10 +525,11 @@ Public Class EntDataGrid
 
             Dim ColNdx As Integer = FldLst.SelectedIndex
             ' Index 0 is the handle column and is treated as False, so picking it selects nothing.
-            ' At least one grid row is needed for Item(ColNdx, 0).
+            ' The current cell is placed on the first visible grid row, if there is one.
             If ColNdx Then
                 WrkGrd.SuspendLayout()
-                WrkGrd.CurrentCell = WrkGrd.Item(ColNdx, 0)
+                Dim FstRow As Integer = WrkGrd.Rows.GetFirstRow(DataGridViewElementStates.Visible)
+                If FstRow > -1 Then WrkGrd.CurrentCell = WrkGrd.Item(ColNdx, FstRow)
                 WrkGrd.FirstDisplayedScrollingColumnIndex = ColNdx
                 For RowNdx As Integer = 0 To WrkGrd.RowCount - 1
                     WrkGrd(ColNdx, RowNdx).Selected = True
@@ -676,10 +677,10 @@ Public Class EntDataGrid
             Next
 
             ' Entity properties are only offered when every row has the same DXF type, read from
-            ' the first collected object.
+            ' the object of the first grid row.
             If DxfLst.Count = 1 Then
                 Dim Proper As New List(Of PropertyInfo)
-                Dim ObjId As ObjectId = OidLst(0)
+                Dim ObjId As ObjectId = ObjMix2Oid(CStr(WrkGrd.Item(HndStr, 0).Value))
                 Using ObjEnt As Entity = DirectCast(ObjId.GetObject(OpenMode.ForRead), Entity)
                     Proper = New List(Of PropertyInfo)(ObjEnt.GetType.GetProperties)
                 End Using
@@ -751,7 +752,7 @@ Public Class EntDataGrid
     ''' The field is removed from every collected object at once, not on Accept.
     ''' </summary>
     Private Sub ColDel_Click(sender As Object, e As EventArgs) Handles ColDel.Click
-        If WrkGrd.ColumnCount > 0 AndAlso FldLst.SelectedIndex > -1 Then
+        If WrkGrd.ColumnCount > 0 AndAlso FldLst.SelectedIndex > -1 AndAlso Not FldLst.Text.ToUpper.Equals(HndStr.ToUpper) Then
             Dim DatNam As String = FldLst.Text
             EntityData.FieldDelete(TblNam.Text, DatNam, OidLst)
             WrkGrd.Columns.Remove(DatNam)
@@ -811,7 +812,9 @@ Public Class EntDataGrid
                             Case "String" : ColTbl = WrkTbl.Columns.Add(ColNam, GetType(String))
                         End Select
 
-                        FldLst.Items.Add(ColNam)
+                        If ColTbl IsNot Nothing Then
+                            FldLst.Items.Add(ColNam)
+                        End If
 
                         ' Only when ColObj is checked is the field also defined on the objects.
                         ' Without it the column exists only in the grid.

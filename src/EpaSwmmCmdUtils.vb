@@ -107,12 +107,12 @@ Module EpaSwmmCmdUtils
                     writer.WriteLine(LeftSet("ALLOW_PONDING", 20, " ") & vbTab & "NO")
                     writer.WriteLine(LeftSet("SKIP_STEADY_STATE", 20, " ") & vbTab & "NO")
                     writer.WriteLine("")
-                    writer.WriteLine(LeftSet("START_DATE", 20, " ") & vbTab & CmDate.ToString("MM/dd/yyyy"))
-                    writer.WriteLine(LeftSet("START_TIME", 20, " ") & vbTab & CmDate.ToString("HH:mm:ss"))
-                    writer.WriteLine(LeftSet("REPORT_START_DATE", 20, " ") & vbTab & CmDate.ToString("MM/dd/yyyy"))
-                    writer.WriteLine(LeftSet("REPORT_START_TIME", 20, " ") & vbTab & CmDate.ToString("HH:mm:ss"))
-                    writer.WriteLine(LeftSet("END_DATE", 20, " ") & vbTab & CmDate.ToString("MM/dd/yyyy"))
-                    writer.WriteLine(LeftSet("END_TIME", 20, " ") & vbTab & CmDate.ToString("HH:mm:ss"))
+                    writer.WriteLine(LeftSet("START_DATE", 20, " ") & vbTab & CmDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture))
+                    writer.WriteLine(LeftSet("START_TIME", 20, " ") & vbTab & CmDate.ToString("HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture))
+                    writer.WriteLine(LeftSet("REPORT_START_DATE", 20, " ") & vbTab & CmDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture))
+                    writer.WriteLine(LeftSet("REPORT_START_TIME", 20, " ") & vbTab & CmDate.ToString("HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture))
+                    writer.WriteLine(LeftSet("END_DATE", 20, " ") & vbTab & CmDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture))
+                    writer.WriteLine(LeftSet("END_TIME", 20, " ") & vbTab & CmDate.ToString("HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture))
                     writer.WriteLine(LeftSet("SWEEP_START", 20, " ") & vbTab & "1/1")
                     writer.WriteLine(LeftSet("SWEEP_END", 20, " ") & vbTab & "12/31")
                     writer.WriteLine(LeftSet("DRY_DAYS", 20, " ") & vbTab & "0")
@@ -160,7 +160,7 @@ Module EpaSwmmCmdUtils
                         Dim TmpStr As String = ""
 
                         Dim TmpVal As Double = GenDouble.DivideBy(AreaNames.Item(AreaName), AreaDiv)
-                        TmpStr = TmpVal.ToString("0.000")
+                        TmpStr = TmpVal.ToString("0.000", System.Globalization.CultureInfo.InvariantCulture)
 
                         ' These defaults are written when a subcatchment has no data or lacks a
                         ' field: 0 imperviousness, "*" outlet, 0 slope and 0 width. Values that
@@ -275,8 +275,8 @@ Module EpaSwmmCmdUtils
                     For Each AreaName As String In AreaIdNames
                         Dim PointList As List(Of Teigha.Geometry.Point3d) = AreaPoints.Item(AreaName)
                         For Each TmpPnt As Teigha.Geometry.Point3d In PointList
-                            Dim TmpStrX As String = CStr(TmpPnt.X.ToString("0.000"))
-                            Dim TmpStrY As String = CStr(TmpPnt.Y.ToString("0.000"))
+                            Dim TmpStrX As String = CStr(TmpPnt.X.ToString("0.000", System.Globalization.CultureInfo.InvariantCulture))
+                            Dim TmpStrY As String = CStr(TmpPnt.Y.ToString("0.000", System.Globalization.CultureInfo.InvariantCulture))
                             writer.Write(LeftSet(AreaName, 16, " ") & vbTab)
                             writer.Write(LeftSet(TmpStrX, 18, " ") & vbTab)
                             writer.Write(LeftSet(TmpStrY, 18, " "))

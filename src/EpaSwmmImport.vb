@@ -69,7 +69,7 @@ Public Class EpaSwmmImport
 					DasNam = DasNam.Replace("<Name>", PgoGon.Key)
 					If DatSet.Tables.Contains("SUBCATCHMENTS") Then
 						Dim Tmp7Db = DatSet.Tables("SUBCATCHMENTS")
-						Dim Tmp7Drs As DataRow() = Tmp7Db.Select("Name = '" & PgoGon.Key & "'")
+						Dim Tmp7Drs As DataRow() = Tmp7Db.Select("Name = '" & PgoGon.Key.Replace("'", "''") & "'")
 						' Attributes and leader data are used only when exactly one row matches
 						' the name.
 						If Tmp7Drs.Length = 1 Then
@@ -147,6 +147,7 @@ Public Class EpaSwmmImport
 				Dim CurTxS As ObjectId = ActDbs.Textstyle
 				Dim CurTxR As TextStyleTableRecord = CType(CurTxS.GetObject(OpenMode.ForRead), TextStyleTableRecord)
 				For Each ConLin In ConDic
+					If ConLin.Value.Item1 Is Nothing OrElse ConLin.Value.Item2 Is Nothing OrElse Not CrdDic.ContainsKey(ConLin.Value.Item1) OrElse Not CrdDic.ContainsKey(ConLin.Value.Item2) Then Continue For
 					Dim ObjIdLst As New List(Of ObjectId)
 
 					Dim PtsLst As New List(Of Point3d)
@@ -261,14 +262,15 @@ Public Class EpaSwmmImport
 							StrSec = ReadLn.ToUpper
 							If SecLst.Contains(StrSec) Then
 								Dim TmpDtl As New List(Of String)
-								Do Until ReadLn.StartsWith(";;-")
+								Do Until ReadLn.StartsWith(";;-") OrElse INPRdr.Peek < 0
 									ReadLn = INPRdr.ReadLine.Trim.Replace(vbTab, " ")
 									TmpDtl.Add(ReadLn.Replace(";;", ""))
 								Loop
+								If Not ReadLn.StartsWith(";;-") Then Continue While
 
 								' The header block ends at the ";;-" underline row, and the width
 								' of each dash run sets one column. A section without such a row
-								' keeps reading to the end of the file.
+								' is read to the end of the file and then skipped.
 								Dim LinTag As New List(Of String)(TmpDtl(TmpDtl.Count - 1).Split(New Char() {" "c}))
 								Dim TblNam As String = StrSec.Replace("[", "").Replace("]", "")
 								Dim TblRef As DataTable = DatSet.Tables.Add(TblNam)
@@ -308,6 +310,7 @@ Public Class EpaSwmmImport
 
 								'Collect data records
 								Do
+									If INPRdr.Peek < 0 Then Exit Do
 									ReadLn = INPRdr.ReadLine.Trim.Replace(vbTab, " ")
 									If GenStrings.IsValid(ReadLn) AndAlso Not ReadLn.StartsWith(";") Then
 										Dim LinDat As New List(Of String)(GenStrings.StripDouble(ReadLn).Split(New Char() {" "c}))

@@ -128,7 +128,7 @@ Partial Class EpaSwmmSurface
         Me.BlkLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.BlkLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.BlkLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
-        Me.BlkLyo.Controls.Add(Me.PntGrp, 0, 7)
+        Me.BlkLyo.Controls.Add(Me.PntGrp, 1, 7)
         Me.BlkLyo.Controls.Add(Me.Label1, 0, 3)
         Me.BlkLyo.Controls.Add(Me.RepSel, 7, 1)
         Me.BlkLyo.Controls.Add(Me.RepFil, 1, 1)

@@ -5,6 +5,7 @@ Imports Teigha.Geometry
 Public Class EpaSwmmSurface
     Dim DatSet As New DataSet
     Dim ObjKey As String = "EpaSwmSur"
+    Dim TitTxt As String = ""
     Dim LinDic As New Dictionary(Of String, Integer)
     Dim KeyDic As New Dictionary(Of String, Integer)
     Dim StrLst As New List(Of String)
@@ -68,9 +69,8 @@ Public Class EpaSwmmSurface
                 If (GenPts.Checked = True) Then
                     EchoString(ActEdt, "DS> Posting Points to Drawing ... ", False)
                     GenSystem.DoEvents()
-                    ' The point group name is built from the report file name with special
-                    ' characters removed.
-                    Call Points.Add(PntLst, False, GenStrings.StripSpecial(IO.Path.GetFileNameWithoutExtension(RepFil.Text), ""))
+                    ' The point group name is taken from the point group box.
+                    Call Points.Add(PntLst, False, PntGrp.Text)
                     EchoString(ActEdt, "DS> Posting Points to Drawing ... Done.", True)
                     GenSystem.DoEvents()
                 End If
@@ -151,7 +151,7 @@ Public Class EpaSwmmSurface
                 Exit Sub
             Else
                 Call ReadInputFile(DlgSel.FileName)
-                Me.Text = Me.Text & " (" & PntGrd.RowCount & ") Points"
+                Me.Text = TitTxt & " (" & PntGrd.RowCount & ") Points"
                 InpFil.Text = DlgSel.FileName
             End If
         End Using
@@ -186,6 +186,7 @@ Public Class EpaSwmmSurface
         ' The surface name defaults to a date-time key until a report file is chosen.
         SurNam.Text = GenDateTime.DateTimeKey(Nothing)
         PntGrp.Text = SurNam.Text
+        TitTxt = Me.Text
         ' Process stays disabled until a section is chosen, since LinDic has no key for empty
         ' text.
         CalElv.Enabled = False

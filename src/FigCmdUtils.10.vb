@@ -133,7 +133,8 @@ Partial Module FigCmdUtils
               Opt2.BasePoint = CurPnt
               Opt2.UseBasePoint = True
               ' The picked angle is converted to the same azimuth convention the keywords use.
-              PtrDir = GenMath.Math2Azimuth(ActEdt.GetAngle(Opt2).Value)
+              Dim AngRes As PromptDoubleResult = ActEdt.GetAngle(Opt2)
+              If AngRes.Status = PromptStatus.OK Then PtrDir = GenMath.Math2Azimuth(AngRes.Value)
             Case "CLOSE"
               PtrCls = True : PtrDis = 1
             Case "EAST"
@@ -269,7 +270,9 @@ Partial Module FigCmdUtils
               ' Erased vertices are still listed by the polyline and must be skipped.
               If Not VtxId.IsErased Then
                 Dim VtxVtx As Teigha.DatabaseServices.Vertex2d = VtxId.GetObject(Teigha.DatabaseServices.OpenMode.ForRead)
-                VtxLst.Add(VtxVtx.Position)
+                If VtxVtx.VertexType <> Teigha.DatabaseServices.Vertex2dType.SplineControlVertex Then
+                  VtxLst.Add(VtxVtx.Position)
+                End If
               End If
             Next
             Dim NewPlo As Teigha.DatabaseServices.Polyline = AddLwPolyline(ActSpc, VtxLst, Nothing)
@@ -394,7 +397,8 @@ Partial Module FigCmdUtils
         '--- read methods are not changing existing polyline in current implementation '
 
         Dim CurCur As Teigha.DatabaseServices.Curve
-        CurCur = CurId.GetObject(Teigha.DatabaseServices.OpenMode.ForRead)
+        CurCur = TryCast(CurId.GetObject(Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.Curve)
+        If CurCur Is Nothing Then Continue For
         Dim CurEnt As Teigha.DatabaseServices.Entity
         CurEnt = CurId.GetObject(Teigha.DatabaseServices.OpenMode.ForWrite)
 

@@ -16,6 +16,11 @@ Namespace Teigha.DatabaseServices
         CubicSplinePoly = 2
     End Enum
 
+    Public Enum Vertex2dType
+        SimpleVertex = 0
+        SplineControlVertex = 1
+    End Enum
+
     Public Enum Vertex3dType
         SimpleVertex = 0
         ControlVertex = 1
@@ -30,6 +35,7 @@ Namespace Teigha.DatabaseServices
         Public Property Bulge As Double
         Public Property StartWidth As Double
         Public Property EndWidth As Double
+        Public ReadOnly Property VertexType As Vertex2dType = Vertex2dType.SimpleVertex
 
         Public Sub New()
         End Sub

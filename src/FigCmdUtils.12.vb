@@ -122,8 +122,8 @@ Partial Module FigCmdUtils
                             For Each Objid As ObjectId In PmtSlc.Value.GetObjectIds
                                 Dim EntObj As Entity = CType(Trans.GetObject(Objid, OpenMode.ForWrite), Entity)
                                 Dim VtxPnt As List(Of Point3d) = GenFigures.GetData(EntObj).Points
-                                OldCnt += VtxPnt.Count
                                 If SupExtEntity.MultiPoint(EntObj) Then
+                                    OldCnt += VtxPnt.Count
                                     Dim VtxLst As New List(Of Vertex3d)
                                     ' The point list is weeded in place, so the same list is
                                     ' both written back and counted.

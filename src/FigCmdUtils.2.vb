@@ -186,6 +186,8 @@ Partial Module FigCmdUtils
             pmtEnt.AllowNone = True
             Dim filLst As New List(Of TypedValue)
             filLst.Add(New TypedValue(DxfCode.Start, "ARC,LINE,MLINE,POLYLINE,LWPOLYLINE,SPLINE"))
+            pmtEnt.SetRejectMessage(vbNewLine & "DS> Figure must be a curve.")
+            pmtEnt.AddAllowedClass(GetType(Curve), False)
             Dim resPmtEnt As PromptEntityResult = SupExtEditor.ActEdt.GetEntity(pmtEnt)
             If resPmtEnt.Status = PromptStatus.OK Then
                 Using tasMain As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction()
@@ -246,8 +248,8 @@ Partial Module FigCmdUtils
                                         SupExtPoint3d.SetElevAbsolute(endPnt, newZee)
                                         Dim surPnt As Point3d = Surfaces.Intersection(surInf.SurNam, begPnt, endPnt)
                                         ' An Origin result is taken as no intersection, and the
-                                        ' segment keeps its computed end.
-                                        If surPnt.Equals(Point3d.Origin) = False Then seg.EndPnt = surPnt
+                                        ' segment takes its computed sloped end.
+                                        If surPnt.Equals(Point3d.Origin) = False Then seg.EndPnt = surPnt Else seg.EndPnt = endPnt
                                         proLst.Add(seg)
                                     Next
                                     SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> [" & sdeSid & "] Building, Projecting, Edging ... ", False)

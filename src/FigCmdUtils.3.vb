@@ -137,6 +137,8 @@ Partial Module FigCmdUtils
         'Create a TypedValue array to define the filter criteria
         Dim acTypValAr1 As New List(Of TypedValue)()
         acTypValAr1.Add(New TypedValue(DxfCode.Start, CurvePrim))
+        edtPmyFig.SetRejectMessage(vbNewLine & "DS> Figure must be a curve.")
+        edtPmyFig.AddAllowedClass(GetType(Curve), False)
         Dim edtPmyRes As PromptEntityResult = ActEdt.GetEntity(edtPmyFig)
         If edtPmyRes.Status = PromptStatus.OK Then
             '-------------------------------------------------------------------------
@@ -154,6 +156,8 @@ Partial Module FigCmdUtils
                         'Create a TypedValue array to define the filter criteria
                         Dim acTypValAr2 As New List(Of TypedValue)()
                         acTypValAr2.Add(New TypedValue(DxfCode.Start, CurvePrim))
+                        edtScnFig.SetRejectMessage(vbNewLine & "DS> Figure must be a curve.")
+                        edtScnFig.AddAllowedClass(GetType(Curve), False)
                         Dim edtScnRes As PromptEntityResult = ActEdt.GetEntity(edtScnFig)
                         If edtScnRes.Status = PromptStatus.OK Then
                             ' Transaction -------------------------------------------------

@@ -31,7 +31,7 @@ Partial Friend Module FigCmdUtils
         FigPrompt.SetRejectMessage(vbLf & "DS> Selection Error !")
         FigPrompt.AddAllowedClass(GetType(Polyline3d), True)
         FigPrompt.AddAllowedClass(GetType(Line), True)
-        FigPrompt.AddAllowedClass(GetType(Polyline3d), True)
+        FigPrompt.AddAllowedClass(GetType(Polyline), True)
         FigPrompt.AddAllowedClass(GetType(Spline), True)
         Dim FigResult As PromptEntityResult = ActEdt.GetEntity(FigPrompt)
 
@@ -146,11 +146,12 @@ Partial Friend Module FigCmdUtils
 
                                         ' IIf evaluates both branches, but Double division by zero
                                         ' yields Infinity or NaN rather than throwing, and the
-                                        ' condition then picks 0. For example, DistH 50 and DistV
+                                        ' condition then picks 0 (Infinity, INF:1, for the ratio of a
+                                        ' level run). For example, DistH 50 and DistV
                                         ' 2 give 4.0%, 2.29° and 25:1.
                                         Dim PctReal As Double = IIf(DistH > 0, DistV / DistH * 100, 0)
                                         Dim AngReal As Double = IIf(DistH > 0, Rad2Deg(Math.Atan(DistV / DistH)), 0)
-                                        Dim RatReal As Double = IIf(DistV <> 0, Math.Abs(DistH) / Math.Abs(DistV), 0)
+                                        Dim RatReal As Double = IIf(DistV <> 0, Math.Abs(DistH) / Math.Abs(DistV), Double.PositiveInfinity)
 
                                         PctStr = Format(PctReal, "0.0") & "%"
                                         GrdStr = Format(AngReal, "0.00") & "°"

@@ -256,7 +256,8 @@ EndCmd:
                         DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigDrwOfs", "VerDis", pntDblResVer.Value)
                         Using Tr As Transaction = SupExtDatabase.ActDbs().TransactionManager.StartTransaction()
                             For Each Id As Teigha.DatabaseServices.ObjectId In selRes.Value.GetObjectIds()
-                                Dim Entity As Teigha.DatabaseServices.Curve = Id.GetObject(Teigha.DatabaseServices.OpenMode.ForRead)
+                                Dim Entity As Teigha.DatabaseServices.Curve = TryCast(Id.GetObject(Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.Curve)
+                                If Entity Is Nothing Then Continue For
                                 If pntTyp.StringResult = "Both" Then
                                     ' Both runs the offset twice, once with "N" and once with "R".
                                     vecHlf.AddRange(SupExtCurve.Offsets(Entity, "N", pntDblResHor.Value, pntDblResVer.Value))
@@ -344,7 +345,7 @@ EndCmd:
                         Dim Entity As Teigha.DatabaseServices.Entity = Tr.GetObject(Id, Teigha.DatabaseServices.OpenMode.ForRead)
                         Dim vecVtx As List(Of Vertex3d) = GenFigures.GetData(Entity)
                         Dim sName As String = GenFigures.GetNameDesc(Entity).Item1
-                        Dim oCurve As Teigha.DatabaseServices.Curve = Entity
+                        Dim oCurve As Teigha.DatabaseServices.Curve = TryCast(Entity, Teigha.DatabaseServices.Curve)
                         dtaGrd.Rows.Add(New Object() {sName, "", "", "", "", ""})
                         ' Reset for each figure so a bulge from the previous figure's last vertex
                         ' cannot produce a radius row.
@@ -354,7 +355,7 @@ EndCmd:
                             Dim vtx3d As Vertex3d = vecVtx(iIdx)
                             ' The station is the distance along the curve from its start to this
                             ' vertex.
-                            Dim dblStt As Double = oCurve.GetDistAtPoint(vtx3d.Point)
+                            Dim dblStt As Object = If(oCurve IsNot Nothing, CObj(oCurve.GetDistAtPoint(vtx3d.Point)), "")
                             ' A vertex's bulge applies to the segment that leads to the next
                             ' vertex. That is why the stored bulge of the previous vertex is
                             ' checked here, and why the first vertex never gets a radius row.

@@ -228,8 +228,9 @@ Partial Module FigCmdUtils
                                         Dim FigExt As Extents3d = SupExtExtents3d.ExpandBy(FigEnt.GeometricExtents, 1.1)
                                         Dim FigNam As String = GenFigures.GetNameDesc(FigEnt).Item1
                                         ' A figure whose name is not valid is left out of the
-                                        ' report entirely, including its points.
-                                        If GenStrings.IsValid(FigNam) Then
+                                        ' report entirely, including its points; so is a
+                                        ' multiline, which is not a curve.
+                                        If GenStrings.IsValid(FigNam) AndAlso TypeOf FigEnt Is Curve Then
                                             ResTbl.Rows.Add(FigNam, "", "", "", "", "", "", "", "", "")
                                             Dim FigCrv As Curve = CType(FigEnt, Curve)
                                             For Each SrvPnt As SurveyPoint In PntLst

@@ -290,6 +290,7 @@ Partial Module FigCmdUtils
             If PrjInf.ValRes Then
                 Dim BasEnt As New PromptEntityOptions("" & vbLf & "DS> Base Object: ")
                 BasEnt.SetRejectMessage("" & vbLf & "DS> Selection Error !")
+                BasEnt.AddAllowedClass(GetType(Curve), False)
                 Dim BasOne As PromptEntityResult = ActEdt.GetEntity(BasEnt)
                 If BasOne.Status = PromptStatus.OK Then
                     Dim PrjSlp As New PromptDoubleOptions("" & vbCrLf & "DS> Percent Slope:")

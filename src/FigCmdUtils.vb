@@ -17,10 +17,10 @@ Partial Module FigCmdUtils
             Using T As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                 Dim Ent As Entity = PENRes.ObjectId.GetObject(OpenMode.ForRead)
                 Dim Dot As List(Of Vertex3d) = GenFigures.GetData(Ent)
-                ' The pick is not filtered by type, and this conversion requires the entity to be
-                ' a Curve.
-                Dim Cur As Curve = Ent
-                If Cur.Closed Then
+                ' The pick is not filtered by type, so an entity that is not a Curve is treated
+                ' as not closed.
+                Dim Cur As Curve = TryCast(Ent, Curve)
+                If Cur IsNot Nothing AndAlso Cur.Closed Then
                     Dim Ara As Double = Vertex3dList.Area(Dot)
                     SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Current Area: " & Ara.ToString("N4"), True)
                     Dim Itr As Integer = 0
@@ -40,8 +40,8 @@ Partial Module FigCmdUtils
                         SupExtEditor.DrawPointer(SupExtEditor.ActEdt, Dot(Seg.Item(1)).Point, Az0 + 180.0, 8)
                         SupExtEditor.DrawDot(SupExtEditor.ActEdt, Dot(Seg.Item(1)).Point, 8)
                         SupExtEditor.DrawDot(SupExtEditor.ActEdt, Dot(Seg.Item(3)).Point, 8)
-                        SupExtEditor.DrawPointer(SupExtEditor.ActEdt, Dot(Seg.Item(2)).Point, Az0, 8)
-                        SupExtEditor.DrawPointer(SupExtEditor.ActEdt, Dot(Seg.Item(2)).Point, Az0 + 180.0, 8)
+                        SupExtEditor.DrawPointer(SupExtEditor.ActEdt, Dot(Seg.Item(2)).Point, Az1, 8)
+                        SupExtEditor.DrawPointer(SupExtEditor.ActEdt, Dot(Seg.Item(2)).Point, Az1 + 180.0, 8)
                         SupExtEditor.DrawDot(SupExtEditor.ActEdt, Dot(Seg.Item(2)).Point, 8)
                     End If
                     Dim DblOpt As New IntelliCAD.EditorInput.PromptDoubleOptions(ControlChars.CrLf & "DS> Target Area:")
@@ -250,14 +250,15 @@ Partial Module FigCmdUtils
                 Select Case KWORes.StringResult
                     Case "Distance"
                         Dim DblOpt As New IntelliCAD.EditorInput.PromptDoubleOptions(ControlChars.CrLf & "DS> Break Distance:")
+                        DblOpt.AllowZero = False
                         Dim DblRes As IntelliCAD.EditorInput.PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(DblOpt)
                         If DblRes.Status = IntelliCAD.EditorInput.PromptStatus.OK Then
                             For Each Id As ObjectId In Res.Value.GetObjectIds
                                 Dim ObjPnt As New List(Of Point3d)
                                 Using T As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                                     Dim Ent As Entity = Id.GetObject(OpenMode.ForRead)
-                                    Dim Cur As Curve = Ent
-                                    Dim EndDis As Double = SupExtCurve.Length2D(Cur)
+                                    Dim Cur As Curve = TryCast(Ent, Curve)
+                                    Dim EndDis As Double = If(Cur Is Nothing, 0.0, SupExtCurve.Length2D(Cur))
                                     ' Break points fall at whole multiples of the distance along
                                     ' the 2D length, never at the start. For example, 25 on a
                                     ' length of 110 gives 25, 50, 75 and 100. The distance must be
@@ -314,6 +315,7 @@ Partial Module FigCmdUtils
                             Dim SurInf As Surfaces.SurfaceInfo = Surfaces.EditorSelect
                             If SurInf.ValRes Then
                                 For Each Id As ObjectId In Res.Value.GetObjectIds
+                                    ObjPnt.Clear()
                                     Dim Ent As Entity = Id.GetObject(OpenMode.ForRead)
                                     Dim Dot As List(Of Point3d) = Vertex3dList.Points(GenFigures.GetData(Ent))
                                     For i As Integer = 0 To Dot.Count - 2

@@ -130,10 +130,12 @@ Public Class FigContentCount
 					' since rows are looked up by string equality.
 					Dim FigKey As String = FigId.Handle.Value.ToString("X")
 					Dim FigExt As List(Of G.Point3d) = SupExtEntity.Points(FigId.GetObject(B.OpenMode.ForRead), -1)
-					' Every figure must have a row in FigTab and a field chosen in FigFld, or this
-					' lookup throws. Field names were uppercased when listed, and DataTable column
+					' Figures with no row in FigTab are skipped. A field must be chosen in FigFld, or
+					' this lookup throws. Field names were uppercased when listed, and DataTable column
 					' lookup falls back to a case-insensitive match.
-					Dim FigVal As String = CStr(FigTab.Select("Handle = '" & FigKey & "'")(0)(FigFld.Text))
+					Dim FigRows As Data.DataRow() = FigTab.Select("Handle = '" & FigKey & "'")
+					If FigRows.Length = 0 Then ProgressBump(ActEdt) : Continue For
+					Dim FigVal As String = CStr(FigRows(0)(FigFld.Text))
 					' Every figure is tested against every content. For example, 200 figures and
 					' 5,000 contents make 1,000,000 Encloses calls.
 					For Each ConId As B.ObjectId In ConCol
@@ -174,6 +176,9 @@ Public Class FigContentCount
 				' order.
 				ColLst.Sort()
 				WrkGrd.Rows.Clear()
+				For Idx As Integer = WrkGrd.Columns.Count - 1 To 0 Step -1
+					If WrkGrd.Columns(Idx).Name <> "FigNam" Then WrkGrd.Columns.RemoveAt(Idx)
+				Next
 				For Each ColNam As String In ColLst : WrkGrd.Columns.Add(ColNam, ColNam) : Next
 				ProgressInit(ActEdt, "Evaluating:", FigCol.Count)
 				For Each Rows As KeyValuePair(Of String, SortedDictionary(Of String, Integer)) In WrkCol

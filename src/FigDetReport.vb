@@ -46,6 +46,7 @@ Public Class FigDetReport
 
         FigCrv = CType(TgtEnt, Teigha.DatabaseServices.Curve)
         ' The flattened copy is kept for the station column, which every regeneration reads again.
+        If FltCrv IsNot Nothing Then FltCrv.Dispose()
         FltCrv = SupExtCurve.Flattened(FigCrv)
 
         'identify a figure to report on
@@ -152,6 +153,7 @@ Public Class FigDetReport
             Dim FltPnt As Teigha.Geometry.Point3d = SupExtPoint3d.Flattened(FigDat.Item(Lp).Point, 0.0#)
             Dim FltPos As Double = FltCrv.GetParameterAtPoint(FltPnt)
             Dim FltDis As Double = FltCrv.GetDistanceAtParameter(FltPos)
+            If Lp > 0 AndAlso Lp = FigDat.Count - 1 AndAlso Vertex3dList.IsClosed(FigDat) Then FltDis = FltCrv.GetDistanceAtParameter(FltCrv.EndParam)
             TxtHld.Append(ColOne & FltDis.ToString(FmtDst) & ColEnd)
           End If
           If ShoElv.Checked Then
@@ -302,6 +304,16 @@ Public Class FigDetReport
             End If
             TxtHld.Append("</tr>")
             TxtHld.AppendLine()
+          Else
+            ' With no segment columns shown, the running point and length still advance for the
+            ' closure figures.
+            Dim SegSt1 As Teigha.Geometry.Point3d = FigDat.Item(Lp + 0).Point
+            Dim SegSt2 As Teigha.Geometry.Point3d = FigDat.Item(Lp + 1).Point
+            Dim SegAzm As Double = SupExtMath.Azimuth(SegSt1, SegSt2)
+            Dim SegBrg As String = CStr(IIf(MapDefault.GenUseAzi, GenFormat.FmtDmsAng(SegAzm, 0), GenFormat.FmtBearing(SegAzm, 0, 0)))
+            Dim SegDis As Double = SupExtMath.Distance(SegSt1, SegSt2, False)
+            IniSto = SupExtMath.PntPolar(IniSto, GenConvert.Brg2Az(SegBrg), GenStrings.ToDouble(Format(SegDis, FmtDst)), Double.MinValue)
+            Figlen += SegDis
           End If
         End If
       Next

@@ -72,17 +72,21 @@ Public Class FigLabelOpt
                 Min = DotNetSupp.GenStrings.ToDouble(MinVal.Text)
                 Max = DotNetSupp.GenStrings.ToDouble(MaxVal.Text)
                 Int = DotNetSupp.GenStrings.ToDouble(IntVal.Text)
+                If Int = 0 Then
+                    MsgBox("Interval Cannot Be Blank Or Zero", MsgBoxStyle.Exclamation, Me.Text)
+                    Exit Sub
+                End If
                 Dim ClrMin As System.Drawing.Color = RngMin.BackColor
                 Dim ClrMax As System.Drawing.Color = RngMax.BackColor
                 Dim RedDif As Integer = CInt(ClrMax.R) - CInt(ClrMin.R)
                 Dim GrnDif As Integer = CInt(ClrMax.G) - CInt(ClrMin.G)
                 Dim BluDif As Integer = CInt(ClrMax.B) - CInt(ClrMin.B)
                 Dim RngCnt As Integer = ((Max - Min) / Int) + 1
-                For Val As Double = Min To Max Step Int
+                For Val As Decimal = CDec(Min) To CDec(Max) Step CDec(Int)
                     Dim RowInx = WrkGrd.Rows.Add
                     ' RngPct runs from 0 at Min to 1 at Max, so the first row takes the RngMin
                     ' colour and the last row takes the RngMax colour.
-                    Dim RngPct As Double = (Val - Min) / (Max - Min)
+                    Dim RngPct As Double = If(Max = Min, 0, (Val - Min) / (Max - Min))
 
                     'set R, G, B Values
                     WrkGrd(0, RowInx).Value = Val.ToString("f2")
@@ -295,7 +299,11 @@ Public Class FigLabelOpt
 
 
     Private Sub WrkGrd_CellEndEdit(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles WrkGrd.CellEndEdit
-        GenerateSample(e.RowIndex)
+        Try
+            GenerateSample(e.RowIndex)
+        Catch ex As System.Exception When TypeOf ex Is System.InvalidCastException OrElse TypeOf ex Is System.FormatException OrElse TypeOf ex Is System.OverflowException OrElse TypeOf ex Is System.ArgumentException
+            MsgBox("Red, Green and Blue Must Be Whole Numbers From 0 To 255", MsgBoxStyle.Exclamation, Me.Text)
+        End Try
     End Sub
     ''' <summary>
     ''' R, G and B must each hold an integer from 0 to 255, or FromArgb throws. Only the Sample
@@ -323,10 +331,12 @@ Public Class FigLabelOpt
                         Dim Splits As New List(Of String)(CurLine.Split(" "c))
                         'Write values to data grid
 
-                        WrkGrd.Rows.Add(CDbl(Splits(0)), Splits(1), Splits(2), Splits(3))
-                        ' The new row sits just above the placeholder row, so it is at RowCount -
-                        ' 2.
-                        GenerateSample(WrkGrd.RowCount - 2)
+                        If Splits.Count >= 4 Then
+                            WrkGrd.Rows.Add(CDbl(Splits(0)), Splits(1), Splits(2), Splits(3))
+                            ' The new row sits just above the placeholder row, so it is at RowCount -
+                            ' 2.
+                            GenerateSample(WrkGrd.RowCount - 2)
+                        End If
 
                     Loop
                     WrkGrd.ResumeLayout()

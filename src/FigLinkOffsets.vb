@@ -114,7 +114,7 @@ Public Class FigLinkOffsets
 
                 'Load Form With Patch XRec Data
                 If FigCrv.XData IsNot Nothing Then
-                    If HasAppId(ActDbs, "DSMW_FEALNKOFS") = True Then
+                    If HasAppId(ActDbs, "DSMW_FEALNKOFS") = True AndAlso FigCrv.GetXDataForApplication("DSMW_FEALNKOFS") IsNot Nothing Then
                         Dim Buf As Array = FigCrv.GetXDataForApplication("DSMW_FEALNKOFS").AsArray
 
                         If Buf.Length > 0 Then
@@ -185,7 +185,7 @@ Public Class FigLinkOffsets
 
                     If DirOfs.Count = 1 Then UpdLst.Add(DirOfs(0))
                 Next
-                X.Commit()
+                If UpdLst.Count = WrkGrd.RowCount - 1 Then X.Commit()
             End Using
 
             ' Links are written only when every row produced exactly one offset. That keeps
@@ -215,13 +215,10 @@ Public Class FigLinkOffsets
                         Dim HorOfs As Double = CDbl(WrkGrd.Item(0, Row).Value)
                         Dim VerOfs As Double = CDbl(WrkGrd.Item(1, Row).Value)
 
-                        If GenDouble.Add(HorOfs, VerOfs).Equals(0R) = False Then
-                            SblXRec.Add(New TypedValue(DxfCode.ExtendedDataReal, HorOfs))
-                            SblXRec.Add(New TypedValue(DxfCode.ExtendedDataReal, VerOfs))
-                            SblXRec.Add(New TypedValue(DxfCode.ExtendedDataHandle, UpdLst(Row).Handle))
-                            WrkGrd.Item(2, Row).Value = UpdLst(Row).Handle
-
-                        End If
+                        SblXRec.Add(New TypedValue(DxfCode.ExtendedDataReal, HorOfs))
+                        SblXRec.Add(New TypedValue(DxfCode.ExtendedDataReal, VerOfs))
+                        SblXRec.Add(New TypedValue(DxfCode.ExtendedDataHandle, UpdLst(Row).Handle))
+                        WrkGrd.Item(2, Row).Value = UpdLst(Row).Handle
                     Next
                     ThisFig.XData = SblXRec
 

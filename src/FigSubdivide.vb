@@ -18,7 +18,7 @@ Public Class FigSubdivide
         If BndPln.Checked = True Then
             SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Processing: ", OidLst.Count)
             For Each ObjOid As Teigha.DatabaseServices.ObjectId In OidLst
-                BndProcess(ObjOid)
+                If BndProcess(ObjOid) = True Then ErrFnd = True
                 SupExtEditor.ProgressBump(SupExtEditor.ActEdt)
             Next ObjOid
             SupExtEditor.ProgressStop(SupExtEditor.ActEdt)
@@ -71,7 +71,7 @@ Public Class FigSubdivide
                                 ' This runs before BndProcess, which accepts only four-vertex
                                 ' polylines.
                                 SupExtPolyline.RemoveInline(CType(CrvEnt, Teigha.DatabaseServices.Polyline))
-                                BndProcess(CrvOid)
+                                If BndProcess(CrvOid) = True Then ErrFnd = True
                             End If
                             Trans.Commit()
                         End Using
@@ -120,9 +120,10 @@ Public Class FigSubdivide
             Dim ObjSpc As Teigha.DatabaseServices.BlockTableRecord = SupExtDatabase.ModelSpace(SupExtDatabase.ActDbs, Teigha.DatabaseServices.OpenMode.ForWrite)
 
             Dim ObjCrv As Teigha.DatabaseServices.Polyline
-            ObjCrv = ObjOid.GetObject(Teigha.DatabaseServices.OpenMode.ForRead)
+            ObjCrv = TryCast(ObjOid.GetObject(Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.Polyline)
 
-            If ObjCrv.NumberOfVertices = 4 Then
+            If ObjCrv IsNot Nothing AndAlso ObjCrv.NumberOfVertices = 4 Then
+                ErrFnd = False
 
                 Dim BndPnt00 As Teigha.Geometry.Point3d
                 Dim BndPnt01 As Teigha.Geometry.Point3d

@@ -56,7 +56,11 @@ Public Class FigSumReport
         For Each ItmNam As String In FigLst.SelectedItems
           Dim FigId As Teigha.DatabaseServices.ObjectId = NamDic(ItmNam)
           Dim FigEnt As Teigha.DatabaseServices.Entity = FigId.GetObject(Teigha.DatabaseServices.OpenMode.ForRead)
-          ZumExt.AddExtents(FigEnt.GeometricExtents)
+          If FigIds.Count = 0 Then
+            ZumExt = FigEnt.GeometricExtents
+          Else
+            ZumExt.AddExtents(FigEnt.GeometricExtents)
+          End If
           FigIds.Add(FigId)
         Next
         ' The form stays hidden while the figures are highlighted. GetString blocks until the user
@@ -407,6 +411,10 @@ Public Class FigSumReport
   End Sub
 
   Private Sub TbrTbl_Click(sender As Object, e As EventArgs) Handles TbrTbl.Click
+    If RepTbl Is Nothing Then
+      MsgBox("No Report Data Generated", MsgBoxStyle.Exclamation, Me.Text)
+      Exit Sub
+    End If
     FormHide(ActEdt, Me, False)
     Using GenGrd As New DataGridView
       GenDataGrid.FillFromData(GenGrd, RepTbl)

@@ -49,8 +49,9 @@ Public Class GenDmsConv
         Dim Lat As Double = Math.Abs(CType(DmsLad.Value,Double)) + DmsLam.Text/60 + DmsLas.Text/3600
         Dim Lon As Double = Math.Abs(CType(DmsLod.Value,Double)) + DmsLom.Text/60 + DmsLos.Text/3600
         ' Only the degree field carries the sign; minutes and seconds are never negative.
-        If CType(DmsLad.Value,Double) < 0 then Lat = -Lat
-        if CType(DmsLod.Value,Double) < 0 then Lon = -Lon
+        ' A degree of zero takes its sign from the text last typed (DmsDeg_TextChanged), e.g. -0° 30'.
+        If CType(DmsLad.Value,Double) < 0 OrElse System.Convert.ToString(DmsLad.Tag).Trim().StartsWith("-") then Lat = -Lat
+        if CType(DmsLod.Value,Double) < 0 OrElse System.Convert.ToString(DmsLod.Tag).Trim().StartsWith("-") then Lon = -Lon
         ' "n8" gives eight decimals with the current culture's separators, e.g. "-33.50000000".
         DmsLat.Text = Lat.ToString("n8")
         DmsLon.Text = Lon.ToString("n8")
@@ -58,6 +59,17 @@ Public Class GenDmsConv
 
     Private Sub DmsCpy_Click(sender As Object, e As EventArgs) Handles DmsCpy.Click
         Clipboard.SetText(DmsOpt.Text.Replace("Lat",DmsLat.Text).Replace("Lon",DmsLon.Text).Replace("(CR)","" & vbCrLf & ""))
+    End Sub
+
+    ''' <summary>
+    ''' A degree box rewrites a typed "-0" as "0" once its value is read, so its Tag keeps the text
+    ''' last typed, the minus of a zero included.
+    ''' </summary>
+    Private Sub DmsDeg_TextChanged(sender As Object, e As EventArgs) Handles DmsLad.TextChanged, DmsLod.TextChanged
+        Dim DegNud As NumericUpDown = sender
+        Dim OldStr As String = System.Convert.ToString(DegNud.Tag)
+        If OldStr.Trim().StartsWith("-") AndAlso Val(OldStr) = 0 AndAlso Val(DegNud.Text) = 0 Then Exit Sub
+        DegNud.Tag = DegNud.Text
     End Sub
 
     Private Sub DmsLad_GotFocus(sender As Object, e As EventArgs) Handles DmsLad.GotFocus

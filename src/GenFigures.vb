@@ -48,7 +48,7 @@ Public Module GenFigures
           Dim OidObj As ObjectId = ItmObj
           If Not OidObj.IsErased Then
             Dim VerObj As Vertex2d = OidObj.GetObject(OpenMode.ForRead)
-            FigLst.Add(New Vertex3d(VerObj.Position))
+            FigLst.Add(New Vertex3d(VerObj.Position, VerObj.Bulge))
           End If
         Next
       Case "Polyline3d"
@@ -77,6 +77,7 @@ Public Module GenFigures
             TraAct = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
             TraBol = True
           End If
+          Try
           For Each ItmObj As Object In EntObj
             Dim OidObj As ObjectId = ItmObj
             If Not OidObj.IsErased Then
@@ -93,9 +94,11 @@ Public Module GenFigures
               FigLst.Add(New Vertex3d(VtxObj.Position, VtcDbl, VtxBol3))
             End If
           Next
+          Finally
           If TraBol Then
             TraAct.Dispose()
           End If
+          End Try
         End If
       Case "Spline"
         Dim EntObj As Spline = PrcEnt
@@ -111,9 +114,9 @@ Public Module GenFigures
         ' Each span between consecutive fit or control points gets an approximate bulge; the last
         ' vertex keeps bulge 0.
         For siv As Integer = 0 To FigLst.Count - 2
-          Dim BeoPnt As Point3d = FigLst(siv + 0).Point
+          Dim BeoPnt As Point3d = EntObj.GetClosestPointTo(FigLst(siv + 0).Point, False)
           Dim BeoDbl As Double = EntObj.GetParameterAtPoint(BeoPnt)
-          Dim EndPnt As Point3d = FigLst(siv + 1).Point
+          Dim EndPnt As Point3d = EntObj.GetClosestPointTo(FigLst(siv + 1).Point, False)
           Dim EndDbl As Double = EntObj.GetParameterAtPoint(EndPnt)
           Dim MidDbl As Double = (BeoDbl + EndDbl) * 0.5
           Dim MsqPnt As Point3d = SupExtPoint3d.HalfWayTo(BeoPnt, EndPnt)
@@ -298,6 +301,8 @@ Public Module GenFigures
           RsbObj.Add(New TypedValue(CInt(DxfCode.ExtendedDataRegAppName), BulApp))
           RsbObj.Add(New TypedValue(CInt(DxfCode.ExtendedDataAsciiString), "1.0"))
           EntObj.XData = RsbObj
+        ElseIf SupExtEntity.XdataNames(EntObj).Contains(BulApp) Then
+          EntObj.XData = New ResultBuffer(New TypedValue(CInt(DxfCode.ExtendedDataRegAppName), BulApp))
         End If
         ' All existing vertices are erased and the list appended anew; this and the adding below
         ' need an active top transaction.
@@ -540,6 +545,7 @@ Public Module GenFigures
     For idx As Integer = EndInt - 1 To BegInt + 1 Step -1
       VtxLst1.RemoveAt(idx)
     Next
+    VtxLst1(BegInt).Bulge = 0
     Call SetData(FigObj, VtxLst1)
 
   End Sub

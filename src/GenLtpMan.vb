@@ -160,7 +160,7 @@ Public Class GenLtpMan
             Else
                 ' Whitespace-only input counts as empty.
                 If (GenStrings.IsValid(TxtStr.Text.Trim)) Then
-                    If (LtpTbl.Has(TxtStr.Text.Trim) = False) Then
+                    If (LtpTbl.Has(TxtStr.Text.Trim.Replace("/", "FS").Replace("\", "BS")) = False) Then
                         '
                         Dim LtpRec As New LinetypeTableRecord
                         '
@@ -182,7 +182,7 @@ Public Class GenLtpMan
                         LtpRec.SetShapeStyleAt(0, StlRec.ObjectId)
                         '
                         LtpRec.SetShapeOffsetAt(0, New Vector2d(0.1, -0.03125))
-                        LtpRec.PatternLength = 0.625
+                        LtpRec.PatternLength = 3 + 0.185 * TxtStr.Text.Length
                         '
                         LtpTbl.Add(LtpRec)
                         Trans.AddNewlyCreatedDBObject(LtpRec, True)

@@ -89,8 +89,8 @@ Public Class GenSymMan
     End Sub
 
     Private Sub SclFac_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SclFac.SelectedIndexChanged
-        If Application.DocumentManager.Count = 0 Then Exit Sub
         GenRegistry.RegPutValue("MapWorks", ObjKey, "SclFac", SclFac.Text)
+        If Application.DocumentManager.Count = 0 Then Exit Sub
         FillGrid()
     End Sub
 
@@ -122,7 +122,12 @@ Public Class GenSymMan
         Dim [StaTic] As Date = Now
         EchoString(ActEdt, "DS> Downloading Library ... ", False)
         GenSystem.DoEvents()
-        My.Computer.Network.DownloadFile(WebFil, AppFil)
+        Try
+            My.Computer.Network.DownloadFile(WebFil, AppFil)
+        Catch ex As Exception
+            EchoString(ActEdt, "DS> Unable To Download Library !!!", True)
+            Exit Sub
+        End Try
         EchoString(ActEdt, "DS> Downloading Library ... " & Now.Subtract([StaTic]).TotalSeconds.ToString("0.000 Seconds"), True)
         GenSystem.DoEvents()
 
@@ -150,6 +155,11 @@ Public Class GenSymMan
         Dim StaTus As Single = CType(SclFac.Text, Single)
         Dim DwgLst As String() = IO.Directory.GetFiles(SymFol & "\" & FolLst.Text, "*.dwg")
         FilGrd.SuspendLayout()
+        For Each Row As DataGridViewRow In FilGrd.Rows
+            If Row.IsNewRow Then Continue For
+            Dim OldBmp As Image = TryCast(Row.Cells(0).Value, Image)
+            If OldBmp IsNot Nothing Then OldBmp.Dispose()
+        Next
         FilGrd.Rows.Clear()
         If DwgLst.Length > 0 Then
             For Each Fil As String In DwgLst
@@ -169,7 +179,7 @@ Public Class GenSymMan
         FolLst.Items.Clear()
         Dim FilLst As String() = IO.Directory.GetDirectories(SymFol, "*.*")
         For Each LstFil As String In FilLst
-            FolLst.Items.Add(LstFil.Substring(SymFol.Length + 1))
+            FolLst.Items.Add(IO.Path.GetFileName(LstFil))
         Next
         IsInit = False
     End Sub

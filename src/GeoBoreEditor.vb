@@ -47,7 +47,7 @@ Public Class GeoBoreEditor
 
   Private Sub BorGrd_KeyDown(sender As Object, e As KeyEventArgs) Handles BorGrd.KeyDown
     ' Ctrl+Enter jumps to the first column of the next row.
-    If (e.Control) AndAlso (e.KeyCode = Keys.Enter) Then BorGrd.CurrentCell = BorGrd(0, BorGrd.CurrentCell.RowIndex + 1)
+    If (e.Control) AndAlso (e.KeyCode = Keys.Enter) AndAlso (BorGrd.CurrentCell.RowIndex < BorGrd.RowCount - 1) Then BorGrd.CurrentCell = BorGrd(0, BorGrd.CurrentCell.RowIndex + 1)
   End Sub
 
   Private Sub BorLod_Click(sender As Object, e As EventArgs) Handles BorLod.Click
@@ -69,7 +69,7 @@ Public Class GeoBoreEditor
             If (TypeVal.TypeCode = DxfCode.ExtendedDataAsciiString) Then
               ' The NAME entry fills the name box. Every other string entry is a field¦value pair
               ' that becomes a header row.
-              If (TypeVal.Value.ToString.ToUpper.StartsWith("NAME")) Then
+              If (TypeVal.Value.ToString.ToUpper.StartsWith("NAME¦")) Then
                 BorNam.Text = GenStrings.SplitLast(TypeVal.Value.ToString, "¦")
               Else
                 Dim BorDat As New List(Of String)(TypeVal.Value.ToString.Split("¦"))
@@ -229,7 +229,7 @@ Public Class GeoBoreEditor
   Private Sub ColDel_Click(sender As Object, e As EventArgs) Handles ColDel.Click
     Dim ColStr As New List(Of String)({"Code", "Thick", "Strata"})
     Dim ColCur As String = BorGrd.Columns(BorGrd.CurrentCell.ColumnIndex).Name
-    If Not (ColStr.Contains(ColCur)) Then
+    If (BorGrd.CurrentCell.ColumnIndex >= 7) AndAlso Not (ColStr.Contains(ColCur)) Then
       BorGrd.Columns.Remove(ColCur)
     Else
       MsgBox("Cannot Delete This Column", vbExclamation, Me.Text)
@@ -277,7 +277,7 @@ Public Class GeoBoreEditor
 
   Private Sub ColRgt_Click(sender As Object, e As EventArgs) Handles ColRgt.Click
     '--- Moves the current column to the right one position. 
-    If (BorGrd.CurrentCell.ColumnIndex < BorGrd.ColumnCount - 1) Then
+    If (BorGrd.CurrentCell.ColumnIndex >= 7) AndAlso (BorGrd.CurrentCell.ColumnIndex < BorGrd.ColumnCount - 1) Then
       Dim ColOld As DataGridViewColumn = BorGrd.Columns(BorGrd.CurrentCell.ColumnIndex)
       Dim ColNew As DataGridViewColumn = BorGrd.Columns(BorGrd.CurrentCell.ColumnIndex).Clone
       ColNew.Name = GenDateTime.DateTimeKey(Nothing)

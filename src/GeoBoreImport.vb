@@ -216,7 +216,7 @@ Public Class GeoBoreImport
                                 ' thicknesses 2 and 3, depths 2 and 5, and elevations 48 and 45. A
                                 ' row missing either depth is skipped and adds nothing.
                                 Thk = CType(Spt, Double) - CType(Dpt, Double)
-                                Cod = Rws(GinCod.Text)
+                                Cod = CType(IIf(Not IsDBNull(Rws(GinCod.Text)), Rws(GinCod.Text), ""), String)
                                 ' Blank codes become ??? so every layer still carries a code.
                                 If Cod.Length = 0 Then Cod = "???"
                                 Des = ""
@@ -224,7 +224,7 @@ Public Class GeoBoreImport
                                 ' is looked up in the code/strata table and used only on exactly
                                 ' one match, with NO DESCRIPTION as the last fallback.
                                 If GinDes.Text.Length > 0 Then
-                                    Des = Rws(GinDes.Text)
+                                    Des = CType(IIf(Not IsDBNull(Rws(GinDes.Text)), Rws(GinDes.Text), ""), String)
                                 Else
                                     If StrTbl IsNot Nothing Then
                                         Dim StrRws() As DataRow = StrTbl.Select("Code = '" & Cod & "'")
@@ -235,9 +235,9 @@ Public Class GeoBoreImport
                                 End If
                                 If Des.Length = 0 Then Des = "NO DESCRIPTION"
                                 Str = ""
-                                If GinStr.Text.Length > 0 Then Str = CType(Rws(GinStr.Text), String)
+                                If GinStr.Text.Length > 0 AndAlso Not IsDBNull(Rws(GinStr.Text)) Then Str = CType(Rws(GinStr.Text), String)
                                 Com = ""
-                                If GinCom.Text.Length > 0 Then Com = CType(Rws(GinCom.Text), String)
+                                If GinCom.Text.Length > 0 AndAlso Not IsDBNull(Rws(GinCom.Text)) Then Com = CType(Rws(GinCom.Text), String)
                                 'Add Strata
                                 Dim LinRow As DataRow = HolDat.NewRow
                                 LinRow("Code") = Cod
@@ -319,11 +319,13 @@ Public Class GeoBoreImport
         GenSystem.DoEvents()
         LstTbl = DbGetTableList(GinDbs.Text)
         'Update Point Table List
+        GinPts.Items.Clear()
         GinPts.Items.AddRange(LstTbl.ToArray)
         ' Setting Text selects the item and raises SelectedIndexChanged, which fills the field
         ' lists from that table. For the sample table, LITHOLOGY is preferred over SAMPLE.
         If GenForms.Includes(GinPts, "POINT") Then GinPts.Text = "POINT"
         'Update Sample Table List
+        GinSmp.Items.Clear()
         GinSmp.Items.AddRange(LstTbl.ToArray)
         If GenForms.Includes(GinSmp, "LITHOLOGY") Then
             GinSmp.Text = "LITHOLOGY"
@@ -347,6 +349,11 @@ Public Class GeoBoreImport
         GenSystem.DoEvents()
         LstFld = DbGetFieldList(GinDbs.Text, GinPts.Text)
         'Update Collar Table Entities
+        GinNam.Items.Clear()
+        GinNor.Items.Clear()
+        GinEas.Items.Clear()
+        GinElv.Items.Clear()
+        GinTot.Items.Clear()
         GinNam.Items.AddRange(LstFld.ToArray)
         GinNor.Items.AddRange(LstFld.ToArray)
         GinEas.Items.AddRange(LstFld.ToArray)
@@ -392,6 +399,12 @@ Public Class GeoBoreImport
         GenSystem.DoEvents()
         LstFld = DbGetFieldList(GinDbs.Text, GinSmp.Text)
         'Update Sample Table Entities
+        GinCod.Items.Clear()
+        GinDes.Items.Clear()
+        GinDep.Items.Clear()
+        GinBot.Items.Clear()
+        GinStr.Items.Clear()
+        GinCom.Items.Clear()
         GinCod.Items.AddRange(LstFld.ToArray)
         GinDes.Items.AddRange(LstFld.ToArray)
         GinDep.Items.AddRange(LstFld.ToArray)

@@ -21,9 +21,9 @@ Public Class GeoStrataEditor
             Dlg.Filter = "Core Strata Table (*.cst)|*.cst"
             Dlg.Title = "Create Data File"
             Dlg.FileName = CurFil
-            ' The dialog will not ask before replacing an existing file, and it opens on the
-            ' current file's name, so saving back to it happens without confirmation.
-            Dlg.OverwritePrompt = False
+            ' The dialog asks before replacing an existing file, and it opens on the
+            ' current file's name, so saving back to it also needs confirmation.
+            Dlg.OverwritePrompt = True
             Dlg.InitialDirectory = MapDefault.GenDatFol
             If Dlg.ShowDialog() = DialogResult.OK Then
                 ' The grid source must be a DataTable for this cast, so whatever StrataTableGet
@@ -36,7 +36,7 @@ Public Class GeoStrataEditor
     End Sub
     Private Sub HilCol_Click(sender As Object, e As EventArgs) Handles HilCol.Click
         Dim Dlg As New ColorDialog
-        If Dlg.ShowDialog = DialogResult.OK Then
+        If Dlg.ShowDialog = DialogResult.OK AndAlso PrcGrd.CurrentCell IsNot Nothing Then
             ' The colour is stored as decimal "R,G,B" text without alpha, e.g. orange becomes
             ' "255,128,0".
             PrcGrd.Item("Highlight", PrcGrd.CurrentCell.RowIndex).Value = Dlg.Color.R.ToString + "," + Dlg.Color.G.ToString + "," + Dlg.Color.B.ToString

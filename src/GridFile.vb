@@ -525,7 +525,7 @@ Public Class GridFile
             End If
             _NulVal = -32768
             _PrjCod = IIf(ProCod > 100, ProCod.ToString, "")
-            _DesStr = "Horz Units: " & Choose(HorUni, "Degrees", "Meters", "International Feet", "US Survey Feet")
+            _DesStr = "Horz Units: " & Choose(HorUni + 1, "Degrees", "Meters", "International Feet", "US Survey Feet")
           End If
           BinRdr.Close() 'Closes the stream
         End Using
@@ -539,6 +539,8 @@ Public Class GridFile
         'Level 0 - 121 by 121 grid
         'Level 1 - 1201 by 1201 grid
         'Level 2 - 3 by 3 degrees and is supplied with 3601 by 3601 grid posts --https://www.gdal.org/frmt_dted.html
+        FileOpen(1, FilNam, Microsoft.VisualBasic.OpenMode.Binary)
+        Try
         Dim FilTyp As String = InputString(1, 3)
         If FilTyp = "UHL" Then 'Header file 356 bytes= UHL = $UHL1 leading characters begin at offset 000080
           FileSystem.Seek(1, 0 + 1)
@@ -552,7 +554,7 @@ Public Class GridFile
           _NumRow = Mid(FilTyp, 282, 4)
           _NumCol = Mid(FilTyp, 286, 4)
           FilTyp = InputString(1, 2700)
-          Dim cs As String = System.IO.Path.GetExtension(FilNam).ToUpper
+          Dim cs As String = System.IO.Path.GetExtension(FilNam).ToUpper.TrimStart("."c)
           If cs = "DT0" Then
             _CelWid = 1000 : _CelHgt = 1000
           ElseIf cs = "DT1" Then
@@ -572,7 +574,7 @@ Public Class GridFile
               Dim CurCol As Int64
               Dim CurRow As Int64
               FileGet(1, CurCol) : FileGet(1, CurRow)
-              For i As Long = 1 To _NumRow
+              For i As Long = 0 To _NumRow - 1
                 Dim ChkSum As Short
                 FileGet(1, ChkSum)
                 ChkSum = GenConvert.EndianInt32(ChkSum)
@@ -582,6 +584,9 @@ Public Class GridFile
             Next
           End If
         End If
+        Finally
+        FileClose(1)
+        End Try
         _ValSur = True
       Case ".E00" 'ESRI Arc/Info E00 Grid
         Using StrRdr As New System.IO.StreamReader(FilNam, System.Text.Encoding.Default)
@@ -839,7 +844,7 @@ Public Class GridFile
                   Else
                     IsUpd = True
                   End If
-                ElseIf StrVal = "49544c46" Then '- 0000 long  signature ("FLTI") 
+                ElseIf StrVal = "49544C46" Then '- 0000 long  signature ("FLTI") 
                   IsUpd = True
                 End If
               Loop
@@ -1080,6 +1085,8 @@ Public Class GridFile
                   If Not Single.IsNaN(tmpRow) Then
                     _ElvDat(_NumRow - (curCol + 1), rowVal) = tmpRow
                     _NulVal = Math.Min(_NulVal, tmpRow)
+                  Else
+                    _ElvDat(_NumRow - (curCol + 1), rowVal) = _NulVal
                   End If
                   bitVal += 4
                   rowVal += 1

@@ -148,7 +148,7 @@ Public Module ImgCmdUtils
               'Write annotation to temp copy, then overwrites file.
               Dim TmpFil As String = IO.Path.GetTempPath & "tempfile.jpg"
               File.Copy(ImgFil, TmpFil, True)
-              Dim WrkBmp As New System.Drawing.Bitmap(TmpFil)
+              Using WrkBmp As New System.Drawing.Bitmap(TmpFil)
               PropItemPost(WrkBmp, &H0S, 1, 4, "2200")
               PropItemPost(WrkBmp, &H12S, 2, 7, "WGS-84")
               PropItemPost(WrkBmp, &H2S, 5, 24, cGeo.Y.ToString)
@@ -156,7 +156,7 @@ Public Module ImgCmdUtils
               PropItemPost(WrkBmp, &H1S, 2, 2, IIf(cGeo.Y > 0, "N", "S"))
               PropItemPost(WrkBmp, &H4S, 5, 24, cGeo.X.ToString)
               PropItemPost(WrkBmp, &H3S, 2, 2, IIf(cGeo.X > 0, "E", "W"))
-              PropItemPost(WrkBmp, &H6S, 5, 8, cGeo.Z.ToString)
+              PropItemPost(WrkBmp, &H6S, 5, 8, Abs(cGeo.Z).ToString)
               ' EXIF altitude reference 0 means above sea level and 1 means below; an altitude of
               ' 0 or less is tagged 1.
               PropItemPost(WrkBmp, &H5S, 1, 1, IIf(cGeo.Z > 0, "0", "1"))
@@ -167,7 +167,7 @@ Public Module ImgCmdUtils
               ' The bitmap is saved before Dispose, because its pixel data may still be read from
               ' the temp file. The temp file can only be deleted once the bitmap is disposed.
               WrkBmp.Save(ImgFil)
-              WrkBmp.Dispose()
+              End Using
               File.Delete(TmpFil)
               CamCnt += 1
             Else
@@ -244,10 +244,10 @@ Public Module ImgCmdUtils
                   CurXyz = SupExtRasterRef.Corners(rTo)(0)
                   ' Scaling is about the first corner returned by Corners, which stays fixed.
                   rTo.TransformBy(Matrix3d.Scaling(ResFac, CurXyz))
+                  RszCnt += 1
               End Select
             End If
           End With
-          RszCnt += 1
         Next
         T.Commit()
       End Using
@@ -515,7 +515,7 @@ Public Module ImgCmdUtils
                   Dim dTmp(0 To 7) As Byte
                   Dim fNum As Integer, fDen As Integer
                   If SetVal <> "NaN" Then
-                    GenImage.RationalEstimate(Val(SetVal), fNum, fDen)
+                    GenImage.RationalEstimate(CDbl(SetVal), fNum, fDen)
                     Array.Copy(BitConverter.GetBytes(GenConvert.CInt32(fNum)), 0, dTmp, 0, 4)
                     Array.Copy(BitConverter.GetBytes(GenConvert.CInt32(fDen)), 0, dTmp, 4, 4)
                   End If
@@ -567,7 +567,7 @@ Public Module ImgCmdUtils
         Next
       End If
     Else
-      Using SrcStrm As New IO.FileStream(ImgFil, FileMode.Open)
+      Using SrcStrm As New IO.FileStream(ImgFil, FileMode.Open, FileAccess.Read)
         Using ImgBmp As System.Drawing.Bitmap = System.Drawing.Bitmap.FromStream(SrcStrm)
           For Each TmpPrp As Imaging.PropertyItem In ImgBmp.PropertyItems
             ' GeoTIFF fallback: 0x8482 is ModelTiepointTag and 0x830E is ModelPixelScaleTag. Only

@@ -66,6 +66,14 @@ Public Class ImgLinkInspect
         AddHandler IntelliCAD.ApplicationServices.Core.Application.DocumentManager.DocumentCreated, New DocumentCollectionEventHandler(AddressOf DocCreated) : DocCreated(Nothing, Nothing)
     End Sub
 
+    Private Sub MainForm_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        RemoveHandler IntelliCAD.ApplicationServices.Core.Application.DocumentManager.DocumentCreated, New DocumentCollectionEventHandler(AddressOf DocCreated)
+        ' The cursor watch DocCreated added to each drawing goes with it.
+        For Each CurDoc As Document In IntelliCAD.ApplicationServices.Core.Application.DocumentManager
+            RemoveHandler CurDoc.Editor.PointMonitor, AddressOf HoverCallBack
+        Next
+    End Sub
+
     Private Sub ShoHlp_Click(sender As Object, e As EventArgs) Handles ShoHlp.Click
         ' Help needs an active editor, so nothing happens with no drawing open.
         If IntelliCAD.ApplicationServices.Core.Application.DocumentManager.Count > 0 Then ShowHelp(ActEdt, ObjKey)

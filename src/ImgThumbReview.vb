@@ -189,6 +189,20 @@ Public Class ImgThumbReview
 
   '
   ' Description:
+  ' Detach the document events added in MainForm_Load, which runs only once.
+  '
+  Private Sub MainForm_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+
+    RemoveHandler Application.DocumentManager.DocumentCreated, AddressOf DocCreated
+
+    RemoveHandler Application.DocumentManager.DocumentBecameCurrent, AddressOf DocActivated
+
+    RemoveHandler Application.DocumentManager.DocumentToBeDestroyed, AddressOf DocToBeDestroyed
+
+  End Sub
+
+  '
+  ' Description:
   '
   Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles Me.Load
 
@@ -352,6 +366,8 @@ Public Class ImgThumbReview
         Dim NewHei As Integer = NewWid * VecImg.Height / VecImg.Width
 
         Dim imgBmp As Bitmap = CType(VecImg.GetThumbnailImage(NewWid, NewHei, Nothing, Nothing), Bitmap)
+
+        VecImg.Dispose()
 
         Dim rowIdx As Integer = FilGrd.Rows.Add(imgBmp)
 

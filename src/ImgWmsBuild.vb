@@ -387,7 +387,9 @@ CleanExit:
 
         ' Local Variables:
 
-        Dim DatRec As DataRow = DatSet.Tables("WmsServers").Select("KEY = '" & WmsSrv.Text.Replace("'", "''") & "'")(0)
+        Dim SrvRow() As DataRow = DatSet.Tables("WmsServers").Select("KEY = '" & WmsSrv.Text.Replace("'", "''") & "'")
+        If SrvRow.Length = 0 Then Exit Sub
+        Dim DatRec As DataRow = SrvRow(0)
         Dim LlcLat As Double, LlcLon As Double, UrcLat As Double, UrcLon As Double
         Dim CapPrm As String = DatRec("GetCap")
         Dim CapXml As XmlDocument
@@ -399,9 +401,11 @@ CleanExit:
 
         ' Iterate DatSet.Tables("Passwords").Rows:
 
+        UsrNam = ""
+        PasWrd = ""
         For Each Pasrec As DataRow In DatSet.Tables("Passwords").Rows
-            ' UsrNam and PasWrd are only overwritten on a match. If several rows match, the last
-            ' one wins.
+            ' UsrNam and PasWrd are cleared first and set on a match. If several rows match, the
+            ' last one wins.
             If WmsUrl.Text.Contains(Pasrec("Server")) Then
                 UsrNam = Pasrec("Username")
                 PasWrd = Pasrec("Password")
@@ -601,10 +605,10 @@ CleanExit:
 
             ' Parse GetMap On server value:
 
-            GetMap = GetMap.Replace("[x1]", LlcPnt.X)
-            GetMap = GetMap.Replace("[y1]", LlcPnt.Y)
-            GetMap = GetMap.Replace("[x2]", UrcPnt.X)
-            GetMap = GetMap.Replace("[y2]", UrcPnt.Y)
+            GetMap = GetMap.Replace("[x1]", LlcPnt.X.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            GetMap = GetMap.Replace("[y1]", LlcPnt.Y.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            GetMap = GetMap.Replace("[x2]", UrcPnt.X.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            GetMap = GetMap.Replace("[y2]", UrcPnt.Y.ToString(System.Globalization.CultureInfo.InvariantCulture))
             GetMap = GetMap.Replace("[LayStr]", LayStr)
             GetMap = GetMap.Replace("[ImgWid]", ImgWid)
             GetMap = GetMap.Replace("[ImgHgt]", ImgHgt)
@@ -629,7 +633,9 @@ CleanExit:
                 ' Load Image:
 
                 Using ImgStr = New FileStream(TmpFil, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-                    VuePic.Image = Image.FromStream(ImgStr)
+                    Using SrcImg = Image.FromStream(ImgStr)
+                        VuePic.Image = New Bitmap(SrcImg)
+                    End Using
                     ImgStr.Close()
                 End Using
 
@@ -816,8 +822,8 @@ CleanExit:
         WmsGetMap = False
 
         Dim WmsReq As WebRequest
-        Dim WmsRes As WebResponse
-        Dim RstBmp As Bitmap
+        Dim WmsRes As WebResponse = Nothing
+        Dim RstBmp As Bitmap = Nothing
         Try
             WmsReq = WebRequest.Create(MapPrm)
             If UsrNam.Length > 0 AndAlso PasWrd.Length > 0 Then WmsReq.Credentials = New NetworkCredential(UsrNam, PasWrd)
@@ -829,6 +835,9 @@ CleanExit:
             WmsGetMap = True
         Catch e As System.Exception
             MsgBox(e.ToString)
+        Finally
+            If RstBmp IsNot Nothing Then RstBmp.Dispose()
+            If WmsRes IsNot Nothing Then WmsRes.Close()
         End Try
 
     End Function

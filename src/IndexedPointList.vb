@@ -60,6 +60,8 @@ Public Class IndexedPointList
     Next
     _RowHgt = _DatExt.Height / _NumDiv
     _ColWid = _DatExt.Width / _NumDiv
+    If _RowHgt = 0 Then _RowHgt = 1.0
+    If _ColWid = 0 Then _ColWid = 1.0
     ' Point3DX is a structure, so each item is copied out, changed and written back.
     For Ix As Integer = 0 To Count - 1
       CurPnt = _DatLst.Item(Ix)
@@ -174,9 +176,9 @@ Public Class IndexedPointList
     Dim NumWid As Integer
     Dim PntLst As New List(Of Point3d)
     'Determine the number of cells to search.
-    NumLen = CInt(SrcRad / _RowHgt)
+    NumLen = CInt(Math.Ceiling(SrcRad / _RowHgt)) + 2
     If NumLen < 2 Then NumLen = 2
-    NumWid = CInt(SrcRad / _ColWid)
+    NumWid = CInt(Math.Ceiling(SrcRad / _ColWid)) + 2
     If NumWid < 2 Then NumWid = 2
     Dim CurRow As Integer = CInt((PntLoc.Y - _DatExt.MinPoint.Y) / _RowHgt)
     Dim CurCol As Integer = CInt((PntLoc.X - _DatExt.MinPoint.X) / _ColWid)

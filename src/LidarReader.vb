@@ -41,7 +41,7 @@ Public Class LidarReader
     _LazObj.seek_point(0L)
     IntLst = New List(Of Integer)
     '
-    For cntr As UInteger = 0 To _PntCnt - 1
+    For cntr As UInteger = 1 To _PntCnt
       _LazObj.read_point()
       IntLst.Add(_LazObj.point.classification)
     Next
@@ -56,7 +56,7 @@ Public Class LidarReader
     _LazObj.seek_point(0L)
     EleLst = New List(Of Point3d)
     '
-    For cntr As UInteger = 0 To _PntCnt - 1
+    For cntr As UInteger = 1 To _PntCnt
       _LazObj.read_point()
       ' get_coordinates returns x, y, z with the header scale and offset applied. Here x is
       ' easting and y is northing.
@@ -77,7 +77,7 @@ Public Class LidarReader
   End Property
   '
   Public Sub Close()
-    ' Close must be called to release the file, because Dispose only sets the flag. After Close,
+    ' Close releases the file, and Dispose calls it if the reader is still open. After Close,
     ' every reading member needs a new Open.
     _LazObj.close_reader()
     _LazObj = Nothing
@@ -204,13 +204,13 @@ Public Class LidarReader
     Call _LazObj.open_reader(LazFil, True)
     FilMin = New Point3d(_LazObj.header.min_x, _LazObj.header.min_y, _LazObj.header.min_z)
     FilMax = New Point3d(_LazObj.header.max_x, _LazObj.header.max_y, _LazObj.header.max_z)
-    Call _FilExt.AddExtents(New Teigha.DatabaseServices.Extents3d(FilMin, FilMax))
+    _FilExt = New Teigha.DatabaseServices.Extents3d(FilMin, FilMax)
     '
     _FilVer = New Version(_LazObj.header.version_major, _LazObj.header.version_minor)
     ' Flight is only set when the header has a creation year. Otherwise it keeps the default
     ' Date value.
     If _LazObj.header.file_creation_year > 0 Then
-      _FltDat = New Date(_LazObj.header.file_creation_year, 1, 1).AddDays(_LazObj.header.file_creation_day)
+      _FltDat = New Date(_LazObj.header.file_creation_year, 1, 1).AddDays(_LazObj.header.file_creation_day - 1)
     End If
     '
     _PntCnt = _LazObj.header.number_of_point_records
@@ -244,6 +244,7 @@ Public Class LidarReader
   '
   Protected Overridable Sub Dispose(ByVal Disposing As Boolean)
     If Not Me.Disposed Then
+      If Disposing AndAlso _LazObj IsNot Nothing Then Close()
     End If
     Me.Disposed = True
   End Sub

@@ -69,6 +69,7 @@ Public Module AppSupport
         .StartInfo.Arguments = "/GetDataSet " & InQuotes(FilNam, """") & " " & InQuotes(XsdFil, """") & " " & InQuotes(XmlFil, """")
         .StartInfo.FileName = AppExe
         .Start()
+        .StandardOutput.ReadToEnd()
         .WaitForExit()
       End With
     End Using
@@ -101,6 +102,7 @@ Public Module AppSupport
         .StartInfo.Arguments = "/GetDataTable " & InQuotes(FilNam, """") & " " & InQuotes(TblNam, """") & " " & InQuotes(XsdFil, """") & " " & InQuotes(XmlFil, """")
         .StartInfo.FileName = AppExe
         .Start()
+        .StandardOutput.ReadToEnd()
         .WaitForExit()
       End With
     End Using

@@ -417,6 +417,7 @@ Public Class CloudFile
             .StartInfo.Arguments = GenStrings.InQuotes(FilNam, """") & " --dst " & GenStrings.InQuotes(E57Dir, """")
             .StartInfo.FileName = impExe
             .Start()
+            .StandardOutput.ReadToEnd()
             ' The import waits here until the unpacker exits.
             .WaitForExit()
           End With

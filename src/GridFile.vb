@@ -1136,7 +1136,7 @@ Public Class GridFile
             .StartInfo.CreateNoWindow = True
             .StartInfo.Arguments = "-i " & GenStrings.InQuotes(FilNam, """") & " -o " & GenStrings.InQuotes(Dem2AscTxt, """")
             .StartInfo.FileName = Dem2AscExe  'app used to create conversion image in current thread
-            .Start() : .WaitForExit() 'Wait for Dem2Asc to complete before reading file 
+            .Start() : .StandardOutput.ReadToEnd() : .WaitForExit() 'Wait for Dem2Asc to complete before reading file 
           End With
         End Using
         If System.IO.File.Exists(Dem2AscTxt) Then Import(Dem2AscTxt, False)

@@ -45,13 +45,13 @@ Public Class LidarWriter
     ' and colour comes last. Fields keep their values between points, so anything not set again
     ' repeats.
     If Not _HasInt AndAlso Not _HasCol Then
-      _TarStr.WriteLine(String.Format("{0},{1},{2},{3}", _PntEas, _PntNor, _PntElv, _PntCla))
+      _TarStr.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1},{2},{3}", _PntEas, _PntNor, _PntElv, _PntCla))
     ElseIf Not _HasInt AndAlso _HasCol Then
-      _TarStr.WriteLine(String.Format("{0},{1},{2},{3},{4},{5},{6}", _PntEas, _PntNor, _PntElv, _PntCla, _PntCol.R, _PntCol.G, _PntCol.B))
+      _TarStr.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1},{2},{3},{4},{5},{6}", _PntEas, _PntNor, _PntElv, _PntCla, _PntCol.R, _PntCol.G, _PntCol.B))
     ElseIf _HasInt AndAlso _HasCol Then
-      _TarStr.WriteLine(String.Format("{0},{1},{2},{3},{4},{5},{6},{7}", _PntEas, _PntNor, _PntElv, _PntInt, _PntCla, _PntCol.R, _PntCol.G, _PntCol.B))
+      _TarStr.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1},{2},{3},{4},{5},{6},{7}", _PntEas, _PntNor, _PntElv, _PntInt, _PntCla, _PntCol.R, _PntCol.G, _PntCol.B))
     ElseIf _HasInt AndAlso Not _HasCol Then
-      _TarStr.WriteLine(String.Format("{0},{1},{2},{3},{4}", _PntEas, _PntNor, _PntElv, _PntInt, _PntCla))
+      _TarStr.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1},{2},{3},{4}", _PntEas, _PntNor, _PntElv, _PntInt, _PntCla))
     End If
     _PntCnt += 1
   End Sub
@@ -154,6 +154,7 @@ Public Class LidarWriter
         .StartInfo.Arguments = "-i " & DotNetSupp.GenStrings.InQuotes(_TmpFil, """") & " -o " & DotNetSupp.GenStrings.InQuotes(LazFil, """") & " -iparse " & StrFmt
         .StartInfo.FileName = CliExe
         Call .Start()
+        Call .StandardOutput.ReadToEnd()
         Call .WaitForExit()
       End With
     End Using
@@ -171,6 +172,10 @@ Public Class LidarWriter
   '
   Protected Overridable Sub Dispose(ByVal Disposing As Boolean)
     If Not Me.Disposed Then
+      If Disposing AndAlso _TarStr IsNot Nothing AndAlso _TarStr.BaseStream IsNot Nothing Then
+        _TarStr.Dispose()
+        System.IO.File.Delete(_TmpFil)
+      End If
     End If
     Me.Disposed = True
   End Sub

@@ -1708,6 +1708,7 @@ Partial Public Class MapFile
 						.StartInfo.Arguments = InQuotes(FilNam, """") + " " + InQuotes(TmpMifFile, """")
 						.StartInfo.FileName = ShpToTab
 						.Start()
+						.StandardOutput.ReadToEnd()
 						.WaitForExit()
 					End With
 				End Using

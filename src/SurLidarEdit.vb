@@ -492,6 +492,7 @@ Public Class SurLidarEdit
                                                " -iparse xyzicRGB"
                         .StartInfo.FileName = CLI
                         .Start()
+                        .StandardOutput.ReadToEnd()
                         ' The process is waited on, so the temp text file is not deleted while the
                         ' packer is still reading it.
                         .WaitForExit()

@@ -108,6 +108,7 @@ Public Class MapExport
         ShpLb2.Enabled = OptShp.Checked
         ShpLb3.Enabled = OptShp.Checked
         ShpPth.Enabled = OptShp.Checked
+        ShpBas.Enabled = OptShp.Checked
         ShpSel.Enabled = OptShp.Checked
         TarLbl.Enabled = OptOth.Checked
         TarFil.Enabled = OptOth.Checked

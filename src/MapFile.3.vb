@@ -33,7 +33,7 @@ Partial Public Class MapFile
                         ' written.
                         Writer.WriteLine(EntLst.Count.ToString() & ",1")
                         For Each Ent As Point3d In EntLst
-                            Writer.WriteLine(String.Format("{0},{1}", Ent.X, Ent.Y))
+                            Writer.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1}", Ent.X, Ent.Y))
                         Next
                         SupExtEditor.ProgressBump(SupExtEditor.ActEdt)
                     Next
@@ -51,7 +51,7 @@ Partial Public Class MapFile
                             ' "S" starts a new breakline; the following vertices of the same
                             ' entity start with a space.
                             Dim prefix As String = IIf(i = 0, "S", " ")
-                            mapWriter.WriteLine(prefix & String.Format("{0} {1} {2}", pnt.X, pnt.Y, pnt.Z))
+                            mapWriter.WriteLine(prefix & String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0} {1} {2}", pnt.X, pnt.Y, pnt.Z))
                         Next
                         SupExtEditor.ProgressBump(SupExtEditor.ActEdt)
                     Next
@@ -90,7 +90,7 @@ Partial Public Class MapFile
                             data.AppendLine(StrDup(1, vbTab) & "{'type': 'Feature', 'geometry': {")
                             If entLL.Count = 1 Then
                                 data.AppendLine(StrDup(2, vbTab) & "'type': 'Point', 'coordinates':")
-                                data.AppendLine(StrDup(3, vbTab) & "[" & entLL.Item(0).X.ToString() & ", " & entLL.Item(0).Y.ToString() & "]")
+                                data.AppendLine(StrDup(3, vbTab) & "[" & entLL.Item(0).X.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & entLL.Item(0).Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "]")
                             Else
                                 ' Closure is tested on the projected points. A closed list becomes
                                 ' one Polygon ring, hence the extra bracket level.
@@ -100,7 +100,7 @@ Partial Public Class MapFile
                                     data.AppendLine(StrDup(2, vbTab) & "'type': 'Polygon', 'coordinates': [[")
                                 End If
                                 For i As Integer = 0 To entLL.Count - 1
-                                    data.Append(StrDup(3, vbTab) & "[" & entLL.Item(i).X.ToString() & ", " & entLL.Item(i).Y.ToString() & "]")
+                                    data.Append(StrDup(3, vbTab) & "[" & entLL.Item(i).X.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & entLL.Item(i).Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "]")
                                     data.AppendLine(IIf(i < entLL.Count - 1, ",", ""))
                                 Next
                                 If Not SupExtPoint3d.IsClosed(entLL) Then
@@ -111,7 +111,7 @@ Partial Public Class MapFile
                             End If
                             data.AppendLine(StrDup(2, vbTab) & "},'properties': {")
                             For Each pair As KeyValuePair(Of String, String) In props
-                                data.AppendLine(StrDup(3, vbTab) & "'" & pair.Key & "': '" & pair.Value & "'")
+                                data.AppendLine(StrDup(3, vbTab) & "'" & JsonText(pair.Key) & "': '" & JsonText(pair.Value) & "'")
                             Next
                             data.AppendLine(StrDup(2, vbTab) & "}")
                             data.AppendLine(StrDup(1, vbTab) & "}")
@@ -125,8 +125,8 @@ Partial Public Class MapFile
                     End Using
                     data.AppendLine("]}")
                     Using Writer As New IO.StreamWriter(FilNam, False, System.Text.Encoding.Default)
-                        ' Every single quote in the built text becomes a double quote here,
-                        ' including any apostrophe inside a property value or entity text. The
+                        ' Every single quote in the built text becomes a double quote here;
+                        ' quotes inside property names and values were escaped when added. The
                         ' JSON is built with single quotes throughout and only converted on write.
                         Writer.Write(data.ToString().Replace("'", """"))
                         Writer.Close()
@@ -154,8 +154,8 @@ Partial Public Class MapFile
                 ' The drawing code goes after the EPSG prefix, and the corners come from the
                 ' extents of the selected entities.
                 data.AppendLine(StrDup(2, vbTab) & "<gml:Envelope srsName='EPSG:" & sourceCode & "' srsDimension='3'>")
-                data.AppendLine(StrDup(3, vbTab) & String.Format("<gml:lowerCorner>{0} {1} {2}</gml:lowerCorner>", extents.MinPoint.Y, extents.MinPoint.X, extents.MinPoint.Z))
-                data.AppendLine(StrDup(3, vbTab) & String.Format("<gml:upperCorner>{0} {1} {2}</gml:upperCorner>", extents.MaxPoint.Y, extents.MaxPoint.X, extents.MaxPoint.Z))
+                data.AppendLine(StrDup(3, vbTab) & String.Format(System.Globalization.CultureInfo.InvariantCulture, "<gml:lowerCorner>{0} {1} {2}</gml:lowerCorner>", extents.MinPoint.Y, extents.MinPoint.X, extents.MinPoint.Z))
+                data.AppendLine(StrDup(3, vbTab) & String.Format(System.Globalization.CultureInfo.InvariantCulture, "<gml:upperCorner>{0} {1} {2}</gml:upperCorner>", extents.MaxPoint.Y, extents.MaxPoint.X, extents.MaxPoint.Z))
                 data.AppendLine(StrDup(2, vbTab) & "</gml:Envelope>")
                 data.AppendLine(StrDup(1, vbTab) & "</gml:boundedBy>")
 
@@ -167,20 +167,21 @@ Partial Public Class MapFile
                     If entLst.Count = 1 Then
                         ' The id is the handle's decimal value.
                         data.AppendLine(StrDup(2, vbTab) & "<gml:Point gml:id='" & ent.ObjectId.Handle.Value & "' srsName='http://www.opengis.net/def/crs/EPSG/0/" & sourceCode & "'>")
-                        data.AppendLine(StrDup(3, vbTab) & String.Format("<gml:pos srsDimension='3'>{0} {1} {2}</gml:pos>", entLst.Item(0).X, entLst.Item(0).Y, entLst.Item(0).Z))
+                        data.AppendLine(StrDup(3, vbTab) & String.Format(System.Globalization.CultureInfo.InvariantCulture, "<gml:pos srsDimension='3'>{0} {1} {2}</gml:pos>", entLst.Item(0).X, entLst.Item(0).Y, entLst.Item(0).Z))
                         data.AppendLine(StrDup(2, vbTab) & "</gml:Point>")
                     Else
                         Dim posList As String = ""
                         For i As Integer = 0 To entLst.Count - 1
                             posList &= IIf(i > 0, " ", "")
-                            posList &= String.Format("{0} {1} {2}", entLst.Item(i).X, entLst.Item(i).Y, entLst.Item(i).Z)
+                            posList &= String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0} {1} {2}", entLst.Item(i).X, entLst.Item(i).Y, entLst.Item(i).Z)
                         Next
-                        data.AppendLine(StrDup(2, vbTab) & "<gml:id='" & ent.ObjectId.Handle.Value & "'>")
+                        data.AppendLine(StrDup(2, vbTab) & "<ogr:" & System.Xml.XmlConvert.EncodeLocalName(targetName) & " gml:id='" & ent.ObjectId.Handle.Value & "'>")
                         data.AppendLine(StrDup(2, vbTab) & "<gml:curveProperty>")
                         data.AppendLine(StrDup(3, vbTab) & "<gml:LineString srsName='EPSG:" & sourceCode & "' srsDimension='3'>")
                         data.AppendLine(StrDup(4, vbTab) & "<gml:posList>" & posList.Trim() & "</gml:posList>")
                         data.AppendLine(StrDup(3, vbTab) & "</gml:LineString>")
                         data.AppendLine(StrDup(2, vbTab) & "</gml:curveProperty>")
+                        data.AppendLine(StrDup(2, vbTab) & "</ogr:" & System.Xml.XmlConvert.EncodeLocalName(targetName) & ">")
                     End If
                     data.AppendLine(StrDup(1, vbTab) & "</gml:featureMember>")
                     SupExtEditor.ProgressBump(SupExtEditor.ActEdt)
@@ -196,7 +197,7 @@ Partial Public Class MapFile
             Case ".GPX"
                 Dim targetCode As String = Project.DwgCodeGet()
                 If GenStrings.IsValid(targetCode) Then
-                    Using Writer As New IO.StreamWriter(FilNam, False, System.Text.Encoding.Default)
+                    Using Writer As New IO.StreamWriter(FilNam, False, New System.Text.UTF8Encoding(False))
                         Using proj As New ProjectX(targetCode, "LL84")
                             Writer.WriteLine("<?xml version='1.0' encoding='utf-8'?>")
                             Writer.WriteLine("<gpx version='1.1' creator='AlreMex MapWorks http://www.alremex.example " & My.Application.Info.Version.ToString() & "'>")
@@ -207,7 +208,7 @@ Partial Public Class MapFile
                                 Dim entLst As List(Of Point3d) = SupExtEntity.Points(ent, 0)
                                 Dim entLL As List(Of Point3d) = proj.ToLatLon(entLst)
                                 ' One timestamp per entity, shared by every point of its track.
-                                Dim iStrMTF As String = Now.ToString("yyyy-MM-ddTHH:mm:ssZ")
+                                Dim iStrMTF As String = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ssZ")
 
                                 Dim props As Dictionary(Of String, String) = SupExtEntity.GetExtended(ent, "DSMW_XDATA")
 
@@ -216,15 +217,15 @@ Partial Public Class MapFile
                                     ' Single-point entities become waypoints with no elevation,
                                     ' time or extensions. Latitude is Y and longitude is X after
                                     ' projection.
-                                    Writer.WriteLine("  <wpt lat='" & entLL.Item(0).Y.ToString() & "' lon='" & entLL.Item(0).X.ToString() & "'></wpt>")
+                                    Writer.WriteLine("  <wpt lat='" & entLL.Item(0).Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' lon='" & entLL.Item(0).X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'></wpt>")
                                 Else
                                     Writer.WriteLine("  <trk>")
                                     Writer.WriteLine("    <name>" & ent.ObjectId.Handle.ToString() & "</name>")
                                     Writer.WriteLine("    <trkseg>")
 
                                     For Each pnt As Point3d In entLL
-                                        Writer.Write("      <trkpt lat='" & pnt.Y.ToString() & "' lon='" & pnt.X.ToString() & "'>")
-                                        Writer.Write("<ele>" & pnt.Z.ToString() & "</ele>")
+                                        Writer.Write("      <trkpt lat='" & pnt.Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' lon='" & pnt.X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'>")
+                                        Writer.Write("<ele>" & pnt.Z.ToString(System.Globalization.CultureInfo.InvariantCulture) & "</ele>")
                                         Writer.Write("<time>" & iStrMTF & "</time>")
                                         Writer.WriteLine("</trkpt>")
                                     Next
@@ -232,9 +233,9 @@ Partial Public Class MapFile
                                     If props.Count > 0 Then
                                         Writer.WriteLine("      <extensions>")
                                         For Each pair As KeyValuePair(Of String, String) In props
-                                            Writer.Write("    <" & pair.Key & ">")
-                                            Writer.Write(pair.Value)
-                                            Writer.WriteLine("</" & pair.Key & ">")
+                                            Writer.Write("    <" & System.Xml.XmlConvert.EncodeLocalName(pair.Key) & ">")
+                                            Writer.Write(System.Security.SecurityElement.Escape(pair.Value))
+                                            Writer.WriteLine("</" & System.Xml.XmlConvert.EncodeLocalName(pair.Key) & ">")
                                         Next
                                         Writer.WriteLine("      </extensions>")
                                     End If
@@ -267,7 +268,7 @@ Partial Public Class MapFile
                         For Each Ent As Point3d In EntLst
                             ' Coordinates are rounded to two decimals; for example 1234.567
                             ' becomes 1234.57.
-                            IDXWriter.WriteLine(String.Format("  {0}  {1}  {2}", Format(Ent.X, "0.00"), Format(Ent.Y, "0.00"), Format(Ent.Z, "0.00")))
+                            IDXWriter.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "  {0:0.00}  {1:0.00}  {2:0.00}", Ent.X, Ent.Y, Ent.Z))
                         Next
                         IDXWriter.WriteLine("END")
                         SupExtEditor.ProgressBump(SupExtEditor.ActEdt)
@@ -292,7 +293,7 @@ Partial Public Class MapFile
                     IMIWriter.WriteLine("DELIMITER " & GenStrings.InQuotes(",", """"))
                     IMIWriter.WriteLine("CoordSys Nonearth")
                     IMIWriter.WriteLine("Units " & GenStrings.InQuotes("Feet", """"))
-                    IMIWriter.WriteLine(String.Format("Bounds ({0},{1}) ({2},{3})", IExtent.MinPoint.X, IExtent.MinPoint.Y, IExtent.MaxPoint.X, IExtent.MaxPoint.Y))
+                    IMIWriter.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "Bounds ({0},{1}) ({2},{3})", IExtent.MinPoint.X, IExtent.MinPoint.Y, IExtent.MaxPoint.X, IExtent.MaxPoint.Y))
 
                     'Output column/field definition count and array
                     IMIWriter.WriteLine("Columns " & DatSet.Count)
@@ -309,9 +310,9 @@ Partial Public Class MapFile
                         ' One point becomes POINT and two points become LINE, regardless of
                         ' closure; only X and Y are written.
                         If EntLst.Count = 1 Then
-                            IMIWriter.WriteLine(String.Format("POINT {0} {1}", EntLst.Item(0).X, EntLst.Item(0).Y))
+                            IMIWriter.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "POINT {0} {1}", EntLst.Item(0).X, EntLst.Item(0).Y))
                         ElseIf EntLst.Count = 2 Then
-                            IMIWriter.WriteLine(String.Format("LINE {0} {1} {2} {3}", EntLst.Item(0).X, EntLst.Item(0).Y, EntLst.Item(1).X, EntLst.Item(1).Y))
+                            IMIWriter.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "LINE {0} {1} {2} {3}", EntLst.Item(0).X, EntLst.Item(0).Y, EntLst.Item(1).X, EntLst.Item(1).Y))
                         Else
                             ' If the first and last points match within 1e-8, the list is written
                             ' as a one-ring REGION with its point count on the next line.
@@ -325,7 +326,7 @@ Partial Public Class MapFile
 
                             'MIF will automatically close region
                             For Each Ent As Point3d In EntLst
-                                IMIWriter.WriteLine(String.Format("{0} {1}", Ent.X, Ent.Y))
+                                IMIWriter.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0} {1}", Ent.X, Ent.Y))
                             Next
                         End If
                         SupExtEditor.ProgressBump(SupExtEditor.ActEdt)
@@ -371,12 +372,13 @@ Partial Public Class MapFile
                             IMOWriter.WriteLine("080," & SID & ",7=3")
 
                             For Each Ent As Point3d In EntLst
-                                ' E16 gives 17 significant digits, and swapping E for D gives the
+                                ' E16 gives 17 significant digits (one fewer for negative values so
+                                ' the field stays 23 wide), and swapping E for D gives the
                                 ' exponent form the FORMAT(3D23.17) header declares. For example
                                 ' 1234.5 becomes 1.2345000000000000D+003, which is 23 characters.
-                                SV1 = Ent.Y.ToString("E16").Replace("E", "D")
-                                SV2 = Ent.X.ToString("E16").Replace("E", "D")
-                                SV3 = Ent.Z.ToString("E16").Replace("E", "D")
+                                SV1 = MossField(Ent.Y)
+                                SV2 = MossField(Ent.X)
+                                SV3 = MossField(Ent.Z)
                                 ' SV2 holds X and SV1 holds Y, so each record is X, then Y, then
                                 ' Z.
                                 IMOWriter.WriteLine(SV2 & SV1 & SV3)
@@ -389,8 +391,8 @@ Partial Public Class MapFile
                             Dim II As Integer = 0
                             ' An integer zero in E16 form is 0.0000000000000000D+000 after the
                             ' swap.
-                            SV1 = II.ToString("E16").Replace("E", "D")
-                            SV2 = II.ToString("E16").Replace("E", "D")
+                            SV1 = MossField(II)
+                            SV2 = MossField(II)
                             ' SV3 still holds the Z of the last vertex, so the terminating record
                             ' is X 0, Y 0 and that last Z.
                             IMOWriter.WriteLine(SV2 & SV1 & SV3)
@@ -441,7 +443,7 @@ Partial Public Class MapFile
                             Dim entLL As List(Of Point3d) = proj.ToLatLon(entLst)
                             Dim props As Dictionary(Of String, String) = SupExtEntity.GetExtended(ent, "DSMW_XDATA")
 
-                            timestmp = Now.ToString("yyyy-MM-ddTHH:mm:ssZ")
+                            timestmp = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ssZ")
                             ' The extents include single-point entities, although only entities
                             ' with more than one point are written as ways.
                             extents.AddExtents(SupExtPoint3d.Extents(entLL))
@@ -465,7 +467,7 @@ Partial Public Class MapFile
                                 '
                                 If props.Count > 0 Then
                                     For Each pair As KeyValuePair(Of String, String) In props
-                                        data.AppendLine("  <tag k='" & pair.Key & "' v='" & pair.Value & "'/>")
+                                        data.AppendLine("  <tag k='" & pair.Key & "' v='" & System.Security.SecurityElement.Escape(pair.Value) & "'/>")
                                     Next
                                 End If
                                 data.AppendLine(" </way>")
@@ -480,22 +482,22 @@ Partial Public Class MapFile
                         SupExtEditor.ProgressStop(SupExtEditor.ActEdt)
                     End Using
                     Dim output As String = data.ToString()
-                    output = output.Replace("LONMIN", extents.MinPoint.X)
-                    output = output.Replace("LATMIN", extents.MinPoint.Y)
-                    output = output.Replace("LONMAX", extents.MaxPoint.X)
-                    output = output.Replace("LATMAX", extents.MaxPoint.Y)
+                    output = output.Replace("LONMIN", extents.MinPoint.X.ToString(System.Globalization.CultureInfo.InvariantCulture))
+                    output = output.Replace("LATMIN", extents.MinPoint.Y.ToString(System.Globalization.CultureInfo.InvariantCulture))
+                    output = output.Replace("LONMAX", extents.MaxPoint.X.ToString(System.Globalization.CultureInfo.InvariantCulture))
+                    output = output.Replace("LATMAX", extents.MaxPoint.Y.ToString(System.Globalization.CultureInfo.InvariantCulture))
                     Dim nodeStr As String = ""
-                    timestmp = Now.ToString("yyyy-MM-ddTHH:mm:ssZ")
+                    timestmp = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ssZ")
 
                     For Each node As KeyValuePair(Of Integer, Point3d) In nodes
-                        nodeStr &= " <node id='" & node.Key & "' visible='true' version='2' changeset='-1' timestamp='" & timestmp & "' user='" & uname & "' uid='-1' lat='" & node.Value.Y.ToString() & "' lon='" & node.Value.X.ToString() & "'/>" & vbCrLf
+                        nodeStr &= " <node id='" & node.Key & "' visible='true' version='2' changeset='-1' timestamp='" & timestmp & "' user='" & uname & "' uid='-1' lat='" & node.Value.Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' lon='" & node.Value.X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'/>" & vbCrLf
                     Next
                     ' Drops the CRLF after the last node, because the NODELIST placeholder line
                     ' already ends with its own line break. With no nodes the placeholder is
                     ' replaced by an empty string.
                     output = output.Replace("NODELIST", If(nodeStr.Length >= 2, nodeStr.Substring(0, nodeStr.Length - 2), nodeStr))
 
-                    Using Writer As New IO.StreamWriter(FilNam, False, System.Text.Encoding.Default)
+                    Using Writer As New IO.StreamWriter(FilNam, False, New System.Text.UTF8Encoding(False))
                         Writer.Write(output)
                         Writer.Close()
                         OK = True
@@ -514,7 +516,7 @@ Partial Public Class MapFile
                         ' line per vertex.
                         Writer.WriteLine("POLYLINE," & SelEntity.ColorIndex)
                         For Each Ent As Point3d In EntLst
-                            Writer.WriteLine(String.Format("{0},{1},{2}", Ent.X, Ent.Y, Ent.Z))
+                            Writer.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", Ent.X, Ent.Y, Ent.Z))
                         Next
                         SupExtEditor.ProgressBump(SupExtEditor.ActEdt)
                     Next
@@ -652,11 +654,11 @@ Partial Public Class MapFile
                         If verts.Count = 1 Then
                             ' One point becomes POINT. Anything longer is a LINESTRING with X Y Z
                             ' per vertex, whether it is closed or not.
-                            Writer.WriteLine("POINT ({0} {1} {2})", verts.Item(0).X, verts.Item(0).Y, verts.Item(0).Z)
+                            Writer.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "POINT ({0} {1} {2})", verts.Item(0).X, verts.Item(0).Y, verts.Item(0).Z))
                         Else
                             Dim row As String = "LINESTRING ("
                             For i As Integer = 0 To verts.Count - 1
-                                row &= String.Format("{0} {1} {2}", verts.Item(i).X, verts.Item(i).Y, verts.Item(i).Z)
+                                row &= String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0} {1} {2}", verts.Item(i).X, verts.Item(i).Y, verts.Item(i).Z)
                                 row &= IIf(i < verts.Count - 1, ",", "")
                             Next
                             row &= ")"
@@ -679,6 +681,17 @@ Partial Public Class MapFile
         End If
 
         Export = OK
+    End Function
+
+    Private Shared Function JsonText(ByVal s As String) As String
+        If s Is Nothing Then Return ""
+        Return s.Replace("\", "\\").Replace("""", "\""").Replace("'", "\u0027")
+    End Function
+
+    Private Shared Function MossField(ByVal v As Double) As String
+        Dim s As String = v.ToString("E16", System.Globalization.CultureInfo.InvariantCulture)
+        If s.Length > 23 Then s = v.ToString("E15", System.Globalization.CultureInfo.InvariantCulture)
+        Return s.Replace("E", "D")
     End Function
 
 End Class

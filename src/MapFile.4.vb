@@ -246,10 +246,6 @@ Partial Public Class MapFile
                 Call BuildXmlList(CurNod.FirstChild)
             End If
 
-            If CurNod.NextSibling IsNot Nothing Then
-                Call BuildXmlList(CurNod.NextSibling)
-            End If
-
         ElseIf TypeOf CurNod Is Xml.XmlText Then
             Dim SubTyp As String = StripPrefix(CurNod.ParentNode.ParentNode.Name)
             Dim SubNam As String = StripPrefix(CurNod.ParentNode.Name)
@@ -259,6 +255,10 @@ Partial Public Class MapFile
             If Not KeySty.Contains("LinearRing") Then
                 If Not _XmlDic.ContainsKey(KeySty) Then _XmlDic.Add(KeySty, StripPrefix(CurNod.InnerText))
             End If
+        End If
+
+        If CurNod.NextSibling IsNot Nothing Then
+            Call BuildXmlList(CurNod.NextSibling)
         End If
 
     End Sub

@@ -89,7 +89,7 @@ Public Class MapFileGdb
                                 ' come from ExpSel_Click as the upper-cased layer name plus "_BI",
                                 ' "_CI", "_PT", "_PL" or "_PG"; a key without a suffix is judged
                                 ' by the last two letters of its layer name.
-                                Dim TbLyr As String = WrkTbl.Substring(WrkTbl.Length - 2)
+                                Dim TbLyr As String = If(WrkTbl.Length >= 2, WrkTbl.Substring(WrkTbl.Length - 2), WrkTbl)
                                 Dim OidLst As List(Of ObjectId) = KvpObj.Value
                                 ' ExtDic and ExpDic are filled with the same keys in ExpSel_Click,
                                 ' so every exported table has extents here.
@@ -104,10 +104,10 @@ Public Class MapFileGdb
                                         .Item("ElvMin") = ExtObj.MinPoint.Z
                                         .Item("ElvMax") = ExtObj.MaxPoint.Z
                                         .Item("RowCnt") = OidLst.Count
-                                        ' Only CI, PT, PL and PG set a shape type here; any other
-                                        ' suffix leaves ShpTyp empty.
+                                        ' Only BI, CI, PT, PL and PG set a shape type here; any
+                                        ' other suffix leaves ShpTyp empty.
                                         Select Case TbLyr
-                                            Case "CI", "PT" : .Item("ShpTyp") = "Point"
+                                            Case "BI", "CI", "PT" : .Item("ShpTyp") = "Point"
                                             Case "PL" : .Item("ShpTyp") = "Polyline"
                                             Case "PG" : .Item("ShpTyp") = "Polygon"
                                         End Select
@@ -229,7 +229,9 @@ Public Class MapFileGdb
                                 .StartInfo.Arguments = InQuotes(DatFil, """") & " " & InQuotes(FilFol.Text, """")
                                 .StartInfo.FileName = ExpFil
                                 .Start()
-                                ' The dialog is blocked until the helper process exits.
+                                ' The dialog is blocked until the helper process exits. Its output is
+                                ' read to the end first, so a full pipe cannot stall it.
+                                .StandardOutput.ReadToEnd()
                                 .WaitForExit()
                             End With
                         End Using
@@ -287,7 +289,7 @@ Public Class MapFileGdb
                     Dim AppNam As String = ObjEnt.Layer.ToUpper
                     Dim BakIsC As Boolean = SupExtEntity.IsClosed(ObjEnt)
                     Select Case SplitLast(ObjEnt.GetType.ToString, "")
-                        Case "BlockREeference"
+                        Case "BlockReference"
                             Dim BakRod As ObjectId = DirectCast(ObjEnt, BlockReference).BlockTableRecord
                             Dim BakBtr As BlockTableRecord = BakRod.GetObject(OpenMode.ForRead)
                             AppNam &= "_BI"
@@ -361,6 +363,7 @@ Public Class MapFileGdb
                                 .StartInfo.Arguments = InQuotes(FilFol.Text, """") & " " & InQuotes(DatFil, """")
                                 .StartInfo.FileName = ImpFil
                                 .Start()
+                                .StandardOutput.ReadToEnd()
                                 .WaitForExit()
                             End With
                         End Using
@@ -529,7 +532,7 @@ Public Class MapFileGdb
                     RowLst.Add(KvpExt.Value)
                     ExtDic(KvpExt.Key.ToUpper) = RowLst
                 Else
-                    ExtDic.Add(KvpExt.Key, GenStrings.ToList(KvpExt.Value, ","))   'New Key-Value Added to Dictionary
+                    ExtDic.Add(KvpExt.Key, New List(Of String) From {KvpExt.Value})   'New Key-Value Added to Dictionary
                 End If
             Next
         Next
@@ -537,8 +540,7 @@ Public Class MapFileGdb
     End Function
 
     ''' <summary>
-    ''' Maps the suffix after the last underscore to a shape type; any other suffix, including "BI",
-    ''' gives "???".
+    ''' Maps the suffix after the last underscore to a shape type; any other suffix gives "???".
     ''' </summary>
     Private Function OutputType(ByVal LayNam As String) As String
         Dim Result As String = "???"
@@ -546,7 +548,7 @@ Public Class MapFileGdb
         ' becomes the suffix.
         Dim LyrSuf As String = LayNam.Substring(LayNam.LastIndexOf("_") + 1)
         Select Case LyrSuf
-            Case "CI" : Result = "Point"
+            Case "BI", "CI" : Result = "Point"
             Case "PL" : Result = "Polyline"
             Case "PG" : Result = "Polygon"
             Case "PT" : Result = "Point"

@@ -25,9 +25,15 @@ Public Class MapImport
             Dim ExtLim As Extents3d = New Extents3d
 
             If LimApp.Checked Then
-                ' E boxes give X and N boxes give Y. CDbl throws on empty or non-numeric text.
-                Dim MinLim As Point3d = New Point3d(CDbl(LimLlx.Text), CDbl(LimLly.Text), 0.0)
-                Dim MaxLim As Point3d = New Point3d(CDbl(LimUrx.Text), CDbl(LimUry.Text), 0.0)
+                ' E boxes give X and N boxes give Y. Empty or non-numeric text keeps the dialog open.
+                Dim LlxVal, LlyVal, UrxVal, UryVal As Double
+                If Not (Double.TryParse(LimLlx.Text, LlxVal) AndAlso Double.TryParse(LimLly.Text, LlyVal) AndAlso Double.TryParse(LimUrx.Text, UrxVal) AndAlso Double.TryParse(LimUry.Text, UryVal)) Then
+                    MsgBox("Invalid Limits!", MsgBoxStyle.Exclamation, Me.Text)
+                    Exit Sub
+                End If
+                ' Min and Max put the corners in order whichever way they were typed.
+                Dim MinLim As Point3d = New Point3d(Min(LlxVal, UrxVal), Min(LlyVal, UryVal), 0.0)
+                Dim MaxLim As Point3d = New Point3d(Max(LlxVal, UrxVal), Max(LlyVal, UryVal), 0.0)
                 ExtLim = New Extents3d(MinLim, MaxLim)
             End If
 

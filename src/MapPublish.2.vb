@@ -221,7 +221,7 @@ Partial Public Class MapPublish
             ' ---
             ' Perform Function
             ' ---
-            If OpnDia.ShowDialog() = DialogResult.OK Then
+            If OpnDia.ShowDialog() = DialogResult.OK AndAlso KmlGrd.CurrentCell IsNot Nothing Then
                 ' The file goes into the row of the current cell, whichever column holds focus.
                 KmlGrd.Item("ImgFil", KmlGrd.CurrentCell.RowIndex).Value = OpnDia.FileName
                 KmlGrd.NotifyCurrentCellDirty(True)

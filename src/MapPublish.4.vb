@@ -127,8 +127,9 @@ Partial Public Class MapPublish
                     ' its exploded pieces.
                     If TabOidLst.Count > 0 Then
                         For Each abc As KeyValuePair(Of String, List(Of ObjectId)) In TabOidLst
-                            ' This requires the source entity's layer to already have a list in
-                            ' FltLst; a missing key throws here.
+                            ' Only a source entity whose layer already has a list in FltLst is
+                            ' handled; any other layer is skipped.
+                            If Not FltLst.ContainsKey(abc.Key) Then Continue For
                             Dim LstOid As List(Of ObjectId) = FltLst(abc.Key)
                             For Each oid As ObjectId In abc.Value
                                 If LstOid.Contains(oid) Then
@@ -142,6 +143,7 @@ Partial Public Class MapPublish
                     ' whatever layer they carry themselves, and are not filtered by layer again.
                     If TabNewLst.Count > 0 Then
                         For Each abc As KeyValuePair(Of String, List(Of ObjectId)) In TabNewLst
+                            If Not FltLst.ContainsKey(abc.Key) Then Continue For
                             Dim LstOid As List(Of ObjectId) = FltLst(abc.Key)
                             For Each oid As ObjectId In abc.Value
                                 ' The Contains check keeps a piece from being listed twice when
@@ -494,18 +496,20 @@ Partial Public Class MapPublish
                         Dim tmpSub As String = Path.Combine(tmpDir, Guid.NewGuid.ToString)
                         Directory.CreateDirectory(tmpSub)
                         Dim tmpDoc As String = tmpSub & "\doc.kml"
-                        Using sw As New System.IO.StreamWriter(tmpDoc, False, System.Text.Encoding.Default)
+                        Using sw As New System.IO.StreamWriter(tmpDoc, False, New System.Text.UTF8Encoding(False))
                             sw.Write(sb.ToString)
                             sw.Close()
                         End Using
                         For Each strImg In ZipFil
                             Dim fil As String = IO.Path.GetFileName(strImg)
-                            System.IO.File.Copy(strImg, tmpSub & "\" & fil)
+                            If Not System.IO.File.Exists(tmpSub & "\" & fil) Then
+                                System.IO.File.Copy(strImg, tmpSub & "\" & fil)
+                            End If
                         Next
                         CompressZip(tmpSub, strFile)
                         Directory.Delete(tmpSub, True)
                     Else
-                        Using sw As New System.IO.StreamWriter(strFile, False, System.Text.Encoding.Default)
+                        Using sw As New System.IO.StreamWriter(strFile, False, New System.Text.UTF8Encoding(False))
                             sw.Write(sb.ToString)
                             sw.Close()
                         End Using

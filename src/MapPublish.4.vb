@@ -226,12 +226,12 @@ Partial Public Class MapPublish
                             If dicExt.Count > 0 Then
                                 For Each kvp As KeyValuePair(Of String, String) In dicExt
                                     ' New keys get & replaced with "-", while a key that already
-                                    ' exists (at first only Name) is overwritten with & escaped as
-                                    ' &amp;.
+                                    ' exists (at first only Name) is overwritten as it is; the
+                                    ' name is escaped where it is written.
                                     If Not dicTop.ContainsKey(kvp.Key) Then
                                         dicTop.Add(kvp.Key, kvp.Value.Replace("&", "-"))
                                     Else
-                                        dicTop(kvp.Key) = kvp.Value.Replace("&", "&amp;")
+                                        dicTop(kvp.Key) = kvp.Value
                                     End If
                                     sb.Append("<tr><td align='right'>" & kvp.Key.Replace("&", "&amp;") & ":</td><td><b>" & kvp.Value.Replace("&", "&amp;") & "</b></td></tr>")
                                 Next
@@ -422,7 +422,7 @@ Partial Public Class MapPublish
                                         imgPath = Path.GetFileName(imgPath)
                                     End If
                                     sb.AppendLine(StrDup(3, vbTab) & "<GroundOverlay>")
-                                    sb.AppendLine(StrDup(4, vbTab) & "<name>" & ras.Name & "</name>")
+                                    sb.AppendLine(StrDup(4, vbTab) & "<name>" & System.Security.SecurityElement.Escape(ras.Name) & "</name>")
                                     sb.AppendLine(StrDup(4, vbTab) & "<Icon>")
                                     sb.AppendLine(StrDup(5, vbTab) & "<href>" & imgPath & "</href>")
                                     sb.AppendLine(StrDup(4, vbTab) & "</Icon>")

@@ -42,7 +42,7 @@ Partial Public Class MapPublish
                               ByVal SvyPnt As SurveyPoint, ByVal GeoPnt As Point3d, ByVal PrpDic As Dictionary(Of String, String))
 
         StrBld.AppendLine(StrDup(3, vbTab) & "<Placemark>")
-        StrBld.AppendLine(StrDup(4, vbTab) & "<name>" & SvyPnt.Point & "</name>")
+        StrBld.AppendLine(StrDup(4, vbTab) & "<name>" & System.Security.SecurityElement.Escape(SvyPnt.Point) & "</name>")
         StrBld.Append(StrDup(4, vbTab) & "<description><![CDATA[<table>")
         StrBld.Append("<tr><td align='right'>Point:</td><td><b>" & SvyPnt.Point & "</b></td></tr>")
         StrBld.Append("<tr><td align='right'>Northing:</td><td><b>" & SvyPnt.Location.Y.ToString & "</b></td></tr>")
@@ -85,7 +85,7 @@ Partial Public Class MapPublish
         StrBld.AppendLine(StrDup(3, vbTab) & "<Placemark>")
         If KmlPrp.Checked = True Then
             ' With properties on, PrpDic must contain Name or the lookup throws.
-            StrBld.AppendLine(StrDup(4, vbTab) & "<name>" & PrpDic("Name") & "</name>")
+            StrBld.AppendLine(StrDup(4, vbTab) & "<name>" & System.Security.SecurityElement.Escape(PrpDic("Name")) & "</name>")
             StrBld.Append(StrDup(4, vbTab) & "<description><![CDATA[<table>")
             For Each PrpItm As KeyValuePair(Of String, String) In PrpDic
                 StrBld.Append("<tr><td align='right' valign='top'>" & PrpItm.Key & ":</td><td><b>" & PrpItm.Value.Replace("&", "+") & "</b></td></tr>")
@@ -133,7 +133,7 @@ Partial Public Class MapPublish
         StrBld.AppendLine(StrDup(3, vbTab) & "<Placemark>")
         If KmlPrp.Checked = True Then
             ' Name must be in PrpDic here too when properties are on.
-            StrBld.AppendLine(StrDup(4, vbTab) & "<name>" & PrpDic("Name") & "</name>")
+            StrBld.AppendLine(StrDup(4, vbTab) & "<name>" & System.Security.SecurityElement.Escape(PrpDic("Name")) & "</name>")
             StrBld.AppendLine(StrDup(4, vbTab) & "<description><![CDATA[<table>")
             For Each PrpItm As KeyValuePair(Of String, String) In PrpDic
                 StrBld.Append("<tr><td align='right' valign='top'>" & PrpItm.Key.Replace("&", "&amp;") & ":</td><td><b>" & PrpItm.Value.Replace("&", "+") & "</b></td></tr>")

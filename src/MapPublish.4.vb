@@ -23,6 +23,7 @@ Partial Public Class MapPublish
             ' below let the form repaint mid-run.
             TabCon.Enabled = False
             GenSystem.DoEvents()
+            Try
             ' The control value is a percentage, so 25 becomes 0.25.
             Dim dblFpv As Single = CDbl(GeoFpv.Value) / 100
             ' Every coordinate written below goes through Ltln to reach "LL84". KML lists
@@ -524,9 +525,11 @@ Partial Public Class MapPublish
                 End Using
             End Using
             ' The tabs are re-enabled only after the transaction and projection have been
-            ' disposed.
+            ' disposed, also when the export fails.
+            Finally
             TabCon.Enabled = True
             GenSystem.DoEvents()
+            End Try
         Else
             MsgBox("Output file is blank!", vbExclamation, Me.Text)
         End If

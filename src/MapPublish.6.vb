@@ -19,6 +19,7 @@ Partial Public Class MapPublish
             ' The tabs are turned off while the export runs and turned back on after the file is
             ' written.
             TabCon.Enabled = False : GenSystem.DoEvents()
+            Try
             Dim InvSca As Single = System.Convert.ToDouble(GeoFpv.Value) / 100
             Using Trm As New ProjectX(DwgCod, "LL84")
                 Dim Db As Database = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
@@ -262,7 +263,9 @@ Partial Public Class MapPublish
                     If ShoNow.Checked Then If File.Exists(FilNam) Then Process.Start(FilNam)
                 End Using
             End Using
+            Finally
             TabCon.Enabled = True : GenSystem.DoEvents()
+            End Try
         Else
             MsgBox("Output file is blank!", vbExclamation, Me.Text)
         End If

@@ -29,6 +29,7 @@ Partial Public Class MapPublish
             ' DoEvents lets the form repaint first.
             TabCon.Enabled = False
             GenSystem.DoEvents()
+            Try
 
             Dim fpvZom As Single = System.Convert.ToDouble(GeoFpv.Value) / 100.0
 
@@ -409,8 +410,10 @@ Partial Public Class MapPublish
                     End If
                 End Using 'tx
             End Using 'ProjectX
+            Finally
             TabCon.Enabled = True
             GenSystem.DoEvents()
+            End Try
 
         Else
             MsgBox("Output file is blank!", MsgBoxStyle.Exclamation, Me.Text)

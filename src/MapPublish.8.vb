@@ -147,7 +147,7 @@ Partial Public Class MapPublish
                 ' The key must match a Case label in GetTileLayer exactly, or the default 1-19
                 ' range is used.
                 Dim OvlMap As OverlayData = GetTileLayer(LeaOvl.Item(1, I).Value)
-                Me.MinZom = Math.Min(Me.MinZom, OvlMap.MinZom)
+                Me.MinZom = Math.Max(Me.MinZom, OvlMap.MinZom)
                 ' The upper limit takes the smaller maximum of the base map and each checked
                 ' overlay, so no checked layer is asked for tiles beyond its own range.
                 ' Esri.NatGeoWorldMap (16) with Stamen.TonerLines (20) gives 16.

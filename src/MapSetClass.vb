@@ -27,7 +27,7 @@ Public Class MapSetClass
   Private VarGenBrgSpc As String
   Private VarGenDatFol As String
   Private VarGenDynUpd As Boolean
-  Private VarGenMidOrd As String
+  Private VarGenMidOrd As Double
   Private VarGenPntFol As String
   Private VarGenSymFol As String
   Private VarGenUseAzi As Boolean
@@ -869,10 +869,14 @@ Public Class PntSymCls : Inherits StringConverter
     Dim stringlist() As String
     ' The list is rebuilt from disk each time the grid asks for values. It reads
     ' MapDefault.GenPntFol, not this object's GenPntFolValue, so the folder typed into the same
-    ' grid is not the one listed until MapDefault holds it. A folder that does not exist makes
-    ' GetFiles throw. Only the top level of the folder is searched, and the file order is whatever
+    ' grid is not the one listed until MapDefault holds it. A folder that does not exist gives an
+    ' empty list. Only the top level of the folder is searched, and the file order is whatever
     ' the file system returns, not sorted.
-    stringlist = Directory.GetFiles(MapDefault.GenPntFol, "*.dwg")
+    If Directory.Exists(MapDefault.GenPntFol) Then
+      stringlist = Directory.GetFiles(MapDefault.GenPntFol, "*.dwg")
+    Else
+      stringlist = New String() {}
+    End If
     For iCnt = 0 To stringlist.Length - 1
       ' Strips path and extension so the stored value is a bare block name. For example, a file at
       ' C:\Pts\Circle.dwg is listed and stored as "Circle".

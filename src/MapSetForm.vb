@@ -77,26 +77,27 @@ Public Class MapSetForm
     ' These two checkboxes are saved to the registry and are not part of MapDefault.
     GenRegistry.RegPutValue("MapWorks", "AppPntSet", "DesReg", DesReg.Checked)
     GenRegistry.RegPutValue("MapWorks", "AppPntSet", "PntFmt", AutTog.Checked)
-    '----- Write the description replacement table to disk
-    If DrtGrd.RowCount > 1 Then
+    '----- Write the description replacement table to disk, also when its last row was deleted
+    If DrtGrd.RowCount > 1 OrElse Points.DesDic.Count > 0 Then
       '----- Clear dictionary
       Points.DesDic.Clear()
       '----- Read cells into dictionary
       For J As Integer = 0 To DrtGrd.RowCount - 2
         ' The loop stops at RowCount - 2 because the grid's last row is the blank new-entry row.
-        ' RowCount > 1 therefore means at least one real row exists. For example, with three
-        ' entries RowCount is 4 and J runs from 0 to 2.
-        Dim DesRaw As String = DrtGrd(0, J).Value.ToString.Trim
-        Dim DesRep As String = DrtGrd(1, J).Value.ToString.Trim
+        ' RowCount = 1 therefore means no real rows exist, and an empty table is written when the
+        ' old one had entries. For example, with three entries RowCount is 4 and J runs from 0 to 2.
+        Dim DesRaw As String = System.Convert.ToString(DrtGrd(0, J).Value).Trim
+        Dim DesRep As String = System.Convert.ToString(DrtGrd(1, J).Value).Trim
         ' Keys are compared after trimming, so " AB" and "AB" count as the same key. Only the
-        ' first occurrence is kept, and later duplicates are dropped without notice.
-        If Not Points.DesDic.ContainsKey(DesRaw) Then Points.DesDic.Add(DesRaw, DesRep)
+        ' first occurrence is kept, and later duplicates and rows without a key are dropped
+        ' without notice.
+        If DesRaw.Length > 0 AndAlso Not Points.DesDic.ContainsKey(DesRaw) Then Points.DesDic.Add(DesRaw, DesRep)
       Next
       '----- Write dictionary to disk
       Points.FullDescWrite(Points.DesDic, MapDefault.GenDatFol & "\default.drt")
     End If
-    '----- Write the auto format values to disk
-    If AutGrd.RowCount > 1 Then
+    '----- Write the auto format values to disk, also when the last row was deleted
+    If AutGrd.RowCount > 1 OrElse Points.AutDic.Count > 0 Then
       '----- Clear dictionary
       Points.AutDic.Clear()
       '----- Read cells into dictionary
@@ -104,20 +105,20 @@ Public Class MapSetForm
         ' Cells are read by column name, so this still works if the columns are reordered. AutFnd
         ' is the dictionary key, and every other column is stored as trimmed text without being
         ' parsed.
-        Dim DesRaw As String = AutGrd.Rows(J).Cells("AutFnd").Value.ToString.Trim
+        Dim DesRaw As String = System.Convert.ToString(AutGrd.Rows(J).Cells("AutFnd").Value).Trim
         If Not Points.AutDic.ContainsKey(DesRaw) Then
           ' A record is built only for a new key, so a duplicate row's values are ignored entirely
           ' rather than merged.
           Dim TmpRec As New Points.PointFormat
           With TmpRec
-            .VisSta = AutGrd.Rows(J).Cells("AutVis").Value.ToString.Trim
-            .InsLay = AutGrd.Rows(J).Cells("AutIns").Value.ToString.Trim
-            .InsCol = AutGrd.Rows(J).Cells("AutCol").Value.ToString.Trim
-            .PntLay = AutGrd.Rows(J).Cells("AutPnt").Value.ToString.Trim
-            .ElvLay = AutGrd.Rows(J).Cells("AutElv").Value.ToString.Trim
-            .DesLay = AutGrd.Rows(J).Cells("AutDes").Value.ToString.Trim
-            .SclFac = AutGrd.Rows(J).Cells("AutScl").Value.ToString.Trim
-            .RotAng = AutGrd.Rows(J).Cells("AutRot").Value.ToString.Trim
+            .VisSta = System.Convert.ToString(AutGrd.Rows(J).Cells("AutVis").Value).Trim
+            .InsLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutIns").Value).Trim
+            .InsCol = System.Convert.ToString(AutGrd.Rows(J).Cells("AutCol").Value).Trim
+            .PntLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutPnt").Value).Trim
+            .ElvLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutElv").Value).Trim
+            .DesLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutDes").Value).Trim
+            .SclFac = If(System.Convert.ToString(AutGrd.Rows(J).Cells("AutScl").Value).Trim = "", 1.0, CDbl(AutGrd.Rows(J).Cells("AutScl").Value))
+            .RotAng = If(System.Convert.ToString(AutGrd.Rows(J).Cells("AutRot").Value).Trim = "", 0.0, CDbl(AutGrd.Rows(J).Cells("AutRot").Value))
           End With
           Points.AutDic.Add(DesRaw, TmpRec)
         End If
@@ -288,18 +289,18 @@ Public Class MapSetForm
           ' Duplicate keys are handled the same way as in Accept_Click, with the first row
           ' winning, so an exported file matches what OK would save.
           For J As Integer = 0 To AutGrd.RowCount - 2
-            Dim DesRaw As String = AutGrd.Rows(J).Cells("AutFnd").Value.ToString.Trim
+            Dim DesRaw As String = System.Convert.ToString(AutGrd.Rows(J).Cells("AutFnd").Value).Trim
             If Not TmpFmtDic.ContainsKey(DesRaw) Then
               Dim TmpRec As New Points.PointFormat
               With TmpRec
-                .VisSta = AutGrd.Rows(J).Cells("AutVis").Value.ToString.Trim
-                .InsLay = AutGrd.Rows(J).Cells("AutIns").Value.ToString.Trim
-                .InsCol = AutGrd.Rows(J).Cells("AutCol").Value.ToString.Trim
-                .PntLay = AutGrd.Rows(J).Cells("AutPnt").Value.ToString.Trim
-                .ElvLay = AutGrd.Rows(J).Cells("AutElv").Value.ToString.Trim
-                .DesLay = AutGrd.Rows(J).Cells("AutDes").Value.ToString.Trim
-                .SclFac = AutGrd.Rows(J).Cells("AutScl").Value.ToString.Trim
-                .RotAng = AutGrd.Rows(J).Cells("AutRot").Value.ToString.Trim
+                .VisSta = System.Convert.ToString(AutGrd.Rows(J).Cells("AutVis").Value).Trim
+                .InsLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutIns").Value).Trim
+                .InsCol = System.Convert.ToString(AutGrd.Rows(J).Cells("AutCol").Value).Trim
+                .PntLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutPnt").Value).Trim
+                .ElvLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutElv").Value).Trim
+                .DesLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutDes").Value).Trim
+                .SclFac = If(System.Convert.ToString(AutGrd.Rows(J).Cells("AutScl").Value).Trim = "", 1.0, CDbl(AutGrd.Rows(J).Cells("AutScl").Value))
+                .RotAng = If(System.Convert.ToString(AutGrd.Rows(J).Cells("AutRot").Value).Trim = "", 0.0, CDbl(AutGrd.Rows(J).Cells("AutRot").Value))
               End With
               TmpFmtDic.Add(DesRaw, TmpRec)
             End If

@@ -226,6 +226,7 @@ Partial Public Class MapShapeMan
                             GenSystem.DoEvents()
                             '
                             Dim DatKvp As Dictionary(Of String, String) = GeoSha.ReadData(Idx)
+                            Dim DatOrg As New Dictionary(Of String, String)(DatKvp)
                             '
                             Select Case GeoSha.FileCode
                                 ' Shapefile codes 1, 11 and 21 are point shapes with no measure,
@@ -255,7 +256,7 @@ Partial Public Class MapShapeMan
                                                 '
                                             End If
                                             If PrpDic.ContainsKey("Description") Then
-                                                NewPnt.RawDescription = DatKvp(PrpDic("Description"))
+                                                NewPnt.RawDescription = FieldParse(PrpDic("Description"), DatKvp)
                                             End If
                                             Dim PntLst As New List(Of SurveyPoint)({NewPnt})
                                             HanIdx.AddRange(Points.Add(PntLst, False, ShpNam))
@@ -336,12 +337,12 @@ Partial Public Class MapShapeMan
                                                 DwgTrn.AddNewlyCreatedDBObject(NewPly, True)
                                                 HanIdx.Add(NewPly.ObjectId)
                                             Case "Spline"
-                                                ' Both end tangents use the same fixed vector (0.5,
-                                                ' 0.5, 0), whatever the points are. The constructor
+                                                ' End tangents are left to the fit. A closed ring gets
+                                                ' its first point back at the end. The constructor
                                                 ' then gets 4 and a fit tolerance of 0.
-                                                Dim PntOpn As Point3d = New Point3d(0.5, 0.5, 0)
-                                                Dim VecCls As Vector3d = PntOpn.GetAsVector
-                                                Dim NewSpl As New Spline(SupExtPntCollection.ToCollection(PntVar), VecCls, VecCls, 4, 0.0)
+                                                Dim SplPnt As Point3dCollection = SupExtPntCollection.ToCollection(PntVar)
+                                                If PolClo Then SplPnt.Add(PntVar(0))
+                                                Dim NewSpl As New Spline(SplPnt, 4, 0.0)
                                                 NewSpl.SetDatabaseDefaults()
                                                 DwgMod.AppendEntity(NewSpl)
                                                 DwgTrn.AddNewlyCreatedDBObject(NewSpl, True)
@@ -370,7 +371,7 @@ Partial Public Class MapShapeMan
                                         ' For example, "Roads-[TYPE]" with TYPE=MAIN gives layer
                                         ' "Roads-MAIN".
                                         If DwgLyr.Contains("[") AndAlso DwgLyr.Contains("]") Then
-                                            For Each DatDic As KeyValuePair(Of String, String) In DatKvp
+                                            For Each DatDic As KeyValuePair(Of String, String) In DatOrg
                                                 DwgLyr = DwgLyr.Replace("[" & DatDic.Key & "]", DatDic.Value)
                                             Next
                                         End If

@@ -253,7 +253,7 @@ Partial Public Class MapShapeMan
             For J As Integer = 0 To ImpGrd.RowCount - 1
                 If ImpGrd(FilCol.Index, J).Value.Equals(DatRow("Fil")) Then
                     If DrwCol.Items.Contains(DatRow.Item(1)) Then ImpGrd(FilCol.Index, J).Value = DatRow("Fil")
-                    ImpGrd(DrwCol.Index, J).Value = DatRow("Drw")
+                    If DrwCol.Items.Contains(DatRow.Item(1)) Then ImpGrd(DrwCol.Index, J).Value = DatRow("Drw")
                     ImpGrd(PrpCol.Index, J).Value = DatRow("Prp")
                     For K As Integer = 1 To ImpGrd.ColumnCount - 1
                         ' DBNull from the loaded table is turned into an empty string, so later

@@ -142,7 +142,7 @@ Partial Public Class MapShapeMan
                 Select Case e.Button
                     Case MouseButtons.Left
                     Case MouseButtons.Right
-                        ConMnu.Show()
+                        ConMnu.Show(ExpTre, e.Location)
                 End Select
             End If
         End If
@@ -234,7 +234,9 @@ Partial Public Class MapShapeMan
         Dim RowCnt As Integer = TrnGrd.RowCount - 1
         For RowIdx As Integer = 0 To RowCnt
             ' Source / Destination
-            TranslateDict.Add(TrnGrd.Item(0, RowIdx).Value, TrnGrd.Item(1, RowIdx).Value)
+            If Not TrnGrd.Rows(RowIdx).IsNewRow AndAlso TrnGrd.Item(0, RowIdx).Value IsNot Nothing AndAlso Not TranslateDict.ContainsKey(TrnGrd.Item(0, RowIdx).Value) Then
+                TranslateDict.Add(TrnGrd.Item(0, RowIdx).Value, TrnGrd.Item(1, RowIdx).Value)
+            End If
         Next
     End Function
     Private Sub TrnLod_Click(sender As Object, e As EventArgs) Handles TrnLod.Click
@@ -269,7 +271,7 @@ Partial Public Class MapShapeMan
             Dim CodNam As String = FilObjCds.Key
             ' Group names are matched here without regard to case.
             If CodNam.ToUpper = GrpNam.ToUpper Then
-                ShpCod = StripShapeCode(CodNam)
+                ShpCod = StripShapeCode(CodNam).ToUpper
                 Exit For
             End If
         Next

@@ -1323,7 +1323,7 @@ Partial Class MapShapeMan
         'TrnSav
         '
         Me.TrnSav.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.TrnSav.Image = My.Resources.Resources.CHECK2_DK
+        Me.TrnSav.Image = My.Resources.Resources.SAVE_DK
         Me.TrnSav.ImageTransparentColor = System.Drawing.Color.Transparent
         Me.TrnSav.Name = "TrnSav"
         Me.TrnSav.Size = New System.Drawing.Size(23, 22)

@@ -49,6 +49,7 @@ Public Class GeoBoreExport
             SupExtEditor.ProgressInit(SupExtEditor.ActEdt(), "Processing: ", CorLst.SelectedItems.Count)
 
             ' Walks by index rather than SelectedItems so rows come out in the sorted list order.
+            Using AppTrs As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction()
             For I As Integer = 0 To CorLst.Items.Count - 1
                 If CorLst.GetSelected(I) Then
                     Dim CorStr As String = CorLst.Items(I)
@@ -97,6 +98,8 @@ Public Class GeoBoreExport
                     SupExtEditor.ProgressBump(SupExtEditor.ActEdt())
                 End If
             Next
+                AppTrs.Commit()
+            End Using
 
             SupExtEditor.ProgressStop(SupExtEditor.ActEdt())
 
@@ -132,16 +135,16 @@ Public Class GeoBoreExport
                 ' nothing.
                 Select Case FmtLst.SelectedIndex
                     Case 0
-                        ' The file name is appended straight to the folder text, so that text
-                        ' needs a trailing separator for the files to land inside the folder.
-                        DotNetSupp.GenDataTable.SaveCSV(HdrTbl, FolVal.Text & "header.csv")
-                        DotNetSupp.GenDataTable.SaveCSV(HolTbl, FolVal.Text & "borehole.csv")
+                        ' The file name is joined to the folder text, so the files land inside
+                        ' the folder with or without a trailing separator.
+                        DotNetSupp.GenDataTable.SaveCSV(HdrTbl, System.IO.Path.Combine(FolVal.Text, "header.csv"))
+                        DotNetSupp.GenDataTable.SaveCSV(HolTbl, System.IO.Path.Combine(FolVal.Text, "borehole.csv"))
                     Case 1
-                        DotNetSupp.GenDataTable.SaveHTML(HdrTbl, FolVal.Text & "header.htm")
-                        DotNetSupp.GenDataTable.SaveHTML(HolTbl, FolVal.Text & "borehole.htm")
+                        DotNetSupp.GenDataTable.SaveHTML(HdrTbl, System.IO.Path.Combine(FolVal.Text, "header.htm"))
+                        DotNetSupp.GenDataTable.SaveHTML(HolTbl, System.IO.Path.Combine(FolVal.Text, "borehole.htm"))
                     Case 2
-                        DotNetSupp.GenDataTable.SaveXML(HdrTbl, FolVal.Text & "header.xml")
-                        DotNetSupp.GenDataTable.SaveXML(HolTbl, FolVal.Text & "borehole.xml")
+                        DotNetSupp.GenDataTable.SaveXML(HdrTbl, System.IO.Path.Combine(FolVal.Text, "header.xml"))
+                        DotNetSupp.GenDataTable.SaveXML(HolTbl, System.IO.Path.Combine(FolVal.Text, "borehole.xml"))
                 End Select
             End If
 
@@ -224,7 +227,7 @@ Public Class GeoBoreExport
         ' moves the selection one place down, and RemoveAt then drops the old copy. Example: with
         ' 2 selected, item 3 goes in at 2, the selection becomes 3, and index 4 is removed. Only
         ' the first selected item moves.
-        If HdrLst.SelectedIndex < HdrLst.Items.Count - 1 Then
+        If HdrLst.SelectedIndex >= 0 AndAlso HdrLst.SelectedIndex < HdrLst.Items.Count - 1 Then
             HdrLst.Items.Insert(HdrLst.SelectedIndex, HdrLst.Items(HdrLst.SelectedIndex + 1))
             HdrLst.Items.RemoveAt(HdrLst.SelectedIndex + 1)
         End If
@@ -249,7 +252,7 @@ Public Class GeoBoreExport
         Next
     End Sub
     Private Sub HolDnn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles HolDnn.Click
-        If HolLst.SelectedIndex < HolLst.Items.Count - 1 Then
+        If HolLst.SelectedIndex >= 0 AndAlso HolLst.SelectedIndex < HolLst.Items.Count - 1 Then
             HolLst.Items.Insert(HolLst.SelectedIndex, HolLst.Items(HolLst.SelectedIndex + 1))
             HolLst.Items.RemoveAt(HolLst.SelectedIndex + 1)
         End If

@@ -119,7 +119,7 @@ Public Class PadBuilder
                 End If
             Next
 
-            If CurInd = 2 Then
+            If CurInd = 2 AndAlso Not DelLst.Contains(PadVec) Then
 
                 Dim HalPnt As Point3d = SupExtPoint3d.HalfWayTo(PadVec.EndPnt, BegVec2.EndPnt)
                 Dim NewVec As New Segment(PadVec.BegPnt, HalPnt)
@@ -141,7 +141,7 @@ Public Class PadBuilder
 
     Public Function CalcVolumes() As Dictionary(Of String, String)
         Dim ResDic As New Dictionary(Of String, String)
-        Dim PrjVec As List(Of Segment) = GetVectors()
+        Dim PrjVec As New List(Of Segment)(GetVectors())
         ' Crossing vectors would give overlapping slope triangles, so an empty result is
         ' returned instead.
         If SegmentList.HasIntersects(PrjVec) Then Return ResDic

@@ -74,7 +74,7 @@ Partial Public Class ParDetReport
     Private Sub FldGrd_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) Handles FldGrd.CurrentCellDirtyStateChanged
 
         ' Update on Check
-        If FldGrd.IsCurrentCellDirty Then
+        If FldGrd.IsCurrentCellDirty AndAlso FldGrd.CurrentCell.ColumnIndex = 1 Then
             ' Committing at once makes the new check value visible to GenReport. Without it the
             ' toggle would only register when the cell loses focus.
             FldGrd.CommitEdit(DataGridViewDataErrorContexts.Commit)

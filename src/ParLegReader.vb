@@ -118,6 +118,7 @@ Public Class ParLegReader
             If .ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Dim DosNam As String = .FileName
                 WrkGrd.SuspendLayout()
+                Try
                 ' HTML is rendered in a WebBrowser and pumped until loaded, then taken as rich
                 ' text. An RTF file open in another application is refused.
                 Select Case IO.Path.GetExtension(DosNam).ToUpper
@@ -133,6 +134,9 @@ Public Class ParLegReader
                 End Select
                 Text = DiaCap & " " & "[" & DosNam & "]"
                 PrcTxt.PerformClick()
+                Finally
+                    WrkGrd.ResumeLayout()
+                End Try
             End If
         End With
         DesTxt.Focus()
@@ -357,7 +361,7 @@ Public Class ParLegReader
                             If GenStrings.IsValid(BrgTxt) AndAlso GenStrings.IsValid(DisTxt) Then
                                 GenRichTextBox.SetBackColor(DesTxt, CShort(TotOff + WrdLst.Item(SrwRad.Item1).WrdBeg), CShort(TotOff + WrdLst.Item(SrwRad.Item2).WrdEnd), ClrCrd)
                                 If FrmDrk Then GenRichTextBox.SetForeColor(DesTxt, CShort(TotOff + WrdLst.Item(SrwRad.Item1).WrdBeg), CShort(TotOff + WrdLst.Item(SrwRad.Item2).WrdEnd), Color.Black)
-                                GenConvert.Brg2Az(BrgTxt.Substring(1, 2) & "." & BrgTxt.Substring(3, 4))
+                                If BrgTxt.Length > 6 Then GenConvert.Brg2Az(BrgTxt.Substring(1, 2) & "." & BrgTxt.Substring(3, 4))
                                 CrvTxt = New ExtCurveX("CR", GenStrings.ToDouble(DisTxt), CrvVal).BulFac.ToString
                                 If SrwCrv.Item2 > -1 Then
                                     GenRichTextBox.SetBackColor(DesTxt, CShort(TotOff + WrdLst.Item(SrwCrv.Item1).WrdBeg), CShort(TotOff + WrdLst.Item(SrwCrv.Item2).WrdEnd), ClrArc)
@@ -408,11 +412,11 @@ Public Class ParLegReader
                                                 BrgTxt = GenFormat.FmtBearing(SupExtMath.Azimuth(TotPnt, ChdPnt), 0, 2)
                                                 DisTxt = SupExtMath.Distance(TotPnt, ChdPnt, False).ToString("0.00")
                                                 CrvTxt = IIf(DirRgt.Item1 > 0, GenDouble.Inverted(TanDis).ToString, TanDis.ToString) ' Positve or Negative
-                                                GenRichTextBox.SetBackColor(DesTxt, CShort(TotOff + WrdLst.Item(SrwCrv.Item1).WrdBeg), CShort(TotOff + WrdLst.Item(SrwCrv.Item2).WrdEnd), ClrArc)
+                                                If SrwCrv.Item1 > -1 AndAlso SrwCrv.Item2 > -1 Then GenRichTextBox.SetBackColor(DesTxt, CShort(TotOff + WrdLst.Item(SrwCrv.Item1).WrdBeg), CShort(TotOff + WrdLst.Item(SrwCrv.Item2).WrdEnd), ClrArc)
                                                 GenRichTextBox.SetBackColor(DesTxt, CShort(TotOff + WrdLst.Item(SrwRad.Item1).WrdBeg), CShort(TotOff + WrdLst.Item(SrwRad.Item2).WrdEnd), ClrArc)
                                                 GenRichTextBox.SetBackColor(DesTxt, CShort(TotOff + WrdLst.Item(DotDis.Item1).WrdBeg), CShort(TotOff + WrdLst.Item(DotDis.Item2).WrdEnd), ClrArc)
                                                 If FrmDrk Then ' Set foreground
-                                                    GenRichTextBox.SetForeColor(DesTxt, CShort(TotOff + WrdLst.Item(SrwCrv.Item1).WrdBeg), CShort(TotOff + WrdLst.Item(SrwCrv.Item2).WrdEnd), Color.Black)
+                                                    If SrwCrv.Item1 > -1 AndAlso SrwCrv.Item2 > -1 Then GenRichTextBox.SetForeColor(DesTxt, CShort(TotOff + WrdLst.Item(SrwCrv.Item1).WrdBeg), CShort(TotOff + WrdLst.Item(SrwCrv.Item2).WrdEnd), Color.Black)
                                                     GenRichTextBox.SetForeColor(DesTxt, CShort(TotOff + WrdLst.Item(SrwRad.Item1).WrdBeg), CShort(TotOff + WrdLst.Item(SrwRad.Item2).WrdEnd), Color.Black)
                                                     GenRichTextBox.SetForeColor(DesTxt, CShort(TotOff + WrdLst.Item(DotDis.Item1).WrdBeg), CShort(TotOff + WrdLst.Item(DotDis.Item2).WrdEnd), Color.Black)
                                                 End If
@@ -435,7 +439,8 @@ Public Class ParLegReader
                         ' THE POINT OF BEGINNING gives POINT OF BEGINNING.
                         If WrkTmp.WrdStr = "TO" AndAlso Not WrdLst.Item(RemInt - 1).WrdStr = "CURVE" Then   '  TO in string and not part of "ARC TO"
                             Dim RemBeg As Int32 = RemInt + 1
-                            If RemLst.Contains(WrdLst.Item(RemBeg).WrdStr) Then RemBeg += 1
+                            If RemBeg < WrdLst.Count AndAlso RemLst.Contains(WrdLst.Item(RemBeg).WrdStr) Then RemBeg += 1
+                            If RemBeg > WrdLst.Count - 1 Then Exit For
                             RemTxt = JoinItems(WrdLst, RemBeg, WrdLst.Count - 1, " ")
                             ' Addendum extending ahead one character 08/13/14
                             GenRichTextBox.SetBackColor(DesTxt, CShort(TotOff + WrdLst.Item(RemBeg).WrdBeg), CShort(TotOff + WrdLst.Item(WrdLst.Count - 1).WrdEnd) - 1, ClrRem)
@@ -658,11 +663,11 @@ Public Class ParLegReader
             ParTxt = ParTxt.Replace("; ", ";" & vbCrLf)  ' Previously removed carriage return-line feed
             ParTxt = ParTxt.Replace("%%d", "°")  ' Autocad text string
             ParTxt = ParTxt.Replace("º", "°")  ' Lower Case Demented Mdash
-            ParTxt = ParTxt.Replace("DEG ", "DEGREES")  ' Clear "DEG"
+            ParTxt = ParTxt.Replace("DEG ", "DEGREES ")  ' Clear "DEG"
             ParTxt = ParTxt.Replace("DEG.", "DEGREES")  ' Clear "DEG."
-            ParTxt = ParTxt.Replace("MIN ", "MINUTES")  ' Clear "MIN"
+            ParTxt = ParTxt.Replace("MIN ", "MINUTES ")  ' Clear "MIN"
             ParTxt = ParTxt.Replace("MIN.", "MINUTES")  ' Clear "MIN."
-            ParTxt = ParTxt.Replace("SEC ", "SECONDS")  ' Clear "SEC"
+            ParTxt = ParTxt.Replace("SEC ", "SECONDS ")  ' Clear "SEC"
             ParTxt = ParTxt.Replace("SEC.", "SECONDS")  ' Clear "SEC."
             ' Actually 08/12/2014 or so ... Kludge to try to correct format
             For InsInt As Int32 = 0 To 9

@@ -8,6 +8,7 @@ Partial Public Class ParLegWriter
         ' Written on every close, including Escape, so size, tolerance and font come back next
         ' session under the same ObjKey.
         GenRegistry.RegPutValue("MapWorks", ObjKey, "SplCon", SplCon.Panel1.Width)
+        GenRegistry.RegPutValue("MapWorks", ObjKey, "ParMul", ParMul.Checked)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "TolVal", TolVal.Value)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "FntNam", FntNam.Text)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "FntSiz", FntSiz.Text)

@@ -53,14 +53,17 @@ Partial Public Class ParLegWriter
             PriPnt = PrcPln.GetPoint3dAt(VerTot - 1)
             PrvBlg = PrcPln.GetBulgeAt(VerTot - 1)
             If Not PrvBlg = 0 Then
-                PrvPnt = PrcPln.GetPoint3dAt(VerTot - 2)
-                NxtPnt = PrcPln.GetPoint3dAt(VerTot - 1)
+                ' The closing edge runs from the last vertex back to vertex 0.
+                PrvPnt = PrcPln.GetPoint3dAt(VerTot - 1)
+                NxtPnt = PrcPln.GetPoint3dAt(0)
                 Dim XstVln As Double
                 XstVln = ((1 / PrvBlg) - PrvBlg) * 0.5
                 Dim CenEas As Double
                 Dim CenNor As Double
                 CenEas = (PrvPnt.X + NxtPnt.X - (NxtPnt.Y - PrvPnt.Y) * XstVln) / 2
                 CenNor = (PrvPnt.Y + NxtPnt.Y + (NxtPnt.X - PrvPnt.X) * XstVln) / 2
+                RetPnt = New Point3d(CenEas, CenNor, 0)
+                DstRef = PrvBlg
                 OnArc = True
             End If
             VerTot = VerTot + 1
@@ -256,11 +259,11 @@ Partial Public Class ParLegWriter
                     Else
                         Dim CurTan As Boolean = False
                         ' Two arcs meeting at a point are tangent when both centers lie on one
-                        ' radial line through it; this accepts any multiple of 90 degrees, 0 and
-                        ' 360 included, within TanTol.
+                        ' radial line through it; this accepts 0, 180 or 360 degrees within
+                        ' TanTol.
                         If OnArc Then
                             Dim DifVal As Double = Math.Abs(AngleInt(PrvPnt, RetPnt, CrvPnt.CenPnt))
-                            For OrtVal As Double = 0 To 360 Step 90
+                            For OrtVal As Double = 0 To 360 Step 180
                                 If FuzzEqual(DifVal, OrtVal, TanTol) Then CurTan = True
                             Next
                         Else

@@ -470,6 +470,7 @@ Partial Public Class ParLegWriter
     Private Sub RtbChangeStyle(ByVal fs As System.Drawing.FontStyle)
 
         ' Xor toggles only the given style bit and keeps the other bits.
+        If RtfBox.SelectionFont Is Nothing Then Exit Sub
         RtfBox.SelectionFont = New System.Drawing.Font(RtfBox.SelectionFont.Name, RtfBox.SelectionFont.Size, RtfBox.SelectionFont.Style Xor fs)
 
     End Sub
@@ -574,9 +575,11 @@ Partial Public Class ParLegWriter
                 Try
                     ' The image travels through the clipboard, which replaces whatever the user
                     ' had copied there. It is pasted only if the box accepts the bitmap format.
-                    Clipboard.SetDataObject(Drawing.Image.FromFile(ImgFil))
-                    Dim frmt As System.Windows.Forms.DataFormats.Format = DataFormats.GetFormat(DataFormats.Bitmap)
-                    If RtfBox.CanPaste(frmt) Then RtfBox.Paste(frmt)
+                    Using Img As Drawing.Image = Drawing.Image.FromFile(ImgFil)
+                        Clipboard.SetDataObject(Img, True)
+                        Dim frmt As System.Windows.Forms.DataFormats.Format = DataFormats.GetFormat(DataFormats.Bitmap)
+                        If RtfBox.CanPaste(frmt) Then RtfBox.Paste(frmt)
+                    End Using
                 Catch ex As Exception
                     MessageBox.Show("Unable to insert image format selected.", Text, MessageBoxButtons.OK)
                 End Try

@@ -203,9 +203,9 @@ Partial Public Class ParLegWriter
     End If
 
     If IsTho > 0 Then
-      ' With ChkDol "and", whole amounts under 99 get no "and", so 45 reads Forty Five while 1005
+      ' With ChkDol "and", whole amounts under 100 get no "and", so 45 reads Forty Five while 1005
       ' reads One Thousand and Five.
-      If CDbl(IntSal) < 99 And DolStr = "" Then ForTho = False
+      If CDbl(IntSal) < 100 And DolStr = "" Then ForTho = False
       NumStr = NumStr & HundredsTensUnits(IsTho, ForTho) ' now add the tens units
     End If
 
@@ -279,7 +279,8 @@ Partial Public Class ParLegWriter
 
   ''' <summary>
   ''' Writes 0 to 999 in words, each word followed by a space; 0 gives an empty string and 342 gives
-  ''' "Three Hundred Forty Two ". With UseAnd, "and " follows the hundreds even when there are none.
+  ''' "Three Hundred Forty Two ". With UseAnd, "and " follows the hundreds, even when there are
+  ''' none, whenever tens or units follow.
   ''' </summary>
   Private Function HundredsTensUnits(ByVal TestValue As Integer, Optional ByVal UseAnd As Boolean = False) As String
     HundredsTensUnits = ""
@@ -290,7 +291,7 @@ Partial Public Class ParLegWriter
       TestValue = TestValue - (CurPos * 100)
     End If
 
-    If UseAnd Then HundredsTensUnits = HundredsTensUnits & "and "    'use and for thousands
+    If UseAnd And TestValue > 0 Then HundredsTensUnits = HundredsTensUnits & "and "    'use and for thousands
     ' Values up to twenty are single words in the table.
     If TestValue > 20 Then
       CurPos = TestValue \ 10
@@ -518,6 +519,7 @@ Partial Public Class ParLegWriter
 
     TplTyp.SelectedIndex = -1                      'kill any current
     VariablesGet()                                     'load existing variables
+    PrpFieldsSet()                                   'update settings fields
     SetRtb.Clear()                                'clear RTB
     SetRtb.Modified = False                       'dod it
     TplTyp.SelectedIndex = 0

@@ -225,7 +225,7 @@ Public Module Parcels
 			Dim GrpDic As DBDictionary = ActDbs.GroupDictionaryId.GetObject(OpenMode.ForRead) 'Open dictionary for read
 			If GrpDic.Contains(GrpNam) Then
 				Dim AcGrp As Group = GrpDic.Item(GrpNam).GetObject(OpenMode.ForRead)
-				If AcGrp.XData IsNot Nothing Then
+				If AcGrp.GetXDataForApplication(DatAid) IsNot Nothing Then
 					' The layout must match SetExtended: index 0 is the 1001 app name, index 1 the
 					' 1070 count, then that many 1000 "key¦value" strings.
 					Dim ResBuf As Array = AcGrp.GetXDataForApplication(DatAid).AsArray
@@ -290,7 +290,7 @@ Public Module Parcels
 			Dim AcGrp As Group = AcTrn.GetObject(GrpDic.Item(GrpNam), OpenMode.ForWrite)
 			Dim GrpOids As List(Of ObjectId) = New List(Of ObjectId)(AcGrp.GetAllEntityIds)
 			For Each GrpOid As ObjectId In GrpOids
-				Dim GrpEnt As Entity = GrpOid.GetObject(OpenMode.ForRead) : RetExt.AddExtents(GrpEnt.GeometricExtents)
+				Dim GrpEnt As Entity = GrpOid.GetObject(OpenMode.ForRead) : If GrpOid = GrpOids(0) Then RetExt = GrpEnt.GeometricExtents Else RetExt.AddExtents(GrpEnt.GeometricExtents)
 			Next
 		End If
 		Return RetExt

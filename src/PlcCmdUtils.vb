@@ -177,8 +177,9 @@ Public Module PlcCmdUtils
                     keyv = "DSCG_" & pcsr.StringResult
                     Using trns = ActDbs().TransactionManager.StartTransaction()
                         If GenStrings.Contains(SupExtGroup.GroupList, keyv, True) = True Then
-                            ' The extents start empty and grow with each member.
+                            ' The extents are set by the first member and grow with each further member.
                             Dim exts As Extents3d = New Extents3d()
+                            Dim frst As Boolean = True
                             Dim grpx As Group
                             Dim dlst As List(Of ObjectId)
                             Dim iobj As ObjectId
@@ -187,7 +188,8 @@ Public Module PlcCmdUtils
                             dlst = New List(Of ObjectId)(grpx.GetAllEntityIds)
                             For Each iobj In dlst
                                 dpln = iobj.GetObject(OpenMode.ForRead)
-                                exts.AddExtents(dpln.GeometricExtents)
+                                If frst Then exts = dpln.GeometricExtents Else exts.AddExtents(dpln.GeometricExtents)
+                                frst = False
                             Next iobj
                             ' An empty group leaves the extents unset. This check stops a zoom to
                             ' an undefined window.
@@ -317,10 +319,10 @@ Public Module PlcCmdUtils
                                     For Each pair As KeyValuePair(Of Point3d, ObjectId) In dplns
                                         Dim dpln As Polyline = pair.Value.GetObject(OpenMode.ForWrite)
                                         ' A contour goes on the major layer when its elevation is
-                                        ' an exact multiple of five intervals. With interval 2.0
+                                        ' a multiple of five intervals, within rounding. With interval 2.0
                                         ' and first elevation 96.0, the contours get 96, 98, 100,
                                         ' 102; only 100 (100 Mod 10 = 0) lands on the major layer.
-                                        dpln.LayerId = LayerAdd(ActDbs, IIf(basev Mod multp = 0, lyrn, lyrm), -1)
+                                        dpln.LayerId = LayerAdd(ActDbs, IIf(Math.Abs(basev / multp - Math.Round(basev / multp)) < 0.000001, lyrn, lyrm), -1)
                                         ' Color index 256 is ByLayer, so the contour takes the
                                         ' color of the major or minor layer just assigned.
                                         dpln.ColorIndex = 256

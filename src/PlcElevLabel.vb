@@ -52,7 +52,7 @@ Public Class PlcElevLabel
                     ' The elevation formatted with DefStr becomes the linetype name. The loop at
                     ' 645 must format it the same way, or the polylines will point at names that
                     ' were never loaded.
-                    Dim ObjKey As String = ObjPol.Elevation.ToString(DefStr)
+                    Dim ObjKey As String = ObjPol.Elevation.ToString(DefStr, System.Globalization.CultureInfo.InvariantCulture)
                     GenStrings.CheckAdd(AryLst, ObjKey)
                     ' Each selected polyline is set to Continuous before same-named linetype
                     ' records are erased below, so none of them still uses an erased record.
@@ -68,7 +68,7 @@ Public Class PlcElevLabel
                         If AryLst.Contains(LinRec.Name) Then ' remove linetype from keeping
                             Dim ObjTvPs As New List(Of TypedValue)
                             ObjTvPs.Add(New TypedValue(DxfCode.Start, "*"))
-                            ObjTvPs.Add(New TypedValue(DxfCode.Text, LinRec.Name))
+                            ObjTvPs.Add(New TypedValue(DxfCode.LinetypeName, LinRec.Name))
                             Dim ObjSel As New IcEd.SelectionFilter(ObjTvPs.ToArray)
                             ' Entities the filter matches are moved to Continuous before the
                             ' record is erased.
@@ -93,11 +93,13 @@ Public Class PlcElevLabel
                 Using TxtStrm As New StreamWriter(TxtFil, False, Encoding.Default)
                     For Each AryStr As String In AryLst
 
+                        ' Numbers are written with a decimal point in any culture, since commas
+                        ' separate the fields of the line.
                         Dim ObjStr As String = ""
                         ObjStr += "A,"
-                        ObjStr += Me.RunLen.Text
+                        ObjStr += Me.RunLen.Value.ToString(System.Globalization.CultureInfo.InvariantCulture)
                         ObjStr += ","
-                        ObjStr += "-" & Me.GapVal.Text
+                        ObjStr += "-" & Me.GapVal.Value.ToString(System.Globalization.CultureInfo.InvariantCulture)
                         ObjStr += ",["
                         ObjStr += ControlChars.Quote
                         ObjStr += AryStr
@@ -105,21 +107,21 @@ Public Class PlcElevLabel
                         ObjStr += ","
                         ObjStr += Me.StyLst.Text
                         ObjStr += ","
-                        ObjStr += "S=" & Me.SclVal.Text
+                        ObjStr += "S=" & Me.SclVal.Value.ToString(System.Globalization.CultureInfo.InvariantCulture)
                         ObjStr += ","
-                        ObjStr += "R=" & Me.RotVal.Text
+                        ObjStr += "R=" & Me.RotVal.Value.ToString(System.Globalization.CultureInfo.InvariantCulture)
                         ObjStr += ","
                         ' The "-" prefix flips the entered offsets. XofVal and YofVal keep the
                         ' NumericUpDown default minimum of 0, so the sign is never doubled.
-                        ObjStr += "X=-" & Me.XofVal.Text
+                        ObjStr += "X=-" & Me.XofVal.Value.ToString(System.Globalization.CultureInfo.InvariantCulture)
                         ObjStr += ","
-                        ObjStr += "Y=-" & Me.YofVal.Text
+                        ObjStr += "Y=-" & Me.YofVal.Value.ToString(System.Globalization.CultureInfo.InvariantCulture)
                         ObjStr += "]"
                         ObjStr += ","
                         ' The trailing blank leaves room for the text: character count times
                         ' WidVal, written as a negative pen-up. "123" with width 0.080 gives
                         ' -0.240.
-                        ObjStr += "-" & Format(Len(AryStr) * Me.WidVal.Text, "0.000")
+                        ObjStr += "-" & (Len(AryStr) * Me.WidVal.Value).ToString("0.000", System.Globalization.CultureInfo.InvariantCulture)
 
                         ' Header line "*name,description". The pattern line after it reads A, dash
                         ' length, negative gap, the bracketed text element, then the trailing
@@ -139,7 +141,7 @@ Public Class PlcElevLabel
                 For Each ObjID As ObjectId In OidLst
 
                     ObjPol = ObjID.GetObject(OpenMode.ForWrite)
-                    Dim ObjKey As String = ObjPol.Elevation.ToString(DefStr)
+                    Dim ObjKey As String = ObjPol.Elevation.ToString(DefStr, System.Globalization.CultureInfo.InvariantCulture)
                     ObjPol.Linetype = ObjKey
                     ' ObjScl applies as each polyline's linetype scale. SclVal instead scales only
                     ' the text inside the pattern.

@@ -20,6 +20,10 @@ Partial Public Class PlcIndexLayer
     Dim ObjKey As String = "PlcLayInd"
     Private Sub Accept_Click(sender As System.Object, e As System.EventArgs) Handles Accept.Click
         Dim Ind As Integer = GenStrings.ToInteger(MajInt.Text)
+        If Ind = 0 Then
+            MajInt.Focus()
+            Exit Sub
+        End If
         Using lTrx As Teigha.DatabaseServices.Transaction = ActDbs.TransactionManager.StartTransaction()
             Dim laymaj As Teigha.DatabaseServices.ObjectId = SupExtDatabase.LayerAdd(ActDbs, MajLay.Text, -1)
             Dim laymin As Teigha.DatabaseServices.ObjectId = SupExtDatabase.LayerAdd(ActDbs, MinLay.Text, -1)
@@ -65,7 +69,7 @@ Partial Public Class PlcIndexLayer
         MajLay.Text = "CONTMAJ"
         MinLay.Items.AddRange(LayLst.ToArray)
         MinLay.Text = "CONTMIN"
-        MajInt.Text = "10"
+        If MajInt.Text = "" Then MajInt.Text = "10"
         SelInf.Text = ""
         Accept.Enabled = False
         Cancel.Focus()

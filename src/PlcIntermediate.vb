@@ -21,6 +21,7 @@ Public Class PlcIntermediate
                            ByVal e As System.EventArgs) Handles Accept.Click
   ' Non-numeric text throws here, before any transaction opens.
   Dim Intvl As Integer = CLng(MajInt.Text)
+  If Intvl = 0 Then Exit Sub
 
     Dim NewPerms As New Dictionary(Of String, String)
 

@@ -171,6 +171,13 @@ Public Class PlcShapeRead
         DbfFil = IO.Path.ChangeExtension(ShpFil.Text, ".dbf")
         If IO.File.Exists(DbfFil) = True Then
           Dim dbfLst As List(Of DotNetSupp.GenDataTable.DataField) = DotNetSupp.GenDataTable.DbfFields(DbfFil)
+          ElvLst.Items.Clear()
+          For idx As Integer = MajLst.Items.Count - 1 To 0 Step -1
+            If MajLst.Items(idx).ToString.StartsWith("<") And MajLst.Items(idx).ToString.EndsWith(">") Then MajLst.Items.RemoveAt(idx)
+          Next
+          For idx As Integer = MinLst.Items.Count - 1 To 0 Step -1
+            If MinLst.Items(idx).ToString.StartsWith("<") And MinLst.Items(idx).ToString.EndsWith(">") Then MinLst.Items.RemoveAt(idx)
+          Next
           For Each itm In dbfLst
             ' Fields are added in brackets so they can sit in the same lists as layer names and
             ' still be told apart.

@@ -325,10 +325,9 @@ Public Class PlcVolumes
                   ConCt = ConCt + 1
                End If
             Next
-            ' With several contours at one elevation, a contour that encloses none of the others
-            ' subtracts its area, and one that encloses another adds it. An outer 100 around a 20
-            ' island gives 100 - 20 = 80. Two separate contours of 50 and 30 give -80, which
-            ' Math.Abs below turns into 80.
+            ' With several contours at one elevation, a contour enclosed by an even number of the
+            ' others adds its area, and one enclosed by an odd number subtracts it. An outer 100
+            ' around a 20 island gives 100 - 20 = 80. Two separate contours of 50 and 30 give 80.
             If ConCt = 1 Then
                'Contour Encloses no other contours - add record
                ConSum.Add(WrkElv, ElvAre)
@@ -350,15 +349,15 @@ Public Class PlcVolumes
                   For IdxTwo = 0 To ConSet.Count - 1
                      If Not IdxTwo.Equals(IdxOne) Then
                         Dim PasCur As Curve = ConSet.Item(IdxTwo)
-                        PasLst.Add(ConCur.Encloses(PasCur))
+                        PasLst.Add(PasCur.Encloses(ConCur))
                      End If
                   Next
-                  If GenBoolean.AllFalse(PasLst) Then
-                     'Is Boundary
-                     SumAre -= ConCur.Area
-                  Else
-                     'Contains other contour elevations - add to total
+                  If PasLst.FindAll(Function(PasVal) PasVal).Count Mod 2 = 0 Then
+                     'Outer boundary at even nesting depth - add to total
                      SumAre += ConCur.Area
+                  Else
+                     'Island at odd nesting depth - subtract from total
+                     SumAre -= ConCur.Area
                   End If
                Next
                ConSum.Add(WrkElv, SumAre)
@@ -368,8 +367,7 @@ Public Class PlcVolumes
          Dim RecCnt As Integer = 0
          Dim PasDic As New Generic.Dictionary(Of Double, Double)
          For Each kvp In ConSum
-            ' The absolute value is taken because the all-boundary case above sums to a negative
-            ' area.
+            ' The absolute value is taken so that every stored area is non-negative.
             PasDic.Add(kvp.Key, Math.Abs(kvp.Value))
          Next
 

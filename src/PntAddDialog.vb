@@ -110,7 +110,7 @@ Public Class PntAddDialog
 
     Using act_tr As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction()
       Dim adding As New SurveyPoint
-      If PntNor.Text.Length > 0 AndAlso PntEas.Text.Length > 0 Then
+      If PntNor.Text.Length > 0 AndAlso PntEas.Text.Length > 0 AndAlso IsNumeric(PntNor.Text) AndAlso IsNumeric(PntEas.Text) Then
         adding.Point = PntNum.Text
         adding.Northing = PntNor.Text
         adding.Easting = PntEas.Text

@@ -240,6 +240,7 @@ Public Class PntAddGrid
         Dim SnapPnt As Point2d = GetSystemVariable("SNAPUNIT")
         ' Snap is forced on with the typed intervals so the picked corners land on the grid.
         ' IntHor and IntVer must hold numbers at this point.
+        Try
         SetSystemVariable("SNAPMODE", 1S)
         SetSystemVariable("SNAPUNIT", New Point2d(ToDouble(IntHor.Text), ToDouble(IntVer.Text)))
         ' -----------------------------------------
@@ -275,6 +276,7 @@ Public Class PntAddGrid
                 HghEas.Text = Format(ExStg.MaxPoint.X, "0.00")
             End If
         End If
+        Finally
         ' ---------------------------------
         ' - Restore the saved SNAP values -
         ' ---------------------------------
@@ -286,6 +288,7 @@ Public Class PntAddGrid
         ' - Show the dialog -
         ' -------------------
         ActEdt.FormShow(Me, False)
+        End Try
 
     End Sub
 

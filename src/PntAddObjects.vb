@@ -45,9 +45,8 @@ Public Class PntAddObjects
                             Dim Pnt3 As List(Of Teigha.Geometry.Point3d) = SupExtEntity.Points(Ent, 0)
                             NewLst.AddRange(Pnt3.ToArray)
                         ElseIf PrcEnd.Checked Then
-                            Dim Crv As Teigha.DatabaseServices.Curve = Ent
-                            NewLst.Add(Crv.StartPoint)
-                            NewLst.Add(Crv.EndPoint)
+                            Dim Crv As Teigha.DatabaseServices.Curve = TryCast(Ent, Teigha.DatabaseServices.Curve)
+                            If Crv IsNot Nothing Then NewLst.Add(Crv.StartPoint) : NewLst.Add(Crv.EndPoint)
                         ElseIf PrcGeo.Checked Then
                             NewLst.Add(Ent.GeometricExtents.Center())
                         ElseIf PrcInt.Checked Then

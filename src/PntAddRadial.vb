@@ -17,8 +17,10 @@ Public Class PntAddRadial
         Dim TrnInc, BegElv, CurElv As Double
 
         If Not HubPnt.ValPik Then GoTo NotPicked
-        ' Only the radius is checked here; the angles and transition values are parsed as typed.
+        ' Only the radius and a non-zero increment are checked here; the angles and transition values
+        ' are parsed as typed.
         If Not GenStrings.IsValid(HorDis.Text) Then GoTo NoHorDis
+        If GenStrings.ToDouble(IncAng.Text) = 0 Then GoTo NoIncAng
 
         ' Surface lookups and point posting share this transaction, which is committed only on the
         ' normal path.
@@ -89,6 +91,9 @@ Public Class PntAddRadial
         Close()                                         'Terminate
         Exit Sub
 
+NoIncAng:
+        MsgBox("No Increment Angle Specified", MsgBoxStyle.Exclamation, Text)
+        Exit Sub
 NoHorDis:
         MsgBox("No Horizontal Distance Specified", MsgBoxStyle.Exclamation, Text)
         Exit Sub
@@ -157,6 +162,7 @@ NotPicked:
 
     Private Sub HorPik_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles HorPik.Click
 
+        If Not HubPnt.ValPik Then GoTo NotPicked                'Make sure there IS a Hub Point
         SupExtEditor.FormHide(SupExtEditor.ActEdt, Me, False)   'Hide THIS Form
         Dim DBL_OPT As IntelliCAD.EditorInput.PromptDistanceOptions = _
                     New IntelliCAD.EditorInput.PromptDistanceOptions(vbCrLf & "DS> Horizontal Distance:")
@@ -169,6 +175,10 @@ NotPicked:
             HorDis.Text = Format(DBL_PR.Value, "0.0000")
         End If
         SupExtEditor.FormShow(SupExtEditor.ActEdt, Me, False)   'Show THIS Form
+        Exit Sub
+
+NotPicked:
+        MsgBox("Hub Point Not Defined", MsgBoxStyle.Exclamation, Text)
 
     End Sub
 

@@ -90,7 +90,7 @@ Partial Public Class PntAddTraverse
         If SupExtEditor.DarkTheme(SupExtEditor.ActEdt) Then Call GenForms.SetDark(Me, AppSupport.AppUseBlu)
 
         If Not Diagnostics.Debugger.IsAttached Then Me.Text = "MapWorks " & Me.Text
-        Me.Text = FrmCap
+        FrmCap = Me.Text
 
         'Alter Column Profile
         ColBsp.Checked = GenRegistry.RegGetValue("MapWorks", ObjKey, "ColBsp", True)

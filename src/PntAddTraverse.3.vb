@@ -150,9 +150,9 @@ Partial Public Class PntAddTraverse
                     Sur.Elevation = Val(WrkGrd("RawElv", C).Value)
                     Sur.RawDescription = WrkGrd("PntDes", C).FormattedValue
                     Sur.FullDescription = WrkGrd("PntDes", C).FormattedValue
-                    ' A new point is skipped when northing plus easting is zero, so N 5, E -5 is
-                    ' dropped along with 0,0. Existing points are updated regardless.
-                    If Math.Abs(Sur.Northing + Sur.Easting) <> 0 Then
+                    ' A new point is skipped when both northing and easting are zero (an empty
+                    ' 0,0 point). Existing points are updated regardless.
+                    If Math.Abs(Sur.Northing) + Math.Abs(Sur.Easting) <> 0 Then
 
                         PntNew.Add(Sur)
 
@@ -172,7 +172,7 @@ Partial Public Class PntAddTraverse
                 End If
 
                 'Increment Point Progress Bar
-                PntPro.Value = CInt(C / CDbl(WrkGrd.RowCount - 2) * 100)
+                PntPro.Value = CInt(C / CDbl(Math.Max(WrkGrd.RowCount - 2, 1)) * 100)
 
             Next
 
@@ -242,7 +242,7 @@ Partial Public Class PntAddTraverse
                 End If
 
                 'Increment Point Progress Bar
-                LinPro.Value = CInt(C / CDbl(WrkGrd.RowCount - 2) * 100)
+                LinPro.Value = CInt(C / CDbl(Math.Max(WrkGrd.RowCount - 2, 1)) * 100)
 
             Next
 

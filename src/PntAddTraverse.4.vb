@@ -104,7 +104,7 @@ Partial Public Class PntAddTraverse
 						' throw.
 						Select Case LnArr(0)
 							Case "AD", "F1", "FC1"
-								A_SigTyp = IIf(A_SigTyp = "AD", "TR", "SS")
+								A_SigTyp = IIf(LnArr(0) = "AD", "TR", "SS")
 								A_BakNth = Trim(LnArr(3))
 								A_BakEst = Trim(LnArr(5))
 								' Field 3 goes to the north column and field 5 to the east column,
@@ -232,19 +232,23 @@ Partial Public Class PntAddTraverse
 										Mid(Fld_Val, 1, Len(Fld_Val) - 5) & "." & Mid(Fld_Val, Len(Fld_Val) - 4, 4), _
 										"0.0000")
 								Case "22"
-									A_BakEst = Mid(Fld_Val, 1, Len(Fld_Val) - 5) & "." & Mid(Fld_Val, Len(Fld_Val) - 4, 4)
+									Dim EstVal As String = Fld_Val.PadLeft(6, "0"c)
+									A_BakEst = Mid(EstVal, 1, Len(EstVal) - 5) & "." & Mid(EstVal, Len(EstVal) - 4, 4)
 								Case "31"
 									' Three implied decimals, e.g. "123456" gives "123.456".
-									A_BakElv = Mid(Fld_Val, 1, Len(Fld_Val) - 3) & "." & Strings.Right(Fld_Val, 3)
+									Dim DstVal As String = Fld_Val.PadLeft(4, "0"c)
+									A_BakElv = Mid(DstVal, 1, Len(DstVal) - 3) & "." & Strings.Right(DstVal, 3)
 								Case "71" To "79"
 									If NotZero Then
 										A_BkPInW &= IIf(A_BkPInW.Length > 0, " ", "")
 										A_BkPInW &= Fld_Val
 									End If
 								Case "81", "84"
-									A_BkPEst = Mid(Fld_Val, 1, Len(Fld_Val) - 3) & "." & Strings.Right(Fld_Val, 3)
+									Dim EstVal As String = Fld_Val.PadLeft(4, "0"c)
+									A_BkPEst = Mid(EstVal, 1, Len(EstVal) - 3) & "." & Strings.Right(EstVal, 3)
 								Case "82", "85"
-									A_BkPNth = Mid(Fld_Val, 1, Len(Fld_Val) - 3) & "." & Strings.Right(Fld_Val, 3)
+									Dim NthVal As String = Fld_Val.PadLeft(4, "0"c)
+									A_BkPNth = Mid(NthVal, 1, Len(NthVal) - 3) & "." & Strings.Right(NthVal, 3)
 								Case "83", "86"
 									If Len(Fld_Val) > 2 Then
 										' Two implied decimals, e.g. "12345" gives "123.45"; a
@@ -302,15 +306,16 @@ Partial Public Class PntAddTraverse
 				Dim A_LstSig As String = ""
 				' File number 1 is fixed and must not already be open when this runs.
 				FileOpen(1, FilNam, OpenMode.Input)
+				Try
 				' EOF is checked only after the first LineInput, so an empty file throws on that
 				' first read.
 				Do
 					Dim Lin As String = LineInput(1)
 					Dim A_StrPos As Int16 = InStr(Lin, " ")
 					Dim Vrb_Typ As String = Trim(Mid(Lin, 1, A_StrPos))
-					' The values start at the first space. A line with no space makes InStr return
-					' 0, and Mid with start 0 throws. Anything past 1024 characters is dropped.
-					Dim Vrb_Val() As String = Split(Trim(Mid(Lin, A_StrPos, 1024)), ",")
+					' The values start after the first space. A line with no space makes InStr return
+					' 0, so the whole line is taken. Anything past 1024 characters is dropped.
+					Dim Vrb_Val() As String = Split(Trim(Mid(Lin, A_StrPos + 1, 1024)), ",")
 					Select Case UCase(Vrb_Typ)
 						Case "BKB"
 							A_BkPNam = Vrb_Val(0)
@@ -381,11 +386,13 @@ Partial Public Class PntAddTraverse
 							A_BkPElv = ""
 							A_BkPInW = ""
 					End Select
-					' A_LstSig keeps the type as written, not upper-cased, so the SD and XYZ
-					' checks compare it case-sensitively.
-					A_LstSig = Vrb_Typ
+					' A_LstSig keeps the type upper-cased, so the SD and XYZ checks match it
+					' whatever its case in the file.
+					A_LstSig = UCase(Vrb_Typ)
 				Loop Until EOF(1)
+				Finally
 				FileClose(1)
+				End Try
 
 
 			Case "LUP"
@@ -526,16 +533,17 @@ Partial Public Class PntAddTraverse
 				Dim OrgDes As String = ""
 
 				FileOpen(1, FilNam, OpenMode.Input)
+				Try
 				Do
 					Dim Lin As String = LineInput(1).Trim
 					Fld = UCase(Mid(Lin, 1, 2))
-					' Values begin at the fourth character. A trimmed line shorter than three
-					' characters gives a negative length and throws.
-					Val = Strings.Right(Lin, Len(Lin) - 3)
+					' Values begin at the fourth character. A trimmed line shorter than four
+					' characters gives an empty value.
+					Val = Mid(Lin, 4)
 					Select Case Fld
 						Case "AC"
-							' A record is written only when the next AC line starts another block.
-							' Each AC flushes the values gathered since the previous AC.
+							' A record is written when the next AC line starts another block, or at
+							' the end of the file. Each AC flushes the values gathered since the previous AC.
 							If GenStrings.IsValid(Lin_) Then
 								If Lin_ = "OS" OrElse
 									Lin_ = "SS" OrElse
@@ -596,7 +604,21 @@ Partial Public Class PntAddTraverse
 							OrgElv = Val
 					End Select
 				Loop Until EOF(1)
+				If Lin_ = "OS" OrElse
+					Lin_ = "SS" OrElse
+					Lin_ = "BS" Then
+					If LnExOS = "SP" Then
+						AddRecord("T", "", LnExOS, "", "", "", _
+								  "", "", "", "", _
+								  OrgTgt, OrgNth, OrgEst, OrgElv, OrgDes)
+					Else
+						AddRecord("T", OrgPnt, LnExOS, LnTYpOS, OrgBak, OrgTaz, OrgTze, _
+								  OrgTsc, OrgHir, OrgShr, OrgTgt, OrgNth, OrgEst, OrgElv, OrgDes)
+					End If
+				End If
+				Finally
 				FileClose(1)
+				End Try
 
 			Case "RW5"
 				Dim RowIdx As Integer = 0
@@ -761,7 +783,7 @@ Partial Public Class PntAddTraverse
 											Dim StnPnt = CurRec.Substring(4, 4).Trim
 											Dim TrgTz1 = Dec2Dms(ToDouble(CurRec.Substring(32, 10).Trim), 0)
 											Dim TrgTz2 = Dec2Dms(ToDouble(CurRec.Substring(22, 10).Trim), 0)
-											Dim TrgTSD = ToDouble(CurRec.Substring(12, 16).Trim)
+											Dim TrgTSD = ToDouble(CurRec.Substring(12, 10).Trim)
 											Dim TrgHiR = CurRec.Substring(42).Trim
 											Dim TrgPin = CurRec.Substring(8, 4).Trim
 											If Not OrgCmd.Contains(TrgPin) Then

@@ -300,9 +300,8 @@ Partial Public Module PntCmdUtils
                                     If PntEnd.ValPik Then
                                         ' The second pick is a point on the arc, not its centre.
                                         Dim Arc3d As New CircularArc3d(PntStr.PntLoc, PntMid.PntLoc, PntEnd.PntLoc)
-                                        ' The arc goes into model space, while the other objects
-                                        ' go into ActSpc.
-                                        AddArc(ModSpc, Arc3d)
+                                        ' The arc goes into ActSpc, like the other objects.
+                                        AddArc(ActSpc, Arc3d)
                                     End If
                                 End If
                             End If

@@ -148,9 +148,9 @@ Partial Public Module PntCmdUtils
                                     Dim IntVal As PromptIntegerResult = ActEdt.GetInteger(IntOpt)
                                     ' Surfaces are listed from 1, so the entry is moved down by
                                     ' one to index the zero-based list. If the prompt is not
-                                    ' answered with a number, SurSel stays empty and no points
-                                    ' change.
-                                    If IntVal.Status = PromptStatus.OK Then SurSel = SurLst.Item(IntVal.Value - 1)
+                                    ' answered with a listed number, SurSel stays empty and no
+                                    ' points change.
+                                    If IntVal.Status = PromptStatus.OK AndAlso IntVal.Value >= 1 AndAlso IntVal.Value <= SurLst.Count Then SurSel = SurLst.Item(IntVal.Value - 1)
                                 Else
                                     ' With one surface there is no prompt, and that surface is
                                     ' used.

@@ -26,9 +26,8 @@ Partial Public Module PntCmdUtils
 					'Initialize a Prompt Double Options to get the Begin Elevation
 					Dim PromDblOpt As New PromptDoubleOptions(vbCr & vbLf & "DS> " & "Begin Elev" & ":")
 					' The default is the first whole elevation above the begin point. For example,
-					' Z 100.4 gives 101. Fix truncates toward zero, so a negative Z such as -2.7
-					' gives -1.
-					PromDblOpt.DefaultValue = Fix(rBegPnt.PntLoc.Z) + 1
+					' Z 100.4 gives 101, and a negative Z such as -2.7 gives -2.
+					PromDblOpt.DefaultValue = Math.Floor(rBegPnt.PntLoc.Z) + 1
 					Dim PromDblRes As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(PromDblOpt)
 					If PromDblRes.Status = PromptStatus.OK Then
 
@@ -53,10 +52,11 @@ Partial Public Module PntCmdUtils
 							' units along the bearing.
 							Dim SloRat As Double = 1.0 / (ElvDif / HorDis)
 							' The step is always positive, so the loop runs only when the begin
-							' elevation does not exceed the truncated end elevation. A descending
-							' pick produces no points. The last elevation never passes Fix of the
-							' end Z.
-							For CurElv As Double = PromDblRes.Value To Fix(rEndPnt.PntLoc.Z) Step IncDblRes.Value
+							' elevation does not exceed the end elevation rounded down. A descending
+							' or level pick produces no points. The last elevation never passes the
+							' floor of the end Z.
+							For CurElv As Double = PromDblRes.Value To Math.Floor(rEndPnt.PntLoc.Z) Step IncDblRes.Value
+								If ElvDif = 0.0 Then Exit For
 								Dim HgtDif As Double = CurElv - rBegPnt.PntLoc.Z
 								' This measures from the begin point's own Z, not from the begin
 								' elevation. For example, with Z 100.4, a current elevation of 101

@@ -323,8 +323,8 @@ Partial Public Module PntCmdUtils
                         GenRegistry.RegPutValue("MapWorks", cmdName, "SnpGeo", StrRes.StringResult)
                         For Each Pnt As SurveyPoint In Pnts
                             Dim Ent As Entity = CType(Pnt.ObjectId.GetObject(OpenMode.ForWrite), Entity)
-                            ' Only "Yes" changes a point. With "No" the loop opens each point but
-                            ' leaves it unchanged.
+                            ' With "Yes" the point snaps to geometry plus the angle. With "No" the
+                            ' point is rotated by the angle alone.
                             If StrRes.StringResult = "Yes" Then
                                 ' The nearest geometry point is found first, then the endpoint
                                 ' nearest to it. The angle runs from the nearest point toward that
@@ -336,6 +336,9 @@ Partial Public Module PntCmdUtils
                                 ' user angle, before the total is converted back to radians.
                                 dblAng += DblRes.Value
                                 Points.SetRotation(Pnt, GenDouble.ToRadians(dblAng))
+                            Else
+                                Dim BlkRef As BlockReference = CType(Ent, BlockReference)
+                                BlkRef.TransformBy(Matrix3d.Rotation(GenDouble.ToRadians(DblRes.Value), New Vector3d(0, 0, 1), BlkRef.Position))
                             End If
                         Next
                     End If

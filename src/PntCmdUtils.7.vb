@@ -326,8 +326,8 @@ Partial Public Module PntCmdUtils
           GenRegistry.RegPutValue("MapWorks", ThisFunc, "SnpMth", SRes.StringResult)
           Select Case SRes.StringResult
             Case "Line"
-              Dim EOps As New PromptEntityOptions("\nDS> Select Linear Object: ")
-              EOps.SetRejectMessage("\nDS> Selection Error !")
+              Dim EOps As New PromptEntityOptions(vbNewLine & "DS> Select Linear Object: ")
+              EOps.SetRejectMessage(vbNewLine & "DS> Selection Error !")
               Dim ERes As PromptEntityResult = ActEdt.GetEntity(EOps)
               If ERes.Status = PromptStatus.OK Then
                 Dim Obj1 As Entity = ERes.ObjectId.GetObject(OpenMode.ForRead)
@@ -419,7 +419,7 @@ Partial Public Module PntCmdUtils
               Dim SCmd As String = ""
               ' The text "X,Y" is sent as typed input for the active point prompt. The trailing
               ' carriage return submits it.
-              SCmd += CStr(GX) & "," & GY.ToString
+              SCmd += GX.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & GY.ToString(System.Globalization.CultureInfo.InvariantCulture)
               ' A 3D entry always gets a Z of 0.00, not an elevation from the alignment.
               SCmd += IIf(NumDim = 3, ",0.00", "")
               SCmd += vbCr

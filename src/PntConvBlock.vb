@@ -127,7 +127,7 @@ Public Class PntConvBlock
             ' anything throws before Commit, the erases are not kept.
             If BlkDel.Checked Then
                 For Each Oid As ObjectId In OidLst
-                    Dim Bref As BlockReference = Oid.GetObject(OpenMode.ForWrite)
+                    Dim Bref As BlockReference = Oid.GetObject(OpenMode.ForWrite, False, True)
                     ' SRVPNO1 inserts are removed only through their groups: each owning group
                     ' with exactly three entities and a name not starting with DSPG is erased
                     ' with all its members. If no group qualifies, the insert stays in the
@@ -141,7 +141,7 @@ Public Class PntConvBlock
                                     ' Ids that are no longer valid are skipped so Erase is not
                                     ' called on them.
                                     If EntOid.IsValid Then
-                                        Dim CurEnt As Entity = EntOid.GetObject(OpenMode.ForWrite)
+                                        Dim CurEnt As Entity = EntOid.GetObject(OpenMode.ForWrite, False, True)
                                         CurEnt.Erase()
                                     End If
                                 Next

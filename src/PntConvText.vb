@@ -118,12 +118,12 @@ Public Class PntConvText
                     Dim MaxLen As Double : MaxLen = CType(LinLen.Text, Double)
                     Dim ChkVec As New Dictionary(Of ObjectId, CheckVector)
                     For Each Iteeng As ObjectId In GeoCol
-                        ' The cast relies on the selection having been made with Lines chosen, so
-                        ' that GeoCol holds only lines.
-                        Dim ActLin As Line = CType(Trans.GetObject(Iteeng, OpenMode.ForRead), Line)
+                        ' Objects that are not lines, e.g. from a selection made under another
+                        ' option, take no part in the crossing test.
+                        Dim ActLin As Line = TryCast(Trans.GetObject(Iteeng, OpenMode.ForRead), Line)
                         ' Only lines whose 2D length is within the limit take part in the crossing
                         ' test; longer ones are still listed for deletion.
-                        If SupExtLine.Length2D(ActLin) <= MaxLen Then
+                        If ActLin IsNot Nothing AndAlso SupExtLine.Length2D(ActLin) <= MaxLen Then
                             Dim ChkBet As New CheckVector
                             ChkBet.BegPnt = ActLin.StartPoint : ChkBet.EndPnt = ActLin.EndPoint : ChkVec.Add(Iteeng, ChkBet)
                         End If : ObjCol.Add(Iteeng)
@@ -222,10 +222,10 @@ Public Class PntConvText
                                             SorDic.Add(NeaBet, ActDob)
                                         Else
                                             NeaBet = NeaBet + 0.00000001
-                                            Do Until SorDic.ContainsKey(NeaBet)
-                                                SorDic.Add(NeaBet, ActDob)
-                                                If SorDic.ContainsKey(NeaBet) = False Then NeaBet = NeaBet + 0.00000001
+                                            Do While SorDic.ContainsKey(NeaBet)
+                                                NeaBet = NeaBet + 0.00000001
                                             Loop
+                                            SorDic.Add(NeaBet, ActDob)
                                         End If
                                     End If
                                     ' Reset so the next text is measured on its own, not against

@@ -107,11 +107,11 @@ Public Class PntEditClusters
             'Make a copy of the list so we can delete working one
             Dim WrkLst As New List(Of SurveyPoint)(TotLst.ToArray)
 
+            WrkGrd.Rows.Clear()
             'Check for Values in Working List
             If WrkLst.Count > 0 Then
                 'Make a list of modifications so we can write it later
                 'With grid on screen
-                WrkGrd.Rows.Clear()
                 WrkGrd.SuspendLayout()
                 ' New numbers start at the next free number and go up by one for each cluster, in
                 ' the order the clusters are found.
@@ -251,10 +251,10 @@ Public Class PntEditClusters
                                         Dim VerT = CrdPnt.Z - Loc.Z
                                         WrkGrd.Rows.Add("C", RefSrv.Point, Loc.Y, Loc.X, Loc.Z, CrdPnt.Y, CrdPnt.X, CrdPnt.Z, Angle, Dist, VerT, DesStr)
                                     End If
+                                    ' Accept uses the ObjectId kept here to find the point to update
+                                    ' or delete.
+                                    WrkGrd.Item(0, WrkGrd.RowCount - 1).Tag = RefSrv.ObjectId
                                 End If
-                                ' Accept uses the ObjectId kept here to find the point to update
-                                ' or delete.
-                                WrkGrd.Item(0, WrkGrd.RowCount - 1).Tag = RefSrv.ObjectId
                             Next
                         End If
                     End If

@@ -175,7 +175,7 @@ Public Class PntEditSpread
                 If GenStrings.IsValid(ValOne.Text) Then
                     If IsNumeric(ValOne.Text) Then
                         For Cnt As Integer = 0 To WrkGrd.RowCount - 1
-                            If WrkGrd.Rows(Cnt).Selected Then
+                            If WrkGrd.Rows(Cnt).Selected AndAlso IsNumeric(WrkGrd.Item(PntCol, Cnt).Value) Then
                                 ' The new number is the old one plus the offset, for example 105 +
                                 ' 100 = 205. It is refused if any other row with a numeric name
                                 ' already holds 205.
@@ -240,7 +240,7 @@ Public Class PntEditSpread
                     For Cnt As Integer = 0 To WrkGrd.RowCount - 1
                         If WrkGrd.Rows(Cnt).Selected Then
                             If WrkGrd.Item(DesCol, Cnt).Value.ToString.ToUpper.Contains(ValOne.Text.ToUpper) Then
-                                WrkGrd.Item(DesCol, Cnt).Value = WrkGrd.Item(DesCol, Cnt).Value.ToString.Replace(ValOne.Text, ValTwo.Text)
+                                WrkGrd.Item(DesCol, Cnt).Value = Microsoft.VisualBasic.Strings.Replace(WrkGrd.Item(DesCol, Cnt).Value.ToString, ValOne.Text, ValTwo.Text, 1, -1, CompareMethod.Text)
                             End If
                         End If
                     Next Cnt
@@ -449,9 +449,9 @@ Public Class PntEditSpread
     End Sub
 
     Private Sub WrkGrd_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles WrkGrd.CellValidating
-        ' An edited value that matches any existing point name, ignoring case, is refused. Setting
-        ' e.Cancel keeps the cell in edit mode until the text changes.
-        If WrkGrd.IsCurrentCellDirty Then
+        ' An edited point name that matches any existing point name, ignoring case, is refused.
+        ' Setting e.Cancel keeps the cell in edit mode until the text changes.
+        If WrkGrd.IsCurrentCellDirty AndAlso e.ColumnIndex = PntCol Then
             Dim MsgErr As String = ""
             Dim CurPnt As String = e.FormattedValue.ToString.ToUpper
             For Cnt As Integer = 0 To WrkGrd.RowCount - 1

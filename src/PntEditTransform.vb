@@ -50,8 +50,9 @@ Partial Public Class PntEditTransform
         Using trx As Transaction = ActDbs.transactionmanager.StartTransaction
             Cursor = Cursors.WaitCursor
             GenSystem.DoEvents()
-            ' The grid is not recalculated here. Rows stay from the previous run until a Process
-            ' button is pressed.
+            ' The grid is not recalculated here. Rows from the previous run are cleared, and new
+            ' ones appear when a Process button is pressed.
+            ResGrd.Rows.Clear()
             GrpPts = Points.GetGroup(GrpLst.Text)
             Cursor = Cursors.Default
             GenSystem.DoEvents()
@@ -67,6 +68,7 @@ Partial Public Class PntEditTransform
                 ' Setting Text selects the item in this DropDownList, which reloads GrpPts through
                 ' SelectedIndexChanged.
                 GrpLst.Text = "TempPointGroup"
+                Accept.Enabled = True
             End If
             TR.Commit()
         End Using
@@ -104,7 +106,7 @@ Partial Public Class PntEditTransform
                 ' The list is sorted, so this selects the last name in sorted order. Selecting
                 ' also fires SelectedIndexChanged, which loads GrpPts.
                 GrpLst.SelectedIndex = Grps.Count-1
-                ' Accept stays disabled when the drawing has no point groups.
+                ' Accept stays disabled until the drawing has a point group.
                 Accept.Enabled = True
             End If
             EchoString(ActEdt, "DS> Collecting Drawing Points ... ", False)
@@ -180,6 +182,8 @@ Partial Public Class PntEditTransform
                 RotPnt = PntPolar(OldBas, RefAng.Text)
                 TarPnt = PntPolar(OldBas, TarAng.Text)
                 UseAng = Angle3P(OldBas, RotPnt, TarPnt)
+            ElseIf RotAng.Text.Length>0 Then
+                UseAng = ToDouble(RotAng.Text)
             End If
             ' The hub stays in place and scale is reset, so only rotation about OldBas remains.
             NewBas = OldBas
@@ -360,6 +364,7 @@ Partial Public Class PntEditTransform
     Private Sub CalcGrid()
 
         Dim OldPnt As Point3d, newpnt As Point3d, GrdInx As Integer
+        If GrpPts Is Nothing Then Exit Sub
         ' Rows are cleared so each Process replaces the previous preview rather than adding to it.
         ResGrd.Rows.Clear()
         ResGrd.Enabled = True

@@ -73,12 +73,12 @@ Public Class PntFileCombine
                 End If
 
                 ' Update the progress bar (row complete)
-                SetValue(OvrPro, CInt((i / PrcGrd.Rows.Count) * 100))
+                SetValue(OvrPro, CInt(((i + 1) / PrcGrd.Rows.Count) * 100))
                 ' Lets the progress bar and group caption repaint during the loop. With 4 rows the
-                ' bar reads 0, 25, 50 and 75 after each file.
+                ' bar reads 25, 50, 75 and 100 after each file.
                 DoEvents()
 
-            Next : Close()
+            Next
 
             ' Write the survey points file
             StaFrm.Text = "Writing File [" & Outpnt & "]"

@@ -179,9 +179,9 @@ Public Class PntFileConvert
                     End If
 
                     ' VB's / divides as floating point before the result is rounded, so the bar
-                    ' tracks rows finished before this one. With 4 rows it shows 0, 25, 50 and 75;
-                    ' with 3 rows it shows 0, 33 and 67.
-                    GenForms.SetValue(OvrPro, CInt(idx / PrcGrd.Rows.Count * 100))
+                    ' tracks rows finished with this one. With 4 rows it shows 25, 50, 75 and 100;
+                    ' with 3 rows it shows 33, 67 and 100.
+                    GenForms.SetValue(OvrPro, CInt((idx + 1) / PrcGrd.Rows.Count * 100))
 
                     ' The loop runs on the UI thread, so this pass lets the selected row, the
                     ' group caption and the bar repaint between files.

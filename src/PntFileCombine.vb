@@ -30,6 +30,7 @@ Public Class PntFileCombine
 
             ' Scrolls the row into view and selects it so the file being read is visible.
             ' MultiSelect is off, so selecting this row clears the previous selection.
+            Accept.Enabled = False : PrcClr.Enabled = False
             For i = 0 To PrcGrd.Rows.Count - 1 : PrcGrd.FirstDisplayedScrollingRowIndex = i
                 PrcGrd.Rows(i).Selected = True
 

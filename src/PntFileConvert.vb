@@ -141,6 +141,8 @@ Public Class PntFileConvert
 
                 'Begin looping thru each file
                 '-------------------------------------------------------------------------------------
+                Accept.Enabled = False
+                PrcClear.Enabled = False
                 For idx As Integer = 0 To PrcGrd.Rows.Count - 1 Step 1
 
                     'Set to the current item for visual feed back purposes
@@ -188,6 +190,8 @@ Public Class PntFileConvert
                     GenSystem.DoEvents()
 
                 Next
+                Accept.Enabled = True
+                PrcClear.Enabled = True
 
                 'All files have been processed so tie up loose ends and exit
                 '-------------------------------------------------------------------------------------

@@ -53,6 +53,7 @@ Public Class PntFileImport
             Dim TrnAct As TD.Transaction = TrnMgr.StartTransaction()
 
             Using TrnAct
+                Accept.Enabled = False : TbrNew.Enabled = False
                 For F As Integer = 0 To PrcGrd.Rows.Count - 1
                     ActEdt.SetStatus(CStr(PrcGrd(0, F).Value))
                     GenSystem.DoEvents()

@@ -192,10 +192,10 @@ Public Class PntFileCombine
 
         ' If the user didn't select a file, we are done, otherwise
         '  set the output file name
-        If flgSav.ShowDialog() <> Windows.Forms.DialogResult.OK Then Return
+        If flgSav.ShowDialog() <> Windows.Forms.DialogResult.OK Then flgSav.Dispose() : Return
 
         ' Set the output file name 
-        OutFil.Text = flgSav.FileName
+        OutFil.Text = flgSav.FileName : flgSav.Dispose()
 
     End Sub
 
@@ -251,6 +251,7 @@ Public Class PntFileCombine
             Next
 
         End If
+        flgOpn.Dispose()
 
         ' Set the accept button as the default response
         Accept.Focus()

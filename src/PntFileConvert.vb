@@ -105,6 +105,7 @@ Public Class PntFileConvert
             Next
 
         End If
+        FlgFile.Dispose()
 
         'Move the focus to the OK button
         '-------------------------------------------------------------------------------------

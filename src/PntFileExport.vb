@@ -94,10 +94,11 @@ Public Class PntFileExport
     End Sub
 
     Private Sub OutSel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OutSel.Click
-        Dim Dlg As New SaveFileDialog
-        Dlg.Filter = ExtFilters(PntExportFilters)
-        Dlg.Title = "Select Output File"
-        If Dlg.ShowDialog = Windows.Forms.DialogResult.OK Then OutFil.Text = Dlg.FileName
+        Using Dlg As New SaveFileDialog
+            Dlg.Filter = ExtFilters(PntExportFilters)
+            Dlg.Title = "Select Output File"
+            If Dlg.ShowDialog = Windows.Forms.DialogResult.OK Then OutFil.Text = Dlg.FileName
+        End Using
     End Sub
 
     Private Sub ShoHlp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShoHlp.Click

@@ -278,6 +278,7 @@ Public Class PntFileImport
                 Accept.Enabled = True
             End If
         End With
+        OpnDlg.Dispose()
     End Sub
 
     Private Sub TbrNew_Click(sender As Object, e As EventArgs) Handles TbrNew.Click

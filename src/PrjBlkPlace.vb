@@ -357,13 +357,13 @@ Dim dlg As New System.Windows.Forms.OpenFileDialog
     dlg.Filter = "Comma Separated Values File (*.csv)|*.csv"
     dlg.Title = "Select Data File"
     ' Cancelling the dialog keeps the previously loaded data and combo contents.
-    If dlg.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
+    If dlg.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then dlg.Dispose() : Exit Sub
 
     'OPEN DATABASE
     DotNetSupp.GenDataTable.LoadCSV(WrkDat, dlg.FileName)
 
     'UPDATE INTERFACE
-    FilNam.Text = dlg.FileName
+    FilNam.Text = dlg.FileName : dlg.Dispose()
 
     'CLEAR OUT COMBO LISTS
     BlkNam.Items.Clear()

@@ -67,6 +67,7 @@ Public Class PrjCnvLatLon
       DatFil.Text = OpnFilDlg.FileName
       RawTxt.Text = My.Computer.FileSystem.ReadAllText(DatFil.Text, System.Text.Encoding.Default)
     End If
+    OpnFilDlg.Dispose()
   End Sub
 
   Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -138,6 +139,7 @@ Public Class PrjCnvLatLon
     If SavDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
       PntFil.Text = SavDlg.FileName
     End If
+    SavDlg.Dispose()
   End Sub
 
   Private Sub PrcDat_Click(sender As Object, e As System.EventArgs) Handles PrcDat.Click

@@ -22,7 +22,8 @@ Public Class PntFileImport
         Dim Tter As SurveyPoint
         Dim PntCnt As Integer = 0
         Dim PntExt As New TD.Extents3d
-        Dim PntWin As New TD.Extents3d
+        Dim PntWin As New TD.Extents3d(New Teigha.Geometry.Point3d(Double.NegativeInfinity, Double.NegativeInfinity, Double.NegativeInfinity),
+                                       New Teigha.Geometry.Point3d(Double.PositiveInfinity, Double.PositiveInfinity, Double.PositiveInfinity))
         Dim PntGrn As String = PntGrp.Text
 
         If PrcGrd.RowCount > 0 Then
@@ -33,8 +34,7 @@ Public Class PntFileImport
             Dim PntLst As New List(Of SurveyPoint)
             Dim PntSrc As List(Of SurveyPoint)
 
-            ' Only filled boxes set a bound; an empty box leaves that side of the window as it
-            ' was.
+            ' Only filled boxes set a bound; an empty box leaves that side of the window open.
             If NorMin.Text.Length > 0 Then PntWin.SetMinY(GenStrings.ToDouble(NorMin.Text))
             If NorMax.Text.Length > 0 Then PntWin.SetMaxY(GenStrings.ToDouble(NorMax.Text))
 
@@ -62,6 +62,7 @@ Public Class PntFileImport
                     ' joining path and name gives the full file name.
                     FilNam = CStr(PrcGrd(1, F).Value & PrcGrd(0, F).Value)
                     PntSrc = PointSupport.PntFileRead(FilNam)
+                    PntLst.Clear()
 
                     ' With By File Name, each file's points go to a group named after that file,
                     ' without its extension, replacing the chosen group.
@@ -88,14 +89,14 @@ Public Class PntFileImport
                                         End If
                                     Next N
 
-                                    VldPnt = VldNum
+                                    VldPnt = VldPnt AndAlso VldNum
                                 End If
 
                                 ' The description filter is tested only when both the pattern and
                                 ' the point's description are non-empty; the pattern uses VB Like
                                 ' wildcards.
                                 If DesLik.Text.Length > 0 AndAlso Pter.RawDescription.ToString().Length > 0 Then _
-                                    VldPnt = (Pter.RawDescription Like DesLik.Text)
+                                    VldPnt = VldPnt AndAlso (Pter.RawDescription Like DesLik.Text)
                             End If
 
                             If VldPnt Then
@@ -165,9 +166,9 @@ Public Class PntFileImport
 
         ' IsInit keeps this from reading Items(0) during load, when the group list is still empty;
         ' Items are only filled after the saved check states are applied.
-        PntGrp.SelectedIndex = CInt(IIf(GrpFil.Checked, -1, 0))
-        If Not IsInit Then _
-            PntGrp.Text = CStr(IIf(GrpFil.Checked, "", PntGrp.Items.Item(0)))
+        If GrpFil.Checked OrElse PntGrp.Items.Count > 0 Then PntGrp.SelectedIndex = CInt(IIf(GrpFil.Checked, -1, 0))
+        If Not IsInit AndAlso (GrpFil.Checked OrElse PntGrp.Items.Count > 0) Then _
+            PntGrp.Text = CStr(If(GrpFil.Checked, "", PntGrp.Items.Item(0)))
 
     End Sub
 

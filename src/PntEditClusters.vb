@@ -276,7 +276,8 @@ Public Class PntEditClusters
         Using TRN As Transaction = ActDbs.TransactionManager.StartTransaction()
             If Points.GroupMakeTemp Then
                 DotNetSupp.GenForms.CheckAdd(GrpLst, "TempPointGroup")
-                GrpLst.Text = "TempPointGroup"
+                ' A group already selected raises no change, so the grid is rebuilt here.
+                If GrpLst.Text = "TempPointGroup" Then GrpLst_SelectedIndexChanged(Nothing, Nothing) Else GrpLst.Text = "TempPointGroup"
             End If
             TRN.Commit()
         End Using

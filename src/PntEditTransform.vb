@@ -66,8 +66,8 @@ Partial Public Class PntEditTransform
             If Points.GroupMakeTemp Then
                 GenForms.CheckAdd(GrpLst, "TempPointGroup")
                 ' Setting Text selects the item in this DropDownList, which reloads GrpPts through
-                ' SelectedIndexChanged.
-                GrpLst.Text = "TempPointGroup"
+                ' SelectedIndexChanged; when it is already selected, the handler is called here.
+                If GrpLst.Text = "TempPointGroup" Then GrpLst_SelectedIndexChanged(Nothing, Nothing) Else GrpLst.Text = "TempPointGroup"
                 Accept.Enabled = True
             End If
             TR.Commit()

@@ -232,7 +232,7 @@ Public Class PntInqCompare
       If GroupMakeTemp() Then
         GenForms.CheckAdd(GrpLst, "TempPointGroup")
 
-        GrpLst.Text = "TempPointGroup"
+        If GrpLst.Text = "TempPointGroup" Then GrpLst_SelectedIndexChanged(Nothing, Nothing) Else GrpLst.Text = "TempPointGroup"
       End If
 
       TRN.Commit()

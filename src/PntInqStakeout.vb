@@ -225,10 +225,14 @@ Public Class PntInqStakeout
         FormHide(ActEdt, Me, False)
         Using ThsTrn As Transaction = ActDbs.TransactionManager.StartTransaction()
             ' Selecting the temporary group through Text fires GrpLst_SelectedIndexChanged, which
-            ' regenerates the report.
+            ' regenerates the report. When it is already selected the report is regenerated here.
             If Points.GroupMakeTemp Then
                 GenForms.CheckAdd(GrpLst, "TempPointGroup")
-                GrpLst.Text = "TempPointGroup"
+                If GrpLst.Text = "TempPointGroup" Then
+                    GenRep_Click(Nothing, Nothing)
+                Else
+                    GrpLst.Text = "TempPointGroup"
+                End If
             End If
             ThsTrn.Commit()
         End Using

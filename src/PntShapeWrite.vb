@@ -332,7 +332,7 @@ Public Class PntShapeWrite
 		Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
 			If Points.GroupMakeTemp Then
 				GenForms.CheckAdd(GrpLst, "TempPointGroup")
-				GrpLst.Text = "TempPointGroup"
+				If GrpLst.Text = "TempPointGroup" Then GrpLst_SelectedIndexChanged(Nothing, Nothing) Else GrpLst.Text = "TempPointGroup"
 			End If
 			Trans.Commit()
 		End Using

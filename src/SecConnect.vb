@@ -219,8 +219,8 @@ Partial Public Class SecConnect
             If Points.GroupMakeTemp() Then                                                      'Temp Group Made
                 GenForms.CheckAdd(GrpLst, "TempPointGroup")
                 ' Setting the text selects the item and raises SelectedIndexChanged, which loads
-                ' the group's points.
-                GrpLst.Text = "TempPointGroup"
+                ' the group's points; when it is already selected, the handler is called here.
+                If GrpLst.Text = "TempPointGroup" Then GrpLst_SelectedIndexChanged(Nothing, Nothing) Else GrpLst.Text = "TempPointGroup"
             End If
             ActTrn.Commit()                                                                     'Commit Changes
         End Using

@@ -156,6 +156,7 @@ Public Class PntInqTable
             Dim PreBmp As New Bitmap(TmpBmp.Width, TmpBmp.Height)
             Dim TmpGrp As Graphics = Graphics.FromImage(PreBmp)
             TmpGrp.DrawImage(TmpBmp, 0, 0)
+            TmpGrp.Dispose()
             TmpBmp.Dispose()
             Me.PreImg.Image = PreBmp
         Else

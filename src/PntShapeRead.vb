@@ -24,6 +24,7 @@ Public Class PntShapeRead
         Dim ExtRow As Dictionary(Of String, String)
 
         Dim ErrMsg As String = ""
+        Dim CrdVal As Double
 
         ' A blank class name keeps the current one.
         If GenStrings.IsValid(ClsNam.Text) Then AppSupport.AppUdpCls = ClsNam.Text
@@ -47,13 +48,13 @@ Public Class PntShapeRead
                     DatRow = ShpDta.ReadData(ShpNdx)
 
                     ' These placeholders must match the ones added in FieldReset. Any other choice
-                    ' names a DBF column: a missing key throws, and CDbl throws on blank or
-                    ' non-numeric values, which aborts the whole import.
+                    ' names a DBF column: a missing key throws, and blank or non-numeric values
+                    ' keep the shape coordinate.
                     If PntFld.Text <> "<Auto>" Then SrvPnt.Point = DatRow.Item(PntFld.Text)
 
-                    If NorFld.Text <> "<ShapeNorth>" Then SrvPnt.Northing = CDbl(DatRow.Item(NorFld.Text))
-                    If EasFld.Text <> "<ShapeEast>" Then SrvPnt.Easting = CDbl(DatRow.Item(EasFld.Text))
-                    If ElvFld.Text <> "<ShapeElev>" Then SrvPnt.Elevation = CDbl(DatRow.Item(ElvFld.Text))
+                    If NorFld.Text <> "<ShapeNorth>" AndAlso Double.TryParse(DatRow.Item(NorFld.Text), System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, CrdVal) Then SrvPnt.Northing = CrdVal
+                    If EasFld.Text <> "<ShapeEast>" AndAlso Double.TryParse(DatRow.Item(EasFld.Text), System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, CrdVal) Then SrvPnt.Easting = CrdVal
+                    If ElvFld.Text <> "<ShapeElev>" AndAlso Double.TryParse(DatRow.Item(ElvFld.Text), System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, CrdVal) Then SrvPnt.Elevation = CrdVal
 
                     If GenStrings.IsValid(DesFld.Text) Then SrvPnt.RawDescription = DatRow.Item(DesFld.Text)
 

@@ -93,9 +93,9 @@ Public Class PntShapeWrite
 				Dim ShpPth As String = OutFil.Text.Replace(".SHP", ".shp")
 				' Old outputs are removed first. File.Delete does nothing when the file is absent.
 				File.Delete(ShpPth)
-				Dim ShxPth As String = ShpPth.Replace(".shp", ".shx")
+				Dim ShxPth As String = Path.ChangeExtension(ShpPth, ".shx")
 				File.Delete(ShxPth)
-				Dim DbfPth As String = ShpPth.Replace(".shp", ".dbf")
+				Dim DbfPth As String = Path.ChangeExtension(ShpPth, ".dbf")
 				File.Delete(DbfPth)
 
 
@@ -103,7 +103,7 @@ Public Class PntShapeWrite
 
 				EchoString(ActEdt, "DS> Writing Shape Geometry ... ", False)
 
-				Dim GeoWtr As New BinaryWriter(File.Open(ShpPth, FileMode.Create))
+				Using GeoWtr As New BinaryWriter(File.Open(ShpPth, FileMode.Create))
 				' Shapefile main header, 100 bytes: file code 9994 and five unused integers
 				' big-endian, then file length, version 1000 and shape type 1 (point)
 				' little-endian, then eight doubles for X, Y, Z and M ranges.
@@ -154,7 +154,11 @@ Public Class PntShapeWrite
 						' Names holding "¦" or "|" are keys into the point's extended attributes.
 						' Any other name is read as a property of the point by name.
 						If (FldHdr.Contains("¦") OrElse FldHdr.Contains("|")) Then
-							FldVal = XtdLst(FldHdr)
+							If (XtdLst IsNot Nothing AndAlso XtdLst.ContainsKey(FldHdr)) Then
+								FldVal = XtdLst(FldHdr)
+							Else
+								FldVal = DBNull.Value
+							End If
 						Else
 							FldVal = CallByName(Pnt, FldHdr, CallType.Get)
 						End If
@@ -168,6 +172,7 @@ Public Class PntShapeWrite
 				' File length in 16-bit words, e.g. 3 points: 100 + 3 * 28 = 184 bytes = 92.
 				GeoWtr.Write(EndianInteger(CInt(GeoWtr.BaseStream.Length / 2)))
 				GeoWtr.Close()
+				End Using
 				EchoString(ActEdt, "DS> Writing Shape Geometry ... Done.", True)
 
 
@@ -333,6 +338,7 @@ Public Class PntShapeWrite
 			If Points.GroupMakeTemp Then
 				GenForms.CheckAdd(GrpLst, "TempPointGroup")
 				If GrpLst.Text = "TempPointGroup" Then GrpLst_SelectedIndexChanged(Nothing, Nothing) Else GrpLst.Text = "TempPointGroup"
+				Accept.Enabled = True
 			End If
 			Trans.Commit()
 		End Using
@@ -369,7 +375,7 @@ Public Class PntShapeWrite
 			If (GrpLst.Count > 0) Then
 				Me.GrpLst.Items.AddRange(GrpLst.ToArray)
 				' Selecting index 0 raises SelectedIndexChanged, which fills the grid before
-				' SelAll runs. OK stays disabled when the drawing has no point groups.
+				' SelAll runs. OK stays disabled until the drawing has a point group.
 				Me.GrpLst.SelectedIndex = 0
 				Accept.Enabled = True
 			End If
@@ -425,7 +431,7 @@ Public Class PntShapeWrite
 				' chosen.
 				If (FilNam.Length <= 8) Then
 					OutFil.Text = ShpDef.FileName
-					Accept.Enabled = True
+					Accept.Enabled = (PntLst IsNot Nothing)
 				Else
 					MsgBox("8.3 File Name Error !!!", MsgBoxStyle.Exclamation, Text)
 					Accept.Enabled = False

@@ -103,7 +103,7 @@ Public Module PointList
                     HasExtended = True
                     Exit For
                 Else
-                    Exit For
+                    Continue For
                 End If
             End If
         Next

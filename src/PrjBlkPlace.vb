@@ -307,9 +307,9 @@ Dim dwg As Teigha.DatabaseServices.Database = IntelliCAD.ApplicationServices.Cor
 
                 'ADD TEXT FOR EACH COLUMN
                 'LEFT JUSTIFIED LOWER LEFT TO HIGHER RIGHT
-                Dim TxtIdx As Integer = 0
+                Dim TxtIdx As Double = 0
                 For Each QueCol As System.Data.DataColumn In WrkDat.Columns
-                    BlkLi.Add("TA,255,1.2," & TxtIdx.ToString & "," & QueCol.ColumnName & ",1.0,BL")
+                    BlkLi.Add("TA,255,1.2," & TxtIdx.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & QueCol.ColumnName & ",1.0,BL")
                     TxtIdx -= 1.6
                 Next
 
@@ -420,8 +420,8 @@ Dim dlg As New System.Windows.Forms.OpenFileDialog
     Next
 
     'SELECT LAYER 0 AND FIRST BLOCK
-    BlkNam.SelectedIndex = IIf(BlkNam.Items.Count > 0, 0, -1)
-    BlkLay.SelectedIndex = 0
+    If BlkNam.SelectedIndex = -1 Then BlkNam.SelectedIndex = IIf(BlkNam.Items.Count > 0, 0, -1)
+    If BlkLay.SelectedIndex = -1 Then BlkLay.SelectedIndex = 0
 
     'START BUILDING BLOCK AND PLACING STUFF IN DRAWING
     BlkBld.Enabled = True

@@ -133,7 +133,7 @@ Public Class PrjCnvLatLon
 
   Private Sub PntSel_Click(ByVal sender As System.Object, e As System.EventArgs) Handles PntSel.Click
     Dim SavDlg As New SaveFileDialog
-    SavDlg.Filter = ExtFilters(PntImportFilters)
+    SavDlg.Filter = ExtFilters(PointSupport.PntExportFilters)
     SavDlg.Title = "Select Output File"
     SavDlg.OverwritePrompt = False
     If SavDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -160,6 +160,7 @@ Public Class PrjCnvLatLon
       ' Splitting on carriage return alone leaves each line feed at the start of the next line;
       ' the Trim below removes it.
       Dim AllLns As New List(Of String)(AllPnts.Split(vbCr))
+      AllLns.RemoveAll(Function(TemLin As String) TemLin.Trim.Length = 0)
       ' One row is added per line, so row N always belongs to line N and to WrkPnts item N.
       ResGrd.Rows.Add(AllLns.Count)
       For Each AllLin As String In AllLns

@@ -233,6 +233,9 @@ Public Class AliTests
                 Frm.WrkGrd.Item(4, Row).Value = "90"
                 Frm.WrkGrd.Item(5, Row).Value = "Posts"
                 Frm.WrkGrd.Item(6, Row).Value = "type:Steel"
+                ' A second row left as the row defaults leave it, station and offset empty, is skipped.
+                Frm.WrkGrd.CurrentCell = Nothing : Frm.SelBlk.PerformClick()
+                Frm.WrkGrd.Item(1, Frm.WrkGrd.CurrentCell.RowIndex).Value = "" : Frm.WrkGrd.Item(2, Frm.WrkGrd.CurrentCell.RowIndex).Value = ""
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)

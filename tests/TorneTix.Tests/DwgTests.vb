@@ -57,6 +57,11 @@ Public Class DwgTests
         Assert.Equal("TREE", Pnts(1).RawDescription)
         Assert.Contains("Fence", Points.GroupNames())
         Assert.Equal({"1", "3"}, GroupPoints("Fence"))
+        ' The Application element is optional: a file without one imports too.
+        Dim NoApp As String = TempName("noapp.xml")
+        IO.File.WriteAllText(NoApp, "<LandXML xmlns='http://www.landxml.org/schema/LandXML-1.2'><CgPoints><CgPoint name='10'>100 200 3</CgPoint></CgPoints></LandXML>")
+        Assert.Empty(ImportPoints(NoApp))
+        Assert.Contains("10", Points.GetAll().Select(Function(P) P.Point))
     End Sub
 
     <Fact>

@@ -145,18 +145,23 @@ Public Class LibraryTests
         Tbl.Columns.Add("Name", GetType(String))
         Tbl.Columns.Add("Lanes", GetType(Integer))
         Tbl.Columns.Add("Length", GetType(Double))
-        Tbl.Rows.Add("O'Neil Street", 2, 120.5)
-        Tbl.Rows.Add("Main", 4, 1500.25)
+        Tbl.Columns.Add("Paved", GetType(Boolean))
+        Tbl.Rows.Add("O'Neil Street", 2, 120.5, True)
+        Tbl.Rows.Add("Main", 4, 1500.25, False)
+        ' A road whose length is not known yet.
+        Tbl.Rows.Add("Mill Lane", 1, Nothing, True)
         ComSqlLite.PutSqlDataSet(DbFil, DatSet)
         Dim RedSet As DataSet = ComSqlLite.GetSqlDataSet(DbFil)
         Assert.Equal("roads", RedSet.DataSetName)
         Dim RedTbl As DataTable = RedSet.Tables("Roads")
-        Assert.Equal({"Name", "Lanes", "Length"}, RedTbl.Columns.Cast(Of DataColumn)().Select(Function(C) C.ColumnName).ToArray())
+        Assert.Equal({"Name", "Lanes", "Length", "Paved"}, RedTbl.Columns.Cast(Of DataColumn)().Select(Function(C) C.ColumnName).ToArray())
         Assert.Equal(GetType(Integer), RedTbl.Columns("Lanes").DataType)
-        Assert.Equal(2, RedTbl.Rows.Count)
+        Assert.Equal(3, RedTbl.Rows.Count)
         Assert.Equal("O'Neil Street", RedTbl.Rows(0)("Name"))
         Assert.Equal(4, RedTbl.Rows(1)("Lanes"))
         Assert.Equal(1500.25, CDbl(RedTbl.Rows(1)("Length")), 6)
+        Assert.Equal(False, RedTbl.Rows(1)("Paved"))
+        Assert.Equal(DBNull.Value, RedTbl.Rows(2)("Length"))
     End Sub
 
 End Class

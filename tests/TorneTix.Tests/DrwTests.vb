@@ -85,6 +85,14 @@ Public Class DrwTests
         Dim Mid As Polyline = HostTest.Ents(Of Polyline)()(2)
         ' The second line runs the other way and is turned to pair the samples.
         Assert.Equal({"0,5", "25,6.25", "50,7.5", "75,8.75", "100,10"}, Enumerable.Range(0, Mid.NumberOfVertices).Select(Function(I) Pnt(Mid.GetPoint3dAt(I))))
+        ' Lines of 30 and 100 in three parts each: both get the same number of samples.
+        HostTest.NewDrawing()
+        LabData.Add(LabData.Pline(False, 0, 0, 30, 0))
+        LabData.Add(LabData.Pline(False, 0, 10, 100, 10))
+        HostTest.Answer("ALL", "Sampling", "3")
+        DrwCmdUtils.PolylineMidway()
+        Mid = HostTest.Ents(Of Polyline)()(2)
+        Assert.Equal({"0,5", "21.6667,5", "43.3333,5", "65,5"}, Enumerable.Range(0, Mid.NumberOfVertices).Select(Function(I) Pnt(Mid.GetPoint3dAt(I))))
     End Sub
 
     <Fact>

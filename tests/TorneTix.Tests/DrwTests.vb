@@ -126,6 +126,7 @@ Public Class DrwTests
     Public Sub DrwPrkGeoParamsChangeTheStalls()
         HostTest.NewDrawing()
         Dim Dlg As DrwParkCls = Nothing
+        Dim Res As DialogResult = DialogResult.OK
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of DrwParkCls)(Sub()
                                                                              HostTest.Answer("Params", "Single", "0,0", "40,0")
                                                                              DrwParkMod.Parking()
@@ -133,10 +134,18 @@ Public Class DrwTests
                                                                                       Dlg = Frm
                                                                                       Frm.StaWid.Value = 10
                                                                                       Frm.StaLen.Value = 20
+                                                                                      ' Saved to a spec file, changed, and loaded back from it.
+                                                                                      Dim SpcFil As String = HostTest.TempName("stalls.dps")
+                                                                                      HostFileDialog.FileDialogAnswered(Sub() Frm.FilSav.PerformClick(), SpcFil)
+                                                                                      Frm.StaWid.Value = 12
+                                                                                      HostFileDialog.FileDialogAnswered(Sub() Frm.FilLod.PerformClick(), SpcFil)
+                                                                                      ' The dialog stays open for Accept.
+                                                                                      Res = Frm.DialogResult
                                                                                       Frm.Accept.PerformClick()
                                                                                   End Sub)
         Dlg.Dispose()
         Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
+        Assert.Equal(DialogResult.None, Res)
         Dim Dat As Dictionary(Of String, String) = SupExtEntity.GetExtended(HostTest.Ents(Of BlockReference)().Single(), "DSMW_XDATA")
         Assert.Equal({"4", "20.0", "10.0"}, {Dat("Stalls"), Dat("Length"), Dat("Width")})
     End Sub

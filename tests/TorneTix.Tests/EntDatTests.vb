@@ -72,12 +72,13 @@ Public Class EntDatTests
     Public Sub EntDatConWritesTextsInsideEachBoundaryIntoItsFields()
         HostTest.NewDrawing()
         Dim Bnd As String = Square()
-        Give(Bnd, "NAME", "", "OWNER", "")
+        Give(Bnd, "NAME", "", "OWNER", "", "USE", "")
         LabData.Add(New DBText() With {.Position = New Point3d(10, 60, 0), .TextString = "Lot 4", .Height = 2})
         LabData.Add(New DBText() With {.Position = New Point3d(10, 40, 0), .TextString = "Smith", .Height = 2})
         LabData.Add(New DBText() With {.Position = New Point3d(10, 140, 0), .TextString = "Outside", .Height = 2})
+        LabData.Add(New MText() With {.Location = New Point3d(10, 20, 0), .Contents = "Garden", .TextHeight = 2})
         ' Stacked text: the texts from the top down fill the checked fields in their order.
-        Assert.Equal("NAME=Lot 4,OWNER=Smith", Contained(Bnd, Sub(Frm) Frm.OptSta.Checked = True))
+        Assert.Equal("NAME=Lot 4,OWNER=Smith,USE=Garden", Contained(Bnd, Sub(Frm) Frm.OptSta.Checked = True))
     End Sub
 
     <Fact>

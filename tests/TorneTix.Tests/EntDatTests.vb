@@ -136,6 +136,7 @@ Public Class EntDatTests
                                    Frm.PrcGrd.Item(2, 0).Value = "MTEXT"
                                    Frm.PrcGrd.Item(3, 0).Value = "Lot [LOT] [OWNER]"
                                    Frm.PrcGrd.Item(4, 0).Value = "2.5"
+                                   Frm.PrcGrd.Item(5, 0).Value = "90"
                                    Frm.RowAdd.PerformClick()
                                    Frm.PrcGrd.Item(1, 1).Value = "OWNER SW JO"
                                    Frm.PrcGrd.Item(2, 1).Value = "MTEXT"
@@ -147,6 +148,8 @@ Public Class EntDatTests
         Dim Txt As MText = HostTest.Ents(Of MText)().Single()
         Assert.Equal("Lot 12 Smith", Txt.Contents)
         Assert.Equal(2.5, Txt.TextHeight)
+        ' The rotation is given in degrees.
+        Assert.Equal(Math.PI / 2, Txt.Rotation, 9)
         Assert.Equal(New Point3d(50, 50, 0), Txt.Location)
         Assert.NotNull(Txt.GetXDataForApplication("DSMW_XDATADRAW"))
     End Sub

@@ -1062,6 +1062,22 @@ Public Class FigTests
         Assert.Equal(2, Now.Count)
         Assert.Contains(Now, Function(I) Vtx(I)(0).DistanceTo(New Point3d(0, 8, 5)) < 0.0001)
         Assert.DoesNotContain(Now, Function(I) Vtx(I)(0).DistanceTo(New Point3d(0, 3, 5)) < 0.0001)
+        ' A row whose offsets add up to zero (8 left, 8 up) keeps its link like the others.
+        For Each Chg As Boolean In {True, False}
+            Rows.Clear()
+            HostTest.Answer(Hdl(Fig))
+            HostTest.WhileShown(Of FigLinkOffsets)(
+                Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigLinkOffsets),
+                Sub(Frm)
+                    FilledRows(Frm.WrkGrd)
+                    Frm.FigLod.PerformClick()
+                    For R As Integer = 0 To Frm.WrkGrd.RowCount - 2
+                        Rows.Add(Frm.WrkGrd.Item(0, R).Value.ToString() & "," & Frm.WrkGrd.Item(1, R).Value.ToString())
+                    Next
+                    If Chg Then Frm.WrkGrd.Item(1, 1).Value = 8.0 : Frm.FigSav.PerformClick()
+                End Sub)
+        Next
+        Assert.Equal({"5,1", "-8,8"}, Rows)
     End Sub
 
     <Theory>

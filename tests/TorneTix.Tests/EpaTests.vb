@@ -127,7 +127,15 @@ Public Class EpaTests
             Trn.Commit()
         End Using
         HostTest.Answer(Outline.Handle.ToString() & " " & PlnOid.Handle.ToString(), "")
-        Dim Out As String = HostTest.Echoed(Sub() HostFileDialog.FileDialogAnswered(Sub() EpaSwmmCmdUtils.MakeInput(), OutFil))
+        ' Written as the simulator reads it also where the decimal mark is a comma.
+        Dim Cul As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Dim Out As String
+        Try
+            Out = HostTest.Echoed(Sub() HostFileDialog.FileDialogAnswered(Sub() EpaSwmmCmdUtils.MakeInput(), OutFil))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Cul
+        End Try
         Assert.Contains("DS> Evaluating (2) Objects ... Done.", Out)
         Dim Lines As List(Of String) = IO.File.ReadAllLines(OutFil).ToList()
         Dim SubRows As List(Of String) = Lines.SkipWhile(Function(L) L <> "[SUBCATCHMENTS]").Skip(3).TakeWhile(Function(L) L <> "").

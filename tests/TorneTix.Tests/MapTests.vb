@@ -338,9 +338,16 @@ Public Class MapTests
             Dim Lin As Entity = Ms.AddLwPolyline(New List(Of Point3d) From {New Point3d(500000, 4982950.4, 0), New Point3d(500000, 4983950.4, 0)})
             Dim Lot As Entity = Ms.AddLwPolyline(New List(Of Point3d) From {New Point3d(500100, 4983000, 5), New Point3d(500200, 4983000, 5), New Point3d(500200, 4983100, 5), New Point3d(500100, 4983000, 5)})
             SupExtEntity.SetExtended(Lot, New Dictionary(Of String, String) From {{"OWNER", "Smith"}})
-            ' Tables are named for the layer and the type: SURVEY_PT, SURVEY_PL, SURVEY_PG.
+            ' A block insert goes out as a point (SURVEY_BI); a line on layer 0, a type with no table, is left out.
+            Dim BlkDef As New BlockTableRecord With {.Name = "Tree"}
+            CType(Trn.GetObject(Db().BlockTableId, OpenMode.ForWrite), BlockTable).Add(BlkDef) : Trn.AddNewlyCreatedDBObject(BlkDef, True)
+            Dim Cir As New Circle(Point3d.Origin, Vector3d.ZAxis, 1) : BlkDef.AppendEntity(Cir) : Trn.AddNewlyCreatedDBObject(Cir, True)
+            Dim Tre As New BlockReference(New Point3d(500080, 4983020, 3), BlkDef.ObjectId)
+            Ms.AppendEntity(Tre) : Trn.AddNewlyCreatedDBObject(Tre, True)
+            Ms.AddLine(New Point3d(500000, 4982000, 0), New Point3d(500010, 4982000, 0))
+            ' Tables are named for the layer and the type: SURVEY_PT, SURVEY_PL, SURVEY_PG, SURVEY_BI.
             Dim LayId As ObjectId = SupExtDatabase.LayerAdd(Db(), "Survey")
-            Pnt.LayerId = LayId : Lin.LayerId = LayId : Lot.LayerId = LayId
+            Pnt.LayerId = LayId : Lin.LayerId = LayId : Lot.LayerId = LayId : Tre.LayerId = LayId
             Trn.Commit()
         End Using
         Dim GdbFol As String = IO.Path.Combine(HostTest.TempDir(), "Survey.gdb")
@@ -360,6 +367,7 @@ Public Class MapTests
         AssertHas("NAME \(String\) = Well\s+DEPTH \(Real\) = 30.5\s+POINT Z \(500050 4983000 12.5\)", PntInf)
         AssertHas("Geometry: 3D Multi Line String\s+Feature Count: 1\s[\s\S]*LINESTRING Z \(\(500000.0* 4982950.4\d* 0,500000.0* 4983950.4\d* 0\)\)", SurFileTests.Gdal("ogrinfo", "-ro -al """ & GdbFol & """ SURVEY_PL"))
         AssertHas("Geometry: 3D Multi Polygon\s+Feature Count: 1\s[\s\S]*OWNER \(String\) = Smith\s+MULTIPOLYGON Z \(\(\(500100 4983000 5,", SurFileTests.Gdal("ogrinfo", "-ro -al """ & GdbFol & """ SURVEY_PG"))
+        AssertHas("Geometry: 3D Point\s+Feature Count: 1\s[\s\S]*POINT Z \(500080 4983020 3\)", SurFileTests.Gdal("ogrinfo", "-ro -al """ & GdbFol & """ SURVEY_BI"))
     End Sub
 
     <Fact>

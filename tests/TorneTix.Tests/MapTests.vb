@@ -100,6 +100,7 @@ Public Class MapTests
         Using Trn = Db().TransactionManager.StartTransaction()
             Dim MapExp As New MapFile With {.Entities = Entities(Of Entity)(Trn)}
             MapExp.Export(IO.Path.Combine(DirNam, "Roads.shp"))
+            MapExp.Export(IO.Path.Combine(DirNam, "Roads.gml"))
             Trn.Commit()
         End Using
         ' Both names are cut to SURFACE_TY, dBase's 10 characters; each field holds its own value.
@@ -108,6 +109,8 @@ Public Class MapTests
             Assert.Equal({"SURFACE_TY", "SURFACE_TY"}, Shp.FieldList.Take(2).Select(Function(F) F.FldNam))
         End Using
         Assert.Contains(" GravelPaved", IO.File.ReadAllText(IO.Path.Combine(DirNam, "Roads_L2.dbf")))
+        ' The line is one feature of a well-formed GML file, which GDAL reads.
+        AssertHas("Geometry: 3D Line String\s+Feature Count: 1\s[\s\S]*LINESTRING Z \(500000\.0* 4982950\.4 0,500000\.0* 4983950\.4 0\)", SurFileTests.Gdal("ogrinfo", "-ro -al """ & IO.Path.Combine(DirNam, "Roads.gml") & """"))
     End Sub
 
 

@@ -35,13 +35,24 @@ Public Class AppCommandTests
                     SetObj.GenDatFolValue = DatFol
                     SetObj.GenBrgSpcValue = "-"
                     Frm.DrtGrd.Rows.Add("CL", "CENTER LINE")
+                    ' A word left without a replacement is removed.
+                    Frm.DrtGrd.Rows.Add("ST")
                     Frm.Accept.PerformClick()
                 End Sub)
             Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
             Assert.Equal(DatFol, MapDefault.GenDatFol)
             Assert.Equal("-", MapDefault.GenBrgSpc)
             Assert.Equal("CENTER LINE", Points.DesDic("CL"))
+            Assert.Equal("", Points.DesDic("ST"))
             Assert.Contains("CL|CENTER LINE", IO.File.ReadAllLines(IO.Path.Combine(DatFol, "default.drt")))
+            ' Deleting every row empties the table, on disk too.
+            HostTest.WhileShown(Of MapSetForm)(Sub() AppCommand.AppSetDia(),
+                Sub(Frm)
+                    Do While Frm.DrtGrd.RowCount > 1 : Frm.DrtGrd.Rows.RemoveAt(0) : Loop
+                    Frm.Accept.PerformClick()
+                End Sub)
+            Assert.Empty(Points.DesDic)
+            Assert.DoesNotContain("CL|CENTER LINE", IO.File.ReadAllLines(IO.Path.Combine(DatFol, "default.drt")))
         Finally
             MapDefault.GenDatFol = OldFol : MapDefault.GenBrgSpc = OldSpc
             Points.DesDic.Clear()

@@ -43,6 +43,12 @@ Public Class PlcTests
         HostTest.Answer("Direction", "Interval", "5", "5,0", "35,0", "110")
         PlcCmdUtils.SetElevations()
         Assert.Equal({"110 CONTMIN", "105 CONTMIN", "100 CONTMAJ"}, Contours())
+        ' A tenth interval, upward from 99.8: the sums drift off 100 by a hair, yet 100 stays major.
+        HostTest.NewDrawing()
+        Ring(10, 0) : Ring(20, 0) : Ring(30, 0)
+        HostTest.Answer("Interval", "0.1", "5,0", "35,0", "99.8")
+        PlcCmdUtils.SetElevations()
+        Assert.Equal({"CONTMIN", "CONTMIN", "CONTMAJ"}, HostTest.Ents(Of Polyline)().Select(Function(P) P.Layer))
     End Sub
 
     <Fact>

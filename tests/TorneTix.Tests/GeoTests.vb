@@ -195,15 +195,18 @@ Public Class GeoTests
     End Sub
 
 
-    <Fact>
-    Public Sub ExportWritesTheHeadersAndStrataOfTheChosenBoreholesAsCsv()
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub ExportWritesTheHeadersAndStrataOfTheChosenBoreholesAsCsv(endSep As Boolean)
         HostTest.NewDrawing()
         ImportBoreholes()
         Dim Dir As String = TempDir() & IO.Path.DirectorySeparatorChar
+        ' The folder as the folder dialog gives it, with no separator at the end, or typed with one.
         Dim Msgs As List(Of String) = HostTest.WhenIdle(Of GeoBoreExport)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GeoBoreExport),
             Sub(Frm)
-                Frm.OptFil.Checked = True : Frm.FmtLst.SelectedIndex = 0 : Frm.FolVal.Text = Dir
+                Frm.OptFil.Checked = True : Frm.FmtLst.SelectedIndex = 0 : Frm.FolVal.Text = If(endSep, Dir, Dir.TrimEnd(IO.Path.DirectorySeparatorChar))
                 Frm.CorLst.SetSelected(Frm.CorLst.Items.IndexOf("BH2"), False)
                 ' Only the driller of the header fields, and the code and depth of the strata.
                 Frm.HdrNon.PerformClick() : Frm.HdrLst.SetSelected(Frm.HdrLst.Items.IndexOf("DRILLER"), True)

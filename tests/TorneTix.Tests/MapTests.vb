@@ -205,9 +205,10 @@ Public Class MapTests
         NewDrawingIn("UTM84-10N")
         Dim DirNam As String = DrawingInTempFolder()
         IO.Directory.CreateDirectory(IO.Path.Combine(DirNam, "Import"))
-        ' The input: two lines written to a shapefile in the drawing's Import folder, then erased.
+        ' The input: two lines and a spot written to shapefiles in the drawing's Import folder, then erased.
         Pline("500000,4982950.4", "500000,4983950.4")
         Pline("500100,4982950.4", "500200,4983000", "500300,4982950.4")
+        CadHost.HostCommands.AddToModelSpace(New DBPoint(New Point3d(500050, 4983000, 12.5)))
         Using Trn = Db().TransactionManager.StartTransaction()
             Dim MapExp As New MapFile With {.Entities = Entities(Of Entity)(Trn)}
             MapExp.Export(IO.Path.Combine(DirNam, "Import", "Roads.shp"))
@@ -222,6 +223,8 @@ Public Class MapTests
                 Frm.ImpFil.PerformClick()
                 Dim Row = Frm.ImpGrd.Rows(0)
                 RowTxt = CStr(Row.Cells(Frm.FilCol.Index).Value) & " " & CStr(Row.Cells(Frm.CntCol.Index).Value) & " " & CStr(Row.Cells(Frm.DrwCol.Index).Value)
+                ' The spot comes in as a survey point described by its record's elevation field.
+                Frm.ImpGrd.Rows(1).Cells(Frm.DrwCol.Index).Value = "CogoPoint" : Frm.ImpGrd.Rows(1).Cells(Frm.PrpCol.Index).Value = "Description:[_ELEV_]"
                 Frm.ImpPrc.PerformClick()
             End Sub)
         Assert.Equal("ROADS_L2 2 Polyline2d", RowTxt)
@@ -234,6 +237,7 @@ Public Class MapTests
             Assert.Equal("0", DatDic("_ELEV_"))
             Trn.Commit()
         End Using
+        Assert.Equal("12.5", Points.GetAll().Single().RawDescription)
     End Sub
 
     <Fact>

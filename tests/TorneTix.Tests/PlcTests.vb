@@ -73,7 +73,11 @@ Public Class PlcTests
     Public Sub PlcVolCalTabulatesTheGroupsVolumesAndDrawsTheGraph()
         HostTest.NewDrawing()
         Dim Low As String = Ring(30, 98), Mid As String = Ring(20, 100), Top As String = Ring(10, 102)
-        HostTest.Answer("Add", "Pond", Low & " " & Mid & " " & Top)
+        ' At 98 also an island of 100 inside the low contour and a separate pit of 100 beside it: 3600 - 100 + 100.
+        Dim Isl As String = Ring(5, 98)
+        Dim Pit As Polyline = LabData.Pline(True, 40, -5, 50, -5, 50, 5, 40, 5)
+        Pit.Elevation = 98
+        HostTest.Answer("Add", "Pond", Low & " " & Mid & " " & Top & " " & Isl & " " & LabData.Add(Pit))
         PlcCmdUtils.ContourGroup()
         Dim Rows As New List(Of String)
         HostTest.ShownDriven(New PlcVolumes, Sub(Frm)

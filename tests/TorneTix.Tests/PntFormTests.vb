@@ -380,6 +380,11 @@ Public Class PntFormTests
     <Fact>
     Public Sub PntAddTrvComputesTheTraverseAndPostsItsPointsAndLines()
         PntTest.DrawingWith()
+        ' Raw files opened afterwards: a PRJ file's last observation and an SDR22 shot; each as "shot, target, distance".
+        Dim Raw As String = IO.Path.Combine(IO.Path.GetTempPath(), "PntTrv" & Process.GetCurrentProcess().Id)
+        IO.File.WriteAllLines(Raw & ".prj", {"AC SS", "PN 3", "HZ 90.0000", "DS 50.000"})
+        IO.File.WriteAllLines(Raw & ".sdr", {"00NMSDR22", "09F1   1   2  100.0000   90.0000   45.0000CODE"})
+        Dim Loaded As New List(Of String)
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddTraverse)(Sub() PntTest.Shown(New TorneTix.PntAddTraverse),
             Sub(Frm)
                 ' Columns: tag, occupied, shot code, angle type, backsight, horizontal angle, vertical angle,
@@ -390,8 +395,15 @@ Public Class PntFormTests
                 Frm.CalCrd.PerformClick()
                 CType(Frm.TabPlt.Parent, Windows.Forms.TabControl).SelectedTab = Frm.TabPlt
                 Frm.PltBeg.PerformClick()
+                For Each Ext As String In {".prj", ".sdr"}
+                    HostFileDialog.FileDialogAnswered(Sub() Frm.TbrOpn.PerformClick(), Raw & Ext)
+                    For Each Row As Windows.Forms.DataGridViewRow In Frm.WrkGrd.Rows
+                        If Not Row.IsNewRow Then Loaded.Add(Row.Cells(2).Value & "," & Row.Cells(10).Value & "," & System.Convert.ToDouble(Row.Cells(7).Value, Globalization.CultureInfo.InvariantCulture))
+                    Next
+                Next
             End Sub)
         Assert.Empty(Msgs)
+        Assert.Equal({"SS,3,50", "SS,2,100"}, Loaded)
         ' The side shot turns a right angle clockwise from the backsight (west), so it runs north.
         Assert.Equal({"1,1000,2000,100,CP", "2,1000,2100,100,TRV", "3,1050,2100,100,SHOT"}, PntTest.Rows())
         ' The grid shows 1050.000; the point stands at the computed 1050.0004.

@@ -215,9 +215,12 @@ Public Class PntFormTests
         Assert.Equal({"1,0,0,0,HUB", "2,0,10,0,REF", "3,-10,0,0,TAR"}, PntTest.Rows())
     End Sub
 
-    <Fact>
-    Public Sub PntEdtCluMergesEachClusterIntoItsLowestNumberedPoint()
-        PntTest.DrawingWith("1,0,0,10,A", "2,0,0.4,11,B", "3,50,50,0,C")
+    <Theory>
+    <InlineData("1,0,0,10,A|2,0,0.4,11,B|3,50,50,0,C", "1,0,0.2,10.5,A B|3,50,50,0,C")>
+    <InlineData("1,0,0,10,A|2,0,0.4,11,B|CP,0,0.2,12,X|3,50,50,0,C", "1,0,0.2,11,A B X|3,50,50,0,C|CP,0,0.2,12,X")>
+    Public Sub PntEdtCluMergesEachClusterIntoItsLowestNumberedPoint(pnts As String, expected As String)
+        ' A point whose name is not a number takes no part in the merge and stays as it was.
+        PntTest.DrawingWith(pnts.Split("|"c))
         Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditClusters)(Sub() PntTest.Shown(New TorneTix.PntEditClusters),
             Sub(Frm)
                 Frm.PntLow.Checked = True : Frm.CrdAvg.Checked = True : Frm.ElvAvg.Checked = True : Frm.DesCmb.Checked = True
@@ -227,7 +230,7 @@ Public Class PntFormTests
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
-        Assert.Equal({"1,0,0.2,10.5,A B", "3,50,50,0,C"}, PntTest.Rows())
+        Assert.Equal(expected.Split("|"c), PntTest.Rows())
     End Sub
 
     ''' <summary>Makes a block of that name with the attribute tags and inserts it at each x,y,z with the values given.</summary>

@@ -113,19 +113,24 @@ End Module
 ''' <summary>Survey point jobs, run as their commands run them after the licence check.</summary>
 Public Class PntTests
 
-    <Fact>
-    Public Sub PntFilImpPostsThePointsOfAFile()
+    <Theory>
+    <InlineData("", "", "1,100,200,10.5,IP|2,110.25,205,11,TREE OAK")>
+    <InlineData("2", "", "2,110.25,205,11,TREE OAK")>
+    <InlineData("1-2", "105", "1,100,200,10.5,IP")>
+    Public Sub PntFilImpPostsThePointsOfAFile(numRng As String, norMax As String, expected As String)
         HostTest.NewDrawing()
         Dim FilNam As String = HostTest.TempFile("survey.csv", "1,100,200,10.5,IP", "2,110.25,205,11,TREE OAK", "# comment")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileImport)(
             Sub() PntTest.Shown(New TorneTix.PntFileImport),
             Sub(Frm)
+                ' A number range or a window side, when given, keeps only the points that meet both.
+                Frm.MatApp.Checked = numRng.Length > 0 : Frm.NumRng.Text = numRng : Frm.NorMax.Text = norMax
                 Frm.PrcGrd.Rows.Add(New Object() {IO.Path.GetFileName(FilNam), IO.Path.GetDirectoryName(FilNam) & "\"})
                 Frm.Accept.Enabled = True
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
-        Assert.Equal({"1,100,200,10.5,IP", "2,110.25,205,11,TREE OAK"}, PntTest.Rows())
+        Assert.Equal(expected.Split("|"c), PntTest.Rows())
     End Sub
 
     <Fact>

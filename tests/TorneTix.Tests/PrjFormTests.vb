@@ -195,7 +195,8 @@ Public Class PrjFormTests
                 Frm.SrcTxt.Text = "4326" : Frm.TarTxt.Text = "UTM84-10N"
                 Frm.ValidateChildren()
                 Frm.UseDPD.Checked = True
-                Frm.RawTxt.Text = "1,45,-123,100,GAUGE" & vbCrLf & "2,45.00898,-123,50,TREE" & vbCrLf
+                ' A blank line between the points is passed over.
+                Frm.RawTxt.Text = "1,45,-123,100,GAUGE" & vbCrLf & vbCrLf & "2,45.00898,-123,50,TREE" & vbCrLf
                 Frm.PrcDat.PerformClick()
                 GrdTxt = Frm.SrcTxt.Text & " " & CDbl(Frm.ResGrd(1, 1).Value).ToString("0.0") & " " & CDbl(Frm.ResGrd(2, 1).Value).ToString("0.0")
                 Frm.OutDwg.Checked = True

@@ -1043,41 +1043,40 @@ Public Class FigTests
         ' A positive offset lies right of the figure's direction (south of it), here raised 1.
         Near({New Point3d(0, -5, 6), New Point3d(100, -5, 6)}, Vtx(Ofs(0)))
         Near({New Point3d(0, 3, 5), New Point3d(100, 3, 5)}, Vtx(Ofs(1)))
+        ' Loads a figure into the dialog and lists its rows; Edt, if given, then changes and saves them.
+        Dim Reload = Function(Oid As ObjectId, Edt As Action(Of FigLinkOffsets)) As List(Of String)
+                         Dim Lst As New List(Of String)
+                         HostTest.Answer(Hdl(Oid))
+                         Msgs = HostTest.WhileShown(Of FigLinkOffsets)(
+                             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigLinkOffsets),
+                             Sub(Frm)
+                                 FilledRows(Frm.WrkGrd)
+                                 Frm.FigLod.PerformClick()
+                                 For R As Integer = 0 To Frm.WrkGrd.RowCount - 2
+                                     Lst.Add(Frm.WrkGrd.Item(0, R).Value.ToString() & "," & Frm.WrkGrd.Item(1, R).Value.ToString())
+                                 Next
+                                 If Edt IsNot Nothing Then Edt(Frm) : Frm.FigSav.PerformClick()
+                             End Sub)
+                         Return Lst
+                     End Function
         ' The figure keeps the links: loaded again it lists both; a changed row redraws its offset.
-        Dim Rows As New List(Of String)
-        HostTest.Answer(Hdl(Fig))
-        HostTest.WhileShown(Of FigLinkOffsets)(
-            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigLinkOffsets),
-            Sub(Frm)
-                FilledRows(Frm.WrkGrd)
-                Frm.FigLod.PerformClick()
-                For R As Integer = 0 To Frm.WrkGrd.RowCount - 2
-                    Rows.Add(Frm.WrkGrd.Item(0, R).Value.ToString() & "," & Frm.WrkGrd.Item(1, R).Value.ToString())
-                Next
-                Frm.WrkGrd.Item(0, 1).Value = -8.0
-                Frm.FigSav.PerformClick()
-            End Sub)
-        Assert.Equal({"5,1", "-3,0"}, Rows)
+        Assert.Equal({"5,1", "-3,0"}, Reload(Fig, Sub(Frm) Frm.WrkGrd.Item(0, 1).Value = -8.0))
         Dim Now = HostTest.ModelSpaceIds().Where(Function(I) I <> Fig).ToList()
         Assert.Equal(2, Now.Count)
         Assert.Contains(Now, Function(I) Vtx(I)(0).DistanceTo(New Point3d(0, 8, 5)) < 0.0001)
         Assert.DoesNotContain(Now, Function(I) Vtx(I)(0).DistanceTo(New Point3d(0, 3, 5)) < 0.0001)
         ' A row whose offsets add up to zero (8 left, 8 up) keeps its link like the others.
-        For Each Chg As Boolean In {True, False}
-            Rows.Clear()
-            HostTest.Answer(Hdl(Fig))
-            HostTest.WhileShown(Of FigLinkOffsets)(
-                Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigLinkOffsets),
-                Sub(Frm)
-                    FilledRows(Frm.WrkGrd)
-                    Frm.FigLod.PerformClick()
-                    For R As Integer = 0 To Frm.WrkGrd.RowCount - 2
-                        Rows.Add(Frm.WrkGrd.Item(0, R).Value.ToString() & "," & Frm.WrkGrd.Item(1, R).Value.ToString())
-                    Next
-                    If Chg Then Frm.WrkGrd.Item(1, 1).Value = 8.0 : Frm.FigSav.PerformClick()
-                End Sub)
-        Next
-        Assert.Equal({"5,1", "-8,8"}, Rows)
+        Reload(Fig, Sub(Frm) Frm.WrkGrd.Item(1, 1).Value = 8.0)
+        Assert.Equal({"5,1", "-8,8"}, Reload(Fig, Nothing))
+        ' A figure with other xdata but no links, in a drawing that holds links, loads with no rows.
+        Dim Two As ObjectId = Fig2d(False, 0, 50, 100, 50)
+        Using Trn = Two.Database.TransactionManager.StartTransaction()
+            SupExtDatabase.RegAppAdd(Two.Database, "DSMW_UPDATE")
+            CType(Trn.GetObject(Two, OpenMode.ForWrite), Entity).XData = New ResultBuffer(New TypedValue(1001, "DSMW_UPDATE"), New TypedValue(1000, "LAB"))
+            Trn.Commit()
+        End Using
+        Assert.Empty(Reload(Two, Nothing))
+        Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
     End Sub
 
     <Theory>

@@ -1086,8 +1086,10 @@ Public Class FigTests
         HostTest.NewDrawing()
         ' A skewed four-sided figure, its vertices not starting at the south-west corner.
         Dim Fig As ObjectId = Fig2d(True, 120, 0, 120, 90, 0, 90, 0, 0)
-        HostTest.Answer(Hdl(Fig))
-        Dim Msgs = HostTest.WhileShown(Of FigSubdivide)(
+        ' A line picked with the figure is passed over with a warning.
+        Dim Lin As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(0, 100, 0), New Point3d(50, 100, 0)))
+        HostTest.Answer(Hdl(Fig) & " " & Hdl(Lin))
+        Dim Msgs = HostTest.WhenIdle(Of FigSubdivide)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New FigSubdivide),
             Sub(Frm)
                 Frm.BndPln.Checked = True
@@ -1100,7 +1102,8 @@ Public Class FigTests
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
-        Dim Made = HostTest.ModelSpaceIds().Where(Function(I) I <> Fig).ToList()
+        Assert.Contains(Msgs, Function(M) M.Contains("than four points"))
+        Dim Made = HostTest.ModelSpaceIds().Where(Function(I) I <> Fig AndAlso I <> Lin).ToList()
         Assert.Equal(count, Made.Count)
         If cells Then
             Assert.All(Made, Sub(I) Assert.True(CType(Ent(I), Polyline).Closed))

@@ -268,6 +268,10 @@ Public Class GenTests
             Dms.DmsOpt.Text = "Lon,Lat"
             Dms.DmsPst.PerformClick()
             Assert.Equal({(151.2).ToString("n8") & "," & (-33.51).ToString("n8")}, CadHost.HostIO.Pending.ToArray())
+            ' A place just south of the equator: -0° 30' typed into the degree box stays south.
+            Dms.DmsLad.Controls(1).Text = "-0" : Dms.DmsLas.Value = 0
+            Dms.DmsCnv.PerformClick()
+            Assert.Equal((-0.5).ToString("n8"), Dms.DmsLat.Text)
             Dms.TabCon.SelectedTab = Dms.DecPag
             Dms.DecLad.Value = 45.5D : Dms.DecLod.Value = -122.25D
             Dms.DecCnv.PerformClick()

@@ -96,8 +96,8 @@ Public Class LibraryTests
     Public Sub AGeoTiffGridLoadsThroughGridFile()
         HostTest.NewDrawing()
         Dim TifFil As String = TempName("grid.tif")
-        ' Two rows of three 32-bit float cells, 10 units square, the top-left corner at (1000, 2020).
-        Dim Rows As Single()() = {New Single() {1, 2, 3}, New Single() {4, 5, 6}}
+        ' Two rows of three 32-bit float cells, 10 units square, the top-left corner at (1000, 2020); one cell holds no value (NaN).
+        Dim Rows As Single()() = {New Single() {1, 2, 3}, New Single() {4, Single.NaN, 6}}
         ' LibTiff writes the GeoTIFF tags once it knows them.
         Dim OldExt As Tiff.TiffExtendProc = Nothing
         OldExt = Tiff.SetTagExtender(
@@ -135,6 +135,8 @@ Public Class LibraryTests
         ' Cell centres: the first row of the file is the top (north) row.
         Near(New Point3d(1005, 2005, 4), Grd.GridNodePnt(0, 0))
         Near(New Point3d(1025, 2015, 3), Grd.GridNodePnt(1, 2))
+        ' The empty cell is a null cell, not an elevation of zero.
+        Assert.Equal(Grd.NullValue, Grd.GridNodePnt(0, 1).Z)
     End Sub
 
     <Fact>

@@ -23,6 +23,7 @@ Partial Public Class MapPublish
             ' below let the form repaint mid-run.
             TabCon.Enabled = False
             GenSystem.DoEvents()
+            Try
             ' The control value is a percentage, so 25 becomes 0.25.
             Dim dblFpv As Single = CDbl(GeoFpv.Value) / 100
             ' Every coordinate written below goes through Ltln to reach "LL84". KML lists
@@ -127,8 +128,9 @@ Partial Public Class MapPublish
                     ' its exploded pieces.
                     If TabOidLst.Count > 0 Then
                         For Each abc As KeyValuePair(Of String, List(Of ObjectId)) In TabOidLst
-                            ' This requires the source entity's layer to already have a list in
-                            ' FltLst; a missing key throws here.
+                            ' Only a source entity whose layer already has a list in FltLst is
+                            ' handled; any other layer is skipped.
+                            If Not FltLst.ContainsKey(abc.Key) Then Continue For
                             Dim LstOid As List(Of ObjectId) = FltLst(abc.Key)
                             For Each oid As ObjectId In abc.Value
                                 If LstOid.Contains(oid) Then
@@ -142,6 +144,7 @@ Partial Public Class MapPublish
                     ' whatever layer they carry themselves, and are not filtered by layer again.
                     If TabNewLst.Count > 0 Then
                         For Each abc As KeyValuePair(Of String, List(Of ObjectId)) In TabNewLst
+                            If Not FltLst.ContainsKey(abc.Key) Then Continue For
                             Dim LstOid As List(Of ObjectId) = FltLst(abc.Key)
                             For Each oid As ObjectId In abc.Value
                                 ' The Contains check keeps a piece from being listed twice when
@@ -224,12 +227,12 @@ Partial Public Class MapPublish
                             If dicExt.Count > 0 Then
                                 For Each kvp As KeyValuePair(Of String, String) In dicExt
                                     ' New keys get & replaced with "-", while a key that already
-                                    ' exists (at first only Name) is overwritten with & escaped as
-                                    ' &amp;.
+                                    ' exists (at first only Name) is overwritten as it is; the
+                                    ' name is escaped where it is written.
                                     If Not dicTop.ContainsKey(kvp.Key) Then
                                         dicTop.Add(kvp.Key, kvp.Value.Replace("&", "-"))
                                     Else
-                                        dicTop(kvp.Key) = kvp.Value.Replace("&", "&amp;")
+                                        dicTop(kvp.Key) = kvp.Value
                                     End If
                                     sb.Append("<tr><td align='right'>" & kvp.Key.Replace("&", "&amp;") & ":</td><td><b>" & kvp.Value.Replace("&", "&amp;") & "</b></td></tr>")
                                 Next
@@ -420,7 +423,7 @@ Partial Public Class MapPublish
                                         imgPath = Path.GetFileName(imgPath)
                                     End If
                                     sb.AppendLine(StrDup(3, vbTab) & "<GroundOverlay>")
-                                    sb.AppendLine(StrDup(4, vbTab) & "<name>" & ras.Name & "</name>")
+                                    sb.AppendLine(StrDup(4, vbTab) & "<name>" & System.Security.SecurityElement.Escape(ras.Name) & "</name>")
                                     sb.AppendLine(StrDup(4, vbTab) & "<Icon>")
                                     sb.AppendLine(StrDup(5, vbTab) & "<href>" & imgPath & "</href>")
                                     sb.AppendLine(StrDup(4, vbTab) & "</Icon>")
@@ -494,18 +497,20 @@ Partial Public Class MapPublish
                         Dim tmpSub As String = Path.Combine(tmpDir, Guid.NewGuid.ToString)
                         Directory.CreateDirectory(tmpSub)
                         Dim tmpDoc As String = tmpSub & "\doc.kml"
-                        Using sw As New System.IO.StreamWriter(tmpDoc, False, System.Text.Encoding.Default)
+                        Using sw As New System.IO.StreamWriter(tmpDoc, False, New System.Text.UTF8Encoding(False))
                             sw.Write(sb.ToString)
                             sw.Close()
                         End Using
                         For Each strImg In ZipFil
                             Dim fil As String = IO.Path.GetFileName(strImg)
-                            System.IO.File.Copy(strImg, tmpSub & "\" & fil)
+                            If Not System.IO.File.Exists(tmpSub & "\" & fil) Then
+                                System.IO.File.Copy(strImg, tmpSub & "\" & fil)
+                            End If
                         Next
                         CompressZip(tmpSub, strFile)
                         Directory.Delete(tmpSub, True)
                     Else
-                        Using sw As New System.IO.StreamWriter(strFile, False, System.Text.Encoding.Default)
+                        Using sw As New System.IO.StreamWriter(strFile, False, New System.Text.UTF8Encoding(False))
                             sw.Write(sb.ToString)
                             sw.Close()
                         End Using
@@ -520,9 +525,11 @@ Partial Public Class MapPublish
                 End Using
             End Using
             ' The tabs are re-enabled only after the transaction and projection have been
-            ' disposed.
+            ' disposed, also when the export fails.
+            Finally
             TabCon.Enabled = True
             GenSystem.DoEvents()
+            End Try
         Else
             MsgBox("Output file is blank!", vbExclamation, Me.Text)
         End If

@@ -30,6 +30,7 @@ Public Class PntFileCombine
 
             ' Scrolls the row into view and selects it so the file being read is visible.
             ' MultiSelect is off, so selecting this row clears the previous selection.
+            Accept.Enabled = False : PrcClr.Enabled = False
             For i = 0 To PrcGrd.Rows.Count - 1 : PrcGrd.FirstDisplayedScrollingRowIndex = i
                 PrcGrd.Rows(i).Selected = True
 
@@ -73,12 +74,12 @@ Public Class PntFileCombine
                 End If
 
                 ' Update the progress bar (row complete)
-                SetValue(OvrPro, CInt((i / PrcGrd.Rows.Count) * 100))
+                SetValue(OvrPro, CInt(((i + 1) / PrcGrd.Rows.Count) * 100))
                 ' Lets the progress bar and group caption repaint during the loop. With 4 rows the
-                ' bar reads 0, 25, 50 and 75 after each file.
+                ' bar reads 25, 50, 75 and 100 after each file.
                 DoEvents()
 
-            Next : Close()
+            Next
 
             ' Write the survey points file
             StaFrm.Text = "Writing File [" & Outpnt & "]"
@@ -191,10 +192,10 @@ Public Class PntFileCombine
 
         ' If the user didn't select a file, we are done, otherwise
         '  set the output file name
-        If flgSav.ShowDialog() <> Windows.Forms.DialogResult.OK Then Return
+        If flgSav.ShowDialog() <> Windows.Forms.DialogResult.OK Then flgSav.Dispose() : Return
 
         ' Set the output file name 
-        OutFil.Text = flgSav.FileName
+        OutFil.Text = flgSav.FileName : flgSav.Dispose()
 
     End Sub
 
@@ -250,6 +251,7 @@ Public Class PntFileCombine
             Next
 
         End If
+        flgOpn.Dispose()
 
         ' Set the accept button as the default response
         Accept.Focus()

@@ -105,6 +105,7 @@ Public Class PntFileConvert
             Next
 
         End If
+        FlgFile.Dispose()
 
         'Move the focus to the OK button
         '-------------------------------------------------------------------------------------
@@ -141,6 +142,8 @@ Public Class PntFileConvert
 
                 'Begin looping thru each file
                 '-------------------------------------------------------------------------------------
+                Accept.Enabled = False
+                PrcClear.Enabled = False
                 For idx As Integer = 0 To PrcGrd.Rows.Count - 1 Step 1
 
                     'Set to the current item for visual feed back purposes
@@ -179,15 +182,17 @@ Public Class PntFileConvert
                     End If
 
                     ' VB's / divides as floating point before the result is rounded, so the bar
-                    ' tracks rows finished before this one. With 4 rows it shows 0, 25, 50 and 75;
-                    ' with 3 rows it shows 0, 33 and 67.
-                    GenForms.SetValue(OvrPro, CInt(idx / PrcGrd.Rows.Count * 100))
+                    ' tracks rows finished with this one. With 4 rows it shows 25, 50, 75 and 100;
+                    ' with 3 rows it shows 33, 67 and 100.
+                    GenForms.SetValue(OvrPro, CInt((idx + 1) / PrcGrd.Rows.Count * 100))
 
                     ' The loop runs on the UI thread, so this pass lets the selected row, the
                     ' group caption and the bar repaint between files.
                     GenSystem.DoEvents()
 
                 Next
+                Accept.Enabled = True
+                PrcClear.Enabled = True
 
                 'All files have been processed so tie up loose ends and exit
                 '-------------------------------------------------------------------------------------

@@ -233,6 +233,9 @@ Public Class AliTests
                 Frm.WrkGrd.Item(4, Row).Value = "90"
                 Frm.WrkGrd.Item(5, Row).Value = "Posts"
                 Frm.WrkGrd.Item(6, Row).Value = "type:Steel"
+                ' A second row left as the row defaults leave it, station and offset empty, is skipped.
+                Frm.WrkGrd.CurrentCell = Nothing : Frm.SelBlk.PerformClick()
+                Frm.WrkGrd.Item(1, Frm.WrkGrd.CurrentCell.RowIndex).Value = "" : Frm.WrkGrd.Item(2, Frm.WrkGrd.CurrentCell.RowIndex).Value = ""
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
@@ -283,7 +286,7 @@ Public Class AliTests
                 Frm.Accept.PerformClick()
             End Sub)
         Dim Majors = Inserts("AliMajCen").Select(Function(R) R.Value("MAJOR") & "+" & R.Value("MINOR")).ToList()
-        Assert.Equal({"10+00", "10+00", "11+00", "12+00"}, Majors)
+        Assert.Equal({"10+00", "11+00", "12+00"}, Majors)
         Assert.Equal(4, Inserts("AliMinMrk").Count)
         Dim Labels = Inserts("AliStaLin").Select(Function(R) R.Value("LABEL")).OrderBy(Function(T) T).ToList()
         Assert.Equal({"BP:10+00.00", "EP:12+57.08", "PC:11+00.00", "PT:12+57.08"}, Labels)

@@ -85,6 +85,14 @@ Public Class DrwTests
         Dim Mid As Polyline = HostTest.Ents(Of Polyline)()(2)
         ' The second line runs the other way and is turned to pair the samples.
         Assert.Equal({"0,5", "25,6.25", "50,7.5", "75,8.75", "100,10"}, Enumerable.Range(0, Mid.NumberOfVertices).Select(Function(I) Pnt(Mid.GetPoint3dAt(I))))
+        ' Lines of 30 and 100 in three parts each: both get the same number of samples.
+        HostTest.NewDrawing()
+        LabData.Add(LabData.Pline(False, 0, 0, 30, 0))
+        LabData.Add(LabData.Pline(False, 0, 10, 100, 10))
+        HostTest.Answer("ALL", "Sampling", "3")
+        DrwCmdUtils.PolylineMidway()
+        Mid = HostTest.Ents(Of Polyline)()(2)
+        Assert.Equal({"0,5", "21.6667,5", "43.3333,5", "65,5"}, Enumerable.Range(0, Mid.NumberOfVertices).Select(Function(I) Pnt(Mid.GetPoint3dAt(I))))
     End Sub
 
     <Fact>
@@ -118,6 +126,7 @@ Public Class DrwTests
     Public Sub DrwPrkGeoParamsChangeTheStalls()
         HostTest.NewDrawing()
         Dim Dlg As DrwParkCls = Nothing
+        Dim Res As DialogResult = DialogResult.OK
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of DrwParkCls)(Sub()
                                                                              HostTest.Answer("Params", "Single", "0,0", "40,0")
                                                                              DrwParkMod.Parking()
@@ -125,10 +134,18 @@ Public Class DrwTests
                                                                                       Dlg = Frm
                                                                                       Frm.StaWid.Value = 10
                                                                                       Frm.StaLen.Value = 20
+                                                                                      ' Saved to a spec file, changed, and loaded back from it.
+                                                                                      Dim SpcFil As String = HostTest.TempName("stalls.dps")
+                                                                                      HostFileDialog.FileDialogAnswered(Sub() Frm.FilSav.PerformClick(), SpcFil)
+                                                                                      Frm.StaWid.Value = 12
+                                                                                      HostFileDialog.FileDialogAnswered(Sub() Frm.FilLod.PerformClick(), SpcFil)
+                                                                                      ' The dialog stays open for Accept.
+                                                                                      Res = Frm.DialogResult
                                                                                       Frm.Accept.PerformClick()
                                                                                   End Sub)
         Dlg.Dispose()
         Assert.DoesNotContain(Msgs, Function(M) M.StartsWith("unexpected"))
+        Assert.Equal(DialogResult.None, Res)
         Dim Dat As Dictionary(Of String, String) = SupExtEntity.GetExtended(HostTest.Ents(Of BlockReference)().Single(), "DSMW_XDATA")
         Assert.Equal({"4", "20.0", "10.0"}, {Dat("Stalls"), Dat("Length"), Dat("Width")})
     End Sub

@@ -72,12 +72,13 @@ Public Class EntDatTests
     Public Sub EntDatConWritesTextsInsideEachBoundaryIntoItsFields()
         HostTest.NewDrawing()
         Dim Bnd As String = Square()
-        Give(Bnd, "NAME", "", "OWNER", "")
+        Give(Bnd, "NAME", "", "OWNER", "", "USE", "")
         LabData.Add(New DBText() With {.Position = New Point3d(10, 60, 0), .TextString = "Lot 4", .Height = 2})
         LabData.Add(New DBText() With {.Position = New Point3d(10, 40, 0), .TextString = "Smith", .Height = 2})
         LabData.Add(New DBText() With {.Position = New Point3d(10, 140, 0), .TextString = "Outside", .Height = 2})
+        LabData.Add(New MText() With {.Location = New Point3d(10, 20, 0), .Contents = "Garden", .TextHeight = 2})
         ' Stacked text: the texts from the top down fill the checked fields in their order.
-        Assert.Equal("NAME=Lot 4,OWNER=Smith", Contained(Bnd, Sub(Frm) Frm.OptSta.Checked = True))
+        Assert.Equal("NAME=Lot 4,OWNER=Smith,USE=Garden", Contained(Bnd, Sub(Frm) Frm.OptSta.Checked = True))
     End Sub
 
     <Fact>
@@ -135,6 +136,7 @@ Public Class EntDatTests
                                    Frm.PrcGrd.Item(2, 0).Value = "MTEXT"
                                    Frm.PrcGrd.Item(3, 0).Value = "Lot [LOT] [OWNER]"
                                    Frm.PrcGrd.Item(4, 0).Value = "2.5"
+                                   Frm.PrcGrd.Item(5, 0).Value = "90"
                                    Frm.RowAdd.PerformClick()
                                    Frm.PrcGrd.Item(1, 1).Value = "OWNER SW JO"
                                    Frm.PrcGrd.Item(2, 1).Value = "MTEXT"
@@ -146,6 +148,8 @@ Public Class EntDatTests
         Dim Txt As MText = HostTest.Ents(Of MText)().Single()
         Assert.Equal("Lot 12 Smith", Txt.Contents)
         Assert.Equal(2.5, Txt.TextHeight)
+        ' The rotation is given in degrees.
+        Assert.Equal(Math.PI / 2, Txt.Rotation, 9)
         Assert.Equal(New Point3d(50, 50, 0), Txt.Location)
         Assert.NotNull(Txt.GetXDataForApplication("DSMW_XDATADRAW"))
     End Sub

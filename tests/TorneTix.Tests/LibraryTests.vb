@@ -96,8 +96,8 @@ Public Class LibraryTests
     Public Sub AGeoTiffGridLoadsThroughGridFile()
         HostTest.NewDrawing()
         Dim TifFil As String = TempName("grid.tif")
-        ' Two rows of three 32-bit float cells, 10 units square, the top-left corner at (1000, 2020).
-        Dim Rows As Single()() = {New Single() {1, 2, 3}, New Single() {4, 5, 6}}
+        ' Two rows of three 32-bit float cells, 10 units square, the top-left corner at (1000, 2020); one cell holds no value (NaN).
+        Dim Rows As Single()() = {New Single() {1, 2, 3}, New Single() {4, Single.NaN, 6}}
         ' LibTiff writes the GeoTIFF tags once it knows them.
         Dim OldExt As Tiff.TiffExtendProc = Nothing
         OldExt = Tiff.SetTagExtender(
@@ -135,6 +135,8 @@ Public Class LibraryTests
         ' Cell centres: the first row of the file is the top (north) row.
         Near(New Point3d(1005, 2005, 4), Grd.GridNodePnt(0, 0))
         Near(New Point3d(1025, 2015, 3), Grd.GridNodePnt(1, 2))
+        ' The empty cell is a null cell, not an elevation of zero.
+        Assert.Equal(Grd.NullValue, Grd.GridNodePnt(0, 1).Z)
     End Sub
 
     <Fact>
@@ -145,18 +147,23 @@ Public Class LibraryTests
         Tbl.Columns.Add("Name", GetType(String))
         Tbl.Columns.Add("Lanes", GetType(Integer))
         Tbl.Columns.Add("Length", GetType(Double))
-        Tbl.Rows.Add("O'Neil Street", 2, 120.5)
-        Tbl.Rows.Add("Main", 4, 1500.25)
+        Tbl.Columns.Add("Paved", GetType(Boolean))
+        Tbl.Rows.Add("O'Neil Street", 2, 120.5, True)
+        Tbl.Rows.Add("Main", 4, 1500.25, False)
+        ' A road whose length is not known yet.
+        Tbl.Rows.Add("Mill Lane", 1, Nothing, True)
         ComSqlLite.PutSqlDataSet(DbFil, DatSet)
         Dim RedSet As DataSet = ComSqlLite.GetSqlDataSet(DbFil)
         Assert.Equal("roads", RedSet.DataSetName)
         Dim RedTbl As DataTable = RedSet.Tables("Roads")
-        Assert.Equal({"Name", "Lanes", "Length"}, RedTbl.Columns.Cast(Of DataColumn)().Select(Function(C) C.ColumnName).ToArray())
+        Assert.Equal({"Name", "Lanes", "Length", "Paved"}, RedTbl.Columns.Cast(Of DataColumn)().Select(Function(C) C.ColumnName).ToArray())
         Assert.Equal(GetType(Integer), RedTbl.Columns("Lanes").DataType)
-        Assert.Equal(2, RedTbl.Rows.Count)
+        Assert.Equal(3, RedTbl.Rows.Count)
         Assert.Equal("O'Neil Street", RedTbl.Rows(0)("Name"))
         Assert.Equal(4, RedTbl.Rows(1)("Lanes"))
         Assert.Equal(1500.25, CDbl(RedTbl.Rows(1)("Length")), 6)
+        Assert.Equal(False, RedTbl.Rows(1)("Paved"))
+        Assert.Equal(DBNull.Value, RedTbl.Rows(2)("Length"))
     End Sub
 
 End Class

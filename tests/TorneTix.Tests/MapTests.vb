@@ -100,6 +100,7 @@ Public Class MapTests
         Using Trn = Db().TransactionManager.StartTransaction()
             Dim MapExp As New MapFile With {.Entities = Entities(Of Entity)(Trn)}
             MapExp.Export(IO.Path.Combine(DirNam, "Roads.shp"))
+            MapExp.Export(IO.Path.Combine(DirNam, "Roads.gml"))
             Trn.Commit()
         End Using
         ' Both names are cut to SURFACE_TY, dBase's 10 characters; each field holds its own value.
@@ -108,6 +109,8 @@ Public Class MapTests
             Assert.Equal({"SURFACE_TY", "SURFACE_TY"}, Shp.FieldList.Take(2).Select(Function(F) F.FldNam))
         End Using
         Assert.Contains(" GravelPaved", IO.File.ReadAllText(IO.Path.Combine(DirNam, "Roads_L2.dbf")))
+        ' The line is one feature of a well-formed GML file, which GDAL reads.
+        AssertHas("Geometry: 3D Line String\s+Feature Count: 1\s[\s\S]*LINESTRING Z \(500000\.0* 4982950\.4 0,500000\.0* 4983950\.4 0\)", SurFileTests.Gdal("ogrinfo", "-ro -al """ & IO.Path.Combine(DirNam, "Roads.gml") & """"))
     End Sub
 
 
@@ -202,9 +205,10 @@ Public Class MapTests
         NewDrawingIn("UTM84-10N")
         Dim DirNam As String = DrawingInTempFolder()
         IO.Directory.CreateDirectory(IO.Path.Combine(DirNam, "Import"))
-        ' The input: two lines written to a shapefile in the drawing's Import folder, then erased.
+        ' The input: two lines and a spot written to shapefiles in the drawing's Import folder, then erased.
         Pline("500000,4982950.4", "500000,4983950.4")
         Pline("500100,4982950.4", "500200,4983000", "500300,4982950.4")
+        CadHost.HostCommands.AddToModelSpace(New DBPoint(New Point3d(500050, 4983000, 12.5)))
         Using Trn = Db().TransactionManager.StartTransaction()
             Dim MapExp As New MapFile With {.Entities = Entities(Of Entity)(Trn)}
             MapExp.Export(IO.Path.Combine(DirNam, "Import", "Roads.shp"))
@@ -219,6 +223,8 @@ Public Class MapTests
                 Frm.ImpFil.PerformClick()
                 Dim Row = Frm.ImpGrd.Rows(0)
                 RowTxt = CStr(Row.Cells(Frm.FilCol.Index).Value) & " " & CStr(Row.Cells(Frm.CntCol.Index).Value) & " " & CStr(Row.Cells(Frm.DrwCol.Index).Value)
+                ' The spot comes in as a survey point described by its record's elevation field.
+                Frm.ImpGrd.Rows(1).Cells(Frm.DrwCol.Index).Value = "CogoPoint" : Frm.ImpGrd.Rows(1).Cells(Frm.PrpCol.Index).Value = "Description:[_ELEV_]"
                 Frm.ImpPrc.PerformClick()
             End Sub)
         Assert.Equal("ROADS_L2 2 Polyline2d", RowTxt)
@@ -231,6 +237,7 @@ Public Class MapTests
             Assert.Equal("0", DatDic("_ELEV_"))
             Trn.Commit()
         End Using
+        Assert.Equal("12.5", Points.GetAll().Single().RawDescription)
     End Sub
 
     <Fact>
@@ -338,9 +345,16 @@ Public Class MapTests
             Dim Lin As Entity = Ms.AddLwPolyline(New List(Of Point3d) From {New Point3d(500000, 4982950.4, 0), New Point3d(500000, 4983950.4, 0)})
             Dim Lot As Entity = Ms.AddLwPolyline(New List(Of Point3d) From {New Point3d(500100, 4983000, 5), New Point3d(500200, 4983000, 5), New Point3d(500200, 4983100, 5), New Point3d(500100, 4983000, 5)})
             SupExtEntity.SetExtended(Lot, New Dictionary(Of String, String) From {{"OWNER", "Smith"}})
-            ' Tables are named for the layer and the type: SURVEY_PT, SURVEY_PL, SURVEY_PG.
+            ' A block insert goes out as a point (SURVEY_BI); a line on layer 0, a type with no table, is left out.
+            Dim BlkDef As New BlockTableRecord With {.Name = "Tree"}
+            CType(Trn.GetObject(Db().BlockTableId, OpenMode.ForWrite), BlockTable).Add(BlkDef) : Trn.AddNewlyCreatedDBObject(BlkDef, True)
+            Dim Cir As New Circle(Point3d.Origin, Vector3d.ZAxis, 1) : BlkDef.AppendEntity(Cir) : Trn.AddNewlyCreatedDBObject(Cir, True)
+            Dim Tre As New BlockReference(New Point3d(500080, 4983020, 3), BlkDef.ObjectId)
+            Ms.AppendEntity(Tre) : Trn.AddNewlyCreatedDBObject(Tre, True)
+            Ms.AddLine(New Point3d(500000, 4982000, 0), New Point3d(500010, 4982000, 0))
+            ' Tables are named for the layer and the type: SURVEY_PT, SURVEY_PL, SURVEY_PG, SURVEY_BI.
             Dim LayId As ObjectId = SupExtDatabase.LayerAdd(Db(), "Survey")
-            Pnt.LayerId = LayId : Lin.LayerId = LayId : Lot.LayerId = LayId
+            Pnt.LayerId = LayId : Lin.LayerId = LayId : Lot.LayerId = LayId : Tre.LayerId = LayId
             Trn.Commit()
         End Using
         Dim GdbFol As String = IO.Path.Combine(HostTest.TempDir(), "Survey.gdb")
@@ -360,6 +374,7 @@ Public Class MapTests
         AssertHas("NAME \(String\) = Well\s+DEPTH \(Real\) = 30.5\s+POINT Z \(500050 4983000 12.5\)", PntInf)
         AssertHas("Geometry: 3D Multi Line String\s+Feature Count: 1\s[\s\S]*LINESTRING Z \(\(500000.0* 4982950.4\d* 0,500000.0* 4983950.4\d* 0\)\)", SurFileTests.Gdal("ogrinfo", "-ro -al """ & GdbFol & """ SURVEY_PL"))
         AssertHas("Geometry: 3D Multi Polygon\s+Feature Count: 1\s[\s\S]*OWNER \(String\) = Smith\s+MULTIPOLYGON Z \(\(\(500100 4983000 5,", SurFileTests.Gdal("ogrinfo", "-ro -al """ & GdbFol & """ SURVEY_PG"))
+        AssertHas("Geometry: 3D Point\s+Feature Count: 1\s[\s\S]*POINT Z \(500080 4983020 3\)", SurFileTests.Gdal("ogrinfo", "-ro -al """ & GdbFol & """ SURVEY_BI"))
     End Sub
 
     <Fact>

@@ -43,6 +43,12 @@ Public Class PlcTests
         HostTest.Answer("Direction", "Interval", "5", "5,0", "35,0", "110")
         PlcCmdUtils.SetElevations()
         Assert.Equal({"110 CONTMIN", "105 CONTMIN", "100 CONTMAJ"}, Contours())
+        ' A tenth interval, upward from 99.8: the sums drift off 100 by a hair, yet 100 stays major.
+        HostTest.NewDrawing()
+        Ring(10, 0) : Ring(20, 0) : Ring(30, 0)
+        HostTest.Answer("Interval", "0.1", "5,0", "35,0", "99.8")
+        PlcCmdUtils.SetElevations()
+        Assert.Equal({"CONTMIN", "CONTMIN", "CONTMAJ"}, HostTest.Ents(Of Polyline)().Select(Function(P) P.Layer))
     End Sub
 
     <Fact>
@@ -67,7 +73,11 @@ Public Class PlcTests
     Public Sub PlcVolCalTabulatesTheGroupsVolumesAndDrawsTheGraph()
         HostTest.NewDrawing()
         Dim Low As String = Ring(30, 98), Mid As String = Ring(20, 100), Top As String = Ring(10, 102)
-        HostTest.Answer("Add", "Pond", Low & " " & Mid & " " & Top)
+        ' At 98 also an island of 100 inside the low contour and a separate pit of 100 beside it: 3600 - 100 + 100.
+        Dim Isl As String = Ring(5, 98)
+        Dim Pit As Polyline = LabData.Pline(True, 40, -5, 50, -5, 50, 5, 40, 5)
+        Pit.Elevation = 98
+        HostTest.Answer("Add", "Pond", Low & " " & Mid & " " & Top & " " & Isl & " " & LabData.Add(Pit))
         PlcCmdUtils.ContourGroup()
         Dim Rows As New List(Of String)
         HostTest.ShownDriven(New PlcVolumes, Sub(Frm)

@@ -215,9 +215,12 @@ Public Class PntFormTests
         Assert.Equal({"1,0,0,0,HUB", "2,0,10,0,REF", "3,-10,0,0,TAR"}, PntTest.Rows())
     End Sub
 
-    <Fact>
-    Public Sub PntEdtCluMergesEachClusterIntoItsLowestNumberedPoint()
-        PntTest.DrawingWith("1,0,0,10,A", "2,0,0.4,11,B", "3,50,50,0,C")
+    <Theory>
+    <InlineData("1,0,0,10,A|2,0,0.4,11,B|3,50,50,0,C", "1,0,0.2,10.5,A B|3,50,50,0,C")>
+    <InlineData("1,0,0,10,A|2,0,0.4,11,B|CP,0,0.2,12,X|3,50,50,0,C", "1,0,0.2,11,A B X|3,50,50,0,C|CP,0,0.2,12,X")>
+    Public Sub PntEdtCluMergesEachClusterIntoItsLowestNumberedPoint(pnts As String, expected As String)
+        ' A point whose name is not a number takes no part in the merge and stays as it was.
+        PntTest.DrawingWith(pnts.Split("|"c))
         Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntEditClusters)(Sub() PntTest.Shown(New TorneTix.PntEditClusters),
             Sub(Frm)
                 Frm.PntLow.Checked = True : Frm.CrdAvg.Checked = True : Frm.ElvAvg.Checked = True : Frm.DesCmb.Checked = True
@@ -227,7 +230,7 @@ Public Class PntFormTests
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
-        Assert.Equal({"1,0,0.2,10.5,A B", "3,50,50,0,C"}, PntTest.Rows())
+        Assert.Equal(expected.Split("|"c), PntTest.Rows())
     End Sub
 
     ''' <summary>Makes a block of that name with the attribute tags and inserts it at each x,y,z with the values given.</summary>
@@ -380,6 +383,11 @@ Public Class PntFormTests
     <Fact>
     Public Sub PntAddTrvComputesTheTraverseAndPostsItsPointsAndLines()
         PntTest.DrawingWith()
+        ' Raw files opened afterwards: a PRJ file's last observation and an SDR22 shot; each as "shot, target, distance".
+        Dim Raw As String = IO.Path.Combine(IO.Path.GetTempPath(), "PntTrv" & Process.GetCurrentProcess().Id)
+        IO.File.WriteAllLines(Raw & ".prj", {"AC SS", "PN 3", "HZ 90.0000", "DS 50.000"})
+        IO.File.WriteAllLines(Raw & ".sdr", {"00NMSDR22", "09F1   1   2  100.0000   90.0000   45.0000CODE"})
+        Dim Loaded As New List(Of String)
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAddTraverse)(Sub() PntTest.Shown(New TorneTix.PntAddTraverse),
             Sub(Frm)
                 ' Columns: tag, occupied, shot code, angle type, backsight, horizontal angle, vertical angle,
@@ -390,8 +398,15 @@ Public Class PntFormTests
                 Frm.CalCrd.PerformClick()
                 CType(Frm.TabPlt.Parent, Windows.Forms.TabControl).SelectedTab = Frm.TabPlt
                 Frm.PltBeg.PerformClick()
+                For Each Ext As String In {".prj", ".sdr"}
+                    HostFileDialog.FileDialogAnswered(Sub() Frm.TbrOpn.PerformClick(), Raw & Ext)
+                    For Each Row As Windows.Forms.DataGridViewRow In Frm.WrkGrd.Rows
+                        If Not Row.IsNewRow Then Loaded.Add(Row.Cells(2).Value & "," & Row.Cells(10).Value & "," & System.Convert.ToDouble(Row.Cells(7).Value, Globalization.CultureInfo.InvariantCulture))
+                    Next
+                Next
             End Sub)
         Assert.Empty(Msgs)
+        Assert.Equal({"SS,3,50", "SS,2,100"}, Loaded)
         ' The side shot turns a right angle clockwise from the backsight (west), so it runs north.
         Assert.Equal({"1,1000,2000,100,CP", "2,1000,2100,100,TRV", "3,1050,2100,100,SHOT"}, PntTest.Rows())
         ' The grid shows 1050.000; the point stands at the computed 1050.0004.

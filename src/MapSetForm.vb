@@ -102,25 +102,12 @@ Public Class MapSetForm
       Points.AutDic.Clear()
       '----- Read cells into dictionary
       For J = 0 To AutGrd.RowCount - 2
-        ' Cells are read by column name, so this still works if the columns are reordered. AutFnd
-        ' is the dictionary key, and every other column is stored as trimmed text without being
-        ' parsed.
+        ' AutFnd is the dictionary key; GridFormat reads the other columns.
         Dim DesRaw As String = System.Convert.ToString(AutGrd.Rows(J).Cells("AutFnd").Value).Trim
         If Not Points.AutDic.ContainsKey(DesRaw) Then
           ' A record is built only for a new key, so a duplicate row's values are ignored entirely
           ' rather than merged.
-          Dim TmpRec As New Points.PointFormat
-          With TmpRec
-            .VisSta = System.Convert.ToString(AutGrd.Rows(J).Cells("AutVis").Value).Trim
-            .InsLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutIns").Value).Trim
-            .InsCol = System.Convert.ToString(AutGrd.Rows(J).Cells("AutCol").Value).Trim
-            .PntLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutPnt").Value).Trim
-            .ElvLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutElv").Value).Trim
-            .DesLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutDes").Value).Trim
-            .SclFac = If(System.Convert.ToString(AutGrd.Rows(J).Cells("AutScl").Value).Trim = "", 1.0, CDbl(AutGrd.Rows(J).Cells("AutScl").Value))
-            .RotAng = If(System.Convert.ToString(AutGrd.Rows(J).Cells("AutRot").Value).Trim = "", 0.0, CDbl(AutGrd.Rows(J).Cells("AutRot").Value))
-          End With
-          Points.AutDic.Add(DesRaw, TmpRec)
+          Points.AutDic.Add(DesRaw, GridFormat(J))
         End If
       Next
       '----- Write dictionary to disk
@@ -132,6 +119,23 @@ Public Class MapSetForm
     '----- Close the form
     Close()
   End Sub
+
+  ''' <summary>
+  ''' The auto-format record of grid row J: the columns are read by name as trimmed text, except
+  ''' scale and rotation, which are numbers (a blank scale is 1 and a blank rotation 0).
+  ''' </summary>
+  Private Function GridFormat(J As Integer) As Points.PointFormat
+    With GridFormat
+      .VisSta = System.Convert.ToString(AutGrd.Rows(J).Cells("AutVis").Value).Trim
+      .InsLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutIns").Value).Trim
+      .InsCol = System.Convert.ToString(AutGrd.Rows(J).Cells("AutCol").Value).Trim
+      .PntLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutPnt").Value).Trim
+      .ElvLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutElv").Value).Trim
+      .DesLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutDes").Value).Trim
+      .SclFac = If(System.Convert.ToString(AutGrd.Rows(J).Cells("AutScl").Value).Trim = "", 1.0, CDbl(AutGrd.Rows(J).Cells("AutScl").Value))
+      .RotAng = If(System.Convert.ToString(AutGrd.Rows(J).Cells("AutRot").Value).Trim = "", 0.0, CDbl(AutGrd.Rows(J).Cells("AutRot").Value))
+    End With
+  End Function
 
   Private Sub Cancel_Click(sender As Object, e As EventArgs) Handles Cancel.Click
     Close()
@@ -291,18 +295,7 @@ Public Class MapSetForm
           For J As Integer = 0 To AutGrd.RowCount - 2
             Dim DesRaw As String = System.Convert.ToString(AutGrd.Rows(J).Cells("AutFnd").Value).Trim
             If Not TmpFmtDic.ContainsKey(DesRaw) Then
-              Dim TmpRec As New Points.PointFormat
-              With TmpRec
-                .VisSta = System.Convert.ToString(AutGrd.Rows(J).Cells("AutVis").Value).Trim
-                .InsLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutIns").Value).Trim
-                .InsCol = System.Convert.ToString(AutGrd.Rows(J).Cells("AutCol").Value).Trim
-                .PntLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutPnt").Value).Trim
-                .ElvLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutElv").Value).Trim
-                .DesLay = System.Convert.ToString(AutGrd.Rows(J).Cells("AutDes").Value).Trim
-                .SclFac = If(System.Convert.ToString(AutGrd.Rows(J).Cells("AutScl").Value).Trim = "", 1.0, CDbl(AutGrd.Rows(J).Cells("AutScl").Value))
-                .RotAng = If(System.Convert.ToString(AutGrd.Rows(J).Cells("AutRot").Value).Trim = "", 0.0, CDbl(AutGrd.Rows(J).Cells("AutRot").Value))
-              End With
-              TmpFmtDic.Add(DesRaw, TmpRec)
+              TmpFmtDic.Add(DesRaw, GridFormat(J))
             End If
           Next
           '----- Write to file

@@ -531,6 +531,17 @@ Partial Public Class PntAddTraverse
 				Dim OrgEst As String = ""
 				Dim OrgElv As String = ""
 				Dim OrgDes As String = ""
+				' Adds the record of the block gathered since the last AC line.
+				Dim AddBlock As Action = Sub()
+					If LnExOS = "SP" Then
+						AddRecord("T", "", LnExOS, "", "", "", _
+								  "", "", "", "", _
+								  OrgTgt, OrgNth, OrgEst, OrgElv, OrgDes)
+					Else
+						AddRecord("T", OrgPnt, LnExOS, LnTYpOS, OrgBak, OrgTaz, OrgTze, _
+								  OrgTsc, OrgHir, OrgShr, OrgTgt, OrgNth, OrgEst, OrgElv, OrgDes)
+					End If
+				End Sub
 
 				FileOpen(1, FilNam, OpenMode.Input)
 				Try
@@ -548,14 +559,7 @@ Partial Public Class PntAddTraverse
 								If Lin_ = "OS" OrElse
 									Lin_ = "SS" OrElse
 									Lin_ = "BS" Then
-									If LnExOS = "SP" Then
-										AddRecord("T", "", LnExOS, "", "", "", _
-												  "", "", "", "", _
-												  OrgTgt, OrgNth, OrgEst, OrgElv, OrgDes)
-									Else
-										AddRecord("T", OrgPnt, LnExOS, LnTYpOS, OrgBak, OrgTaz, OrgTze, _
-												  OrgTsc, OrgHir, OrgShr, OrgTgt, OrgNth, OrgEst, OrgElv, OrgDes)
-									End If
+									AddBlock()
 									' Only coordinates and the description reset, while the
 									' station, angles and heights carry into the next block.
 									OrgNth = ""
@@ -604,18 +608,8 @@ Partial Public Class PntAddTraverse
 							OrgElv = Val
 					End Select
 				Loop Until EOF(1)
-				If Lin_ = "OS" OrElse
-					Lin_ = "SS" OrElse
-					Lin_ = "BS" Then
-					If LnExOS = "SP" Then
-						AddRecord("T", "", LnExOS, "", "", "", _
-								  "", "", "", "", _
-								  OrgTgt, OrgNth, OrgEst, OrgElv, OrgDes)
-					Else
-						AddRecord("T", OrgPnt, LnExOS, LnTYpOS, OrgBak, OrgTaz, OrgTze, _
-								  OrgTsc, OrgHir, OrgShr, OrgTgt, OrgNth, OrgEst, OrgElv, OrgDes)
-					End If
-				End If
+				' The last block has no AC line after it, so it is written here.
+				If Lin_ = "OS" OrElse Lin_ = "SS" OrElse Lin_ = "BS" Then AddBlock()
 				Finally
 				FileClose(1)
 				End Try

@@ -164,6 +164,16 @@ Public Class FigDetReport
         End If
         ' The last vertex has no following segment, so only vertices before it get a segment row.
         If Lp < FigDat.Count - 1 Then
+          Dim SegSt1 As Teigha.Geometry.Point3d = FigDat.Item(Lp + 0).Point
+          Dim SegSt2 As Teigha.Geometry.Point3d = FigDat.Item(Lp + 1).Point
+          Dim SegAzm As Double = SupExtMath.Azimuth(SegSt1, SegSt2)
+          Dim SegBrg As String = CStr(IIf(MapDefault.GenUseAzi, GenFormat.FmtDmsAng(SegAzm, 0), GenFormat.FmtBearing(SegAzm, 0, 0)))
+          Dim SegDis As Double = SupExtMath.Distance(SegSt1, SegSt2, False)
+          Dim SegDst As String = Format(SegDis, FmtDst)
+          ' The running point advances whether or not segment rows are shown. It is rebuilt from
+          ' the displayed bearing text and displayed distance, not the raw geometry. The closure
+          ' figures at 777–797 therefore measure the rounding shown in the report.
+          IniSto = SupExtMath.PntPolar(IniSto, GenConvert.Brg2Az(SegBrg), GenStrings.ToDouble(SegDst), Double.MinValue)
           If ShoBrg.Checked = True Or ShoDis.Checked = True Or HasArcs = True Or SlpTog.Checked = True Or VerTog.Checked = True Or GrdTog.Checked = True Or DegTog.Checked = True Or RatTog.Checked = True Then
             TxtHld.Append("<tr>")
             ' The blank cells put segment values in their own columns, on rows between the vertex
@@ -178,20 +188,10 @@ Public Class FigDetReport
             If ShoElv.Checked Then
               TxtHld.Append("<td>&nbsp;</td>")
             End If
-            Dim SegSt1 As Teigha.Geometry.Point3d = FigDat.Item(Lp + 0).Point
-            Dim SegSt2 As Teigha.Geometry.Point3d = FigDat.Item(Lp + 1).Point
             Dim SegMid As Teigha.Geometry.Point3d = SupExtPoint3d.HalfWayTo(SegSt1, SegSt2)
-            Dim SegAzm As Double = SupExtMath.Azimuth(SegSt1, SegSt2)
-            Dim SegBrg As String = CStr(IIf(MapDefault.GenUseAzi, GenFormat.FmtDmsAng(SegAzm, 0), GenFormat.FmtBearing(SegAzm, 0, 0)))
-            Dim SegDis As Double = SupExtMath.Distance(SegSt1, SegSt2, False)
-            Dim SegDst As String = Format(SegDis, FmtDst)
             ' This starts as the chord midpoint. For a solved arc it becomes the arc midpoint, so
             ' the three-point arc at 681 passes through the curve itself.
             Dim CtrPnt As Teigha.Geometry.Point3d = SupExtPoint3d.HalfWayTo(SegSt1, SegSt2)
-            ' The running point is rebuilt from the displayed bearing text and displayed distance,
-            ' not the raw geometry. The closure figures at 777–797 therefore measure the rounding
-            ' shown in the report.
-            IniSto = SupExtMath.PntPolar(IniSto, GenConvert.Brg2Az(SegBrg), GenStrings.ToDouble(SegDst), Double.MinValue)
             If ShoBrg.Checked Then
               TxtHld.Append(ColOne.Replace("<td>", "<td valign='top' nowrap>") & SegBrg.Replace(" ", "&nbsp;") & ColEnd)
             End If
@@ -305,14 +305,7 @@ Public Class FigDetReport
             TxtHld.Append("</tr>")
             TxtHld.AppendLine()
           Else
-            ' With no segment columns shown, the running point and length still advance for the
-            ' closure figures.
-            Dim SegSt1 As Teigha.Geometry.Point3d = FigDat.Item(Lp + 0).Point
-            Dim SegSt2 As Teigha.Geometry.Point3d = FigDat.Item(Lp + 1).Point
-            Dim SegAzm As Double = SupExtMath.Azimuth(SegSt1, SegSt2)
-            Dim SegBrg As String = CStr(IIf(MapDefault.GenUseAzi, GenFormat.FmtDmsAng(SegAzm, 0), GenFormat.FmtBearing(SegAzm, 0, 0)))
-            Dim SegDis As Double = SupExtMath.Distance(SegSt1, SegSt2, False)
-            IniSto = SupExtMath.PntPolar(IniSto, GenConvert.Brg2Az(SegBrg), GenStrings.ToDouble(Format(SegDis, FmtDst)), Double.MinValue)
+            ' With no segment columns shown, the length still advances for the closure figures.
             Figlen += SegDis
           End If
         End If

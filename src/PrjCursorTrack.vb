@@ -108,7 +108,7 @@ Public Class PrjCursorTrack
                 ' The same temp file name is reused, so each request overwrites the previous XML.
                 FilNam = System.IO.Path.GetTempPath & "Untitled.xml"
                 File.WriteAllText(FilNam, XmlStr)
-                System.Diagnostics.Process.Start("iexplore.exe", FilNam)
+                System.Diagnostics.Process.Start("iexplore.exe", """" & FilNam & """")
             Else
                 MsgBox("No XML Content Obtained")
             End If
@@ -125,6 +125,18 @@ Public Class PrjCursorTrack
         GenRegistry.RegPutValue("MapWorks", ObjKey, "CrdElv", CrdElv.Checked)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "CrdEch", CrdEch.Checked)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "CrdDec", CrdDec.Text)
+    End Sub
+
+    Private Sub MainForm_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+
+        'Release callbacks added in MainForm_Load, which runs only once
+        RemoveHandler IntelliCAD.ApplicationServices.Core.Application.DocumentManager.DocumentCreated, AddressOf DocCreated
+        RemoveHandler IntelliCAD.ApplicationServices.Core.Application.DocumentManager.DocumentBecameCurrent, AddressOf DocActivated
+        RemoveHandler IntelliCAD.ApplicationServices.Core.Application.DocumentManager.DocumentToBeDestroyed, AddressOf DocToBeDestroyed
+        If Core.Application.DocumentManager.MdiActiveDocument IsNot Nothing Then
+            RemoveHandler Core.Application.DocumentManager.MdiActiveDocument.CommandEnded, AddressOf DocCommandEnded
+            RemoveHandler Core.Application.DocumentManager.MdiActiveDocument.Editor.PointMonitor, AddressOf HoverCallBack
+        End If
     End Sub
 
     Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -233,14 +245,14 @@ Public Class PrjCursorTrack
     Private Sub DocCommandEnded(sender As Object, e As CommandEventArgs)
         Dim CtlPnt As Point3d
 
-        If SysEna.Checked AndAlso CrdEch.Checked Then
+        If SysEna.Checked Then
 
             ' Both commands can change the drawing's system, so row 0 is re-read when they end.
             If e.GlobalCommandName.ToUpper = "ADESETCRDSYS" Then
                 DocActivated(Nothing, Nothing)
             ElseIf e.GlobalCommandName.ToUpper = "PRJDWGSYS" Then
                 DocActivated(Nothing, Nothing)
-            ElseIf e.GlobalCommandName.ToUpper = "ID" AndAlso (SysEna.Checked And AppCommand.CurTrk.Visible) Then
+            ElseIf e.GlobalCommandName.ToUpper = "ID" AndAlso CrdEch.Checked AndAlso (SysEna.Checked And AppCommand.CurTrk.Visible) Then
 
                 ' LASTPOINT holds the point picked by ID in drawing coordinates. This is the
                 ' source point for every row.
@@ -364,6 +376,13 @@ Public Class PrjCursorTrack
                 ' selection unless the user clicks a row.
                 CrdGrd.CurrentCell = Nothing
             Catch ex As Exception
+                Debug.Print(ex.Message)
+                For Idx As Integer = 0 To CrdGrd.RowCount - 1
+                    CrdGrd.Item(1, Idx).Value = ""
+                    CrdGrd.Item(2, Idx).Value = ""
+                    CrdGrd.Item(3, Idx).Value = ""
+                Next Idx
+                CrdGrd.ResumeLayout()
             End Try
         End If
     End Sub

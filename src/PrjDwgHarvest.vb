@@ -291,17 +291,17 @@ Public Class PrjDwgHarvest
                                     ' Northing is Y and easting is X, so each corner is written Y
                                     ' before X to match the header. A corner at X=500, Y=200
                                     ' becomes "200,500".
-                                    WrkRec = WrkRec & DwgDat.MinPnt.Y & ","
-                                    WrkRec = WrkRec & DwgDat.MinPnt.X & ","
-                                    WrkRec = WrkRec & DwgDat.MinPnt.Z & ","
-                                    WrkRec = WrkRec & DwgDat.MaxPnt.Y & ","
-                                    WrkRec = WrkRec & DwgDat.MaxPnt.X & ","
-                                    WrkRec = WrkRec & DwgDat.MaxPnt.Z & ","
+                                    WrkRec = WrkRec & DwgDat.MinPnt.Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                                    WrkRec = WrkRec & DwgDat.MinPnt.X.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                                    WrkRec = WrkRec & DwgDat.MinPnt.Z.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                                    WrkRec = WrkRec & DwgDat.MaxPnt.Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                                    WrkRec = WrkRec & DwgDat.MaxPnt.X.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                                    WrkRec = WrkRec & DwgDat.MaxPnt.Z.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
                                     If DwgDat.PrpDat IsNot Nothing Then
                                         For Each Dictionar As KeyValuePair(Of String, String) In DwgDat.PrpDat
                                             ' Properties share the last column, separated by
                                             ' spaces.
-                                            WrkRec = WrkRec & Dictionar.Key & ":" & Dictionar.Value & " "
+                                            WrkRec = WrkRec & Dictionar.Key & Dictionar.Value & " "
                                         Next
                                     End If
 
@@ -459,7 +459,7 @@ Public Class PrjDwgHarvest
                                         ' KML wants longitude,latitude,altitude. After the LL84
                                         ' transform X is longitude and Y is latitude. Altitude has
                                         ' no effect because of clampToGround.
-                                        TxtKml.AppendLine(StrDup(8, vbTab) & DwgPlg(VerTec).X.ToString & "," & DwgPlg(VerTec).Y.ToString() & "," & GenFormat.FormatSig(DwgPlg(VerTec).Z, 16))
+                                        TxtKml.AppendLine(StrDup(8, vbTab) & DwgPlg(VerTec).X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & DwgPlg(VerTec).Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & GenFormat.FormatSig(DwgPlg(VerTec).Z, 16))
                                     Next
                                     TxtKml.AppendLine(StrDup(7, vbTab) & "</coordinates>")
                                     TxtKml.AppendLine(StrDup(6, vbTab) & "</LinearRing>")
@@ -482,7 +482,7 @@ Public Class PrjDwgHarvest
 
                                     '...pushpin ...
                                     TxtKml.AppendLine(StrDup(3, vbTab) & "<Placemark>")
-                                    TxtKml.AppendLine(StrDup(4, vbTab) & "<name>" & System.IO.Path.GetFileNameWithoutExtension(DwgDat.DwgNam) & "</name>")
+                                    TxtKml.AppendLine(StrDup(4, vbTab) & "<name>" & System.Net.WebUtility.HtmlEncode(System.IO.Path.GetFileNameWithoutExtension(DwgDat.DwgNam)) & "</name>")
                                     '   Description
                                     TxtKml.Append(StrDup(4, vbTab) & "<description><![CDATA[<table>")
                                     If DwgDat.PrvBmp IsNot Nothing Then
@@ -515,14 +515,14 @@ Public Class PrjDwgHarvest
                                     TxtKml.Append("</table>" & "]" & "]" & ">" & "</desc" & "ription>" & vbCrLf)
 
                                     TxtKml.AppendLine(StrDup(4, vbTab) & "<styleUrl>")
-                                    TxtKml.AppendLine(StrDup(5, vbTab) & "#m_" & "ylw-pushpin")
+                                    TxtKml.AppendLine(StrDup(5, vbTab) & "#s_" & "ylw-pushpin")
                                     TxtKml.AppendLine(StrDup(4, vbTab) & "</styleUrl>")
                                     TxtKml.AppendLine(StrDup(4, vbTab) & "<Point>")
                                     TxtKml.AppendLine(StrDup(5, vbTab) & "<coordinates>")
                                     ' The pushpin is the source-system midpoint of the extents
                                     ' transformed to LL84, which need not be the centre of the
                                     ' transformed box.
-                                    TxtKml.AppendLine(StrDup(6, vbTab) & SupExtPoint3d.ToStringXY(AncLat, ""))
+                                    TxtKml.AppendLine(StrDup(6, vbTab) & AncLat.X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & AncLat.Y.ToString(System.Globalization.CultureInfo.InvariantCulture))
                                     TxtKml.AppendLine(StrDup(5, vbTab) & "</coordinates>")
                                     TxtKml.AppendLine(StrDup(4, vbTab) & "</Point>")
                                     TxtKml.AppendLine(StrDup(3, vbTab) & "</Placemark>")
@@ -541,7 +541,7 @@ Public Class PrjDwgHarvest
 
                             '...save ...
                             '   Get it ready
-                            Using KmlTxt As New StreamWriter(Me.TarFil.Text, False, System.Text.Encoding.Default)
+                            Using KmlTxt As New StreamWriter(Me.TarFil.Text, False, System.Text.Encoding.UTF8)
                                 '   Write it
                                 KmlTxt.Write(TxtKml.ToString)
                                 '   Wrap it

@@ -18,9 +18,9 @@ Public Class PrjDwgSysSet
         If GenStrings.IsValid(SysNam.Text) = True Then
             Using DBTrans As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                 Dim MSpcDef As BlockTableRecord = SupExtDatabase.ModelSpace(SupExtDatabase.ActDbs, OpenMode.ForWrite)
-                ' The code is stored before its details are read.
-                If Project.DwgCodeSet(SysNam.Text) = True Then
-                    Dim PrjDef As Project.PrjDatRec = Project.SystemDetails(SysNam.Text)
+                ' The details are read before the code is stored.
+                Dim PrjDef As Project.PrjDatRec = Project.SystemDetails(SysNam.Text)
+                If PrjDef.ValRes = False OrElse Project.DwgCodeSet(SysNam.Text) = True Then
                     If PrjDef.ValRes = True Then
                         Core.Application.SetSystemVariable("GEOMARKERVISIBILITY", IIf(GeoMrk.Checked = True, 1, 0))
                         If ZomExt.Checked = True Then
@@ -206,13 +206,6 @@ Public Class PrjDwgSysSet
                 ' an EPSG number all end up as one stored name.
                 SysNam.Text = PrjDef.AutCod
                 SysNum.Text = PrjDef.EpsCod
-                SysDes.Text = PrjDef.DesStr
-                If GenStrings.IsValid(SysUni.Text) = True Then
-                    SysDes.Text &= " " & GenStrings.ToCase(SysUni.Text, GenStrings.CaseMethod.Proper)
-                End If
-                If GenStrings.IsValid(PrjDef.SysRef) Then
-                    SysDes.Text &= " / " & PrjDef.SysRef
-                End If
                 If PrjDef.SysTyp = "P" Then
                     Select Case PrjDef.UniVal
                         Case UnitsValue.Feet
@@ -230,6 +223,13 @@ Public Class PrjDwgSysSet
                     SysUni.Tag = PrjDef.UniVal
                 Else
                     SysUni.Tag = 0
+                End If
+                SysDes.Text = PrjDef.DesStr
+                If GenStrings.IsValid(SysUni.Text) = True Then
+                    SysDes.Text &= " " & GenStrings.ToCase(SysUni.Text, GenStrings.CaseMethod.Proper)
+                End If
+                If GenStrings.IsValid(PrjDef.SysRef) Then
+                    SysDes.Text &= " / " & PrjDef.SysRef
                 End If
             End If
         Else

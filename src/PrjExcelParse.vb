@@ -21,7 +21,9 @@ Public Class PrjExcelParse
     '
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
         If GenStrings.IsValid(RowBeg.Text) AndAlso GenStrings.IsValid(RowEnd.Text) Then
-            Dim xObj As Object
+            Dim xObj As Object = Nothing
+            Dim PrgOn As Boolean = False
+            Dim LstRow As Integer = 0
             Try
                 Dim ExlRow As New List(Of Object)
                 xObj = GetObject(, "Excel.Application")         'Get Excel object
@@ -38,7 +40,9 @@ Public Class PrjExcelParse
                 ' below the beginning, the loop does nothing.
                 Dim Dif = Fin - Beg + 1
                 ProgressInit(ActEdt, "Processing: ", Dif)
+                PrgOn = True
                 For i = Beg To Fin
+                    LstRow = i
                     ' Cells on the application object refers to the active sheet. An empty or
                     ' non-numeric cell raises in ValueCheck, so earlier rows are already updated
                     ' and later rows are left untouched.
@@ -54,7 +58,14 @@ Public Class PrjExcelParse
                 Next
                 ProgressStop(ActEdt)
             Catch ex As Exception
-                MsgBox("Excel Does Not Appear Ready", MsgBoxStyle.Exclamation, Text)
+                If PrgOn Then ProgressStop(ActEdt)
+                If xObj Is Nothing Then
+                    MsgBox("Excel Does Not Appear Ready", MsgBoxStyle.Exclamation, Text)
+                ElseIf LstRow > 0 Then
+                    MsgBox("Stopped at row " & LstRow & ": " & ex.Message, MsgBoxStyle.Exclamation, Text)
+                Else
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation, Text)
+                End If
             Finally
                 xObj = Nothing
             End Try

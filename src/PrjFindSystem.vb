@@ -20,7 +20,7 @@ Public Class PrjFindSystem
     '
     If (ResGrd.SelectedRows.Count = 1) Then
       '
-      Dim DwgCod As String = CStr(ResGrd(0, ResGrd.CurrentCell.RowIndex).Value)
+      Dim DwgCod As String = CStr(ResGrd(0, ResGrd.SelectedRows(0).Index).Value)
       '
       Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
         '

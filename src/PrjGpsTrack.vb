@@ -399,6 +399,8 @@ Public Class PrjGpsTrack
                                         ' elevation for this surface.
                                         If SurElv > -32000 Then
                                             SupExtPoint3d.SetElevAbsolute(SurPnt, SurElv)
+                                            SurGrd.Item(2, SurInd).Value = SurPnt.Z
+                                            SurGrd.Item(3, SurInd).Value = CurPnt.Z - SurPnt.Z
                                         End If
 
                                     End If
@@ -567,6 +569,15 @@ Public Class PrjGpsTrack
 
     End Sub
 
+    Private Sub MainForm_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) _
+             Handles Me.Disposed
+
+        REM *** Release Callbacks added in MainForm_Load, which runs only once
+        RemoveHandler Application.DocumentManager.DocumentBecameCurrent, AddressOf DocActivated
+        RemoveHandler Application.SystemVariableChanged, AddressOf SysVarChanged
+
+    End Sub
+
     Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles MyBase.Load
 
@@ -600,8 +611,8 @@ Public Class PrjGpsTrack
 
         REM *** Update Form ComPort Options
         For Each ComNam As String In SerialPort.GetPortNames
-            ' Only the first four characters of each port name are kept, as in "COM3".
-            ComLst.Items.Add(ComNam.Substring(0, 4))
+            ' Each port name is added as reported, as in "COM3".
+            ComLst.Items.Add(ComNam)
         Next
 
         REM *** Update Form Options
@@ -640,9 +651,9 @@ Public Class PrjGpsTrack
         Handles MasTim.Tick
 
         REM *** Upate Satellite Information
-        If WasUpd Then
-            ' This line changes only after a new fix, so the seconds shown are measured right
-            ' after that update.
+        If WasUpd Or GpsTim.Enabled Then
+            ' This line refreshes on every tick while connected, so the seconds shown grow
+            ' when no new fix arrives.
             UpdInf.Text = LstSat.ToString & " Satellites, " & Now.Subtract(LstTim).TotalSeconds.ToString("0.0") & " Seconds"
             WasUpd = False
         End If

@@ -437,7 +437,7 @@ Public Class PrjFormTests
             GpsCtl.MasTim.Enabled = False
         End Try
         AssertHas("^N ?45\D+0*0\D+0*0\D* ?E 100\.0$", GuiTxt)
-        ' (The port list holds the first four letters of each port name, "COM1" on Windows; the stored
+        ' (The port list holds each port name as reported, "COM1" on Windows; the stored
         ' COM9 is not among this machine's ports, so no port is chosen.)
         Assert.Single(Msgs)
         Assert.NotEqual("1", ActTag)

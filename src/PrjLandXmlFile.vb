@@ -135,6 +135,12 @@ Public Partial Class PrjLandXmlFile
                         appNde.Attributes("timeStamp").InnerText =
                             CStr(System.IO.File.GetLastWriteTime(My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".dll"))
 
+                        ' The file's numbers are read and written in the invariant culture,
+                        ' whatever the machine's culture.
+                        Dim OldCul As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
+                        System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
+                        Try
+
                         ' ---------------------------------
                         ' Convert Alignments
                         ' ---------------------------------
@@ -143,8 +149,8 @@ Public Partial Class PrjLandXmlFile
 
                                 ' Adjust Alignment Attributes
                                 With alg.Attributes
-                                    ' CDbl parses in the current culture, and the scaled Double is
-                                    ' written back through that same culture's string conversion.
+                                    ' CDbl parses in the invariant culture set above, and the
+                                    ' scaled Double is written back through that culture too.
                                     .Item("length").InnerText =
                                         CDbl(.Item("length").InnerText) * UniSca
                                     .Item("staStart").InnerText =
@@ -235,9 +241,10 @@ Public Partial Class PrjLandXmlFile
 
                                 ' Profile values are stations and elevations, not plan
                                 ' coordinates, so they are only scaled and never projected. With a
-                                ' scale of 1 they are left untouched. Each Alignment reaching here
-                                ' must contain a Profile.
-                                If Not UniSca.Equals(1) Then
+                                ' scale of 1 they are left untouched. An Alignment without a
+                                ' Profile is skipped here.
+                                If Not UniSca.Equals(1) AndAlso
+                                        alg.SelectSingleNode(".//lx:Profile", xNmr) IsNot Nothing Then
 
                                     ' Adjust Profile Information
                                     For Each prf As Xml.XmlNode In
@@ -588,10 +595,11 @@ Public Partial Class PrjLandXmlFile
                                         maxElv = Math.Max(maxElv, orgP.Z)
                                     Next
                                     ' Record Elevation Range
-                                    gnrNde.Attributes("elevMin").InnerText = minElv.ToString
-                                    ' elevMin and elevMax must already exist on Definition. The
-                                    ' range is taken from the Z values returned by TransformPoint.
-                                    gnrNde.Attributes("elevMax").InnerText = maxElv.ToString
+                                    DirectCast(gnrNde, Xml.XmlElement).SetAttribute("elevMin", minElv.ToString)
+                                    ' elevMin and elevMax are set on Definition, and added when
+                                    ' absent. The range is taken from the Z values returned by
+                                    ' TransformPoint.
+                                    DirectCast(gnrNde, Xml.XmlElement).SetAttribute("elevMax", maxElv.ToString)
                                 End If
 
                                 ' Handle Breaklines
@@ -725,6 +733,10 @@ Public Partial Class PrjLandXmlFile
 
                         ' Save Changes to XML Document
                         xDoc.Save(TarFil.Text)
+
+                        Finally
+                            System.Threading.Thread.CurrentThread.CurrentCulture = OldCul
+                        End Try
 
                     End Using
 
@@ -863,15 +875,6 @@ Public Partial Class PrjLandXmlFile
             If SrcDet.ValRes Then
                 SrcCod.Text = SrcDet.AutCod
                 SrcNum.Text = SrcDet.EpsCod
-                SrcDes.Text = SrcDet.DesStr
-                ' Check for Units
-                If GenStrings.IsValid(SrcUni.Text) Then
-                    SrcDes.Text &= " " & GenStrings.ToCase(SrcUni.Text, GenStrings.CaseMethod.Title)
-                End If
-                ' Check for Reference
-                If GenStrings.IsValid(SrcDet.SysRef) Then
-                    SrcDes.Text &= " / " & SrcDet.SysRef
-                End If
                 ' Manage Validated Projection
                 If SrcDet.SysTyp = "P" Then
                     ' Unit text is set only for codes 2 and 6; any other code leaves the previous
@@ -885,6 +888,15 @@ Public Partial Class PrjLandXmlFile
                     SrcUni.Tag = SrcDet.UniVal
                 Else
                     SrcUni.Tag = 0
+                End If
+                SrcDes.Text = SrcDet.DesStr
+                ' Check for Units
+                If GenStrings.IsValid(SrcUni.Text) Then
+                    SrcDes.Text &= " " & GenStrings.ToCase(SrcUni.Text, GenStrings.CaseMethod.Title)
+                End If
+                ' Check for Reference
+                If GenStrings.IsValid(SrcDet.SysRef) Then
+                    SrcDes.Text &= " / " & SrcDet.SysRef
                 End If
             End If
         Else
@@ -953,15 +965,6 @@ Public Partial Class PrjLandXmlFile
             If TarDet.ValRes Then
                 TarCod.Text = TarDet.AutCod
                 TarNum.Text = TarDet.EpsCod
-                TarDes.Text = TarDet.DesStr
-                ' Check for Units
-                If GenStrings.IsValid(TarUni.Text) Then
-                    TarDes.Text &= " " & GenStrings.ToCase(TarUni.Text, GenStrings.CaseMethod.Title)
-                End If
-                ' Check for Reference
-                If GenStrings.IsValid(TarDet.SysRef) Then
-                    TarDes.Text &= " / " & TarDet.SysRef
-                End If
                 ' Manage Validated Projection
                 If TarDet.SysTyp = "P" Then
                     Select Case TarDet.UniVal
@@ -971,6 +974,15 @@ Public Partial Class PrjLandXmlFile
                     TarUni.Tag = TarDet.UniVal
                 Else
                     TarUni.Tag = 0
+                End If
+                TarDes.Text = TarDet.DesStr
+                ' Check for Units
+                If GenStrings.IsValid(TarUni.Text) Then
+                    TarDes.Text &= " " & GenStrings.ToCase(TarUni.Text, GenStrings.CaseMethod.Title)
+                End If
+                ' Check for Reference
+                If GenStrings.IsValid(TarDet.SysRef) Then
+                    TarDes.Text &= " / " & TarDet.SysRef
                 End If
             End If
         Else

@@ -177,6 +177,8 @@ Public Class PrjObjectTran : Inherits System.Windows.Forms.Form
         'Load the system data.
         Dim SrcData As PrjDatRec = SystemDetails(SrcTxt.Text)
         SrcDes.Text = DisplayDescription(SrcData)
+        ' Objects selected before both systems were named get their extents and Accept now.
+        If OidLst.Count > 0 AndAlso Not Accept.Enabled Then CalculateProjection()
     End Sub
 
     Private Sub ShoHlp_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShoHlp.Click
@@ -203,6 +205,7 @@ Public Class PrjObjectTran : Inherits System.Windows.Forms.Form
         'Load the system data.
         Dim TarData As PrjDatRec = SystemDetails(TarTxt.Text)
         TarDes.Text = DisplayDescription(TarData)
+        If OidLst.Count > 0 AndAlso Not Accept.Enabled Then CalculateProjection()
     End Sub
 
     Public Sub CalculateProjection()
@@ -257,6 +260,6 @@ Public Class PrjObjectTran : Inherits System.Windows.Forms.Form
         End If
         ' The count covers every selected ID, including objects with no extents.
         ObjRes.Text = "(" & Format(OidLst.Count) & ") Objects Selected"
-        Accept.Enabled = True
+        Accept.Enabled = SrcTxt.Text.Length > 0 AndAlso TarTxt.Text.Length > 0
     End Sub
 End Class

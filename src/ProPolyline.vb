@@ -172,11 +172,11 @@ Public Class ProPolyline
         'No path selected yet
         If ProPts.Count = 0 Then Exit Sub
 
-        ' Grid left comes from the first point and grid right from the last, so the limits follow
-        ' the vertex order. The left edge passes the negated interval and the right edge the
+        ' Grid left comes from the lowest station and grid right from the highest, whatever the
+        ' vertex order. The left edge passes the negated interval and the right edge the
         ' positive one.
-        GrdLft.Text = GenDouble.RoundBy(ProPts(0).X, -GenStrings.ToInteger(HorInt.Text)).ToString("0.00")
-        GrdRgt.Text = GenDouble.RoundBy(ProPts(ProPts.Count - 1).X, +GenStrings.ToInteger(HorInt.Text)).ToString("0.00")
+        GrdLft.Text = GenDouble.RoundBy(ProPts.Min(Function(P) P.X), -GenStrings.ToDouble(HorInt.Text)).ToString("0.00")
+        GrdRgt.Text = GenDouble.RoundBy(ProPts.Max(Function(P) P.X), +GenStrings.ToDouble(HorInt.Text)).ToString("0.00")
 
     End Sub
 
@@ -386,10 +386,10 @@ Public Class ProPolyline
         '-----------------------------------------------------------------------------
         'Recalculates station and grid values
 
-        GrdTop.Text = GenDouble.RoundBy(GenStrings.ToDouble(ElvMax.Text), +GenStrings.ToInteger(VerInt.Text)).ToString("0.00")
+        GrdTop.Text = GenDouble.RoundBy(GenStrings.ToDouble(ElvMax.Text), +GenStrings.ToDouble(VerInt.Text)).ToString("0.00")
         ' There is no guard here: before a path is picked both labels read "0.00", so the grid top
         ' and bottom are derived from zero.
-        GrdBot.Text = GenDouble.RoundBy(GenStrings.ToDouble(ElvMin.Text), -GenStrings.ToInteger(VerInt.Text)).ToString("0.00")
+        GrdBot.Text = GenDouble.RoundBy(GenStrings.ToDouble(ElvMin.Text), -GenStrings.ToDouble(VerInt.Text)).ToString("0.00")
 
     End Sub
 

@@ -12,6 +12,23 @@ Imports DotNetSupp
 Public Module PrjCmdUtils
 	Private Const AltBlk As String = "GeoPosMrk"
 
+	' Split a comma-separated line, keeping commas inside double quotes within their field
+	Private Function SplitCsv(ByVal sLine As String) As List(Of String)
+		Dim lOut As New List(Of String)
+		Dim sb As New System.Text.StringBuilder
+		Dim blnQuo As Boolean = False
+		For Each c As Char In sLine
+			If c = """"c Then blnQuo = Not blnQuo
+			If c = ","c AndAlso Not blnQuo Then
+				lOut.Add(sb.ToString) : sb.Clear()
+			Else
+				sb.Append(c)
+			End If
+		Next
+		lOut.Add(sb.ToString)
+		Return lOut
+	End Function
+
 	' Draw Alternate Coordinates Point
 	Public Sub AltCrdEntry()
 		' Command Help
@@ -46,7 +63,7 @@ Public Module PrjCmdUtils
 
 		' This builds the typed form "x,y" plus Enter. For example, (1234.5, 678.9) becomes
 		' "1234.5,678.9" and a carriage return.
-		Dim sKey As String = ptX.X.ToString & "," & ptX.Y.ToString & vbCr
+		Dim sKey As String = ptX.X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & ptX.Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & vbCr
 		' The string is sent as command-line input, so it answers whatever point prompt is pending
 		' when this runs.
 		SendCommand(ActEdt, sKey, False, True, True)
@@ -450,10 +467,10 @@ Public Module PrjCmdUtils
 						If xRoot.HasChildNodes = True Then
 							' Create Children
 							Dim xCnode As Xml.XmlNode = xRoot.FirstChild
-							' Only the first result is used. lon and lat are converted from
-							' attribute text by implicit conversion.
-							Dim dblLon As Double = xCnode.Attributes.GetNamedItem("lon").Value
-							Dim dblLat As Double = xCnode.Attributes.GetNamedItem("lat").Value
+							' Only the first result is used. lon and lat are parsed from
+							' attribute text with the invariant culture.
+							Dim dblLon As Double = Double.Parse(xCnode.Attributes.GetNamedItem("lon").Value, System.Globalization.CultureInfo.InvariantCulture)
+							Dim dblLat As Double = Double.Parse(xCnode.Attributes.GetNamedItem("lat").Value, System.Globalization.CultureInfo.InvariantCulture)
 							' Create & Project Point3d
 							Dim ll84 As New Point3d(dblLon, dblLat, 0)
 							' Nominatim returns WGS84 longitude and latitude. The point is
@@ -502,7 +519,7 @@ Public Module PrjCmdUtils
 						Dim sAddress As String = "https://nominatim.openstreetmap.org/reverse?lat=[y]&lon=[x]&format=xml"
 						' [x] takes the longitude and [y] the latitude. For example, lon -1.5 and
 						' lat 50.2 give "lat=50.2&lon=-1.5".
-						sAddress = sAddress.Replace("[x]", dll84.X.ToString).Replace("[y]", dll84.Y.ToString)
+						sAddress = sAddress.Replace("[x]", dll84.X.ToString(System.Globalization.CultureInfo.InvariantCulture)).Replace("[y]", dll84.Y.ToString(System.Globalization.CultureInfo.InvariantCulture))
 
 						' Process the Data
 						EchoString(ActEdt, "DS> Obtaining Address Data ... ", False) : GenSystem.DoEvents()
@@ -514,7 +531,7 @@ Public Module PrjCmdUtils
 						oWebC.Headers.Add("user-agent", "Mozilla/4.0 (compatible; MSIE 6.0; Windows NT 5.2; .NET CLR 1.0.3705;)")
 						oWebC.Headers.Add("Referer", "http://www.microsoft.com")
 						Dim data As Byte() = oWebC.DownloadData(sAddress)
-						Dim content As String = System.Text.Encoding.Default.GetString(data)
+						Dim content As String = System.Text.Encoding.UTF8.GetString(data)
 						' Load XML
 						Dim xDoc As New Xml.XmlDocument
 						xDoc.LoadXml(content)
@@ -523,7 +540,7 @@ Public Module PrjCmdUtils
 						xNSmgr.AddNamespace("osm", xDoc.DocumentElement.NamespaceURI)
 
 						' Process Nodes
-						If xRoot.HasChildNodes = True Then
+						If xRoot.HasChildNodes = True AndAlso xRoot.FirstChild.Attributes IsNot Nothing AndAlso xRoot.FirstChild.Attributes.GetNamedItem("lon") IsNot Nothing Then
 							' Create Template Copy
 							Dim sAddr As String = sTmpStr.Clone
 							' Create Children
@@ -532,9 +549,9 @@ Public Module PrjCmdUtils
 							' child tag fills one placeholder.
 							Dim xLnodes As Xml.XmlNodeList = xRoot.SelectNodes(".//osm:addressparts", xNSmgr)
 							' The first child of the reverse response carries the matched
-							' location's lon and lat.
-							Dim dblLon As Double = xCnode.Attributes.GetNamedItem("lon").Value
-							Dim dblLat As Double = xCnode.Attributes.GetNamedItem("lat").Value
+							' location's lon and lat, parsed with the invariant culture.
+							Dim dblLon As Double = Double.Parse(xCnode.Attributes.GetNamedItem("lon").Value, System.Globalization.CultureInfo.InvariantCulture)
+							Dim dblLat As Double = Double.Parse(xCnode.Attributes.GetNamedItem("lat").Value, System.Globalization.CultureInfo.InvariantCulture)
 							' Create & Project Point3d
 							Dim ll84 As New Point3d(dblLon, dblLat, 0)
 							Dim xPoint As Point3d = Project.FromLatLon(ll84, -1)
@@ -1039,7 +1056,7 @@ Public Module PrjCmdUtils
 									If sXdta.ContainsKey("STOP_URL") = True Then stpVD = sXdta.Item("STOP_URL")
 
 									' Write Information
-									wFl.WriteLine(String.Format("{0},{1},{2},{3},{4},{5}", stpVA, stpVB, InQuotes(stpVC, """"), ptL.Y.ToString, ptL.X.ToString, InQuotes(stpVD, """")))
+									wFl.WriteLine(String.Format("{0},{1},{2},{3},{4},{5}", stpVA, stpVB, InQuotes(stpVC, """"), ptL.Y.ToString(System.Globalization.CultureInfo.InvariantCulture), ptL.X.ToString(System.Globalization.CultureInfo.InvariantCulture), InQuotes(stpVD, """")))
 								Next : wFl.Close()
 							End Using
 						Else
@@ -1081,7 +1098,7 @@ Public Module PrjCmdUtils
 									' Write Information
 									For iPnt As Integer = 0 To ptL.Count - 1
 										' shape_pt_sequence is 1-based, in vertex order.
-										wFl.WriteLine(String.Format("{0},{1},{2},{3}", shpIN, ptL(iPnt).X.ToString, ptL(iPnt).Y.ToString, GenInteger.Add(iPnt, 1).ToString))
+										wFl.WriteLine(String.Format("{0},{1},{2},{3}", shpIN, ptL(iPnt).X.ToString(System.Globalization.CultureInfo.InvariantCulture), ptL(iPnt).Y.ToString(System.Globalization.CultureInfo.InvariantCulture), GenInteger.Add(iPnt, 1).ToString))
 									Next
 								Next : wFl.Close()
 							End Using
@@ -1138,7 +1155,7 @@ Public Module PrjCmdUtils
 								' Process Line
 								Dim sLine As String = Reader.ReadLine()
 								' Split the data
-								Dim vDat As New List(Of String)(sLine.Split(CChar(",")))
+								Dim vDat As List(Of String) = SplitCsv(sLine)
 								' Setup Variables for Processing (default stops coding)
 								Dim stpID As String = vDat(lCols.IndexOf("stop_id"))
 								' stop_id, stop_lat, stop_lon and stop_name must all be present. A
@@ -1271,7 +1288,7 @@ Public Module PrjCmdUtils
 				If res1.Status <> PromptStatus.OK Then Return
 
 				' Setup Extents
-				Dim ext0 As Extents3d = Nothing
+				Dim ext0 As New Extents3d(res0.Value, res0.Value)
 				ext0.AddPoint(res0.Value)
 				ext0.AddPoint(res1.Value)
 
@@ -1331,8 +1348,8 @@ Public Module PrjCmdUtils
 						Dim xNodes As Xml.XmlNodeList = xRoot.SelectNodes(".//osm:node", xNSmgr)
 						For Each xNode As Xml.XmlNode In xNodes
 							Dim lngID As Long = CLng(xNode.Attributes.GetNamedItem("id").Value)
-							Dim dblLon As Double = CDbl(xNode.Attributes.GetNamedItem("lon").Value)
-							Dim dblLat As Double = CDbl(xNode.Attributes.GetNamedItem("lat").Value)
+							Dim dblLon As Double = Double.Parse(xNode.Attributes.GetNamedItem("lon").Value, System.Globalization.CultureInfo.InvariantCulture)
+							Dim dblLat As Double = Double.Parse(xNode.Attributes.GetNamedItem("lat").Value, System.Globalization.CultureInfo.InvariantCulture)
 							dNodes.Add(lngID, New Point3d(dblLon, dblLat, 0))
 						Next
 
@@ -1427,10 +1444,10 @@ Public Module PrjCmdUtils
 		' Set Bounding Box
 		Dim sURL As String = _
 		"http://www.openstreetmap.org/index.html" & _
-		"?minlat=" & ll84.Y.ToString & _
-		"&minlon=" & ll84.X.ToString & _
-		"&maxlat=" & ur84.Y.ToString & _
-		"&maxlon=" & ur84.X.ToString & _
+		"?minlat=" & ll84.Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
+		"&minlon=" & ll84.X.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
+		"&maxlat=" & ur84.Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
+		"&maxlon=" & ur84.X.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
 		"&box=yes"
 
 		' Launch URL
@@ -1503,10 +1520,12 @@ Public Module PrjCmdUtils
 									fDB.SaveAs(sFile, DwgVersion.Current)
 								End Using
 							Catch ex As Exception
+								HostApplicationServices.WorkingDatabase = cDb
+								EchoString(ActEdt, "DS> Processing File [" & System.IO.Path.GetFileName(sFile) & "] ... Failed: " & ex.Message, True) : Continue For
 							End Try
 
-							' The timing line prints for every file, including ones whose
-							' processing failed inside the empty Catch.
+							' The timing line prints for every file processed without an
+							' error; a failed file reports its error instead.
 							EchoString(ActEdt, "DS> Processing File [" & System.IO.Path.GetFileName(sFile) & "] ... " & Now.Subtract(sDate).TotalSeconds.ToString("0.0000 Seconds"), True) : DotNetSupp.GenSystem.DoEvents()
 						Next
 					End If
@@ -1570,6 +1589,8 @@ Public Module PrjCmdUtils
 											fDB.SaveAs(sFile, DwgVersion.Current)
 										End Using
 									Catch ex As Exception
+										HostApplicationServices.WorkingDatabase = cDb
+										EchoString(ActEdt, "DS> Processing File [" & System.IO.Path.GetFileName(sFile) & "] ... Failed: " & ex.Message, True) : Continue For
 									End Try
 
 									EchoString(ActEdt, "DS> Processing File [" & System.IO.Path.GetFileName(sFile) & "] ... " & Now.Subtract(sDate).TotalSeconds.ToString("0.0000 Seconds"), True) : DotNetSupp.GenSystem.DoEvents()
@@ -1647,7 +1668,7 @@ Public Module PrjCmdUtils
 			Dim sIns As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
 
 			' Build Extents
-			Dim acExts As Extents3d : acExts = Nothing
+			Dim acExts As Extents3d : acExts = New Extents3d(res0.Value, res0.Value)
 			acExts.AddPoint(res0.Value)
 			acExts.AddPoint(res1.Value)
 

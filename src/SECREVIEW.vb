@@ -91,8 +91,10 @@ Public Class SecReview
                 Using ImaBmp As Bitmap = SupExtBlockRec.ImageCapture(BlkTblRec, PicBox.Width, PicBox.Height, GenStrings.ToDouble(ZomFac.Text))
                     ' The capture is disposed when the Using ends, so the picture box needs its
                     ' own copy.
+                    Dim OldBmp As Bitmap = DisBmp
                     DisBmp = DirectCast(ImaBmp.Clone, Bitmap)
                     PicBox.Image = DisBmp
+                    If OldBmp IsNot Nothing Then OldBmp.Dispose()
                 End Using
             End Using
         End If
@@ -115,6 +117,7 @@ Public Class SecReview
                     SupExtBlockRec.WriteToFile(Transaction.GetObject(BlkTbl.Item(SecLst.Text), OpenMode.ForWrite), ExpDlg.FileName, False)
                 End Using
             End If
+            ExpDlg.Dispose()
         Else
             Dim ExpDlg As New FolderBrowserDialog
             ExpDlg.Description = "Select Folder"
@@ -134,6 +137,7 @@ Public Class SecReview
                 Next
                 SupExtEditor.ProgressStop(SupExtEditor.ActEdt)
             End If
+            ExpDlg.Dispose()
         End If
     End Sub
     Private Sub TbrHlp_Click(sender As Object, e As EventArgs) Handles TbrHlp.Click
@@ -148,9 +152,9 @@ Public Class SecReview
                 ExpDlg.DefaultExt = "png"
                 If ExpDlg.ShowDialog = DialogResult.OK Then
                     Dim ExpFil As String = ExpDlg.FileName
-                    ' The format comes from the last three characters of the file name, e.g.
+                    ' The format comes from the extension of the file name, e.g.
                     ' "cut.png" gives "png".
-                    DisBmp.Save(ExpFil, GenImage.FormatByExt(ExpFil.Substring(ExpFil.Length - 3)))
+                    DisBmp.Save(ExpFil, GenImage.FormatByExt(Path.GetExtension(ExpFil).TrimStart("."c)))
                 End If
             End Using
         Else
@@ -192,12 +196,14 @@ Public Class SecReview
                                     EncPrm.Param(0) = New System.Drawing.Imaging.EncoderParameter(MpgEnc, System.Drawing.Imaging.EncoderValue.FrameDimensionPage)
                                     Dim MpgSav As Bitmap = DirectCast(ImaBmp.Clone, Bitmap)
                                     MpgBmp.SaveAdd(MpgSav, EncPrm)
+                                    MpgSav.Dispose()
                                 End If
                                 ' Flush runs only on the last selected index. With nothing
                                 ' selected the loop never runs and no file is written.
                                 If SecCnt = SecLst.SelectedItems.Count - 1 Then
                                     EncPrm.Param(0) = New System.Drawing.Imaging.EncoderParameter(MpgEnc, System.Drawing.Imaging.EncoderValue.Flush)
                                     MpgBmp.SaveAdd(EncPrm)
+                                    MpgBmp.Dispose()
                                 End If
                                 SecCnt += 1
                             End Using

@@ -36,7 +36,7 @@ Module SecCmdUtils
         If selRes.Value IsNot Nothing Then
             Using acTrans As Transaction = ActDbs.TransactionManager.StartTransaction
                 For Each objId As ObjectId In selRes.Value.GetObjectIds
-                    Dim acPoly As Polyline = objId.GetObject(OpenMode.ForWrite)
+                    Dim acPoly As Polyline = objId.GetObject(OpenMode.ForRead)
                     ' Closed polylines are ignored as bank lines.
                     If Not acPoly.Closed Then
                         Dim mySta As Double = 0
@@ -214,10 +214,10 @@ Module SecCmdUtils
                                     If objOid9.IsValid Then
                                         Dim acList As New Point3dCollection
                                         Dim lftBankPoly As Polyline = objOid9.GetObject(OpenMode.ForRead)
-                                        ' ExtendBoth lets a bank line that stops short of the cut
+                                        ' ExtendArgument lets a bank line that stops short of the cut
                                         ' line still count as a crossing. Only a single crossing
                                         ' is accepted.
-                                        secLine.IntersectWith(lftBankPoly, Intersect.ExtendBoth, acList, Nothing, Nothing)
+                                        secLine.IntersectWith(lftBankPoly, Intersect.ExtendArgument, acList, Nothing, Nothing)
                                         If acList.Count = 1 Then
                                             ' The bank position is a fraction of the cut line
                                             ' length. A bank crossing 30 along a 120-long cut line
@@ -235,7 +235,7 @@ Module SecCmdUtils
                                     If objOid10.IsValid Then
                                         Dim acList As New Point3dCollection
                                         Dim rgtBankPoly As Polyline = objOid10.GetObject(OpenMode.ForRead)
-                                        secLine.IntersectWith(rgtBankPoly, Intersect.ExtendBoth, acList, Nothing, Nothing)
+                                        secLine.IntersectWith(rgtBankPoly, Intersect.ExtendArgument, acList, Nothing, Nothing)
                                         If acList.Count = 1 Then
                                             rightBank = secLine.GetDistAtPoint(acList(0)) / secLine.Length
                                             lastPnt10 = acList(0)
@@ -463,10 +463,10 @@ Module SecCmdUtils
                                 prjNum = GenStrings.SplitLast(nowLine2, ":")
                             ElseIf nowLine2.ToUpper = "PROFILE NAMES:" Then
                                 For ii = 0 To prjNum - 1
-                                    ' Profile names are the next prjNum lines, taken untrimmed.
+                                    ' Profile names are the next prjNum lines, taken trimmed.
                                     ' Changing indx inside a VB For loop takes effect, so those
                                     ' lines are not parsed again.
-                                    aProjNames.Add(lines(indx + ii + 1))
+                                    aProjNames.Add(lines(indx + ii + 1).Trim)
                                 Next
                                 indx += prjNum
                             End If
@@ -845,7 +845,7 @@ Module SecCmdUtils
                                     Dim selRes As GizmoEditor.PromptSelectionResult = ActEdt.GetSelection(selFltr)
                                     If selRes.Status = GizmoEditor.PromptStatus.OK Then
                                         For Each blkId As ObjectId In selRes.Value.GetObjectIds
-                                            Dim objPnts As List(Of Point3d) = SupExtEntity.Points(blkId.GetObject(OpenMode.ForWrite), -1)
+                                            Dim objPnts As List(Of Point3d) = SupExtEntity.Points(blkId.GetObject(OpenMode.ForRead), -1)
                                             If objPnts.Count > 1 Then
                                                 For indx As Integer = 0 To objPnts.Count - 2
                                                     chkSeg.Add(New Segment(objPnts(indx), objPnts(indx + 1)))

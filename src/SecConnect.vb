@@ -108,14 +108,14 @@ Partial Public Class SecConnect
                                                 ' Left points get negative keys and right points
                                                 ' positive keys. The sorted dictionary therefore
                                                 ' orders the line from far left through the centre
-                                                ' to far right. Add throws if two points on one side
-                                                ' have exactly the same distance.
-                                                BstCol.Add(-SvyDst, SvyLoc)                                             'Add to List
+                                                ' to far right. A later point at exactly the same
+                                                ' distance on one side replaces the earlier one.
+                                                BstCol(-SvyDst) = SvyLoc                                                'Add to List
                                                 OldPts.Add(SvyPnt)                                                      'Remove Used Point
                                             End If
                                         ElseIf GenDouble.FuzzEqual(AngCrs, 270, GenStrings.ToDouble(DefTol.Text)) Then  'At 270 Deg
                                             If SvyDst <= GenStrings.ToDouble(MaxRgt.Text) Then                          'Within Right Tolerance
-                                                BstCol.Add(+SvyDst, SvyLoc)                                             'Add to List
+                                                BstCol(+SvyDst) = SvyLoc                                                'Add to List
                                                 OldPts.Add(SvyPnt)                                                      'Remove Used Point
                                             End If
                                         End If

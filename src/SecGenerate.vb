@@ -124,6 +124,7 @@ Public Class SecGenerate
 
     Private Sub AliLst_SelectedIndexChanged(sender As Object, e As EventArgs) Handles AliLst.SelectedIndexChanged
         SecGrd.Rows.Clear()
+        StaLst.Clear()
         '
         Using AliTrn As Transaction = ActDbs.TransactionManager.StartTransaction
             '

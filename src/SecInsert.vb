@@ -126,10 +126,12 @@ Public Class SecInsert
                     ' Alignment match ignores case.
                     If tmpAli.ToUpper = AliLst.Text.ToUpper Then
                         ' Station text loses its "+" before parsing, so "12+50.00" sorts as
-                        ' 1250.00. Two blocks with the same station for one alignment make Add
-                        ' throw, and a station that is not numeric makes CDbl throw.
-                        Dim tmpSta As Double = CDbl(tmpNum.Replace("+", ""))
-                        tmpDct.Add(tmpSta, tmpBlk)
+                        ' 1250.00. Of two blocks with the same station for one alignment only the
+                        ' first is listed, and a station that is not numeric is skipped.
+                        Dim tmpSta As Double
+                        If Double.TryParse(tmpNum.Replace("+", ""), tmpSta) AndAlso Not tmpDct.ContainsKey(tmpSta) Then
+                            tmpDct.Add(tmpSta, tmpBlk)
+                        End If
                     End If
                 End If
             Next

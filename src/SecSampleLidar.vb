@@ -734,7 +734,7 @@ Public Class SecSampleLidar
                 '
                 ' Create New List
                 '
-                AddLst = New List(Of Point3d)
+                AddLst = New List(Of Point3d)({NxtPnt})
             Else
                 AddLst.Add(NxtPnt)
             End If
@@ -794,8 +794,9 @@ Public Class SecSampleLidar
         '
         Dim refpnt As Point3d = lonpnt
         retlst.Add(refpnt)
+        arrpnt.Add(SupExtPoint3d.To2D(SupExtPoint3d.Rounded(refpnt, 2)))
         ' Each pass of the loop below adds one index, so for a non-empty list the result holds
-        ' exactly OfsLst.Count points. With an empty list, the single returned point is at the
+        ' at most OfsLst.Count points. With an empty list, the single returned point is at the
         ' origin, and the caller's Count > 1 check discards it.
         rtnidx.Add(loncha)
         '
@@ -834,8 +835,6 @@ Public Class SecSampleLidar
                         If nxtdis < closdis Then
                             loncha = VarInc
                             closdis = nxtdis
-                            refpnt = confrm
-                            arrpnt.Add(conpnt)
                         End If
                     End If
                 End If
@@ -846,6 +845,9 @@ Public Class SecSampleLidar
             '
             ' Closest Point Found (Not Same As Currently On List)
             '
+            If closdis = Double.MaxValue Then Exit While
+            refpnt = OfsLst(loncha).PntLoc
+            arrpnt.Add(SupExtPoint3d.To2D(SupExtPoint3d.Rounded(refpnt, 2)))
             rtnidx.Add(loncha)
             retlst.Add(OfsLst(loncha).PntLoc)
             '

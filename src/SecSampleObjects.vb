@@ -223,10 +223,13 @@ Public Class SecSampleObjects
         ' The one load of sample series for the first alignment. It runs only after IsInit is
         ' cleared and the layers are filled. The handler ignores sender and e, so Nothing is
         ' passed.
-        AliLst_SelectedIndexChanged(Nothing, Nothing)
+        If Me.AliLst.Items.Count > 0 Then
+            AliLst_SelectedIndexChanged(Nothing, Nothing)
+        End If
     End Sub
 
     Private Sub SerPik_Click(sender As Object, e As EventArgs) Handles SmpPik.Click
+        FormHide(ActEdt, Me, False)
         Dim PSO As New EditorInput.PromptEntityOptions(vbLf & "DS> Select Alignment: ")
         PSO.SetRejectMessage(vbLf & "DS> Selection Error !")
         Dim PSR As EditorInput.PromptEntityResult = ActEdt().GetEntity(PSO)
@@ -241,6 +244,7 @@ Public Class SecSampleObjects
                 End If
             End Using
         End If
+        FormShow(ActEdt, Me, False)
     End Sub
 
     ''' <summary>

@@ -55,15 +55,15 @@ Public Class SecViewSelect
     End Sub
 
     Private Sub BakFst_Click(sender As System.Object, e As System.EventArgs) Handles BakFst.Click
-        SecLst.SelectedIndex = 0
+        If SecLst.Items.Count > 0 Then SecLst.SelectedIndex = 0
     End Sub
 
     Private Sub BakOne_Click(sender As System.Object, e As EventArgs) Handles BakOne.Click
-        SecLst.SelectedIndex -= 1
+        If SecLst.SelectedIndex > 0 Then SecLst.SelectedIndex -= 1
     End Sub
 
     Private Sub ForOne_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ForOne.Click
-        SecLst.SelectedIndex += 1
+        If SecLst.SelectedIndex < SecLst.Items.Count - 1 Then SecLst.SelectedIndex += 1
     End Sub
 
     Private Sub ForLst_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ForLst.Click

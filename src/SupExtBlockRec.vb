@@ -351,7 +351,7 @@ Public Module SupExtBlockRec
         ' missing key or a Nothing value keeps the definition's default text.
         If InsRec.HasAttributeDefinitions Then
             For Each TmpOid As ObjectId In InsRec
-                Dim TmpEnt As Entity = ActTrn.GetObject(TmpOid, OpenMode.ForWrite)
+                Dim TmpEnt As Entity = ActTrn.GetObject(TmpOid, OpenMode.ForRead)
                 If TypeOf TmpEnt Is AttributeDefinition Then
                     Dim TmpDef As AttributeDefinition = TmpEnt
                     Dim TmpRef As AttributeReference = New AttributeReference
@@ -403,10 +403,10 @@ Public Module SupExtBlockRec
             ' middle-right otherwise.
             If EndPnt.X > BegPnt.X Then
                 ObjTxt.Attachment = AttachmentPoint.MiddleLeft
-                ObjTxt.Location = SupExtMath.PntPolar(EndPnt, 0.0, (ObjTxt.TextHeight * 0.5), Double.MinValue)
+                ObjTxt.Location = PntPolarX(EndPnt, 0.0, (ObjTxt.TextHeight * 0.5))
             Else
                 ObjTxt.Attachment = AttachmentPoint.MiddleRight
-                ObjTxt.Location = SupExtMath.PntPolar(EndPnt, Math.PI / 2, (ObjTxt.TextHeight * 0.5), Double.MinValue)
+                ObjTxt.Location = PntPolarX(EndPnt, Math.PI, (ObjTxt.TextHeight * 0.5))
             End If
             SupExtText.SetContents(ObjTxt, ConStr)
             ' A width of 0 turns off wrapping.
@@ -612,7 +612,7 @@ Public Module SupExtBlockRec
             Dim LwpRes As New Polyline(PntLst.Count)
             LwpRes.SetDatabaseDefaults
             For VrtNum As Integer = 0 To PntLst.Count - 1
-                LwpRes.AddVertexAt(VrtNum, PntLst(VrtNum).To2D, 0.0F, 0.0F, 0.0F)
+                LwpRes.AddVertexAt(VrtNum, PntLst(VrtNum).To2D, If(BulLst IsNot Nothing AndAlso VrtNum < BulLst.Count, BulLst(VrtNum), 0.0), 0.0F, 0.0F)
             Next VrtNum
             LwpRes.Closed = CloVal
             LwpRes.Elevation = PntLst.Item(0).Z
@@ -664,7 +664,7 @@ Public Module SupExtBlockRec
             Dim LwpRes As New Polyline(PntLst.Count)
             LwpRes.SetDatabaseDefaults
             For VrtNum As Integer = 0 To PntLst.Count - 1
-                LwpRes.AddVertexAt(VrtNum, PntLst(VrtNum).To2D, 0.0F, 0.0F, 0.0F)
+                LwpRes.AddVertexAt(VrtNum, PntLst(VrtNum).To2D, If(BulLst IsNot Nothing AndAlso VrtNum < BulLst.Count, BulLst(VrtNum), 0.0), 0.0F, 0.0F)
             Next VrtNum
             LwpRes.Closed = CloVal
             LwpRes.Elevation = PntLst.Item(0).Z
@@ -767,6 +767,7 @@ Public Module SupExtBlockRec
         UseSpl.SetDatabaseDefaults
         If CloVal Then
             Dim NurDat As NurbsData = UseSpl.NurbsData
+            UseSpl.InsertFitPointAt(UseSpl.NumFitPoints, PntLst.Item(0))
         End If
         SpcRec.AppendEntity(UseSpl)
         ActTrn.AddNewlyCreatedDBObject(UseSpl,True)

@@ -75,6 +75,7 @@ Public Module SupExtBlockRef
                 ' PreMultiplyBy applies the nested block transform first and the parent transform
                 ' after it. This places entities correctly at any depth.
                 ExplodedRecursive(SubRef, SubRef.BlockTransform.PreMultiplyBy(UseMat), AppLst)
+                SubRef.Dispose()
             ElseIf TypeOf Ent Is AttributeDefinition Then
                 Try
                     Ent.TransformBy(UseMat)
@@ -82,9 +83,12 @@ Public Module SupExtBlockRef
                     Dim DbTxt As New DBText
                     DbTxt.SetPropertiesFrom(BlkRef)
                     DbTxt.Position = AttDef.Position
+                    DbTxt.Rotation = AttDef.Rotation
+                    DbTxt.TextStyleId = AttDef.TextStyleId
+                    DbTxt.WidthFactor = AttDef.WidthFactor
                     DbTxt.HorizontalMode = AttDef.HorizontalMode
                     DbTxt.VerticalMode = AttDef.VerticalMode
-                    If DbTxt.VerticalMode <> TextVerticalMode.TextBase And DbTxt.HorizontalMode <> TextHorizontalMode.TextLeft Then
+                    If DbTxt.VerticalMode <> TextVerticalMode.TextBase OrElse DbTxt.HorizontalMode <> TextHorizontalMode.TextLeft Then
                         DbTxt.AlignmentPoint = AttDef.AlignmentPoint
                     End If
                     DbTxt.Height = AttDef.Height
@@ -100,12 +104,15 @@ Public Module SupExtBlockRef
                 Catch ex As Exception
 
                 End Try
+                Ent.Dispose()
             Else
                 ' Invisible entities are not returned.
                 If Ent.Visible Then
                     Ent.TransformBy(UseMat)
                     Ent.SetPropertiesFrom(BlkRef)
                     AppLst.Add(Ent)
+                Else
+                    Ent.Dispose()
                 End If
             End If
         Next
@@ -186,7 +193,7 @@ Public Module SupExtBlockRef
                 Dim Att As AttributeReference = ObjId.GetObject(OpenMode.ForWrite)
                 ' The lookup uses the upper-cased tag. A dictionary with a case-sensitive comparer
                 ' must therefore hold upper-case keys.
-                If AttDic.ContainsKey(Att.Tag.ToUpper) Then Att.TextString = AttDic(Att.Tag.ToUpper)
+                If AttDic.ContainsKey(Att.Tag.ToUpper) Then Att.TextString = AttDic(Att.Tag.ToUpper) : FlgWrt = True
             Next
         End If
 

@@ -236,8 +236,10 @@ Public Module SupExtCurve
 	<System.Runtime.CompilerServices.Extension>
 	Public Function DirectionAtPoint(ByVal CrvObj As Curve, ByVal ChkPnt As Point3d, Optional ByVal SegFac As Double = 0.01) As Double
 		Dim TmpVal As Double = Double.NaN
+		Dim FltObj As Curve = Nothing
 		If Not CrvObj.IsPlanar Then
-			CrvObj = SupExtCurve.Flattened(CrvObj)
+			FltObj = SupExtCurve.Flattened(CrvObj)
+			CrvObj = FltObj
 		End If
 		''Bear in mind, a point can be anything 2 units within
 		''the curve.. for a supposed unknown entry point.
@@ -258,6 +260,7 @@ Public Module SupExtCurve
 			Dim NxtPnt As Point3d = CrvObj.GetPointAtParameter(NxtPar)
 			TmpVal = SupExtMath.Azimuth(ChkPnt, NxtPnt)
 		End If
+		If FltObj IsNot Nothing Then FltObj.Dispose()
 		Return TmpVal
 	End Function
 
@@ -490,7 +493,11 @@ Public Module SupExtCurve
 		Dim TmpPnt As New Point3d(Double.NaN, Double.NaN, Double.NaN)
 		' With Use3D False a non-planar curve is measured in plan, so DisVal is a plan
 		' distance.
-		If Not Use3D And Not CrvObj.IsPlanar Then CrvObj = SupExtCurve.Flattened(CrvObj)
+		Dim FltObj As Curve = Nothing
+		If Not Use3D And Not CrvObj.IsPlanar Then
+			FltObj = SupExtCurve.Flattened(CrvObj)
+			CrvObj = FltObj
+		End If
 		Try
 			Dim CrvLen As Double = CrvObj.GetDistanceAtParameter(CrvObj.EndParam)
 			' Distances within 0.005 of either end snap to the exact end points instead of
@@ -503,6 +510,8 @@ Public Module SupExtCurve
 				TmpPnt = CrvObj.GetPointAtDist(DisVal)
 			End If
 		Catch ex As Exception
+		Finally
+			If FltObj IsNot Nothing Then FltObj.Dispose()
 		End Try
 		Return TmpPnt
 	End Function
@@ -527,7 +536,11 @@ Public Module SupExtCurve
 	<System.Runtime.CompilerServices.Extension>
 	Public Function PointAtPerc(ByVal CrvObj As Curve, ByVal PerVal As Double, Optional ByVal Use3D As Boolean = True) As Point3d
 		Dim TmpPnt As New Point3d(Double.NaN, Double.NaN, Double.NaN)
-		If Not Use3D And Not CrvObj.IsPlanar Then CrvObj = SupExtCurve.Flattened(CrvObj)
+		Dim FltObj As Curve = Nothing
+		If Not Use3D And Not CrvObj.IsPlanar Then
+			FltObj = SupExtCurve.Flattened(CrvObj)
+			CrvObj = FltObj
+		End If
 		Try
 			Dim CrvLen As Double = CrvObj.GetDistanceAtParameter(CrvObj.EndParam)
 			If GenDouble.FuzzEqual(PerVal, 0, 0.001) Then
@@ -539,6 +552,8 @@ Public Module SupExtCurve
 				TmpPnt = CrvObj.GetPointAtDist(NxtDis)
 			End If
 		Catch ex As Exception
+		Finally
+			If FltObj IsNot Nothing Then FltObj.Dispose()
 		End Try
 		Return TmpPnt
 	End Function
@@ -592,6 +607,7 @@ Public Module SupExtCurve
 	<System.Runtime.CompilerServices.Extension>
 	Public Function Segment(ByVal CrvObj As Curve, ByVal ChkPnt As Point3d) As Double
 		Dim ObjExt As Extents3d = CrvObj.GeometricExtents
+		Dim CloObj As Curve = Nothing
 		''Need to flatten everything for distance calculations...
 		If Not ObjExt.MinPoint.Z.Equals(ObjExt.MaxPoint.Z) Then
 			Dim PlnNrm As New Vector3d(0, 0, 1)
@@ -599,13 +615,15 @@ Public Module SupExtCurve
 			If Not SupExtPoint3d.IsFlat(SupExtCurve.Points(CrvObj), -1) Then
 				Using MinObj As New Plane(MinPnt, PlnNrm)
 					Using PrjObj As Curve = CrvObj.GetProjectedCurve(MinObj, PlnNrm)
-						CrvObj = PrjObj.Clone
+						CloObj = PrjObj.Clone
+						CrvObj = CloObj
 					End Using
 				End Using
 			End If
 		End If
 		Dim NewPnt As Point3d = CrvObj.GetClosestPointTo(ChkPnt, False)
 		Dim TmpPar As Double = CrvObj.GetParameterAtPoint(NewPnt)
+		If CloObj IsNot Nothing Then CloObj.Dispose()
 		Return TmpPar
 	End Function
 

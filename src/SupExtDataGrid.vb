@@ -105,7 +105,7 @@ Public Module SupExtDataGrid
             If SrtDct.Count > 0 Then
 
                 ' Does it have headers?
-                If HasHdr And (TarGrd.RowCount = 0) Then
+                If HasHdr Then
 
                     ' Load the first row as headers
                     Dim intnum As Integer = 0
@@ -502,8 +502,10 @@ Public Module SupExtDataGrid
             If Not WrkGrd.Parent Is Nothing Then
                 FrmAct = WrkGrd.FindForm
                 ' The form is hidden and disabled so the user can pick a point in the drawing.
-                FrmAct.Hide()
-                FrmAct.Enabled = False
+                If Not FrmAct Is Nothing Then
+                    FrmAct.Hide()
+                    FrmAct.Enabled = False
+                End If
             End If
 
             ' Build a RichText MText
@@ -584,7 +586,7 @@ Public Module SupExtDataGrid
             End If
 
             ' Put back the current forms if present
-            If Not WrkGrd.Parent Is Nothing Then
+            If Not FrmAct Is Nothing Then
                 ' The form is shown again whether or not a point was picked.
                 FrmAct.Enabled = True
                 FrmAct.Show()
@@ -700,7 +702,7 @@ Public Module SupExtDataGrid
                         If Not CurTbs.IsHeaderSuppressed And WrkGrd.ColumnHeadersVisible Then
                             For IntCol As Integer = 0 To HowCol - 1
                                 Dim WrkVal As String = WrkGrd.Columns(IntCol).HeaderText
-                                TblFrm.Cells(1, IntCol).TextString = WrkVal
+                                TblFrm.Cells(IntSta - 1, IntCol).TextString = WrkVal
 
                                 ' Save the cell display width
                                 IntCsz(IntCol) = WrkVal.Length
@@ -774,8 +776,8 @@ Public Module SupExtDataGrid
                         Next
 
                         ' Adjust the row heights
-                        For IntRow As Integer = 0 To HowRow - 1
-                            ' This runs over every row, the title row included.
+                        For IntRow As Integer = CInt(IIf(CurTbs.IsTitleSuppressed, 0, 1)) To HowRow - 1
+                            ' This runs over every row except a shown title row.
                             TblFrm.Rows(IntRow).Height = DblTxh * 1.2
                         Next
 

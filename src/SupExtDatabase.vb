@@ -89,8 +89,8 @@ Public Module SupExtDatabase
 	<Extension()>
 	Public Function BlockList(ByRef DatBas As Database, Optional IncXrf As Boolean = False, Optional AttReq As Boolean = False) As List(Of String)
 		BlockList = New List(Of String)
-		' Candidates come from ValidBlocks, which reads ActDbs rather than DatBas.
-		Dim BlkLst As List(Of ObjectId) = ValidBlocks(IncXrf, AttReq)
+		' Candidates come from ValidBlocks, which reads DatBas.
+		Dim BlkLst As List(Of ObjectId) = ValidBlocks(DatBas, IncXrf, AttReq)
 		For Each BlkId As ObjectId In BlkLst
 			Using BlkRec As BlockTableRecord = BlkId.GetObject(OpenMode.ForRead)
 				BlockList.Add(BlkRec.Name)
@@ -101,7 +101,7 @@ Public Module SupExtDatabase
 
 	Public Function BlockCommentDict(ByRef DatBas As Database, Optional IncXrf As Boolean = False, Optional AttReq As Boolean = False) As Dictionary(Of String, String)
 		Dim SrtDic As New SortedDictionary(Of String, String)
-		Dim BlkLst As List(Of ObjectId) = ValidBlocks(IncXrf, AttReq)
+		Dim BlkLst As List(Of ObjectId) = ValidBlocks(DatBas, IncXrf, AttReq)
 		For Each BlkId As ObjectId In BlkLst
 			Dim BlkRec As BlockTableRecord = BlkId.GetObject(OpenMode.ForRead)
 			SrtDic.Add(BlkRec.Name, BlkRec.Comments)
@@ -115,7 +115,7 @@ Public Module SupExtDatabase
 
 	Public Function BlockDictionary(ByRef DatBas As Database, IncXrf As Boolean, Optional AttReq As Boolean = False) As Dictionary(Of String, ObjectId)
 		Dim SrtDic As New SortedDictionary(Of String, ObjectId)
-		Dim BlkLst As List(Of ObjectId) = ValidBlocks(IncXrf, AttReq)
+		Dim BlkLst As List(Of ObjectId) = ValidBlocks(DatBas, IncXrf, AttReq)
 		For Each BlkId As ObjectId In BlkLst
 			Dim BlkRec As BlockTableRecord = BlkId.GetObject(OpenMode.ForRead)
 			SrtDic.Add(BlkRec.Name, BlkId)
@@ -464,7 +464,7 @@ Public Module SupExtDatabase
 				Dim TxtTbl As TextStyleTableRecord = LpyId.GetObject(OpenMode.ForRead)
 				.SetShapeStyleAt(0, TxtTbl.ObjectId)
 				.SetShapeOffsetAt(0, New Vector2d(0.1, -0.03125))
-				.PatternLength = 0.125 * 5
+				.PatternLength = 0.125 * 24 + 0.185 * TxtStr.Length
 			End With
 			LtpTbl.Add(LtpRec)
 			ActTrn.AddNewlyCreatedDBObject(LtpRec, True)
@@ -478,7 +478,7 @@ Public Module SupExtDatabase
 		Dim LtpTbl As LinetypeTable = LyrId.GetObject(OpenMode.ForRead)
 		For Each TabId As ObjectId In LtpTbl
 			Dim LtpRec As LinetypeTableRecord = TabId.GetObject(OpenMode.ForRead, False)
-			SrtDic.Add(LtpRec.Name, TabId)
+			If IncXrf Or InStr(LtpRec.Name, "|") = 0 Then SrtDic.Add(LtpRec.Name, TabId)
 		Next TabId
 		LtypeDictionary = New Dictionary(Of String, ObjectId)
 		For Each DicVal In SrtDic
@@ -492,7 +492,7 @@ Public Module SupExtDatabase
 		Dim LtpTbl As LinetypeTable = LyrId.GetObject(OpenMode.ForRead)
 		For Each TabId As ObjectId In LtpTbl
 			Dim LtpRec As LinetypeTableRecord = TabId.GetObject(OpenMode.ForRead, False)
-			SrtDic.Add(LtpRec.Name, LtpRec.Comments)
+			If IncXrf Or InStr(LtpRec.Name, "|") = 0 Then SrtDic.Add(LtpRec.Name, LtpRec.Comments)
 		Next TabId
 		LtypeCommentDict = New Dictionary(Of String, String)
 		For Each DicVal In SrtDic
@@ -695,7 +695,7 @@ Public Module SupExtDatabase
 		XRecordRename = False
 		Dim NamDic As DBDictionary = DatBas.NamedObjectsDictionaryId.GetObject(OpenMode.ForRead)
 		If NamDic.Contains(DicNam) Then
-			Dim TmpDic As DBDictionary = NamDic.GetAt(DicNam).GetObject(OpenMode.ForRead)
+			Dim TmpDic As DBDictionary = NamDic.GetAt(DicNam).GetObject(OpenMode.ForWrite)
 			If TmpDic.Contains(OldNam) Then
 				' An existing NewNam blocks the rename, and the result stays False.
 				If TmpDic.Contains(NewNam) = False Then
@@ -844,9 +844,9 @@ Public Module SupExtDatabase
 		Next TabVue
 	End Function
 
-	Private Function ValidBlocks(IncXrf As Boolean, Optional AttReq As Boolean = False) As List(Of ObjectId)
+	Private Function ValidBlocks(DatBas As Database, IncXrf As Boolean, Optional AttReq As Boolean = False) As List(Of ObjectId)
 		ValidBlocks = New List(Of ObjectId)
-		Dim TabId As ObjectId = ActDbs.BlockTableId
+		Dim TabId As ObjectId = DatBas.BlockTableId
 		Dim BlkTbl As BlockTable = TabId.GetObject(OpenMode.ForRead)
 		For Each BtrId As ObjectId In BlkTbl
 			Dim BtrRec As BlockTableRecord = BtrId.GetObject(OpenMode.ForRead)

@@ -138,8 +138,8 @@ Public Module SupExtDictionary
                 ' The first line must equal ReqHdr, ignoring case, or nothing is read. After it,
                 ' each entry is a key line followed by its value line, the layout WriteIniFile
                 ' produces.
-                If StrRdr.ReadLine.ToUpper.Equals(ReqHdr.ToUpper) Then
-                    Do
+                If Not StrRdr.EndOfStream AndAlso StrRdr.ReadLine.ToUpper.Equals(ReqHdr.ToUpper) Then
+                    Do While Not StrRdr.EndOfStream
                         CmaLst = New List(Of String)
                         CmaLst.Add(StrRdr.ReadLine)
                         CmaLst.Add(StrRdr.ReadLine)
@@ -147,7 +147,7 @@ Public Module SupExtDictionary
                         If Not PrcDic.ContainsKey(CmaLst(0)) Then
                             PrcDic.Add(CmaLst(0), CmaLst(1))
                         End If
-                    Loop While Not StrRdr.EndOfStream
+                    Loop
                 End If
                 StrRdr.Close()
             End Using

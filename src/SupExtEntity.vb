@@ -47,6 +47,7 @@ Public Module SupExtEntity
                     If IsNumeric(TmpLbl.Contents) Then
                         Area2D = CType(TmpLbl.Contents, Double) 'Return Results
                     End If
+                    TmpLbl.Erase() 'Remove Temporary Label
                 End Using
             Case "AcDbRegion"
                 Dim TmpReg As Region = ChkEnt
@@ -114,6 +115,8 @@ Public Module SupExtEntity
                         End If
                     End If
                 Catch Ex As Exception
+                    ' A non-curve (such as a multiline in the caller's selection) is skipped.
+                    If TypeOf ChkEnt Is Curve Then Throw
                 End Try
             End Using
         End If
@@ -388,6 +391,7 @@ Public Module SupExtEntity
             For Each TmpOid As ObjectId In DupLst
                 Dim CurEnt As Entity = CType(TmpOid.GetObject(OpenMode.ForWrite), Entity)
                 CurEnt.Erase()
+                LocLst.Remove(TmpOid)
             Next TmpOid
 
             ' All flattening, splitting and erasing is committed only here; an exception earlier
@@ -499,8 +503,8 @@ Public Module SupExtEntity
                 PriCrv.IntersectWith(SecCrv, Intersect.OnBothOperands, CurItf, IntPtr.Zero, IntPtr.Zero)
                 IntersectPoints = CurItf.ToList3d
                 'Erase the Projections -- Take Advantage of Dispose Trigger to Cleanup
-                PriCrv.Dispose() 'Necessary to assure no memory leak
-                SecCrv.Dispose() 'Necessary to assure no memory leak
+                If PriCrv IsNot PriEnt Then PriCrv.Dispose() 'Necessary to assure no memory leak
+                If SecCrv IsNot SecEnt Then SecCrv.Dispose() 'Necessary to assure no memory leak
             End If
         End If
 
@@ -510,8 +514,8 @@ Public Module SupExtEntity
 	Public Function LtypeShown(ByVal ChkEnt As Entity) As String
 		LtypeShown = "Continuous" 'Translate entity's linetype to name shown
 
-		' The compare is case-sensitive and only ByLayer is resolved; BYBLOCK comes back as is.
-		If ChkEnt.Linetype = "BYLAYER" Then
+		' The compare ignores case and only ByLayer is resolved; BYBLOCK comes back as is.
+		If String.Equals(ChkEnt.Linetype, "BYLAYER", StringComparison.OrdinalIgnoreCase) Then
 			Dim LyrTbl As LayerTableRecord = ChkEnt.LayerId.GetObject(OpenMode.ForRead)
 
 			Dim LtyTbl As LinetypeTableRecord = LyrTbl.LinetypeObjectId.GetObject(OpenMode.ForRead)
@@ -1164,6 +1168,7 @@ Public Module SupExtEntity
             ' An existing record under DicKey is left unchanged, and True is still returned.
             If Not ExtDic.Contains(DicKey) Then : Dim NewXrc As New Xrecord
                 NewXrc.Data = ResBuf : ExtDic.SetAt(DicKey, NewXrc)
+                SupExtEditor.ActTrn.AddNewlyCreatedDBObject(NewXrc, True)
             End If
             XRecordSet = True
         End If

@@ -82,6 +82,9 @@ Namespace Teigha.DatabaseServices
             If Has(record.Name) Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.DuplicateRecordName)
             Dim Id As ObjectId = Database.AddObject(record, ObjectId)
             Recs.Add(Id)
+            ' A new layer without a linetype gets Continuous, as in the host.
+            Dim Lyr As LayerTableRecord = TryCast(record, LayerTableRecord)
+            If Lyr IsNot Nothing AndAlso Lyr.LinetypeObjectId.IsNull Then Lyr.LinetypeObjectId = SymbolUtilityServices.GetLinetypeContinuousId(Database)
             Return Id
         End Function
 

@@ -46,7 +46,8 @@ Public Module SupExtFace
     Public Function Average(ByVal FacObj As Teigha.DatabaseServices.Face) As Double
 
         If IsTriangle(FacObj) Then
-            Return (FacObj.GetVertexAt(0).Z + FacObj.GetVertexAt(1).Z + FacObj.GetVertexAt(2).Z) / 3
+            Dim UniqPnts As List(Of Teigha.Geometry.Point3d) = UniquePoints(FacObj)
+            Return (UniqPnts(0).Z + UniqPnts(1).Z + UniqPnts(2).Z) / 3
         Else
             Return (FacObj.GetVertexAt(0).Z + FacObj.GetVertexAt(1).Z + FacObj.GetVertexAt(2).Z + FacObj.GetVertexAt(3).Z) / 4
         End If
@@ -109,10 +110,10 @@ Public Module SupExtFace
     Public Function Lengths2D(ByVal FacObj As Teigha.DatabaseServices.Face, Optional ByVal IncZer As Boolean = False) As List(Of Double)
 
         Dim Blist As New List(Of Double)
-        ' Only the count of this list is used: the loop measures edges 0-1, 1-2 and 2-3.
-        Dim dlist As New List(Of Integer)({0, 1, 2, 0})
+        ' The loop walks this list to measure edges 0-1, 1-2, 2-3 and 3-0.
+        Dim dlist As New List(Of Integer)({0, 1, 2, 3, 0})
         For cnt = 0 To dlist.Count - 2
-            Dim dist As Double = SupExtMath.Distance(FacObj.GetVertexAt(cnt + 0), FacObj.GetVertexAt(cnt + 1), False)
+            Dim dist As Double = SupExtMath.Distance(FacObj.GetVertexAt(dlist(cnt + 0)), FacObj.GetVertexAt(dlist(cnt + 1)), False)
             ' Zero-length edges from a repeated corner are dropped unless IncZer is set.
             If dist > 0 Then
                 Blist.Add(dist)
@@ -233,22 +234,23 @@ Public Module SupExtFace
 
         Dim ii, KIx As Integer, i, Dist, Inc As Double
         Dim PntsA As New List(Of Teigha.Geometry.Point3d)
-        Dist = SupExtMath.Distance(FacObj.GetVertexAt(1), FacObj.GetVertexAt(2), False)
+        ' An edge on one plan position (a wall) is measured by its height, as PntOnLine steps along it.
+        Dist = SupExtMath.Distance(FacObj.GetVertexAt(1), FacObj.GetVertexAt(2), SupExtMath.PntEqual(FacObj.GetVertexAt(1), FacObj.GetVertexAt(2)))
         Inc = Dist / NumDiv
         i = 0
         Do
             PntsA.Add(SupExtMath.PntOnLine(FacObj.GetVertexAt(1), FacObj.GetVertexAt(2), i))
             i += Inc
-        Loop Until i > Dist + Inc * 0.1
+        Loop Until PntsA.Count > NumDiv
 
         Dim PntsB As New List(Of Teigha.Geometry.Point3d)
-        Dist = SupExtMath.Distance(FacObj.GetVertexAt(0), FacObj.GetVertexAt(3), False)
+        Dist = SupExtMath.Distance(FacObj.GetVertexAt(0), FacObj.GetVertexAt(3), SupExtMath.PntEqual(FacObj.GetVertexAt(0), FacObj.GetVertexAt(3)))
         Inc = Dist / NumDiv
         i = 0
         Do
             PntsB.Add(SupExtMath.PntOnLine(FacObj.GetVertexAt(0), FacObj.GetVertexAt(3), i))
             i += Inc
-        Loop Until i > Dist + Inc * 0.1
+        Loop Until PntsB.Count > NumDiv
 
         ' Bounds of NumDiv give NumDiv + 1 slots per side, so NumDiv points on each edge mark
         ' NumDiv equal steps.
@@ -260,7 +262,7 @@ Public Module SupExtFace
 
                 Dim Std As Teigha.Geometry.Point3d = PntsB(cnt)
                 Dim Ed As Teigha.Geometry.Point3d = PntsA(cnt)
-                Dist = SupExtMath.Distance(Std, Ed, False)
+                Dist = SupExtMath.Distance(Std, Ed, SupExtMath.PntEqual(Std, Ed))
                 Inc = Dist / NumDiv
 
                 i = 0
@@ -269,7 +271,7 @@ Public Module SupExtFace
                     Grid(cnt, KIx) = SupExtMath.PntOnLine(Std, Ed, i)
                     i += Inc
                     KIx += 1
-                Loop Until i > Dist + Inc * 0.1
+                Loop Until KIx > NumDiv
 
             Next
         End If

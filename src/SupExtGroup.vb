@@ -16,15 +16,18 @@ Public Module SupExtGroup
     <System.Runtime.CompilerServices.Extension> _
     Public Sub AddHandles(GrpObj As Group, HndCol As List(Of Long))
         Dim OidCol As New ObjectIdCollection
+        Dim OldLst As List(Of ObjectId) = New List(Of ObjectId)(GrpObj.GetAllEntityIds)
 
 		For Each EleHnd As Long In HndCol
 			' Handles are resolved against ActDbs, not against the database the group belongs to.
-			OidCol.Add(ActDbs.GetObjectId(False, New Handle(EleHnd), 0))
+			Dim EleOid As ObjectId = ActDbs.GetObjectId(False, New Handle(EleHnd), 0)
+			If Not OldLst.Contains(EleOid) Then OidCol.Add(EleOid)
 		Next
 
-		' No duplicate check here, unlike AddObjectIds, so handles already in the group are
-		' appended again.
-		GrpObj.Append(OidCol)
+		' Handles already in the group are skipped, as in AddObjectIds.
+		If OidCol.Count > 0 Then
+			GrpObj.Append(OidCol)
+		End If
 	End Sub
 
 	''' <summary>

@@ -34,6 +34,7 @@ Public Module SupExtHatch
 						' uses 0.
 						Polyli.AddVertexAt(IndVtx, VtxObj.Vertex, VtxObj.Bulge, 1, 1)
 					Next
+					Polyli.Closed = True
 
 					ActSpc.AppendEntity(Polyli)
 					ActTra.AddNewlyCreatedDBObject(Polyli, True)
@@ -80,7 +81,7 @@ Public Module SupExtHatch
 
 						' When the path returns to its start, the repeated point is dropped and
 						' the polyline is closed instead.
-						If Polyli.GetPoint2dAt(Polyli.NumberOfVertices - 1) = Polyli.GetPoint2dAt(0) Then
+						If Polyli.NumberOfVertices > 0 AndAlso Polyli.GetPoint2dAt(Polyli.NumberOfVertices - 1) = Polyli.GetPoint2dAt(0) Then
 							Polyli.RemoveVertexAt(Polyli.NumberOfVertices - 1)
 							Polyli.Closed = True
 						End If
@@ -122,6 +123,7 @@ Public Module SupExtHatch
 
 					PolLim.AddVertexAt(IndVtx, VtxObj.Vertex, VtxObj.Bulge, 1, 1)
 				Next
+				PolLim.Closed = True
 
 				Dim StrTyp As String = IIf(ActLop.LoopType.ToString.Contains("External"), "O", "I")
 
@@ -158,7 +160,7 @@ Public Module SupExtHatch
 						End If
 					Next
 
-					If LimLin.GetPoint2dAt(LimLin.NumberOfVertices - 1) = LimLin.GetPoint2dAt(0) Then
+					If LimLin.NumberOfVertices > 0 AndAlso LimLin.GetPoint2dAt(LimLin.NumberOfVertices - 1) = LimLin.GetPoint2dAt(0) Then
 						LimLin.RemoveVertexAt(LimLin.NumberOfVertices - 1)
 						LimLin.Closed = True
 					End If

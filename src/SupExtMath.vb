@@ -233,10 +233,16 @@ Public Module SupExtMath
             For SmlCur As UInteger = 0 To ChkPts.Count - 2
                 IntCnt = PntIntDirDir(ChkPnt, IsoPtA, ChkPts(SmlCur), ChkPts(SmlCur + 1), CrsPnt)
 
-                ' Only proper crossings (1) and hits on an edge's end vertex (4) count.
-                ' Start-vertex hits (3) are not counted, so a vertex shared by two edges is
-                ' counted once.
-                If IntCnt = 1 Or IntCnt = 4 Then InsCnt += 1
+                ' Proper crossings (1) count. A vertex hit (3 or 4) counts only when the edge's
+                ' other end lies above the ray, so a vertex the ray merely touches counts twice
+                ' or not at all, and a vertex it passes through counts once.
+                If IntCnt = 1 Then
+                    InsCnt += 1
+                ElseIf IntCnt = 3 AndAlso ChkPts(SmlCur + 1).Y > ChkPnt.Y Then
+                    InsCnt += 1
+                ElseIf IntCnt = 4 AndAlso ChkPts(SmlCur).Y > ChkPnt.Y Then
+                    InsCnt += 1
+                End If
             Next
 
             ' An odd crossing count means inside.
@@ -432,7 +438,7 @@ Public Module SupExtMath
                             Math.Pow((EndPnt.X - BegPnt.X), 2))
         Dim X As Double = PrjPnt.X - U * (EndPnt.Y - BegPnt.Y)
         Dim Y As Double = PrjPnt.Y + U * (EndPnt.X - BegPnt.X)
-        Dim Dis As Double = Distance(BegPnt, PrjPnt)
+        Dim Dis As Double = Distance(BegPnt, New Point3d(X, Y, 0.0))
         Dim Tot As Double = Distance(BegPnt, EndPnt)
         Dim Elv As Double = BegPnt.Z + (Dis / Tot) * (EndPnt.Z - BegPnt.Z)
 
@@ -509,7 +515,7 @@ Public Module SupExtMath
                 DifDeg = Math.Abs(AniDeg - 360.0)
 
                 If DifDeg > 0.00000001 Then
-                    InsTyp = 0
+                    InsTyp = 2
                 Else
                     InsTyp = 1
                 End If

@@ -28,12 +28,12 @@ Public Module SupExtMesh
           End If
         Next
         ' Faces with fewer than three used corners add nothing. A quad gives triangles 0-1-2 and
-        ' 1-2-3.
+        ' 0-2-3.
         If PntLst.Count = 3 Then
           RetLst.Add(New Triangle(PntLst.Item(0), PntLst.Item(1), PntLst.Item(2), 0))
         ElseIf PntLst.Count = 4 Then
           RetLst.Add(New Triangle(PntLst.Item(0), PntLst.Item(1), PntLst.Item(2), 0))
-          RetLst.Add(New Triangle(PntLst.Item(1), PntLst.Item(2), PntLst.Item(3), 0))
+          RetLst.Add(New Triangle(PntLst.Item(0), PntLst.Item(2), PntLst.Item(3), 0))
         End If
       End If
     Next
@@ -100,7 +100,7 @@ Public Module SupExtMesh
   Public Sub Flatten(ByVal MesObj As Teigha.DatabaseServices.SubDMesh, ByVal NewElv As Double)
     Dim FceLst As Int32Collection = MesObj.FaceArray
     Dim Pm3Lst As List(Of Point3d) = SupExtPntCollection.ToList3D(MesObj.Vertices)
-    Pm3Lst = SupExtPoint3d.Flattened(Pm3Lst, 0)
+    Pm3Lst = SupExtPoint3d.Flattened(Pm3Lst, NewElv)
     MesObj.SetSubDMesh(SupExtPntCollection.ToCollection(Pm3Lst), FceLst, 0)
   End Sub
   
@@ -153,7 +153,7 @@ Public Module SupExtMesh
 
   ''' <summary>
   ''' Splits subdivision mesh faces into triangles and skips faces that have other than three or
-  ''' four vertices. A quad gives 1-2-3 and 2-3-4.
+  ''' four vertices. A quad gives 1-2-3 and 1-3-4.
   ''' </summary>
   Public Function Triangles(ByVal MesObj As Teigha.DatabaseServices.SubDMesh) As List(Of Triangle)
     Dim RetLst As New List(Of Triangle)
@@ -166,7 +166,7 @@ Public Module SupExtMesh
         RetLst.Add(New Triangle(Pm3Col.Item(FceArr.Item(LptVal + 1)), Pm3Col.Item(FceArr.Item(LptVal + 2)), Pm3Col.Item(FceArr.Item(LptVal + 3)), 0))
       ElseIf GenTyp = 4 Then
         RetLst.Add(New Triangle(Pm3Col.Item(FceArr.Item(LptVal + 1)), Pm3Col.Item(FceArr.Item(LptVal + 2)), Pm3Col.Item(FceArr.Item(LptVal + 3)), 0))
-        RetLst.Add(New Triangle(Pm3Col.Item(FceArr.Item(LptVal + 2)), Pm3Col.Item(FceArr.Item(LptVal + 3)), Pm3Col.Item(FceArr.Item(LptVal + 4)), 0))
+        RetLst.Add(New Triangle(Pm3Col.Item(FceArr.Item(LptVal + 1)), Pm3Col.Item(FceArr.Item(LptVal + 3)), Pm3Col.Item(FceArr.Item(LptVal + 4)), 0))
       End If
       LptVal += GenTyp + 1
     Loop

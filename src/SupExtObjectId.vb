@@ -15,7 +15,7 @@ Public Module SupExtObjectId
   ''' Handle text is hexadecimal, so "1F" gives 31.
   ''' </summary>
   Public Function ObjHnd2Dec(ByVal HndStr As String) As Int64
-    Return Integer.Parse(HndStr, System.Globalization.NumberStyles.HexNumber)
+    Return Long.Parse(HndStr, System.Globalization.NumberStyles.HexNumber)
   End Function
 
   ''' <summary>

@@ -63,7 +63,7 @@ Public Module SupExtPoint2d
 				If KepOrd Then 'set to place original order for those returned values
 					KepPts = New List(Of Point2d)(RtnPts.Count) 'SHOULD always be less
 					For Each ThsPt In ChkPts
-						If RtnPts.Contains(ThsPt) Then KepPts.Add(ThsPt)
+						If RtnPts.Contains(ThsPt) AndAlso Not KepPts.Contains(ThsPt) Then KepPts.Add(ThsPt)
 					Next
 					ChkPts = KepPts 'RtnPts are now in original order
 				Else 'default to return results in Sorted order; DO NOT KEEP ORIGINAL ORDER

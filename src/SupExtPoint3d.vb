@@ -176,9 +176,8 @@ Public Module SupExtPoint3d
 
         ' Coordinates at or beyond 1e20 in magnitude are rejected.
         If Math.Abs(WrkPnt.X) < 10 ^ 20 AndAlso Math.Abs(WrkPnt.Y) < 10 ^ 20 AndAlso Math.Abs(WrkPnt.Z) < 10 ^ 20 Then
-            ' The sum test rejects the origin and any point whose coordinates cancel. For example,
-            ' (5, -5, 0) is reported invalid.
-            IsValid = Not (WrkPnt.X + WrkPnt.Y + WrkPnt.Z = 0)
+            ' The origin is rejected.
+            IsValid = Not (WrkPnt.X = 0 AndAlso WrkPnt.Y = 0 AndAlso WrkPnt.Z = 0)
         End If
 
     End Function
@@ -475,6 +474,7 @@ Public Module SupExtPoint3d
 
         ' The result is written back through WrkPnt.
         WrkPnt = New Point3d(WrkPnt.X - SubPnt.X, WrkPnt.Y - SubPnt.Y, WrkPnt.Z - SubPnt.Z)
+        Return WrkPnt
 
     End Function
 
@@ -610,9 +610,9 @@ Public Module SupExtPoint3d
     <Extension()>
     Public Function ToStringXY(ByVal CnvPnt As Point3d, Optional FmtStr As String = "") As String
 
-        ' An empty FmtStr gives default formatting. Output follows the current culture, so a
-        ' decimal comma would clash with the comma separator.
-        Return CnvPnt.X.ToString(FmtStr) & "," & CnvPnt.Y.ToString(FmtStr)
+        ' An empty FmtStr gives default formatting. Numbers take a decimal point in any culture,
+        ' so a decimal comma cannot clash with the comma separator.
+        Return CnvPnt.X.ToString(FmtStr, System.Globalization.CultureInfo.InvariantCulture) & "," & CnvPnt.Y.ToString(FmtStr, System.Globalization.CultureInfo.InvariantCulture)
 
     End Function
 
@@ -626,7 +626,7 @@ Public Module SupExtPoint3d
     <Extension()>
     Public Function ToStringXYZ(ByVal CnvPnt As Point3d, Optional FmtStr As String = "") As String
 
-        Return CnvPnt.X.ToString(FmtStr) & "," & CnvPnt.Y.ToString(FmtStr) & "," & CnvPnt.Z.ToString(FmtStr)
+        Return CnvPnt.X.ToString(FmtStr, System.Globalization.CultureInfo.InvariantCulture) & "," & CnvPnt.Y.ToString(FmtStr, System.Globalization.CultureInfo.InvariantCulture) & "," & CnvPnt.Z.ToString(FmtStr, System.Globalization.CultureInfo.InvariantCulture)
 
     End Function
 
@@ -640,7 +640,7 @@ Public Module SupExtPoint3d
     Public Function ToStringYX(ByVal CnvPnt As Point3d) As String
 
         ' Y comes first in the output.
-        Return CnvPnt.Y.ToString & "," & CnvPnt.X.ToString
+        Return CnvPnt.Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & CnvPnt.X.ToString(System.Globalization.CultureInfo.InvariantCulture)
 
     End Function
 
@@ -1467,7 +1467,7 @@ Public Module SupExtPoint3d
     Public Function GradeAll(ByRef PrcLst As List(Of Point3d), Optional ByVal BegIdx As Integer = 0, Optional ByVal EndIdx As Integer = -1) As Boolean
 
         'Assign the beginning and ending elevations
-        EndIdx = IIf(EndIdx = -1, PrcLst.Count, EndIdx)
+        EndIdx = IIf(EndIdx = -1, PrcLst.Count - 1, EndIdx)
         ' Grades the run BegIdx..EndIdx by chained plan length. Legs of 30 and 70 from Z 100 to Z
         ' 110 put the middle point at 100 + 10 * 0.3 = 103.
         Dim begElv As Double = PrcLst(BegIdx).Z
@@ -1970,9 +1970,8 @@ Public Module SupExtPoint3d
     ''' <remarks></remarks>
     Public Function Middle(ByVal ChkLst As List(Of Point3d)) As Point3d
 
-        ' Math.Round rounds halves to even: a count of 3 gives index 2, 4 gives 2, 5 gives 2 and 7
-        ' gives 4.
-        Dim valIdx As Long = Math.Round(ChkLst.Count / 2.0, 0)
+        ' Integer division: a count of 3 gives index 1, 4 gives 2, 5 gives 2 and 7 gives 3.
+        Dim valIdx As Long = ChkLst.Count \ 2
 
         Return ChkLst(valIdx)
 
@@ -2588,7 +2587,8 @@ Public Module SupExtPoint3d
 
         'Make sure the first and last points are not equal (a sliver)
         If PntLst(PntLst.Count - 1).Equals(PntLst(0)) Then
-            ' RemoveAt acts on the caller's list object, which loses its closing point.
+            ' RemoveAt acts on a copy, so the caller's list keeps its closing point.
+            PntLst = New List(Of Point3d)(PntLst)
             PntLst.RemoveAt(PntLst.Count - 1)
             setElv = True
         End If
@@ -2641,7 +2641,9 @@ Public Module SupExtPoint3d
             backAzi = SupExtMath.Azimuth(newLst(newLst.Count - 1), PntLst(cnt))
             Dim offDis As Double = DistanceTo(newLst(newLst.Count - 1), PntLst(cnt), False)
             ' A point at a direction change of at least DefAng is kept once it is MinDis away.
-            If (Math.Abs(backAzi - lastAzi) >= DefAng) Then
+            Dim trnAng As Double = Math.Abs(backAzi - lastAzi) Mod 360
+            If trnAng > 180 Then trnAng = 360 - trnAng
+            If (trnAng >= DefAng) Then
                 If offDis >= MinDis Then
                     newLst.Add(PntLst(cnt))
                     lastAzi = backAzi

@@ -133,14 +133,14 @@ Public Module SupExtPolyline
     End Sub
 
     ''' <summary>
-    ''' The ByRef variable is replaced by a reversed clone, and the start point is restored, so the
-    ''' same vertex stays first.
+    ''' The ByRef variable is replaced by a reversed clone; on a closed polyline the start point is
+    ''' restored, so the same vertex stays first.
     ''' </summary>
     Public Sub Reverse(ByRef PlnObj As Polyline)
         Dim OrgPnt As Point3d = PlnObj.StartPoint
         PlnObj = PlnObj.Clone
         PlnObj.ReverseCurve()
-        SetOrigin(PlnObj, OrgPnt)
+        If PlnObj.Closed Then SetOrigin(PlnObj, OrgPnt)
     End Sub
 
     ''' <summary>
@@ -187,14 +187,20 @@ Public Module SupExtPolyline
     Public Sub Weed(ByRef PlnObj As Polyline, DefAng As Double, MinDis As Double, MaxDis As Double)
         Dim OldAng As Double = 0
         Dim NumLst As New List(Of Integer)
-        For I As Integer = 0 To PlnObj.NumberOfVertices - 2
-            Dim NxtNum As Integer = IIf(I < PlnObj.NumberOfVertices,
+        For I As Integer = 0 To PlnObj.NumberOfVertices - 1
+            If I = PlnObj.NumberOfVertices - 1 AndAlso Not PlnObj.Closed Then
+                NumLst.Add(I)
+                Exit For
+            End If
+            Dim NxtNum As Integer = IIf(I < PlnObj.NumberOfVertices - 1,
                                         I + 1, 0)
             Dim PntA As Point3d = PlnObj.GetPoint3dAt(I)
             Dim PntB As Point3d = PlnObj.GetPoint3dAt(NxtNum)
             Dim DirAng As Double = SupExtMath.Azimuth(PntA, PntB)
             Dim Dist As Double = SupExtMath.Distance(PntA, PntB, False)
-            If Math.Abs(DirAng - OldAng) >= DefAng Then
+            Dim TrnAng As Double = Math.Abs(DirAng - OldAng) Mod 360
+            If TrnAng > 180 Then TrnAng = 360 - TrnAng
+            If TrnAng >= DefAng Then
                 If Dist >= MinDis Then
                     NumLst.Add(I)
                     OldAng = DirAng

@@ -83,7 +83,7 @@ Public module SupExtRasterRef
 
     Public Sub SaveRegion(ByVal ImgRef As RasterImage, ByVal BndPts As List(Of Point3d), ByVal FilNam As String)
         Dim pixLst As New List(Of Point) : For Each curPnt As Point3d In BndPts : pixLst.Add(PixelCoord(ImgRef, curPnt)) : Next
-        Dim grfPth As New Drawing2D.GraphicsPath() : grfPth.AddPolygon(pixLst.ToArray)
+        Using grfPth As New Drawing2D.GraphicsPath() : grfPth.AddPolygon(pixLst.ToArray)
         Using orgImg As New Bitmap(ImageFile(ImgRef))
             Using tmpImg As New Bitmap(GenDouble.ToInteger(ImgRef.ImageWidth), GenDouble.ToInteger(ImgRef.ImageHeight))
                 Using tmpGrf As Graphics = Graphics.FromImage(tmpImg)
@@ -93,6 +93,7 @@ Public module SupExtRasterRef
                 End Using
                 tmpImg.Save(FilNam, GenImage.FormatByExt(IO.Path.GetExtension(FilNam)))
             End Using
+        End Using
         End Using
     End Sub
 

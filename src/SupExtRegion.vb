@@ -16,6 +16,7 @@ Public module SupExtRegion
             While Not allOut
                 Dim iOpnCrv As Integer = 0 : Dim iClsCrv As Integer = 0 : Dim istCrv As Integer = -1
                 For tmpIdx As Integer = 0 To crvCol.Count - 1
+                    If tmpIdx >= crvCol.Count Then Exit For
                     Dim tmpCrv As Curve = TryCast(crvCol.Item(tmpIdx), Curve)
                     If tmpCrv Is Nothing Then
                         iClsCrv += 1 'Curve object type has closed Boolean property but is not an actual Curve class object
@@ -58,7 +59,7 @@ Public module SupExtRegion
                     curPln.TransformBy(Matrix3d.PlaneToWorld(curPlf)) : wrkCol.Add(curPln)
                     If crvCol.Count = iClsCrv Then allOut = True
                 End If
-                If iOpnCrv > 0 AndAlso crvCol.Count > 0 Then
+                If crvCol.Count > 0 Then
                     For Each curCol As Object In crvCol
                         Dim subReg As Region = TryCast(curCol, Region)
                         If Not subReg Is Nothing Then
@@ -68,7 +69,7 @@ Public module SupExtRegion
                         End If
                     Next
                 End If
-                If crvCol.Count = 0 Then allOut = True
+                If crvCol.Count = 0 OrElse iOpnCrv = 0 Then allOut = True
             End While
         End Using
         Return wrkCol

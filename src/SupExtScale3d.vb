@@ -12,7 +12,7 @@ Public Module SupExtScale3d
         If SclFac.Z.Equals(0.0) Then
             Result = (SclFac.X + SclFac.Y) * 0.5
         Else
-            Result = (SclFac.X + SclFac.Y + SclFac.Z) * 0.33333333
+            Result = (SclFac.X + SclFac.Y + SclFac.Z) / 3.0
         End If
         Return Result
     End Function

@@ -210,8 +210,8 @@ Public Module SupExtText
     ToMtext.Color = TxtObj.Color
     ToMtext.Contents = TxtObj.TextString.Replace("%%d", "°")    'Normalize (AutoCAD) degrees
     ToMtext.Layer = TxtObj.Layer
-    ' DBText Position is the anchor only for left/baseline text. The other cases switch to
-    ' AlignmentPoint.
+    ' DBText Position is the anchor only for left/baseline, aligned and fit text. The other cases
+    ' switch to AlignmentPoint.
     ToMtext.Location = TxtObj.Position
     Dim TxtAng As Double = TxtObj.Rotation
     Dim TxtDir As Vector3d = New Vector3d(Cos(TxtAng), Sin(TxtAng), 0.0)
@@ -241,7 +241,8 @@ Public Module SupExtText
         TxtOfs = -ToMtext.ActualHeight * (1.0 / 8.0)    'Compensate for MTextHeight DXF code 46 & ObjArx Bbx Height -> TextHeight = MTextHeight * (4 / 3) / LineSpacing
       Case Else
         Select Case TxtObj.HorizontalMode
-          Case Teigha.DatabaseServices.TextHorizontalMode.TextLeft : ToMtext.Attachment = AttachmentPoint.BottomLeft   'Left/Bottom|Baseline
+          Case Teigha.DatabaseServices.TextHorizontalMode.TextLeft, Teigha.DatabaseServices.TextHorizontalMode.TextAlign, Teigha.DatabaseServices.TextHorizontalMode.TextFit : ToMtext.Attachment = AttachmentPoint.BottomLeft   'Left/Bottom|Baseline
+          Case Teigha.DatabaseServices.TextHorizontalMode.TextMid : ToMtext.Attachment = AttachmentPoint.MiddleCenter : ToMtext.Location = TxtObj.AlignmentPoint     'Mid
           Case Teigha.DatabaseServices.TextHorizontalMode.TextCenter : ToMtext.Attachment = AttachmentPoint.BottomCenter : ToMtext.Location = TxtObj.AlignmentPoint     'Center/Bottom|Baseline
           Case Teigha.DatabaseServices.TextHorizontalMode.TextRight : ToMtext.Attachment = AttachmentPoint.BottomRight : ToMtext.Location = TxtObj.AlignmentPoint    'Right/Bottom|Baseline
         End Select
@@ -313,20 +314,27 @@ Public Module SupExtText
                                         For Each AtrOid As ObjectId In RefOut.AttributeCollection
                                             Dim AtrRef As AttributeReference = AtrOid.GetObject(OpenMode.ForRead)
                                             ' Parts of a cell are ordered by distance from its
-                                            ' upper-left corner. Two parts at the same distance
-                                            ' make Add throw.
-                                            TxtDic.Add(Distance(WndCrnr1, AtrRef.Position, False), AtrRef.TextString)
+                                            ' upper-left corner. Parts at the same distance are
+                                            ' joined in one entry.
+                                            Dim AtrKey As Double = Distance(WndCrnr1, AtrRef.Position, False)
+                                            If TxtDic.ContainsKey(AtrKey) = True Then
+                                                TxtDic.Item(AtrKey) &= IIf(AddRet = True, vbCrLf, " ") & AtrRef.TextString
+                                            Else
+                                                TxtDic.Add(AtrKey, AtrRef.TextString)
+                                            End If
                                             AngLst.Add(ToDegrees(AtrRef.Rotation))
                                         Next
                                     ElseIf TypeOf (TxtEnt) Is MText Then
                                         'MTEXT
                                         Dim MtxOut As MText = TxtEnt
-                                        TxtDic.Add(Distance(WndCrnr1, TxtPnt, False), MtxOut.Text)
+                                        Dim TxtKey As Double = Distance(WndCrnr1, TxtPnt, False)
+                                        TxtDic.Item(TxtKey) = If(TxtDic.ContainsKey(TxtKey), TxtDic.Item(TxtKey) & IIf(AddRet = True, vbCrLf, " "), "") & MtxOut.Text
                                         AngLst.Add(ToDegrees(MtxOut.Rotation))
                                     ElseIf TypeOf (TxtEnt) Is DBText Then
                                         'TEXT
                                         Dim TxtOut As DBText = TxtEnt
-                                        TxtDic.Add(Distance(WndCrnr1, TxtPnt, False), TxtOut.TextString)
+                                        Dim TxtKey As Double = Distance(WndCrnr1, TxtPnt, False)
+                                        TxtDic.Item(TxtKey) = If(TxtDic.ContainsKey(TxtKey), TxtDic.Item(TxtKey) & IIf(AddRet = True, vbCrLf, " "), "") & TxtOut.TextString
                                         AngLst.Add(ToDegrees(TxtOut.Rotation))
                                     End If
                                     'Add
@@ -363,8 +371,11 @@ Public Module SupExtText
                     Dim TxtXps As String = GenDouble.Add(999999999, TxtEnt.GeometricExtents.MinPoint.X).ToString("0000000000.0")
                     Dim TxtPos As String = TxtYps & "-" & TxtXps
                     Dim TxtStr As String = GetText(TxtEnt, False)
-                    ' Two texts whose keys match after rounding to 0.1 make Add throw, because
-                    ' dictionary keys must be unique.
+                    ' A key that matches an earlier one after rounding to 0.1 gets a trailing
+                    ' "-" until it is unique, so both texts are kept.
+                    While TxtDic.ContainsKey(TxtPos) = True
+                        TxtPos &= "-"
+                    End While
                     TxtDic.Add(TxtPos, TxtStr)
                 End If
             Next
@@ -468,16 +479,17 @@ Public Module SupExtText
                     QryStp = QryLst.Count = 0
                 End While
                 'Sort TEXT's By Y-Position
-                Dim SrtDic As New SortedDictionary(Of Double, ObjectId)
+                Dim SrtDic As New SortedDictionary(Of Double, List(Of ObjectId))
                 For Each TxtOid As ObjectId In TxtLst
                     Dim QrgCtr As Point3d = QrgDic.Item(TxtOid).Centroid
-                    ' Centroid Y is the key, so two texts in one cluster with the same centroid Y
-                    ' make Add throw.
-                    SrtDic.Add(QrgCtr.Y, TxtOid)
+                    ' Centroid Y is the key; texts in one cluster with the same centroid Y share
+                    ' one entry.
+                    If SrtDic.ContainsKey(QrgCtr.Y) = False Then SrtDic.Add(QrgCtr.Y, New List(Of ObjectId))
+                    SrtDic.Item(QrgCtr.Y).Add(TxtOid)
                 Next
                 Dim SrtLst As New List(Of ObjectId)
-                For Each SrtKvp As KeyValuePair(Of Double, ObjectId) In SrtDic
-                    SrtLst.Add(SrtKvp.Value)
+                For Each SrtKvp As KeyValuePair(Of Double, List(Of ObjectId)) In SrtDic
+                    SrtLst.AddRange(SrtKvp.Value)
                 Next
                 ' Reversed so each cluster lists its texts from top to bottom.
                 SrtLst.Reverse()

@@ -111,7 +111,7 @@ Public Module SupExtTransform
                 Using ObjX As MLeader = CType(ChkOid.GetObject(OpenMode.ForRead), MLeader)
                     ' At most one point is added here, and SetPoints writes only item 0 back
                     ' through SetFirstVertex.
-                    If ObjX.GetLeaderIndexes()(0) > 0 Then _
+                    If ObjX.GetLeaderIndexes().Count > 0 Then _
                         Pnt3LstO.Add(ObjX.GetVertex(0, 0))
 
                 End Using
@@ -488,9 +488,8 @@ Public Module SupExtTransform
                                 Vtx2d.Position = PntLst.Item(intCtr)
                             End Using
 
+                            intCtr += 1
                         End If
-
-                        intCtr += 1
                     Next
                     ' Here the constant width is scaled without the nonzero test.
                     ObjX.ConstantWidth *= AvgScl
@@ -507,9 +506,8 @@ Public Module SupExtTransform
                                 Vtx3d.Position = PntLst.Item(intCtr)
                             End Using
 
+                            intCtr += 1
                         End If
-
-                        intCtr += 1
                     Next
 
                 End Using
@@ -550,9 +548,13 @@ Public Module SupExtTransform
 
             Case Is = "AcDbSpline"
                 Using ObjX As Spline = CType(ChkOid.GetObject(OpenMode.ForWrite), Spline)
-                    ' Only fit points are written, one for each existing fit point, so PntLst
-                    ' needs at least NumFitPoints items.
-                    For i As Integer = 0 To ObjX.NumFitPoints - 1 : ObjX.SetFitPointAt(i, PntLst.Item(i)) : Next
+                    ' Control points are written when the spline has them, as in GetPoints;
+                    ' otherwise fit points are written, one for each existing fit point.
+                    If ObjX.NumControlPoints > 0 Then
+                        For i As Integer = 0 To ObjX.NumControlPoints - 1 : ObjX.SetControlPointAt(i, PntLst.Item(i)) : Next
+                    ElseIf ObjX.NumFitPoints > 0 Then
+                        For i As Integer = 0 To ObjX.NumFitPoints - 1 : ObjX.SetFitPointAt(i, PntLst.Item(i)) : Next
+                    End If
 
                 End Using
                 SetPoints = True
@@ -560,7 +562,7 @@ Public Module SupExtTransform
             Case Is = "AcDbSubDMesh"
                 Using objX = CType(ChkOid.GetObject(OpenMode.ForWrite), SubDMesh)
                     objX.Vertices.Clear()
-                    For i As Integer = 0 To PntLst.Count - 1 : objX.Vertices.Item(i) = PntLst.Item(i) : Next
+                    For i As Integer = 0 To PntLst.Count - 1 : objX.SetVertexAt(i, PntLst.Item(i)) : Next
                 End Using
 
             Case Is = "AcDbText"

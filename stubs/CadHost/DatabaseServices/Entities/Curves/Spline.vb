@@ -15,7 +15,8 @@ Namespace Teigha.DatabaseServices
     ''' A spline through fit points: the B-spline of its degree interpolating the points at their
     ''' chord-length parameters (the parameter of fit point i is the summed chord length up to it),
     ''' with end tangents given or estimated from the first and last three points. Its control points
-    ''' are those of that B-spline. For lengths, distances, parameters and closest points it is taken
+    ''' are those of that B-spline; once a control point is set, the fit data is gone and the spline is the
+    ''' B-spline of its control points and knots. For lengths, distances, parameters and closest points it is taken
     ''' as the polyline of 16 points of the B-spline per knot span.
     ''' </summary>
     Partial Public Class Spline
@@ -97,10 +98,32 @@ Namespace Teigha.DatabaseServices
             Build()
         End Sub
 
+        ''' <summary>Inserts a fit point before index (index = NumFitPoints appends it).</summary>
+        Public Sub InsertFitPointAt(index As Integer, point As Point3d)
+            If index < 0 OrElse index > Fits.Count Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.InvalidIndex, "eInvalidIndex")
+            Fits.Insert(index, point)
+            Build()
+        End Sub
+
         Public Function GetControlPointAt(index As Integer) As Point3d
             If index < 0 OrElse index >= Ctl.Count Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.InvalidIndex, "eInvalidIndex")
             Return Ctl(index)
         End Function
+
+        ''' <summary>Moves a control point; as in the host, the fit data is dropped (the spline is then its control points and knots) and the curve is sampled again.</summary>
+        Public Sub SetControlPointAt(index As Integer, point As Point3d)
+            If index < 0 OrElse index >= Ctl.Count Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.InvalidIndex, "eInvalidIndex")
+            Ctl(index) = point
+            Fits.Clear()
+            Resample()
+        End Sub
+
+        ''' <summary>Samples the curve again from its control points and knots (a spline without fit data).</summary>
+        Private Sub Resample()
+            Samples.Clear() : SampleParams.Clear()
+            If Knots.Count = 0 Then Samples.Add(Ctl(0)) : SampleParams.Add(0) : Return
+            SampleSpans(Knots.Count - Ctl.Count - 1)
+        End Sub
 
         Public ReadOnly Property NurbsData As NurbsData
             Get
@@ -130,13 +153,17 @@ Namespace Teigha.DatabaseServices
                 InterpCubic(U)
                 P = 3
             End If
-            ' Sample every knot span.
-            For I As Integer = P To Knots.Count - P - 2
+            SampleSpans(P)
+        End Sub
+
+        ''' <summary>Samples every knot span of the degree-p B-spline.</summary>
+        Private Sub SampleSpans(p As Integer)
+            For I As Integer = p To Knots.Count - p - 2
                 Dim A As Double = Knots(I), B As Double = Knots(I + 1)
                 If B <= A Then Continue For
                 For K As Integer = If(Samples.Count = 0, 0, 1) To SpanSegs
                     Dim T As Double = A + (B - A) * K / SpanSegs
-                    Samples.Add(DeBoor(T, I, P)) : SampleParams.Add(T)
+                    Samples.Add(DeBoor(T, I, p)) : SampleParams.Add(T)
                 Next
             Next
         End Sub
@@ -280,10 +307,17 @@ Namespace Teigha.DatabaseServices
         Public Overrides Sub TransformBy(transform As Matrix3d)
             Fits = Fits.Select(Function(P) XPnt(transform, P)).ToList()
             StaTan = XVec(transform, StaTan) : EndTan = XVec(transform, EndTan)
+            If Fits.Count = 0 AndAlso Ctl.Count > 0 Then Ctl = Ctl.Select(Function(P) XPnt(transform, P)).ToList() : Resample() : Return
             Build()
         End Sub
 
         Public Overrides Sub ReverseCurve()
+            If Fits.Count = 0 AndAlso Ctl.Count > 0 Then
+                Ctl.Reverse()
+                Dim Sum As Double = If(Knots.Count = 0, 0.0, Knots(0) + Knots(Knots.Count - 1))
+                Knots = Knots.Select(Function(K) Sum - K).Reverse().ToList()
+                Resample() : Return
+            End If
             Fits.Reverse()
             Dim Tmp As Vector3d = StaTan
             StaTan = VMul(EndTan, -1) : EndTan = VMul(Tmp, -1)
@@ -293,7 +327,12 @@ Namespace Teigha.DatabaseServices
         ''' <summary>A new spline through the fit points carried along a direction onto a plane.</summary>
         Public Overrides Function GetProjectedCurve(planeToProjectOn As Plane, projectionDirection As Vector3d) As Curve
             Dim Res As New Spline()
-            Res.Init(Fits.Select(Function(P) ProjPnt(P, planeToProjectOn, projectionDirection)), New Vector3d(0, 0, 0), New Vector3d(0, 0, 0), Deg + 1, FitTolerance)
+            If Fits.Count = 0 AndAlso Ctl.Count > 0 Then
+                Res.Ctl = Ctl.Select(Function(P) ProjPnt(P, planeToProjectOn, projectionDirection)).ToList()
+                Res.Knots = New List(Of Double)(Knots) : Res.Deg = Deg : Res.Resample()
+            Else
+                Res.Init(Fits.Select(Function(P) ProjPnt(P, planeToProjectOn, projectionDirection)), New Vector3d(0, 0, 0), New Vector3d(0, 0, 0), Deg + 1, FitTolerance)
+            End If
             Res.SetPropertiesFrom(Me)
             Return Res
         End Function
@@ -308,6 +347,8 @@ Namespace Teigha.DatabaseServices
             Dim Sb As New Text.StringBuilder()
             Sb.Append("degree ").Append(Deg.ToString()).Append(" fit points ").Append(Fits.Count.ToString())
             For Each P In Fits : Sb.Append(" ").Append(FmtPt(P)) : Next
+            If Fits.Count = 0 Then Sb.Append(" control points ").Append(Ctl.Count.ToString())
+            If Fits.Count = 0 Then For Each P In Ctl : Sb.Append(" ").Append(FmtPt(P)) : Next
             Sb.Append(" length ").Append(Fmt(CurveLength))
             Return Sb.ToString()
         End Function

@@ -306,6 +306,11 @@ Namespace Teigha.DatabaseServices
             Vtx = V : Fcs = F : Me.SmoothLevel = smoothLevel
         End Sub
 
+        Public Sub SetVertexAt(index As Integer, point As Point3d)
+            If index < 0 OrElse index >= Vtx.Count Then Throw New Teigha.Runtime.Exception(Teigha.Runtime.ErrorStatus.InvalidIndex, "eInvalidIndex")
+            Vtx(index) = point
+        End Sub
+
         Public Property SmoothLevel As Integer
 
         ''' <summary>A solid bounded by the mesh's faces, each face fanned into triangles (the mesh is taken as closed).</summary>

@@ -109,7 +109,7 @@ Public Module SupExtUnits
         If SrcUni = -4 And TarUni = 2 Then Return 0.66
         If SrcUni = -4 And TarUni = 6 Then Return 0.201168
 
-        If SrcUni = -5 And TarUni = 1 Then Return 198.00039370079
+        If SrcUni = -5 And TarUni = 1 Then Return 198.0
         ' A rod is 16.5 feet, and 16.5 times 0.3048 gives 5.0292 metres.
         If SrcUni = -5 And TarUni = 2 Then Return 16.5
         If SrcUni = -5 And TarUni = 6 Then Return 5.0292

@@ -126,7 +126,7 @@ Module SupExtVectFont
                     ' proportions and only their spacing grows or shrinks. A stroke whose extents
                     ' start 10 units from the overall minimum, with factor 1.5, moves 10 * 1.5 -
                     ' 10 = 5 units along X.
-                    Dim VecDis As Double = VecExt.MinPoint.DistanceTo(VecPln.GeometricExtents.MinPoint, False)
+                    Dim VecDis As Double = VecPln.GeometricExtents.MinPoint.X - VecExt.MinPoint.X
                     Dim VecCDs As Double = VecDis * VecWSc
                     Dim VecOff As New Vector3d(VecCDs - VecDis, 0, 0)
                     VecPln.TransformBy(Matrix3d.Displacement(VecOff))
@@ -250,7 +250,7 @@ Module SupExtVectFont
                 NewDic.Add("{", "3,24 2,22 2,20 3,18 4,17 5,15 5,13 4,11 0,9 4,7 5,5 5,3 4,1 3,0 2,-2 2,-4 3,-6 *")
                 NewDic.Add("|", "0,25 0,-7 *")
                 NewDic.Add("}", "2,24 3,22 3,20 2,18 1,17 0,15 0,13 1,11 5,9 1,7 0,5 0,3 1,1 2,0 3,-2 3,-4 2,-6 *")
-                NewDic.Add("~", "0,-2 21,-2 *")
+                NewDic.Add("~", "0,6 0,8 1,11 3,12 5,12 7,11 11,8 13,7 15,7 17,8 18,10 * 0,8 1,10 3,11 5,11 7,10 11,7 13,6 15,6 17,7 18,10 18,12 *")
                 NewDic.Add("ø", "0,-2 21,-2 *")
 
         End Select

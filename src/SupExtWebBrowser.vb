@@ -126,8 +126,8 @@ Public Module SupExtWebBrowser
                     If IsDBNull(WrkDat.Rows(RowIdx).Item(ColIdx)) Then
                         HtmBld.Append("<td></td>")
                     Else
-                        ' Only Double, Integer and String columns write a cell; a column of any
-                        ' other type writes nothing for that row.
+                        ' Double, Integer and String columns have their own formatting; a column of
+                        ' any other type writes its encoded text in a plain cell.
                         If WrkDat.Columns(ColIdx).DataType Is GetType(Double) Then
                             HtmBld.Append(DatTag.Replace("<td>", "<td align='right' valign='top'>") & Format(WrkDat.Rows(RowIdx).Item(ColIdx), DecStr) & DatEnd)
                         ElseIf WrkDat.Columns(ColIdx).DataType Is GetType(Integer) Then
@@ -141,6 +141,8 @@ Public Module SupExtWebBrowser
                             Else
                                 HtmBld.Append(DatTag.Replace("<td>", "<td valign='top'>") & WrkStr & DatEnd)
                             End If
+                        Else
+                            HtmBld.Append(DatTag.Replace("<td>", "<td valign='top'>") & System.Net.WebUtility.HtmlEncode(WrkDat.Rows(RowIdx).Item(ColIdx).ToString) & DatEnd)
                         End If
                     End If
                 Next ColIdx
@@ -172,7 +174,7 @@ Public Module SupExtWebBrowser
             ' DocumentText and Document as soon as this returns.
             WrkWeb.Navigate(HtmFil)
 
-            While WrkWeb.IsBusy
+            While WrkWeb.IsBusy OrElse WrkWeb.ReadyState <> WebBrowserReadyState.Complete
                 DoEvents()
             End While
             DoEvents()
@@ -254,11 +256,11 @@ Public Module SupExtWebBrowser
                             TagCol.Add("Italic," & StrBeg.ToString & "," & StrLen.ToString)
                     End Select
                 Else
-                    WrkTxt &= TagLft
+                    WrkTxt &= System.Net.WebUtility.HtmlDecode(TagLft)
                 End If
             Next
 
-            Dim WrkBox As New System.Windows.Forms.RichTextBox()
+            Using WrkBox As New System.Windows.Forms.RichTextBox()
             With WrkBox
                 .SuspendLayout()
                 .Text = WrkTxt
@@ -273,11 +275,13 @@ Public Module SupExtWebBrowser
                         Case "Bold"
                             ' The new font is built from the box's default font, so a range marked
                             ' both bold and italic ends up with whichever style is applied last.
-                            Dim WrkFnt As New Font(.Font, FontStyle.Bold)
-                            .SelectionFont = WrkFnt
+                            Using WrkFnt As New Font(.Font, FontStyle.Bold)
+                                .SelectionFont = WrkFnt
+                            End Using
                         Case "Italic"
-                            Dim WrkFnt As New Font(.Font, FontStyle.Italic)
-                            .SelectionFont = WrkFnt
+                            Using WrkFnt As New Font(.Font, FontStyle.Italic)
+                                .SelectionFont = WrkFnt
+                            End Using
                     End Select
                 Next
                 ' Breaks are inserted from the highest offset down, so each insertion leaves the
@@ -290,6 +294,7 @@ Public Module SupExtWebBrowser
                 .ResumeLayout()
                 WrkRtf = .Rtf
             End With
+            End Using
         End If
         Return WrkRtf
     End Function
@@ -386,7 +391,9 @@ Public Module SupExtWebBrowser
                 End If
                 ' The COM reference is released and the collector is run twice so no runtime
                 ' wrapper keeps the Excel process alive.
-                Call System.Runtime.InteropServices.Marshal.ReleaseComObject(ExlApp)
+                If ExlApp IsNot Nothing Then
+                    Call System.Runtime.InteropServices.Marshal.ReleaseComObject(ExlApp)
+                End If
                 ExlApp = Nothing
                 DoEvents()
                 GC.Collect()
@@ -464,7 +471,9 @@ Public Module SupExtWebBrowser
                     WrdApp.Selection.Collapse(Direction:=1)
                     WrdApp.Selection.Paste
                 End If
-                Call System.Runtime.InteropServices.Marshal.ReleaseComObject(WrdApp)
+                If WrdApp IsNot Nothing Then
+                    Call System.Runtime.InteropServices.Marshal.ReleaseComObject(WrdApp)
+                End If
                 WrdApp = Nothing
                 GC.Collect()
                 GC.WaitForPendingFinalizers()

@@ -259,10 +259,11 @@ Public Module HostTest
     ''' <summary>
     ''' Runs the action with each page a WebBrowser of an open window starts marked as loaded. Mono's
     ''' WebBrowser has no engine here (its null browser never finishes a page), so the reports, which
-    ''' wait While IsBusy after Navigate, would wait forever; a timer ends each load as a loaded page does.
+    ''' wait While IsBusy after Navigate, would wait forever; a timer ends each load as a loaded page does (not busy, ReadyState Complete).
     ''' </summary>
     Public Sub WithPagesLoaded(act As Action)
         Dim RdyFld As Reflection.FieldInfo = GetType(WebBrowserBase).GetField("documentReady", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim StaFld As Reflection.FieldInfo = GetType(WebBrowser).GetField("readyState", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
         Dim Seen As New HashSet(Of WebBrowser)
         Dim Tmr As New Timer With {.Interval = 20}
         AddHandler Tmr.Tick,
@@ -271,7 +272,7 @@ Public Module HostTest
                 For Each Frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
                     Seen.UnionWith(Browsers(Frm))
                 Next
-                For Each Web As WebBrowser In Seen : RdyFld.SetValue(Web, True) : Next
+                For Each Web As WebBrowser In Seen : RdyFld.SetValue(Web, True) : StaFld.SetValue(Web, WebBrowserReadyState.Complete) : Next
             End Sub
         Tmr.Start()
         Try

@@ -9,7 +9,7 @@ Public Module SupExtXmlFile
 	''' </summary>
 	Public Function Coordinates(ChkNod As System.Xml.XmlNode) As List(Of Point3d)
 		Dim CrdLst As New List(Of Point3d)
-		Dim ChkLst As New List(Of String)(ChkNod.InnerText.Replace(" ",",").Split(","c))
+		Dim ChkLst As New List(Of String)(ChkNod.InnerText.Split(New Char() {" "c, ","c, ControlChars.Tab, ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries))
 		Dim ChrVal As String = TryFetch(ChkNod.Attributes, "srsDimension", "2")
 		Dim SrsDim As Integer = GenStrings.ToInteger(ChrVal)
 		If SrsDim = 2 Then
@@ -20,7 +20,7 @@ Public Module SupExtXmlFile
 				CrdLst.Add(New Point3d(VtxXdb, VtxYdb, 0))
 			Next
 		ElseIf SrsDim = 3 Then
-			For VtxIdx As Integer = 0 To ChkLst.Count - 2 Step 3
+			For VtxIdx As Integer = 0 To ChkLst.Count - 3 Step 3
 				Dim VtxXdb As Double = ToDouble(ChkLst(VtxIdx + 0))
 				Dim VtxYdb As Double = ToDouble(ChkLst(VtxIdx + 1))
 				Dim VtxZdb As Double = ToDouble(ChkLst(VtxIdx + 2))

@@ -149,8 +149,8 @@ Public Module SupExtExtents3d
     Public Function Encloses(ByVal WrkExt As Extents3d, ByVal ChkExt As Extents3d, Optional ByVal IgnElv As Boolean = False) As Boolean
         Dim ExtLst As New List(Of Boolean)
         For Each ExtPnt In ChkExt.Points3D
-            ' Every one of the eight corners must lie inside, tested on X and Y only.
-            ExtLst.Add(WrkExt.Encloses(ExtPnt, True))
+            ' Every one of the eight corners must lie inside, tested on Z too unless IgnElv is set.
+            ExtLst.Add(WrkExt.Encloses(ExtPnt, IgnElv))
         Next
         Return ExtLst.AllTrue
     End Function
@@ -222,7 +222,9 @@ Public Module SupExtExtents3d
             IIf(Encloses(SecExt, PriExt.LowerLeft(), True), 1, 0) +
             IIf(Encloses(SecExt, PriExt.UpperLeft(), True), 1, 0) +
             IIf(Encloses(SecExt, PriExt.UpperRight(), True), 1, 0) +
-            IIf(Encloses(SecExt, PriExt.LowerRight(), True), 1, 0)) = 0 Then
+            IIf(Encloses(SecExt, PriExt.LowerRight(), True), 1, 0) +
+            IIf(SecExt.MinPoint.X >= PriExt.MinPoint.X AndAlso SecExt.MaxPoint.X <= PriExt.MaxPoint.X AndAlso PriExt.MinPoint.Y >= SecExt.MinPoint.Y AndAlso PriExt.MaxPoint.Y <= SecExt.MaxPoint.Y, 1, 0) +
+            IIf(PriExt.MinPoint.X >= SecExt.MinPoint.X AndAlso PriExt.MaxPoint.X <= SecExt.MaxPoint.X AndAlso SecExt.MinPoint.Y >= PriExt.MinPoint.Y AndAlso SecExt.MaxPoint.Y <= PriExt.MaxPoint.Y, 1, 0)) = 0 Then
             Overlaps = False
         End If
         Return Overlaps

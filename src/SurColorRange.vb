@@ -13,7 +13,7 @@ Public Class SurColorRange
     Private ObjKey As String = "SurColRng"
 
     ''' <summary>
-    ''' Orders grid rows by the Value cell, comparing the cell values late-bound.
+    ''' Orders grid rows by the Value cell, comparing the cell values as numbers.
     ''' </summary>
     Private Class RangeCompare : Implements IComparer
 
@@ -23,8 +23,8 @@ Public Class SurColorRange
             Dim A As DataGridViewRow = x
             Dim B As DataGridViewRow = y
 
-            If A.Cells(0).Value > B.Cells(0).Value Then Return 1
-            If A.Cells(0).Value < B.Cells(0).Value Then Return -1
+            If CDbl(A.Cells(0).Value) > CDbl(B.Cells(0).Value) Then Return 1
+            If CDbl(A.Cells(0).Value) < CDbl(B.Cells(0).Value) Then Return -1
             Return 0
 
         End Function
@@ -106,10 +106,9 @@ Public Class SurColorRange
     Private Sub ColSel_Click(sender As Object, e As EventArgs) Handles ColSel.Click
         If WrkGrd.RowCount > 0 AndAlso WrkGrd.CurrentCell IsNot Nothing Then
 
-            Dim CurRed As String = WrkGrd.Item(1, WrkGrd.CurrentCell.RowIndex).Value
-            Dim CurGrn As String = WrkGrd.Item(2, WrkGrd.CurrentCell.RowIndex).Value
-            Dim CurBlu As String = WrkGrd.Item(3, WrkGrd.CurrentCell.RowIndex).Value
-            Dim CurClr As Color = Color.FromArgb(255, CurRed, CurGrn, CurBlu)
+            ' The dialog starts from the row's sample, which a component outside 0 to 255 leaves
+            ' at its last valid color.
+            Dim CurClr As Color = WrkGrd.Item(4, WrkGrd.CurrentCell.RowIndex).Style.BackColor
 
             Using GnrClr As New ColorDialog
                 GnrClr.AllowFullOpen = True
@@ -189,7 +188,7 @@ Public Class SurColorRange
                 For CurVal As Double = MinClc To MaxClc Step IntVal
 
                     Dim NewRow As Integer = WrkGrd.Rows.Add
-                    Dim CurPct As Double = (CurVal - MinClc) / (MaxClc - MinClc)
+                    Dim CurPct As Double = If(MaxClc = MinClc, 0.0, (CurVal - MinClc) / (MaxClc - MinClc))
 
                     WrkGrd.Item(0, NewRow).Value = CurVal.ToString("f2")
                     WrkGrd.Item(1, NewRow).Value = CInt(MinClr.R + (RedDif * CurPct))
@@ -348,9 +347,13 @@ Public Class SurColorRange
         Dim CurRed As String = WrkGrd.Item(1, GrdRow).Value
         Dim CurGrn As String = WrkGrd.Item(2, GrdRow).Value
         Dim CurBlu As String = WrkGrd.Item(3, GrdRow).Value
-        ' FromArgb throws when a component is outside 0 to 255.
-        Dim CurClr As Color = Color.FromArgb(255, CurRed, CurGrn, CurBlu)
-        WrkGrd.Item(4, GrdRow).Style.BackColor = CurClr
+        ' FromArgb throws when a component is outside 0 to 255, so such a row keeps its
+        ' previous sample.
+        Try
+            Dim CurClr As Color = Color.FromArgb(255, CurRed, CurGrn, CurBlu)
+            WrkGrd.Item(4, GrdRow).Style.BackColor = CurClr
+        Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+        End Try
 
     End Sub
 

@@ -146,9 +146,10 @@ Public Class SurConvert
                             ' Column 1 holds the folder with a trailing backslash and column 0 the
                             ' file name, so plain concatenation gives the full path.
                             MulSrc = MulGrd.Item(1, TphLop).Value & MulGrd.Item(0, TphLop).Value
-                            ' The output goes next to the source with only the extension swapped,
-                            ' for example "D:\a\hill.grd" with ".mst" gives "D:\a\hill.mst".
-                            MulOut = Path.ChangeExtension(MulSrc, MulTar)
+                            ' The output goes to the chosen output folder, or next to the source when
+                            ' none is set, with the extension swapped, for example "D:\a\hill.grd"
+                            ' with ".mst" and no folder gives "D:\a\hill.mst".
+                            MulOut = Path.ChangeExtension(If(OutFol.Text.Length > 0, OutFol.Text & "\" & MulGrd.Item(0, TphLop).Value, MulSrc), MulTar)
                             MulSrt = Path.GetExtension(MulSrc).Replace(".", "").ToUpper
                             MulRes = SurImpType(MulSrt)
                             ' An extension that maps to no known type returns "". That file then
@@ -166,6 +167,11 @@ Public Class SurConvert
                                             TinSur = New TinSurface
                                             TinSur.ConvertGrid(GriSur)
                                             TinSur.SaveFile(MulOut, TinOpt)
+                                        Case "PNT"
+                                            Dim TphPts As List(Of Point3d)
+                                            TphPts = GriSur.GetPoints
+                                            SupExtPoint3d.Save(TphPts, MulOut)
+                                            TphPts.Clear()
                                     End Select
                                     GriSur = Nothing
                                 Case "TIN"
@@ -180,7 +186,7 @@ Public Class SurConvert
                                                                      GrdSiz)
                                             GriSur.ApplyTriangulation(TinSur)
                                             GriSur.SaveFile(MulOut, GrdOpt)
-                                        Case "TIN"
+                                        Case "TIN", "PNT"
                                             TinSur.SaveFile(MulOut, TinOpt)
                                     End Select
                                     TinSur = Nothing
@@ -352,7 +358,7 @@ Public Class SurConvert
         Dim MulDlg As OpenFileDialog
         MulDlg = New OpenFileDialog
         MulDlg.Title = "Select Data Files"
-        MulDlg.Filter = ExtFilters(GrdExportFilters())
+        MulDlg.Filter = ExtFilters(GrdImportFilters()) & "|" & ExtFilters(TinImportFilters())
         MulDlg.Multiselect = True
         If MulDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
             Dim MulFld As String

@@ -116,6 +116,9 @@ Public Class SurDataReport
         MinVal.Text = CStr(GenRegistry.RegGetValue("MapWorks", ObjKey, "MinVal", "0.0"))
         MaxVal.Text = CStr(GenRegistry.RegGetValue("MapWorks", ObjKey, "MaxVal", "100.0"))
         IntVal.Text = CStr(GenRegistry.RegGetValue("MapWorks", ObjKey, "IntVal", "10.0"))
+        If Not IsNumeric(MinVal.Text) Then MinVal.Text = "0.0"
+        If Not IsNumeric(MaxVal.Text) Then MaxVal.Text = "100.0"
+        If Not IsNumeric(IntVal.Text) Then IntVal.Text = "10.0"
 
         ' Fills the range grid from the restored Min, Max and Int values before any report is
         ' generated.
@@ -160,6 +163,13 @@ Public Class SurDataReport
 
         ' Old face data is cleared before prompting, so a cancelled selection leaves no face data.
         DatDic.Clear()
+        ObjCnt = 0
+        FltTot = 0
+        SurTot = 0
+        TotSlp = 0
+        MinSlp = 0
+        MaxSlp = 0
+        AvgSlp = 0
 
         ' The dialog is hidden so faces can be picked in the drawing. Both exit paths below must
         ' show it again.
@@ -294,11 +304,11 @@ Public Class SurDataReport
 
                     ' Percentages are taken against the total of all selected faces. For example,
                     ' faces with slopes 5, 15 and 25 and flat areas 2, 3 and 1 give 33.3% and 50%.
-                    .Item("Perc2D") = (TmpFlt / FltTot) * 100
-                    .Item("Perc3D") = (TmpSur / SurTot) * 100
+                    .Item("Perc2D") = If(FltTot = 0, 0.0, (TmpFlt / FltTot) * 100)
+                    .Item("Perc3D") = If(SurTot = 0, 0.0, (TmpSur / SurTot) * 100)
 
-                    Perc2D += (TmpFlt / FltTot) * 100
-                    Perc3D += (TmpSur / SurTot) * 100
+                    Perc2D += If(FltTot = 0, 0.0, (TmpFlt / FltTot) * 100)
+                    Perc3D += If(SurTot = 0, 0.0, (TmpSur / SurTot) * 100)
 
                     SumFlt += TmpFlt
                     SumSur += TmpSur

@@ -125,8 +125,8 @@ Public Class SurDisplayBlock
     End Sub
 
     Private Sub SurLst_SelectedIndexChanged(sender As Object, e As EventArgs) Handles SurLst.SelectedIndexChanged
-        ' With exactly one item selected, the label keeps its previous text.
-        If SurLst.SelectedItems.Count <> 1 Then SurSta.Text = "(" & SurLst.SelectedItems.Count & ") Surfaces Selected"
+        ' The label shows the current number of selected items.
+        SurSta.Text = "(" & SurLst.SelectedItems.Count & ") Surfaces Selected"
     End Sub
 
 #End Region

@@ -94,8 +94,12 @@ Public Class SurGradeVecs
                         Dim DefDic As Dictionary(Of String, String) = GemBlockRef.GetAttributes(BlkRef)
                         ' The block's rotation gives the grade direction.
                         Dim SurAzm As Double = GenMath.Math2Azimuth(BlkRef.Rotation)
-                        ' Every selected insert must carry the tag chosen in SlpLst. The filter
-                        ' admits any block, and Item throws when the tag is missing.
+                        ' Only inserts carrying the tag chosen in SlpLst are processed. The filter
+                        ' admits any block, so inserts without the tag are skipped.
+                        If Not DefDic.ContainsKey(SlpLst.Text) Then
+                            Call GemEditor.ProgressBump(GemEditor.ActEdt)
+                            Continue For
+                        End If
                         Dim SurSlo As Double = GenStrings.ToSlope(DefDic.Item(SlpLst.Text))
                         Dim PriElv As Double = PriSur.ElevationAt(BlkRef.Position)
                         Dim PriPnt As New TG.Point3d(BlkRef.Position.X, BlkRef.Position.Y, PriElv)

@@ -91,17 +91,16 @@ Public Class SurGridRecon
 
                 '*** Generate Grid Data Matrix ***
                 ReDim GrdDat(GrdHed.NumRow - 1, GrdHed.NumCol - 1)
-                NorVlu = GrdHed.NorMin
                 For Num = 0 To GrdHed.NumRow - 1
+                    NorVlu = GrdHed.NorMin + Num * GrdHed.CelHgt ' Compute North Value From Row
                     '***Generate East Values for Each Row Value***
-                    EasVlu = GrdHed.EasMin - GrdHed.CelWid ' Set First East Value
                     For Col As Integer = 0 To GrdHed.NumCol - 1
                         '***Generate 2D Values and Assign to Grid ***
-                        EasVlu += GrdHed.CelWid ' Increment East Value
+                        EasVlu = GrdHed.EasMin + Col * GrdHed.CelWid ' Compute East Value From Column
                         GrdDat(Num, Col) = GrdHed.NulVal ' Set Default For Col Value
                         ' Point2d equality is used, so a cell gets a value only where a working
-                        ' point sits at the east/north built up by the loops. Cells with no such
-                        ' point keep the null value.
+                        ' point sits at the east/north computed from the column and row. Cells
+                        ' with no such point keep the null value.
                         Dim p As Integer = WrkPtLst.IndexOf(New Point2d(EasVlu, NorVlu))
                         If (p > -1) Then
                             ' The index from WrkPtLst is valid in WrkPts only because WrkPtLst was
@@ -110,7 +109,6 @@ Public Class SurGridRecon
                             GrdDat(Num, Col) = WrkPts(p).Z
                         End If
                     Next
-                    NorVlu += GrdHed.CelHgt ' Increment North Value
                 Next
 
                 '--------------------------------------------------

@@ -588,9 +588,10 @@ Public Class SurMassPoints
                                 GenBinary.WriteDouble(ColWrt, LasPnt(0), 1)
                                 GenBinary.WriteDouble(ColWrt, LasPnt(1), 1)
                                 GenBinary.WriteDouble(ColWrt, LasPnt(2), 1)
-                                UpdatePerc(CShort(CDbl(CldFnd / LasCnt * 100)))
                                 CldFnd += 1
                             End If
+
+                            UpdatePerc(CShort(CDbl(i / LasCnt * 100)))
                         Next
 
                         ' The Points column shows the points in the file, not how many were kept.
@@ -858,7 +859,8 @@ Public Class SurMassPoints
                     GrdSro.ApplyTriangulation(TinSro)
                     ' The grid goes through a temporary ASCII grid file, which Surfaces.ImportGrid
                     ' reads into the drawing. That file is deleted afterwards.
-                    Dim TmpFil As String = IO.Path.GetTempFileName & ".asc"
+                    Dim TmpBas As String = IO.Path.GetTempFileName
+                    Dim TmpFil As String = TmpBas & ".asc"
                     GrdSro.SaveFile(TmpFil, 0)
 
                     Using ActTrn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
@@ -869,6 +871,7 @@ Public Class SurMassPoints
                     End Using
 
                     IO.File.Delete(TmpFil)
+                    IO.File.Delete(TmpBas)
                     GenForms.SetValue(Me.OutPro, 100)
 
                     TinSro = Nothing
@@ -1055,14 +1058,14 @@ Public Class SurMassPoints
     ''' <summary>
     ''' Row indexes must match class numbers 0 to 255, as built by ClassGridInit and ClaRes. The
     ''' checked state is always stored for classes 0 to 18, and for higher classes only when
-    ''' checked.
+    ''' checked or when a checked state was stored before.
     ''' </summary>
     Private Sub ClassGridSave()
         For ClsNdx As Integer = 0 To 255
             Dim ExsKey As String = ClsNdx.ToString("000")
             Dim ClsUse As Boolean = Me.ClaGrd.Item(0, ClsNdx).Value
 
-            If ClsNdx < 19 Or ClsUse Then
+            If ClsNdx < 19 Or ClsUse Or CBool(GenRegistry.RegGetValue("MapWorks", Me.ObjKey, "Chk" & ExsKey, False)) Then
                 GenRegistry.RegPutValue("MapWorks", Me.ObjKey, "Chk" & ExsKey, ClsUse)
             End If
 
@@ -1209,7 +1212,6 @@ Public Class SurMassPoints
         Dim DifX, DifY, DifZ As Double
         Dim MinDst As Double = Me.DisTol.Value
         Dim SqrDst As Double = MinDst * MinDst
-        Dim CubDst As Double = MinDst * MinDst * MinDst
         Dim WrkNam As String = IO.Path.GetTempFileName
         Dim YesAdd As Boolean = IIf(Me.DisMod.Text = "2D", True, False)
 
@@ -1300,7 +1302,7 @@ Public Class SurMassPoints
                                             Else
                                                 DifZ = GrdPnt.Item3 - PntZ
 
-                                                If (DifX * DifX) + (DifY * DifY) + (DifZ * DifZ) < CubDst Then
+                                                If (DifX * DifX) + (DifY * DifY) + (DifZ * DifZ) < SqrDst Then
                                                     DoAdd = False
                                                     Exit For
                                                 End If

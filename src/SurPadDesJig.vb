@@ -31,7 +31,11 @@ Public Class SurPadDesJig
         ' the length of the drag.
         AddHandler SupExtEditor.ActEdt.PointMonitor, AddressOf CallBack
 
-        Dim DrgRes As PromptResult = SupExtEditor.ActEdt.Drag(Me)
+        ' A keyword ends one drag after raising or lowering the drop, so the drag starts again.
+        Dim DrgRes As PromptResult
+        Do
+            DrgRes = SupExtEditor.ActEdt.Drag(Me)
+        Loop While DrgRes.Status = PromptStatus.Keyword
 
         RemoveHandler SupExtEditor.ActEdt.PointMonitor, AddressOf CallBack
 
@@ -58,14 +62,14 @@ Public Class SurPadDesJig
         Dim PntRes As PromptPointResult = JigPmt.AcquirePoint(JigPO)
 
         ' The pad moves by the change since the previous sample, not to the cursor position, so
-        ' LstPnt has to follow every sample.
+        ' LstPnt has to follow every point sample.
         Dim DrpVec As Vector3d = LstPnt.GetVectorTo(PntRes.Value)
 
         If PntRes.Status = PromptStatus.Keyword Then
             Select Case PntRes.StringResult
                 ' "+" and "-" raise or lower the drop by one drawing unit.
-                Case "+" : DrpVec = New Vector3d(DrpVec.X, DrpVec.Y, DrpVec.Z + 1)
-                Case "-" : DrpVec = New Vector3d(DrpVec.X, DrpVec.Y, DrpVec.Z - 1)
+                Case "+" : DrpVec = New Vector3d(0, 0, 1)
+                Case "-" : DrpVec = New Vector3d(0, 0, -1)
             End Select
         End If
 
@@ -76,12 +80,12 @@ Public Class SurPadDesJig
 
             MsgStr = "Calculating ..."
 
-            Dim PadPts As List(Of Point3d) = BldCls.GetPadBase()
-            Dim PadExt As Extents3d = SupExtPoint3d.Extents(PadPts)
-
             ' MovePadBase clears the vector lists. After every move the build steps below must run
             ' in this order: vectors, then projection, then boundary.
             BldCls.MovePadBase((DrpVec))
+
+            Dim PadPts As List(Of Point3d) = BldCls.GetPadBase()
+            Dim PadExt As Extents3d = SupExtPoint3d.Extents(PadPts)
 
             Using AtcTrn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction() 'open transaction
 
@@ -112,6 +116,9 @@ Public Class SurPadDesJig
             PrcAct = False
 
         End If
+
+        ' A keyword carries no cursor point, so the pad is redrawn and LstPnt stays.
+        If PntRes.Status = PromptStatus.Keyword Then Return SamplerStatus.OK
 
         LstPnt = PntRes.Value
 

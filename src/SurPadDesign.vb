@@ -14,6 +14,10 @@ Public Class SurPadDesign
     Private Sub Accept_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Accept.Click
         Dim PadLayFin As ObjectId
         Dim PadLayGnd As ObjectId
+        If UseUni.Text = "Ratio" AndAlso Not (CutSlp.Text.Contains(":") AndAlso FilSlp.Text.Contains(":")) Then
+            MsgBox("Ratio Slopes Must Be Entered As A:B", vbExclamation, Text)
+            Exit Sub
+        End If
         If GenStrings.IsValid(SurNam.Text) Then
             ' The dialog is hidden so the user can pick in the drawing. Close at the end runs
             ' whether or not a pick was made.

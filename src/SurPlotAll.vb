@@ -312,11 +312,11 @@ Public Class SurPlotAll
                             TmpPtm3 = Project.TransformPoint(SrcTxt.Text, DwgCod, TmpPtm3)
                         End If
 
-                        SupExtPoint3d.CheckAdd(TmpPnts, TmpPtm1)
-                        SupExtPoint3d.CheckAdd(TmpPnts, TmpPtm2)
-                        SupExtPoint3d.CheckAdd(TmpPnts, TmpPtm3)
-
                         If CheckPoint(TmpPtm1) AndAlso CheckPoint(TmpPtm2) AndAlso CheckPoint(TmpPtm3) Then
+                            SupExtPoint3d.CheckAdd(TmpPnts, TmpPtm1)
+                            SupExtPoint3d.CheckAdd(TmpPnts, TmpPtm2)
+                            SupExtPoint3d.CheckAdd(TmpPnts, TmpPtm3)
+
                             TmpPnt1 = TmpPnts.IndexOf(TmpPtm1)
                             TmpPnt2 = TmpPnts.IndexOf(TmpPtm2)
                             TmpPnt3 = TmpPnts.IndexOf(TmpPtm3)
@@ -358,6 +358,7 @@ Public Class SurPlotAll
                 Dim TmpPts() As Point3d = Nothing
                 ' The fourth argument is the source point array; the fifth receives the border.
                 TinGetBorder(TinHed, TinEdg, TinLnk, TinPts, TmpPts)
+                If PrjAct Then TmpPts = Project.TransformPoints(SrcTxt.Text, DwgCod, New List(Of Point3d)(TmpPts)).ToArray
 
                 Dim ObjPly As New Polyline(TmpPts.Length)
                 ObjPly.SetDatabaseDefaults()
@@ -455,6 +456,8 @@ Public Class SurPlotAll
             Dim FilOkay As Boolean = False
             If TypGrd.Checked Then
                 FilOkay = ComSurFileIO.ReadGridFile(FilNam, GrdHed, GrdDat, False)
+                DrwPgm.Enabled = True
+                DrwPfm.Enabled = True
                 If FilOkay Then
                     ' A positive null marker becomes -32767. The null fill and CheckPoint compare
                     ' cells against this header value.
@@ -656,12 +659,12 @@ Public Class SurPlotAll
     Private Sub SrcSel_Click(sender As Object, e As EventArgs) Handles SrcSel.Click
         Dim IniSys As Integer = -1
         If GenStrings.IsValid(SrcTxt.Text) Then
-            ' Numeric text is offered as the starting system; nothing happens when the box is
-            ' empty.
+            ' Numeric text is offered as the starting system; with an empty box the selector
+            ' opens without one.
             If IsNumeric(SrcTxt.Text) Then IniSys = CLng(SrcTxt.Text)
-            Dim FndSys As Integer = Project.SelectSystem(IniSys)
-            If FndSys > -1 Then SrcTxt.Text = FndSys.ToString
         End If
+        Dim FndSys As Integer = Project.SelectSystem(IniSys)
+        If FndSys > -1 Then SrcTxt.Text = FndSys.ToString
     End Sub
     ''' <summary>
     ''' Outlines the file's extent as a rectangle at Z 0. "D" adds a closed polyline, "S" draws
@@ -671,8 +674,8 @@ Public Class SurPlotAll
         Dim PrjMin As Point3d = MinPnt
         Dim PrjMax As Point3d = MaxPnt
         If GenStrings.IsValid(SrcTxt.Text) AndAlso GenStrings.IsValid(DwgCod) Then
-            Project.TransformPoint(DwgCod, SrcTxt.Text, PrjMin)
-            Project.TransformPoint(DwgCod, SrcTxt.Text, PrjMax)
+            PrjMin = Project.TransformPoint(SrcTxt.Text, DwgCod, PrjMin)
+            PrjMax = Project.TransformPoint(SrcTxt.Text, DwgCod, PrjMax)
         End If
         Select Case ProCmd
             Case "D"

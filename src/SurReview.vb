@@ -45,7 +45,9 @@ End Sub
 Private Sub CpyClp_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CpyClp.Click
 'CpyClp_Click - Copy File Name to Clipboard
 
-	Clipboard.SetText(CurFil)
+	If String.IsNullOrEmpty(CurFil) = False Then
+		Clipboard.SetText(CurFil)
+	End If
 
 End Sub
 
@@ -78,11 +80,14 @@ Private Sub DirTreAdd(ByVal ParNod As TreeNode)
 					NodFol = ParNod.Nodes.Add(ChdFol.FullName, ChdFol.Name, 5, 5)
 
 					'Add Empty Option (Only Added if Child Directories Exist)
-					If ChdFol.GetDirectories.GetUpperBound(0) >= 0 Then
-						' The "." placeholder makes the node show an expand glyph without scanning
-						' deeper. AfterExpand treats a "." first child as "not loaded yet".
-						NodFol.Nodes.Add(".")
-					End If
+					Try
+						If ChdFol.GetDirectories.GetUpperBound(0) >= 0 Then
+							' The "." placeholder makes the node show an expand glyph without scanning
+							' deeper. AfterExpand treats a "." first child as "not loaded yet".
+							NodFol.Nodes.Add(".")
+						End If
+					Catch ex As UnauthorizedAccessException
+					End Try
 
 				End If
 			Next
@@ -211,7 +216,7 @@ Private Sub DirTreSet(ByVal TarFol As String)
 	'Build the Directory Structure
 	If IO.Directory.Exists(TarFol) Then
 
-		NodFni = DirTre.Nodes(TarFol)
+		NodFni = DirTreFind(TarFol)
 
 		'Check Initial Node
 		If IsNothing(NodFni) = True Then
@@ -260,13 +265,22 @@ Private Sub DirTreSet(ByVal TarFol As String)
 	End If
 
 	'Set the Initial Node
-	NodFni = DirTre.Nodes(TarFol)
+	NodFni = DirTreFind(TarFol)
 
 	'Select the Final Node
 	DirTre.SelectedNode = NodFni
 	DirTre.Focus()
 
 End Sub
+
+Private Function DirTreFind(ByVal NodKey As String) As TreeNode
+'DirTreFind - Find a Node by Key at Any Level
+
+	Dim NodLst() As TreeNode = DirTre.Nodes.Find(NodKey, True)
+	If NodLst.Length > 0 Then Return NodLst(0)
+	Return Nothing
+
+End Function
 
 Private Sub ExtDrw_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExtDrw.Click
 'ExtDrw_Click - Draw Extents
@@ -324,10 +338,10 @@ Private Sub FileListFill()
 	If IsInit = False Then
 		' IsInit stays True while rows are added, so grid events raised during the fill are
 		' ignored by FilLst_Click.
-		If IO.Directory.Exists(CurPth) = True Then
+		'Clear the List
+		FilLst.Rows.Clear()
 
-			'Clear the List
-			FilLst.Rows.Clear()
+		If IO.Directory.Exists(CurPth) = True Then
 
 			'Declarations
 			Dim Nam As String

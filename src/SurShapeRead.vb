@@ -197,6 +197,8 @@ Public Class SurShapeRead
         '
         ' Transform Extents if Move
         If FilCod.IsValid AndAlso DwgCod.IsValid AndAlso Not FilCod.ToUpper.Equals(DwgCod.ToUpper) Then NewExt = Project.TransformExtents(FilCod, DwgCod, NewExt)
+        MinPnt = NewExt.MinPoint
+        MaxPnt = NewExt.MaxPoint
         '
         ' Zoom Window to Existing Area
         SupExtEditor.ZoomWindow(SupExtEditor.ActEdt, NewExt.MinPoint, NewExt.MaxPoint, 0.05F)
@@ -204,7 +206,7 @@ Public Class SurShapeRead
         ' Draw Box on Screen
         SupExtEditor.GrDraw(New Point3d(MinPnt.X, MinPnt.Y, 0), New Point3d(MinPnt.X, MaxPnt.Y, 0), 1, True)
         ' The edges run left, top, right, bottom, each starting where the last ended, which closes
-        ' the box. They use the extents as read, before any transform applied to the zoom.
+        ' the box. They use the same extents as the zoom, after any transform.
         SupExtEditor.GrDraw(New Point3d(MinPnt.X, MaxPnt.Y, 0), New Point3d(MaxPnt.X, MaxPnt.Y, 0), 1, True)
         SupExtEditor.GrDraw(New Point3d(MaxPnt.X, MaxPnt.Y, 0), New Point3d(MaxPnt.X, MinPnt.Y, 0), 1, True)
         SupExtEditor.GrDraw(New Point3d(MaxPnt.X, MinPnt.Y, 0), New Point3d(MinPnt.X, MinPnt.Y, 0), 1, True)
@@ -311,6 +313,11 @@ Public Class SurShapeRead
                     '
                     ' Open the File in Memory
                     SF.Open(ShpFil.Text)
+                    '
+                    ' Reset Fields From Any Earlier Selection
+                    Accept.Enabled = False
+                    FldLst.Items.Clear()
+                    FldDic.Clear()
                     '
                     ' Check the Type
                     If SF.FileType = ShapeSupport.ShapeType.Point OrElse SF.FileType = ShapeSupport.ShapeType.Polyline Then

@@ -165,7 +165,7 @@ Public Class SurTinCreate
       ' extension.
       TinOpt = 0
       If IO.Path.GetExtension(ExtFil.Text).ToUpper = ".STL" Then
-        If Sfd.Filter.ToUpper.Contains("BINARY") = True Then
+        If Sfd.Filter.Split("|"c)((Sfd.FilterIndex - 1) * 2).ToUpper.Contains("BINARY") = True Then
           TinOpt = 2
         Else
           TinOpt = 1

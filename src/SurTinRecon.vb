@@ -55,12 +55,22 @@ Public Class SurTinRecon
                             ' Face record indices are 1-based and negative when the edge is
                             ' invisible, so Abs and -1 give a 0-based vertex index. A zero fourth
                             ' index, or a fourth equal to the first, marks a triangle. Faces with
-                            ' four distinct corners add no triangle.
+                            ' four distinct corners are split along their 0–2 diagonal.
                             If Facr.GetVertexAt(3) = 0 OrElse Math.Abs(Facr.GetVertexAt(0)) = Math.Abs(Facr.GetVertexAt(3)) Then  '3 or 4 SIDED
                                 Dim TinTri As New TinTriangle
                                 TinTri.Id1 = CUInt(Math.Abs(Facr.GetVertexAt(0)) - 1)
                                 TinTri.Id2 = CUInt(Math.Abs(Facr.GetVertexAt(1)) - 1)
                                 TinTri.Id3 = CUInt(Math.Abs(Facr.GetVertexAt(2)) - 1)
+                                TinTriLst.Add(TinTri)
+                            Else
+                                Dim TinTri As New TinTriangle
+                                TinTri.Id1 = CUInt(Math.Abs(Facr.GetVertexAt(0)) - 1)
+                                TinTri.Id2 = CUInt(Math.Abs(Facr.GetVertexAt(1)) - 1)
+                                TinTri.Id3 = CUInt(Math.Abs(Facr.GetVertexAt(2)) - 1)
+                                TinTriLst.Add(TinTri)
+                                TinTri.Id1 = CUInt(Math.Abs(Facr.GetVertexAt(2)) - 1)
+                                TinTri.Id2 = CUInt(Math.Abs(Facr.GetVertexAt(3)) - 1)
+                                TinTri.Id3 = CUInt(Math.Abs(Facr.GetVertexAt(0)) - 1)
                                 TinTriLst.Add(TinTri)
                             End If
                         End If
@@ -120,6 +130,8 @@ Public Class SurTinRecon
                     ElseIf TypeOf Ent Is Solid Then
                         Dim Sod As Solid = Ent
                         Pts2d = SupExtSolid2d.UniquePoints(Sod)
+                    Else
+                        Continue For
                     End If
                     ' Every face list is brought to one vertex order before its indices are taken.
                     If Not SupExtPoint3d.Clockwise(Pts2d) Then Pts2d.Reverse()

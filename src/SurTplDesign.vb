@@ -168,6 +168,7 @@ Public Class SurTplDesign
                             ' grade -0.5, so the probe end sits 100 units left and 50 below the
                             ' break point.
                             Dim nfz As Double = 100
+                            Dim lfo As Integer = 0
                             For Each cray As KeyValuePair(Of Point2d, Point2d) In crays
                                 Dim lfr As Point2d = cray.Key
                                 Dim rtr As Point2d = cray.Value
@@ -186,7 +187,7 @@ Public Class SurTplDesign
                                     mdp = BrkPnt.LastIndexOf(lfr)
                                 End If
                                 If mdp > -1 Then
-                                    Dim crp As Point3d = RevPnts(mdp)
+                                    Dim crp As Point3d = RevPnts(mdp + lfo)
                                     Dim nfl As Double = ElevAtPoint(crp, SurNam.Text)
 
                                     Dim dlt As Double = rtr.Y - lfr.Y
@@ -202,6 +203,7 @@ Public Class SurTplDesign
                                         ' rays from inner break points add nothing.
                                         If mdp = 0 Then
                                             RevPnts.Insert(0, ipt)
+                                            lfo += 1
                                             Dim txt As String = TxtKey & "LFT"
                                             If dicobj.ContainsKey(txt) = False Then
                                                 dicobj.Add(txt, New List(Of Point3d)(New Point3d() {ipt}))

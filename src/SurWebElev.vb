@@ -86,9 +86,8 @@ Public Class SurWebElev
                     GenSystem.DoEvents()
                     Dim locations As List(Of Point3d) = ToLatLon(WrkPts, False)
                     Dim elevs As List(Of Double) = oWE.ElevAtPoints(locations)
-                    ' Elevations are paired with locations by position. If the counts differ, no
-                    ' points are kept and nothing is written, but the transaction still commits
-                    ' and the form closes.
+                    ' Elevations are paired with locations by position. If the counts differ, a
+                    ' message is shown, nothing is written and the form stays open.
                     If elevs.Count = locations.Count Then
                         Dim pydatlst As New List(Of Point3d)
                         For i As Integer = 0 To locations.Count - 1
@@ -97,6 +96,10 @@ Public Class SurWebElev
                             pydatlst.Add(New Point3d(locations(i).X, locations(i).Y, elevs(i)))
                         Next
                         points = FromLatLon(pydatlst, 2)
+                    Else
+                        EchoString(ActEdt, "", True)
+                        MsgBox("Web Service Returned Fewer Elevations Than Requested", MsgBoxStyle.Exclamation, CType(Me, Form).Text)
+                        Exit Sub
                     End If
 
                     EchoString(ActEdt, "DS> Obtaining Web Elevations ... " & Now.Subtract(GstTm).TotalSeconds.ToString("0.0000 Seconds"), True)
@@ -273,8 +276,8 @@ Public Class SurWebElev
         MesLay.Text = CType(RegGetValue("MapWorks", ObjKey, "MesLay", "MESH"), String)
         PntLay.Text = CType(RegGetValue("MapWorks", ObjKey, "PntLay", "POINTS"), String)
 
-        ' Must run after all values are loaded. It overrides the ApiKey enabled state from the
-        ' server selection, and for the tile method it clears KeyReq.
+        ' Must run after all values are loaded. It sets the ApiKey enabled state from the method
+        ' and server selection, and for the tile method it clears KeyReq.
         MethodChanged(Nothing, Nothing)
 
         SurNam.Text = DateTimeKey(Nothing)
@@ -457,6 +460,8 @@ Public Class SurWebElev
         If TilMth.Checked Then
             KeyReq = False
             GrdApi.Enabled = False
+        ElseIf GrdMth.Checked Then
+            WebSrv_SelectedIndexChanged(Nothing, Nothing)
         End If
 
     End Sub

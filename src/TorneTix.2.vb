@@ -37,8 +37,8 @@ Public Class ComWebElev
                     ' Bing and Google take latitude first, so Y fills the first slot and X the
                     ' second.
                     Dim QryStr As String = "http://dev.virtualearth.net/REST/v1/Elevation/List?points=[y],[x]&output=xml&key=" & _ApiKey
-                    QryStr = QryStr.Replace("[x]", GeoPnt.X.ToString)
-                    QryStr = QryStr.Replace("[y]", GeoPnt.Y.ToString)
+                    QryStr = QryStr.Replace("[x]", GeoPnt.X.ToString(System.Globalization.CultureInfo.InvariantCulture))
+                    QryStr = QryStr.Replace("[y]", GeoPnt.Y.ToString(System.Globalization.CultureInfo.InvariantCulture))
                     Dim Result As String = WebProcess(QryStr)
                     If GenStrings.IsValid(Result) Then
                         RetElev = GenStrings.ToDouble(GenStrings.Extract(Result, "<Elevations><int>", "</int></Elevations>"))
@@ -49,16 +49,16 @@ Public Class ComWebElev
                 ' Google accepts a request without a key. Bing is skipped entirely when the key is
                 ' empty.
                 If GenStrings.IsValid(_ApiKey) Then QryStr &= "&key=" & _ApiKey
-                QryStr = QryStr.Replace("[x]", GeoPnt.X.ToString)
-                QryStr = QryStr.Replace("[y]", GeoPnt.Y.ToString)
+                QryStr = QryStr.Replace("[x]", GeoPnt.X.ToString(System.Globalization.CultureInfo.InvariantCulture))
+                QryStr = QryStr.Replace("[y]", GeoPnt.Y.ToString(System.Globalization.CultureInfo.InvariantCulture))
                 Dim Result As String = WebProcess(QryStr)
                 If GenStrings.IsValid(Result) Then
                     RetElev = GenStrings.ToDouble(GenStrings.Extract(Result, "<elevation>", "</elevation>"))
                 End If
             Case WebProvider.USGS
                 Dim QryStr As String = "http://nationalmap.gov/epqs/pqs.php?x=[x]&y=[y]&units=Meters&output=xml"
-                QryStr = QryStr.Replace("[x]", GeoPnt.X.ToString)
-                QryStr = QryStr.Replace("[y]", GeoPnt.Y.ToString)
+                QryStr = QryStr.Replace("[x]", GeoPnt.X.ToString(System.Globalization.CultureInfo.InvariantCulture))
+                QryStr = QryStr.Replace("[y]", GeoPnt.Y.ToString(System.Globalization.CultureInfo.InvariantCulture))
                 Dim Result As String = WebProcess(QryStr)
                 If GenStrings.IsValid(Result) Then
                     RetElev = GenStrings.ToDouble(GenStrings.Extract(Result, "<Elevation>", "</Elevation>"))
@@ -83,7 +83,7 @@ Public Class ComWebElev
                         Dim Points As String = ""
                         For PicIdv As Integer = BthBeg To BthEnd
                             Points &= IIf(Points.Length <> 0, ",", "")
-                            Points &= GeoPts.Item(PicIdv).Y.ToString & "," & GeoPts.Item(PicIdv).X.ToString
+                            Points &= GeoPts.Item(PicIdv).Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & GeoPts.Item(PicIdv).X.ToString(System.Globalization.CultureInfo.InvariantCulture)
                         Next
                         Dim QryStr As String = "http://dev.virtualearth.net/REST/v1/Elevation/List?points=" & Points & "&output=xml&key=" & _ApiKey
                         Dim Result As String = WebProcess(QryStr)
@@ -115,7 +115,7 @@ Public Class ComWebElev
                     Dim Points As String = ""
                     For PicIdv As Integer = BthBeg To BthEnd
                         Points &= IIf(Points.Length <> 0, "|", "")
-                        Points &= GeoPts.Item(PicIdv).Y.ToString & "," & GeoPts.Item(PicIdv).X.ToString
+                        Points &= GeoPts.Item(PicIdv).Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & GeoPts.Item(PicIdv).X.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     Next
                     Dim QryStr As String = "https://maps.googleapis.com/maps/api/elevation/xml?locations=" & Points & "&sensor=false"
                     If GenStrings.IsValid(_ApiKey) Then QryStr &= "&key=" & _ApiKey
@@ -206,13 +206,20 @@ Public Class ComWebElev
                 ' folder.
                 If Not File.Exists(WebFil) Then
                     Dim WebReq As HttpWebRequest = WebRequest.Create("http://s3.amazonaws.com/elevation-tiles-prod/terrarium/" & ZomLev & "/" & ColIdv & "/" & RowIdv & ".png")
-                    Dim WebRes As HttpWebResponse = WebReq.GetResponse()
-                    Dim WebImg As Image = Image.FromStream(WebRes.GetResponseStream)
-                    WebImg.Save(WebFil)
-                    WebRes.Close()
+                    Try
+                        Using WebRes As HttpWebResponse = WebReq.GetResponse()
+                            Using WebImg As Image = Image.FromStream(WebRes.GetResponseStream)
+                                WebImg.Save(WebFil)
+                            End Using
+                            WebRes.Close()
+                        End Using
+                    Catch ex As Exception
+                        'Skip Tile
+                        If File.Exists(WebFil) Then File.Delete(WebFil)
+                    End Try
                 End If
                 If File.Exists(WebFil) Then
-                    Dim ZenBmp As Bitmap = Image.FromFile(WebFil)
+                    Using ZenBmp As Bitmap = Image.FromFile(WebFil)
                     Dim MinPnt As Point3d = Project.TileCoordinates(ColIdv + 0, RowIdv + 0, ZomLev)
                     Dim MaxPnt As Point3d = Project.TileCoordinates(ColIdv + 1, RowIdv + 1, ZomLev)
                     ' These are map units per pixel. MinPnt is the tile's top-left corner and
@@ -245,6 +252,7 @@ Public Class ComWebElev
                         Next
                         YinRow -= YinStp
                     Next
+                    End Using
                 End If
             Next
         Next
@@ -269,10 +277,12 @@ Public Class ComWebElev
         Dim RetVal As String = String.Empty
         Try
             Dim WebReq As HttpWebRequest = WebRequest.Create(QryStr)
-            Dim WebRes As WebResponse = WebReq.GetResponse
-            Dim SwrXml As StreamReader = New StreamReader(WebRes.GetResponseStream)
-            RetVal = SwrXml.ReadToEnd
-            SwrXml.Close()
+            Using WebRes As WebResponse = WebReq.GetResponse
+                Using SwrXml As StreamReader = New StreamReader(WebRes.GetResponseStream)
+                    RetVal = SwrXml.ReadToEnd
+                    SwrXml.Close()
+                End Using
+            End Using
         Catch ex As Exception
             'Silence
         End Try
@@ -442,7 +452,7 @@ Friend Module MapCommon
         Dim GeoPnt As Point3d = Nothing
         ' TagAng is the angular step for the widest character, derived from a 0.95 text height
         ' offset at the inner point.
-        Dim TagPnt As Point3d = SupExtMath.PntPolar(InsPnt, SupExtMath.Azimuth(CenPnt, InrPnt) + 90, TxtSiz * 0.95, Double.MinValue)
+        Dim TagPnt As Point3d = SupExtMath.PntPolar(InrPnt, SupExtMath.Azimuth(CenPnt, InrPnt) + 90, TxtSiz * 0.95, Double.MinValue)
         Dim TagAng As Double = SupExtMath.AngleInt(CenPnt, InrPnt, TagPnt)
         Dim FirAng As Double = SupExtMath.Azimuth(CenPnt, InrPnt)
         'Position Each Character
@@ -474,7 +484,7 @@ Friend Module MapCommon
                 RetVal.Add(LineTxt)
             End If
             FirAng += AdvFac - HalFac
-            UneSpn += AdvFac * 2
+            UneSpn += AdvFac * (LabSpc + 1)
         Next
         'Adjust Position Backwards By 1/2 Span
         Dim CenTxt As Double = UneSpn * 0.5

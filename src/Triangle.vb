@@ -154,6 +154,9 @@ Public Class Triangle
     ''' origin.
     ''' </summary>
     Public Sub New(ByVal PntLst As List(Of Point3d))
+        _I1 = -1
+        _I2 = -1
+        _I3 = -1
         If PntLst.Count = 3 Then
             _P1 = PntLst(0)
             _P2 = PntLst(1)
@@ -221,7 +224,7 @@ Public Class Triangle
             ' The vertex whose sign differs from both others sits alone on one side of the level,
             ' so both segment ends lie on its two edges. For example, with A at z 0, B and C at z
             ' 10 and level 5, A is -5 and C is 5, so the start lies halfway along AC.
-            If Not Math.Sign(A) = Math.Sign(B) AndAlso
+            If Not Math.Sign(A) = 0 AndAlso Not Math.Sign(A) = Math.Sign(B) AndAlso
                Not Math.Sign(A) = Math.Sign(C) Then
 
                 Dim xBeg As Double = _P1.X - (A * (_P3.X - _P1.X) / (C - A))
@@ -500,11 +503,11 @@ Public Class Triangle
         Dim p1ca As Point3d = SupExtPoint3d.PointLeft(_P3, _P1, mnto, 1)
         Dim p2ca As Point3d = SupExtPoint3d.PointRight(_P3, _P1, mnto, 1)
         Dim popn As Point3d
-        SupExtMath.PntIntDirDir(p2ab, p1ab, p2bc, p1bc, popn)
+        SupExtMath.PntIntDirDir(_P3, _P3 + (p1ab - p2ab), _P1, _P1 + (p1bc - p2bc), popn)
         Dim nopn As Point3d
-        SupExtMath.PntIntDirDir(p2bc, p1bc, p2ca, p1ca, nopn)
+        SupExtMath.PntIntDirDir(_P1, _P1 + (p1bc - p2bc), _P2, _P2 + (p1ca - p2ca), nopn)
         Dim mopn As Point3d
-        SupExtMath.PntIntDirDir(p2ca, p1ca, p2ab, p1ab, mopn)
+        SupExtMath.PntIntDirDir(_P2, _P2 + (p1ca - p2ca), _P3, _P3 + (p1ab - p2ab), mopn)
         If SupExtPoint3d.FuzzEquals(popn, nopn, True) AndAlso SupExtPoint3d.FuzzEquals(nopn, mopn, True) Then OrthoCenter = popn
     End Function
     ''' <summary>
@@ -520,6 +523,9 @@ Public Class Triangle
     ''' </summary>
     Public Sub Reverse()
         GenSystem.SwapWith(_P2, _P3)
+        Dim idxB As Integer = _I2
+        _I2 = _I3
+        _I3 = idxB
     End Sub
     ''' <summary>
     ''' The edges come in the order AB, BC, CA, carrying the vertex indices. A new list is built on

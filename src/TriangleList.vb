@@ -343,7 +343,7 @@ Public Module TriangleList
             Dim BasTri As Triangle = BasLst(I)
             Dim CmpTri As Triangle = CmpLst(I)
             'Next deal with the cut and fill if any ... 
-            Dim ElvDifA As Double, ElvDifB As Double, ElvDifC As Double, TriVol As Double
+            Dim ElvDifA As Double, ElvDifB As Double, ElvDifC As Double, TriVol As Double = 0.0
             ' The three vertex pairs must match in X and Y at five decimals, corner for corner,
             ' before a volume is computed.
             If SupExtPoint3d.To2D(SupExtPoint3d.Rounded(BasTri.PointA, 5)).IsEqualTo(SupExtPoint3d.To2D(SupExtPoint3d.Rounded(CmpTri.PointA, 5))) Then
@@ -378,7 +378,7 @@ Public Module TriangleList
                 Volumes.FilVol += TriVol
             End If
             Volumes.FltAre += AreFlt
-            Volumes.PriAre += AreSrf
+            Volumes.PriAre += BasTri.Area3D
             Volumes.SecAre += AreSrf
         Next
         'March the area all together ... 
@@ -481,7 +481,7 @@ Public Module TriangleList
             ActStr.WriteLine("<LandXML xmlns='http://www.landxml.org/schema/LandXML-1.2' xmlns:xsi='http://www.w3.org/2001/XMLSchema-instance' " & _
                 "xsi:schemaLocation='http://www.landxml.org/schema/LandXML-1.2 http://www.landxml.org/schema/LandXML-1.2/LandXML-1.2.xsd' " & _
                 "date='2020-06-29' time='18:14:22' version='1.2' language='English' readOnly='false'>")
-            ActStr.WriteLine("  <Project name='" & Path.GetFileNameWithoutExtension(FilNam) & "'/>")
+            ActStr.WriteLine("  <Project name='" & System.Security.SecurityElement.Escape(Path.GetFileNameWithoutExtension(FilNam)) & "'/>")
             If ElvSca > 0 Then
                 ActStr.WriteLine("  <Units>")
                 Select Case ElvSca
@@ -495,23 +495,24 @@ Public Module TriangleList
             'Processing ... 
             ActStr.WriteLine("  <Application name='MapWorks' version='" & My.Application.Info.Version.ToString & "' manufacturer='AlreMex LLC' manufacturerURL='www.alremex.com'/>")
             ActStr.WriteLine("  <Surfaces>")
-            ActStr.WriteLine("    <Surface name=" & InQuotes(Path.GetFileNameWithoutExtension(FilNam), """") & " desc=" & InQuotes(DesStr, """") & ">")
+            ActStr.WriteLine("    <Surface name=" & InQuotes(System.Security.SecurityElement.Escape(Path.GetFileNameWithoutExtension(FilNam)), """") & " desc=" & InQuotes(System.Security.SecurityElement.Escape(DesStr), """") & ">")
             ActStr.WriteLine("      <Definition surfType=" & InQuotes("TIN", """") & ">")
             ActStr.WriteLine("        <Pnts>")
             For I As Long = 0 To IndLst.Count - 1
                 ' LandXML lists a point as northing, easting, elevation, hence Y before X. The
                 ' Replace turns the template's single quotes into double quotes. Ids start at 0
                 ' and follow the sorted order.
-                ActStr.WriteLine(String.Format("          <P id='{0}'>{1} {2} {3}</P>".Replace("'", Chr(34)), I, IndLst(CInt(I)).Y, IndLst(CInt(I)).X, IndLst(CInt(I)).Z))
+                ActStr.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "          <P id='{0}'>{1} {2} {3}</P>".Replace("'", Chr(34)), I, IndLst(CInt(I)).Y, IndLst(CInt(I)).X, IndLst(CInt(I)).Z))
             Next
             ActStr.WriteLine("        </Pnts>")
             ActStr.WriteLine("        <Faces>")
+            Dim XYCmp As IComparer(Of Point3d) = Comparer(Of Point3d).Create(AddressOf Point3dByXY)
             For Each ActTri As Triangle In TriLst
                 ' The face indices are the positions of the vertices in the sorted point list, so
                 ' they refer to the P ids written above.
-                PriInd = IndLst.BinarySearch(ActTri.PointA)
-                SecInd = IndLst.BinarySearch(ActTri.PointB)
-                TriInd = IndLst.BinarySearch(ActTri.PointC)
+                PriInd = IndLst.BinarySearch(ActTri.PointA, XYCmp)
+                SecInd = IndLst.BinarySearch(ActTri.PointB, XYCmp)
+                TriInd = IndLst.BinarySearch(ActTri.PointC, XYCmp)
                 ActStr.WriteLine(String.Format("          <F>{0} {1} {2}</F>", PriInd, SecInd, TriInd))
             Next
             ActStr.WriteLine("        </Faces>")

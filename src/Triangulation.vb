@@ -10,7 +10,7 @@ Public Module Triangulation
         SupExtPoint3d.PurgeDups(Pnts, False)
 
         Dim I1 As Integer, N As UInteger, J As UInteger, K As UInteger = Nothing
-        Dim nv As Integer = PntLst.Count
+        Dim nv As Integer = Pnts.Count
 
         ' Triangle slots sized at four per input point and edge slots at five, plus one each; the
         ' loops below never check these bounds.

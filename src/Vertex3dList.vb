@@ -177,7 +177,7 @@ Public Module Vertex3dList
 	<Extension()>
 	Public Function Length(VtxLst As List(Of Vertex3d)) As Double
 		Dim Result As Double = 0
-		For VtxIdx As UInteger = 0 To VtxLst.Count - 2
+		For VtxIdx As Integer = 0 To VtxLst.Count - 2
 			Dim LenVtx As Double = _
 				SupExtMath.Distance(VtxLst(VtxIdx).Point, VtxLst(VtxIdx + 1).Point, False)
 			If VtxLst(VtxIdx).Bulge = 0 Then
@@ -228,20 +228,20 @@ Public Module Vertex3dList
 			If VtxLst(IdxPnt).Bulge <> 0 Then
 				Dim BegPnt As Point3d = VtxLst(IdxPnt + 0).Point
 				Dim EndPnt As Point3d = VtxLst(IdxPnt + 1).Point
-				CrvPnt.Add(BegPnt)
+				If CrvPnt.Count = 0 OrElse Not CrvPnt(CrvPnt.Count - 1).Equals(BegPnt) Then CrvPnt.Add(BegPnt)
 				Using BlgCrv As New ExtCurveX(BegPnt, EndPnt, VtxLst(IdxPnt).Bulge)
 					Using ArcCrv As New CircularArc3d(BlgCrv.BegPnt, BlgCrv.ArcMid, BlgCrv.EndPnt)
 						Dim CrvLst As List(Of Point3d) = ExtCircularArc.Points(ArcCrv, MidOrd)
 						For Each PntVal In CrvLst : CrvPnt.Add(PntVal) : Next
 					End Using
 				End Using
-				' Skips a point already collected, so a shared segment end is not added twice.
-				If Not CrvPnt.Contains(EndPnt) Then CrvPnt.Add(EndPnt)
+				' Skips a point equal to the last one collected, so a shared segment end is not added twice.
+				If Not CrvPnt(CrvPnt.Count - 1).Equals(EndPnt) Then CrvPnt.Add(EndPnt)
 			Else
-				If Not CrvPnt.Contains(VtxLst(IdxPnt).Point) Then CrvPnt.Add(VtxLst(IdxPnt).Point)
+				If CrvPnt.Count = 0 OrElse Not CrvPnt(CrvPnt.Count - 1).Equals(VtxLst(IdxPnt).Point) Then CrvPnt.Add(VtxLst(IdxPnt).Point)
 			End If
 		Next
-		CrvPnt.Add(VtxLst(VtxLst.Count - 1).Point)
+		If CrvPnt.Count = 0 OrElse Not CrvPnt(CrvPnt.Count - 1).Equals(VtxLst(VtxLst.Count - 1).Point) Then CrvPnt.Add(VtxLst(VtxLst.Count - 1).Point)
 		VtxLst = New List(Of Vertex3d)
 		For Each PntVal In CrvPnt : VtxLst.Add(New Vertex3d(PntVal)) : Next
 	End Sub

@@ -371,10 +371,13 @@ Public Class MeshFile
                 Dim FilHdl As Integer = FreeFile()
                 FileOpen(FilHdl, FilNam, Microsoft.VisualBasic.OpenMode.Binary, OpenAccess.Read, OpenShare.Default, -1)
                 Dim ActStr As String = InputString(FilHdl, 6)
+                Dim FilLen As Long = LOF(FilHdl)
+                Dim BinCnt As Integer = 0
+                If FilLen >= 84 Then FileGet(FilHdl, BinCnt, 81)
                 FileClose(FilHdl)
-                ' An ASCII STL starts with "solid", so the first six characters decide which
-                ' reader is used.
-                If ActStr.Trim.ToUpper = "SOLID" Then
+                ' An ASCII STL starts with "solid", so the first six characters select the
+                ' ASCII reader, unless the file length matches the binary facet count.
+                If ActStr.Trim.ToUpper = "SOLID" AndAlso FilLen <> 84 + 50L * (BinCnt And &HFFFFFFFFL) Then
                     _DesStr = "Imported Ascii STL file " & FilNam
                     Using StlTR As New IO.StreamReader(FilNam, System.Text.Encoding.Default)
                         Do While StlTR.Peek >= 0
@@ -487,7 +490,7 @@ Public Class MeshFile
             Case ".CSV"
                 Using VrtTW As New IO.StreamWriter(FilNam, False, System.Text.Encoding.Default)
                     For Each VrtLin As Point3d In _PntLst
-                        VrtTW.WriteLine(String.Format("{0},{1},{2}", VrtLin.X, VrtLin.Y, VrtLin.Z))
+                        VrtTW.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", VrtLin.X, VrtLin.Y, VrtLin.Z))
                     Next
                     VrtTW.Close()
                     RtnVal = True
@@ -512,31 +515,31 @@ Public Class MeshFile
                         Dxf12.WriteLine("  8")
                         Dxf12.WriteLine("0")
                         Dxf12.WriteLine(" 10")
-                        Dxf12.WriteLine(_PntLst(AddFac.Id1).X.ToString)
+                        Dxf12.WriteLine(_PntLst(AddFac.Id1).X.ToString(System.Globalization.CultureInfo.InvariantCulture))
                         Dxf12.WriteLine(" 20")
-                        Dxf12.WriteLine(_PntLst(AddFac.Id1).Y.ToString)
+                        Dxf12.WriteLine(_PntLst(AddFac.Id1).Y.ToString(System.Globalization.CultureInfo.InvariantCulture))
                         Dxf12.WriteLine(" 30")
-                        Dxf12.WriteLine(_PntLst(AddFac.Id1).Z.ToString)
+                        Dxf12.WriteLine(_PntLst(AddFac.Id1).Z.ToString(System.Globalization.CultureInfo.InvariantCulture))
                         Dxf12.WriteLine(" 11")
-                        Dxf12.WriteLine(_PntLst(AddFac.Id2).X.ToString)
+                        Dxf12.WriteLine(_PntLst(AddFac.Id2).X.ToString(System.Globalization.CultureInfo.InvariantCulture))
                         Dxf12.WriteLine(" 21")
-                        Dxf12.WriteLine(_PntLst(AddFac.Id2).Y.ToString)
+                        Dxf12.WriteLine(_PntLst(AddFac.Id2).Y.ToString(System.Globalization.CultureInfo.InvariantCulture))
                         Dxf12.WriteLine(" 31")
-                        Dxf12.WriteLine(_PntLst(AddFac.Id2).Z.ToString)
+                        Dxf12.WriteLine(_PntLst(AddFac.Id2).Z.ToString(System.Globalization.CultureInfo.InvariantCulture))
                         Dxf12.WriteLine(" 12")
-                        Dxf12.WriteLine(_PntLst(AddFac.Id3).X.ToString)
+                        Dxf12.WriteLine(_PntLst(AddFac.Id3).X.ToString(System.Globalization.CultureInfo.InvariantCulture))
                         Dxf12.WriteLine(" 22")
-                        Dxf12.WriteLine(_PntLst(AddFac.Id3).Y.ToString)
+                        Dxf12.WriteLine(_PntLst(AddFac.Id3).Y.ToString(System.Globalization.CultureInfo.InvariantCulture))
                         Dxf12.WriteLine(" 32")
-                        Dxf12.WriteLine(_PntLst(AddFac.Id3).Z.ToString)
+                        Dxf12.WriteLine(_PntLst(AddFac.Id3).Z.ToString(System.Globalization.CultureInfo.InvariantCulture))
                         Dxf12.WriteLine(" 13")
                         ' A 3DFACE has four corners, so the third point is repeated as the
                         ' fourth to make a triangle.
-                        Dxf12.WriteLine(_PntLst(AddFac.Id3).X.ToString)
+                        Dxf12.WriteLine(_PntLst(AddFac.Id3).X.ToString(System.Globalization.CultureInfo.InvariantCulture))
                         Dxf12.WriteLine(" 23")
-                        Dxf12.WriteLine(_PntLst(AddFac.Id3).Y.ToString)
+                        Dxf12.WriteLine(_PntLst(AddFac.Id3).Y.ToString(System.Globalization.CultureInfo.InvariantCulture))
                         Dxf12.WriteLine(" 33")
-                        Dxf12.WriteLine(_PntLst(AddFac.Id3).Z.ToString)
+                        Dxf12.WriteLine(_PntLst(AddFac.Id3).Z.ToString(System.Globalization.CultureInfo.InvariantCulture))
                     Next
                     Dxf12.WriteLine("  0")
                     Dxf12.WriteLine("ENDSEC")
@@ -570,7 +573,7 @@ Public Class MeshFile
                         Dim ObjNam As String = System.IO.Path.GetFileNameWithoutExtension(FilNam).ToLower
                         Using StlTW As New IO.StreamWriter(FilNam, False, System.Text.Encoding.Default)
                             StlTW.WriteLine("solid " & ObjNam)
-                            For TriIdx As UInteger = 0 To _TriLst.Count - 1
+                            For TriIdx As Integer = 0 To _TriLst.Count - 1
                                 Dim PntOne As Point3d = _PntLst.Item(_TriLst.Item(TriIdx).Id1)
                                 Dim PntTw2 As Point3d = _PntLst.Item(_TriLst.Item(TriIdx).Id2)
                                 Dim PntTh3 As Point3d = _PntLst.Item(_TriLst.Item(TriIdx).Id3)
@@ -583,11 +586,11 @@ Public Class MeshFile
                                 Dim ActY As Double = ((PntTw2.Z - PntOne.Z) * (PntTh3.X - PntOne.X)) - ((PntTh3.Z - PntOne.Z) * (PntTw2.X - PntOne.X))
                                 Dim ActZ As Double = ((PntTw2.X - PntOne.X) * (PntTh3.Y - PntOne.Y)) - ((PntTh3.X - PntOne.X) * (PntTw2.Y - PntOne.Y))
                                 Dim VctNrm As New Point3d(ActX, ActY, ActZ)
-                                StlTW.WriteLine(String.Format("  facet normal {0} {1} {2}", VctNrm.X, VctNrm.Y, VctNrm.Z))
+                                StlTW.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "  facet normal {0} {1} {2}", VctNrm.X, VctNrm.Y, VctNrm.Z))
                                 StlTW.WriteLine("    outer loop")
-                                StlTW.WriteLine(String.Format("      vertex {0} {1} {2}", PntOne.X, PntOne.Y, PntOne.Z))
-                                StlTW.WriteLine(String.Format("      vertex {0} {1} {2}", PntTw2.X, PntTw2.Y, PntTw2.Z))
-                                StlTW.WriteLine(String.Format("      vertex {0} {1} {2}", PntTh3.X, PntTh3.Y, PntTh3.Z))
+                                StlTW.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "      vertex {0} {1} {2}", PntOne.X, PntOne.Y, PntOne.Z))
+                                StlTW.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "      vertex {0} {1} {2}", PntTw2.X, PntTw2.Y, PntTw2.Z))
+                                StlTW.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "      vertex {0} {1} {2}", PntTh3.X, PntTh3.Y, PntTh3.Z))
                                 StlTW.WriteLine("    endloop")
                                 StlTW.WriteLine("  endfacet")
                             Next
@@ -609,7 +612,7 @@ Public Class MeshFile
                         FileOpen(FilHdl, FilNam, Microsoft.VisualBasic.OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
                         FilePut(FilHdl, ObjHdr, -1, False)
                         FilePut(FilHdl, ObjFac, -1)
-                        For TriIdx As UInteger = 0 To _TriLst.Count - 1
+                        For TriIdx As Integer = 0 To _TriLst.Count - 1
                             Dim PntOne As Point3d = _PntLst.Item(_TriLst.Item(TriIdx).Id1)
                             Dim PntTw2 As Point3d = _PntLst.Item(_TriLst.Item(TriIdx).Id2)
                             Dim PntTh3 As Point3d = _PntLst.Item(_TriLst.Item(TriIdx).Id3)
@@ -685,7 +688,7 @@ Public Class MeshFile
             Case "PURPLE" : RtnVal = "255,128,0,128"
             Case "RED" : RtnVal = "255,255,0,0"
             Case "WHITE" : RtnVal = "255,255,255,255"
-            Case "YELLOW" : RtnVal = "255,128,128,0"
+            Case "YELLOW" : RtnVal = "255,255,255,0"
         End Select
 
         Return RtnVal

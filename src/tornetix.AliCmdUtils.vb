@@ -515,15 +515,16 @@ Module AliCmdUtils
                                         Dim oidFigu As ObjectId = perFigu.ObjectId
                                         Using tmsFigu As Transaction = ActDbs.TransactionManager.StartTransaction
                                             RegAppAdd(ActDbs, "DSMW_CENREL")
-                                            Dim rbfFigu As New ResultBuffer
-                                            rbfFigu.Add(New TypedValue(1001, "DSMW_CENREL"))
-                                            rbfFigu.Add(New TypedValue(1000, psrFigu.StringResult))
-                                            rbfFigu.Add(New TypedValue(1005, aliTest.HorOid.Handle))
-                                            Dim entFigu As Entity = oidFigu.GetObject(OpenMode.ForWrite)
-                                            ' Assigning XData replaces any DSMW_CENREL data
-                                            ' already on the entity, so a polyline carries one
-                                            ' figure name and alignment at a time.
-                                            entFigu.XData = rbfFigu
+                                            Using rbfFigu As New ResultBuffer
+                                                rbfFigu.Add(New TypedValue(1001, "DSMW_CENREL"))
+                                                rbfFigu.Add(New TypedValue(1000, psrFigu.StringResult))
+                                                rbfFigu.Add(New TypedValue(1005, aliTest.HorOid.Handle))
+                                                Dim entFigu As Entity = oidFigu.GetObject(OpenMode.ForWrite)
+                                                ' Assigning XData replaces any DSMW_CENREL data
+                                                ' already on the entity, so a polyline carries one
+                                                ' figure name and alignment at a time.
+                                                entFigu.XData = rbfFigu
+                                            End Using
                                             tmsFigu.Commit()
                                         End Using
                                         ' The name is added after commit, so later picks in the

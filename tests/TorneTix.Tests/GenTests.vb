@@ -74,11 +74,17 @@ Public Class GenTests
     <Fact>
     Public Sub GenSclXyzScalesEachAxisByItsOwnFactor()
         HostTest.NewDrawing()
-        Dim Ids As List(Of ObjectId) = AddAll(New Line(New Point3d(2, 2, 2), New Point3d(4, 3, 5)))
+        Dim Msh As New SubDMesh()
+        Msh.SetSubDMesh(New Point3dCollection({New Point3d(2, 2, 2), New Point3d(4, 3, 5), New Point3d(2, 4, 2)}), New Int32Collection({3, 0, 1, 2}), 0)
+        Dim Ids As List(Of ObjectId) = AddAll(New Line(New Point3d(2, 2, 2), New Point3d(4, 3, 5)), Msh,
+                                              New Spline(New Point3dCollection({New Point3d(2, 2, 2), New Point3d(3, 5, 2), New Point3d(4, 3, 5)}), 4, 0))
         HostTest.Answer("ALL", "1,1,1", "2", "3", "0.5")
         GenCmdUtils.ScaleXYZ()
         Near(New Point3d(3, 4, 1.5), Read(Of Line)(Ids(0)).StartPoint)
         Near(New Point3d(7, 7, 3), Read(Of Line)(Ids(0)).EndPoint)
+        ' A mesh moves its vertices; a spline its control points, so its curve ends where the line does.
+        Near(New Point3d(7, 7, 3), Read(Of SubDMesh)(Ids(1)).Vertices(1))
+        Near(New Point3d(7, 7, 3), Read(Of Spline)(Ids(2)).EndPoint)
     End Sub
 
     <Fact>

@@ -106,6 +106,9 @@ Public Class GenTests
         HostTest.Answer("30", "4", "5")
         Dim Out As String = HostTest.Echoed(Sub() GenCmdUtils.UnitConvert())
         Assert.Contains("30.0000 Inches = 2.5000 Feet", Out)
+        ' A rod is 16.5 feet, exactly 198 inches.
+        HostTest.Answer("1", "1", "4")
+        Assert.Contains("1.0000 Rods = 198.0000 Inches", HostTest.Echoed(Sub() GenCmdUtils.UnitConvert()))
     End Sub
 
     <Fact>

@@ -38,6 +38,20 @@ Public Class ServiceTests
     End Sub
 
     <Fact>
+    Public Sub SurWebElvSendsThePointInvariantUnderACommaDecimalCulture()
+        HostTest.NewDrawing()
+        Dim SrvObj As WebStandIn.Server = PrjTest.StartServer(PlaneGrid(), Nothing, Nothing)
+        Dim OldCul As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Assert.Equal(115.0, New ComWebElev(ComWebElev.WebProvider.Bing, "key").ElevAtPoint(GeoPts(1)), 3)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = OldCul
+            SrvObj.Stop()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SurWebElvGivesNoElevationsWithoutTheServer()
         HostTest.NewDrawing()
         PrjTest.StartServer(PlaneGrid(), Nothing, Nothing).Stop()

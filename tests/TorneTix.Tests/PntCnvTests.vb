@@ -18,19 +18,26 @@ Public Class PntCnvTests
         Assert.Single(HostTest.Ents(Of Line)())
     End Sub
 
-    <Fact>
-    Public Sub PntCnvLeaTakesNumberElevationAndDescriptionFromTheTextAtTheLeadersTip()
+    ''' <summary>Runs PntCnvLea on a leader from (10,10) to (20,20) and texts of height 1 at the given (x, y, text), and gives the point rows.</summary>
+    Private Function ConvertLeader(ParamArray Txts() As Tuple(Of Double, Double, String)) As List(Of String)
         PntTest.DrawingWith()
         Dim Ldr As New Leader()
         Ldr.AppendVertex(New Point3d(10, 10, 0))
         Ldr.AppendVertex(New Point3d(20, 20, 0))
         Dim Hnds As New List(Of String) From {PntTest.AddEnt(Ldr)}
-        Hnds.Add(PntTest.AddEnt(New DBText() With {.Position = New Point3d(21, 20.5, 0), .Height = 1, .TextString = "101"}))
-        Hnds.Add(PntTest.AddEnt(New DBText() With {.Position = New Point3d(21, 19, 0), .Height = 1, .TextString = "123.45"}))
-        Hnds.Add(PntTest.AddEnt(New DBText() With {.Position = New Point3d(21, 17.5, 0), .Height = 1, .TextString = "IP FND"}))
+        For Each Txt In Txts
+            Hnds.Add(PntTest.AddEnt(New DBText() With {.Position = New Point3d(Txt.Item1, Txt.Item2, 0), .Height = 1, .TextString = Txt.Item3}))
+        Next
         HostTest.Answer(String.Join(" ", Hnds), "0.75")
         TorneTix.PntCmdUtils.ConvertLeaders()
-        Assert.Equal({"101,10,10,123.45,IP FND"}, PntTest.Rows())
+        Return PntTest.Rows()
+    End Function
+
+    <Fact>
+    Public Sub PntCnvLeaTakesNumberElevationAndDescriptionFromTheTextAtTheLeadersTip()
+        Assert.Equal({"101,10,10,123.45,IP FND"}, ConvertLeader(Tuple.Create(21.0, 20.5, "101"), Tuple.Create(21.0, 19.0, "123.45"), Tuple.Create(21.0, 17.5, "IP FND")))
+        ' Texts side by side on one line are read left to right.
+        Assert.StartsWith("101,10,10,123.45,", Assert.Single(ConvertLeader(Tuple.Create(21.0, 20.5, "101"), Tuple.Create(22.5, 20.5, "123.45"))))
     End Sub
 
     <Fact>

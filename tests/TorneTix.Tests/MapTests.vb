@@ -140,6 +140,19 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub MapFilImpReadsALineOfAGmlWrittenOneCoordinatePairALine()
+        HostTest.NewDrawing()
+        Dim GmlFil As String = HostTest.TempFile("Road.gml", "<gml:FeatureCollection xmlns:gml=""http://www.opengis.net/gml""><gml:featureMember><Road>",
+                                                  "<gml:LineString><gml:coordinates>500000,4982950.5", "  500100,4983000</gml:coordinates></gml:LineString>",
+                                                  "</Road></gml:featureMember></gml:FeatureCollection>")
+        ImportFile(GmlFil)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Assert.Equal(New Point2d(500100, 4983000), Entities(Of Polyline)(Trn).Single().GetPoint2dAt(1))
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MapFilExtDrawsTheExtentsOfEachMapFileWithItsName()
         HostTest.NewDrawing()
         Dim BlnFil As String = PrjTest.TempFile(".bln", "3,1" & vbCrLf & "100,200" & vbCrLf & "150,260" & vbCrLf & "120,210" & vbCrLf &

@@ -464,7 +464,7 @@ Public Class AliDetReport
                 WebWin.DocumentText = HtmRep.ToString
                 ' DocumentText loads asynchronously, so messages are pumped until the browser has
                 ' finished with the new text.
-                While WebWin.IsBusy
+                While WebWin.IsBusy OrElse WebWin.ReadyState <> WebBrowserReadyState.Complete
                     GenSystem.DoEvents()
                 End While
                 WebWin.ResumeLayout()

@@ -416,7 +416,7 @@ Public Class FigDetReport
       ' so focus and later copy or export act on the finished report.
       WebWin.SuspendLayout()
       WebWin.DocumentText = TxtHld.ToString
-      While WebWin.IsBusy
+      While WebWin.IsBusy OrElse WebWin.ReadyState <> WebBrowserReadyState.Complete
         GenSystem.DoEvents()
       End While
       WebWin.ResumeLayout()

@@ -124,7 +124,7 @@ Public Class ParLegReader
                 Select Case IO.Path.GetExtension(DosNam).ToUpper
                     Case ".HTM" : Using WebBro As New WebBrowser
                             WebBro.Navigate(DosNam)
-                            While WebBro.IsBusy = True
+                            While WebBro.IsBusy = True OrElse WebBro.ReadyState <> WebBrowserReadyState.Complete
                                 GenSystem.DoEvents()
                             End While
                             DesRaw.Rtf = SupExtWebBrowser.RichText(WebBro)

@@ -293,9 +293,14 @@ Public Class DrwTests
                                      Presets.AddRange(Frm.OrdLst.Items.Cast(Of String)())
                                      Frm.OrdLst.SelectedIndex = 0
                                      Checked.AddRange(Frm.LayLst.CheckedItems.Cast(Of String)())
+                                     Frm.AddNam.Text = "Site" : Frm.OrdRen.PerformClick()
                                  End Sub)
         Assert.Equal({"Plan"}, Presets)
         Assert.Equal({"ROAD", "TREE"}, Checked)
+        ' A rename is stored in the drawing at once.
+        Presets.Clear()
+        HostTest.ShownDriven(New DisOrdByLayer, Sub(Frm) Presets.AddRange(Frm.OrdLst.Items.Cast(Of String)()))
+        Assert.Equal({"Site"}, Presets)
     End Sub
 
     <Fact>

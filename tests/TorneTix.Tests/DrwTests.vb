@@ -120,6 +120,14 @@ Public Class DrwTests
         Assert.Contains("open vertices 2 (36,0,0) (36,-19,0) length 19", BlockParts(Blk))
         HostTest.Answer("Report", "ALL", "List")
         Assert.Matches("5\s+Single\s+19.0\s+9.0\s+855.000", HostTest.Echoed(Sub() DrwParkMod.Parking()))
+        ' As a table under a style without a title: the column headers head it.
+        Using Trn As Transaction = Blk.Database.TransactionManager.StartTransaction()
+            CType(Trn.GetObject(Blk.Database.Tablestyle, OpenMode.ForWrite), TableStyle).IsTitleSuppressed = True
+            Trn.Commit()
+        End Using
+        HostTest.Answer("Report", "ALL", "Table", "100,100")
+        DrwParkMod.Parking()
+        Assert.Equal("Stalls|Style|Length|Width|Area", LabData.Rows(HostTest.Ents(Of Table)().Single())(0))
     End Sub
 
     <Fact>

@@ -32,6 +32,27 @@ Public Class PntFormTests
     End Sub
 
     <Fact>
+    Public Sub PntGrpMgrAddsThePointsInsideANotchedBoundary()
+        ' Point 1 lies level with the bottom of the notch, point 2 in the notch.
+        PntTest.DrawingWith("1,10,5,0,A", "2,20,20,0,B", "3,5,25,0,C")
+        PntTest.Group("FENCE")
+        Dim Bnd As String = LabData.Add(LabData.Pline(True, 0, 0, 30, 0, 30, 30, 20, 10, 10, 30, 0, 30))
+        HostTest.Answer(Bnd)
+        Dim PtsTxt As String = ""
+        Dim Errs As List(Of String) = HostTest.LoopErrors(
+            Sub() HostTest.WhenIdle(Of TorneTix.PntGroupMgr)(Sub() PntTest.Shown(New TorneTix.PntGroupMgr),
+                Sub(Frm)
+                    Frm.GrpLst.SelectedItem = "FENCE"
+                    Frm.CmdLst.SelectedItem = "Add Inside Object"
+                    Frm.CmdBeg.PerformClick()
+                    PtsTxt = Frm.GrpPts.Text
+                    Frm.Cancel.PerformClick()
+                End Sub))
+        Assert.Empty(Errs)
+        Assert.Equal("1,3", PtsTxt)
+    End Sub
+
+    <Fact>
     Public Sub PntGrpMgrCancelLeavesTheGroupsAsTheyWere()
         PntTest.DrawingWith("1,0,0,10,A", "2,0,10,12,B")
         PntTest.Group("FENCE", "1")

@@ -821,6 +821,16 @@ Public Class FigTests
     End Sub
 
     <Fact>
+    Public Sub VertexWeedThinsARunHeadingNorth()
+        HostTest.NewDrawing()
+        ' The first leg heads a little west of north, the next due north: a turn of 0.1 degree.
+        Dim Fig As ObjectId = Poly3d(0, 0, 1, -0.01, 6, 1, 0, 12, 1, 0, 24, 2)
+        HostTest.Answer(Hdl(Fig), "2", "5", "10")
+        HostTest.Echoed(Sub() FigCmdUtils.VertexWeed())
+        Near({New Point3d(0, 0, 1), New Point3d(0, 12, 1), New Point3d(0, 24, 2)}, Vtx(Fig))
+    End Sub
+
+    <Fact>
     Public Sub VertexEditAsksItsValuesAndPutsTheSnapModeBack()
         HostTest.NewDrawing()
         Dim Fig As ObjectId = Fig3d()

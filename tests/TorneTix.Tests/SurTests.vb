@@ -642,6 +642,24 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub SurDatRepMeasuresAWallFace()
+        HostTest.NewDrawing()
+        ' A vertical face 10 long and 5 high: its corners stand on two plan positions.
+        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 0), New Point3d(10, 0, 0), New Point3d(10, 0, 5), New Point3d(0, 0, 5), True, True, True, True))
+        Dim Html As String = Nothing
+        HostTest.WhileShown(Of SurDataReport)(
+            Sub() HostTest.WithPagesLoaded(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDataReport())),
+            Sub(Frm)
+                Frm.MinVal.Text = "0" : Frm.MaxVal.Text = "100" : Frm.IntVal.Text = "25"
+                Frm.RngBld.PerformClick()
+                HostTest.Answer("ALL")
+                Frm.ObjSel.PerformClick()
+                Html = IO.File.ReadAllText(IO.Path.GetTempPath() & "tempfile.htm")
+            End Sub)
+        Assert.Matches("Total Area 3D:.*?50\.00", Html)
+    End Sub
+
+    <Fact>
     Public Sub SurColRngColoursFacesByTheirSlopeRange()
         HostTest.NewDrawing()
         Dim Flat As ObjectId = CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 0), New Point3d(10, 0, 0), New Point3d(0, 10, 0), New Point3d(0, 0, 0), True, True, True, True))

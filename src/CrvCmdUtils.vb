@@ -350,7 +350,7 @@ Public Module CrvCmdUtils
                     If SupExtMath.PntIntDirDir(ptEnd1, ptCep1, ptEnd2, ptCep2, ptVtx) = 0 Then
                         '... The Lines Are Parallel, Bisect The Distance
                         '... First Flip Id Lines Are Not Aligned
-                        If Math.Abs(SupExtMath.Azimuth(ptEnd1, ptCep1) - SupExtMath.Azimuth(ptEnd2, ptCep2)) > 1 Then
+                        If Math.Abs(Math.IEEERemainder(SupExtMath.Azimuth(ptEnd1, ptCep1) - SupExtMath.Azimuth(ptEnd2, ptCep2), 360)) > 1 Then
                             Call DotNetSupp.GenSystem.SwapWith(ptEnd2, ptCep2)
                         End If
                         ' For parallel segments the midline between them serves as the bisector,
@@ -359,10 +359,10 @@ Public Module CrvCmdUtils
                         ptBis = SupExtPoint3d.HalfWayTo(ptEnd1, ptEnd2)
                     Else
                         '... The Lines Do Intersect, Bisect The Angle
-                        If Math.Abs(SupExtMath.Azimuth(ptEnd1, ptCep1) - SupExtMath.Azimuth(ptTop1, ptVtx)) > 1 Then
+                        If Math.Abs(Math.IEEERemainder(SupExtMath.Azimuth(ptEnd1, ptCep1) - SupExtMath.Azimuth(ptTop1, ptVtx), 360)) > 1 Then
                             Call DotNetSupp.GenSystem.SwapWith(ptEnd1, ptCep1)
                         End If
-                        If Math.Abs(SupExtMath.Azimuth(ptEnd2, ptCep2) - SupExtMath.Azimuth(ptTop2, ptVtx)) > 1 Then
+                        If Math.Abs(Math.IEEERemainder(SupExtMath.Azimuth(ptEnd2, ptCep2) - SupExtMath.Azimuth(ptTop2, ptVtx), 360)) > 1 Then
                             Call DotNetSupp.GenSystem.SwapWith(ptEnd2, ptCep2)
                         End If
 

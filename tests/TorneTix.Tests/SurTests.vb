@@ -664,14 +664,21 @@ Public Class SurTests
         HostTest.NewDrawing()
         Dim Flat As ObjectId = CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 0), New Point3d(10, 0, 0), New Point3d(0, 10, 0), New Point3d(0, 0, 0), True, True, True, True))
         Dim Steep As ObjectId = CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(20, 0, 0), New Point3d(30, 0, 0), New Point3d(20, 10, 5), New Point3d(20, 0, 0), True, True, True, True))
+        Dim Steeper As ObjectId = CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(40, 0, 0), New Point3d(50, 0, 0), New Point3d(40, 10, 10), New Point3d(40, 0, 0), True, True, True, True))
         Dim Msgs = HostTest.WhileShown(Of SurColorRange)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurColorRange()),
             Sub(Frm)
                 Frm.PerSlp.Checked = True
                 Frm.RngMin.BackColor = System.Drawing.Color.FromArgb(255, 0, 0)
                 Frm.RngMax.BackColor = System.Drawing.Color.FromArgb(0, 0, 255)
-                Frm.MinVal.Text = "0" : Frm.MaxVal.Text = "100" : Frm.IntVal.Text = "50"
+                ' Min equal to Max gives one row, in the Min colour.
+                Frm.MinVal.Text = "0" : Frm.MaxVal.Text = "0" : Frm.IntVal.Text = "50"
                 Frm.RngBld.PerformClick()
+                Assert.Equal(255, CInt(Frm.WrkGrd.Item(1, 0).Value))
+                Frm.MaxVal.Text = "100"
+                Frm.RngBld.PerformClick()
+                ' Sorted as numbers: 0, 50, 100.
+                Frm.TbrSrt.PerformClick()
                 HostTest.Answer("ALL")
                 Frm.SelObj.PerformClick()
                 Frm.Accept.PerformClick()
@@ -683,6 +690,8 @@ Public Class SurTests
             Assert.Equal("255,0,0", FlatCol.Red & "," & FlatCol.Green & "," & FlatCol.Blue)
             ' Slope 50 takes the middle range's colour, half way from red to blue.
             Assert.Equal("128,0,128", SteepCol.Red & "," & SteepCol.Green & "," & SteepCol.Blue)
+            Dim SteeperCol = DirectCast(Trn.GetObject(Steeper, OpenMode.ForRead), Entity).Color
+            Assert.Equal("0,0,255", SteeperCol.Red & "," & SteeperCol.Green & "," & SteeperCol.Blue)
         End Using
     End Sub
 

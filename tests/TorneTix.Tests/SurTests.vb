@@ -634,11 +634,18 @@ Public Class SurTests
                 MinMax = Frm.MinFnd.Text & "-" & Frm.MaxFnd.Text
                 ' The page the report shows.
                 Html = IO.File.ReadAllText(IO.Path.GetTempPath() & "tempfile.htm")
+                ' Left as typed when the form closes.
+                Frm.MinVal.Text = "none"
             End Sub)
         Assert.Empty(Msgs)
         Assert.Equal("0.0-50.0", MinMax)
         Assert.Matches("Average Slope:.*?25\.00", Html)
         Assert.Matches("Total Area 2D:.*?100\.00", Html)
+        ' The next opening loads, with the default for the text that is no number.
+        Assert.Empty(HostTest.WhileShown(Of SurDataReport)(
+            Sub() HostTest.WithPagesLoaded(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDataReport())),
+            Sub(Frm) MinMax = Frm.MinVal.Text))
+        Assert.Equal("0.0", MinMax)
     End Sub
 
     <Fact>

@@ -818,6 +818,31 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub SurFilCvtWritesTheBatchsPointsIntoTheOutputFolder()
+        HostTest.NewDrawing()
+        Dim TsNam As String = TempName("CvtMulT.ts"), TinNam As String = TempName("CvtMulT.mst"), Tin As New TinSurface()
+        IO.File.WriteAllLines(TsNam, {"GOCAD TSurf 1", "VRTX 1 0 0 10", "VRTX 2 10 0 10", "VRTX 3 10 10 20", "VRTX 4 0 10 20", "TRGL 1 2 3", "TRGL 1 3 4", "END"})
+        Assert.True(Tin.LoadFile(TsNam) AndAlso Tin.SaveFile(TinNam))
+        Dim GrdNam As String = TempName("CvtMulG.asc")
+        IO.File.WriteAllLines(GrdNam, {"ncols 2", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "7 8", "5 6"})
+        Dim OutFol As String = IO.Path.GetDirectoryName(TempName("CvtOut/x"))
+        Dim Msgs = HostTest.WhileShown(Of SurConvert)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurConvert()),
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.CnvMul
+                For Each FilNam In {TinNam, GrdNam}
+                    Frm.MulGrd.Rows.Add(IO.Path.GetFileName(FilNam), IO.Path.GetDirectoryName(FilNam) & "\")
+                Next
+                ' The output format is the preselected CSV.
+                Frm.OutFol.Text = OutFol
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(4, IO.File.ReadAllLines(IO.Path.Combine(OutFol, "CvtMulT.csv")).Length)
+        Assert.Equal(4, IO.File.ReadAllLines(IO.Path.Combine(OutFol, "CvtMulG.csv")).Length)
+    End Sub
+
+    <Fact>
     Public Sub SurFilRevPreviewsASurfaceFileAndDrawsItsExtents()
         HostTest.NewDrawing()
         ' A folder beside the tests (the temp folder holds too many others to list in the tree quickly).

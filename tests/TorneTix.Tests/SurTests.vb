@@ -959,6 +959,28 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub SurGrdRecFindsTheLatticePointsFarFromTheOrigin()
+        HostTest.NewDrawing()
+        ' The corners of a 5 x 5 lattice at cell size 0.1, where adding the size up drifts.
+        AddPoints("500000,500000,1", "500000.4,500000,2", "500000,500000.4,3", "500000.4,500000.4,4")
+        Dim OutNam As String = TempName("ReconFar.asc")
+        Dim Msgs = HostTest.WhileShown(Of SurGridRecon)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridRecon()),
+            Sub(Frm)
+                HostTest.Answer("ALL")
+                Frm.ObjSel.PerformClick()
+                Frm.CelWid.Text = "0.1" : Frm.CelHgt.Text = "0.1"
+                Frm.ValidateChildren()
+                Frm.TarFil.Text = OutNam
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadFile(OutNam))
+        Assert.Equal({1.0, 2.0, 3.0, 4.0}, {Grd.ElevationAt(0, 0), Grd.ElevationAt(0, 4), Grd.ElevationAt(4, 0), Grd.ElevationAt(4, 4)})
+    End Sub
+
+    <Fact>
     Public Sub SurGrdVecProjectsEachAnchorAtItsSlopeDownToTheTargetSurface()
         HostTest.NewDrawing()
         MakeTin("A_Top", "0,0,20", "30,0,20", "30,30,20", "0,30,20")

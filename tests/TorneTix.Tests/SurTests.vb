@@ -991,6 +991,12 @@ Public Class SurTests
         HostTest.Answer("ANCHOR", "5,5", "1", "0", "-50", "0", "0")
         CadHost.HostCommands.Run("INSERT")
         Dim AncId As ObjectId = HostTest.ModelSpaceIds().Last()
+        ' A block without the slope tag, selected too, is passed over.
+        HostTest.Answer("PLAIN", "0,0", "", "")
+        CadHost.HostCommands.Run("BLOCK")
+        HostTest.Answer("PLAIN", "15,15", "1", "0")
+        CadHost.HostCommands.Run("INSERT")
+        Dim PlainId As ObjectId = HostTest.ModelSpaceIds().Last()
         Dim Msgs = HostTest.WhileShown(Of SurGradeVecs)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGradeVecs()),
             Sub(Frm)
@@ -999,7 +1005,7 @@ Public Class SurTests
                 Frm.TarLst.Text = "B_Bottom"
                 Frm.DrwLst.Text = "Lines"
                 Frm.SetElv.Checked = True
-                HostTest.Answer(AncId.Handle.ToString(), "")
+                HostTest.Answer(PlainId.Handle.ToString() & " " & AncId.Handle.ToString(), "")
                 HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
             End Sub)
         Assert.Empty(Msgs)

@@ -1123,17 +1123,7 @@ Public Class SurTests
         HostTest.Answer("ROAD", "0,0", "", TplId.Handle.ToString())
         CadHost.HostCommands.Run("BLOCK")
         Dim PthId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(0, 10, 10), New Point3d(20, 10, 12)}), False))
-        Dim Msgs = HostTest.WhileShown(Of SurTplDesign)(
-            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTplDesign()),
-            Sub(Frm)
-                Frm.SurNam.Text = "Tpl"
-                Frm.BlkLst.Text = "ROAD"
-                Frm.TarInt.Value = 10
-                Frm.GrpRes.Checked = False
-                HostTest.Answer(PthId.Handle.ToString())
-                Frm.Accept.PerformClick()
-            End Sub)
-        Assert.Empty(Msgs)
+        Assert.Empty(TplDesign(PthId))
         Dim Secs = Ents(Of Polyline3d)().Where(Function(P) P.ObjectId <> PthId).ToList()
         Assert.Equal(3, Secs.Count)
         Using Trn = PthId.Database.TransactionManager.StartTransaction()
@@ -1143,6 +1133,41 @@ Public Class SurTests
             Assert.True(Mid.Any(Function(P) P.IsEqualTo(New Point3d(10, 10, 11.2), New Tolerance(0.000001, 0.000001))), String.Join(" ", Mid))
             Assert.True(Mid.Any(Function(P) P.IsEqualTo(New Point3d(10, 15, 11), New Tolerance(0.000001, 0.000001))), String.Join(" ", Mid))
             Assert.True(Mid.Any(Function(P) P.IsEqualTo(New Point3d(10, 5, 11), New Tolerance(0.000001, 0.000001))), String.Join(" ", Mid))
+        End Using
+    End Sub
+
+    ''' <summary>Runs SurTplDes on surface Tpl with block ROAD along the path every 10, and gives its messages.</summary>
+    Private Function TplDesign(PthId As ObjectId) As List(Of String)
+        Return HostTest.WhileShown(Of SurTplDesign)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTplDesign()),
+            Sub(Frm)
+                Frm.SurNam.Text = "Tpl"
+                Frm.BlkLst.Text = "ROAD"
+                Frm.TarInt.Value = 10
+                Frm.GrpRes.Checked = False
+                HostTest.Answer(PthId.Handle.ToString())
+                Frm.Accept.PerformClick()
+            End Sub)
+    End Function
+
+    <Fact>
+    Public Sub SurTplDesDaylightsTheRaysOfBothEdgesOntoTheSurface()
+        HostTest.NewDrawing()
+        MakeTin("Tpl", "0,0,10", "30,0,10", "30,20,10", "0,20,10")
+        ' The template of the test above, with a ray falling 1 in 2 from each edge.
+        Dim Tpl As New Polyline()
+        For Each P In {New Point2d(-5, 0), New Point2d(0, 0.2), New Point2d(5, 0)}
+            Tpl.AddVertexAt(Tpl.NumberOfVertices, P, 0, 0, 0)
+        Next
+        Dim Parts = {Tpl, New Ray With {.BasePoint = New Point3d(-5, 0, 0), .SecondPoint = New Point3d(-7, -1, 0)}, New Ray With {.BasePoint = New Point3d(5, 0, 0), .SecondPoint = New Point3d(7, -1, 0)}}
+        HostTest.Answer("ROAD", "0,0", "", String.Join(" ", Parts.Select(Function(E) CadHost.HostCommands.AddToModelSpace(E).Handle.ToString())))
+        CadHost.HostCommands.Run("BLOCK")
+        ' A level path 1 above the ground: each edge daylights 2 out.
+        Dim PthId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(5, 10, 11), New Point3d(25, 10, 11)}), False))
+        Assert.Empty(TplDesign(PthId))
+        Using Trn = PthId.Database.TransactionManager.StartTransaction()
+            Dim OnGround = Ents(Of Polyline3d)().SelectMany(Function(P) P.Cast(Of ObjectId)().Select(Function(V) DirectCast(Trn.GetObject(V, OpenMode.ForRead), PolylineVertex3d).Position)).Where(Function(P) Math.Abs(P.Z - 10) < 0.000001)
+            Assert.Equal({3.0, 17.0}, OnGround.Select(Function(P) Math.Round(P.Y, 6)).Distinct().OrderBy(Function(Y) Y).ToArray())
         End Using
     End Sub
 

@@ -1234,29 +1234,48 @@ Public Class SurTests
         Assert.Equal(15.0, Tin.ElevationAt(New Point3d(5, 5, 0)), 6)
     End Sub
 
+    ''' <summary>Runs SurPltAll on the file, drawing what Opt picks, exaggerated 2 and without extents; gives its messages and the base shown.</summary>
+    Private Function PlotAll(FilNam As String, Opt As Func(Of SurPlotAll, System.Windows.Forms.RadioButton), ByRef Base As String) As List(Of String)
+        Dim Shown As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurPlotAll)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurPlotAll()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilSel.PerformClick(), FilNam)
+                Shown = Frm.VerBas.Text
+                Frm.DrwInt.Checked = True
+                Opt(Frm).PerformClick()
+                Opt(Frm).Checked = True
+                Frm.DrwExt.Checked = False
+                Frm.VerExg.Text = "2"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Base = Shown
+        Return Msgs
+    End Function
+
     <Fact>
     Public Sub SurPltAllPlotsTheGridNodesAsPointsExaggeratedAboveTheBase()
         HostTest.NewDrawing()
         Dim GrdNam As String = TempName("PltAll.asc")
         IO.File.WriteAllLines(GrdNam, {"ncols 3", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "14 15 -9999", "11 12 13"})
         Dim Base As String = Nothing
-        Dim Msgs = HostTest.WhileShown(Of SurPlotAll)(
-            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurPlotAll()),
-            Sub(Frm)
-                HostFileDialog.FileDialogAnswered(Sub() Frm.FilSel.PerformClick(), GrdNam)
-                Base = Frm.VerBas.Text
-                Frm.DrwInt.Checked = True
-                Frm.DrwPts.PerformClick()
-                Frm.DrwPts.Checked = True
-                Frm.DrwExt.Checked = False
-                Frm.VerExg.Text = "2"
-                Frm.Accept.PerformClick()
-            End Sub)
-        Assert.Empty(Msgs)
+        Assert.Empty(PlotAll(GrdNam, Function(Frm) Frm.DrwPts, Base))
         Assert.Equal("11.000", Base)
         ' The null node is left out; the others stand twice as high above the lowest (11).
         Dim Pts = Ents(Of DBPoint)().Select(Function(P) P.Position).OrderBy(Function(P) P.Z).ToList()
         Assert.Equal({11.0, 13.0, 15.0, 17.0, 19.0}, Pts.Select(Function(P) P.Z).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub SurPltAllDrawsATinAsAnExaggeratedSubdivisionMesh()
+        HostTest.NewDrawing()
+        Dim TinNam As String = TempName("PltAll.ts")
+        IO.File.WriteAllLines(TinNam, {"GOCAD TSurf 1", "VRTX 1 0 0 10", "VRTX 2 10 0 10", "VRTX 3 10 10 20", "VRTX 4 0 10 20", "TRGL 1 2 3", "TRGL 1 3 4", "END"})
+        Assert.Empty(PlotAll(TinNam, Function(Frm) Frm.DrwSdm, Nothing))
+        Dim Msh As SubDMesh = Assert.Single(Ents(Of SubDMesh)())
+        ' Both triangles, each a count and three corners, on corners twice as high above 10.
+        Assert.Equal(8, Msh.FaceArray.Count)
+        Assert.Equal({10.0, 30.0}, Msh.Vertices.Cast(Of Point3d)().Select(Function(P) P.Z).Distinct().OrderBy(Function(Z) Z).ToArray())
     End Sub
 
     <Theory>

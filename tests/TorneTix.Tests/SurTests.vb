@@ -1324,6 +1324,29 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub SurPadDesRaisesTheDraggedPadByTheKeyword()
+        HostTest.NewDrawing()
+        MakeTin("Ground", "0,0,10", "100,0,10", "100,100,10", "0,100,10")
+        Dim PadId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(40, 40, 15), New Point3d(60, 40, 15), New Point3d(60, 60, 15), New Point3d(40, 60, 15)}), True))
+        Dim Out As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurPadDesign)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurPadDesign()),
+            Sub(Frm)
+                Frm.UseUni.Text = "Percent"
+                Frm.CutSlp.Text = "100" : Frm.FilSlp.Text = "100"
+                Frm.DrwLin.Checked = True
+                Frm.IntMod.Checked = True
+                Frm.CalVol.Checked = True
+                Frm.GrpRes.Checked = False
+                ' Picked at 50,50, raised once by "+", dropped where picked.
+                HostTest.Answer(PadId.Handle.ToString() & " 50,50", "+", "50,50")
+                Out = HostTest.Echoed(Sub() Frm.Accept.PerformClick())
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Contains("MinElv: 16.0", Out)
+    End Sub
+
+    <Fact>
     Public Sub SurMasPtsFiltersTheFilesPointsByElevationIntoATin()
         HostTest.NewDrawing()
         Dim XyzNam As String = TempName("Mass.xyz")

@@ -1350,7 +1350,7 @@ Public Class SurTests
     Public Sub SurMasPtsFiltersTheFilesPointsByElevationIntoATin()
         HostTest.NewDrawing()
         Dim XyzNam As String = TempName("Mass.xyz")
-        IO.File.WriteAllText(XyzNam, "0 0 10" & vbLf & "10 0 12" & vbLf & "10 10 14" & vbLf & "0 10 12" & vbLf & "5 5 99" & vbLf)
+        IO.File.WriteAllText(XyzNam, "0 0 10" & vbLf & "10 0 12" & vbLf & "10 10 14" & vbLf & "0 10 12" & vbLf & "5 5 99" & vbLf & "0.4 0.2 10" & vbLf)
         Dim Rows As Integer
         Dim Msgs = HostTest.WhileShown(Of SurMassPoints)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMassPoints()),
@@ -1359,13 +1359,14 @@ Public Class SurTests
                 Rows = Frm.PrcGrd.Rows.Count
                 Frm.ElvApp.Checked = True
                 Frm.ElvMin.Value = 0 : Frm.ElvMax.Value = 50
+                Frm.DisApp.Checked = True : Frm.DisTol.Value = 0.5D : Frm.DisRel.Text = "Any" : Frm.DisMod.Text = "3D"
                 Frm.OutTin.Checked = True
                 Frm.TinNam.Text = "Mass"
                 Frm.PrcTog.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
         Assert.Equal(1, Rows)
-        ' The point at 99 is above the range.
+        ' The point at 99 is above the range; the one at 0.4,0.2 is within 0.5 of the first.
         Dim Tin As New TinSurface("TIN[Mass]EMB")
         Assert.Equal(4, Tin.Points.Count)
         Assert.Equal(14.0, Tin.Points.Max(Function(P) P.Z))

@@ -359,16 +359,24 @@ Public Class PrjFormTests
             "<Application name=""Other"" desc="""" version=""1"" manufacturer="""" manufacturerURL="""" timeStamp=""""/>" &
             "<CgPoints><CgPoint name=""1"">4982950.4 500000 100</CgPoint></CgPoints>" &
             "<Parcels><Parcel name=""P1"" area=""12.5""><CoordGeom><Line dir=""0"" length=""1000""><Start>4982950.4 500000</Start><End>4983950.4 500000</End></Line></CoordGeom></Parcel></Parcels>" &
+            "<Surfaces><Surface name=""S""><Definition surfType=""TIN""><Pnts><P id=""1"">4982950.4 500000 100.5</P></Pnts></Definition></Surface></Surfaces>" &
             "</LandXML>")
         Dim TarFil As String = IO.Path.ChangeExtension(SrcFil, ".out.xml")
-        HostTest.WhileShown(Of PrjLandXmlFile)(
-            Sub() IcApp.ShowModalDialog(New PrjLandXmlFile()),
-            Sub(Frm)
-                Frm.SrcFil.Text = SrcFil : Frm.TarFil.Text = TarFil
-                Frm.SrcCod.Text = "32610" : Frm.TarCod.Text = "UTM84-11N"
-                Frm.ValidateChildren()
-                Frm.Accept.PerformClick()
-            End Sub)
+        ' Written with a decimal point also where the decimal mark is a comma.
+        Dim Cul As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            HostTest.WhileShown(Of PrjLandXmlFile)(
+                Sub() IcApp.ShowModalDialog(New PrjLandXmlFile()),
+                Sub(Frm)
+                    Frm.SrcFil.Text = SrcFil : Frm.TarFil.Text = TarFil
+                    Frm.SrcCod.Text = "32610" : Frm.TarCod.Text = "UTM84-11N"
+                    Frm.ValidateChildren()
+                    Frm.Accept.PerformClick()
+                End Sub)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Cul
+        End Try
         Dim OutDoc = XDocument.Load(TarFil)
         Dim Lx As XNamespace = "http://www.landxml.org/schema/LandXML-1.2"
         Assert.Null(OutDoc.Root.Element(Lx + "CoordinateSystem"))
@@ -379,6 +387,8 @@ Public Class PrjFormTests
         Assert.Null(LinEle.Attribute("length"))
         Assert.Equal(CgpVal(0), CDbl(LinEle.Element(Lx + "Start").Value.Split(" "c)(0)), 6)
         Assert.Null(OutDoc.Descendants(Lx + "Parcel").Single().Attribute("area"))
+        ' A surface definition without elevMin and elevMax gets them.
+        Assert.Equal("100.5", OutDoc.Descendants(Lx + "Definition").Single().Attribute("elevMin").Value)
     End Sub
 
     <Fact>

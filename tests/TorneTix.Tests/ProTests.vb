@@ -60,6 +60,23 @@ Public Class ProTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ProFrmPlnRoundsTheGridLimitsToAFractionalInterval()
+        HostTest.NewDrawing()
+        HostTest.Answer(Path().Handle.ToString())
+        Dim GrdTxt As String() = Nothing
+        HostTest.WhileShown(Of ProPolyline)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ProPolyline),
+            Sub(Frm)
+                Frm.StaPth.Checked = True
+                Frm.HorInt.Text = "2.5" : Frm.VerInt.Text = "2.5"
+                Frm.PlnSel.PerformClick()
+                GrdTxt = {Frm.GrdLft.Text, Frm.GrdRgt.Text, Frm.GrdBot.Text, Frm.GrdTop.Text}
+            End Sub)
+        ' Stations 0 to 80.3 and heights 100 to 105, on multiples of 2.5.
+        Assert.Equal({"0.00", "82.50", "100.00", "105.00"}, GrdTxt)
+    End Sub
+
     ''' <summary>The texts in the profile block of the reference.</summary>
     Private Shared Function ViewTexts(RefId As ObjectId) As List(Of String)
         Using Trn = Db.TransactionManager.StartTransaction()

@@ -158,11 +158,14 @@ Public Class PrjTests
         AssertHas("^\w+,-123,44\.9999999\d*,1$", ShpTxt(1))
         AssertHas("^\w+,-122\.87312\d*,44\.99992\d*,2$", ShpTxt(2))
 
+        ' A stop name holding a comma, quoted as the export quotes it.
+        IO.File.WriteAllLines(IO.Path.Combine(DirNam, "stops.txt"), {StpTxt(0), StpTxt(1).Replace(","""",", ",""Main St, North"",")})
         NewDrawingIn("UTM84-10N")
         Db().SaveAs(IO.Path.Combine(DirNam, "Other.dwg"), DwgVersion.Current)
         HostTest.WhileShown(Of Windows.Forms.Form)(Sub() PrjCmdUtils.GtfsImport(), AddressOf ClickOk)
         Using Trn = Db().TransactionManager.StartTransaction()
             Dim Mrk = Entities(Of BlockReference)(Trn).Single()
+            Assert.Equal("Main St, North", SupExtBlockRef.GetAttributes(Mrk)("NOTES"))
             Assert.Equal(500000.0, Mrk.Position.X, 2)
             Assert.Equal(4982950.4, Mrk.Position.Y, 1)
             Dim Pln = Entities(Of Polyline)(Trn).Single()

@@ -8,15 +8,21 @@ Public Class PrjTests
     <Fact>
     Public Sub PrjDwgSysAssignsUtmSystemByEpsgNumber()
         HostTest.NewDrawing()
+        Dim BadCod As String = Nothing
         Dim Msgs = HostTest.WhileShown(Of PrjDwgSysSet)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New PrjDwgSysSet()),
             Sub(Frm)
+                ' A name that is no system is refused and not stored.
+                Frm.SysNam.Text = "NOSUCH"
+                HostTest.Answered(Sub() Frm.Accept.PerformClick())
+                BadCod = Project.DwgCodeGet()
                 Frm.SysNam.Text = "32610"
                 Frm.ValidateChildren()
                 Frm.SetUni.Checked = True
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
+        Assert.Equal("", BadCod)
         Assert.Equal("UTM84-10N", Project.DwgCodeGet())
         Assert.True(Project.SystemAssigned())
         Assert.Equal(6, CInt(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("INSUNITS")))

@@ -401,7 +401,7 @@ Public Class PrjFormTests
         AppCommand.CurTrk = New IntelliCAD.Windows.PaletteSet("PrjCurTrk", New Guid("1CE6A13F-A2E3-473F-BEAC-980A4BB56CE6"))
         AppCommand.CurTrk.Add("PrjCurTrk", TrkCtl)
         AppCommand.CurTrk.Visible = True
-        Dim RowTxt As New List(Of String), OutTxt As String
+        Dim RowTxt As New List(Of String), OutTxt As String, DwgRow As String
         Try
             ' The pointer passes over a point (typed at a point prompt here).
             HostTest.Answer("500000,4982950.4")
@@ -413,6 +413,11 @@ Public Class PrjFormTests
             TrkCtl.CrdDms.PerformClick()
             IcApp.SetSystemVariable("LASTPOINT", New Point3d(500000, 4983950.4, 0))
             OutTxt = HostTest.Echoed(Sub() IcApp.DocumentManager.MdiActiveDocument.OnCommandEnded("ID"))
+            ' With the echo off, PrjDwgSys ending still renews the drawing's system.
+            TrkCtl.CrdEch.Checked = False
+            Project.DwgCodeSet("UTM84-11N")
+            IcApp.DocumentManager.MdiActiveDocument.OnCommandEnded("PRJDWGSYS")
+            DwgRow = CStr(TrkCtl.CrdGrd(0, 0).Value)
         Finally
             AppCommand.CurTrk.Visible = False
         End Try
@@ -420,6 +425,7 @@ Public Class PrjFormTests
         Assert.Equal({"UTM84-10N 4982950.400 500000.000", "LL84 45°00'00.000"" N 123°00'00.000"" W"}, RowTxt)
         AssertHas("UTM84-10N  N:4983950\.400  E:500000\.000", OutTxt)
         AssertHas("LL84  N:45\.009  E:-123\.000", OutTxt)
+        Assert.Equal("UTM84-11N", DwgRow)
     End Sub
 
     <Fact>

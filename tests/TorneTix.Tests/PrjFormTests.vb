@@ -308,6 +308,10 @@ Public Class PrjFormTests
                 Frm.FltTxt.Text = "UTM83*"
                 Frm.PrcDat.PerformClick()
                 FndTxt.Add(Frm.StaLab.Text)
+                ' A row picked with no current cell (the search cleared it) is assigned.
+                Frm.ResGrd.ClearSelection() : Frm.ResGrd.Rows(1).Selected = True
+                Frm.Accept.PerformClick()
+                FndTxt.Add(Project.DwgCodeGet())
                 ' A California state plane coordinate in US survey feet, near Sacramento.
                 Frm.HorTxt.Text = "6710000" : Frm.VerTxt.Text = "1990000"
                 Frm.FltTxt.Text = ""
@@ -317,7 +321,7 @@ Public Class PrjFormTests
                 Frm.ResGrd.CurrentCell = Frm.ResGrd(0, 0)
                 Frm.Accept.PerformClick()
             End Sub)
-        Assert.Equal({"Total of (10) Systems Found", "Total of (1) Systems Found CA83-IIIF 2227"}, FndTxt)
+        Assert.Equal({"Total of (10) Systems Found", "UTM83-11", "Total of (1) Systems Found CA83-IIIF 2227"}, FndTxt)
         Assert.Equal("CA83-IIIF", Project.DwgCodeGet())
     End Sub
 

@@ -331,10 +331,13 @@ Public Class PrjFormTests
         RegSet("PrjObjTrn", "EndPts", False, "EndZom", False, "EndNon", True)
         HostTest.Answer("500000,4982950.4", "500000,4983950.4", "")
         CadHost.HostCommands.Run("PLINE")
-        Dim OrgTxt As String = ""
+        Dim OrgTxt As String = "", AccOn As Boolean = True
         HostTest.WhileShown(Of PrjObjectTran)(
             Sub() IcApp.ShowModalDialog(New PrjObjectTran()),
             Sub(Frm)
+                ' Objects picked before the target system is named: nothing to accept yet.
+                Frm.TarTxt.Text = "" : Frm.MdlSel.PerformClick()
+                AccOn = Frm.Accept.Enabled
                 Frm.SrcTxt.Text = "UTM84-10N" : Frm.TarTxt.Text = "32611"
                 Frm.ValidateChildren()
                 Frm.MdlSel.PerformClick()
@@ -342,6 +345,7 @@ Public Class PrjFormTests
                 Frm.Accept.PerformClick()
             End Sub)
         ' The line on zone 10's central meridian lies 6 degrees west of zone 11's.
+        Assert.False(AccOn)
         AssertHas("^\(1\) Objects Selected UTM84-11N 27,?108\.2", OrgTxt)
         Using Trn = Db().TransactionManager.StartTransaction()
             Dim Pln = Entities(Of Polyline)(Trn).Single()

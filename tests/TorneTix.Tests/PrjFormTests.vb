@@ -268,6 +268,7 @@ Public Class PrjFormTests
         Assert.Equal("Name,CrdSys,MinNor,MinEas,MinElv,MaxNor,MaxEas,MaxElv,Properties", CsvTxt(0))
         AssertHas("A\.dwg"",""UTM84-11N"",4982000,26000,0,4984000,28000,0,", CsvTxt.Single(Function(L) L.Contains("A.dwg")))
         AssertHas("B\.dwg"","""",100,100,0,105,110,0,", CsvTxt.Single(Function(L) L.Contains("B.dwg")))
+        Assert.DoesNotContain("::", CsvTxt(1))
 
         ' Into the drawing: each drawing's extents, in the drawing's system.
         RegSet("PrjDwgHar", "TarCsv", False, "TarDwg", True)
@@ -289,6 +290,20 @@ Public Class PrjFormTests
             Assert.Equal(2, Entities(Of MText)(Trn).Count)
             Trn.Commit()
         End Using
+
+        ' To KML: a drawing whose name holds an ampersand; the pushpin takes the declared style.
+        IO.File.Copy(IO.Path.Combine(DirNam, "A.dwg"), IO.Path.Combine(DirNam, "Sub", "A&B.dwg"))
+        Dim KmlFil As String = IO.Path.Combine(DirNam, "Harvest.kml")
+        RegSet("PrjDwgHar", "TarDwg", False, "TarKml", True)
+        HostTest.WhileShown(Of PrjDwgHarvest)(
+            Sub() IcApp.ShowModalDialog(New PrjDwgHarvest()),
+            Sub(Frm)
+                Frm.FolNam.Text = DirNam : Frm.TarFil.Text = KmlFil
+                Frm.Accept.PerformClick()
+            End Sub)
+        Dim Kml As XElement = XElement.Load(KmlFil)
+        Assert.Contains("A&B", Kml.Descendants().Where(Function(E) E.Name.LocalName = "name").Select(Function(E) E.Value))
+        Assert.All(Kml.Descendants().Where(Function(E) E.Name.LocalName = "styleUrl"), Sub(E) Assert.Equal("#s_ylw-pushpin", E.Value.Trim()))
     End Sub
 
     <Fact>

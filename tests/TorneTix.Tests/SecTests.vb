@@ -210,6 +210,10 @@ Public Class SecTests
             ' Stepping on and back.
             Sel.ForOne.PerformClick()
             Assert.Equal("Road-001 11+00.00", Sel.SecLst.Text)
+            ' A refreshed list has no selection: stepping back keeps none.
+            Sel.LstUpd.PerformClick()
+            Sel.BakOne.PerformClick()
+            Assert.Equal(-1, Sel.SecLst.SelectedIndex)
             Sel.BakFst.PerformClick()
             Assert.False(Sel.BakOne.Enabled)
         Finally

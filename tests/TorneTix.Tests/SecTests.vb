@@ -275,8 +275,8 @@ Public Class SecTests
     Public Sub SecConPtsJoinsThePointsAcrossTheAlignmentIntoSections()
         HostTest.NewDrawing()
         Dim AliId As ObjectId = AliTests.Road()
-        ' Across station 1050: 10 left, on the centreline, 15 right; and one point far off any section.
-        AliTests.SurveyPoints(New Point3d(50, 10, 101), New Point3d(50, 0.2, 100), New Point3d(50, -15, 98), New Point3d(80, 30, 90))
+        ' Across station 1050: 10 left (shot twice), on the centreline, 15 right; and one point far off any section.
+        AliTests.SurveyPoints(New Point3d(50, 10, 101), New Point3d(50, 10, 101), New Point3d(50, 0.2, 100), New Point3d(50, -15, 98), New Point3d(80, 30, 90))
         HostTest.WhileShown(Of SecConnect)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecConnect),
             Sub(Frm)

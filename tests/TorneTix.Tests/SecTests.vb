@@ -429,6 +429,11 @@ Public Class SecTests
         Assert.Contains("    STATION: 1050.00" & vbLf & "    BANK POSITIONS: 0.1000, 0.7000" & vbLf & "    REACH LENGTHS: 50.0000, 50.0000, 50.0000" & vbLf, Txt)
         ' The last section has no reach on.
         Assert.Contains("    STATION: 1200.00" & vbLf & "    BANK POSITIONS: 0.1000, 0.7000" & vbLf & vbLf & "    CUT LINE:", Txt)
+        ' A bank 25 north, beyond the cut lines' ends, meets none of them: no bank positions.
+        HostTest.Answer(AliId.Handle.ToString(), Bank(25).Handle.ToString() & " " & South.Handle.ToString())
+        FilNam = HostTest.TempFile("Beyond.geo")
+        HostFileDialog.FileDialogAnswered(Sub() SecCmdUtils.HecRasExport(), FilNam)
+        Assert.DoesNotContain("BANK POSITIONS", IO.File.ReadAllText(FilNam))
     End Sub
 
 

@@ -442,7 +442,7 @@ Public Class SecTests
         HostTest.NewDrawing()
         Dim FilNam As String = HostTest.TempFile("Creek.RASexport.sdf")
         Dim Sdf As New List(Of String) From {
-            "# RAS export file", "", "BEGIN HEADER:", "UNITS: METRIC", "NUMBER OF PROFILES: 1", "PROFILE NAMES:", "PF 1", "END HEADER:", "",
+            "# RAS export file", "", "BEGIN HEADER:", "UNITS: METRIC", "NUMBER OF PROFILES: 1", "PROFILE NAMES:", "  PF 1", "END HEADER:", "",
             "BEGIN STREAM NETWORK:", "ENDPOINT: 200, 0, 0, 1", "ENDPOINT: 0, 0, 0, 2", "", "REACH:", "STREAM ID: Creek", "REACH ID: Upper",
             "FROM POINT: 1", "TO POINT: 2", "CENTERLINE:", "200, 0, 0", "100, 0, 0", "0, 0, 0", "END:", "END STREAM NETWORK:", "",
             "BEGIN CROSS-SECTIONS:"}

@@ -554,6 +554,38 @@ Public Class SecTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SecSmpLidChainsTheGroundPointsAndBreaksTheSectionAtAGap()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = AliTests.Road()
+        SampleLines()
+        ' Ground beside the sample at 1050, out of order, 20 apart between 10 left and 10 right.
+        Dim LasNam As String = HostTest.TempFile("gap.las")
+        Dim Las As New LASzip.Net.laszip
+        Las.header.number_of_point_records = 5
+        Las.open_writer(LasNam, False)
+        For Each Y As Double In {10, -15, 20, -10, 15}
+            Las.set_coordinates({50.5, Y, 100 + Y / 10})
+            Las.point.classification = 2
+            Las.write_point()
+        Next
+        Las.close_writer()
+        HostTest.WhileShown(Of SecSampleLidar)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecSampleLidar),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilSel.PerformClick(), LasNam)
+                Frm.OfsTol.Text = "1" : Frm.ClsStr.Text = "2" : Frm.SnpLin.Checked = True : Frm.OrdCha.Checked = True
+                Frm.BrkGap.Checked = True : Frm.GapDis.Text = "10" : Frm.DrpEnd.Checked = False : Frm.DrwLst.Text = "3dPolyline"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Runs = ComSections.GetAllSectionIds(AliId).Select(Function(I) String.Join(" ", SupExtCurve.Points(CType(Trn.GetObject(I, OpenMode.ForRead), Polyline3d)).Select(Function(P) Math.Round(P.Y, 3)))).ToList()
+            Assert.Equal(2, Runs.Count)
+            Assert.Contains("20 15 10", Runs)
+            Assert.Contains("-10 -15", Runs)
+        End Using
+    End Sub
+
 
     ''' <summary>
     ''' SecQuiRev opens this review only on AutoCAD (ProductType here is IntelliCAD, so the command

@@ -1221,6 +1221,8 @@ Public Class SurTests
         Dim Msgs = HostTest.WhileShown(Of SurShapeRead)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurShapeRead()),
             Sub(Frm)
+                ' Picked twice: the second pick lists the file's fields once.
+                HostFileDialog.FileDialogAnswered(Sub() Frm.ShpSel.PerformClick(), ShpNam)
                 HostFileDialog.FileDialogAnswered(Sub() Frm.ShpSel.PerformClick(), ShpNam)
                 Fields = Frm.PntCnt.Text & " " & String.Join(",", Frm.FldLst.Items.Cast(Of String)())
                 Frm.FldLst.Text = "ELEV"

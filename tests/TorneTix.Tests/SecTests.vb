@@ -162,6 +162,13 @@ Public Class SecTests
     <Fact>
     Public Sub SecInsMulPlacesTheViewsInAColumn()
         Views()
+        ' A block named after the road with no station in its name is not listed.
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Blk As New BlockTableRecord With {.Name = "Road-001 Cut+Fill"}
+            CType(Trn.GetObject(Db.BlockTableId, OpenMode.ForWrite), BlockTable).Add(Blk)
+            Trn.AddNewlyCreatedDBObject(Blk, True)
+            Trn.Commit()
+        End Using
         InsertViews()
         Using Trn = Db.TransactionManager.StartTransaction()
             Dim Refs = HostTest.ModelSpaceIds().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of BlockReference).Where(Function(R) R.Name.StartsWith("Road-001 ")).ToList()

@@ -911,11 +911,25 @@ Public Class SurTests
         Assert.Equal({11.0, 2.0, 3.0, 4.0, 5.0, 6.0}, {Grd.ElevationAt(0, 0), Grd.ElevationAt(0, 1), Grd.ElevationAt(0, 2), Grd.ElevationAt(1, 0), Grd.ElevationAt(1, 1), Grd.ElevationAt(1, 2)})
     End Sub
 
-    <Fact>
-    Public Sub SurTinRecRebuildsASurfaceFromFaces()
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub SurTinRecRebuildsASurfaceFromFaces(asMesh As Boolean)
         HostTest.NewDrawing()
-        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 10), New Point3d(10, 0, 10), New Point3d(10, 10, 20), New Point3d(0, 0, 10), True, True, True, True))
-        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 10), New Point3d(10, 10, 20), New Point3d(0, 10, 20), New Point3d(0, 0, 10), True, True, True, True))
+        If asMesh Then
+            ' One polyface mesh of one four-corner face.
+            Dim Pfm As New PolyFaceMesh()
+            For Each P In {New Point3d(0, 0, 10), New Point3d(10, 0, 10), New Point3d(10, 10, 20), New Point3d(0, 10, 20)}
+                Pfm.AppendVertex(New PolyFaceMeshVertex(P))
+            Next
+            Pfm.AppendFaceRecord(New FaceRecord(1, 2, 3, 4))
+            CadHost.HostCommands.AddToModelSpace(Pfm)
+        Else
+            CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 10), New Point3d(10, 0, 10), New Point3d(10, 10, 20), New Point3d(0, 0, 10), True, True, True, True))
+            CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 10), New Point3d(10, 10, 20), New Point3d(0, 10, 20), New Point3d(0, 0, 10), True, True, True, True))
+            ' A polyline picked after the faces adds no face.
+            CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(0, 0, 0), New Point3d(5, 5, 0)}), False))
+        End If
         Dim Msgs = HostTest.WhileShown(Of SurTinRecon)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTinRecon()),
             Sub(Frm)

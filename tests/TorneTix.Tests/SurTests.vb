@@ -1337,6 +1337,8 @@ Public Class SurTests
         Dim EasX As Double = 60 + (5 - 60 * Rise) / (1 + Rise)
         Assert.Equal({40.0, 45, 50, 55, 60}, Vtx.Where(Function(P) Math.Abs(P.X - EasX) < 0.0001).Select(Function(P) P.Y).OrderBy(Function(Y) Y).ToArray())
         Assert.Contains("MinElv: 15.0", Out)
+        ' The ground's surface area (PriAre) is its own, below the sloped pad's (SecAre).
+        Assert.True(Val(Split(Out, "PriAre: ")(1)) < Val(Split(Out, "SecAre: ")(1)), Out)
     End Sub
 
     <Fact>

@@ -534,7 +534,9 @@ Public Class FigTests
     Public Sub RemoveArcsReplacesTheArcByChordsWithinTheMiddleOrdinate()
         HostTest.NewDrawing()
         Dim Fig As ObjectId = Arced(0, 0, 0, 1, 20, 0, 0, 20, 20, 0)
-        HostTest.Answer(Hdl(Fig), "0.25")
+        ' The same figure run backwards ends on the arc.
+        Dim Bwd As ObjectId = Arced(0, 20, 20, 0, 20, 0, -1, 0, 0, 0)
+        HostTest.Answer(Hdl(Fig) & " " & Hdl(Bwd), "0.25")
         HostTest.Echoed(Sub() FigCmdUtils.RemoveArcs())
         Dim Res = CType(Ent(Fig), Polyline)
         Assert.False(Res.HasBulges)
@@ -544,6 +546,8 @@ Public Class FigTests
         ' Seven chords of the half circle (length 31.4), each of middle ordinate about 0.25.
         Assert.Equal(8 + 1, Pts.Count)
         Near(New Point3d(20, 20, 0), Pts.Last())
+        ' Its last point is not repeated.
+        Near(Enumerable.Reverse(Pts).ToArray(), Vtx(Bwd))
     End Sub
 
     <Fact>

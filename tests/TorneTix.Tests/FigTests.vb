@@ -534,7 +534,9 @@ Public Class FigTests
     Public Sub RemoveArcsReplacesTheArcByChordsWithinTheMiddleOrdinate()
         HostTest.NewDrawing()
         Dim Fig As ObjectId = Arced(0, 0, 0, 1, 20, 0, 0, 20, 20, 0)
-        HostTest.Answer(Hdl(Fig), "0.25")
+        ' The same figure run backwards ends on the arc.
+        Dim Bwd As ObjectId = Arced(0, 20, 20, 0, 20, 0, -1, 0, 0, 0)
+        HostTest.Answer(Hdl(Fig) & " " & Hdl(Bwd), "0.25")
         HostTest.Echoed(Sub() FigCmdUtils.RemoveArcs())
         Dim Res = CType(Ent(Fig), Polyline)
         Assert.False(Res.HasBulges)
@@ -544,6 +546,8 @@ Public Class FigTests
         ' Seven chords of the half circle (length 31.4), each of middle ordinate about 0.25.
         Assert.Equal(8 + 1, Pts.Count)
         Near(New Point3d(20, 20, 0), Pts.Last())
+        ' Its last point is not repeated.
+        Near(Enumerable.Reverse(Pts).ToArray(), Vtx(Bwd))
     End Sub
 
     <Fact>
@@ -818,6 +822,16 @@ Public Class FigTests
         Dim Out As String = HostTest.Echoed(Sub() FigCmdUtils.VertexWeed())
         Assert.Contains("Weeded 12 vertices to 4 vertices ... 66.7% Reduction", Out)
         Near({New Point3d(0, 0, 1), New Point3d(6, 0, 1), New Point3d(16, 0, 1), New Point3d(20, 20, 2)}, Vtx(Fig))
+    End Sub
+
+    <Fact>
+    Public Sub VertexWeedThinsARunHeadingNorth()
+        HostTest.NewDrawing()
+        ' The first leg heads a little west of north, the next due north: a turn of 0.1 degree.
+        Dim Fig As ObjectId = Poly3d(0, 0, 1, -0.01, 6, 1, 0, 12, 1, 0, 24, 2)
+        HostTest.Answer(Hdl(Fig), "2", "5", "10")
+        HostTest.Echoed(Sub() FigCmdUtils.VertexWeed())
+        Near({New Point3d(0, 0, 1), New Point3d(0, 12, 1), New Point3d(0, 24, 2)}, Vtx(Fig))
     End Sub
 
     <Fact>

@@ -268,6 +268,7 @@ Public Class PrjFormTests
         Assert.Equal("Name,CrdSys,MinNor,MinEas,MinElv,MaxNor,MaxEas,MaxElv,Properties", CsvTxt(0))
         AssertHas("A\.dwg"",""UTM84-11N"",4982000,26000,0,4984000,28000,0,", CsvTxt.Single(Function(L) L.Contains("A.dwg")))
         AssertHas("B\.dwg"","""",100,100,0,105,110,0,", CsvTxt.Single(Function(L) L.Contains("B.dwg")))
+        Assert.DoesNotContain("::", CsvTxt(1))
 
         ' Into the drawing: each drawing's extents, in the drawing's system.
         RegSet("PrjDwgHar", "TarCsv", False, "TarDwg", True)
@@ -289,6 +290,20 @@ Public Class PrjFormTests
             Assert.Equal(2, Entities(Of MText)(Trn).Count)
             Trn.Commit()
         End Using
+
+        ' To KML: a drawing whose name holds an ampersand; the pushpin takes the declared style.
+        IO.File.Copy(IO.Path.Combine(DirNam, "A.dwg"), IO.Path.Combine(DirNam, "Sub", "A&B.dwg"))
+        Dim KmlFil As String = IO.Path.Combine(DirNam, "Harvest.kml")
+        RegSet("PrjDwgHar", "TarDwg", False, "TarKml", True)
+        HostTest.WhileShown(Of PrjDwgHarvest)(
+            Sub() IcApp.ShowModalDialog(New PrjDwgHarvest()),
+            Sub(Frm)
+                Frm.FolNam.Text = DirNam : Frm.TarFil.Text = KmlFil
+                Frm.Accept.PerformClick()
+            End Sub)
+        Dim Kml As XElement = XElement.Load(KmlFil)
+        Assert.Contains("A&B", Kml.Descendants().Where(Function(E) E.Name.LocalName = "name").Select(Function(E) E.Value))
+        Assert.All(Kml.Descendants().Where(Function(E) E.Name.LocalName = "styleUrl"), Sub(E) Assert.Equal("#s_ylw-pushpin", E.Value.Trim()))
     End Sub
 
     <Fact>
@@ -308,6 +323,10 @@ Public Class PrjFormTests
                 Frm.FltTxt.Text = "UTM83*"
                 Frm.PrcDat.PerformClick()
                 FndTxt.Add(Frm.StaLab.Text)
+                ' A row picked with no current cell (the search cleared it) is assigned.
+                Frm.ResGrd.ClearSelection() : Frm.ResGrd.Rows(1).Selected = True
+                Frm.Accept.PerformClick()
+                FndTxt.Add(Project.DwgCodeGet())
                 ' A California state plane coordinate in US survey feet, near Sacramento.
                 Frm.HorTxt.Text = "6710000" : Frm.VerTxt.Text = "1990000"
                 Frm.FltTxt.Text = ""
@@ -317,7 +336,7 @@ Public Class PrjFormTests
                 Frm.ResGrd.CurrentCell = Frm.ResGrd(0, 0)
                 Frm.Accept.PerformClick()
             End Sub)
-        Assert.Equal({"Total of (10) Systems Found", "Total of (1) Systems Found CA83-IIIF 2227"}, FndTxt)
+        Assert.Equal({"Total of (10) Systems Found", "UTM83-11", "Total of (1) Systems Found CA83-IIIF 2227"}, FndTxt)
         Assert.Equal("CA83-IIIF", Project.DwgCodeGet())
     End Sub
 
@@ -327,10 +346,13 @@ Public Class PrjFormTests
         RegSet("PrjObjTrn", "EndPts", False, "EndZom", False, "EndNon", True)
         HostTest.Answer("500000,4982950.4", "500000,4983950.4", "")
         CadHost.HostCommands.Run("PLINE")
-        Dim OrgTxt As String = ""
+        Dim OrgTxt As String = "", AccOn As Boolean = True
         HostTest.WhileShown(Of PrjObjectTran)(
             Sub() IcApp.ShowModalDialog(New PrjObjectTran()),
             Sub(Frm)
+                ' Objects picked before the target system is named: nothing to accept yet.
+                Frm.TarTxt.Text = "" : Frm.MdlSel.PerformClick()
+                AccOn = Frm.Accept.Enabled
                 Frm.SrcTxt.Text = "UTM84-10N" : Frm.TarTxt.Text = "32611"
                 Frm.ValidateChildren()
                 Frm.MdlSel.PerformClick()
@@ -338,6 +360,7 @@ Public Class PrjFormTests
                 Frm.Accept.PerformClick()
             End Sub)
         ' The line on zone 10's central meridian lies 6 degrees west of zone 11's.
+        Assert.False(AccOn)
         AssertHas("^\(1\) Objects Selected UTM84-11N 27,?108\.2", OrgTxt)
         Using Trn = Db().TransactionManager.StartTransaction()
             Dim Pln = Entities(Of Polyline)(Trn).Single()
@@ -359,16 +382,24 @@ Public Class PrjFormTests
             "<Application name=""Other"" desc="""" version=""1"" manufacturer="""" manufacturerURL="""" timeStamp=""""/>" &
             "<CgPoints><CgPoint name=""1"">4982950.4 500000 100</CgPoint></CgPoints>" &
             "<Parcels><Parcel name=""P1"" area=""12.5""><CoordGeom><Line dir=""0"" length=""1000""><Start>4982950.4 500000</Start><End>4983950.4 500000</End></Line></CoordGeom></Parcel></Parcels>" &
+            "<Surfaces><Surface name=""S""><Definition surfType=""TIN""><Pnts><P id=""1"">4982950.4 500000 100.5</P></Pnts></Definition></Surface></Surfaces>" &
             "</LandXML>")
         Dim TarFil As String = IO.Path.ChangeExtension(SrcFil, ".out.xml")
-        HostTest.WhileShown(Of PrjLandXmlFile)(
-            Sub() IcApp.ShowModalDialog(New PrjLandXmlFile()),
-            Sub(Frm)
-                Frm.SrcFil.Text = SrcFil : Frm.TarFil.Text = TarFil
-                Frm.SrcCod.Text = "32610" : Frm.TarCod.Text = "UTM84-11N"
-                Frm.ValidateChildren()
-                Frm.Accept.PerformClick()
-            End Sub)
+        ' Written with a decimal point also where the decimal mark is a comma.
+        Dim Cul As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            HostTest.WhileShown(Of PrjLandXmlFile)(
+                Sub() IcApp.ShowModalDialog(New PrjLandXmlFile()),
+                Sub(Frm)
+                    Frm.SrcFil.Text = SrcFil : Frm.TarFil.Text = TarFil
+                    Frm.SrcCod.Text = "32610" : Frm.TarCod.Text = "UTM84-11N"
+                    Frm.ValidateChildren()
+                    Frm.Accept.PerformClick()
+                End Sub)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Cul
+        End Try
         Dim OutDoc = XDocument.Load(TarFil)
         Dim Lx As XNamespace = "http://www.landxml.org/schema/LandXML-1.2"
         Assert.Null(OutDoc.Root.Element(Lx + "CoordinateSystem"))
@@ -379,6 +410,8 @@ Public Class PrjFormTests
         Assert.Null(LinEle.Attribute("length"))
         Assert.Equal(CgpVal(0), CDbl(LinEle.Element(Lx + "Start").Value.Split(" "c)(0)), 6)
         Assert.Null(OutDoc.Descendants(Lx + "Parcel").Single().Attribute("area"))
+        ' A surface definition without elevMin and elevMax gets them.
+        Assert.Equal("100.5", OutDoc.Descendants(Lx + "Definition").Single().Attribute("elevMin").Value)
     End Sub
 
     <Fact>
@@ -391,7 +424,7 @@ Public Class PrjFormTests
         AppCommand.CurTrk = New IntelliCAD.Windows.PaletteSet("PrjCurTrk", New Guid("1CE6A13F-A2E3-473F-BEAC-980A4BB56CE6"))
         AppCommand.CurTrk.Add("PrjCurTrk", TrkCtl)
         AppCommand.CurTrk.Visible = True
-        Dim RowTxt As New List(Of String), OutTxt As String
+        Dim RowTxt As New List(Of String), OutTxt As String, DwgRow As String
         Try
             ' The pointer passes over a point (typed at a point prompt here).
             HostTest.Answer("500000,4982950.4")
@@ -403,6 +436,11 @@ Public Class PrjFormTests
             TrkCtl.CrdDms.PerformClick()
             IcApp.SetSystemVariable("LASTPOINT", New Point3d(500000, 4983950.4, 0))
             OutTxt = HostTest.Echoed(Sub() IcApp.DocumentManager.MdiActiveDocument.OnCommandEnded("ID"))
+            ' With the echo off, PrjDwgSys ending still renews the drawing's system.
+            TrkCtl.CrdEch.Checked = False
+            Project.DwgCodeSet("UTM84-11N")
+            IcApp.DocumentManager.MdiActiveDocument.OnCommandEnded("PRJDWGSYS")
+            DwgRow = CStr(TrkCtl.CrdGrd(0, 0).Value)
         Finally
             AppCommand.CurTrk.Visible = False
         End Try
@@ -410,6 +448,7 @@ Public Class PrjFormTests
         Assert.Equal({"UTM84-10N 4982950.400 500000.000", "LL84 45°00'00.000"" N 123°00'00.000"" W"}, RowTxt)
         AssertHas("UTM84-10N  N:4983950\.400  E:500000\.000", OutTxt)
         AssertHas("LL84  N:45\.009  E:-123\.000", OutTxt)
+        Assert.Equal("UTM84-11N", DwgRow)
     End Sub
 
     <Fact>
@@ -437,7 +476,7 @@ Public Class PrjFormTests
             GpsCtl.MasTim.Enabled = False
         End Try
         AssertHas("^N ?45\D+0*0\D+0*0\D* ?E 100\.0$", GuiTxt)
-        ' (The port list holds the first four letters of each port name, "COM1" on Windows; the stored
+        ' (The port list holds each port name as reported, "COM1" on Windows; the stored
         ' COM9 is not among this machine's ports, so no port is chosen.)
         Assert.Single(Msgs)
         Assert.NotEqual("1", ActTag)

@@ -162,6 +162,13 @@ Public Class SecTests
     <Fact>
     Public Sub SecInsMulPlacesTheViewsInAColumn()
         Views()
+        ' A block named after the road with no station in its name is not listed.
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Blk As New BlockTableRecord With {.Name = "Road-001 Cut+Fill"}
+            CType(Trn.GetObject(Db.BlockTableId, OpenMode.ForWrite), BlockTable).Add(Blk)
+            Trn.AddNewlyCreatedDBObject(Blk, True)
+            Trn.Commit()
+        End Using
         InsertViews()
         Using Trn = Db.TransactionManager.StartTransaction()
             Dim Refs = HostTest.ModelSpaceIds().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of BlockReference).Where(Function(R) R.Name.StartsWith("Road-001 ")).ToList()
@@ -210,6 +217,10 @@ Public Class SecTests
             ' Stepping on and back.
             Sel.ForOne.PerformClick()
             Assert.Equal("Road-001 11+00.00", Sel.SecLst.Text)
+            ' A refreshed list has no selection: stepping back keeps none.
+            Sel.LstUpd.PerformClick()
+            Sel.BakOne.PerformClick()
+            Assert.Equal(-1, Sel.SecLst.SelectedIndex)
             Sel.BakFst.PerformClick()
             Assert.False(Sel.BakOne.Enabled)
         Finally
@@ -271,8 +282,8 @@ Public Class SecTests
     Public Sub SecConPtsJoinsThePointsAcrossTheAlignmentIntoSections()
         HostTest.NewDrawing()
         Dim AliId As ObjectId = AliTests.Road()
-        ' Across station 1050: 10 left, on the centreline, 15 right; and one point far off any section.
-        AliTests.SurveyPoints(New Point3d(50, 10, 101), New Point3d(50, 0.2, 100), New Point3d(50, -15, 98), New Point3d(80, 30, 90))
+        ' Across station 1050: 10 left (shot twice), on the centreline, 15 right; and one point far off any section.
+        AliTests.SurveyPoints(New Point3d(50, 10, 101), New Point3d(50, 10, 101), New Point3d(50, 0.2, 100), New Point3d(50, -15, 98), New Point3d(80, 30, 90))
         HostTest.WhileShown(Of SecConnect)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecConnect),
             Sub(Frm)
@@ -425,6 +436,11 @@ Public Class SecTests
         Assert.Contains("    STATION: 1050.00" & vbLf & "    BANK POSITIONS: 0.1000, 0.7000" & vbLf & "    REACH LENGTHS: 50.0000, 50.0000, 50.0000" & vbLf, Txt)
         ' The last section has no reach on.
         Assert.Contains("    STATION: 1200.00" & vbLf & "    BANK POSITIONS: 0.1000, 0.7000" & vbLf & vbLf & "    CUT LINE:", Txt)
+        ' A bank 25 north, beyond the cut lines' ends, meets none of them: no bank positions.
+        HostTest.Answer(AliId.Handle.ToString(), Bank(25).Handle.ToString() & " " & South.Handle.ToString())
+        FilNam = HostTest.TempFile("Beyond.geo")
+        HostFileDialog.FileDialogAnswered(Sub() SecCmdUtils.HecRasExport(), FilNam)
+        Assert.DoesNotContain("BANK POSITIONS", IO.File.ReadAllText(FilNam))
     End Sub
 
 
@@ -433,7 +449,7 @@ Public Class SecTests
         HostTest.NewDrawing()
         Dim FilNam As String = HostTest.TempFile("Creek.RASexport.sdf")
         Dim Sdf As New List(Of String) From {
-            "# RAS export file", "", "BEGIN HEADER:", "UNITS: METRIC", "NUMBER OF PROFILES: 1", "PROFILE NAMES:", "PF 1", "END HEADER:", "",
+            "# RAS export file", "", "BEGIN HEADER:", "UNITS: METRIC", "NUMBER OF PROFILES: 1", "PROFILE NAMES:", "  PF 1", "END HEADER:", "",
             "BEGIN STREAM NETWORK:", "ENDPOINT: 200, 0, 0, 1", "ENDPOINT: 0, 0, 0, 2", "", "REACH:", "STREAM ID: Creek", "REACH ID: Upper",
             "FROM POINT: 1", "TO POINT: 2", "CENTERLINE:", "200, 0, 0", "100, 0, 0", "0, 0, 0", "END:", "END STREAM NETWORK:", "",
             "BEGIN CROSS-SECTIONS:"}
@@ -542,6 +558,38 @@ Public Class SecTests
             Assert.True(New Point3d(50, 20, 102).IsEqualTo(Got.First(), New Tolerance(0.001, 0.001)), Got.First().ToString())
             Assert.True(New Point3d(50, -30, 97).IsEqualTo(Got.Last(), New Tolerance(0.001, 0.001)), Got.Last().ToString())
             Assert.Equal(AliId, ComSections.GetSectionInfo(Secs(0), False).AliOid)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SecSmpLidChainsTheGroundPointsAndBreaksTheSectionAtAGap()
+        HostTest.NewDrawing()
+        Dim AliId As ObjectId = AliTests.Road()
+        SampleLines()
+        ' Ground beside the sample at 1050, out of order, 20 apart between 10 left and 10 right.
+        Dim LasNam As String = HostTest.TempFile("gap.las")
+        Dim Las As New LASzip.Net.laszip
+        Las.header.number_of_point_records = 5
+        Las.open_writer(LasNam, False)
+        For Each Y As Double In {10, -15, 20, -10, 15}
+            Las.set_coordinates({50.5, Y, 100 + Y / 10})
+            Las.point.classification = 2
+            Las.write_point()
+        Next
+        Las.close_writer()
+        HostTest.WhileShown(Of SecSampleLidar)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecSampleLidar),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilSel.PerformClick(), LasNam)
+                Frm.OfsTol.Text = "1" : Frm.ClsStr.Text = "2" : Frm.SnpLin.Checked = True : Frm.OrdCha.Checked = True
+                Frm.BrkGap.Checked = True : Frm.GapDis.Text = "10" : Frm.DrpEnd.Checked = False : Frm.DrwLst.Text = "3dPolyline"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Using Trn = Db.TransactionManager.StartTransaction()
+            Dim Runs = ComSections.GetAllSectionIds(AliId).Select(Function(I) String.Join(" ", SupExtCurve.Points(CType(Trn.GetObject(I, OpenMode.ForRead), Polyline3d)).Select(Function(P) Math.Round(P.Y, 3)))).ToList()
+            Assert.Equal(2, Runs.Count)
+            Assert.Contains("20 15 10", Runs)
+            Assert.Contains("-10 -15", Runs)
         End Using
     End Sub
 

@@ -634,11 +634,36 @@ Public Class SurTests
                 MinMax = Frm.MinFnd.Text & "-" & Frm.MaxFnd.Text
                 ' The page the report shows.
                 Html = IO.File.ReadAllText(IO.Path.GetTempPath() & "tempfile.htm")
+                ' Left as typed when the form closes.
+                Frm.MinVal.Text = "none"
             End Sub)
         Assert.Empty(Msgs)
         Assert.Equal("0.0-50.0", MinMax)
         Assert.Matches("Average Slope:.*?25\.00", Html)
         Assert.Matches("Total Area 2D:.*?100\.00", Html)
+        ' The next opening loads, with the default for the text that is no number.
+        Assert.Empty(HostTest.WhileShown(Of SurDataReport)(
+            Sub() HostTest.WithPagesLoaded(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDataReport())),
+            Sub(Frm) MinMax = Frm.MinVal.Text))
+        Assert.Equal("0.0", MinMax)
+    End Sub
+
+    <Fact>
+    Public Sub SurDatRepMeasuresAWallFace()
+        HostTest.NewDrawing()
+        ' A vertical face 10 long and 5 high: its corners stand on two plan positions.
+        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 0), New Point3d(10, 0, 0), New Point3d(10, 0, 5), New Point3d(0, 0, 5), True, True, True, True))
+        Dim Html As String = Nothing
+        HostTest.WhileShown(Of SurDataReport)(
+            Sub() HostTest.WithPagesLoaded(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDataReport())),
+            Sub(Frm)
+                Frm.MinVal.Text = "0" : Frm.MaxVal.Text = "100" : Frm.IntVal.Text = "25"
+                Frm.RngBld.PerformClick()
+                HostTest.Answer("ALL")
+                Frm.ObjSel.PerformClick()
+                Html = IO.File.ReadAllText(IO.Path.GetTempPath() & "tempfile.htm")
+            End Sub)
+        Assert.Matches("Total Area 3D:.*?50\.00", Html)
     End Sub
 
     <Fact>
@@ -646,14 +671,21 @@ Public Class SurTests
         HostTest.NewDrawing()
         Dim Flat As ObjectId = CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 0), New Point3d(10, 0, 0), New Point3d(0, 10, 0), New Point3d(0, 0, 0), True, True, True, True))
         Dim Steep As ObjectId = CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(20, 0, 0), New Point3d(30, 0, 0), New Point3d(20, 10, 5), New Point3d(20, 0, 0), True, True, True, True))
+        Dim Steeper As ObjectId = CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(40, 0, 0), New Point3d(50, 0, 0), New Point3d(40, 10, 10), New Point3d(40, 0, 0), True, True, True, True))
         Dim Msgs = HostTest.WhileShown(Of SurColorRange)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurColorRange()),
             Sub(Frm)
                 Frm.PerSlp.Checked = True
                 Frm.RngMin.BackColor = System.Drawing.Color.FromArgb(255, 0, 0)
                 Frm.RngMax.BackColor = System.Drawing.Color.FromArgb(0, 0, 255)
-                Frm.MinVal.Text = "0" : Frm.MaxVal.Text = "100" : Frm.IntVal.Text = "50"
+                ' Min equal to Max gives one row, in the Min colour.
+                Frm.MinVal.Text = "0" : Frm.MaxVal.Text = "0" : Frm.IntVal.Text = "50"
                 Frm.RngBld.PerformClick()
+                Assert.Equal(255, CInt(Frm.WrkGrd.Item(1, 0).Value))
+                Frm.MaxVal.Text = "100"
+                Frm.RngBld.PerformClick()
+                ' Sorted as numbers: 0, 50, 100.
+                Frm.TbrSrt.PerformClick()
                 HostTest.Answer("ALL")
                 Frm.SelObj.PerformClick()
                 Frm.Accept.PerformClick()
@@ -665,6 +697,8 @@ Public Class SurTests
             Assert.Equal("255,0,0", FlatCol.Red & "," & FlatCol.Green & "," & FlatCol.Blue)
             ' Slope 50 takes the middle range's colour, half way from red to blue.
             Assert.Equal("128,0,128", SteepCol.Red & "," & SteepCol.Green & "," & SteepCol.Blue)
+            Dim SteeperCol = DirectCast(Trn.GetObject(Steeper, OpenMode.ForRead), Entity).Color
+            Assert.Equal("0,0,255", SteeperCol.Red & "," & SteeperCol.Green & "," & SteeperCol.Blue)
         End Using
     End Sub
 
@@ -784,6 +818,31 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub SurFilCvtWritesTheBatchsPointsIntoTheOutputFolder()
+        HostTest.NewDrawing()
+        Dim TsNam As String = TempName("CvtMulT.ts"), TinNam As String = TempName("CvtMulT.mst"), Tin As New TinSurface()
+        IO.File.WriteAllLines(TsNam, {"GOCAD TSurf 1", "VRTX 1 0 0 10", "VRTX 2 10 0 10", "VRTX 3 10 10 20", "VRTX 4 0 10 20", "TRGL 1 2 3", "TRGL 1 3 4", "END"})
+        Assert.True(Tin.LoadFile(TsNam) AndAlso Tin.SaveFile(TinNam))
+        Dim GrdNam As String = TempName("CvtMulG.asc")
+        IO.File.WriteAllLines(GrdNam, {"ncols 2", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "7 8", "5 6"})
+        Dim OutFol As String = IO.Path.GetDirectoryName(TempName("CvtOut/x"))
+        Dim Msgs = HostTest.WhileShown(Of SurConvert)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurConvert()),
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.CnvMul
+                For Each FilNam In {TinNam, GrdNam}
+                    Frm.MulGrd.Rows.Add(IO.Path.GetFileName(FilNam), IO.Path.GetDirectoryName(FilNam) & "\")
+                Next
+                ' The output format is the preselected CSV.
+                Frm.OutFol.Text = OutFol
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal(4, IO.File.ReadAllLines(IO.Path.Combine(OutFol, "CvtMulT.csv")).Length)
+        Assert.Equal(4, IO.File.ReadAllLines(IO.Path.Combine(OutFol, "CvtMulG.csv")).Length)
+    End Sub
+
+    <Fact>
     Public Sub SurFilRevPreviewsASurfaceFileAndDrawsItsExtents()
         HostTest.NewDrawing()
         ' A folder beside the tests (the temp folder holds too many others to list in the tree quickly).
@@ -852,11 +911,25 @@ Public Class SurTests
         Assert.Equal({11.0, 2.0, 3.0, 4.0, 5.0, 6.0}, {Grd.ElevationAt(0, 0), Grd.ElevationAt(0, 1), Grd.ElevationAt(0, 2), Grd.ElevationAt(1, 0), Grd.ElevationAt(1, 1), Grd.ElevationAt(1, 2)})
     End Sub
 
-    <Fact>
-    Public Sub SurTinRecRebuildsASurfaceFromFaces()
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub SurTinRecRebuildsASurfaceFromFaces(asMesh As Boolean)
         HostTest.NewDrawing()
-        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 10), New Point3d(10, 0, 10), New Point3d(10, 10, 20), New Point3d(0, 0, 10), True, True, True, True))
-        CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 10), New Point3d(10, 10, 20), New Point3d(0, 10, 20), New Point3d(0, 0, 10), True, True, True, True))
+        If asMesh Then
+            ' One polyface mesh of one four-corner face.
+            Dim Pfm As New PolyFaceMesh()
+            For Each P In {New Point3d(0, 0, 10), New Point3d(10, 0, 10), New Point3d(10, 10, 20), New Point3d(0, 10, 20)}
+                Pfm.AppendVertex(New PolyFaceMeshVertex(P))
+            Next
+            Pfm.AppendFaceRecord(New FaceRecord(1, 2, 3, 4))
+            CadHost.HostCommands.AddToModelSpace(Pfm)
+        Else
+            CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 10), New Point3d(10, 0, 10), New Point3d(10, 10, 20), New Point3d(0, 0, 10), True, True, True, True))
+            CadHost.HostCommands.AddToModelSpace(New Face(New Point3d(0, 0, 10), New Point3d(10, 10, 20), New Point3d(0, 10, 20), New Point3d(0, 0, 10), True, True, True, True))
+            ' A polyline picked after the faces adds no face.
+            CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(0, 0, 0), New Point3d(5, 5, 0)}), False))
+        End If
         Dim Msgs = HostTest.WhileShown(Of SurTinRecon)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTinRecon()),
             Sub(Frm)
@@ -900,6 +973,28 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub SurGrdRecFindsTheLatticePointsFarFromTheOrigin()
+        HostTest.NewDrawing()
+        ' The corners of a 5 x 5 lattice at cell size 0.1, where adding the size up drifts.
+        AddPoints("500000,500000,1", "500000.4,500000,2", "500000,500000.4,3", "500000.4,500000.4,4")
+        Dim OutNam As String = TempName("ReconFar.asc")
+        Dim Msgs = HostTest.WhileShown(Of SurGridRecon)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridRecon()),
+            Sub(Frm)
+                HostTest.Answer("ALL")
+                Frm.ObjSel.PerformClick()
+                Frm.CelWid.Text = "0.1" : Frm.CelHgt.Text = "0.1"
+                Frm.ValidateChildren()
+                Frm.TarFil.Text = OutNam
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadFile(OutNam))
+        Assert.Equal({1.0, 2.0, 3.0, 4.0}, {Grd.ElevationAt(0, 0), Grd.ElevationAt(0, 4), Grd.ElevationAt(4, 0), Grd.ElevationAt(4, 4)})
+    End Sub
+
+    <Fact>
     Public Sub SurGrdVecProjectsEachAnchorAtItsSlopeDownToTheTargetSurface()
         HostTest.NewDrawing()
         MakeTin("A_Top", "0,0,20", "30,0,20", "30,30,20", "0,30,20")
@@ -910,6 +1005,12 @@ Public Class SurTests
         HostTest.Answer("ANCHOR", "5,5", "1", "0", "-50", "0", "0")
         CadHost.HostCommands.Run("INSERT")
         Dim AncId As ObjectId = HostTest.ModelSpaceIds().Last()
+        ' A block without the slope tag, selected too, is passed over.
+        HostTest.Answer("PLAIN", "0,0", "", "")
+        CadHost.HostCommands.Run("BLOCK")
+        HostTest.Answer("PLAIN", "15,15", "1", "0")
+        CadHost.HostCommands.Run("INSERT")
+        Dim PlainId As ObjectId = HostTest.ModelSpaceIds().Last()
         Dim Msgs = HostTest.WhileShown(Of SurGradeVecs)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGradeVecs()),
             Sub(Frm)
@@ -918,7 +1019,7 @@ Public Class SurTests
                 Frm.TarLst.Text = "B_Bottom"
                 Frm.DrwLst.Text = "Lines"
                 Frm.SetElv.Checked = True
-                HostTest.Answer(AncId.Handle.ToString(), "")
+                HostTest.Answer(PlainId.Handle.ToString() & " " & AncId.Handle.ToString(), "")
                 HostFileDialog.FileDialogAnswered(Sub() Frm.Accept.PerformClick())
             End Sub)
         Assert.Empty(Msgs)
@@ -1036,17 +1137,7 @@ Public Class SurTests
         HostTest.Answer("ROAD", "0,0", "", TplId.Handle.ToString())
         CadHost.HostCommands.Run("BLOCK")
         Dim PthId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(0, 10, 10), New Point3d(20, 10, 12)}), False))
-        Dim Msgs = HostTest.WhileShown(Of SurTplDesign)(
-            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTplDesign()),
-            Sub(Frm)
-                Frm.SurNam.Text = "Tpl"
-                Frm.BlkLst.Text = "ROAD"
-                Frm.TarInt.Value = 10
-                Frm.GrpRes.Checked = False
-                HostTest.Answer(PthId.Handle.ToString())
-                Frm.Accept.PerformClick()
-            End Sub)
-        Assert.Empty(Msgs)
+        Assert.Empty(TplDesign(PthId))
         Dim Secs = Ents(Of Polyline3d)().Where(Function(P) P.ObjectId <> PthId).ToList()
         Assert.Equal(3, Secs.Count)
         Using Trn = PthId.Database.TransactionManager.StartTransaction()
@@ -1056,6 +1147,41 @@ Public Class SurTests
             Assert.True(Mid.Any(Function(P) P.IsEqualTo(New Point3d(10, 10, 11.2), New Tolerance(0.000001, 0.000001))), String.Join(" ", Mid))
             Assert.True(Mid.Any(Function(P) P.IsEqualTo(New Point3d(10, 15, 11), New Tolerance(0.000001, 0.000001))), String.Join(" ", Mid))
             Assert.True(Mid.Any(Function(P) P.IsEqualTo(New Point3d(10, 5, 11), New Tolerance(0.000001, 0.000001))), String.Join(" ", Mid))
+        End Using
+    End Sub
+
+    ''' <summary>Runs SurTplDes on surface Tpl with block ROAD along the path every 10, and gives its messages.</summary>
+    Private Function TplDesign(PthId As ObjectId) As List(Of String)
+        Return HostTest.WhileShown(Of SurTplDesign)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurTplDesign()),
+            Sub(Frm)
+                Frm.SurNam.Text = "Tpl"
+                Frm.BlkLst.Text = "ROAD"
+                Frm.TarInt.Value = 10
+                Frm.GrpRes.Checked = False
+                HostTest.Answer(PthId.Handle.ToString())
+                Frm.Accept.PerformClick()
+            End Sub)
+    End Function
+
+    <Fact>
+    Public Sub SurTplDesDaylightsTheRaysOfBothEdgesOntoTheSurface()
+        HostTest.NewDrawing()
+        MakeTin("Tpl", "0,0,10", "30,0,10", "30,20,10", "0,20,10")
+        ' The template of the test above, with a ray falling 1 in 2 from each edge.
+        Dim Tpl As New Polyline()
+        For Each P In {New Point2d(-5, 0), New Point2d(0, 0.2), New Point2d(5, 0)}
+            Tpl.AddVertexAt(Tpl.NumberOfVertices, P, 0, 0, 0)
+        Next
+        Dim Parts = {Tpl, New Ray With {.BasePoint = New Point3d(-5, 0, 0), .SecondPoint = New Point3d(-7, -1, 0)}, New Ray With {.BasePoint = New Point3d(5, 0, 0), .SecondPoint = New Point3d(7, -1, 0)}}
+        HostTest.Answer("ROAD", "0,0", "", String.Join(" ", Parts.Select(Function(E) CadHost.HostCommands.AddToModelSpace(E).Handle.ToString())))
+        CadHost.HostCommands.Run("BLOCK")
+        ' A level path 1 above the ground: each edge daylights 2 out.
+        Dim PthId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(5, 10, 11), New Point3d(25, 10, 11)}), False))
+        Assert.Empty(TplDesign(PthId))
+        Using Trn = PthId.Database.TransactionManager.StartTransaction()
+            Dim OnGround = Ents(Of Polyline3d)().SelectMany(Function(P) P.Cast(Of ObjectId)().Select(Function(V) DirectCast(Trn.GetObject(V, OpenMode.ForRead), PolylineVertex3d).Position)).Where(Function(P) Math.Abs(P.Z - 10) < 0.000001)
+            Assert.Equal({3.0, 17.0}, OnGround.Select(Function(P) Math.Round(P.Y, 6)).Distinct().OrderBy(Function(Y) Y).ToArray())
         End Using
     End Sub
 
@@ -1109,6 +1235,8 @@ Public Class SurTests
         Dim Msgs = HostTest.WhileShown(Of SurShapeRead)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurShapeRead()),
             Sub(Frm)
+                ' Picked twice: the second pick lists the file's fields once.
+                HostFileDialog.FileDialogAnswered(Sub() Frm.ShpSel.PerformClick(), ShpNam)
                 HostFileDialog.FileDialogAnswered(Sub() Frm.ShpSel.PerformClick(), ShpNam)
                 Fields = Frm.PntCnt.Text & " " & String.Join(",", Frm.FldLst.Items.Cast(Of String)())
                 Frm.FldLst.Text = "ELEV"
@@ -1122,29 +1250,48 @@ Public Class SurTests
         Assert.Equal(15.0, Tin.ElevationAt(New Point3d(5, 5, 0)), 6)
     End Sub
 
+    ''' <summary>Runs SurPltAll on the file, drawing what Opt picks, exaggerated 2 and without extents; gives its messages and the base shown.</summary>
+    Private Function PlotAll(FilNam As String, Opt As Func(Of SurPlotAll, System.Windows.Forms.RadioButton), ByRef Base As String) As List(Of String)
+        Dim Shown As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurPlotAll)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurPlotAll()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilSel.PerformClick(), FilNam)
+                Shown = Frm.VerBas.Text
+                Frm.DrwInt.Checked = True
+                Opt(Frm).PerformClick()
+                Opt(Frm).Checked = True
+                Frm.DrwExt.Checked = False
+                Frm.VerExg.Text = "2"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Base = Shown
+        Return Msgs
+    End Function
+
     <Fact>
     Public Sub SurPltAllPlotsTheGridNodesAsPointsExaggeratedAboveTheBase()
         HostTest.NewDrawing()
         Dim GrdNam As String = TempName("PltAll.asc")
         IO.File.WriteAllLines(GrdNam, {"ncols 3", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "14 15 -9999", "11 12 13"})
         Dim Base As String = Nothing
-        Dim Msgs = HostTest.WhileShown(Of SurPlotAll)(
-            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurPlotAll()),
-            Sub(Frm)
-                HostFileDialog.FileDialogAnswered(Sub() Frm.FilSel.PerformClick(), GrdNam)
-                Base = Frm.VerBas.Text
-                Frm.DrwInt.Checked = True
-                Frm.DrwPts.PerformClick()
-                Frm.DrwPts.Checked = True
-                Frm.DrwExt.Checked = False
-                Frm.VerExg.Text = "2"
-                Frm.Accept.PerformClick()
-            End Sub)
-        Assert.Empty(Msgs)
+        Assert.Empty(PlotAll(GrdNam, Function(Frm) Frm.DrwPts, Base))
         Assert.Equal("11.000", Base)
         ' The null node is left out; the others stand twice as high above the lowest (11).
         Dim Pts = Ents(Of DBPoint)().Select(Function(P) P.Position).OrderBy(Function(P) P.Z).ToList()
         Assert.Equal({11.0, 13.0, 15.0, 17.0, 19.0}, Pts.Select(Function(P) P.Z).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub SurPltAllDrawsATinAsAnExaggeratedSubdivisionMesh()
+        HostTest.NewDrawing()
+        Dim TinNam As String = TempName("PltAll.ts")
+        IO.File.WriteAllLines(TinNam, {"GOCAD TSurf 1", "VRTX 1 0 0 10", "VRTX 2 10 0 10", "VRTX 3 10 10 20", "VRTX 4 0 10 20", "TRGL 1 2 3", "TRGL 1 3 4", "END"})
+        Assert.Empty(PlotAll(TinNam, Function(Frm) Frm.DrwSdm, Nothing))
+        Dim Msh As SubDMesh = Assert.Single(Ents(Of SubDMesh)())
+        ' Both triangles, each a count and three corners, on corners twice as high above 10.
+        Assert.Equal(8, Msh.FaceArray.Count)
+        Assert.Equal({10.0, 30.0}, Msh.Vertices.Cast(Of Point3d)().Select(Function(P) P.Z).Distinct().OrderBy(Function(Z) Z).ToArray())
     End Sub
 
     <Theory>
@@ -1190,13 +1337,38 @@ Public Class SurTests
         Dim EasX As Double = 60 + (5 - 60 * Rise) / (1 + Rise)
         Assert.Equal({40.0, 45, 50, 55, 60}, Vtx.Where(Function(P) Math.Abs(P.X - EasX) < 0.0001).Select(Function(P) P.Y).OrderBy(Function(Y) Y).ToArray())
         Assert.Contains("MinElv: 15.0", Out)
+        ' The ground's surface area (PriAre) is its own, below the sloped pad's (SecAre).
+        Assert.True(Val(Split(Out, "PriAre: ")(1)) < Val(Split(Out, "SecAre: ")(1)), Out)
+    End Sub
+
+    <Fact>
+    Public Sub SurPadDesRaisesTheDraggedPadByTheKeyword()
+        HostTest.NewDrawing()
+        MakeTin("Ground", "0,0,10", "100,0,10", "100,100,10", "0,100,10")
+        Dim PadId As ObjectId = CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(40, 40, 15), New Point3d(60, 40, 15), New Point3d(60, 60, 15), New Point3d(40, 60, 15)}), True))
+        Dim Out As String = Nothing
+        Dim Msgs = HostTest.WhileShown(Of SurPadDesign)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurPadDesign()),
+            Sub(Frm)
+                Frm.UseUni.Text = "Percent"
+                Frm.CutSlp.Text = "100" : Frm.FilSlp.Text = "100"
+                Frm.DrwLin.Checked = True
+                Frm.IntMod.Checked = True
+                Frm.CalVol.Checked = True
+                Frm.GrpRes.Checked = False
+                ' Picked at 50,50, raised once by "+", dropped where picked.
+                HostTest.Answer(PadId.Handle.ToString() & " 50,50", "+", "50,50")
+                Out = HostTest.Echoed(Sub() Frm.Accept.PerformClick())
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Contains("MinElv: 16.0", Out)
     End Sub
 
     <Fact>
     Public Sub SurMasPtsFiltersTheFilesPointsByElevationIntoATin()
         HostTest.NewDrawing()
         Dim XyzNam As String = TempName("Mass.xyz")
-        IO.File.WriteAllText(XyzNam, "0 0 10" & vbLf & "10 0 12" & vbLf & "10 10 14" & vbLf & "0 10 12" & vbLf & "5 5 99" & vbLf)
+        IO.File.WriteAllText(XyzNam, "0 0 10" & vbLf & "10 0 12" & vbLf & "10 10 14" & vbLf & "0 10 12" & vbLf & "5 5 99" & vbLf & "0.4 0.2 10" & vbLf)
         Dim Rows As Integer
         Dim Msgs = HostTest.WhileShown(Of SurMassPoints)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMassPoints()),
@@ -1205,13 +1377,14 @@ Public Class SurTests
                 Rows = Frm.PrcGrd.Rows.Count
                 Frm.ElvApp.Checked = True
                 Frm.ElvMin.Value = 0 : Frm.ElvMax.Value = 50
+                Frm.DisApp.Checked = True : Frm.DisTol.Value = 0.5D : Frm.DisRel.Text = "Any" : Frm.DisMod.Text = "3D"
                 Frm.OutTin.Checked = True
                 Frm.TinNam.Text = "Mass"
                 Frm.PrcTog.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
         Assert.Equal(1, Rows)
-        ' The point at 99 is above the range.
+        ' The point at 99 is above the range; the one at 0.4,0.2 is within 0.5 of the first.
         Dim Tin As New TinSurface("TIN[Mass]EMB")
         Assert.Equal(4, Tin.Points.Count)
         Assert.Equal(14.0, Tin.Points.Max(Function(P) P.Z))

@@ -516,6 +516,19 @@ Public Class SecTests
     End Sub
 
 
+    ''' <summary>Writes a LAS file of the points, each x, y, z and class.</summary>
+    Private Shared Sub WriteLas(LasNam As String, Pts As List(Of Double()))
+        Dim Las As New LASzip.Net.laszip
+        Las.header.number_of_point_records = CUInt(Pts.Count)
+        Las.open_writer(LasNam, False)
+        For Each P As Double() In Pts
+            Las.set_coordinates({P(0), P(1), P(2)})
+            Las.point.classification = CByte(P(3))
+            Las.write_point()
+        Next
+        Las.close_writer()
+    End Sub
+
     <Fact>
     Public Sub SecSmpLidDrawsTheGroundPointsNearEachSampleAsASection()
         HostTest.NewDrawing()
@@ -530,15 +543,7 @@ Public Class SecTests
             Pts.Add({49.6, Y + 2, 120, 5})
         Next
         Pts.Add({75, 5, 90, 2})
-        Dim Las As New LASzip.Net.laszip
-        Las.header.number_of_point_records = CUInt(Pts.Count)
-        Las.open_writer(LasNam, False)
-        For Each P As Double() In Pts
-            Las.set_coordinates({P(0), P(1), P(2)})
-            Las.point.classification = CByte(P(3))
-            Las.write_point()
-        Next
-        Las.close_writer()
+        WriteLas(LasNam, Pts)
         HostTest.WhileShown(Of SecSampleLidar)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecSampleLidar),
             Sub(Frm)
@@ -568,15 +573,7 @@ Public Class SecTests
         SampleLines()
         ' Ground beside the sample at 1050, out of order, 20 apart between 10 left and 10 right.
         Dim LasNam As String = HostTest.TempFile("gap.las")
-        Dim Las As New LASzip.Net.laszip
-        Las.header.number_of_point_records = 5
-        Las.open_writer(LasNam, False)
-        For Each Y As Double In {10, -15, 20, -10, 15}
-            Las.set_coordinates({50.5, Y, 100 + Y / 10})
-            Las.point.classification = 2
-            Las.write_point()
-        Next
-        Las.close_writer()
+        WriteLas(LasNam, {10.0, -15.0, 20.0, -10.0, 15.0}.Select(Function(Y) New Double() {50.5, Y, 100 + Y / 10, 2}).ToList())
         HostTest.WhileShown(Of SecSampleLidar)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecSampleLidar),
             Sub(Frm)

@@ -947,50 +947,39 @@ Public Class SurTests
         Assert.Equal(12.0, Tin.ElevationAt(New Point3d(8, 2, 0)), 6)
     End Sub
 
-    <Fact>
-    Public Sub SurGrdRecWritesTheLatticePointsAsAGridFile()
+    ''' <summary>Runs SurGrdRec on all points of a new drawing at the cell size given, and gives the grid file written; Counts is the rows x columns shown.</summary>
+    Private Function GridRecon(CelSiz As String, ByRef Counts As String, ParamArray Pts() As String) As GridSurface
         HostTest.NewDrawing()
-        AddPoints("0,0,1", "10,0,2", "20,0,3", "0,10,4", "10,10,5", "20,10,6", "5,5,99")
-        Dim OutNam As String = TempName("Recon.asc")
-        Dim Counts As String = Nothing
+        AddPoints(Pts)
+        Dim OutNam As String = TempName("Recon" & CelSiz & ".asc")
+        Dim Shown As String = Nothing
         Dim Msgs = HostTest.WhileShown(Of SurGridRecon)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridRecon()),
             Sub(Frm)
                 HostTest.Answer("ALL")
                 Frm.ObjSel.PerformClick()
-                Frm.CelWid.Text = "10" : Frm.CelHgt.Text = "10"
+                Frm.CelWid.Text = CelSiz : Frm.CelHgt.Text = CelSiz
                 Frm.ValidateChildren()
-                Counts = Frm.NumRow.Text & "x" & Frm.NumCol.Text
+                Shown = Frm.NumRow.Text & "x" & Frm.NumCol.Text
                 Frm.TarFil.Text = OutNam
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
-        Assert.Equal("2x3", Counts)
+        Counts = Shown
         Dim Grd As New GridSurface()
         Assert.True(Grd.LoadFile(OutNam))
-        ' A point off the lattice (5,5) is left out.
-        Assert.Equal({1.0, 2.0, 3.0, 4.0, 5.0, 6.0}, {Grd.ElevationAt(0, 0), Grd.ElevationAt(0, 1), Grd.ElevationAt(0, 2), Grd.ElevationAt(1, 0), Grd.ElevationAt(1, 1), Grd.ElevationAt(1, 2)})
-    End Sub
+        Return Grd
+    End Function
 
     <Fact>
-    Public Sub SurGrdRecFindsTheLatticePointsFarFromTheOrigin()
-        HostTest.NewDrawing()
-        ' The corners of a 5 x 5 lattice at cell size 0.1, where adding the size up drifts.
-        AddPoints("500000,500000,1", "500000.4,500000,2", "500000,500000.4,3", "500000.4,500000.4,4")
-        Dim OutNam As String = TempName("ReconFar.asc")
-        Dim Msgs = HostTest.WhileShown(Of SurGridRecon)(
-            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridRecon()),
-            Sub(Frm)
-                HostTest.Answer("ALL")
-                Frm.ObjSel.PerformClick()
-                Frm.CelWid.Text = "0.1" : Frm.CelHgt.Text = "0.1"
-                Frm.ValidateChildren()
-                Frm.TarFil.Text = OutNam
-                Frm.Accept.PerformClick()
-            End Sub)
-        Assert.Empty(Msgs)
-        Dim Grd As New GridSurface()
-        Assert.True(Grd.LoadFile(OutNam))
+    Public Sub SurGrdRecWritesTheLatticePointsAsAGridFile()
+        Dim Counts As String = Nothing
+        Dim Grd As GridSurface = GridRecon("10", Counts, "0,0,1", "10,0,2", "20,0,3", "0,10,4", "10,10,5", "20,10,6", "5,5,99")
+        Assert.Equal("2x3", Counts)
+        ' A point off the lattice (5,5) is left out.
+        Assert.Equal({1.0, 2.0, 3.0, 4.0, 5.0, 6.0}, {Grd.ElevationAt(0, 0), Grd.ElevationAt(0, 1), Grd.ElevationAt(0, 2), Grd.ElevationAt(1, 0), Grd.ElevationAt(1, 1), Grd.ElevationAt(1, 2)})
+        ' The corners of a 5 x 5 lattice far from the origin at cell size 0.1, where adding the size up drifts.
+        Grd = GridRecon("0.1", Counts, "500000,500000,1", "500000.4,500000,2", "500000,500000.4,3", "500000.4,500000.4,4")
         Assert.Equal({1.0, 2.0, 3.0, 4.0}, {Grd.ElevationAt(0, 0), Grd.ElevationAt(0, 4), Grd.ElevationAt(4, 0), Grd.ElevationAt(4, 4)})
     End Sub
 

@@ -28,7 +28,7 @@ Public Module ParCmdUtils
 
     Dim OidLst As New List(Of ObjectId)(SelRes.Value.GetObjectIds)
     Dim SegLst As List(Of ObjectId) = SupExtEntity.BreakupAll(OidLst)
-    ' The list still names the duplicates BreakupAll erased, so only live pieces are counted.
+    ' BreakupAll leaves the duplicates it erased out of the list; only live pieces are counted.
     Dim SegCnt As Integer = 0
     For Each SegOid As ObjectId In SegLst
       If Not SegOid.IsErased Then SegCnt += 1

@@ -303,6 +303,14 @@ Public Module SupExtText
                             'Sort & concatenate
                             Dim AngLst As New List(Of Double)
                             Dim TxtDic As New SortedDictionary(Of Double, String)
+                            Dim CncRet As String = IIf(AddRet = True, vbCrLf, " ")
+                            ' Parts of a cell are ordered by distance from its upper-left corner.
+                            ' Parts at the same distance are joined in one entry.
+                            Dim AddPart As Action(Of Point3d, String) =
+                                Sub(PrtPnt, PrtTxt)
+                                    Dim PrtKey As Double = Distance(WndCrnr1, PrtPnt, False)
+                                    TxtDic.Item(PrtKey) = If(TxtDic.ContainsKey(PrtKey), TxtDic.Item(PrtKey) & CncRet, "") & PrtTxt
+                                End Sub
                             For Each TxtOid As ObjectId In PtrOut.Value.GetObjectIds
                                 'Check
                                 If TxtLst.Contains(TxtOid) = False Then
@@ -313,28 +321,18 @@ Public Module SupExtText
                                         Dim RefOut As BlockReference = TxtEnt
                                         For Each AtrOid As ObjectId In RefOut.AttributeCollection
                                             Dim AtrRef As AttributeReference = AtrOid.GetObject(OpenMode.ForRead)
-                                            ' Parts of a cell are ordered by distance from its
-                                            ' upper-left corner. Parts at the same distance are
-                                            ' joined in one entry.
-                                            Dim AtrKey As Double = Distance(WndCrnr1, AtrRef.Position, False)
-                                            If TxtDic.ContainsKey(AtrKey) = True Then
-                                                TxtDic.Item(AtrKey) &= IIf(AddRet = True, vbCrLf, " ") & AtrRef.TextString
-                                            Else
-                                                TxtDic.Add(AtrKey, AtrRef.TextString)
-                                            End If
+                                            AddPart(AtrRef.Position, AtrRef.TextString)
                                             AngLst.Add(ToDegrees(AtrRef.Rotation))
                                         Next
                                     ElseIf TypeOf (TxtEnt) Is MText Then
                                         'MTEXT
                                         Dim MtxOut As MText = TxtEnt
-                                        Dim TxtKey As Double = Distance(WndCrnr1, TxtPnt, False)
-                                        TxtDic.Item(TxtKey) = If(TxtDic.ContainsKey(TxtKey), TxtDic.Item(TxtKey) & IIf(AddRet = True, vbCrLf, " "), "") & MtxOut.Text
+                                        AddPart(TxtPnt, MtxOut.Text)
                                         AngLst.Add(ToDegrees(MtxOut.Rotation))
                                     ElseIf TypeOf (TxtEnt) Is DBText Then
                                         'TEXT
                                         Dim TxtOut As DBText = TxtEnt
-                                        Dim TxtKey As Double = Distance(WndCrnr1, TxtPnt, False)
-                                        TxtDic.Item(TxtKey) = If(TxtDic.ContainsKey(TxtKey), TxtDic.Item(TxtKey) & IIf(AddRet = True, vbCrLf, " "), "") & TxtOut.TextString
+                                        AddPart(TxtPnt, TxtOut.TextString)
                                         AngLst.Add(ToDegrees(TxtOut.Rotation))
                                     End If
                                     'Add
@@ -343,7 +341,6 @@ Public Module SupExtText
                             Next
                             If TxtDic.Count > 0 Then
                                 Dim CncTxt As String = ""
-                                Dim CncRet As String = IIf(AddRet = True, vbCrLf, " ")
                                 For Each KvP As KeyValuePair(Of Double, String) In TxtDic
                                     CncTxt &= IIf(GenStrings.IsValid(CncTxt), CncRet, "")
                                     CncTxt &= KvP.Value

@@ -56,18 +56,12 @@ Public Class SurTinRecon
                             ' invisible, so Abs and -1 give a 0-based vertex index. A zero fourth
                             ' index, or a fourth equal to the first, marks a triangle. Faces with
                             ' four distinct corners are split along their 0–2 diagonal.
-                            If Facr.GetVertexAt(3) = 0 OrElse Math.Abs(Facr.GetVertexAt(0)) = Math.Abs(Facr.GetVertexAt(3)) Then  '3 or 4 SIDED
-                                Dim TinTri As New TinTriangle
-                                TinTri.Id1 = CUInt(Math.Abs(Facr.GetVertexAt(0)) - 1)
-                                TinTri.Id2 = CUInt(Math.Abs(Facr.GetVertexAt(1)) - 1)
-                                TinTri.Id3 = CUInt(Math.Abs(Facr.GetVertexAt(2)) - 1)
-                                TinTriLst.Add(TinTri)
-                            Else
-                                Dim TinTri As New TinTriangle
-                                TinTri.Id1 = CUInt(Math.Abs(Facr.GetVertexAt(0)) - 1)
-                                TinTri.Id2 = CUInt(Math.Abs(Facr.GetVertexAt(1)) - 1)
-                                TinTri.Id3 = CUInt(Math.Abs(Facr.GetVertexAt(2)) - 1)
-                                TinTriLst.Add(TinTri)
+                            Dim TinTri As New TinTriangle
+                            TinTri.Id1 = CUInt(Math.Abs(Facr.GetVertexAt(0)) - 1)
+                            TinTri.Id2 = CUInt(Math.Abs(Facr.GetVertexAt(1)) - 1)
+                            TinTri.Id3 = CUInt(Math.Abs(Facr.GetVertexAt(2)) - 1)
+                            TinTriLst.Add(TinTri)
+                            If Not (Facr.GetVertexAt(3) = 0 OrElse Math.Abs(Facr.GetVertexAt(0)) = Math.Abs(Facr.GetVertexAt(3))) Then  '4 SIDED
                                 TinTri.Id1 = CUInt(Math.Abs(Facr.GetVertexAt(2)) - 1)
                                 TinTri.Id2 = CUInt(Math.Abs(Facr.GetVertexAt(3)) - 1)
                                 TinTri.Id3 = CUInt(Math.Abs(Facr.GetVertexAt(0)) - 1)

@@ -224,24 +224,25 @@ Public Module Vertex3dList
 	''' </summary>
 	Public Sub RemoveArcs(ByRef VtxLst As List(Of Vertex3d), MidOrd As Double)
 		Dim CrvPnt As New List(Of Point3d)
+		' A point equal to the last one collected is skipped, so a shared segment end is not added twice.
+		Dim AddNew As Action(Of Point3d) = Sub(NewPnt) If CrvPnt.Count = 0 OrElse Not CrvPnt(CrvPnt.Count - 1).Equals(NewPnt) Then CrvPnt.Add(NewPnt)
 		For IdxPnt As Integer = 0 To VtxLst.Count - 2
 			If VtxLst(IdxPnt).Bulge <> 0 Then
 				Dim BegPnt As Point3d = VtxLst(IdxPnt + 0).Point
 				Dim EndPnt As Point3d = VtxLst(IdxPnt + 1).Point
-				If CrvPnt.Count = 0 OrElse Not CrvPnt(CrvPnt.Count - 1).Equals(BegPnt) Then CrvPnt.Add(BegPnt)
+				AddNew(BegPnt)
 				Using BlgCrv As New ExtCurveX(BegPnt, EndPnt, VtxLst(IdxPnt).Bulge)
 					Using ArcCrv As New CircularArc3d(BlgCrv.BegPnt, BlgCrv.ArcMid, BlgCrv.EndPnt)
 						Dim CrvLst As List(Of Point3d) = ExtCircularArc.Points(ArcCrv, MidOrd)
 						For Each PntVal In CrvLst : CrvPnt.Add(PntVal) : Next
 					End Using
 				End Using
-				' Skips a point equal to the last one collected, so a shared segment end is not added twice.
-				If Not CrvPnt(CrvPnt.Count - 1).Equals(EndPnt) Then CrvPnt.Add(EndPnt)
+				AddNew(EndPnt)
 			Else
-				If CrvPnt.Count = 0 OrElse Not CrvPnt(CrvPnt.Count - 1).Equals(VtxLst(IdxPnt).Point) Then CrvPnt.Add(VtxLst(IdxPnt).Point)
+				AddNew(VtxLst(IdxPnt).Point)
 			End If
 		Next
-		If CrvPnt.Count = 0 OrElse Not CrvPnt(CrvPnt.Count - 1).Equals(VtxLst(VtxLst.Count - 1).Point) Then CrvPnt.Add(VtxLst(VtxLst.Count - 1).Point)
+		AddNew(VtxLst(VtxLst.Count - 1).Point)
 		VtxLst = New List(Of Vertex3d)
 		For Each PntVal In CrvPnt : VtxLst.Add(New Vertex3d(PntVal)) : Next
 	End Sub

@@ -2641,9 +2641,7 @@ Public Module SupExtPoint3d
             backAzi = SupExtMath.Azimuth(newLst(newLst.Count - 1), PntLst(cnt))
             Dim offDis As Double = DistanceTo(newLst(newLst.Count - 1), PntLst(cnt), False)
             ' A point at a direction change of at least DefAng is kept once it is MinDis away.
-            Dim trnAng As Double = Math.Abs(backAzi - lastAzi) Mod 360
-            If trnAng > 180 Then trnAng = 360 - trnAng
-            If (trnAng >= DefAng) Then
+            If (Math.Abs(Math.IEEERemainder(backAzi - lastAzi, 360)) >= DefAng) Then
                 If offDis >= MinDis Then
                     newLst.Add(PntLst(cnt))
                     lastAzi = backAzi

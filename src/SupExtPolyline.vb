@@ -198,9 +198,7 @@ Public Module SupExtPolyline
             Dim PntB As Point3d = PlnObj.GetPoint3dAt(NxtNum)
             Dim DirAng As Double = SupExtMath.Azimuth(PntA, PntB)
             Dim Dist As Double = SupExtMath.Distance(PntA, PntB, False)
-            Dim TrnAng As Double = Math.Abs(DirAng - OldAng) Mod 360
-            If TrnAng > 180 Then TrnAng = 360 - TrnAng
-            If TrnAng >= DefAng Then
+            If Math.Abs(Math.IEEERemainder(DirAng - OldAng, 360)) >= DefAng Then
                 If Dist >= MinDis Then
                     NumLst.Add(I)
                     OldAng = DirAng

@@ -459,7 +459,7 @@ Public Class PrjDwgHarvest
                                         ' KML wants longitude,latitude,altitude. After the LL84
                                         ' transform X is longitude and Y is latitude. Altitude has
                                         ' no effect because of clampToGround.
-                                        TxtKml.AppendLine(StrDup(8, vbTab) & DwgPlg(VerTec).X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & DwgPlg(VerTec).Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & GenFormat.FormatSig(DwgPlg(VerTec).Z, 16))
+                                        TxtKml.AppendLine(StrDup(8, vbTab) & SupExtPoint3d.ToStringXY(DwgPlg(VerTec)) & "," & GenFormat.FormatSig(DwgPlg(VerTec).Z, 16))
                                     Next
                                     TxtKml.AppendLine(StrDup(7, vbTab) & "</coordinates>")
                                     TxtKml.AppendLine(StrDup(6, vbTab) & "</LinearRing>")
@@ -522,7 +522,7 @@ Public Class PrjDwgHarvest
                                     ' The pushpin is the source-system midpoint of the extents
                                     ' transformed to LL84, which need not be the centre of the
                                     ' transformed box.
-                                    TxtKml.AppendLine(StrDup(6, vbTab) & AncLat.X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & AncLat.Y.ToString(System.Globalization.CultureInfo.InvariantCulture))
+                                    TxtKml.AppendLine(StrDup(6, vbTab) & SupExtPoint3d.ToStringXY(AncLat, ""))
                                     TxtKml.AppendLine(StrDup(5, vbTab) & "</coordinates>")
                                     TxtKml.AppendLine(StrDup(4, vbTab) & "</Point>")
                                     TxtKml.AppendLine(StrDup(3, vbTab) & "</Placemark>")

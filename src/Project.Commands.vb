@@ -63,7 +63,7 @@ Public Module PrjCmdUtils
 
 		' This builds the typed form "x,y" plus Enter. For example, (1234.5, 678.9) becomes
 		' "1234.5,678.9" and a carriage return.
-		Dim sKey As String = ptX.X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & ptX.Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & vbCr
+		Dim sKey As String = SupExtPoint3d.ToStringXY(ptX) & vbCr
 		' The string is sent as command-line input, so it answers whatever point prompt is pending
 		' when this runs.
 		SendCommand(ActEdt, sKey, False, True, True)

@@ -735,23 +735,23 @@ Public Module SurCmdUtils
             Dim Tin As New TinSurface(SurInfo.KeyNam)
             Dim Scale As Double = 10000.0
             Dim Tins As List(Of Triangle) = Tin.GetTrianglesBasic
-            Dim Aclip As New ClipEngine.Clipper(0)
+            Dim Aclip As New ClipperLib.Clipper(0)
             For Each Tri As Triangle In Tins
-               Dim Pnts As New List(Of ClipEngine.IntPoint)
+               Dim Pnts As New List(Of ClipperLib.IntPoint)
                ' Coordinates are scaled by 10000 and truncated to integers for the clipper, which
                ' gives a resolution of 0.0001 units. For example X 1234.56789 becomes 12345679 and
                ' comes back as 1234.5679.
-               Pnts.Add(New ClipEngine.IntPoint(CLng(Tri.PointA.X * Scale), CLng(Tri.PointA.Y * Scale)))
-               Pnts.Add(New ClipEngine.IntPoint(CLng(Tri.PointB.X * Scale), CLng(Tri.PointB.Y * Scale)))
-               Pnts.Add(New ClipEngine.IntPoint(CLng(Tri.PointC.X * Scale), CLng(Tri.PointC.Y * Scale)))
-               Aclip.AddPath(Pnts, ClipEngine.PolyType.ptSubject, True)
+               Pnts.Add(New ClipperLib.IntPoint(CLng(Tri.PointA.X * Scale), CLng(Tri.PointA.Y * Scale)))
+               Pnts.Add(New ClipperLib.IntPoint(CLng(Tri.PointB.X * Scale), CLng(Tri.PointB.Y * Scale)))
+               Pnts.Add(New ClipperLib.IntPoint(CLng(Tri.PointC.X * Scale), CLng(Tri.PointC.Y * Scale)))
+               Aclip.AddPath(Pnts, ClipperLib.PolyType.ptSubject, True)
             Next
-            Dim Solut As New List(Of List(Of ClipEngine.IntPoint))
+            Dim Solut As New List(Of List(Of ClipperLib.IntPoint))
             ' The union of all TIN triangles gives the surface outline. Each path in the result
             ' becomes its own closed polyline.
-            If Aclip.Execute(ClipEngine.ClipType.ctUnion, Solut, ClipEngine.PolyFillType.pftEvenOdd) Then
+            If Aclip.Execute(ClipperLib.ClipType.ctUnion, Solut, ClipperLib.PolyFillType.pftEvenOdd) Then
                If Solut.Count > 0 Then
-                  For Each PntCol As List(Of ClipEngine.IntPoint) In Solut
+                  For Each PntCol As List(Of ClipperLib.IntPoint) In Solut
                      Dim Pnts As New List(Of Point3d)
                      Dim Plin As New Polyline
                      For N As Integer = 0 To PntCol.Count - 1

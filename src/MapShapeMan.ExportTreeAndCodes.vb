@@ -31,7 +31,7 @@ Partial Public Class MapShapeMan
                 Dim CodNamTblNam As New Dictionary(Of String, String)
                 Dim TblLst As List(Of String) = TableList(Teigha.DatabaseServices.ObjectId.Null)
                 For Each FilObjCds As KeyValuePair(Of String, List(Of Teigha.DatabaseServices.ObjectId)) In ExpDic
-                    Dim In_Loo As Boolean = False
+                    Dim HasHan As Boolean = False
                     Dim CodNam As String = FilObjCds.Key
                     Dim FilObjIds As List(Of Teigha.DatabaseServices.ObjectId) = FilObjCds.Value
                     Dim ExpTreCod As TreeNode = ExpTrnRot.Nodes.Add(CodNam, CodNam)
@@ -48,7 +48,7 @@ Partial Public Class MapShapeMan
                         Dim ObjDatTbl As DataTable = GetDataTable(TblNam, FilObjIds, False)
                         For Each ObjDatCol As DataColumn In ObjDatTbl.Columns
                             If ObjDatCol.ColumnName.ToUpper.Equals("HANDLE") Then
-                                In_Loo = True
+                                HasHan = True
                             End If
                             ' Node keys follow the pattern group_DATA_column or group_PROP_column.
                             ' The context menu test relies on these markers.
@@ -72,16 +72,16 @@ Partial Public Class MapShapeMan
                     If ObjPrpDs.Tables.Count = 1 Then
                         For Each ObjPrpTab As DataTable In ObjPrpDs.Tables
                             For Each ObjPrpCol As DataColumn In ObjPrpTab.Columns
-                                Dim Can_Ad As Boolean = True
+                                Dim CanAdd As Boolean = True
                                 ' A HANDLE property is skipped when the data table already listed
                                 ' a HANDLE column, so the field is not offered twice. Both checks
                                 ' ignore case.
                                 If ObjPrpCol.ColumnName.ToUpper.Equals("HANDLE") Then
-                                    If In_Loo Then
-                                        Can_Ad = False
+                                    If HasHan Then
+                                        CanAdd = False
                                     End If
                                 End If
-                                If Can_Ad Then
+                                If CanAdd Then
                                     ExpTrePro.Nodes.Add(CodNam & "_PROP_" & ObjPrpCol.ColumnName, ObjPrpCol.ColumnName).Checked = ExpChp.Checked
                                 End If
                             Next
@@ -133,8 +133,8 @@ Partial Public Class MapShapeMan
         If Not ExpNod Is Nothing Then
             ' This is a substring test on the node key, so a group node whose own name contains
             ' one of these words also shows the menu.
-            For Each Zzz As String In New String() {"DATA", "PROP", "XTRA"}
-                If ExpNod.Name.Contains(Zzz) Then
+            For Each SecKey As String In New String() {"DATA", "PROP", "XTRA"}
+                If ExpNod.Name.Contains(SecKey) Then
                     ShoConMnu = True
                 End If
             Next

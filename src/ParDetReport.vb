@@ -89,7 +89,7 @@ Partial Public Class ParDetReport
 
         ' This holds the parcel's list text, which is the key passed to Parcels.GetExtended and
         ' Parcels.GetData.
-        Dim SelIdx As String = ParLst.Text
+        Dim SelNam As String = ParLst.Text
         ' Database reads happen inside the transaction. The report is rendered only after it ends,
         ' from the copied table.
         Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
@@ -109,7 +109,7 @@ Partial Public Class ParDetReport
 
             ' Extended Data
             If IncExt Then
-                Dim ExtDta As Dictionary(Of String, String) = Parcels.GetExtended(SelIdx)
+                Dim ExtDta As Dictionary(Of String, String) = Parcels.GetExtended(SelNam)
                 For Each ExtRec As KeyValuePair(Of String, String) In ExtDta
                     ' An extended key equal to one of the fixed labels above would make Add throw.
                     RepHdr.Add(ExtRec.Key & ":", ExtRec.Value)
@@ -140,7 +140,7 @@ Partial Public Class ParDetReport
                 End If
             Next
 
-            Dim PntDat As Parcels.ParcelInfo = Parcels.GetData(SelIdx, False)
+            Dim PntDat As Parcels.ParcelInfo = Parcels.GetData(SelNam, False)
             If PntDat.ValPar Then
 
                 ' Polyline Object

@@ -402,12 +402,12 @@ Public Class ParLegReader
                                                 ' radian delta is converted before it is added.
                                                 Dim TanAng As Double = IIf(DirRgt.Item1 > 0, PrvAzi + 90, PrvAzi + 270)
                                                 Dim TanPnt As Teigha.Geometry.Point3d = SupExtMath.PntPolar(TotPnt, TanAng, CrvVal, Double.MinValue)
-                                                Dim CrvStr As Double = SupExtMath.Azimuth(TanPnt, TotPnt)
+                                                Dim CrvAzi As Double = SupExtMath.Azimuth(TanPnt, TotPnt)
                                                 ' Turning the centre-to-start azimuth by the delta
                                                 ' gives the end point. The chord from start to end
                                                 ' then replaces the bearing and distance for this
                                                 ' row.
-                                                Dim ChdAng As Double = IIf(DirRgt.Item1 > 0, CrvStr + GenDouble.ToDegrees(CrvRad), CrvStr - GenDouble.ToDegrees(CrvRad))
+                                                Dim ChdAng As Double = IIf(DirRgt.Item1 > 0, CrvAzi + GenDouble.ToDegrees(CrvRad), CrvAzi - GenDouble.ToDegrees(CrvRad))
                                                 Dim ChdPnt As Teigha.Geometry.Point3d = SupExtMath.PntPolar(TanPnt, ChdAng, CrvVal, Double.MinValue)
                                                 BrgTxt = GenFormat.FmtBearing(SupExtMath.Azimuth(TotPnt, ChdPnt), 0, 2)
                                                 DisTxt = SupExtMath.Distance(TotPnt, ChdPnt, False).ToString("0.00")

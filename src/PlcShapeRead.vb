@@ -11,9 +11,9 @@ Public Class PlcShapeRead
       'Open File
       Shp.Open(ShpFil.Text)
       If Shp.FileType = ShapeSupport.ShapeType.Polyline Then
-        Dim inc As Integer = CInt(Shp.Count)
-        Dim dataTab As New Dictionary(Of String, String)
-        SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Processing", inc)
+        Dim recCnt As Integer = CInt(Shp.Count)
+        Dim dataDic As New Dictionary(Of String, String)
+        SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Processing", recCnt)
         SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Drawing PolyContours ... ", False)
         'Process Data
         Dim ElevKey As String = ElvLst.Text _
@@ -22,11 +22,11 @@ Public Class PlcShapeRead
         Using Trans As Teigha.DatabaseServices.Transaction = SupExtDatabase.ActDbs().TransactionManager.StartTransaction
           'Get Model Space Block Table Record For Write 
           Dim BlkTblRec As Teigha.DatabaseServices.BlockTableRecord = SupExtDatabase.ModelSpace(SupExtDatabase.ActDbs, Teigha.DatabaseServices.OpenMode.ForWrite)
-          For Pos As Integer = 0 To inc - 1
+          For Pos As Integer = 0 To recCnt - 1
             Dim verLst As List(Of List(Of Teigha.Geometry.Point3d)) = Shp.ReadPoints(Pos)
             If verLst.Count > 0 Then
               'read data record
-              dataTab = Shp.ReadData(Pos)
+              dataDic = Shp.ReadData(Pos)
               ' Each part of a multi-part record becomes its own polyline, and all parts share
               ' that record's elevation and layer.
               For Each verSin As List(Of Teigha.Geometry.Point3d) In verLst
@@ -46,7 +46,7 @@ Public Class PlcShapeRead
                 If ElvLst.SelectedIndex > -1 Then
                   ' ElevKey is the selected field with its brackets removed, which matches the
                   ' keys of the record data.
-                  Dim temElv As Object = dataTab.Item(ElevKey)
+                  Dim temElv As Object = dataDic.Item(ElevKey)
                   ' Text values have spaces and letters removed before parsing, so "120 m" becomes
                   ' 120.
                   If TypeOf (temElv) Is String Then
@@ -54,7 +54,7 @@ Public Class PlcShapeRead
                     ValTxt = DotNetSupp.GenStrings.StripAlpha(DotNetSupp.GenStrings.StripSpaces(ValTxt))
                     pLin.Elevation = DotNetSupp.GenStrings.ToDouble(ValTxt)
                   Else
-                    pLin.Elevation = CDbl(dataTab.Item(ElevKey))
+                    pLin.Elevation = CDbl(dataDic.Item(ElevKey))
                   End If
                 End If
 
@@ -68,13 +68,13 @@ Public Class PlcShapeRead
                     ' A name in angle brackets is a data field, so the layer name is read from
                     ' this record's value rather than taken literally.
                     If laynam.StartsWith("<") And laynam.EndsWith(">") Then
-                      laynam = dataTab.Item(laynam.Replace("<", "").Replace(">", ""))
+                      laynam = dataDic.Item(laynam.Replace("<", "").Replace(">", ""))
                     End If
                     pLin.LayerId = SupExtDatabase.LayerAdd(SupExtDatabase.ActDbs, laynam, -1)
                   Else 'Минор
                     Dim laynam As String = MinLst.Text
                     If laynam.StartsWith("<") And laynam.EndsWith(">") Then
-                      laynam = dataTab.Item(laynam.Replace("<", "").Replace(">", ""))
+                      laynam = dataDic.Item(laynam.Replace("<", "").Replace(">", ""))
                     End If
                     pLin.LayerId = SupExtDatabase.LayerAdd(SupExtDatabase.ActDbs, laynam, -1)
                   End If

@@ -18,7 +18,7 @@ Imports PolyType = Teigha.DatabaseServices.SpatialFilterPolygonType
 ''' Entry point for the point group difference dialog. The dialog opens only when the version check
 ''' and the point group requirement both pass.
 ''' </summary>
-Module Module0540
+Module PntAddDiffEntry
 
   Private AppStrTim As Date 'Start of the timed run
 

@@ -269,7 +269,7 @@ Public Class ParLegReader
                             ' past its trailing space, both in LinWrk. Example: in "THENCE N " the
                             ' word N has WrdBeg 7 and WrdEnd 9.
                             WrkTmp.WrdEnd = CInt(WrdInt)
-                            WrkTmp.WrdLen = CInt(WrkStr.Length)
+                            WrkTmp.WrdLen = WrkStr.Length
                             WrdLst.Add(WrkTmp)
                             ' The next word starts just past this space.
                             WrkTmp.WrdBeg = CInt(WrdInt)

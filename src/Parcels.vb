@@ -201,8 +201,7 @@ Public Module Parcels
 	End Function
 	''' <summary> Get the details of all stored parcels </summary>
 	Public Function Details() As List(Of ParcelInfo)
-		Dim RetLst As List(Of ParcelInfo) = New List(Of ParcelInfo)
-		Return RetLst
+		Return New List(Of ParcelInfo)
 	End Function
 	''' <summary> Returns the dictionary makeup of the parcel groups </summary>
 	Public Function Dictionary() As Dictionary(Of String, ObjectId)
@@ -381,8 +380,7 @@ Public Module Parcels
 		Return RetBol
 	End Function
 	Public Function GetObjectId(ParNam As String) As ObjectId
-		Dim RetOid As ObjectId = ObjectId.Null
-		Return RetOid
+		Return ObjectId.Null
 	End Function
 	''------------------------ Public Structures -----------------------------''
 	''' <summary> The structure holding information </summary>

@@ -505,7 +505,7 @@ Partial Public Class PntAddTraverse
                                 ' Horizontal distance is the slope distance times the sine of the
                                 ' zenith angle, scaled by DisScl; the constant converts degrees to
                                 ' radians. Example: zenith 80, slope 100, scale 1 gives 98.48.
-                                DsP = (Math.Abs(Math.Sin(VrA * 0.017453292519943295) * NSd)) * DisScl.Tag
+                                DsP = (Math.Abs(Math.Sin(VrA * (Math.PI / 180)) * NSd)) * DisScl.Tag
 
                                 'Calculate Rise If + Slope (Add To Occupied Point Elevation) -----
                                 If VrA = 90 Then
@@ -517,7 +517,7 @@ Partial Public Class PntAddTraverse
                                     ' Rise is the cosine of the zenith times the slope distance
                                     ' and is not scaled by DisScl. Zenith below 90 rises and above
                                     ' 90 falls. Example: zenith 80, slope 100 gives +17.36.
-                                    DsZ = Math.Cos(VrA * 0.017453292519943295) * NSd
+                                    DsZ = Math.Cos(VrA * (Math.PI / 180)) * NSd
 
                                 End If
 
@@ -528,8 +528,8 @@ Partial Public Class PntAddTraverse
                                 HrP = Val(WrkGrd.Item("RodHgt", Z).Value)
 
                                 'Store Point --------------------------------------------------
-                                N2 = N0 + (DsP * Math.Cos(Ang * 0.017453292519943295))
-                                E2 = E0 + (DsP * Math.Sin(Ang * 0.017453292519943295))
+                                N2 = N0 + (DsP * Math.Cos(Ang * (Math.PI / 180)))
+                                E2 = E0 + (DsP * Math.Sin(Ang * (Math.PI / 180)))
                                 ' Both heights are taken as absolute values, so a sign typed on
                                 ' either one is ignored. Example: El0 100, rise 17.36, HI 1.5, rod
                                 ' 2 gives 116.86.

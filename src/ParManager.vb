@@ -205,7 +205,7 @@ Public Class ParManager
                     Dim PolCnt As Integer = 0
                     Dim PtrCnt As Integer = 0
                     Dim SegCnt As Integer = 0
-                    Dim hasPrb As New List(Of String)
+                    Dim PrbLst As New List(Of String)
 
                     ' First Establish Object Counts and Parcel Name
                     '--------------------------------------------------------------------------------------------------------------------------------------------------------
@@ -230,26 +230,26 @@ Public Class ParManager
                         ' With no polyline the boundary must come from loose segments, so it needs
                         ' exactly one pointer and at least four lines or arcs.
                         If PtrCnt <> 1 Then
-                            hasPrb.Add(ParNam & " has " & PtrCnt.ToString & " lot pointers in the group!")
+                            PrbLst.Add(ParNam & " has " & PtrCnt.ToString & " lot pointers in the group!")
                         End If
                         If SegCnt < 4 Then
-                            hasPrb.Add(ParNam & " has " & SegCnt.ToString & " only segments which could indicate a problem!")
+                            PrbLst.Add(ParNam & " has " & SegCnt.ToString & " only segments which could indicate a problem!")
                         End If
                     ElseIf PolCnt = 1 Then
                         ' A polyline parcel is expected to have no loose line or arc segments
                         ' besides the polyline.
                         If SegCnt > 0 Then
-                            hasPrb.Add(ParNam & " has " & SegCnt.ToString & " undesireable line/arc segments with a polyline!")
+                            PrbLst.Add(ParNam & " has " & SegCnt.ToString & " undesireable line/arc segments with a polyline!")
                         End If
                     Else
                         ' More than one polyline in a parcel is always reported.
-                        hasPrb.Add(ParNam & " has " & PolCnt.ToString & " polylines, only one allowed!")
+                        PrbLst.Add(ParNam & " has " & PolCnt.ToString & " polylines, only one allowed!")
                     End If
 
                     ' Echo Parcel Evaluation Strings
                     '--------------------------------------------------------------------------------------------------------------------------------------------------------
-                    If hasPrb.Count > 0 Then
-                        For Each Str As String In hasPrb
+                    If PrbLst.Count > 0 Then
+                        For Each Str As String In PrbLst
                             EchoString(ActEdt, Str, True)
                         Next
                         ' A separator follows only parcels with problems, so parcels that pass

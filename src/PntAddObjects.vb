@@ -107,8 +107,8 @@ Public Class PntAddObjects
                 ' A trailing "+" turns on numbering of the last space-separated word in the
                 ' description. The "+" itself is dropped, so "MH 7+" gives "MH 7", "MH 8" and so
                 ' on.
-                Dim Lastly As Boolean = PntDes.Text.EndsWith("+")
-                If Lastly Then CurDes = CurDes.Substring(0, CurDes.Length() - 1)
+                Dim IncDes As Boolean = PntDes.Text.EndsWith("+")
+                If IncDes Then CurDes = CurDes.Substring(0, CurDes.Length() - 1)
 
                 For Each AddPnt As Teigha.Geometry.Point3d In AddLst
                     Dim NewPnt As New SurveyPoint
@@ -129,7 +129,7 @@ Public Class PntAddObjects
                     Pnts.Add(NewPnt)
                     ' The number step is added after each point is created.
                     CurNum += GenStrings.ToInteger(IntNum.Text)
-                    If Lastly Then
+                    If IncDes Then
                         Dim DesSrc As List(Of String) = CurDes.Split(" ").ToList
                         ' A one-word description is never changed, because it needs a word before
                         ' the part that counts up.

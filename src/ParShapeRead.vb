@@ -28,13 +28,13 @@ Public Class ParShapeRead
                         ParLex = ParLex.ConvertAll(Function(ParNam) ParNam.ToUpper)
                         SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Processing:", Shp.Count)
                         For Pos As Integer = 0 To CInt(Shp.Count) - 1
-                            Dim DatTab As Dictionary(Of String, String) = Shp.ReadData(Pos)
+                            Dim DatDic As Dictionary(Of String, String) = Shp.ReadData(Pos)
                             ' Records without a usable name take their record number, e.g. the
                             ' third record becomes parcel "3".
                             Dim BasNam As String = (Pos + 1).ToString
-                            If DatTab.ContainsKey(NamLst.Text) AndAlso GenStrings.IsValid(DatTab(NamLst.Text)) Then BasNam = DatTab(NamLst.Text).Trim
+                            If DatDic.ContainsKey(NamLst.Text) AndAlso GenStrings.IsValid(DatDic(NamLst.Text)) Then BasNam = DatDic(NamLst.Text).Trim
                             Dim ParDes As String = ""
-                            If DatTab.ContainsKey(DesLst.Text) Then ParDes = DatTab(DesLst.Text).Trim
+                            If DatDic.ContainsKey(DesLst.Text) Then ParDes = DatDic(DesLst.Text).Trim
                             Dim VerLst As List(Of List(Of Point3d)) = Shp.ReadPoints(Pos)
                             For PrtIdx As Integer = 0 To VerLst.Count - 1
                                 ' Parts of a multi-part record are numbered, e.g. "12-1" and "12-2".
@@ -49,7 +49,7 @@ Public Class ParShapeRead
                                         PlnObj.Closed = True
                                         If LayOid.IsValid Then PlnObj.LayerId = LayOid
                                         Parcels.AddPolyline(ParNam, PlnObj.ObjectId, ParDes)
-                                        If ExtTog.Checked AndAlso DatTab.Count > 0 Then Parcels.SetExtended(ParNam, DatTab)
+                                        If ExtTog.Checked AndAlso DatDic.Count > 0 Then Parcels.SetExtended(ParNam, DatDic)
                                         ParLex.Add(ParNam.ToUpper)
                                         ParCnt += 1
                                     End If

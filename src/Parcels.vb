@@ -348,7 +348,7 @@ Public Module Parcels
 		Return AllLst
 	End Function
 	''' <summary> Removes an object from the parcel </summary>
-	Public Function ObjectRemove(ByVal ParNam As String, ByVal AddOid As ObjectId) As Boolean
+	Public Function ObjectRemove(ByVal ParNam As String, ByVal RemOid As ObjectId) As Boolean
 		Dim RetBol As Boolean = False
 		Dim GrpNam As String = $"{ParPre}{ParNam}"
 		Dim AcTrn As Transaction = ActDbs.TransactionManager.TopTransaction
@@ -357,8 +357,8 @@ Public Module Parcels
 			Dim AcGrp As Group = AcTrn.GetObject(GrpDic.Item(GrpNam), OpenMode.ForWrite)
 			Dim GrpOids As List(Of ObjectId) = New List(Of ObjectId)(AcGrp.GetAllEntityIds)
 			' Removing a non-member is skipped but still returns True.
-			If GrpOids.Contains(AddOid) Then
-				Dim AddOids As ObjectIdCollection = New ObjectIdCollection : AddOids.Add(AddOid) : AcGrp.Remove(AddOids)
+			If GrpOids.Contains(RemOid) Then
+				Dim RemOids As ObjectIdCollection = New ObjectIdCollection : RemOids.Add(RemOid) : AcGrp.Remove(RemOids)
 			End If
 			RetBol = True
 		End If

@@ -21,7 +21,7 @@ Public Class PlcElevLabel
 
     Dim OidLst As New List(Of TD.ObjectId)
     ''' <summary>
-    ''' The help topic key. The loop locals with the same name at 575 and 645 shadow this field.
+    ''' The help topic key.
     ''' </summary>
     Dim ObjKey As String = "PlcLabElv"
 
@@ -49,11 +49,11 @@ Public Class PlcElevLabel
                 For Each ObjID As ObjectId In OidLst
 
                     ObjPol = ObjID.GetObject(OpenMode.ForWrite)
-                    ' The elevation formatted with DefStr becomes the linetype name. The loop at
-                    ' 645 must format it the same way, or the polylines will point at names that
-                    ' were never loaded.
-                    Dim ObjKey As String = ObjPol.Elevation.ToString(DefStr, System.Globalization.CultureInfo.InvariantCulture)
-                    GenStrings.CheckAdd(AryLst, ObjKey)
+                    ' The elevation formatted with DefStr becomes the linetype name. The loop that sets
+                    ' the linetypes below must format it the same way, or the polylines will point at
+                    ' names that were never loaded.
+                    Dim LinNam As String = ObjPol.Elevation.ToString(DefStr, System.Globalization.CultureInfo.InvariantCulture)
+                    GenStrings.CheckAdd(AryLst, LinNam)
                     ' Each selected polyline is set to Continuous before same-named linetype
                     ' records are erased below, so none of them still uses an erased record.
                     ObjPol.Linetype = "Continuous"
@@ -141,8 +141,8 @@ Public Class PlcElevLabel
                 For Each ObjID As ObjectId In OidLst
 
                     ObjPol = ObjID.GetObject(OpenMode.ForWrite)
-                    Dim ObjKey As String = ObjPol.Elevation.ToString(DefStr, System.Globalization.CultureInfo.InvariantCulture)
-                    ObjPol.Linetype = ObjKey
+                    Dim LinNam As String = ObjPol.Elevation.ToString(DefStr, System.Globalization.CultureInfo.InvariantCulture)
+                    ObjPol.Linetype = LinNam
                     ' ObjScl applies as each polyline's linetype scale. SclVal instead scales only
                     ' the text inside the pattern.
                     ObjPol.LinetypeScale = GenStrings.ToDouble(Me.ObjScl.Text)

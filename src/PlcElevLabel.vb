@@ -259,7 +259,7 @@ Public Class PlcElevLabel
     Private Sub SelPol_Click(ByVal sender As Object, _
                              ByVal e As System.EventArgs) Handles SelPol.Click
 
-        ' The form is hidden while the user picks objects in the drawing and shown again at 769.
+        ' The form is hidden while the user picks objects in the drawing and shown again after the selection.
         FormHide(ActEdt, Me, False)
 
         Dim ObjTvPs As New List(Of TypedValue)

@@ -130,8 +130,8 @@ Public Class PadBuilder
         Next
 
         ' Changes are applied after the scan so the scan always sees the original list.
-        For Each Prj In AddDic
-            OrgLst(Prj.Key) = Prj.Value
+        For Each AddKvp In AddDic
+            OrgLst(AddKvp.Key) = AddKvp.Value
         Next
         For Each Del In DelLst
             OrgLst.Remove(Del)

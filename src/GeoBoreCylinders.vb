@@ -51,28 +51,28 @@ Public Class GeoBoreCylinders
                             Dim DrwMsp As Teigha.DatabaseServices.Entity = Nothing
 
                             If DrwCir.Checked Then
-                                Dim DummyCrcC As New Teigha.Geometry.Point3d(BhlObj.Position.X, BhlObj.Position.Y, Zet - Thik)
-                                Dim DummyCrc = AddCircle(BlkTblRec, BhlObj.Position, DrwRad.Tag)
-                                Dim DummyCr3 As Teigha.DatabaseServices.Circle = DummyCrc.GetObject(Teigha.DatabaseServices.OpenMode.ForWrite)
+                                Dim CirBot As New Teigha.Geometry.Point3d(BhlObj.Position.X, BhlObj.Position.Y, Zet - Thik)
+                                Dim CirOid = AddCircle(BlkTblRec, BhlObj.Position, DrwRad.Tag)
+                                Dim CirObj As Teigha.DatabaseServices.Circle = CirOid.GetObject(Teigha.DatabaseServices.OpenMode.ForWrite)
                                 ' The center is moved to the bottom of the stratum so that the
                                 ' positive thickness extrudes upward to Zet.
-                                DummyCr3.Center = New Teigha.Geometry.Point3d(BhlObj.Position.X, BhlObj.Position.Y, Zet - Thik)
-                                DummyCr3.Thickness = Thik
-                                DrwMsp = DummyCr3
+                                CirObj.Center = New Teigha.Geometry.Point3d(BhlObj.Position.X, BhlObj.Position.Y, Zet - Thik)
+                                CirObj.Thickness = Thik
+                                DrwMsp = CirObj
                             ElseIf DrwSol.Checked Then
-                                Dim DummySol As New Teigha.DatabaseServices.Solid3d
+                                Dim SolObj As New Teigha.DatabaseServices.Solid3d
                                 ' The frustum is built centred on the origin, so it is displaced
                                 ' to the stratum's mid-height. With Zet = 100 and Thik = 4, the
                                 ' centre is 98 and the solid spans 96 to 100.
-                                Dim DummyCtr As New Teigha.Geometry.Point3d(BhlObj.Position.X, BhlObj.Position.Y, Zet - (Thik * 0.5))
-                                DummySol.RecordHistory = False
+                                Dim SolCtr As New Teigha.Geometry.Point3d(BhlObj.Position.X, BhlObj.Position.Y, Zet - (Thik * 0.5))
+                                SolObj.RecordHistory = False
                                 ' Equal base, top and major radii give a straight circular
                                 ' cylinder of height Thik.
-                                DummySol.CreateFrustum(Thik, DrwRad.Tag, DrwRad.Tag, DrwRad.Tag)
-                                BlkTblRec.AppendEntity(DummySol)
-                                WorTrn.AddNewlyCreatedDBObject(DummySol, True)
-                                DummySol.TransformBy(Teigha.Geometry.Matrix3d.Displacement(DummyCtr - Teigha.Geometry.Point3d.Origin))
-                                DrwMsp = DummySol
+                                SolObj.CreateFrustum(Thik, DrwRad.Tag, DrwRad.Tag, DrwRad.Tag)
+                                BlkTblRec.AppendEntity(SolObj)
+                                WorTrn.AddNewlyCreatedDBObject(SolObj, True)
+                                SolObj.TransformBy(Teigha.Geometry.Matrix3d.Displacement(SolCtr - Teigha.Geometry.Point3d.Origin))
+                                DrwMsp = SolObj
                             End If
 
                             ' Only the first strata row with a matching code is used. A code

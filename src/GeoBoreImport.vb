@@ -255,19 +255,19 @@ Public Class GeoBoreImport
                         Next
                     End If
                     'Create Borehole
-                    Dim Lys As New List(Of Integer)
-                    Dim Dvs As New List(Of Object)
-                    Lys.Add(1001)
-                    Dvs.Add(GeoDatNam)
+                    Dim AddTyp As New List(Of Integer)
+                    Dim AddDat As New List(Of Object)
+                    AddTyp.Add(1001)
+                    AddDat.Add(GeoDatNam)
                     For Each Dta As KeyValuePair(Of String, String) In DynDat
-                        Lys.Add(1000)
-                        Dvs.Add(Dta.Key & "¦" & Dta.Value)
+                        AddTyp.Add(1000)
+                        AddDat.Add(Dta.Key & "¦" & Dta.Value)
                     Next
                     ' Easting is X, northing Y and the collar elevation Z of the insertion point.
                     NtyPnt = New Point3d(Easting, Northing, Collar)
                     Dim TmpBor As BlockReference = AddInsert(BteAct, BteGeo, NtyPnt, GeoBorScl, 0.0, DynDat)
                     TmpBor.LayerId = LayerAdd(ActDbs, GeoBorLay, -1)
-                    XdataSet(TmpBor, Lys.ToArray, Dvs.ToArray)
+                    XdataSet(TmpBor, AddTyp.ToArray, AddDat.ToArray)
                     SetBoreData(TmpBor.ObjectId, HolDat)
                     'Bump Bar
                     ProgressBump(ActEdt)
@@ -533,11 +533,11 @@ Public Class GeoBoreImport
                         ' and "?" removed. Every later line is a data row matched to those columns
                         ' by position. Columns are set only once per group.
                         If DbsTbl.Columns.Count = 0 Then
-                            For Each Szz As String In LinVar
+                            For Each HdrNam As String In LinVar
 
                                 'Setup For Header
-                                Szz = Szz.Replace("*", "").Replace("?", "")
-                                DbsTbl.Columns.Add(Szz)
+                                HdrNam = HdrNam.Replace("*", "").Replace("?", "")
+                                DbsTbl.Columns.Add(HdrNam)
                             Next
                         Else
 
@@ -549,11 +549,11 @@ Public Class GeoBoreImport
                         End If
                     Case "HOLE"
                         If DbsCol.Columns.Count = 0 Then
-                            For Each Szz As String In LinVar
+                            For Each HdrNam As String In LinVar
 
                                 'Setup For Header
-                                Szz = Szz.Replace("*", "").Replace("?", "")
-                                DbsCol.Columns.Add(Szz)
+                                HdrNam = HdrNam.Replace("*", "").Replace("?", "")
+                                DbsCol.Columns.Add(HdrNam)
                             Next
                         Else
 
@@ -565,11 +565,11 @@ Public Class GeoBoreImport
                         End If
                     Case "GEOL"
                         If DbsStr.Columns.Count = 0 Then
-                            For Each Szz As String In LinVar
+                            For Each HdrNam As String In LinVar
 
                                 'Setup For Header
-                                Szz = Szz.Replace("*", "").Replace("?", "")
-                                DbsStr.Columns.Add(Szz)
+                                HdrNam = HdrNam.Replace("*", "").Replace("?", "")
+                                DbsStr.Columns.Add(HdrNam)
                             Next
                         Else
 
@@ -642,14 +642,14 @@ Public Class GeoBoreImport
                     Next
                 End If
                 'Extended Data and Attributes
-                Dim Lys As New List(Of Integer)
-                Dim Dvs As New List(Of Object)
+                Dim AddTyp As New List(Of Integer)
+                Dim AddDat As New List(Of Object)
                 ' The 1001 entry with the application name leads the xdata. Each following 1000
                 ' entry holds one name¦value pair, and the other imports use the same layout.
-                Lys.Add(1001)
-                Dvs.Add(GeoDatNam)
-                Lys.Add(1000)
-                Dvs.Add("NAME" & "¦" & HolID)
+                AddTyp.Add(1001)
+                AddDat.Add(GeoDatNam)
+                AddTyp.Add(1000)
+                AddDat.Add("NAME" & "¦" & HolID)
                 Dim DynDic As New Dictionary(Of String, String)
                 DynDic.Add("NAME", HolID)
                 DynDic.Add("COLLAR", Collar.ToString("F2"))
@@ -665,15 +665,15 @@ Public Class GeoBoreImport
                     ' xdata copy is cut; the attribute dictionary gets the full value.
                     If HolFld.Length + HolDta.Length > 250 Then HolDta = HolDta.Substring(0, 250 - HolFld.Length)
                     If Not AvoDic.Contains(HolFld) Then
-                        Lys.Add(1000)
-                        Dvs.Add(HolFld & "¦" & HolDta)
+                        AddTyp.Add(1000)
+                        AddDat.Add(HolFld & "¦" & HolDta)
                         DynDic.Add(HolCln.ColumnName.ToUpper, CStr(DbsCol.Rows(lp01)(HolCln.ColumnName)))
                     End If
                 Next
                 'Create Hole
                 Dim HolBor As BlockReference = AddInsert(BteAct, BteGeo, BorPnt, GeoBorScl, 0.0, DynDic)
                 HolBor.LayerId = LayerAdd(ActDbs, GeoBorLay, -1)
-                XdataSet(HolBor, Lys.ToArray, Dvs.ToArray)
+                XdataSet(HolBor, AddTyp.ToArray, AddDat.ToArray)
                 SetBoreData(HolBor.ObjectId, ColTbl)
             Next
             TraAct.Commit()
@@ -718,10 +718,10 @@ Public Class GeoBoreImport
                     ' name, so plain concatenation gives the full path. Files that fail to read
                     ' keep an empty result and are still counted on the progress bar.
                     If CoreProRead(HolGrd(1, lp01).Value & HolGrd(0, lp01).Value, HolDat, HolTbl) Then
-                        Dim Lys As New List(Of Integer)
-                        Dim Dvs As New List(Of Object)
-                        Lys.Add(1001)
-                        Dvs.Add(GeoDatNam)
+                        Dim AddTyp As New List(Of Integer)
+                        Dim AddDat As New List(Of Object)
+                        AddTyp.Add(1001)
+                        AddDat.Add(GeoDatNam)
                         Dim DynDic As New Dictionary(Of String, String)
                         Dim TmpNor, TmpEas, TmpElv As Double
                         ' Only keys exactly equal to NORTH or EAST are kept out of the attributes.
@@ -741,8 +741,8 @@ Public Class GeoBoreImport
                                 TmpElv = GenStrings.ToDouble(HolKey.Value)
                             End If
                             If Not AvoDic.Contains(HolKey.Key.ToUpper) Then
-                                Lys.Add(1000)
-                                Dvs.Add(HolKey.Key & "¦" & HolKey.Value)
+                                AddTyp.Add(1000)
+                                AddDat.Add(HolKey.Key & "¦" & HolKey.Value)
                                 DynDic.Add(HolKey.Key.ToUpper, HolKey.Value)
                             End If
                         Next
@@ -750,7 +750,7 @@ Public Class GeoBoreImport
                         Dim InsPnt As New Point3d(TmpEas, TmpNor, TmpElv)
                         Dim TmpBor As BlockReference = AddInsert(BteAct, BteGeo, InsPnt, GeoBorScl, 0.0, DynDic)
                         TmpBor.LayerId = LayerAdd(ActDbs, GeoBorLay, -1)
-                        XdataSet(TmpBor, Lys.ToArray, Dvs.ToArray)
+                        XdataSet(TmpBor, AddTyp.ToArray, AddDat.ToArray)
                         SetBoreData(TmpBor.ObjectId, HolTbl)
                         'Report Result
                         HolGrd(2, lp01).Value = "Borehole Imported Successfully"
@@ -846,13 +846,13 @@ Public Class GeoBoreImport
                     If Not HdrFld.Contains(ColNam) Then DynDat.Add(ColNam, ColVal)
                 Next
                 'Derive Extended Data
-                Dim Lys As New List(Of Integer)
-                Dim Dvs As New List(Of Object)
-                Lys.Add(1001)
-                Dvs.Add(GeoDatNam)
+                Dim AddTyp As New List(Of Integer)
+                Dim AddDat As New List(Of Object)
+                AddTyp.Add(1001)
+                AddDat.Add(GeoDatNam)
                 For Each Dta As KeyValuePair(Of String, String) In DynDat
-                    Lys.Add(1000)
-                    Dvs.Add(Dta.Key & "¦" & Dta.Value)
+                    AddTyp.Add(1000)
+                    AddDat.Add(Dta.Key & "¦" & Dta.Value)
                 Next
                 ' NewBoreEmpty is called per hole, so the extra geology columns go onto a fresh
                 ' table each time.
@@ -929,7 +929,7 @@ Public Class GeoBoreImport
                 Dim BorPnt As New Point3d(HolEst, HolNrt, HolElv)
                 Dim HolBor As BlockReference = AddInsert(ModrecSpc, BoreBlk, BorPnt, GeoBorScl, 0.0, DynDat)
                 HolBor.LayerId = LayerAdd(ActDbs, GeoBorLay, -1)
-                XdataSet(HolBor, Lys.ToArray, Dvs.ToArray)
+                XdataSet(HolBor, AddTyp.ToArray, AddDat.ToArray)
                 SetBoreData(HolBor.ObjectId, TmpTbl)
 
                 ProgressBump(ActEdt)

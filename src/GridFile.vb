@@ -139,39 +139,39 @@ Public Class GridFile
         Dim Inx3 As Integer = SurInd(i + 1, j + 1)
         Dim Inx4 As Integer = SurInd(i, j + 1)
 
-        Dim Find11 As Boolean = CType(IIf(Inx1 > -1, True, False), Boolean)
-        Dim Find12 As Boolean = CType(IIf(Inx2 > -1, True, False), Boolean)
-        Dim Find13 As Boolean = CType(IIf(Inx3 > -1, True, False), Boolean)
-        Dim Find14 As Boolean = CType(IIf(Inx4 > -1, True, False), Boolean)
-        Dim Bol11 As Boolean = False
-        Dim Bol12 As Boolean = False
-        Dim Bol13 As Boolean = False
-        Dim Bol14 As Boolean = False
-        If Find11 And Find12 And Find13 And Find14 Then
-          Bol11 = True
-          Bol12 = True
+        Dim Has1 As Boolean = CType(IIf(Inx1 > -1, True, False), Boolean)
+        Dim Has2 As Boolean = CType(IIf(Inx2 > -1, True, False), Boolean)
+        Dim Has3 As Boolean = CType(IIf(Inx3 > -1, True, False), Boolean)
+        Dim Has4 As Boolean = CType(IIf(Inx4 > -1, True, False), Boolean)
+        Dim Add123 As Boolean = False
+        Dim Add134 As Boolean = False
+        Dim Add124 As Boolean = False
+        Dim Add234 As Boolean = False
+        If Has1 And Has2 And Has3 And Has4 Then
+          Add123 = True
+          Add134 = True
         Else
-          If Find11 And Find12 And Find13 Then Bol11 = True
-          If Find11 And Find13 And Find14 Then Bol12 = True
-          If Find11 And Find12 And Find14 Then Bol13 = True
-          If Find12 And Find13 And Find14 Then Bol14 = True
+          If Has1 And Has2 And Has3 Then Add123 = True
+          If Has1 And Has3 And Has4 Then Add134 = True
+          If Has1 And Has2 And Has4 Then Add124 = True
+          If Has2 And Has3 And Has4 Then Add234 = True
         End If
-        If Bol11 = True Then
+        If Add123 = True Then
           Dim TinTri As New TinSupport.TinTriangle
           TinTri.Id1 = Inx1 : TinTri.Id2 = Inx2 : TinTri.Id3 = Inx3
           TriLst.Add(TinTri)
         End If
-        If Bol12 = True Then
+        If Add134 = True Then
           Dim TinTri As New TinSupport.TinTriangle
           TinTri.Id1 = Inx1 : TinTri.Id2 = Inx3 : TinTri.Id3 = Inx4
           TriLst.Add(TinTri)
         End If
-        If Bol13 = True Then
+        If Add124 = True Then
           Dim TinTri As New TinSupport.TinTriangle
           TinTri.Id1 = Inx1 : TinTri.Id2 = Inx2 : TinTri.Id3 = Inx4
           TriLst.Add(TinTri)
         End If
-        If Bol14 = True Then
+        If Add234 = True Then
           Dim TinTri As New TinSupport.TinTriangle
           TinTri.Id1 = Inx2 : TinTri.Id2 = Inx3 : TinTri.Id3 = Inx4
           TriLst.Add(TinTri)

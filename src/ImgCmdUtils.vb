@@ -107,9 +107,9 @@ Public Module ImgCmdUtils
   Public Sub GpsUpdate()
     SetCommandHelp(ActEdt, "")
     ActEdt.WriteMessage(vbLf & "DS> Select GpsCamera Blocks ...")
-    Dim Nment(0) As TypedValue
-    Nment.SetValue(New TypedValue(CInt(DxfCode.Start), "INSERT"), 0)
-    Dim FltSet As New SelectionFilter(Nment)
+    Dim FltArr(0) As TypedValue
+    FltArr.SetValue(New TypedValue(CInt(DxfCode.Start), "INSERT"), 0)
+    Dim FltSet As New SelectionFilter(FltArr)
     Dim SelOpt As PromptSelectionResult = ActEdt.GetSelection(FltSet)
     If SelOpt.Status <> PromptStatus.OK Then Exit Sub
     Dim CamCnt As Integer = 0
@@ -191,9 +191,9 @@ Public Module ImgCmdUtils
     Dim CurCmd = "ImgChgRes"
     Dim ImgDct As ObjectId = RasterImageDef.GetImageDictionary(ActDbs)
     If ImgDct.IsValid Then
-      Dim Nment(0) As TypedValue
-      Nment(0) = New TypedValue(CInt(DxfCode.Start), "IMAGE")
-      Dim FltSet As New SelectionFilter(Nment)
+      Dim FltArr(0) As TypedValue
+      FltArr(0) = New TypedValue(CInt(DxfCode.Start), "IMAGE")
+      Dim FltSet As New SelectionFilter(FltArr)
       Dim SelOpt As PromptSelectionResult = ActEdt.GetSelection(FltSet)
       If SelOpt.Status <> PromptStatus.OK Then Exit Sub
       Dim NwrOpt As New PromptIntegerOptions(vbLf & "DS> Percentage of Existing Resolution:")
@@ -290,8 +290,8 @@ Public Module ImgCmdUtils
             Using TmpDbs = New Database(True, False)
               Using T As Transaction = TmpDbs.TransactionManager.StartTransaction
                 Dim MS As BlockTableRecord = ModelSpace(TmpDbs, OpenMode.ForWrite)
-                Dim IDfTmp = ImageLoad(TmpDbs, RasFil)
-                Dim INewTmp = AddImage(MS, IDfTmp, WldPrm)
+                Dim ImgDef = ImageLoad(TmpDbs, RasFil)
+                Dim ImgRef = AddImage(MS, ImgDef, WldPrm)
                 T.Commit()
               End Using
               ' Zoomed before saving so each drawing opens framed on its image.
@@ -316,11 +316,11 @@ Public Module ImgCmdUtils
           For Each RasFil As String In Browser.FileNames
             Dim WldPrm = ReadWorldParms(RasFil)
             If WldPrm.Count = 6 Then
-              Dim IDfTmp = ImageLoad(ActDbs, RasFil)
-              Dim INewTmp = AddImage(MS, IDfTmp, WldPrm)
+              Dim ImgDef = ImageLoad(ActDbs, RasFil)
+              Dim ImgRef = AddImage(MS, ImgDef, WldPrm)
               ' Sent to the bottom of the draw order so existing linework stays visible over the
               ' image.
-              MoveToBottom(MS, INewTmp.ObjectId)
+              MoveToBottom(MS, ImgRef.ObjectId)
               ImgCnt += 1
             Else
               EchoString(ActEdt, "DS> [" & Path.GetFileNameWithoutExtension(RasFil) & "] Unable to determine world extents !!!")
@@ -335,9 +335,9 @@ Public Module ImgCmdUtils
         If ImgDct.IsValid Then
           Dim WldMsg As String = "DS> Important: World files automatically written to the image folder ..."
           ActEdt.WriteMessage(vbLf & WldMsg & vbCr)
-          Dim Nment(0) As TypedValue
-          Nment(0) = New TypedValue(CInt(DxfCode.Start), "IMAGE")
-          Dim FltSet As New SelectionFilter(Nment)
+          Dim FltArr(0) As TypedValue
+          FltArr(0) = New TypedValue(CInt(DxfCode.Start), "IMAGE")
+          Dim FltSet As New SelectionFilter(FltArr)
           Dim SelOpt As PromptSelectionResult = ActEdt.GetSelection(FltSet)
           If SelOpt.Status <> PromptStatus.OK Then Exit Sub
           Dim BmpCnt = 0
@@ -414,10 +414,10 @@ Public Module ImgCmdUtils
                 BndPly.Add(New Point3d(BndEast, BndSouth, 0))
               Else
                 'Insert a dummy image to get projected world corners.
-                Dim IDfTmp = ImageLoad(ActDbs, ImgFil)
-                Dim INewTmp = AddImage(MS, IDfTmp, WldPrm)
-                BndPly = SupExtRasterRef.Corners(INewTmp)
-                INewTmp.Erase() : IDfTmp.Erase()
+                Dim ImgDef = ImageLoad(ActDbs, ImgFil)
+                Dim ImgRef = AddImage(MS, ImgDef, WldPrm)
+                BndPly = SupExtRasterRef.Corners(ImgRef)
+                ImgRef.Erase() : ImgDef.Erase()
               End If
               Dim Ply2d As Polyline = AddLwPolyline(MS, BndPly)
               Ply2d.Closed = True
@@ -546,14 +546,14 @@ Public Module ImgCmdUtils
     ReadWorldParms = New List(Of Double)
     Dim Xtn = Path.GetExtension(ImgFil)
     Dim Fil = ImgFil.Replace(Xtn, "")
-    Dim Tmp = Xtn.Substring(0, 2) & Xtn.Substring(3, 1)
+    Dim WldExt = Xtn.Substring(0, 2) & Xtn.Substring(3, 1)
     ' World file extension is the first and last letter of the image extension plus "w": ".tif"
     ' gives ".tfw", ".jpg" gives ".jgw". The extension must be at least 4 characters including the
     ' dot.
-    Dim Wdf = ImgFil.Replace(Xtn, "") & Tmp.ToLower & "w"
-    If File.Exists(Wdf) Then
+    Dim WldFil = ImgFil.Replace(Xtn, "") & WldExt.ToLower & "w"
+    If File.Exists(WldFil) Then
       Dim Arr As New List(Of String)
-      Dim Buf = File.ReadAllText(Wdf)
+      Dim Buf = File.ReadAllText(WldFil)
       ' CR LF files are split on CR and LF-only files on LF. Only the first six lines are used,
       ' and text with neither line ending leaves the result empty.
       If Buf.Contains(vbCrLf) Then

@@ -27,13 +27,13 @@ Partial Public Class MapFile
                 SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Processing: ", _EntLst.Count)
                 Using Writer As New IO.StreamWriter(FilNam, False, System.Text.Encoding.Default)
                     For Each SelEntity As Entity In _EntLst
-                        Dim EntLst As List(Of Point3d) = SupExtEntity.Points(SelEntity, 0)
+                        Dim VtxLst As List(Of Point3d) = SupExtEntity.Points(SelEntity, 0)
                         ' Each entity starts with its vertex count followed by ",1". For example,
                         ' a four-vertex outline gives "4,1" and then four X,Y lines; Z is not
                         ' written.
-                        Writer.WriteLine(EntLst.Count.ToString() & ",1")
-                        For Each Ent As Point3d In EntLst
-                            Writer.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1}", Ent.X, Ent.Y))
+                        Writer.WriteLine(VtxLst.Count.ToString() & ",1")
+                        For Each VtxPnt As Point3d In VtxLst
+                            Writer.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1}", VtxPnt.X, VtxPnt.Y))
                         Next
                         SupExtEditor.ProgressBump(SupExtEditor.ActEdt)
                     Next
@@ -67,13 +67,13 @@ Partial Public Class MapFile
                     Using proj As New ProjectX(srcCode, "LL84")
                         SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Processing: ", _EntLst.Count)
                         For Each ent As Entity In _EntLst
-                            Dim entLst As List(Of Point3d) = SupExtEntity.Points(ent, -1)
+                            Dim VtxLst As List(Of Point3d) = SupExtEntity.Points(ent, -1)
                             ' Clockwise lists are reversed so polygon rings run counter-clockwise,
                             ' the winding GeoJSON expects for outer rings.
-                            If SupExtPoint3d.Clockwise(entLst) Then entLst.Reverse()
+                            If SupExtPoint3d.Clockwise(VtxLst) Then VtxLst.Reverse()
                             ' After projection X is longitude and Y is latitude, which is the [x,
                             ' y] order GeoJSON coordinates use.
-                            Dim entLL As List(Of Point3d) = proj.ToLatLon(entLst)
+                            Dim entLL As List(Of Point3d) = proj.ToLatLon(VtxLst)
                             '
                             Dim props As Dictionary(Of String, String) = SupExtEntity.GetExtended(ent, "DSMW_XDATA")
 
@@ -162,18 +162,18 @@ Partial Public Class MapFile
                 SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Exporting: ", _EntLst.Count)
                 For Each ent As Entity In _EntLst
 
-                    Dim entLst As List(Of Point3d) = SupExtEntity.Points(ent, 0)
+                    Dim VtxLst As List(Of Point3d) = SupExtEntity.Points(ent, 0)
                     data.AppendLine(StrDup(1, vbTab) & "<gml:featureMember>")
-                    If entLst.Count = 1 Then
+                    If VtxLst.Count = 1 Then
                         ' The id is the handle's decimal value.
                         data.AppendLine(StrDup(2, vbTab) & "<gml:Point gml:id='" & ent.ObjectId.Handle.Value & "' srsName='http://www.opengis.net/def/crs/EPSG/0/" & sourceCode & "'>")
-                        data.AppendLine(StrDup(3, vbTab) & String.Format(System.Globalization.CultureInfo.InvariantCulture, "<gml:pos srsDimension='3'>{0} {1} {2}</gml:pos>", entLst.Item(0).X, entLst.Item(0).Y, entLst.Item(0).Z))
+                        data.AppendLine(StrDup(3, vbTab) & String.Format(System.Globalization.CultureInfo.InvariantCulture, "<gml:pos srsDimension='3'>{0} {1} {2}</gml:pos>", VtxLst.Item(0).X, VtxLst.Item(0).Y, VtxLst.Item(0).Z))
                         data.AppendLine(StrDup(2, vbTab) & "</gml:Point>")
                     Else
                         Dim posList As String = ""
-                        For i As Integer = 0 To entLst.Count - 1
+                        For i As Integer = 0 To VtxLst.Count - 1
                             posList &= IIf(i > 0, " ", "")
-                            posList &= String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0} {1} {2}", entLst.Item(i).X, entLst.Item(i).Y, entLst.Item(i).Z)
+                            posList &= String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0} {1} {2}", VtxLst.Item(i).X, VtxLst.Item(i).Y, VtxLst.Item(i).Z)
                         Next
                         data.AppendLine(StrDup(2, vbTab) & "<ogr:" & System.Xml.XmlConvert.EncodeLocalName(targetName) & " gml:id='" & ent.ObjectId.Handle.Value & "'>")
                         data.AppendLine(StrDup(2, vbTab) & "<gml:curveProperty>")
@@ -205,8 +205,8 @@ Partial Public Class MapFile
                             SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Processing: ", _EntLst.Count)
                             For Each ent As Entity In _EntLst
 
-                                Dim entLst As List(Of Point3d) = SupExtEntity.Points(ent, 0)
-                                Dim entLL As List(Of Point3d) = proj.ToLatLon(entLst)
+                                Dim VtxLst As List(Of Point3d) = SupExtEntity.Points(ent, 0)
+                                Dim entLL As List(Of Point3d) = proj.ToLatLon(VtxLst)
                                 ' One timestamp per entity, shared by every point of its track.
                                 Dim iStrMTF As String = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ssZ")
 
@@ -261,14 +261,14 @@ Partial Public Class MapFile
                 Using IDXWriter As New IO.StreamWriter(FilNam, False, System.Text.Encoding.Default)
                     SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Processing: ", _EntLst.Count)
                     For Each SelEntity As Entity In _EntLst
-                        Dim EntLst As List(Of Point3d) = SupExtEntity.Points(SelEntity, 0)
+                        Dim VtxLst As List(Of Point3d) = SupExtEntity.Points(SelEntity, 0)
                         ' Each block starts with the entity's handle as a decimal number and ends
                         ' with END.
                         IDXWriter.WriteLine(SelEntity.ObjectId.Handle.Value.ToString())
-                        For Each Ent As Point3d In EntLst
+                        For Each VtxPnt As Point3d In VtxLst
                             ' Coordinates are rounded to two decimals; for example 1234.567
                             ' becomes 1234.57.
-                            IDXWriter.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "  {0:0.00}  {1:0.00}  {2:0.00}", Ent.X, Ent.Y, Ent.Z))
+                            IDXWriter.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "  {0:0.00}  {1:0.00}  {2:0.00}", VtxPnt.X, VtxPnt.Y, VtxPnt.Z))
                         Next
                         IDXWriter.WriteLine("END")
                         SupExtEditor.ProgressBump(SupExtEditor.ActEdt)
@@ -305,28 +305,28 @@ Partial Public Class MapFile
 
                     SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Processing: ", _EntLst.Count)
                     For Each SelEntity As Entity In _EntLst
-                        Dim EntLst As List(Of Point3d) = SupExtEntity.Points(SelEntity, 0)
+                        Dim VtxLst As List(Of Point3d) = SupExtEntity.Points(SelEntity, 0)
 
                         ' One point becomes POINT and two points become LINE, regardless of
                         ' closure; only X and Y are written.
-                        If EntLst.Count = 1 Then
-                            IMIWriter.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "POINT {0} {1}", EntLst.Item(0).X, EntLst.Item(0).Y))
-                        ElseIf EntLst.Count = 2 Then
-                            IMIWriter.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "LINE {0} {1} {2} {3}", EntLst.Item(0).X, EntLst.Item(0).Y, EntLst.Item(1).X, EntLst.Item(1).Y))
+                        If VtxLst.Count = 1 Then
+                            IMIWriter.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "POINT {0} {1}", VtxLst.Item(0).X, VtxLst.Item(0).Y))
+                        ElseIf VtxLst.Count = 2 Then
+                            IMIWriter.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "LINE {0} {1} {2} {3}", VtxLst.Item(0).X, VtxLst.Item(0).Y, VtxLst.Item(1).X, VtxLst.Item(1).Y))
                         Else
                             ' If the first and last points match within 1e-8, the list is written
                             ' as a one-ring REGION with its point count on the next line.
                             ' Otherwise it is a PLINE with the count on the same line.
-                            If SupExtMath.PntEqual(EntLst.Item(0), EntLst.Item(EntLst.Count - 1), False, 0.00000001) Then
+                            If SupExtMath.PntEqual(VtxLst.Item(0), VtxLst.Item(VtxLst.Count - 1), False, 0.00000001) Then
                                 IMIWriter.WriteLine("REGION 1")      'Number Of Section
-                                IMIWriter.WriteLine(EntLst.Count)
+                                IMIWriter.WriteLine(VtxLst.Count)
                             Else
-                                IMIWriter.WriteLine("PLINE " & EntLst.Count)
+                                IMIWriter.WriteLine("PLINE " & VtxLst.Count)
                             End If
 
                             'MIF will automatically close region
-                            For Each Ent As Point3d In EntLst
-                                IMIWriter.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0} {1}", Ent.X, Ent.Y))
+                            For Each VtxPnt As Point3d In VtxLst
+                                IMIWriter.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0} {1}", VtxPnt.X, VtxPnt.Y))
                             Next
                         End If
                         SupExtEditor.ProgressBump(SupExtEditor.ActEdt)
@@ -359,11 +359,11 @@ Partial Public Class MapFile
 
                     SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Exporting: ", _EntLst.Count)
                     For Each SelEntity As Entity In _EntLst
-                        Dim EntLst As List(Of Point3d) = SupExtEntity.Points(SelEntity, 0)
-                        If EntLst.Count > 0 Then
-                            Dim SV1 As String = ""
-                            Dim SV2 As String = ""
-                            Dim SV3 As String = ""
+                        Dim VtxLst As List(Of Point3d) = SupExtEntity.Points(SelEntity, 0)
+                        If VtxLst.Count > 0 Then
+                            Dim YFld As String = ""
+                            Dim XFld As String = ""
+                            Dim ZFld As String = ""
                             ' The ID is the entity's position in the selection, in hex; for
                             ' example, ItemCount 26 gives 1A. ItemCount also advances for entities
                             ' without points, so IDs can skip.
@@ -371,17 +371,17 @@ Partial Public Class MapFile
                             'Ouput Part Starting Record
                             IMOWriter.WriteLine("080," & SID & ",7=3")
 
-                            For Each Ent As Point3d In EntLst
+                            For Each VtxPnt As Point3d In VtxLst
                                 ' E16 gives 17 significant digits (one fewer for negative values so
                                 ' the field stays 23 wide), and swapping E for D gives the
                                 ' exponent form the FORMAT(3D23.17) header declares. For example
                                 ' 1234.5 becomes 1.2345000000000000D+003, which is 23 characters.
-                                SV1 = MossField(Ent.Y)
-                                SV2 = MossField(Ent.X)
-                                SV3 = MossField(Ent.Z)
-                                ' SV2 holds X and SV1 holds Y, so each record is X, then Y, then
+                                YFld = MossField(VtxPnt.Y)
+                                XFld = MossField(VtxPnt.X)
+                                ZFld = MossField(VtxPnt.Z)
+                                ' XFld holds X and YFld holds Y, so each record is X, then Y, then
                                 ' Z.
-                                IMOWriter.WriteLine(SV2 & SV1 & SV3)
+                                IMOWriter.WriteLine(XFld & YFld & ZFld)
                             Next
                             '
                             ' In this entire format there is no way to mark a polygon as different
@@ -391,11 +391,11 @@ Partial Public Class MapFile
                             Dim II As Integer = 0
                             ' An integer zero in E16 form is 0.0000000000000000D+000 after the
                             ' swap.
-                            SV1 = MossField(II)
-                            SV2 = MossField(II)
-                            ' SV3 still holds the Z of the last vertex, so the terminating record
+                            YFld = MossField(II)
+                            XFld = MossField(II)
+                            ' ZFld still holds the Z of the last vertex, so the terminating record
                             ' is X 0, Y 0 and that last Z.
-                            IMOWriter.WriteLine(SV2 & SV1 & SV3)
+                            IMOWriter.WriteLine(XFld & YFld & ZFld)
                         End If
                         SupExtEditor.ProgressBump(SupExtEditor.ActEdt)
                         ItemCount += 1
@@ -439,8 +439,8 @@ Partial Public Class MapFile
                         SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Processing: ", _EntLst.Count)
                         For Each ent As Entity In _EntLst
 
-                            Dim entLst As List(Of Point3d) = SupExtEntity.Points(ent, 0)
-                            Dim entLL As List(Of Point3d) = proj.ToLatLon(entLst)
+                            Dim VtxLst As List(Of Point3d) = SupExtEntity.Points(ent, 0)
+                            Dim entLL As List(Of Point3d) = proj.ToLatLon(VtxLst)
                             Dim props As Dictionary(Of String, String) = SupExtEntity.GetExtended(ent, "DSMW_XDATA")
 
                             timestmp = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ssZ")
@@ -511,12 +511,12 @@ Partial Public Class MapFile
                 Using Writer As New IO.StreamWriter(FilNam, False, System.Text.Encoding.Default)
                     SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Processing: ", _EntLst.Count)
                     For Each SelEntity As Entity In _EntLst
-                        Dim EntLst As List(Of Point3d) = SupExtEntity.Points(SelEntity, 0)
+                        Dim VtxLst As List(Of Point3d) = SupExtEntity.Points(SelEntity, 0)
                         ' Each entity's block starts with its color index, followed by one X,Y,Z
                         ' line per vertex.
                         Writer.WriteLine("POLYLINE," & SelEntity.ColorIndex)
-                        For Each Ent As Point3d In EntLst
-                            Writer.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", Ent.X, Ent.Y, Ent.Z))
+                        For Each VtxPnt As Point3d In VtxLst
+                            Writer.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", VtxPnt.X, VtxPnt.Y, VtxPnt.Z))
                         Next
                         SupExtEditor.ProgressBump(SupExtEditor.ActEdt)
                     Next

@@ -324,10 +324,10 @@ Public Class ImgSymbols
         If PrcGrd.RowCount > 0 Then
             Dim NumStr As String = PrcGrd.Item("ImgIdn", 0).Value
             If IsNumeric(NumStr) Then
-                Dim MyNum As Integer = CInt(Val(NumStr) + 1)
+                Dim NxtNum As Integer = CInt(Val(NumStr) + 1)
                 For i As Integer = 1 To PrcGrd.RowCount - 1
-                    PrcGrd.Item("ImgIdn", i).Value = MyNum.ToString
-                    MyNum += 1
+                    PrcGrd.Item("ImgIdn", i).Value = NxtNum.ToString
+                    NxtNum += 1
                 Next
             End If
         Else

@@ -564,9 +564,9 @@ Partial Public Class MapFile
 				Dim _NmsMgr As Xml.XmlNamespaceManager = New Xml.XmlNamespaceManager(_XmlDoc.NameTable)
 				_NmsMgr.AddNamespace("gml", _XmlDoc.DocumentElement.NamespaceURI)
 
-				Dim Lid01 As ObjectId = LayerAdd(ActDbs, LayNam + "_Polygons")
-				Dim Lid02 As ObjectId = LayerAdd(ActDbs, LayNam + "_LineStrings")
-				Dim Lid03 As ObjectId = LayerAdd(ActDbs, LayNam + "_Points")
+				Dim PgnLid As ObjectId = LayerAdd(ActDbs, LayNam + "_Polygons")
+				Dim LinLid As ObjectId = LayerAdd(ActDbs, LayNam + "_LineStrings")
+				Dim PntLid As ObjectId = LayerAdd(ActDbs, LayNam + "_Points")
 
 				_XmlDic = New Dictionary(Of String, String)(System.StringComparer.OrdinalIgnoreCase)
 				_XmlExc = New List(Of String) From {
@@ -591,7 +591,7 @@ Partial Public Class MapFile
 											Plline.AddVertexAt(i, SupExtPoint3d.To2D(Geom3d(i)), 0, 0, 0)
 										Next
 										Plline.Elevation = Geom3d(0).Z
-										Plline.LayerId = Lid01
+										Plline.LayerId = PgnLid
 										Plline.ColorIndex = 256
 										Plline.Closed = True
 										If _ExtDat Then
@@ -618,7 +618,7 @@ Partial Public Class MapFile
 								Plline.AddVertexAt(i, SupExtPoint3d.To2D(Geom3d(i)), 0, 0, 0)
 							Next
 							Plline.Elevation = Geom3d(0).Z
-							Plline.LayerId = Lid02
+							Plline.LayerId = LinLid
 							Plline.ColorIndex = 256
 							If _ExtDat Then
 								_XmlDic.Clear()
@@ -635,7 +635,7 @@ Partial Public Class MapFile
 					Dim Geom3d As List(Of Point3d) = Coordinates(Node)
 					Dim DbPnt As New DBPoint(Geom3d(0))
 					DbPnt.SetDatabaseDefaults()
-					DbPnt.LayerId = Lid03
+					DbPnt.LayerId = PntLid
 					DbPnt.ColorIndex = 256
 					If _ExtDat Then
 						_XmlDic.Clear()
@@ -681,7 +681,7 @@ Partial Public Class MapFile
 				_NmsMgr.AddNamespace("gml", _XmlDoc.DocumentElement.NamespaceURI)
 
 				EchoString(ActEdt, "DS> [" + LayNam + "] Decompressing, Opening, Extracting ...", False)
-				Dim ltrl As New List(Of String) From {
+				Dim MbrLst As New List(Of String) From {
 					"addressPointMember", "boundaryMember",
 					"cartographicMember", "networkMember",
 					"roadInformationMember", "topographicMember"
@@ -704,7 +704,7 @@ Partial Public Class MapFile
 							MulTxt.ColorIndex = 256
 							_EntLst.Add(MulTxt)
 						End If
-					ElseIf ltrl.Contains(Node.LocalName) Then
+					ElseIf MbrLst.Contains(Node.LocalName) Then
 						Dim CrdArr As List(Of String) = ExtractList(Node.InnerXml, "<gml:coordinates>", "</gml:coordinates>")
 						For Each PtLst As String In CrdArr
 							PtLst = PtLst.Trim

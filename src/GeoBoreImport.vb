@@ -204,7 +204,7 @@ Public Class GeoBoreImport
                     HolSet = DbsSub.Select(HolIDs, SubSel)
                     If HolSet.Length > 0 Then
                         Dim DepPrv As Double = 0.0
-                        Dim ElvPrv As Double = CType(Collar, Double)
+                        Dim ElvPrv As Double = Collar
                         For lp02 As Integer = 0 To HolSet.GetUpperBound(0)
                             Rws = HolSet(lp02)
                             Dpt = CType(IIf(Not IsDBNull(Rws(GinDep.Text)), Rws(GinDep.Text), ""), String)

@@ -75,7 +75,7 @@ Public Class ImgTmsTiles
 	Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
 		If DarkTheme(ActEdt) Then
-			SetDark(CType(Me, Control), AppUseBlu)
+			SetDark(Me, AppUseBlu)
 			SetIcons()
 		End If
 

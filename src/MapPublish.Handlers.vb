@@ -488,7 +488,7 @@ Partial Public Class MapPublish
     Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' |--- Dark theme? Set it
-        If DarkTheme(ActEdt) Then DotNetSupp.GenForms.SetDark(CType(Me, Control), AppUseBlu)
+        If DarkTheme(ActEdt) Then DotNetSupp.GenForms.SetDark(Me, AppUseBlu)
 
         ' |--- Prefix Form Title With Application Name Outside of Testing
         If Not (Debugger.IsAttached = True) Then Me.Text = "MapWorks " & Me.Text

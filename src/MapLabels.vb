@@ -497,7 +497,7 @@ Public Module MapLabels
                             ' Angles in (π/2, 3π/2] are turned by π so tag text does not read
                             ' upside down. Example: 2.0 becomes about 5.14. Results above 2π point
                             ' the same way as their value minus 2π.
-                            If TagAng > 1.5707963267948966 AndAlso TagAng <= 4.71238898038469 Then TagAng += 3.141592653589793
+                            If TagAng > 1.5707963267948966 AndAlso TagAng <= 4.71238898038469 Then TagAng += Math.PI
                             AddTagLab(ActDbs.Textsize, TagPnt, TagAng, TblTyp & TagVal.ToString, TblTyp & "T1", Per.ObjectId)
                             actTrans.Commit()
                         End Using

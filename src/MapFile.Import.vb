@@ -706,12 +706,12 @@ Partial Public Class MapFile
 						End If
 					ElseIf MbrLst.Contains(Node.LocalName) Then
 						Dim CrdArr As List(Of String) = ExtractList(Node.InnerXml, "<gml:coordinates>", "</gml:coordinates>")
-						For Each PtLst As String In CrdArr
-							PtLst = PtLst.Trim
-							If PtLst.Length > 0 Then
-								If Not PtLst.Contains(" "c) Then
-									If PtLst.Contains(","c) Then ' 380680,610680
-										Dim XY As List(Of String) = New List(Of String)(PtLst.Split(","c))
+						For Each CrdStr As String In CrdArr
+							CrdStr = CrdStr.Trim
+							If CrdStr.Length > 0 Then
+								If Not CrdStr.Contains(" "c) Then
+									If CrdStr.Contains(","c) Then ' 380680,610680
+										Dim XY As List(Of String) = New List(Of String)(CrdStr.Split(","c))
 										Dim Ptxy As New Point3d(CDbl(XY(0)), CDbl(XY(1)), 0.0)
 										Dim DbPnt As New DBPoint(Ptxy)
 										DbPnt.SetDatabaseDefaults()
@@ -719,8 +719,8 @@ Partial Public Class MapFile
 										DbPnt.ColorIndex = 256
 										_EntLst.Add(DbPnt)
 									End If
-								ElseIf PtLst.Contains(" "c) Then ' 379020,606050 380680,606050 380680,610680 379020,610680 379020,606050 
-									Dim XYZ As List(Of Point3d) = PntParseStr(PtLst, "X,Y,Z")
+								ElseIf CrdStr.Contains(" "c) Then ' 379020,606050 380680,606050 380680,610680 379020,610680 379020,606050 
+									Dim XYZ As List(Of Point3d) = PntParseStr(CrdStr, "X,Y,Z")
 									If XYZ.Count > 1 Then
 										Dim Plline As New Polyline(XYZ.Count)
 										Plline.SetDatabaseDefaults()

@@ -127,33 +127,33 @@ Partial Public Class MapPublish
                     ' Removing the source block or table keeps it from being exported alongside
                     ' its exploded pieces.
                     If TabOidLst.Count > 0 Then
-                        For Each abc As KeyValuePair(Of String, List(Of ObjectId)) In TabOidLst
+                        For Each LayKvp As KeyValuePair(Of String, List(Of ObjectId)) In TabOidLst
                             ' Only a source entity whose layer already has a list in FltLst is
                             ' handled; any other layer is skipped.
-                            If Not FltLst.ContainsKey(abc.Key) Then Continue For
-                            Dim LstOid As List(Of ObjectId) = FltLst(abc.Key)
-                            For Each oid As ObjectId In abc.Value
+                            If Not FltLst.ContainsKey(LayKvp.Key) Then Continue For
+                            Dim LstOid As List(Of ObjectId) = FltLst(LayKvp.Key)
+                            For Each oid As ObjectId In LayKvp.Value
                                 If LstOid.Contains(oid) Then
                                     LstOid.Remove(oid)
                                 End If
                             Next
-                            FltLst(abc.Key) = LstOid
+                            FltLst(LayKvp.Key) = LstOid
                         Next
                     End If
                     ' Pieces are filed under the layer of the block or table they came from,
                     ' whatever layer they carry themselves, and are not filtered by layer again.
                     If TabNewLst.Count > 0 Then
-                        For Each abc As KeyValuePair(Of String, List(Of ObjectId)) In TabNewLst
-                            If Not FltLst.ContainsKey(abc.Key) Then Continue For
-                            Dim LstOid As List(Of ObjectId) = FltLst(abc.Key)
-                            For Each oid As ObjectId In abc.Value
+                        For Each LayKvp As KeyValuePair(Of String, List(Of ObjectId)) In TabNewLst
+                            If Not FltLst.ContainsKey(LayKvp.Key) Then Continue For
+                            Dim LstOid As List(Of ObjectId) = FltLst(LayKvp.Key)
+                            For Each oid As ObjectId In LayKvp.Value
                                 ' The Contains check keeps a piece from being listed twice when
                                 ' the same layer is merged more than once.
                                 If Not LstOid.Contains(oid) Then
                                     LstOid.Add(oid)
                                 End If
                             Next
-                            FltLst(abc.Key) = LstOid
+                            FltLst(LayKvp.Key) = LstOid
                         Next
                     End If
                     EchoString(ActEdt, "DS> Evaluating Geometry ... Done.", True)
@@ -210,10 +210,10 @@ Partial Public Class MapPublish
                     ProgressInit(ActEdt, "Processing:", FltLst.Count)
                     GenSystem.DoEvents()
                     '*************************************
-                    For Each bcd As KeyValuePair(Of String, List(Of ObjectId)) In FltLst
+                    For Each LayKvp As KeyValuePair(Of String, List(Of ObjectId)) In FltLst
                         sb.AppendLine(StrDup(2, vbTab) & "<Folder>")
-                        sb.AppendLine(StrDup(3, vbTab) & "<name>" & bcd.Key.Replace("&", "-") & "</name>")
-                        For Each Oid As ObjectId In bcd.Value
+                        sb.AppendLine(StrDup(3, vbTab) & "<name>" & LayKvp.Key.Replace("&", "-") & "</name>")
+                        For Each Oid As ObjectId In LayKvp.Value
                             Dim Ent As Entity = DbsTrn.GetObject(Oid, OpenMode.ForRead)
                             Dim strTyp As String = Oid.ObjectClass.Name
                             Dim strDxf As String = Oid.ObjectClass.DxfName
@@ -289,14 +289,14 @@ Partial Public Class MapPublish
                                 Case "AcDbBlockReference"
                                     Dim brfEnt As Entity = Oid.GetObject(OpenMode.ForRead, False, True)
                                     If Ent.GetType.ToString.SplitLast("") = "BlockReference" Then
-                                        Dim brfBrf As BlockReference = Oid.GetObject(OpenMode.ForRead, False, True)
+                                        Dim PntRef As BlockReference = Oid.GetObject(OpenMode.ForRead, False, True)
                                         ' A block reference is exported only when a survey point
                                         ' sits at exactly its insertion point; otherwise nothing
                                         ' is written for it.
-                                        Dim iSvy As Integer = PointList.IndexOf(SvyPts, brfBrf.Position)
+                                        Dim iSvy As Integer = PointList.IndexOf(SvyPts, PntRef.Position)
                                         If iSvy > -1 Then
                                             Dim spt As SurveyPoint = SvyPts(iSvy)
-                                            Dim dp3X As Point3d = Ltln.ToLatLon(brfBrf.Position)
+                                            Dim dp3X As Point3d = Ltln.ToLatLon(PntRef.Position)
                                             EarthAddPoint(sb, spt, dp3X, dicTop)
                                         End If
                                     End If
@@ -448,8 +448,8 @@ Partial Public Class MapPublish
                                     Dim FacCol As List(Of Face) = SupExtMesh.ToFaces(CType(Ent, SubDMesh))
                                     Dim ClrTri As Color = TrueColor(Ent).Adjust(CSng(ColAdj.Value))
                                     sb.Append(MultiFaces(Ltln, Ent.Handle.ToString, ClrTri, FacCol))
-                                    For Each FacOnj As Face In FacCol
-                                        FacOnj.Dispose()
+                                    For Each FacObj As Face In FacCol
+                                        FacObj.Dispose()
                                     Next
                                 Case "AcDbText", "AcDbMText"
                                     Dim lstPly As List(Of Polyline)

@@ -24,14 +24,14 @@ Partial Public Class MapPublish
         ' With a blank file name, only the warning is shown and no page is built. The debug timing
         ' at the end still runs.
         If FilNam.TextLength > 0 Then
-            Dim fpvOut As String = FilNam.Text
+            Dim OutFil As String = FilNam.Text
             ' The tabs stay disabled while the page is built so settings cannot change mid-run.
             ' DoEvents lets the form repaint first.
             TabCon.Enabled = False
             GenSystem.DoEvents()
             Try
 
-            Dim fpvZom As Single = System.Convert.ToDouble(GeoFpv.Value) / 100.0
+            Dim FilPct As Single = System.Convert.ToDouble(GeoFpv.Value) / 100.0
 
             ' pz converts drawing coordinates in the DwgCod system to LL84 latitude and longitude
             ' for every point written to the page.
@@ -171,15 +171,15 @@ Partial Public Class MapPublish
                     ' The text "<None>" means no background layer. The background is appended
                     ' before the overlays, so the overlays are added to the map after it.
                     If LeaBak.Text <> "<None>" Then
-                        Dim tynObj As OverlayData = GetTileLayer(LeaBak.Text)
-                        strBld.AppendLine(tynObj.OvlStr)
+                        Dim TilLay As OverlayData = GetTileLayer(LeaBak.Text)
+                        strBld.AppendLine(TilLay.OvlStr)
                     End If
                     For rowIdx As Integer = 0 To LeaOvl.RowCount - 1
                         ' Column 0 holds the check state and column 1 the tile layer name passed
                         ' to GetTileLayer.
                         If LeaOvl.Item(0, rowIdx).Value = True Then
-                            Dim tynObj As OverlayData = GetTileLayer(LeaOvl.Item(1, rowIdx).Value)
-                            strBld.AppendLine(tynObj.OvlStr)
+                            Dim TilLay As OverlayData = GetTileLayer(LeaOvl.Item(1, rowIdx).Value)
+                            strBld.AppendLine(TilLay.OvlStr)
                         End If
                     Next
                     ' The zoom limits are set after the tile layers have been added.
@@ -399,14 +399,14 @@ Partial Public Class MapPublish
 
                     ' Any existing file is overwritten. Encoding.Default is the system ANSI code
                     ' page, so characters outside it are written as replacement characters.
-                    Using fs As StreamWriter = New StreamWriter(fpvOut, False, System.Text.Encoding.Default)
+                    Using fs As StreamWriter = New StreamWriter(OutFil, False, System.Text.Encoding.Default)
                         fs.Write(strBld.ToString)
                         fs.Close()
                     End Using
                     ' The file is opened with its associated program only when ShoNow is checked
                     ' and the file exists.
-                    If ShoNow.Checked AndAlso File.Exists(fpvOut) Then
-                        Call System.Diagnostics.Process.Start(fpvOut)
+                    If ShoNow.Checked AndAlso File.Exists(OutFil) Then
+                        Call System.Diagnostics.Process.Start(OutFil)
                     End If
                 End Using 'tx
             End Using 'ProjectX

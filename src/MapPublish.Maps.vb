@@ -20,7 +20,7 @@ Partial Public Class MapPublish
             ' written.
             TabCon.Enabled = False : GenSystem.DoEvents()
             Try
-            Dim InvSca As Single = System.Convert.ToDouble(GeoFpv.Value) / 100
+            Dim FilPct As Single = System.Convert.ToDouble(GeoFpv.Value) / 100
             Using Trm As New ProjectX(DwgCod, "LL84")
                 Dim Db As Database = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
                 Using Tx As Transaction = Db.TransactionManager.StartTransaction

@@ -27,15 +27,15 @@ Public Class GeoBoreCylinders
                     If CorLst.GetSelected(I) Then
                         Dim Entities As New List(Of Teigha.DatabaseServices.ObjectId)
 
-                        Dim txtstr = CStr(CorLst.Items(I))
-                        Dim txtref = WrkDic(txtstr)
-                        EchoString(ActEdt, "DS> Processing Borehole [" & txtstr & "]" & StrDup(10, " "), False)
+                        Dim BorNam = CStr(CorLst.Items(I))
+                        Dim BorOid = WrkDic(BorNam)
+                        EchoString(ActEdt, "DS> Processing Borehole [" & BorNam & "]" & StrDup(10, " "), False)
 
-                        Dim BhlObj As Teigha.DatabaseServices.BlockReference = txtref.GetObject(Teigha.DatabaseServices.OpenMode.ForRead)
+                        Dim BhlObj As Teigha.DatabaseServices.BlockReference = BorOid.GetObject(Teigha.DatabaseServices.OpenMode.ForRead)
                         BhlObj.GetXDataForApplication(GeoBoreSupport.GeoDatNam)
 
-                        Dim DatHdr = GeoBoreSupport.GetBoreHead(WrkDic(txtstr))
-                        Dim DatBod = GeoBoreSupport.GetBoreData(WrkDic(txtstr))
+                        Dim DatHdr = GeoBoreSupport.GetBoreHead(WrkDic(BorNam))
+                        Dim DatBod = GeoBoreSupport.GetBoreData(WrkDic(BorNam))
                         Dim Zet As Double
 
                         ' Pieces are stacked downward from the insertion point: each stratum spans
@@ -107,7 +107,7 @@ Public Class GeoBoreCylinders
                         Next
 
                         ' All pieces of one hole are grouped together after its strata are drawn.
-                        GroupAddAnon(txtstr).AddObjectIds(Entities.ToArray)
+                        GroupAddAnon(BorNam).AddObjectIds(Entities.ToArray)
                         ProgressBump(ActEdt)
                     End If
                 Next

@@ -554,12 +554,12 @@ Public Class GridFile
           _NumRow = Mid(FilTyp, 282, 4)
           _NumCol = Mid(FilTyp, 286, 4)
           FilTyp = InputString(1, 2700)
-          Dim cs As String = System.IO.Path.GetExtension(FilNam).ToUpper.TrimStart("."c)
-          If cs = "DT0" Then
+          Dim FilExt As String = System.IO.Path.GetExtension(FilNam).ToUpper.TrimStart("."c)
+          If FilExt = "DT0" Then
             _CelWid = 1000 : _CelHgt = 1000
-          ElseIf cs = "DT1" Then
+          ElseIf FilExt = "DT1" Then
             _CelWid = 100 : _CelHgt = 100
-          ElseIf cs = "DT2" Then
+          ElseIf FilExt = "DT2" Then
             _CelWid = 30 : _CelHgt = 30
           End If
           _MaxEas = _MinEas + (_CelWid * (_NumCol - 1))
@@ -756,12 +756,12 @@ Public Class GridFile
             _MinNor += _CelHgt * 0.5 : _MaxNor += _CelHgt * 0.5
             _MinEas += _CelWid * 0.5 : _MaxEas += _CelWid * 0.5
             If HdrOnl = False Then
-              Dim CurStr As Long = 8
+              Dim StrInd As Long = 8
               ReDim _ElvDat(_NumRow - 1, _NumCol - 1)
               For i As Long = 0 To _NumRow - 1
                 For j As Long = 0 To _NumCol - 1
-                  CurStr += 1
-                  Dim CurVal As Double = GenStrings.ToDouble(StrVal(CurStr))
+                  StrInd += 1
+                  Dim CurVal As Double = GenStrings.ToDouble(StrVal(StrInd))
                   If CurVal < _MinElv Or CurVal > _MaxElv Then
                     _ElvDat(i, j) = _NulVal
                   Else

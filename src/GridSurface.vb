@@ -291,20 +291,20 @@ Public Class GridSurface
                 ' Nodes with no point in range keep the literal -32767, which equals _NulVal
                 ' only while the default null value is in use.
                 UseElv = -32767
-                For Each PntNdx As Point3d In PntLst
-                    If Distance(PntNdx, New Point3d(PntDis, PntHgt, 0), False) <= SrcRad Then
+                For Each SrcPnt As Point3d In PntLst
+                    If Distance(SrcPnt, New Point3d(PntDis, PntHgt, 0), False) <= SrcRad Then
                         ' A point within SamTol in both X and Y is taken as is, which also
                         ' keeps a zero distance out of the division. ElvTot = -1 tells the
                         ' averaging step below to keep that elevation.
-                        If Math.Abs(PntNdx.X - PntDis) < SamTol And Math.Abs(PntNdx.Y - PntHgt) < SamTol Then
-                            UseElv = PntNdx.Z
+                        If Math.Abs(SrcPnt.X - PntDis) < SamTol And Math.Abs(SrcPnt.Y - PntHgt) < SamTol Then
+                            UseElv = SrcPnt.Z
                             ElvTot = -1
                             Exit For
                         End If
-                        Dim DelX As Double = PntNdx.X - PntDis
-                        Dim DelY As Double = PntNdx.Y - PntHgt
+                        Dim DelX As Double = SrcPnt.X - PntDis
+                        Dim DelY As Double = SrcPnt.Y - PntHgt
                         Dim DisVal As Double = Math.Pow(DelX * DelX + DelY * DelY, PowVal * 0.5)
-                        ElvTot += (PntNdx.Z / DisVal)
+                        ElvTot += (SrcPnt.Z / DisVal)
                         WgtTot += (1.0 / DisVal)
                     End If
                 Next

@@ -335,12 +335,12 @@ Public Class MapFileGdb
         Select Case TabCon.SelectedTab.Name
             Case "ImpPag"
                 'Select and Read the Input FileGeoDataBase from Disk---------------------------------------------------------------------------------------
-                Using TmpFil As FolderBrowserDialog = New FolderBrowserDialog()
-                    TmpFil.Description = "Select Folder"
-                    TmpFil.ShowNewFolderButton = False
-                    TmpFil.SelectedPath = FilFol.Text
-                    If (TmpFil.ShowDialog = Windows.Forms.DialogResult.OK) Then
-                        FilFol.Text = TmpFil.SelectedPath                           'Pass Data Back to Dialog
+                Using TmpFol As FolderBrowserDialog = New FolderBrowserDialog()
+                    TmpFol.Description = "Select Folder"
+                    TmpFol.ShowNewFolderButton = False
+                    TmpFol.SelectedPath = FilFol.Text
+                    If (TmpFol.ShowDialog = Windows.Forms.DialogResult.OK) Then
+                        FilFol.Text = TmpFol.SelectedPath                           'Pass Data Back to Dialog
                         Dim GdbNam As String = SplitLast(FilFol.Text, "\")             'Mesage Update
 
                         Dim DatFil As String = System.IO.Path.GetTempPath & "tempfile"      'Delete Old Temp* XSD/XML

@@ -215,7 +215,7 @@ Public Module MapLabels
         ' other label styles.
         If Not DimStyleList(False).Contains("MapPerOfs") Then
             Using AcTrans As Teigha.DatabaseServices.Transaction = ActDbs.TransactionManager.StartTransaction
-                Dim AcBlkTbl As Teigha.DatabaseServices.DimStyleTable = CType(AcTrans.GetObject(ActDbs.DimStyleTableId, Teigha.DatabaseServices.OpenMode.ForWrite), Teigha.DatabaseServices.DimStyleTable)
+                Dim AcDimTbl As Teigha.DatabaseServices.DimStyleTable = CType(AcTrans.GetObject(ActDbs.DimStyleTableId, Teigha.DatabaseServices.OpenMode.ForWrite), Teigha.DatabaseServices.DimStyleTable)
                 Using DimSty As New Teigha.DatabaseServices.DimStyleTableRecord()
                     DimSty.Name = "MapPerOfs"
                     DimSty.Dimcen = 0      'center mark size (0 = NONE)
@@ -226,7 +226,7 @@ Public Module MapLabels
                     DimSty.Dimscale = CDbl(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("DIMSCALE"))
                     DimSty.Dimtih = False  'Text inside horizontal
                     DimSty.Dimtoh = False  'Text outside horizontal
-                    AcBlkTbl.Add(DimSty)
+                    AcDimTbl.Add(DimSty)
                     AcTrans.AddNewlyCreatedDBObject(DimSty, True)
                 End Using
                 AcTrans.Commit()
@@ -271,14 +271,14 @@ Public Module MapLabels
                                         Next
                                     End If
                                     If Not SklBlk Then
-                                        Dim TblRec As Teigha.DatabaseServices.DimStyleTable = CType(Tr.GetObject(ActDbs.DimStyleTableId, Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.DimStyleTable)
+                                        Dim DimTbl As Teigha.DatabaseServices.DimStyleTable = CType(Tr.GetObject(ActDbs.DimStyleTableId, Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.DimStyleTable)
                                         Dim LabPnt As Teigha.Geometry.Point3d = HalfWayTo(OrgPnt, PrpPnt)
                                         ' The dimension is created with the current style, and
                                         ' that style is replaced by MapPerOfs below.
                                         Using PrpDim As New Teigha.DatabaseServices.AlignedDimension(OrgPnt, PrpPnt, LabPnt, "", ActDbs.Dimstyle)
                                             PrpDim.SetDatabaseDefaults()
-                                            Dim TxtRec As Teigha.DatabaseServices.DimStyleTableRecord = CType(Tr.GetObject(TblRec("MapPerOfs"), Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.DimStyleTableRecord)
-                                            PrpDim.DimensionStyle = TxtRec.ObjectId
+                                            Dim DimRec As Teigha.DatabaseServices.DimStyleTableRecord = CType(Tr.GetObject(DimTbl("MapPerOfs"), Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.DimStyleTableRecord)
+                                            PrpDim.DimensionStyle = DimRec.ObjectId
                                             ActSpc.AppendEntity(PrpDim)
                                             Tr.AddNewlyCreatedDBObject(PrpDim, True)
                                         End Using

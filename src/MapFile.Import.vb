@@ -466,14 +466,14 @@ Partial Public Class MapFile
 
 					CordSrtx = IniStr.IndexOf("COORDINATES")
 					While CordSrtx > -1
-						Dim Sx1 As String = "" : Dim Sx2 As String = ""
+						Dim CurChr As String = "" : Dim PrvChr As String = ""
 						Dim SposSubStr As String = IniStr.Substring(CordSrtx, IniStr.IndexOf("}", CordSrtx + 10) - CordSrtx + 1)
 						For x As Int32 = 0 To SposSubStr.Length - 1
-							Sx1 = SposSubStr.Substring(x, 1)
-							If Sx2 = "," And Sx1 = " " Then
+							CurChr = SposSubStr.Substring(x, 1)
+							If PrvChr = "," And CurChr = " " Then
 								IniStr = IniStr.Remove(CordSrtx + x, 1).Insert(CordSrtx + x, "~")
 							End If
-							Sx2 = Sx1
+							PrvChr = CurChr
 						Next
 						CordSrtx = IniStr.IndexOf("COORDINATES", CordSrtx + 10)
 					End While
@@ -988,9 +988,9 @@ Partial Public Class MapFile
 					DecompressZip(FilNam, Tmpfif)
 					IniStr = Tmpfif + "\doc.kml"
 					If File.Exists(IniStr) = False Then
-						Dim AllFiels As String() = Directory.GetFiles(Tmpfif, "*.kml")
-						If AllFiels.Length = 1 Then
-							IniStr = AllFiels(0)
+						Dim AllFils As String() = Directory.GetFiles(Tmpfif, "*.kml")
+						If AllFils.Length = 1 Then
+							IniStr = AllFils(0)
 						End If
 					End If
 				End If
@@ -1786,8 +1786,8 @@ Partial Public Class MapFile
 
 				Dim AlgmId As ObjectId = LayerAdd(ActDbs, LayNam + "-Alignments")
 
-				Dim _AlingXml As Xml.XmlNodeList = Nods.SelectNodes(".//lx:Alignments", _NmsMgr)
-				For Each Node_Ali As Xml.XmlNode In _AlingXml
+				Dim _AlignsXml As Xml.XmlNodeList = Nods.SelectNodes(".//lx:Alignments", _NmsMgr)
+				For Each Node_Ali As Xml.XmlNode In _AlignsXml
 					Dim _AlignXml As Xml.XmlNodeList = Node_Ali.SelectNodes(".//lx:Alignment", _NmsMgr)
 					For Each Node_Ar As Xml.XmlNode In _AlignXml
 						Dim _CoordGmXml As Xml.XmlNodeList = Node_Ar.SelectSingleNode(".//lx:CoordGeom", _NmsMgr).ChildNodes

@@ -454,7 +454,7 @@ CleanExit:
 
                 ' Local Variables:
 
-                Dim WmnDes As String = "", WmsNam As String = ""
+                Dim LayTit As String = "", WmsNam As String = ""
 
                 ' Iterate TopNod.ChildNodes:
 
@@ -467,7 +467,7 @@ CleanExit:
                         ' The bounding box variables live outside the loop, so a layer without a
                         ' box keeps the previous layer's values.
                         Case "Name" : WmsNam = ChiNod.InnerText
-                        Case "Title" : WmnDes = ChiNod.InnerText
+                        Case "Title" : LayTit = ChiNod.InnerText
                         Case "EX_GeographicBoundingBox"
 
                             ' Iterate ChiNod.ChildNodes:
@@ -500,12 +500,12 @@ CleanExit:
 
                 ' Check For Valid Layers & Add Row:
 
-                If WmsNam.Length > 0 AndAlso WmnDes.Length > 0 Then
+                If WmsNam.Length > 0 AndAlso LayTit.Length > 0 Then
 
                     NewRow = WmsGrd.Rows.Add()
 
                     WmsGrd("LayTog", NewRow).Value = False
-                    WmsGrd("LayDes", NewRow).Value = WmnDes
+                    WmsGrd("LayDes", NewRow).Value = LayTit
                     WmsGrd("LatBot", NewRow).Value = LlcLat
                     WmsGrd("LonLft", NewRow).Value = LlcLon
                     WmsGrd("LatTop", NewRow).Value = UrcLat

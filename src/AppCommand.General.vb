@@ -1,7 +1,7 @@
 Imports XApp = IntelliCAD.ApplicationServices.Application, XDb = Teigha.DatabaseServices, XRx = Teigha.Runtime
 Imports XEd = IntelliCAD.EditorInput
 
-Partial Public Class AppCommand 'Part 6
+Partial Public Class AppCommand
 
 #Region "Surface Manager Commands"
 

@@ -13,7 +13,7 @@ Public Class AliBlkPlace
     Private ObjKey As String = "AliBlkPlc"
     ' ===================================================================================== Form Events
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
-        Dim LatSta As Double, LatOff As Double
+        Dim InsNor As Double, InsEas As Double
         ' This application name both tags placed blocks and filters them for deletion, so both
         ' uses must keep the same string.
         Dim CurRgAp As String = "DSCS_ALIBLKPLC"
@@ -60,8 +60,8 @@ Public Class AliBlkPlace
                         Dim InsAtt As String = CType(WrkGrd.Item(6, CurPos).Value, String)
                         ' A row whose station and offset this call rejects is skipped without a
                         ' message.
-                        If Not Double.IsNaN(InsSta) AndAlso Not Double.IsNaN(InsOff) AndAlso PointLocation(AliInf.HorOid, InsSta, InsOff, LatSta, LatOff) Then    ' Found Alignment
-                            Dim InsLoc As New Point3d(LatOff, LatSta, 0)
+                        If Not Double.IsNaN(InsSta) AndAlso Not Double.IsNaN(InsOff) AndAlso PointLocation(AliInf.HorOid, InsSta, InsOff, InsNor, InsEas) Then    ' Found Alignment
+                            Dim InsLoc As New Point3d(InsEas, InsNor, 0)
                             Dim BlkNew As ObjectId = CurBlkTbl(BlkNam)
                             Dim CurBlkDef As BlockTableRecord = CType(BlkNew.GetObject(OpenMode.ForRead, False), BlockTableRecord)
                             Using CurBlkRef As New BlockReference(InsLoc, CurBlkTbl(BlkNam))

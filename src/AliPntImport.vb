@@ -328,11 +328,11 @@ Public Class AliPntImport
                 Dim IntSta As Double = GenStrings.ToDouble(PntSta)
                 Dim IntOfs As Double = GenStrings.ToDouble(PntOfs)
                 Dim IntElv As Double = GenStrings.ToDouble(PntElv)
-                Dim HorPnt As Double = Double.NaN : Dim VerPnt As Double = Double.NaN
-                Alignments.PointLocation(AliInf.HorOid, IntSta, IntOfs, HorPnt, VerPnt)
-                ' The array order must match the grid column order. HorPnt lands in the Northing
-                ' column and VerPnt in the Easting column purely by position.
-                WrkGrd.Rows.Add(New Object() {True, PntNam2, IntSta, IntOfs, HorPnt, VerPnt, IntElv, PntDes})
+                Dim NorVal As Double = Double.NaN : Dim EasVal As Double = Double.NaN
+                Alignments.PointLocation(AliInf.HorOid, IntSta, IntOfs, NorVal, EasVal)
+                ' The array order must match the grid column order. NorVal lands in the Northing
+                ' column and EasVal in the Easting column purely by position.
+                WrkGrd.Rows.Add(New Object() {True, PntNam2, IntSta, IntOfs, NorVal, EasVal, IntElv, PntDes})
               End If
             End If
           End If

@@ -255,17 +255,17 @@ Partial Public Class AppCommand
         'Launch method
         If AppLicense.SysLicValidate(2) = False Then Exit Sub
         'Manage It
-        Dim PrcCnt As Boolean = False
+        Dim HasPrc As Boolean = False
         ' The parcel count is read inside a transaction on the active database, and only the
         ' Boolean leaves it. The report dialog below therefore opens after the transaction has
         ' closed, not inside it.
         Using ActTrn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
             ' An empty parcel list gives False, so the message box is shown instead of the report.
             ' The detail report is never opened with no parcels.
-            PrcCnt = Parcels.List.Count > 0
+            HasPrc = Parcels.List.Count > 0
             ActTrn.Commit()
         End Using
-        If PrcCnt = True Then
+        If HasPrc = True Then
             Application.ShowModalDialog(New ParDetReport)
         Else
             ' Reached only when no parcels exist. No report form is created in that case.
@@ -312,14 +312,14 @@ Partial Public Class AppCommand
         'Launch method
         If AppLicense.SysLicValidate(2) = False Then Exit Sub
         'Manage It
-        Dim PrcCnt As Boolean = False
+        Dim HasPrc As Boolean = False
         ' As in the detail report, the count is taken inside the transaction and the summary
         ' dialog opens only after the Using block has ended.
         Using ActTrn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
-            PrcCnt = Parcels.List.Count > 0
+            HasPrc = Parcels.List.Count > 0
             ActTrn.Commit()
         End Using
-        If PrcCnt = True Then
+        If HasPrc = True Then
             Application.ShowModalDialog(New ParSumReport)
         Else
             MsgBox("No Parcels Defined", MsgBoxStyle.Exclamation, "MapWorks")

@@ -251,18 +251,18 @@ Public Class AppProject
 
                         For Each fRbId As ObjectId In New List(Of ObjectId)(SSPRes.Value.GetObjectIds)
 
-                            Dim IsPnt As BlockReference = fRbId.GetObject(OpenMode.ForRead)
-                            If IsPnt.AttributeCollection.Count > 0 Then
-                                For Each fAtId As ObjectId In IsPnt.AttributeCollection
-                                    Dim IsAtt As AttributeReference = fAtId.GetObject(OpenMode.ForRead)
-                                    If PntAtr.Contains(IsAtt.Tag) Then
+                            Dim PntBlk As BlockReference = fRbId.GetObject(OpenMode.ForRead)
+                            If PntBlk.AttributeCollection.Count > 0 Then
+                                For Each fAtId As ObjectId In PntBlk.AttributeCollection
+                                    Dim AttRef As AttributeReference = fAtId.GetObject(OpenMode.ForRead)
+                                    If PntAtr.Contains(AttRef.Tag) Then
                                         ' Point blocks sharing the same name text are kept
                                         ' together under that name, so each still gets a node.
-                                        If Not PntObj.ContainsKey(IsAtt.TextString) Then
-                                            PntLst.Add(IsAtt.TextString)
-                                            PntObj.Add(IsAtt.TextString, New List(Of ObjectId))
+                                        If Not PntObj.ContainsKey(AttRef.TextString) Then
+                                            PntLst.Add(AttRef.TextString)
+                                            PntObj.Add(AttRef.TextString, New List(Of ObjectId))
                                         End If
-                                        PntObj.Item(IsAtt.TextString).Add(IsPnt.ObjectId)
+                                        PntObj.Item(AttRef.TextString).Add(PntBlk.ObjectId)
                                         ' Only the first attribute whose tag is in the list names
                                         ' the point. Blocks with no such attribute get no node.
                                         Exit For

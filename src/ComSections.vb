@@ -73,14 +73,14 @@ Module ComSections
         Else
             ' Keys and ids go into two parallel lists so that reversing both keeps each station
             ' with its own sample.
-            Dim TmpLst1 As New List(Of Double)
-            Dim TmpLst2 As New List(Of ObjectId)
+            Dim KeyLst As New List(Of Double)
+            Dim OidLst As New List(Of ObjectId)
             For Each TmpVal As KeyValuePair(Of Double, ObjectId) In RetDic
-                TmpLst1.Add(TmpVal.Key) : TmpLst2.Add(TmpVal.Value)
+                KeyLst.Add(TmpVal.Key) : OidLst.Add(TmpVal.Value)
             Next
-            TmpLst1.Reverse() : TmpLst2.Reverse()
-            For IdxVal As Integer = 0 To TmpLst1.Count - 1
-                StaLst.Add(TmpLst1(IdxVal), TmpLst2(IdxVal))
+            KeyLst.Reverse() : OidLst.Reverse()
+            For IdxVal As Integer = 0 To KeyLst.Count - 1
+                StaLst.Add(KeyLst(IdxVal), OidLst(IdxVal))
             Next
         End If
         Return StaLst
@@ -178,10 +178,10 @@ Module ComSections
                     ' The station is the mean over the projected vertices. For example, 100.2,
                     ' 100.0 and 99.8 give 100.0.
                     RetVal.StaVal = DotNetSupp.GenDouble.Average(StaLst)
-                    Dim StaCen As Double : Dim OfsCen As Double
+                    Dim NorCen As Double : Dim EasCen As Double
                     ' CenPnt stays at the origin when PointLocation fails.
-                    If Alignments.PointLocation(RetVal.AliOid, RetVal.StaVal, 0.0, StaCen, OfsCen) Then
-                        RetVal.CenPnt = New Point3d(OfsCen, StaCen, 0.0)
+                    If Alignments.PointLocation(RetVal.AliOid, RetVal.StaVal, 0.0, NorCen, EasCen) Then
+                        RetVal.CenPnt = New Point3d(EasCen, NorCen, 0.0)
                     End If
                 End If
             End If

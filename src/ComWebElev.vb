@@ -230,25 +230,25 @@ Public Class ComWebElev
                     Dim TilPnt As Point3d = Nothing
                     Dim TilElv As Double = 0
                     Dim CalElv As Double = 0
-                    Dim CalPnt As Double = 0
+                    Dim CalX As Double = 0
                     ' Rows run from the top edge downward, so Y decreases as the pixel row
                     ' increases.
                     Dim YinRow As Double = MinPnt.Y
                     For XinRow As Integer = 0 To ZenBmp.Height - 1
-                        CalPnt = MinPnt.X
+                        CalX = MinPnt.X
                         For XinCol As Integer = 0 To ZenBmp.Width - 1
                             Dim PixClr As Color = ZenBmp.GetPixel(XinCol, XinRow)
                             ' Terrarium tiles pack elevation into the pixel as R*256 + G + B/256 -
                             ' 32768 metres. For example R=128, G=100, B=128 gives 32768 + 100 +
                             ' 0.5 - 32768 = 100.5.
                             CalElv = (PixClr.R * 256 + PixClr.G) + PixClr.B / 256 - 32768
-                            TilPnt = New Point3d(CalPnt, YinRow, CalElv)
+                            TilPnt = New Point3d(CalX, YinRow, CalElv)
                             ' Tiles overhang the requested extents, so only points inside them are
                             ' kept.
                             If SupExtExtents3d.Encloses(GeoExt, TilPnt, True) Then
-                                RetVal.Add(New Point3d(CalPnt, YinRow, CalElv))
+                                RetVal.Add(New Point3d(CalX, YinRow, CalElv))
                             End If
-                            CalPnt += XinStp
+                            CalX += XinStp
                         Next
                         YinRow -= YinStp
                     Next

@@ -21,7 +21,7 @@ Public Class AppProject
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         If ActEdt.DarkTheme Then
-            Call SetDark(DirectCast(Me, Control), AppUseBlu)
+            Call SetDark(Me, AppUseBlu)
         End If
 
         If Not Debugger.IsAttached Then

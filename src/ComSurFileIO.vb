@@ -327,9 +327,9 @@ Public Module ComSurFileIO
             Dim CurId5 As Integer = CurTri.Id3
             Dim CurId6 As Integer = CurTri.Id1
             If CurId5 > CurId6 Then SwapWith(CurId5, CurId6)
-            Neighbor.Id1 = TinGetNeighbor(TinTri, CInt(TriInd), CInt(CurId1), CInt(CurId2))
-            Neighbor.Id2 = TinGetNeighbor(TinTri, CInt(TriInd), CInt(CurId3), CInt(CurId4))
-            Neighbor.Id3 = TinGetNeighbor(TinTri, CInt(TriInd), CInt(CurId5), CInt(CurId6))
+            Neighbor.Id1 = TinGetNeighbor(TinTri, TriInd, CurId1, CurId2)
+            Neighbor.Id2 = TinGetNeighbor(TinTri, TriInd, CurId3, CurId4)
+            Neighbor.Id3 = TinGetNeighbor(TinTri, TriInd, CurId5, CurId6)
             TinGetNeighbors.Add(Neighbor)
         Next
     End Function
@@ -354,13 +354,13 @@ Public Module ComSurFileIO
             Dim CurId6 As Integer = CurTri.Id1
             If CurId5 > CurId6 Then SwapWith(CurId5, CurId6)
             If CurId1 = BegInd And CurId2 = EndInd Then
-                Return CInt(TriInd)
+                Return TriInd
             End If
             If CurId3 = BegInd And CurId4 = EndInd Then
-                Return CInt(TriInd)
+                Return TriInd
             End If
             If CurId5 = BegInd And CurId6 = EndInd Then
-                Return CInt(TriInd)
+                Return TriInd
             End If
         Next
     End Function

@@ -70,7 +70,7 @@ Public Class CrvCalcDia
             ' Text boxes show eight decimals and the labels over the picture show three.
             ArcLen.Text = TmpCrv.ArcLen.ToString("n8")
             LabLen.Text = "L=" & TmpCrv.ArcLen.ToString("n3")
-            BulFac.Text = Format(TmpCrv.BulFac, CStr(FormatStr(12, False)))
+            BulFac.Text = Format(TmpCrv.BulFac, FormatStr(12, False))
             ChdLen.Text = TmpCrv.ChdDis.ToString("n8")
             LabChd.Text = "C=" & TmpCrv.ChdDis.ToString("n3")
             ' DelAng holds decimal degrees. DelDms and the picture label show the same angle in
@@ -148,7 +148,7 @@ Public Class CrvCalcDia
 
         Dim DMS As String = InputBox("Enter delta angle in DDD.MMSS format:" _
                                      , Text, [DefaultResponse]:="")
-        If GenStrings.IsValid(DMS) Then DelAng.Text = Format(Dms2DD(DMS), CStr(FormatStr(8, False)))
+        If GenStrings.IsValid(DMS) Then DelAng.Text = Format(Dms2DD(DMS), FormatStr(8, False))
 
     End Sub
 

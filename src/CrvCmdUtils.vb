@@ -127,7 +127,7 @@ Public Module CrvCmdUtils
             ' ended the command.
             Call SupExtEditor.DrawClear(SupExtEditor.ActEdt())
         End If
-        Call IntelliCAD.ApplicationServices.Core.Application.SetSystemVariable("OSMODE", CType(shtOsnap, Short))
+        Call IntelliCAD.ApplicationServices.Core.Application.SetSystemVariable("OSMODE", shtOsnap)
     End Sub
     Public Sub DrawTangent()
         Call SupExtEditor.SetCommandHelp(SupExtEditor.ActEdt(), "")

@@ -384,8 +384,8 @@ Module AliCmdUtils
                                 Dim dblUp As Double = dblSta + 0.001
                                 If dblUp <= aliTest.EndSta Then
                                     If Alignments.PointLocation(aliTest.HorOid, dblUp, 0, dblNor, dblEas) = True Then
-                                        Dim pntAlify As New Point3d(dblEas, dblNor, 0)
-                                        Dim dblAng As Double = DotNetSupp.GenMath.Azimuth2Math(SupExtMath.Azimuth(pntAlign, pntAlify))
+                                        Dim pntAliUp As New Point3d(dblEas, dblNor, 0)
+                                        Dim dblAng As Double = DotNetSupp.GenMath.Azimuth2Math(SupExtMath.Azimuth(pntAlign, pntAliUp))
                                         Points.SetRotation(spnTest, dblAng)
                                     End If
                                 Else
@@ -394,11 +394,11 @@ Module AliCmdUtils
                                     If dblDown > 0.001 Then
                                         ' Compute Angle Using Point Going Down Direction
                                         If Alignments.PointLocation(aliTest.HorOid, dblDown, 0, dblNor, dblEas) = True Then
-                                            Dim pntAlifs As New Point3d(dblEas, dblNor, 0)
+                                            Dim pntAliDown As New Point3d(dblEas, dblNor, 0)
                                             ' When the step forward would pass EndSta, the
                                             ' direction is taken toward a point behind, and 180 is
                                             ' added so the angle still faces up-station.
-                                            Dim dblAng As Double = DotNetSupp.GenMath.Azimuth2Math(SupExtMath.Azimuth(pntAlign, pntAlifs) + 180)
+                                            Dim dblAng As Double = DotNetSupp.GenMath.Azimuth2Math(SupExtMath.Azimuth(pntAlign, pntAliDown) + 180)
                                             Points.SetRotation(spnTest, dblAng)
                                         End If
                                     End If

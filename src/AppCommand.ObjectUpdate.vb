@@ -277,20 +277,20 @@ Partial Public Class AppCommand
                               End If
                           End Try
                           If CrvOid.IsValid = True Then
-                              Dim b2p3d As Point3d
-                              Dim _e2p3d As Point3d
+                              Dim SegBeg As Point3d
+                              Dim SegEnd As Point3d
                               Dim BlgArc As CircularArc3d = New CircularArc3d()
                               Dim CrvEnt As Entity = CrvOid.GetObject(OpenMode.ForRead)
                               Select Case GenStrings.SplitLast(CrvEnt.GetType.ToString, "")
                                   Case "Arc"
                                       Dim ArcEnt = CType(CrvEnt, Arc)
-                                      b2p3d = ArcEnt.StartPoint
-                                      _e2p3d = ArcEnt.EndPoint
-                                      BlgArc = New CircularArc3d(b2p3d, SupExtArc.MidPoint(ArcEnt), _e2p3d)
+                                      SegBeg = ArcEnt.StartPoint
+                                      SegEnd = ArcEnt.EndPoint
+                                      BlgArc = New CircularArc3d(SegBeg, SupExtArc.MidPoint(ArcEnt), SegEnd)
                                   Case "Line"
                                       Dim Lin = CType(CrvEnt, Line)
-                                      b2p3d = Lin.StartPoint
-                                      _e2p3d = Lin.EndPoint
+                                      SegBeg = Lin.StartPoint
+                                      SegEnd = Lin.EndPoint
                                   Case "Polyline"
                                       Dim Ply = CType(CrvEnt, Polyline)
                                       Dim PntArr As New List(Of Point3d)
@@ -302,23 +302,23 @@ Partial Public Class AppCommand
                                       ' segment from vertex 2 to 3. The last segment of a closed
                                       ' polyline wraps back to vertex 0.
                                       Dim Seg As Integer = CInt(Math.Floor(SupExtCurve.Segment(Ply, PntSnp)))
-                                      b2p3d = PntArr(Seg)
+                                      SegBeg = PntArr(Seg)
                                       If Seg < PntArr.Count - 1 Then
-                                          _e2p3d = PntArr(Seg + 1)
+                                          SegEnd = PntArr(Seg + 1)
                                       Else
-                                          _e2p3d = PntArr(0)
+                                          SegEnd = PntArr(0)
                                       End If
                                       ' A nonzero bulge marks an arc segment, rebuilt from chord
                                       ' and bulge for the delta, length and radius columns.
                                       BlgVal = Ply.GetBulgeAt(Seg)
                                       If BlgVal <> 0 Then
-                                          BlgArc = CircularArcBy.ChordBulge(b2p3d, _e2p3d, BlgVal, ExtCircularArc.ArcDirFromBulge(BlgVal))
+                                          BlgArc = CircularArcBy.ChordBulge(SegBeg, SegEnd, BlgVal, ExtCircularArc.ArcDirFromBulge(BlgVal))
                                       End If
                               End Select
-                              Dim PntBrg As Double = SupExtMath.Azimuth(b2p3d, _e2p3d)
+                              Dim PntBrg As Double = SupExtMath.Azimuth(SegBeg, SegEnd)
                               ' The distance is the chord between the end points, for arcs as well
                               ' as lines.
-                              Dim PntDst As Double = SupExtMath.Distance(b2p3d, _e2p3d)
+                              Dim PntDst As Double = SupExtMath.Distance(SegBeg, SegEnd)
                               Dim BrgStr = GenFormat.FmtBearing(PntBrg)
                               Dim DstStr = Format(PntDst, Luprec)
 
@@ -564,7 +564,7 @@ Partial Public Class AppCommand
 
                   If TypeOf (Obj) Is Table Then
 
-                      Dim Ln84Tab As Table = CType(Obj, Table)
+                      Dim LtpTab As Table = CType(Obj, Table)
 
                       ' Entry 2 is the block name prefix, entry 3 the sample height in the table,
                       ' and entry 4 the linetype scale of the sample line.
@@ -573,29 +573,29 @@ Partial Public Class AppCommand
                       Dim LbkGap = CType(XInfoArr(4).Value, Single)
 
                       SupExtDatabase.BlockCommentDict(SupExtDatabase.ActDbs)
-                      Dim LyrDic As Dictionary(Of String, String) = SupExtDatabase.LtypeCommentDict(SupExtDatabase.ActDbs, False)
+                      Dim LtpDic As Dictionary(Of String, String) = SupExtDatabase.LtypeCommentDict(SupExtDatabase.ActDbs, False)
 
                       Dim mSpaceRec As BlockTableRecord = SupExtDatabase.ModelSpace(SupExtDatabase.ActDbs, OpenMode.ForWrite)
-                      Dim loPntSd As New SortedDictionary(Of String, String)
+                      Dim LtpSrt As New SortedDictionary(Of String, String)
                       ' Collect linetype(s) into dictionary sorted by unique key so each is processed once only...
                       For Each acId As ObjectId In mSpaceRec
                           Dim acEnt As Entity = acId.GetObject(OpenMode.ForRead)
-                          Dim LYRDEF As String = acEnt.Linetype
-                          If LYRDEF.ToUpper = "BYLAYER" Then
+                          Dim LtpNam As String = acEnt.Linetype
+                          If LtpNam.ToUpper = "BYLAYER" Then
                               ' ByLayer entities are listed under their layer's linetype.
-                              LYRDEF = CType(CType(acEnt.LayerId.GetObject(OpenMode.ForRead), LayerTableRecord).LinetypeObjectId.GetObject(OpenMode.ForRead), LinetypeTableRecord).Name
+                              LtpNam = CType(CType(acEnt.LayerId.GetObject(OpenMode.ForRead), LayerTableRecord).LinetypeObjectId.GetObject(OpenMode.ForRead), LinetypeTableRecord).Name
                           End If
-                          If loPntSd.ContainsKey(LYRDEF) = False Then
-                              ' Every linetype found must have an entry in LyrDic, or the lookup
+                          If LtpSrt.ContainsKey(LtpNam) = False Then
+                              ' Every linetype found must have an entry in LtpDic, or the lookup
                               ' throws KeyNotFoundException.
-                              loPntSd.Add(LYRDEF, LyrDic(LYRDEF))
+                              LtpSrt.Add(LtpNam, LtpDic(LtpNam))
                           End If
                       Next
-                      loPntSd.Remove("ByLayer")
+                      LtpSrt.Remove("ByLayer")
 
                       Dim blkTbl As BlockTable = SupExtDatabase.ActDbs.BlockTableId.GetObject(OpenMode.ForWrite)
 
-                      For Each kvp As KeyValuePair(Of String, String) In loPntSd
+                      For Each kvp As KeyValuePair(Of String, String) In LtpSrt
 
                           ' Each linetype gets a sample block named prefix plus linetype,
                           ' upper-cased, holding one 10-unit horizontal line from the origin.
@@ -626,24 +626,24 @@ Partial Public Class AppCommand
 
                       ' There is one data row per linetype, in name order from the sorted
                       ' dictionary, and columns are matched by Name.
-                      SupExtTable.SetDataRowCount(Ln84Tab, loPntSd.Count)
-                      Dim ItmRow As Integer = SupExtTable.FirstRow(Ln84Tab)
+                      SupExtTable.SetDataRowCount(LtpTab, LtpSrt.Count)
+                      Dim ItmRow As Integer = SupExtTable.FirstRow(LtpTab)
 
-                      For Each kvp As KeyValuePair(Of String, String) In loPntSd
-                          For ItmCol = 0 To Ln84Tab.Columns.Count - 1
-                              Select Case Ln84Tab.Columns(ItmCol).Name
+                      For Each kvp As KeyValuePair(Of String, String) In LtpSrt
+                          For ItmCol = 0 To LtpTab.Columns.Count - 1
+                              Select Case LtpTab.Columns(ItmCol).Name
                                   Case "Example"
-                                      SupExtTable.SetBlock(Ln84Tab, ItmRow, ItmCol, LbkStr & kvp.Key, LbkHgt)
+                                      SupExtTable.SetBlock(LtpTab, ItmRow, ItmCol, LbkStr & kvp.Key, LbkHgt)
                                   Case "Name"
-                                      Ln84Tab.Cells(ItmRow, ItmCol).Value = kvp.Key
+                                      LtpTab.Cells(ItmRow, ItmCol).Value = kvp.Key
                                   Case "Description"
-                                      Ln84Tab.Cells(ItmRow, ItmCol).Value = kvp.Value
+                                      LtpTab.Cells(ItmRow, ItmCol).Value = kvp.Value
                               End Select
                           Next
                           ItmRow += 1
                       Next
 
-                      Ln84Tab.GenerateLayout()
+                      LtpTab.GenerateLayout()
 
                   End If
 
@@ -652,33 +652,33 @@ Partial Public Class AppCommand
                       Using PlgArc As Arc = CType(ObjOid.GetObject(OpenMode.ForWrite), Arc)
                           Dim PlgArr As System.Array = Obj.GetXDataForApplication("DSMW_UPDATE").AsArray
                           Dim PlgTyp As String = CType(PlgArr(2).Value, String)
-                          Dim p2Oid = SupExtObjectId.ObjMix2Oid(PlgArr(3).Value)
-                          Dim _e2Oid = SupExtObjectId.ObjMix2Oid(PlgArr(4).Value)
-                          Dim _cOid = SupExtObjectId.ObjMix2Oid(PlgArr(5).Value)
-                          Dim p2Pnt As Point3d
-                          Dim _e2Pnt As Point3d
-                          Dim _cPnt As Point3d
-                          If p2Oid.IsValid AndAlso _e2Oid.IsValid AndAlso _cOid.IsValid Then
-                              p2Pnt = CType(p2Oid.GetObject(OpenMode.ForRead), BlockReference).Position
-                              _e2Pnt = CType(_e2Oid.GetObject(OpenMode.ForRead), BlockReference).Position
-                              _cPnt = CType(_cOid.GetObject(OpenMode.ForRead), BlockReference).Position
+                          Dim BegOid = SupExtObjectId.ObjMix2Oid(PlgArr(3).Value)
+                          Dim MidOid = SupExtObjectId.ObjMix2Oid(PlgArr(4).Value)
+                          Dim EndOid = SupExtObjectId.ObjMix2Oid(PlgArr(5).Value)
+                          Dim BegPnt As Point3d
+                          Dim MidPnt As Point3d
+                          Dim EndPnt As Point3d
+                          If BegOid.IsValid AndAlso MidOid.IsValid AndAlso EndOid.IsValid Then
+                              BegPnt = CType(BegOid.GetObject(OpenMode.ForRead), BlockReference).Position
+                              MidPnt = CType(MidOid.GetObject(OpenMode.ForRead), BlockReference).Position
+                              EndPnt = CType(EndOid.GetObject(OpenMode.ForRead), BlockReference).Position
                           End If
 
-                          If (SupExtPoint3d.IsValid(p2Pnt) = True AndAlso SupExtPoint3d.IsValid(_e2Pnt) = True AndAlso SupExtPoint3d.IsValid(_cPnt) = True) Then
-                              Dim p2Pn2d = SupExtPoint3d.Flattened(p2Pnt, 0)
-                              Dim _e2Pn2d = SupExtPoint3d.Flattened(_e2Pnt, 0)
-                              Dim _cPn2d = SupExtPoint3d.Flattened(_cPnt, 0)
+                          If (SupExtPoint3d.IsValid(BegPnt) = True AndAlso SupExtPoint3d.IsValid(MidPnt) = True AndAlso SupExtPoint3d.IsValid(EndPnt) = True) Then
+                              Dim BegP2d = SupExtPoint3d.Flattened(BegPnt, 0)
+                              Dim MidP2d = SupExtPoint3d.Flattened(MidPnt, 0)
+                              Dim EndP2d = SupExtPoint3d.Flattened(EndPnt, 0)
                               ' The three block positions, flattened to Z 0, are taken in order as
                               ' start, an interior point and end of the arc.
-                              Using IsoArc As New CircularArc3d(p2Pn2d, _e2Pn2d, _cPn2d)
+                              Using IsoArc As New CircularArc3d(BegP2d, MidP2d, EndP2d)
                                   ' CircularArc3d angles are measured from its reference vector,
                                   ' while Arc angles are measured from the X axis of its plane, so
                                   ' the reference vector's angle is added to both.
-                                  Dim Rndang As Double = IsoArc.ReferenceVector.AngleOnPlane(New Plane(IsoArc.Center, IsoArc.Normal))
+                                  Dim RefAng As Double = IsoArc.ReferenceVector.AngleOnPlane(New Plane(IsoArc.Center, IsoArc.Normal))
                                   PlgArc.Center = IsoArc.Center
                                   PlgArc.Normal = IsoArc.Normal
-                                  PlgArc.StartAngle = IsoArc.StartAngle + Rndang
-                                  PlgArc.EndAngle = IsoArc.EndAngle + Rndang
+                                  PlgArc.StartAngle = IsoArc.StartAngle + RefAng
+                                  PlgArc.EndAngle = IsoArc.EndAngle + RefAng
                                   PlgArc.Radius = IsoArc.Radius
                               End Using
                           End If
@@ -686,17 +686,17 @@ Partial Public Class AppCommand
                   ElseIf ObjOid.ObjectClass.Name = "AcDbLine" Then
                       Using Lin As Line = CType(ObjOid.GetObject(OpenMode.ForWrite), Line)
                           Dim PlgArr As System.Array = Obj.GetXDataForApplication("DSMW_UPDATE").AsArray
-                          Dim p2Oid = SupExtObjectId.ObjMix2Oid(PlgArr(2).Value)
-                          Dim _eOid = SupExtObjectId.ObjMix2Oid(PlgArr(3).Value)
-                          Dim p2Pnt As Point3d
-                          Dim _ePnt As Point3d
-                          If p2Oid.IsValid AndAlso _eOid.IsValid Then
-                              p2Pnt = CType(p2Oid.GetObject(OpenMode.ForRead), BlockReference).Position
-                              _ePnt = CType(_eOid.GetObject(OpenMode.ForRead), BlockReference).Position
+                          Dim BegOid = SupExtObjectId.ObjMix2Oid(PlgArr(2).Value)
+                          Dim EndOid = SupExtObjectId.ObjMix2Oid(PlgArr(3).Value)
+                          Dim BegPnt As Point3d
+                          Dim EndPnt As Point3d
+                          If BegOid.IsValid AndAlso EndOid.IsValid Then
+                              BegPnt = CType(BegOid.GetObject(OpenMode.ForRead), BlockReference).Position
+                              EndPnt = CType(EndOid.GetObject(OpenMode.ForRead), BlockReference).Position
                           End If
-                          If SupExtPoint3d.IsValid(p2Pnt) = True AndAlso SupExtPoint3d.IsValid(_ePnt) = True Then
-                              Lin.StartPoint = p2Pnt
-                              Lin.EndPoint = _ePnt
+                          If SupExtPoint3d.IsValid(BegPnt) = True AndAlso SupExtPoint3d.IsValid(EndPnt) = True Then
+                              Lin.StartPoint = BegPnt
+                              Lin.EndPoint = EndPnt
                           End If
                       End Using
                   End If
@@ -705,41 +705,41 @@ Partial Public Class AppCommand
 
                   If TypeOf (Obj) Is Table Then
 
-                      Dim Ln84Tab As Table = CType(Obj, Table)
+                      Dim PntTab As Table = CType(Obj, Table)
 
                       ' Entry 2 is the alignment name, which may be empty. Entry 3 is the point
                       ' group and entry 4 the title text with an [AliNam] token.
-                      Dim FrmStr As String = XInfoArr(2).Value
+                      Dim AliNam As String = XInfoArr(2).Value
                       Dim ItmGrp As String = XInfoArr(3).Value
-                      Dim LbkTxt As String = XInfoArr(4).Value
+                      Dim TtlTxt As String = XInfoArr(4).Value
 
                       Dim Luprec As String = GenFormat.FormatStr(SupExtDatabase.ActDbs.Luprec)
 
-                      Dim CurStaX As Double = 0.0
-                      Dim CurOffY As Double = 0.0
+                      Dim CurSta As Double = 0.0
+                      Dim CurOfs As Double = 0.0
 
                       Dim StaFmt As String = MapDefault.AliStaFmt
 
                       Dim AliOid As ObjectId = ObjectId.Null
-                      If GenStrings.IsValid(FrmStr) = True Then
-                          AliOid = Alignments.GetInfo(FrmStr).HorOid
+                      If GenStrings.IsValid(AliNam) = True Then
+                          AliOid = Alignments.GetInfo(AliNam).HorOid
                       End If
 
                       Dim GrpLst As List(Of SurveyPoint) = Points.GetGroup(ItmGrp)
 
                       ' Rows 0 and 1 are title and header. Row 2 is the first data row, and its
                       ' format is copied to every row after it.
-                      Ln84Tab.SetSize(GrpLst.Count + 2, Ln84Tab.Columns.Count)
+                      PntTab.SetSize(GrpLst.Count + 2, PntTab.Columns.Count)
 
-                      For CelRow = 3 To Ln84Tab.Rows.Count - 1
-                          Ln84Tab.Rows(CelRow).Height = Ln84Tab.Rows(2).Height
-                          For CelCol = 0 To Ln84Tab.Columns.Count - 1
-                              Ln84Tab.Cells(CelRow, CelCol).Alignment = Ln84Tab.Cells(2, CelCol).Alignment
-                              Ln84Tab.Cells(CelRow, CelCol).TextHeight = Ln84Tab.Cells(2, CelCol).TextHeight
+                      For CelRow = 3 To PntTab.Rows.Count - 1
+                          PntTab.Rows(CelRow).Height = PntTab.Rows(2).Height
+                          For CelCol = 0 To PntTab.Columns.Count - 1
+                              PntTab.Cells(CelRow, CelCol).Alignment = PntTab.Cells(2, CelCol).Alignment
+                              PntTab.Cells(CelRow, CelCol).TextHeight = PntTab.Cells(2, CelCol).TextHeight
                           Next
                       Next
 
-                      Ln84Tab.Cells(0, 0).Value = LbkTxt.Replace("[AliNam]", FrmStr)
+                      PntTab.Cells(0, 0).Value = TtlTxt.Replace("[AliNam]", AliNam)
 
                       Dim ItmRow As Integer = 2
                       For Each ItmPnt As SurveyPoint In GrpLst
@@ -747,37 +747,37 @@ Partial Public Class AppCommand
                           ' Station and offset are computed only with an alignment; otherwise
                           ' those cells stay empty.
                           If AliOid.IsValid = True Then
-                              Alignments.StationOffset(AliOid, ItmPnt.Northing, ItmPnt.Easting, CurStaX, CurOffY)
+                              Alignments.StationOffset(AliOid, ItmPnt.Northing, ItmPnt.Easting, CurSta, CurOfs)
                           End If
 
-                          For ItmCol = 0 To Ln84Tab.Columns.Count - 1
-                              Select Case Ln84Tab.Cells(1, ItmCol).TextString.ToUpper
+                          For ItmCol = 0 To PntTab.Columns.Count - 1
+                              Select Case PntTab.Cells(1, ItmCol).TextString.ToUpper
                                   Case "POINT", "PUNTO"
-                                      Ln84Tab.Cells(ItmRow, ItmCol).Value = ItmPnt.Point
+                                      PntTab.Cells(ItmRow, ItmCol).Value = ItmPnt.Point
                                   Case "NORTH", "NORTHING", "NORTE"
-                                      Ln84Tab.Cells(ItmRow, ItmCol).Value = ItmPnt.Northing.ToString(Luprec)
+                                      PntTab.Cells(ItmRow, ItmCol).Value = ItmPnt.Northing.ToString(Luprec)
                                   Case "EAST", "EASTING", "ESTE"
-                                      Ln84Tab.Cells(ItmRow, ItmCol).Value = ItmPnt.Easting.ToString(Luprec)
+                                      PntTab.Cells(ItmRow, ItmCol).Value = ItmPnt.Easting.ToString(Luprec)
                                   Case "ELEV", "ELEVATION", "ELEVACIÓN"
-                                      Ln84Tab.Cells(ItmRow, ItmCol).Value = ItmPnt.Elevation.ToString(Luprec)
+                                      PntTab.Cells(ItmRow, ItmCol).Value = ItmPnt.Elevation.ToString(Luprec)
                                   Case "DESCRIPTION", "DESCRIPCIÓN"
-                                      Ln84Tab.Cells(ItmRow, ItmCol).Value = ItmPnt.RawDescription
+                                      PntTab.Cells(ItmRow, ItmCol).Value = ItmPnt.RawDescription
                                   Case "STATION", "ESTACIÓN"
-                                      Ln84Tab.Cells(ItmRow, ItmCol).Value = IIf(AliOid.IsValid = True, CurStaX.ToString(StaFmt), "")
+                                      PntTab.Cells(ItmRow, ItmCol).Value = IIf(AliOid.IsValid = True, CurSta.ToString(StaFmt), "")
                                   Case "OFFSET", "COMPENSAR"
-                                      Ln84Tab.Cells(ItmRow, ItmCol).Value = IIf(AliOid.IsValid = True, CurOffY.ToString(Luprec), "")
+                                      PntTab.Cells(ItmRow, ItmCol).Value = IIf(AliOid.IsValid = True, CurOfs.ToString(Luprec), "")
                                   Case "LATITUDE", "LATITUD"
 
                                   Case "LONGITUDE", "LONGITUD"
 
                                   Case Else
-                                      Ln84Tab.Cells(ItmRow, ItmCol).Value = ""
+                                      PntTab.Cells(ItmRow, ItmCol).Value = ""
                               End Select
                           Next
                           ItmRow += 1
                       Next
 
-                      Ln84Tab.GenerateLayout()
+                      PntTab.GenerateLayout()
 
                   End If
 

@@ -256,15 +256,15 @@ Public Class AppXmlExport
                                 fw.WriteLine($"{StrDup(6, " ")}<Definition surfType='TIN' elevMax='{Ext.MaxPoint.Z.ToString(System.Globalization.CultureInfo.InvariantCulture)}' elevMin='{Ext.MinPoint.Z.ToString(System.Globalization.CultureInfo.InvariantCulture)}'>")
                                 fw.WriteLine($"{StrDup(8, " ")}<Pnts>")
 
-                                For Pntx As Integer = 0 To Pts.Count - 1
-                                    Dim Ptx As Point3d = Pts.Item(Pntx)
+                                For PntIdx As Integer = 0 To Pts.Count - 1
+                                    Dim TinPnt As Point3d = Pts.Item(PntIdx)
                                     ' Vertices are written in Y X Z order, to match the
                                     ' northing-first layout.
-                                    Dim Pty As String = FormattableString.Invariant($"{Ptx.Y} {Ptx.X} {Ptx.Z}")
+                                    Dim PntTxt As String = FormattableString.Invariant($"{TinPnt.Y} {TinPnt.X} {TinPnt.Z}")
 
                                     ' LandXML point ids here are 1-based, so list index 0 is
                                     ' written as id '1'.
-                                    fw.WriteLine($"{StrDup(10, " ")}<P id='{Format(Pntx + 1, "")}'>{Pty}</P>")
+                                    fw.WriteLine($"{StrDup(10, " ")}<P id='{Format(PntIdx + 1, "")}'>{PntTxt}</P>")
                                 Next
 
                                 fw.WriteLine($"{StrDup(8, " ")}</Pnts>")
@@ -307,14 +307,14 @@ Public Class AppXmlExport
     End Sub
 
     Private Sub AliAll_Click(sender As Object, e As EventArgs) Handles AliAll.Click
-        For Lst As Integer = 0 To AliLst.Items.Count - 1
-            AliLst.SetSelected(Lst, True)
+        For X As Integer = 0 To AliLst.Items.Count - 1
+            AliLst.SetSelected(X, True)
         Next
     End Sub
 
     Private Sub AliNon_Click(sender As Object, e As EventArgs) Handles AliNon.Click
-        For Lst As Integer = 0 To AliLst.Items.Count - 1
-            AliLst.SetSelected(Lst, False)
+        For X As Integer = 0 To AliLst.Items.Count - 1
+            AliLst.SetSelected(X, False)
         Next
     End Sub
 
@@ -404,26 +404,26 @@ Public Class AppXmlExport
     End Sub
 
     Private Sub ParAll_Click(sender As Object, e As EventArgs) Handles ParAll.Click
-        For Lst As Integer = 0 To ParLst.Items.Count - 1
-            ParLst.SetSelected(Lst, True)
+        For X As Integer = 0 To ParLst.Items.Count - 1
+            ParLst.SetSelected(X, True)
         Next
     End Sub
 
     Private Sub ParNon_Click(sender As Object, e As EventArgs) Handles ParNon.Click
-        For Lst As Integer = 0 To ParLst.Items.Count - 1
-            ParLst.SetSelected(Lst, False)
+        For X As Integer = 0 To ParLst.Items.Count - 1
+            ParLst.SetSelected(X, False)
         Next
     End Sub
 
     Private Sub PntAll_Click(sender As Object, e As EventArgs) Handles PntAll.Click
-        For Lst As Integer = 0 To PntLst.Items.Count - 1
-            PntLst.SetSelected(Lst, True)
+        For X As Integer = 0 To PntLst.Items.Count - 1
+            PntLst.SetSelected(X, True)
         Next
     End Sub
 
     Private Sub PntNon_Click(sender As Object, e As EventArgs) Handles PntNon.Click
-        For Lst As Integer = 0 To PntLst.Items.Count - 1
-            PntLst.SetSelected(Lst, False)
+        For X As Integer = 0 To PntLst.Items.Count - 1
+            PntLst.SetSelected(X, False)
         Next
     End Sub
 
@@ -432,14 +432,14 @@ Public Class AppXmlExport
     End Sub
 
     Private Sub SurAll_Click(sender As Object, e As EventArgs) Handles SurAll.Click
-        For Lst As Integer = 0 To SurLst.Items.Count - 1
-            SurLst.SetSelected(Lst, True)
+        For X As Integer = 0 To SurLst.Items.Count - 1
+            SurLst.SetSelected(X, True)
         Next
     End Sub
 
     Private Sub SurNon_Click(sender As Object, e As EventArgs) Handles SurNon.Click
-        For Lst As Integer = 0 To SurLst.Items.Count - 1
-            SurLst.SetSelected(Lst, False)
+        For X As Integer = 0 To SurLst.Items.Count - 1
+            SurLst.SetSelected(X, False)
         Next
     End Sub
 

@@ -906,17 +906,17 @@ Partial Public Class AppCommand
 
                   ' The anchor is the block position or the first vertex of the first leader line.
                   ' Other types use the origin.
-                  Dim SymBlk As Point3d = Point3d.Origin
+                  Dim AncPnt As Point3d = Point3d.Origin
                   If TypeOf (Obj) Is BlockReference Then
-                      SymBlk = CType(Obj, BlockReference).Position
+                      AncPnt = CType(Obj, BlockReference).Position
                   ElseIf TypeOf (Obj) Is MLeader Then
-                      SymBlk = CType(Obj, MLeader).GetVertex(0, 0)
+                      AncPnt = CType(Obj, MLeader).GetVertex(0, 0)
                   End If
 
                   Dim CurSta As Double, CurOff As Double
                   ' StationOffset takes northing (Y) before easting (X). Nothing is changed when
                   ' it returns False.
-                  If Alignments.StationOffset(AliOid, SymBlk.Y, SymBlk.X, CurSta, CurOff) = True Then
+                  If Alignments.StationOffset(AliOid, AncPnt.Y, AncPnt.X, CurSta, CurOff) = True Then
 
                       Dim CurStr = CurSta.ToString(MapDefault.AliStaFmt)
                       Dim OffStr As String = CurOff.ToString(GenFormat.FormatStr(SupExtDatabase.ActDbs.Luprec))
@@ -955,61 +955,61 @@ Partial Public Class AppCommand
 
                   If TypeOf (Obj) Is Table Then
 
-                      Dim MinTab As Table = CType(Obj, Table)
+                      Dim SymTab As Table = CType(Obj, Table)
 
                       ' Entry 2 "Y" counts block inserts in model space, entry 3 "Y" counts point
                       ' symbols, and the optional entry 4 sets the symbol size in the table.
-                      Dim sAli As String = XInfoArr(2).Value
-                      Dim sTyp As String = XInfoArr(3).Value
-                      Dim sLin As Double = 0.0
+                      Dim UseBlk As String = XInfoArr(2).Value
+                      Dim UseSym As String = XInfoArr(3).Value
+                      Dim SymSiz As Double = 0.0
                       If XInfoArr.Length > 4 Then
-                          sLin = XInfoArr(4).Value
+                          SymSiz = XInfoArr(4).Value
                       End If
 
                       Dim blkDic As Dictionary(Of String, String) = SupExtDatabase.BlockCommentDict(SupExtDatabase.ActDbs)
 
                       Dim mSpaceRec As BlockTableRecord = SupExtDatabase.ModelSpace(SupExtDatabase.ActDbs, OpenMode.ForWrite)
 
-                      Dim sd As New SortedDictionary(Of String, Integer)
+                      Dim CntDic As New SortedDictionary(Of String, Integer)
 
-                      If sAli = "Y" Then
+                      If UseBlk = "Y" Then
                           Dim blkCnt As Dictionary(Of String, Integer) = SupExtBlockRec.InsertCounts(mSpaceRec)
                           For Each kvp As KeyValuePair(Of String, Integer) In blkCnt
-                              If sd.ContainsKey(kvp.Key) = False Then
-                                  sd.Add(kvp.Key, kvp.Value)
+                              If CntDic.ContainsKey(kvp.Key) = False Then
+                                  CntDic.Add(kvp.Key, kvp.Value)
                               Else
                                   ' A name counted by both sources shows the sum.
-                                  sd(kvp.Key) += kvp.Value
+                                  CntDic(kvp.Key) += kvp.Value
                               End If
                           Next
                       End If
 
-                      If sTyp = "Y" Then
+                      If UseSym = "Y" Then
                           Dim symCnt As Dictionary(Of String, Integer) = TorneTix.Points.GetSymbols
                           For Each kvp As KeyValuePair(Of String, Integer) In symCnt
-                              If sd.ContainsKey(kvp.Key) = False Then
-                                  sd.Add(kvp.Key, kvp.Value)
+                              If CntDic.ContainsKey(kvp.Key) = False Then
+                                  CntDic.Add(kvp.Key, kvp.Value)
                               Else
-                                  sd(kvp.Key) += kvp.Value
+                                  CntDic(kvp.Key) += kvp.Value
                               End If
                           Next
                       End If
 
-                      SupExtTable.SetDataRowCount(MinTab, sd.Count)
-                      Dim ItmRow As Integer = SupExtTable.FirstRow(MinTab)
+                      SupExtTable.SetDataRowCount(SymTab, CntDic.Count)
+                      Dim ItmRow As Integer = SupExtTable.FirstRow(SymTab)
 
-                      For Each kvp As KeyValuePair(Of String, Integer) In sd
-                          For ItmCol = 0 To MinTab.Columns.Count - 1
-                              Select Case MinTab.Columns(ItmCol).Name
+                      For Each kvp As KeyValuePair(Of String, Integer) In CntDic
+                          For ItmCol = 0 To SymTab.Columns.Count - 1
+                              Select Case SymTab.Columns(ItmCol).Name
                                   Case "Symbol"
-                                      SupExtTable.SetBlock(MinTab, ItmRow, ItmCol, kvp.Key, sLin)
+                                      SupExtTable.SetBlock(SymTab, ItmRow, ItmCol, kvp.Key, SymSiz)
                                   Case "Name"
-                                      MinTab.Cells(ItmRow, ItmCol).Value = kvp.Key
+                                      SymTab.Cells(ItmRow, ItmCol).Value = kvp.Key
                                   Case "Count"
-                                      MinTab.Cells(ItmRow, ItmCol).Value = kvp.Value
+                                      SymTab.Cells(ItmRow, ItmCol).Value = kvp.Value
                                   Case "Description"
                                       If blkDic.ContainsKey(kvp.Key) = True Then
-                                          MinTab.Cells(ItmRow, ItmCol).Value = blkDic(kvp.Key)
+                                          SymTab.Cells(ItmRow, ItmCol).Value = blkDic(kvp.Key)
                                       End If
                               End Select
                           Next

@@ -478,10 +478,10 @@ Public Module CrvCmdUtils
                     pdobjAxiOut.BasePoint = ptRad
                     Dim pdorAxiOut As PromptDoubleResult = SupExtEditor.ActEdt().GetAngle(pdobjAxiOut)
                     If pdorAxiOut.Status = PromptStatus.OK Then
-                        Dim ptffEnd As Point3d
+                        Dim ptEnd As Point3d
                         ' The end point lies one radius from the center, so the arc keeps the
                         ' entered radius whatever out direction is given.
-                        ptffEnd = SupExtMath.PntPolar(ptRad, DotNetSupp.GenMath.Math2Azimuth(pdorAxiOut.Value), pdorRad.Value, Double.MinValue)
+                        ptEnd = SupExtMath.PntPolar(ptRad, DotNetSupp.GenMath.Math2Azimuth(pdorAxiOut.Value), pdorRad.Value, Double.MinValue)
                         Using trans As Transaction = SupExtDatabase.ActDbs().TransactionManager.StartTransaction()
                             Dim btr As BlockTableRecord = SupExtDatabase.ModelSpace(SupExtDatabase.ActDbs(), OpenMode.ForWrite)
                             Using ent As Arc = New Arc
@@ -489,11 +489,11 @@ Public Module CrvCmdUtils
                                 ent.Center = ptRad
                                 ' The turn of begin, end and center decides which end becomes
                                 ' StartAngle, since the Arc always sweeps counterclockwise.
-                                If Not SupExtPoint3d.Clockwise(New List(Of Point3d)({ptBeg, ptffEnd, ptRad})) Then
+                                If Not SupExtPoint3d.Clockwise(New List(Of Point3d)({ptBeg, ptEnd, ptRad})) Then
                                     ent.StartAngle = SupExtMath.AngleMath(ptRad, ptBeg)
-                                    ent.EndAngle = SupExtMath.AngleMath(ptRad, ptffEnd)
+                                    ent.EndAngle = SupExtMath.AngleMath(ptRad, ptEnd)
                                 Else
-                                    ent.StartAngle = SupExtMath.AngleMath(ptRad, ptffEnd)
+                                    ent.StartAngle = SupExtMath.AngleMath(ptRad, ptEnd)
                                     ent.EndAngle = SupExtMath.AngleMath(ptRad, ptBeg)
                                 End If
                                 ent.Radius = pdorRad.Value

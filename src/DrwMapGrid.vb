@@ -65,7 +65,7 @@ Public Class DrwMapGrid
 
             'Window data
 
-            Dim XTix As Double = ToDouble(TicSiz.Text) * 0.5
+            Dim TicHlf As Double = ToDouble(TicSiz.Text) * 0.5
             Dim SWEast As Double = ToDouble(LowEas.Text)
             Dim NEEast As Double = ToDouble(HghEas.Text)
             Dim XInt As Double = ToDouble(HorInt.Text)
@@ -75,12 +75,12 @@ Public Class DrwMapGrid
 
             'Number locations
 
-            Dim beg1 As Double
-            Dim end1 As Double
-            Dim x1 As Double
-            Dim beg2 As Double
-            Dim end2 As Double
-            Dim y1 As Double
+            Dim BegX As Double
+            Dim EndX As Double
+            Dim LabX As Double
+            Dim BegY As Double
+            Dim EndY As Double
+            Dim LabY As Double
 
             'Draw vertical gridlines
             Dim X As Double
@@ -91,16 +91,16 @@ Public Class DrwMapGrid
             For X = SWEast To NEEast Step XInt
                 ' Entity coordinates are relative to the south-west corner because the block is
                 ' inserted at (SWEast, SWNorth). Labels still print the absolute X and Y values.
-                beg1 = X - SWEast
-                end1 = X - SWEast
+                BegX = X - SWEast
+                EndX = X - SWEast
                 If IntLin.Checked = True Then
-                    ' This reduces to -XTix. In line mode each vertical line overshoots the window
+                    ' This reduces to -TicHlf. In line mode each vertical line overshoots the window
                     ' by half a tick at both ends.
-                    beg2 = SWNorth - XTix - SWNorth
-                    end2 = NENorth + XTix - SWNorth
+                    BegY = SWNorth - TicHlf - SWNorth
+                    EndY = NENorth + TicHlf - SWNorth
                     ' Disposing the wrapper after AddNewlyCreatedDBObject leaves the entity in the
                     ' database.
-                    Using Lin = New Line(New Point3d(beg1, beg2, 0), New Point3d(end1, end2, 0))
+                    Using Lin = New Line(New Point3d(BegX, BegY, 0), New Point3d(EndX, EndY, 0))
                         Lin.SetDatabaseDefaults()
                         Rcd.AppendEntity(Lin)
                         Tr.AddNewlyCreatedDBObject(Lin, True)
@@ -111,9 +111,9 @@ Public Class DrwMapGrid
                     ' horizontal segments come from the second loop, and together they form a
                     ' cross at each intersection.
                     For Y = SWNorth To NENorth Step YInt
-                        beg2 = Y - SWNorth - XTix
-                        end2 = Y - SWNorth + XTix
-                        Using Lin = New Line(New Point3d(beg1, beg2, 0), New Point3d(end1, end2, 0))
+                        BegY = Y - SWNorth - TicHlf
+                        EndY = Y - SWNorth + TicHlf
+                        Using Lin = New Line(New Point3d(BegX, BegY, 0), New Point3d(EndX, EndY, 0))
                             Lin.SetDatabaseDefaults()
                             Rcd.AppendEntity(Lin)
                             Tr.AddNewlyCreatedDBObject(Lin, True)
@@ -123,7 +123,7 @@ Public Class DrwMapGrid
 
                 'Draw labels along bottom
 
-                x1 = X - SWEast
+                LabX = X - SWEast
                 If LabBot.Checked = True Then
                     Dim Mtx As MText = New MText
                     Using Mtx
@@ -132,8 +132,8 @@ Public Class DrwMapGrid
                         ' grid: top-centre below the window, bottom-centre above it, middle-right
                         ' to the left and middle-left to the right.
                         Mtx.Attachment = AttachmentPoint.TopCenter
-                        y1 = SWNorth - SWNorth - LabOfs
-                        Mtx.Location = New Point3d(x1, y1, 0)
+                        LabY = SWNorth - SWNorth - LabOfs
+                        Mtx.Location = New Point3d(LabX, LabY, 0)
                         ' NumDec sets the decimals used in the label, and the prefix and suffix
                         ' are concatenated around it.
                         Mtx.Contents = HorPre.Text & Format(X, FormatStr(NumDec.Text, False)) & HorSuf.Text
@@ -148,8 +148,8 @@ Public Class DrwMapGrid
                     Using Mtx As MText = New MText
                         Mtx.SetDatabaseDefaults()
                         Mtx.Attachment = AttachmentPoint.BottomCenter
-                        y1 = NENorth - SWNorth + LabOfs
-                        Mtx.Location = New Point3d(x1, y1, 0)
+                        LabY = NENorth - SWNorth + LabOfs
+                        Mtx.Location = New Point3d(LabX, LabY, 0)
                         Mtx.Contents = HorPre.Text & Format(X, FormatStr(NumDec.Text, False)) & HorSuf.Text
                         Rcd.AppendEntity(Mtx)
                         Tr.AddNewlyCreatedDBObject(Mtx, True)
@@ -162,12 +162,12 @@ Public Class DrwMapGrid
 
             If VerDrw.Checked = True Then
             For Y = SWNorth To NENorth Step YInt
-                beg2 = Y - SWNorth
-                end2 = Y - SWNorth
+                BegY = Y - SWNorth
+                EndY = Y - SWNorth
                 If IntLin.Checked = True Then
-                    beg1 = SWEast - XTix - SWEast
-                    end1 = NEEast + XTix - SWEast
-                    Using Lin = New Line(New Point3d(beg1, beg2, 0), New Point3d(end1, end2, 0))
+                    BegX = SWEast - TicHlf - SWEast
+                    EndX = NEEast + TicHlf - SWEast
+                    Using Lin = New Line(New Point3d(BegX, BegY, 0), New Point3d(EndX, EndY, 0))
                         Lin.SetDatabaseDefaults()
                         Rcd.AppendEntity(Lin)
                         Tr.AddNewlyCreatedDBObject(Lin, True)
@@ -175,9 +175,9 @@ Public Class DrwMapGrid
 
                 Else
                     For X = SWEast To NEEast Step XInt
-                        beg1 = X - SWEast - XTix
-                        end1 = X - SWEast + XTix
-                        Using Lin = New Line(New Point3d(beg1, beg2, 0), New Point3d(end1, end2, 0))
+                        BegX = X - SWEast - TicHlf
+                        EndX = X - SWEast + TicHlf
+                        Using Lin = New Line(New Point3d(BegX, BegY, 0), New Point3d(EndX, EndY, 0))
                             Lin.SetDatabaseDefaults()
                             Rcd.AppendEntity(Lin)
                             Tr.AddNewlyCreatedDBObject(Lin, True)
@@ -187,13 +187,13 @@ Public Class DrwMapGrid
 
                 'Draw labels along left side
 
-                y1 = Y - SWNorth
+                LabY = Y - SWNorth
                 If LabLft.Checked = True Then
                     Using Mtx As MText = New MText
                         Mtx.SetDatabaseDefaults()
                         Mtx.Attachment = AttachmentPoint.MiddleRight
-                        x1 = SWEast - SWEast - TicOfs
-                        Mtx.Location = New Point3d(x1, y1, 0)
+                        LabX = SWEast - SWEast - TicOfs
+                        Mtx.Location = New Point3d(LabX, LabY, 0)
                         Mtx.Contents = VerPre.Text & Format(Y, FormatStr(NumDec.Text, False)) & VerSuf.Text
                         Rcd.AppendEntity(Mtx)
                         Tr.AddNewlyCreatedDBObject(Mtx, True)
@@ -206,8 +206,8 @@ Public Class DrwMapGrid
                     Using Mtx As MText = New MText
                         Mtx.SetDatabaseDefaults()
                         Mtx.Attachment = AttachmentPoint.MiddleLeft
-                        x1 = NEEast - SWEast + TicOfs
-                        Mtx.Location = New Point3d(x1, y1, 0)
+                        LabX = NEEast - SWEast + TicOfs
+                        Mtx.Location = New Point3d(LabX, LabY, 0)
                         Mtx.Contents = VerPre.Text & Format(Y, FormatStr(NumDec.Text, False)) & VerSuf.Text
                         Rcd.AppendEntity(Mtx)
                         Tr.AddNewlyCreatedDBObject(Mtx, True)
@@ -218,38 +218,38 @@ Public Class DrwMapGrid
 
             'Draw outer box
             If IntTic.Checked = True Then
-                beg1 = 0
-                beg2 = 0
-                end1 = 0
-                end2 = NENorth - SWNorth
-                Using Lin = New Line(New Point3d(beg1, beg2, 0), New Point3d(end1, end2, 0))
+                BegX = 0
+                BegY = 0
+                EndX = 0
+                EndY = NENorth - SWNorth
+                Using Lin = New Line(New Point3d(BegX, BegY, 0), New Point3d(EndX, EndY, 0))
                     Lin.SetDatabaseDefaults()
                     Rcd.AppendEntity(Lin)
                     Tr.AddNewlyCreatedDBObject(Lin, True)
                 End Using
-                beg1 = 0
-                beg2 = NENorth - SWNorth
-                end1 = NEEast - SWEast
-                end2 = NENorth - SWNorth
-                Using Lin = New Line(New Point3d(beg1, beg2, 0), New Point3d(end1, end2, 0))
+                BegX = 0
+                BegY = NENorth - SWNorth
+                EndX = NEEast - SWEast
+                EndY = NENorth - SWNorth
+                Using Lin = New Line(New Point3d(BegX, BegY, 0), New Point3d(EndX, EndY, 0))
                     Lin.SetDatabaseDefaults()
                     Rcd.AppendEntity(Lin)
                     Tr.AddNewlyCreatedDBObject(Lin, True)
                 End Using
-                beg1 = NEEast - SWEast
-                beg2 = NENorth - SWNorth
-                end1 = NEEast - SWEast
-                end2 = 0
-                Using Lin = New Line(New Point3d(beg1, beg2, 0), New Point3d(end1, end2, 0))
+                BegX = NEEast - SWEast
+                BegY = NENorth - SWNorth
+                EndX = NEEast - SWEast
+                EndY = 0
+                Using Lin = New Line(New Point3d(BegX, BegY, 0), New Point3d(EndX, EndY, 0))
                     Lin.SetDatabaseDefaults()
                     Rcd.AppendEntity(Lin)
                     Tr.AddNewlyCreatedDBObject(Lin, True)
                 End Using
-                beg1 = NEEast - SWEast
-                beg2 = 0
-                end1 = 0
-                end2 = 0
-                Using Lin = New Line(New Point3d(beg1, beg2, 0), New Point3d(end1, end2, 0))
+                BegX = NEEast - SWEast
+                BegY = 0
+                EndX = 0
+                EndY = 0
+                Using Lin = New Line(New Point3d(BegX, BegY, 0), New Point3d(EndX, EndY, 0))
                     Lin.SetDatabaseDefaults()
                     Rcd.AppendEntity(Lin)
                     Tr.AddNewlyCreatedDBObject(Lin, True)

@@ -721,9 +721,9 @@ Module DrwCmdUtils
 
                            MidPlinPoly.SetDatabaseDefaults()
 
-                           For Each MidPlipPnt As Point3d In MidPlinPointsList
+                           For Each MidPlinPnt As Point3d In MidPlinPointsList
 
-                              MidPlinPoly.AddVertexAt(MidPlinPoly.NumberOfVertices, SupExtPoint3d.To2D(MidPlipPnt), 0, 0, 0)
+                              MidPlinPoly.AddVertexAt(MidPlinPoly.NumberOfVertices, SupExtPoint3d.To2D(MidPlinPnt), 0, 0, 0)
 
                            Next
 
@@ -1085,20 +1085,20 @@ Module DrwCmdUtils
 
                      Dim offColn As DBObjectCollection = bndPlin.GetOffsetCurves(offDist)
 
-                     For Each objId As DBObject In offColn
+                     For Each offObj As DBObject In offColn
 
-                        BlkRec.AppendEntity(objId)
+                        BlkRec.AppendEntity(offObj)
 
-                        Trans.AddNewlyCreatedDBObject(objId, True)
+                        Trans.AddNewlyCreatedDBObject(offObj, True)
 
-                        Dim oId As Entity = objId.ObjectId.GetObject(OpenMode.ForWrite)
+                        Dim offEnt As Entity = offObj.ObjectId.GetObject(OpenMode.ForWrite)
 
-                        If TypeOf oId Is Polyline Then
-                           Dim plyId As Polyline = DirectCast(oId, Polyline)
-                           If plyId.Area < bndArea Then
+                        If TypeOf offEnt Is Polyline Then
+                           Dim offPly As Polyline = DirectCast(offEnt, Polyline)
+                           If offPly.Area < bndArea Then
                               ' Vertices of the inward offset become extra seed points, so cells
                               ' of outside points that reach into the boundary are traced as well.
-                              offPntLst = SupExtEntity.Points(plyId, dblOffset)
+                              offPntLst = SupExtEntity.Points(offPly, dblOffset)
                            End If
                         End If
 
@@ -1138,9 +1138,9 @@ Module DrwCmdUtils
 
                   For Each plgPnt As Point3d In plgPntsList
                      ' Islands are not detected, so each seed yields the single loop around it.
-                     For Each bishObj As DBObject In SupExtEditor.ActEdt().TraceBoundary(plgPnt, False)
-                        If TypeOf bishObj Is Teigha.DatabaseServices.Region Then
-                           For Each curObj As Polyline In SupExtRegion.ToPolylines(DirectCast(bishObj, Teigha.DatabaseServices.Region))
+                     For Each bndObj As DBObject In SupExtEditor.ActEdt().TraceBoundary(plgPnt, False)
+                        If TypeOf bndObj Is Teigha.DatabaseServices.Region Then
+                           For Each curObj As Polyline In SupExtRegion.ToPolylines(DirectCast(bndObj, Teigha.DatabaseServices.Region))
                               ' Several seeds can lie in the same cell and trace the same loop.
                               ' Equal extents are treated as the same polygon and are added once.
                               If actExts.Contains(curObj.GeometricExtents) = False Then
@@ -1150,8 +1150,8 @@ Module DrwCmdUtils
                                  plgPolIdLst.Add(curObj.ObjectId)
                               End If
                            Next
-                        ElseIf TypeOf bishObj Is Polyline Then
-                           Dim curObj As Polyline = DirectCast(bishObj, Polyline)
+                        ElseIf TypeOf bndObj Is Polyline Then
+                           Dim curObj As Polyline = DirectCast(bndObj, Polyline)
                            If actExts.Contains(curObj.GeometricExtents) = False Then
                               BlkRec.AppendEntity(curObj)
                               Trans.AddNewlyCreatedDBObject(curObj, True)
@@ -1188,7 +1188,7 @@ Module DrwCmdUtils
 
                End Using
 
-               Dim polPointsLst As New List(Of ObjectId)
+               Dim pntPolIdLst As New List(Of ObjectId)
 
                Using Trans As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
 
@@ -1196,9 +1196,9 @@ Module DrwCmdUtils
 
                      Dim actPnt As SurveyPoint = Nothing
 
-                     Dim plyId As Polyline = DirectCast(plgId.GetObject(OpenMode.ForWrite), Polyline)
+                     Dim plgPly As Polyline = DirectCast(plgId.GetObject(OpenMode.ForWrite), Polyline)
 
-                     Dim plyPnt As List(Of Point3d) = SupExtCurve.Points(plyId)
+                     Dim plyPnt As List(Of Point3d) = SupExtCurve.Points(plgPly)
 
                      ' A polygon is assigned to the first survey point it encloses.
                      For Each Pnt As SurveyPoint In PntList
@@ -1229,13 +1229,13 @@ Module DrwCmdUtils
                            For Each plySeg As Segment In pntSeg
                               For PlyIdx As Integer = 0 To plyPnt.Count - 2
 
-                                 Dim Int As Integer = SupExtMath.PntIntDirDir(plySeg.BegPnt,
+                                 Dim IntRes As Integer = SupExtMath.PntIntDirDir(plySeg.BegPnt,
                                                                               plySeg.EndPnt,
                                                                               plyPnt(PlyIdx),
                                                                               plyPnt(PlyIdx + 1),
                                                                               intPnt)
 
-                                 If Int > 0 Then
+                                 If IntRes > 0 Then
 
                                     ' An outside point's cell is recognised by geometry: a
                                     ' Thiessen edge is the perpendicular bisector of a Delaunay
@@ -1280,9 +1280,9 @@ Module DrwCmdUtils
                            plgAttr.Add(keyVal.Key, keyVal.Value)
                         Next
 
-                        SupExtEntity.SetExtended(plyId, plgAttr, "DSMW_XDATA")
+                        SupExtEntity.SetExtended(plgPly, plgAttr, "DSMW_XDATA")
 
-                        polPointsLst.Add(plgId)
+                        pntPolIdLst.Add(plgId)
 
                         ' A matched outside point is removed, so it cannot claim a second polygon.
                         If behPntLst.Contains(actPnt) = True Then
@@ -1324,7 +1324,7 @@ Module DrwCmdUtils
                      ' This transaction only reads, so it is disposed without a commit.
                      Using SupExtDatabase.ActDbs.TransactionManager.StartTransaction()
 
-                        For Each plgId As ObjectId In polPointsLst
+                        For Each plgId As ObjectId In pntPolIdLst
 
                            Dim polPln As Polyline = plgId.GetObject(OpenMode.ForRead)
                            Dim polDtl As Dictionary(Of String, String) = SupExtEntity.GetExtended(polPln, "DSMW_XDATA")

@@ -706,19 +706,19 @@ Public Class AppXmlImport
                                         ' For example, "100 200 5 110 210 6" makes two points,
                                         ' (200,100,5) and (210,110,6).
                                         Dim PntCnt As Int32 = (UBound(Points) + 1) / 3
-                                        Dim LstSp2 As New List(Of Point3d)
+                                        Dim PlnPts As New List(Of Point3d)
 
                                         For PIdx As Int32 = 1 To PntCnt
                                             '
                                             Dim PntY As Double = Points(PIdx * 3 - 3)
                                             Dim PntX As Double = Points(PIdx * 3 - 2)
                                             Dim PntZ As Double = IIf(UBound(Points) > 1, CDbl(Points(PIdx * 3 - 1)), 0.0)
-                                            LstSp2.Add(New Point3d(PntX, PntY, PntZ))
+                                            PlnPts.Add(New Point3d(PntX, PntY, PntZ))
                                         Next
 
                                         ' The polyline is built open; the False argument means it
                                         ' is not closed.
-                                        Dim BrkPln As New Polyline3d(Poly3dType.SimplePoly, SupExtPntCollection.ToCollection(LstSp2), False)
+                                        Dim BrkPln As New Polyline3d(Poly3dType.SimplePoly, SupExtPntCollection.ToCollection(PlnPts), False)
                                         BrkPln.SetDatabaseDefaults()
                                         BrkPln.LayerId = BrkLid
                                         ' ColorIndex 256 means the colour is ByLayer.
@@ -743,17 +743,17 @@ Public Class AppXmlImport
                                         ' Boundaries are read in the same triple order as
                                         ' breaklines and are also left open.
                                         Dim PntCnt As Int32 = (UBound(Points) + 1) / 3
-                                        Dim LstSp2 As New List(Of Point3d)
+                                        Dim PlnPts As New List(Of Point3d)
 
                                         For PIdx As Int32 = 1 To PntCnt
 
                                             Dim PntY As Double = Points(PIdx * 3 - 3)
                                             Dim PntX As Double = Points(PIdx * 3 - 2)
                                             Dim PntZ As Double = IIf(UBound(Points) > 1, CDbl(Points(PIdx * 3 - 1)), 0.0)
-                                            LstSp2.Add(New Point3d(PntX, PntY, PntZ))
+                                            PlnPts.Add(New Point3d(PntX, PntY, PntZ))
                                         Next
 
-                                        Dim BndPln As New Polyline3d(Poly3dType.SimplePoly, SupExtPntCollection.ToCollection(LstSp2), False)
+                                        Dim BndPln As New Polyline3d(Poly3dType.SimplePoly, SupExtPntCollection.ToCollection(PlnPts), False)
                                         BndPln.SetDatabaseDefaults()
                                         BndPln.LayerId = BndLid
                                         BndPln.ColorIndex = 256
@@ -778,12 +778,12 @@ Public Class AppXmlImport
                                         ' A PntList2D holds northing and easting pairs, and the
                                         ' height comes from the elev attribute. For example, "100
                                         ' 200 110 210" gives (200,100) and (210,110).
-                                        Dim LstPnt2 As New List(Of String)(LstCrd.InnerText.Trim.Split(" "c))
+                                        Dim CrdLst As New List(Of String)(LstCrd.InnerText.Trim.Split(" "c))
 
-                                        For PntIdx As Int32 = 1 To (LstPnt2.Count / 2)
+                                        For PntIdx As Int32 = 1 To (CrdLst.Count / 2)
                                             '
-                                            Dim PntY As Double = DotNetSupp.GenStrings.ToDouble(LstPnt2(PntIdx * 2 - 2))
-                                            Dim PntX As Double = DotNetSupp.GenStrings.ToDouble(LstPnt2(PntIdx * 2 - 1))
+                                            Dim PntY As Double = DotNetSupp.GenStrings.ToDouble(CrdLst(PntIdx * 2 - 2))
+                                            Dim PntX As Double = DotNetSupp.GenStrings.ToDouble(CrdLst(PntIdx * 2 - 1))
                                             LstPnt.Add(New Point2d(PntX, PntY))
                                         Next
                                         '

@@ -155,7 +155,7 @@ Module ComSupport
                 Dim InxFin As String = LocRow("_CRDEND_").ToString
                 ' Rows without numeric start and end indices draw nothing.
                 If IsNumeric(InxBeg) AndAlso IsNumeric(InxFin) Then
-                  Dim Clo1 As Boolean = False
+                  Dim PlyClo As Boolean = False
                   Dim CrdLst As New List(Of Point3d)
                   Dim IdxBeg As Integer = InxBeg
                   Dim IdxFin As Integer = InxFin
@@ -168,11 +168,11 @@ Module ComSupport
                   ' the polyline is flagged closed.
                   If CrdLst.IsClosed Then
                     CrdLst = CrdLst.Closed(False, 0.00000001)
-                    Clo1 = True
+                    PlyClo = True
                   End If
                   Dim PlyObj As Polyline = ActSpc.AddLwPolyline(CrdLst, Nothing)
                   PlyObj.LayerId = LayObj
-                  PlyObj.Closed = Clo1
+                  PlyObj.Closed = PlyClo
                   '==========================================================
                   If ImpExt Then
                     Dim FldLst As New Dictionary(Of String, String)

@@ -234,10 +234,10 @@ Public Class ComWebElev
                     ' Rows run from the top edge downward, so Y decreases as the pixel row
                     ' increases.
                     Dim YinRow As Double = MinPnt.Y
-                    For XinRow As Integer = 0 To ZenBmp.Height - 1
+                    For PixRow As Integer = 0 To ZenBmp.Height - 1
                         CalX = MinPnt.X
-                        For XinCol As Integer = 0 To ZenBmp.Width - 1
-                            Dim PixClr As Color = ZenBmp.GetPixel(XinCol, XinRow)
+                        For PixCol As Integer = 0 To ZenBmp.Width - 1
+                            Dim PixClr As Color = ZenBmp.GetPixel(PixCol, PixRow)
                             ' Terrarium tiles pack elevation into the pixel as R*256 + G + B/256 -
                             ' 32768 metres. For example R=128, G=100, B=128 gives 32768 + 100 +
                             ' 0.5 - 32768 = 100.5.
@@ -487,12 +487,12 @@ Friend Module MapCommon
             UneSpn += AdvFac * (LabSpc + 1)
         Next
         'Adjust Position Backwards By 1/2 Span
-        Dim CenTxt As Double = UneSpn * 0.5
+        Dim BakAng As Double = UneSpn * 0.5
         Dim LinVal As New List(Of DBText)
         For Each LinTxt As DBText In RetVal
             ' Each character is placed back on the InrDis radius, and its rotation is recomputed
             ' from the new position.
-            LinTxt.Position = SupExtMath.PntPolar(CenPnt, SupExtMath.Azimuth(CenPnt, LinTxt.Position) - CenTxt, InrDis, Double.MinValue)
+            LinTxt.Position = SupExtMath.PntPolar(CenPnt, SupExtMath.Azimuth(CenPnt, LinTxt.Position) - BakAng, InrDis, Double.MinValue)
             LinTxt.Rotation = SupExtMath.AngleMath(CenPnt, LinTxt.Position) + 4.7122
             ' Colour index 0 makes the characters take their colour from the containing block.
             LinTxt.ColorIndex = 0

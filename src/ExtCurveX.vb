@@ -233,8 +233,8 @@ Public Class ExtCurveX : Implements IDisposable
             If EndAzi > BegAzi Then EndAzi -= 360
             Dlt = -Dlt
         End If
-        For DesFld As Double = BegAzi + Dlt To EndAzi Step Dlt
-            Pnts.Add(SupExtMath.PntPolar(CenPnt, DesFld, Radius, Double.MinValue))
+        For CurAzi As Double = BegAzi + Dlt To EndAzi Step Dlt
+            Pnts.Add(SupExtMath.PntPolar(CenPnt, CurAzi, Radius, Double.MinValue))
         Next
         Return Pnts
     End Function

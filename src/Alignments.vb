@@ -276,7 +276,7 @@ Module Alignments
         PnoOpts.AddAllowedClass(GetType(Polyline), True)
         '
         Dim PerRes As PromptEntityResult = ActEdt.GetEntity(PnoOpts)
-        If DirectCast(PerRes, PromptResult).Status = PromptStatus.OK Then
+        If PerRes.Status = PromptStatus.OK Then
             Dim AliOid As ObjectId = PerRes.ObjectId
             ' The transaction only reads, so leaving it uncommitted loses nothing.
             Using Tr As Transaction = ActDbs.TransactionManager.StartTransaction

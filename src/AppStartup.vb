@@ -310,15 +310,15 @@ Public Class AppStartup : Implements Teigha.Runtime.IExtensionApplication
                                         Dim AttOid As ObjectId = CType(AttObj, ObjectId)
                                         Dim CurAtr As Teigha.DatabaseServices.AttributeReference = AttOid.GetObject(OpenMode.ForWrite)
                                         Dim AtrAzi As Double = DotNetSupp.GenMath.Math2Azimuth(CurBlk.Rotation)
-                                        Dim ChaHgt As Double = NewSiz - CType(CurAtr, DBText).Height
+                                        Dim ChaHgt As Double = NewSiz - CurAtr.Height
                                         If CurAtr.Tag = "TOPLINE" Then
-                                            CType(CurAtr, DBText).AlignmentPoint = PntPolar(CType(CurAtr, DBText).AlignmentPoint, (AtrAzi + 270), ChaHgt, Double.MinValue)
+                                            CurAtr.AlignmentPoint = PntPolar(CurAtr.AlignmentPoint, (AtrAzi + 270), ChaHgt, Double.MinValue)
                                         ElseIf CurAtr.Tag = "BOTLINE" Then
-                                            CType(CurAtr, DBText).AlignmentPoint = PntPolar(CType(CurAtr, DBText).AlignmentPoint, (AtrAzi + 90), ChaHgt, Double.MinValue)
+                                            CurAtr.AlignmentPoint = PntPolar(CurAtr.AlignmentPoint, (AtrAzi + 90), ChaHgt, Double.MinValue)
                                         End If
                                         ' The height is set only after the shift, because ChaHgt
                                         ' needs the old height.
-                                        CType(CurAtr, DBText).Height = ActDbs.Textsize                  '*** Rescale Point Lable ***
+                                        CurAtr.Height = ActDbs.Textsize                  '*** Rescale Point Lable ***
                                         CurAtr.Dispose()
                                     Next
                                 End If

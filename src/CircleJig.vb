@@ -29,8 +29,8 @@ Friend Class CircleJig
         ' away gives radius 2.5.
         PromptOpts.BasePoint = JigCen
         PromptOpts.UseBasePoint = True
-        PromptOpts.UserInputControls = CType(UserInputControls.NoZeroResponseAccepted _
-                     Or UserInputControls.NoNegativeResponseAccepted, UserInputControls)
+        PromptOpts.UserInputControls = UserInputControls.NoZeroResponseAccepted _
+                     Or UserInputControls.NoNegativeResponseAccepted
         Dim JigResult As PromptDoubleResult = JigPmt.AcquireDistance(PromptOpts)
         If JigResult.Status = PromptStatus.OK Then
             ' An unchanged distance returns NoChange so Update and the redraw are skipped.

@@ -181,8 +181,8 @@ Partial Public Class AppCommand
                 ' The fixed GUID identifies this palette to the host. Changing it makes the host
                 ' treat it as a different palette.
                 CurTrk = New PaletteSet("PrjCurTrk", New Guid("1CE6A13F-A2E3-473F-BEAC-980A4BB56CE6"))
-                Dim tstctl As New PrjCursorTrack()
-                CurTrk.Add("PrjCurTrk", tstctl)
+                Dim trkctl As New PrjCursorTrack()
+                CurTrk.Add("PrjCurTrk", trkctl)
                 ' This minimum size keeps the tracking control from shrinking below a usable
                 ' layout when the user resizes it.
                 CurTrk.MinimumSize = New System.Drawing.Size(250, 100)

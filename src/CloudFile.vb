@@ -213,23 +213,23 @@ Public Class CloudFile
   Public Sub ApplyRelative(ByVal HorTol As Double, ByVal VerTol As Double, ByVal RetInt As Integer)
     'Compare points and mark higher or lower points (in range) as Destroy
     Dim prgVal As Integer, prgLst As Integer 'Progress Value
-    Dim dirRat As Double 'Horizontal X Offset
+    Dim xdtVal As Double 'Horizontal X Offset
     Dim vdtVal As Double 'Vertical Offset
     Dim datRec As CloudSupport.CloudPoint = Nothing
-    Dim datCnt As Integer = _DatLst.Count - 1
+    Dim lstInd As Integer = _DatLst.Count - 1
     SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Evaluating:", 100)
-    For datInd As Integer = 0 To datCnt
+    For datInd As Integer = 0 To lstInd
       If Me._DatLst(datInd).S = 1 Then 'Only process active points
-        For tstInd As Integer = 0 To datCnt
+        For tstInd As Integer = 0 To lstInd
           If Me._DatLst(tstInd).S = 1 Then 'Only compare to curent active points
             If datInd.Equals(tstInd) = False Then
               vdtVal = Me._DatLst(datInd).Z - Me._DatLst(tstInd).Z 'Vertical Offset
               ' The cheap vertical test runs first; the horizontal distance is only computed for
               ' pairs within VerTol.
               If Math.Abs(vdtVal) <= VerTol Then
-                dirRat = Me._DatLst(datInd).X - Me._DatLst(tstInd).X 'Horizontal X Offset
-                Dim hdtVal As Double = Me._DatLst(datInd).Y - Me._DatLst(tstInd).Y 'Horizontal Y Offset
-                If (Math.Sqrt((hdtVal * hdtVal) + (dirRat * dirRat)) <= HorTol) Then
+                xdtVal = Me._DatLst(datInd).X - Me._DatLst(tstInd).X 'Horizontal X Offset
+                Dim ydtVal As Double = Me._DatLst(datInd).Y - Me._DatLst(tstInd).Y 'Horizontal Y Offset
+                If (Math.Sqrt((ydtVal * ydtVal) + (xdtVal * xdtVal)) <= HorTol) Then
                   ' RetInt -1 keeps the lower point by destroying the current one when it is
                   ' higher. RetInt 1 keeps the higher point by destroying the lower test point.
                   ' Any other value marks nothing. With RetInt -1, points at Z 10.0 and 10.1
@@ -248,10 +248,10 @@ Public Class CloudFile
             End If
           End If
         Next
-        ' Percent done as an integer: datCnt 1000 and datInd 10 give 1. Math.Max avoids dividing
+        ' Percent done as an integer: lstInd 1000 and datInd 10 give 1. Math.Max avoids dividing
         ' by zero when there is one point. The bar is bumped only when the percent changes, about
         ' 100 times in line with ProgressInit, and inactive outer points do not advance it.
-        prgVal = CInt((datInd / Math.Max(datCnt, 1)) * 100)
+        prgVal = CInt((datInd / Math.Max(lstInd, 1)) * 100)
         If prgVal <> prgLst Then
           SupExtEditor.ProgressBump(SupExtEditor.ActEdt)
           prgLst = prgVal

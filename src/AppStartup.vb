@@ -342,8 +342,8 @@ Public Class AppStartup : Implements Teigha.Runtime.IExtensionApplication
             Dim PntLst As List(Of SurveyPoint) = Points.GetAll()
             If PntLst.Count > 0 Then
                 For Each CurPnt As SurveyPoint In PntLst
-                    Dim PnLOid As ObjectId = CurPnt.ObjectId
-                    Dim BlkRef As BlockReference = PnLOid.GetObject(OpenMode.ForRead)
+                    Dim PntOid As ObjectId = CurPnt.ObjectId
+                    Dim BlkRef As BlockReference = PntOid.GetObject(OpenMode.ForRead)
                     If BlkRef.AttributeCollection.Count > 0 Then
                         For Each AttObj As Object In BlkRef.AttributeCollection
                             Dim AtrOid As ObjectId = CType(AttObj, ObjectId)

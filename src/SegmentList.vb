@@ -468,9 +468,9 @@ Public Module SegmentList
             Dim EndPnt As Point3d = Returns.GetPoint3dAt(i + 1)
             ' A bulge is set only where a segment matches the vertex pair in either direction.
             ' Other vertices keep a bulge of 0.
-            Dim SupExtSegment As Segment = FindByEnds(SegLst, BegPnt, EndPnt)
-            If Not SupExtSegment Is Nothing Then
-                Returns.SetBulgeAt(i, SupExtSegment.BulFac)
+            Dim FndSeg As Segment = FindByEnds(SegLst, BegPnt, EndPnt)
+            If Not FndSeg Is Nothing Then
+                Returns.SetBulgeAt(i, FndSeg.BulFac)
             End If
         Next
 

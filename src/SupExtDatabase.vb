@@ -291,10 +291,10 @@ Public Module SupExtDatabase
 		' Group code 8 is the layer name in the selection filter. The selection covers the active
 		' editor's drawing.
 		FltArr(0) = New TypedValue(8, LayNam)
-		Dim EntOid As PromptSelectionResult = ActEdt.SelectAll(New SelectionFilter(FltArr))
+		Dim SelRes As PromptSelectionResult = ActEdt.SelectAll(New SelectionFilter(FltArr))
 		' When nothing matches, Value is Nothing and nothing is erased.
-		If Not EntOid.Value Is Nothing Then
-			Using ObjCln As New ObjectIdCollection(EntOid.Value.GetObjectIds)
+		If Not SelRes.Value Is Nothing Then
+			Using ObjCln As New ObjectIdCollection(SelRes.Value.GetObjectIds)
 				For Each EntTyp As ObjectId In ObjCln
 					Using TmpEnt As Entity = TrnMgr.GetObject(EntTyp, OpenMode.ForWrite)
 						TmpEnt.Erase()
@@ -306,16 +306,16 @@ Public Module SupExtDatabase
 
 	<Extension()>
 	Public Function LayerList(ByRef DatBas As Database, Optional IncXrf As Boolean = False) As List(Of String)
-		Dim OutStr As Boolean = False
+		Dim AddFlg As Boolean = False
 		LayerList = New List(Of String)
 		Dim LayTbl As LayerTable = DatBas.LayerTableId.GetObject(OpenMode.ForRead)
 		For Each TabRec As ObjectId In LayTbl
 			Dim LayRec As LayerTableRecord = TabRec.GetObject(OpenMode.ForRead)
-			OutStr = True
+			AddFlg = True
 			' A "|" in a symbol name marks it as coming from an external reference. Such names are
 			' dropped unless IncXrf is True.
-			If InStr(LayRec.Name, "|") > 0 And IncXrf = False Then OutStr = False
-			If OutStr Then LayerList.Add(LayRec.Name)
+			If InStr(LayRec.Name, "|") > 0 And IncXrf = False Then AddFlg = False
+			If AddFlg Then LayerList.Add(LayRec.Name)
 		Next TabRec
 	End Function
 
@@ -507,9 +507,9 @@ Public Module SupExtDatabase
 		For Each TabId As ObjectId In LtpTbl
 			Dim LtpRec As LinetypeTableRecord = TabId.GetObject(OpenMode.ForRead, False)
 			If LtpRec.IsErased = False Then
-				Dim OutStr As Boolean = True
-				If InStr(LtpRec.Name, "|") > 0 And IncXrf = False Then OutStr = False
-				If OutStr Then LtypeList.Add(LtpRec.Name)
+				Dim AddFlg As Boolean = True
+				If InStr(LtpRec.Name, "|") > 0 And IncXrf = False Then AddFlg = False
+				If AddFlg Then LtypeList.Add(LtpRec.Name)
 			End If
 		Next TabId
 	End Function
@@ -763,10 +763,10 @@ Public Module SupExtDatabase
 		For Each TabPar As DictionaryEntry In TabDic
 			Dim TabSyl As TableStyle = TabPar.Value.GetObject(OpenMode.ForRead)
 			If TabSyl.IsErased = False Then
-				Dim OutStr As Boolean = True
-				If InStr(TabSyl.Name, "|") > 0 And IncXrf = False Then OutStr = False
+				Dim AddFlg As Boolean = True
+				If InStr(TabSyl.Name, "|") > 0 And IncXrf = False Then AddFlg = False
 				' Keys are upper-cased, so lookups in this dictionary must use upper-case names.
-				If OutStr Then TableStyleDictionary.Add(TabSyl.Name.ToUpper, TabSyl.ObjectId)
+				If AddFlg Then TableStyleDictionary.Add(TabSyl.Name.ToUpper, TabSyl.ObjectId)
 			End If
 		Next TabPar
 	End Function
@@ -801,9 +801,9 @@ Public Module SupExtDatabase
 			Dim TxtTyp As TextStyleTableRecord = TabId.GetObject(OpenMode.ForRead)
 			' Styles that hold shape files are not text styles and are left out.
 			If TxtTyp.IsErased = False AndAlso TxtTyp.IsShapeFile = False Then
-				Dim OutStr As Boolean = True
-				If InStr(TxtTyp.Name, "|") > 0 And IncXrf = False Then OutStr = False
-				If OutStr Then StyleDictionary.Add(TxtTyp.Name.ToUpper, TabId)
+				Dim AddFlg As Boolean = True
+				If InStr(TxtTyp.Name, "|") > 0 And IncXrf = False Then AddFlg = False
+				If AddFlg Then StyleDictionary.Add(TxtTyp.Name.ToUpper, TabId)
 			End If
 		Next TabId
 	End Function
@@ -814,9 +814,9 @@ Public Module SupExtDatabase
 		For Each TabRec As ObjectId In TxtTbl
 			Dim TxtRec As TextStyleTableRecord = TabRec.GetObject(OpenMode.ForRead)
 			If TxtRec.IsErased = False AndAlso TxtRec.IsShapeFile = False Then
-				Dim OutStr As Boolean = True
-				If InStr(TxtRec.Name, "|") > 0 And IncXrf = False Then OutStr = False
-				If OutStr Then StyleList.Add(TxtRec.Name.ToUpper)
+				Dim AddFlg As Boolean = True
+				If InStr(TxtRec.Name, "|") > 0 And IncXrf = False Then AddFlg = False
+				If AddFlg Then StyleList.Add(TxtRec.Name.ToUpper)
 			End If
 		Next TabRec
 	End Function

@@ -203,9 +203,9 @@ Public Module SupExtPoint3d
     ''' <remarks></remarks>
     Public Function Nudged(ByVal OrgPnt As Point3d, Optional UseFac As Double = 0.0001) As Point3d
 
-        Dim intVal As New Random
+        Dim RndGen As New Random
         ' The offset lies in [0, UseFac * 10), so the default of 0.0001 allows up to 0.001.
-        Dim offDis As Double = intVal.NextDouble * UseFac * 10
+        Dim offDis As Double = RndGen.NextDouble * UseFac * 10
 
         ' Direction depends on the clock: seconds 31 to 59 move +X and -Y, otherwise -X and +Y.
         ' Elevation is never changed.
@@ -1744,34 +1744,34 @@ Public Module SupExtPoint3d
 
     Public Function InteriorPts(ByVal PntLst As List(Of Point3d)) As List(Of Point3d)
 
-        ' Each slot keeps the point furthest along one diagonal. Eas minimises X + Y, Nor
-        ' maximises X - Y, Wes maximises Y - X and Sou maximises X + Y. Strict comparisons keep
+        ' Each slot keeps the point furthest along one diagonal. SouWes minimises X + Y, SouEas
+        ' maximises X - Y, NorWes maximises Y - X and NorEas maximises X + Y. Strict comparisons keep
         ' the earlier point on ties.
-        Dim Eas As Point3d = PntLst(0)
-        Dim Nor As Point3d = PntLst(0)
-        Dim Wes As Point3d = PntLst(0)
-        Dim Sou As Point3d = PntLst(0)
+        Dim SouWes As Point3d = PntLst(0)
+        Dim SouEas As Point3d = PntLst(0)
+        Dim NorWes As Point3d = PntLst(0)
+        Dim NorEas As Point3d = PntLst(0)
 
         'Get the limiting points from the database
         For anyPnt As Integer = 0 To PntLst.Count - 1
 
             Dim curPnt As Point3d = PntLst(anyPnt)
 
-            If -curPnt.X - curPnt.Y > -Eas.X - Eas.Y Then Eas = curPnt
-            If curPnt.X - curPnt.Y > Nor.X - Nor.Y Then Nor = curPnt
-            If -curPnt.X + curPnt.Y > -Wes.X + Wes.Y Then Wes = curPnt
-            If curPnt.X + curPnt.Y > Sou.X + Sou.Y Then Sou = curPnt
+            If -curPnt.X - curPnt.Y > -SouWes.X - SouWes.Y Then SouWes = curPnt
+            If curPnt.X - curPnt.Y > SouEas.X - SouEas.Y Then SouEas = curPnt
+            If -curPnt.X + curPnt.Y > -NorWes.X + NorWes.Y Then NorWes = curPnt
+            If curPnt.X + curPnt.Y > NorEas.X + NorEas.Y Then NorEas = curPnt
         Next
 
         'Create a list of the four extreme values and return
-        Return New List(Of Point3d)({Wes, Eas, Nor, Sou})
+        Return New List(Of Point3d)({NorWes, SouWes, SouEas, NorEas})
 
     End Function
 
     Public Function InteriorExt(ByVal PntLst As List(Of Point3d)) As Extents3d
 
         Dim intPts As List(Of Point3d) = InteriorPts(PntLst)
-        ' Reads the list as returned: index 0 is Wes, 1 is Eas, 2 is Nor, 3 is Sou.
+        ' Reads the list as returned: index 0 is NorWes, 1 is SouWes, 2 is SouEas, 3 is NorEas.
         Dim greX As Double = intPts(1).X
         Dim greY As Double = intPts(1).Y
         Dim lesX As Double = intPts(2).X
@@ -1880,8 +1880,8 @@ Public Module SupExtPoint3d
                 Dim chkElv As Double = GenDouble.RoundTo(ChkPnt.Z, RndDec)
 
                 For Each wrkPnt As Point3d In ChkLst
-                    Dim usePnt As Double = GenDouble.RoundTo(wrkPnt.Z, RndDec)
-                    If Math.Abs(usePnt - chkElv) > 0.0 Then
+                    Dim useElv As Double = GenDouble.RoundTo(wrkPnt.Z, RndDec)
+                    If Math.Abs(useElv - chkElv) > 0.0 Then
                         IsFlat = False
                         Exit Function
                     End If

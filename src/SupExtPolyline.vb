@@ -151,20 +151,20 @@ Public Module SupExtPolyline
         Dim StrNum As Integer = SupExtPolyline.IndexOf(PlnObj, NewOrg)
 
         Dim P2DLst As New List(Of Point2d)(PlnObj.NumberOfVertices)
-        Dim BugLst As New List(Of Double)(PlnObj.NumberOfVertices)
+        Dim BulLst As New List(Of Double)(PlnObj.NumberOfVertices)
         Dim StaLst As New List(Of Double)(PlnObj.NumberOfVertices)
         Dim EndLst As New List(Of Double)(PlnObj.NumberOfVertices)
         ' Bulge and widths travel with their vertex because they describe the segment that starts
         ' there.
         For I As Integer = StrNum To PlnObj.NumberOfVertices - 1
             P2DLst.Add(PlnObj.GetPoint2dAt(I))
-            BugLst.Add(PlnObj.GetBulgeAt(I))
+            BulLst.Add(PlnObj.GetBulgeAt(I))
             StaLst.Add(PlnObj.GetStartWidthAt(I))
             EndLst.Add(PlnObj.GetEndWidthAt(I))
         Next
         For I As Integer = 0 To StrNum - 1
             P2DLst.Add(PlnObj.GetPoint2dAt(I))
-            BugLst.Add(PlnObj.GetBulgeAt(I))
+            BulLst.Add(PlnObj.GetBulgeAt(I))
             StaLst.Add(PlnObj.GetStartWidthAt(I))
             EndLst.Add(PlnObj.GetEndWidthAt(I))
         Next
@@ -173,7 +173,7 @@ Public Module SupExtPolyline
         ' The vertex count is unchanged, so the rotated lists line up one to one.
         For I As Integer = 0 To PlnObj.NumberOfVertices - 1
             PlnObj.SetPointAt(I, P2DLst(I))
-            PlnObj.SetBulgeAt(I, BugLst(I))
+            PlnObj.SetBulgeAt(I, BulLst(I))
             PlnObj.SetStartWidthAt(I, StaLst(I))
             PlnObj.SetEndWidthAt(I, EndLst(I))
         Next

@@ -1143,9 +1143,9 @@ Public Module SurCmdUtils
                         ' start.
                         For N As Double = CurElev To MaxElv Step Intv
                            SupExtEditor.EchoString(SupExtEditor.ActEdt(), "DS> Primary Evaluation:" & N.ToString("0.00"), False)
-                           Dim Cnt As List(Of List(Of Point3d)) = Surfaces.Contours(SurInfo.SurNam, N)
-                           If Cnt.Count > 0 Then
-                              For Each Plin As List(Of Point3d) In Cnt
+                           Dim ConLst As List(Of List(Of Point3d)) = Surfaces.Contours(SurInfo.SurNam, N)
+                           If ConLst.Count > 0 Then
+                              For Each Plin As List(Of Point3d) In ConLst
                                  Dim Stored As Boolean = False
                                  If SupExtPoint3d.IsClosed(Plin) Then
                                     If SupExtPoint3d.Encloses(Plin, LowPnt) Then ValConts.Add(Plin) : LowElev = N : Stored = True
@@ -1164,9 +1164,9 @@ Public Module SurCmdUtils
                         For N As Double = LowElev + 0.01 To MaxElv Step 0.01
                            SupExtEditor.EchoString(SupExtEditor.ActEdt(), "DS> Secondary Evaluation: " & N.ToString("0.00"), False)
                            Dim SecLoop As Boolean = False
-                           Dim Cnt As List(Of List(Of Point3d)) = Surfaces.Contours(SurInfo.SurNam, N)
-                           If Cnt.Count > 0 Then
-                              For Each Plin As List(Of Point3d) In Cnt
+                           Dim ConLst As List(Of List(Of Point3d)) = Surfaces.Contours(SurInfo.SurNam, N)
+                           If ConLst.Count > 0 Then
+                              For Each Plin As List(Of Point3d) In ConLst
                                  If SupExtPoint3d.IsClosed(Plin) Then
                                     If SupExtPoint3d.Encloses(Plin, LowPnt) Then LowValid = New List(Of Point3d)(Plin.ToArray()) : LowElev = N
                                  End If

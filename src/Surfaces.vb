@@ -1403,11 +1403,11 @@ Public Module Surfaces
 
         GetTaggedData = New List(Of KeyValuePair(Of Integer, List(Of Point3d)))
 
-        Dim LadNeteLst As List(Of String) = New List(Of String)
+        Dim LayNamLst As List(Of String) = New List(Of String)
         If STRINGAPI.IsValid(LayNam) Then
             ' LayNam is a comma-separated list. Both sides are uppercased so the layer test
             ' ignores case.
-            LadNeteLst.AddRange(LayNam.ToUpper.Split(Chr(44)))
+            LayNamLst.AddRange(LayNam.ToUpper.Split(Chr(44)))
         End If
 
         Dim Dbs As Database = ActDbs()
@@ -1440,7 +1440,7 @@ Public Module Surfaces
                 Dim EntObj As Entity = EntOid.GetObject(OpenMode.ForRead)
                 Dim DoProc As Boolean = True
                 If STRINGAPI.IsValid(LayNam) Then
-                    DoProc = LadNeteLst.Contains(EntObj.Layer.ToUpper)
+                    DoProc = LayNamLst.Contains(EntObj.Layer.ToUpper)
                 End If
                 If DoProc Then
                     If SupExtEntity.XdataGet(EntObj, AppNam, XDatArr, XValArr) Then

@@ -710,7 +710,7 @@ Public Module SupExtEntity
                 ' Points are listed only when parameters start at 0 and the end is past 0;
                 ' otherwise the list stays empty.
                 If TmpPl3.StartParam.Equals(0.0) AndAlso Not TmpPl3.EndParam.Equals(0.0) Then
-                    For CurParam As Double = 0.0 To CDbl(TmpPl3.EndParam) : Points.Add(TmpPl3.GetPointAtParameter(CurParam)) : Next CurParam
+                    For CurParam As Double = 0.0 To TmpPl3.EndParam : Points.Add(TmpPl3.GetPointAtParameter(CurParam)) : Next CurParam
                     If TmpPl3.Closed Then
                         'even with flag entity doesn't always close
                         If Not SupExtPoint3d.FuzzEquals(SupExtPoint3d.First(Points), SupExtPoint3d.Last(Points), True) Then
@@ -771,7 +771,7 @@ Public Module SupExtEntity
                         For CurIdx As Integer = 0 To TmpSpl.NumFitPoints - 1 : Points.Add(TmpSpl.GetFitPointAt(CurIdx)) : Next CurIdx
                     Else
                         'original approached points from knots values
-                        For CurPar As Double = TmpSpl.StartParam To CDbl(TmpSpl.EndParam) : Points.Add(TmpSpl.GetPointAtParameter(CurPar)) : Next CurPar
+                        For CurPar As Double = TmpSpl.StartParam To TmpSpl.EndParam : Points.Add(TmpSpl.GetPointAtParameter(CurPar)) : Next CurPar
                     End If
                 ElseIf TarSeg <> 0.0 Then 'Approximated Points
                     Dim TotLen As Double = TmpSpl.GetDistanceAtParameter(TmpSpl.EndParam)

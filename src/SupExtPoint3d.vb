@@ -3071,7 +3071,7 @@ Public Module SupExtPoint3d
         Else
             ' dy / (|dx| + |dy|) stays between -1 and 1. Its sign alone gives the upper or lower
             ' half-plane.
-            tAngle = CDbl(dy) / (ax + ay)
+            tAngle = dy / (ax + ay)
         End If
 
         'Adjust for quadrant

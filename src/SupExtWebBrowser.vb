@@ -80,7 +80,7 @@ Public Module SupExtWebBrowser
                               ByVal WrkFtr As Dictionary(Of String, String))
         ' When there is no table, nothing is written and the browser keeps its previous page.
         If WrkDat IsNot Nothing Then
-            Dim DecStr As String = CStr(FormatStr(RepDec, RepCom))
+            Dim DecStr As String = FormatStr(RepDec, RepCom)
             ' RepSiz is the HTML font size attribute, on the 1 to 7 scale.
             Dim FntTag As String = "<font face='" & RepFnt & "' size='" & RepSiz.ToString & "'>"
             Dim FntEnd As String = "</font>"

@@ -361,14 +361,14 @@ Public Module SurCmdUtils
                                                 If Verts2.Count = 3 Then
                                                    Dim Comm As List(Of Point3d) = SupExtPoint3d.Contains(Verts, Verts2)
                                                    If Comm.Count = 2 Then
-                                                      Dim Area1 As Double = Math.Abs(SupExtPoint3d.Area(Verts)) + Math.Abs(SupExtPoint3d.Area(Verts2))
+                                                      Dim SumArea As Double = Math.Abs(SupExtPoint3d.Area(Verts)) + Math.Abs(SupExtPoint3d.Area(Verts2))
                                                       Verts2.Remove(Comm(0)) : Verts2.Remove(Comm(1))
-                                                      Dim Next3 As New List(Of Point3d)
+                                                      Dim QadLst As New List(Of Point3d)
                                                       For N As Integer = 1 To 3
-                                                         Next3 = New List(Of Point3d)(Verts.ToArray())
-                                                         Next3.Insert(N, Verts2(0))
-                                                         If GenDouble.FuzzEqual(Math.Abs(SupExtPoint3d.Area(Next3)), Area1, 0.0001) Then
-                                                            SupExtTransform.SetPoints(Face.ObjectId, Next3, 1.0)
+                                                         QadLst = New List(Of Point3d)(Verts.ToArray())
+                                                         QadLst.Insert(N, Verts2(0))
+                                                         If GenDouble.FuzzEqual(Math.Abs(SupExtPoint3d.Area(QadLst)), SumArea, 0.0001) Then
+                                                            SupExtTransform.SetPoints(Face.ObjectId, QadLst, 1.0)
                                                             Face.ColorIndex = 1
                                                             DidIt.Add(FcId) : ToRemove.Add(FcId2)
                                                          End If

@@ -303,8 +303,8 @@ Public Module SupExtDataGrid
             ' Save the selection in the registry
             DotNetSupp.GenRegistry.RegPutValue("MapWorks", "AppGenSet", "TblOut", PrcRes.StringResult)
 
-            ' Is email allowed
-            Dim BlnMla As Boolean = IIf(PrcGrd.Rows.Count < 250, True, False)
+            ' Fewer than 250 rows: Excel fits the columns, Word makes a table
+            Dim FewRow As Boolean = IIf(PrcGrd.Rows.Count < 250, True, False)
 
             ' Process the response promptly
             Select Case PrcRes.StringResult.ToUpper
@@ -313,7 +313,7 @@ Public Module SupExtDataGrid
                 Case "COPY"
                     DotNetSupp.GenDataGrid.SendToClipboard(PrcGrd)
                 Case "EXCEL"
-                    DotNetSupp.GenDataGrid.SendToExcel(PrcGrd, BlnMla)
+                    DotNetSupp.GenDataGrid.SendToExcel(PrcGrd, FewRow)
                 Case "LIST"
                     SendToList(PrcGrd)
                 Case "MTEXT"
@@ -323,7 +323,7 @@ Public Module SupExtDataGrid
                 Case "TABLE"
                     SendToTable(PrcGrd)
                 Case "WORD"
-                    DotNetSupp.GenDataGrid.SendToWord(PrcGrd, BlnMla)
+                    DotNetSupp.GenDataGrid.SendToWord(PrcGrd, FewRow)
             End Select
         End If
     End Sub
@@ -337,8 +337,8 @@ Public Module SupExtDataGrid
     End Sub
 
     <Extension()>
-    Public Sub SendToExcel(ByVal WrkGrd As DataGridView, ByVal BlnMla As Boolean)
-        DotNetSupp.GenDataGrid.SendToExcel(WrkGrd, BlnMla)
+    Public Sub SendToExcel(ByVal WrkGrd As DataGridView, ByVal ColFit As Boolean)
+        DotNetSupp.GenDataGrid.SendToExcel(WrkGrd, ColFit)
     End Sub
 
     <Extension()>
@@ -347,8 +347,8 @@ Public Module SupExtDataGrid
     End Sub
 
     <Extension()>
-    Public Sub SendToWord(ByVal WrkGrd As DataGridView, ByVal BlnMla As Boolean)
-        DotNetSupp.GenDataGrid.SendToWord(WrkGrd, BlnMla)
+    Public Sub SendToWord(ByVal WrkGrd As DataGridView, ByVal AsTable As Boolean)
+        DotNetSupp.GenDataGrid.SendToWord(WrkGrd, AsTable)
     End Sub
 
     ' ------------------------------------------------------------------------------------

@@ -26,8 +26,8 @@ Public Class SurDrape
 
             For Each ObjOid As Teigha.DatabaseServices.ObjectId In OidLst
 
-                Dim LwpEnt As Teigha.DatabaseServices.Entity = ObjOid.GetObject(Teigha.DatabaseServices.OpenMode.ForWrite)
-                Dim OldPts As List(Of Teigha.Geometry.Point3d) = SupExtTransform.GetPoints(LwpEnt.ObjectId)
+                Dim CurEnt As Teigha.DatabaseServices.Entity = ObjOid.GetObject(Teigha.DatabaseServices.OpenMode.ForWrite)
+                Dim OldPts As List(Of Teigha.Geometry.Point3d) = SupExtTransform.GetPoints(CurEnt.ObjectId)
                 Dim NewPts As New List(Of Teigha.Geometry.Point3d)(OldPts.Count)
 
                 For Each OldPnt As Teigha.Geometry.Point3d In OldPts
@@ -46,7 +46,7 @@ Public Class SurDrape
 
                 Next
 
-                SupExtTransform.SetPoints(LwpEnt.ObjectId, NewPts, 1)
+                SupExtTransform.SetPoints(CurEnt.ObjectId, NewPts, 1)
                 ProgressBump(ActEdt)
 
             Next

@@ -314,7 +314,7 @@ Public Module SupExtEditor
 
     End Function
 
-    ''' <summary> Returns four corners(TL, LL, TR, LR) of Drawing Current Window </summary>
+    ''' <summary> Returns four corners(LL, TL, TR, LR) of Drawing Current Window </summary>
     ''' <param name="CurEdt">The Active Editor Object</param>
     ''' <returns>Array of Points describing the current window extents of the active window</returns>
     ''' <remarks></remarks>
@@ -323,7 +323,7 @@ Public Module SupExtEditor
 
         Dim RetPnts As New List(Of Point3d) 'Corners of Current Window
 
-        Dim ScnCnt As Point3d = Application.GetSystemVariable("VIEWCTR")
+        Dim ScnCen As Point3d = Application.GetSystemVariable("VIEWCTR")
         Dim ScnHgt As Double = Application.GetSystemVariable("VIEWSIZE")
         Dim ScnSiz As Point2d = Application.GetSystemVariable("SCREENSIZE")
         ' Width follows the screen aspect: VIEWSIZE 100 on a 1600 by 800 screen gives 200. With
@@ -332,10 +332,10 @@ Public Module SupExtEditor
         Dim ScnWid As Double = ScnHgt * (ScnSiz.X / ScnSiz.Y)
 
         'Intellicad
-        RetPnts.Add(New Point3d(ScnCnt.X - ScnWid * 0.5, ScnCnt.Y - ScnHgt * 0.5, 0))
-        RetPnts.Add(New Point3d(ScnCnt.X - ScnWid * 0.5, ScnCnt.Y + ScnHgt * 0.5, 0))
-        RetPnts.Add(New Point3d(ScnCnt.X + ScnWid * 0.5, ScnCnt.Y + ScnHgt * 0.5, 0))
-        RetPnts.Add(New Point3d(ScnCnt.X + ScnWid * 0.5, ScnCnt.Y - ScnHgt * 0.5, 0))
+        RetPnts.Add(New Point3d(ScnCen.X - ScnWid * 0.5, ScnCen.Y - ScnHgt * 0.5, 0))
+        RetPnts.Add(New Point3d(ScnCen.X - ScnWid * 0.5, ScnCen.Y + ScnHgt * 0.5, 0))
+        RetPnts.Add(New Point3d(ScnCen.X + ScnWid * 0.5, ScnCen.Y + ScnHgt * 0.5, 0))
+        RetPnts.Add(New Point3d(ScnCen.X + ScnWid * 0.5, ScnCen.Y - ScnHgt * 0.5, 0))
 
         Return RetPnts
 

@@ -1630,25 +1630,25 @@ Public Module SupExtPoint3d
         retLst.Add(begPnt)
         ' The start is the point with the smallest X; on a tie the first such point is used.
         begInt = 0
-        'Calculate a point to the east from the first found point
-        Dim eastPnt As Point3d = SupExtMath.PntPolar(retLst(retLst.Count - 1), 0.0, 1.0, Double.MinValue)
+        'Calculate a reference point north (azimuth 0) of the first found point
+        Dim refPnt As Point3d = SupExtMath.PntPolar(retLst(retLst.Count - 1), 0.0, 1.0, Double.MinValue)
 
         Do
 
             begInt = -1
-            Dim maxVal As Double = 0.0
+            Dim chkAng As Double = 0.0
             Dim minVal As Double = 360.0
 
             For intCnt As Integer = 0 To hulPts.Count - 1
                 'Verify that the current point to calculate does not equal
-                'the last point found in the return list, or the calculated point east
-                If SupExtMath.PntEqual(hulPts(intCnt), retLst(retLst.Count - 1), False, 0.00000001) = False AndAlso SupExtMath.PntEqual(hulPts(intCnt), eastPnt, False, 0.00000001) = False Then
+                'the last point found in the return list, or the reference point
+                If SupExtMath.PntEqual(hulPts(intCnt), retLst(retLst.Count - 1), False, 0.00000001) = False AndAlso SupExtMath.PntEqual(hulPts(intCnt), refPnt, False, 0.00000001) = False Then
                     ' The angle at the last hull point is measured from the reference point to
                     ' each candidate. After the first step the reference becomes the previous hull
                     ' point.
-                    maxVal = SupExtMath.Angle3P(retLst(retLst.Count - 1), eastPnt, hulPts(intCnt), True)
-                    If maxVal < minVal Then
-                        minVal = maxVal
+                    chkAng = SupExtMath.Angle3P(retLst(retLst.Count - 1), refPnt, hulPts(intCnt), True)
+                    If chkAng < minVal Then
+                        minVal = chkAng
                         begInt = intCnt
                     End If
                 End If
@@ -1658,8 +1658,8 @@ Public Module SupExtPoint3d
             If begInt > -1 Then
                 'Make sure the new point is not equal to the first point in the list (done)
                 If SupExtMath.PntEqual(hulPts(begInt), retLst(0), True, 0.00000001) = False Then
-                    'Assign the east point as the last point in the list to keep it out of calculations
-                    eastPnt = retLst(retLst.Count - 1)
+                    'Assign the reference point as the last point in the list to keep it out of calculations
+                    refPnt = retLst(retLst.Count - 1)
                     'Add the point to the list
                     retLst.Add(hulPts(begInt))
                 Else

@@ -7,12 +7,12 @@ Public Module SupExtTable
   '=====================================================================================================================
 
   Public Sub AutoSizeColumns(ByVal TblObj As Table, Optional ByVal SclFac As Double = 1.05)
-    Dim ColWid As Double = SupExtEditor.TextSize(SupExtEditor.ActEdt()) * 1.5
+    Dim MrgWid As Double = SupExtEditor.TextSize(SupExtEditor.ActEdt()) * 1.5
     Dim MrgHgt As Double = SupExtEditor.TextSize(SupExtEditor.ActEdt()) * 1.2
     ' With a valid style, the style's cell margins replace the text-size defaults above.
     If TblObj.TableStyle.IsValid Then
       Dim TblStl As TableStyle = CType(TblObj.TableStyle.GetObject(OpenMode.ForRead), TableStyle)
-      ColWid = TblStl.HorizontalCellMargin
+      MrgWid = TblStl.HorizontalCellMargin
       MrgHgt = TblStl.VerticalCellMargin
     End If
 
@@ -55,7 +55,7 @@ Public Module SupExtTable
     For Ind1 As Integer = 0 To TblObj.Columns.Count - 1
       ' Worked example: text 10 wide, SclFac 1.05 and a margin of 0.06 give 10.5 + 0.12 = 10.62.
       ' The margin is counted on both sides.
-      TblObj.Columns(Ind1).Width = (ColWdt(Ind1) * SclFac + ColWid * 2)
+      TblObj.Columns(Ind1).Width = (ColWdt(Ind1) * SclFac + MrgWid * 2)
     Next
 
     For Ind1 As Integer = 0 To TblObj.Rows.Count - 1

@@ -1094,11 +1094,11 @@ Public Module SupExtBlockRec
             If BlkRec.IsDynamicBlock Then
                 Dim BlkCol As ObjectIdCollection = BlkRec.GetAnonymousBlockIds()
                 For Each TmpOid As ObjectId In BlkCol
-                    Dim AlcRed As BlockTableRecord = TmpOid.GetObject(OpenMode.ForRead)
+                    Dim AnoRec As BlockTableRecord = TmpOid.GetObject(OpenMode.ForRead)
                     ' Anonymous block names begin with "*". The backtick before each one makes
                     ' that character literal in a wildcard match, giving
                     ' "BlkNam,`name1,`name2".
-                    RetVal = RetVal & ",`" & AlcRed.Name
+                    RetVal = RetVal & ",`" & AnoRec.Name
                 Next TmpOid
             End If
             ActTrn.Commit()

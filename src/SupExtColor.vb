@@ -120,25 +120,25 @@ Public Module SupExtColor
     ' #######################################################################################################
     Public Function String2System(ColStr As String) As System.Drawing.Color
 
-        Dim Color As Long = 0
+        Dim OleCol As Long = 0
 
         If ColStr.Contains(",") Then
             Dim ColStrings() As String = ColStr.Split(",")
             If ColStrings.Length = 3 Then
                 ' RGB puts red in the low byte, so 255,0,0 packs to 255, the order FromOle reads.
                 ' Any other part count leaves 0, which is black.
-                Color = RGB(CInt(ColStrings(0)), CInt(ColStrings(1)), CInt(ColStrings(2)))
+                OleCol = RGB(CInt(ColStrings(0)), CInt(ColStrings(1)), CInt(ColStrings(2)))
             End If
 
         Else
 #Disable Warning BC42016
             ' ColStr converts implicitly to the palette index, so text that is not a number
             ' throws.
-            Color = GenColor.ECL2RGB(EntityColor.LookUpRgb(ColStr))
+            OleCol = GenColor.ECL2RGB(EntityColor.LookUpRgb(ColStr))
 #Enable Warning BC42016
         End If
 
-        String2System = System.Drawing.ColorTranslator.FromOle(Color)
+        String2System = System.Drawing.ColorTranslator.FromOle(OleCol)
 
     End Function
 

@@ -20,7 +20,7 @@ Public Module SupExtColor
     ' #######################################################################################################
     Public Function ACI2System(AciCol As Integer) As System.Drawing.Color
 
-        ACI2System = CType(Color.FromColorIndex(ColorMethod.ByAci, AciCol), Color).ColorValue
+        ACI2System = Color.FromColorIndex(ColorMethod.ByAci, AciCol).ColorValue
 
     End Function
 

@@ -272,34 +272,34 @@ Public Module SupExtBlockRec
         ' The image is placed twice: first at the raw insert values so its corners can be
         ' found, then at the point derived from those corners.
         Dim ActTrn As Transaction = BlkRec.Database.TransactionManager.TopTransaction
-        Dim ScaX As Double = WldLst.Item(0)
-        Dim ScaY As Double = WldLst.Item(1)
-        Dim RotX As Double = WldLst.Item(2)
-        Dim RotY As Double = WldLst.Item(3)
+        Dim UvcX As Double = WldLst.Item(0)
+        Dim UvcY As Double = WldLst.Item(1)
+        Dim VvcX As Double = WldLst.Item(2)
+        Dim VvcY As Double = WldLst.Item(3)
         Dim InsX As Double = WldLst.Item(4)
         Dim InsY As Double = WldLst.Item(5)
 
         ''Create initial image entity
         Dim UseImg As New RasterImage()
         UseImg.ImageDefId = ImgDef.ObjectId
-        ' Each of the two rotation terms has its sign flipped. For example 0.5 becomes -0.5,
+        ' Each of the two V terms has its sign flipped. For example 0.5 becomes -0.5,
         ' -2 becomes 2, and 0 stays 0.
-        If RotX > 0.0F Then
-            RotX *= -1
+        If VvcX > 0.0F Then
+            VvcX *= -1
         Else
-            RotX = Math.Abs(RotX)
+            VvcX = Math.Abs(VvcX)
         End If
-        If RotY > 0.0F Then
-            RotY *= -1
+        If VvcY > 0.0F Then
+            VvcY *= -1
         Else
-            RotY = Math.Abs(RotY)
+            VvcY = Math.Abs(VvcY)
         End If
         Dim InsPnt As New Point3d(InsX, InsY, 0.0F)
         ' U takes both of its terms times the pixel width and V takes both of its terms times
-        ' the pixel height, so their lengths set the world size. For example ScaX 0.5, ScaY 0
+        ' the pixel height, so their lengths set the world size. For example UvcX 0.5, UvcY 0
         ' and a width of 1000 pixels give U = (500, 0, 0).
-        Dim UseUVec As New Vector3d(ScaX * ImgDef.Size.X, ScaY * ImgDef.Size.X, 0.0F)
-        Dim UseVVec As New Vector3d(RotX * ImgDef.Size.Y, RotY * ImgDef.Size.Y, 0.0F)
+        Dim UseUVec As New Vector3d(UvcX * ImgDef.Size.X, UvcY * ImgDef.Size.X, 0.0F)
+        Dim UseVVec As New Vector3d(VvcX * ImgDef.Size.Y, VvcY * ImgDef.Size.Y, 0.0F)
         UseImg.Orientation = New CoordinateSystem3d(InsPnt, UseUVec, UseVVec)
 
         ''Update image reference to correct point
@@ -308,15 +308,15 @@ Public Module SupExtBlockRec
 
         ''Alter the insert point to the correct spot
         Dim FinPnt As New Point3d
-        ' Steps from corner 1 toward corner 2 by half the length of (ScaX, ScaY). It then
+        ' Steps from corner 1 toward corner 2 by half the length of (UvcX, UvcY). It then
         ' steps from there toward corner 0 by twice the corner 1 to corner 0 edge, less half
-        ' the length of the rotation terms.
+        ' the length of the V terms.
         Dim TmpAng As Double = AngleFromX(ImgCor.Item(2), ImgCor.Item(1))
-        Dim TmpHyp As Double = (New Vector2d(ScaX, ScaY).Length * 0.5)
+        Dim TmpHyp As Double = (New Vector2d(UvcX, UvcY).Length * 0.5)
         FinPnt = PntPolarX(ImgCor.Item(1), TmpAng, TmpHyp)
         Dim ImgLin As New LineSegment3d(ImgCor.Item(1), ImgCor.Item(0))
         TmpAng = AngleFromX(ImgCor.Item(1), ImgCor.Item(0))
-        TmpHyp = (New Vector2d(RotY, RotX).Length * 0.5)
+        TmpHyp = (New Vector2d(VvcY, VvcX).Length * 0.5)
         FinPnt = PntPolarX(FinPnt, TmpAng, ImgLin.Length * 2 - TmpHyp)
 
         ''Fix values by running insert with correct insertion point

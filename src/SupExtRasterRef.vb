@@ -51,8 +51,8 @@ Public module SupExtRasterRef
     Public Function PixelCoord(ByVal ImgRef As RasterImage, ByVal ChkPnt As Point3d) As Point
         ' Maps the point into pixel space and drops Z. X and Y narrow to Integer with
         ' round-half-to-even, so 10.5 gives 10 and 11.5 gives 12.
-        Dim modPnt As Point3d = ChkPnt.TransformBy(ImgRef.PixelToModelTransform.Inverse)
-        Return New Point(modPnt.X, modPnt.Y)
+        Dim pixPnt As Point3d = ChkPnt.TransformBy(ImgRef.PixelToModelTransform.Inverse)
+        Return New Point(pixPnt.X, pixPnt.Y)
     End Function
 
     Public Sub SaveRegion(ByVal ImgRef As RasterImage, ByVal BoxExt As Extents3d, ByVal FilNam As String, Optional ByVal CrpImg As Boolean = False)

@@ -19,7 +19,7 @@ Public Module SupExtRichTextBox
             FormRtfBox.Enabled = False
         End If
         Dim UplLef_3d As Teigha.Geometry.Point3d
-        Dim LowRig_3d As Teigha.Geometry.Point3d
+        Dim UppRig_3d As Teigha.Geometry.Point3d
         Dim UplLefPntOpt As New PromptPointOptions(vbCrLf & "DS> Pick Upper Left Corner:")
         Dim UplLefPntRes As PromptPointResult = SupExtEditor.ActEdt.GetPoint(UplLefPntOpt)
         If UplLefPntRes.Status = PromptStatus.OK Then
@@ -30,14 +30,14 @@ Public Module SupExtRichTextBox
             Dim OrhoMod As Integer = CInt(GetSystemVariable("ORTHOMODE"))
             SetSystemVariable("ORTHOMODE", 1)
 
-            Dim LowRigPntOpt As New PromptPointOptions(vbCrLf & "DS> Second Point to determine Rotation & Width:")
+            Dim UppRigPntOpt As New PromptPointOptions(vbCrLf & "DS> Second Point to determine Rotation & Width:")
             ' The base point lets the second pick be tracked from the upper left corner.
-            LowRigPntOpt.UseBasePoint = True
-            LowRigPntOpt.BasePoint = UplLefPntRes.Value
-            Dim LowRigPntRes As PromptPointResult = SupExtEditor.ActEdt.GetPoint(LowRigPntOpt)
+            UppRigPntOpt.UseBasePoint = True
+            UppRigPntOpt.BasePoint = UplLefPntRes.Value
+            Dim UppRigPntRes As PromptPointResult = SupExtEditor.ActEdt.GetPoint(UppRigPntOpt)
 
-            If LowRigPntRes.Status = PromptStatus.OK Then
-                LowRig_3d = LowRigPntRes.Value
+            If UppRigPntRes.Status = PromptStatus.OK Then
+                UppRig_3d = UppRigPntRes.Value
 
                 Dim IcadDb As Database = DocumentManager.MdiActiveDocument.Database
 
@@ -51,8 +51,8 @@ Public Module SupExtRichTextBox
                         AcMtext.Attachment = AttachmentPoint.TopLeft
                         ' The two picks fix the text: angle between them gives rotation, distance
                         ' gives wrapping width.
-                        AcMtext.Rotation = SupExtMath.AngleMath(UplLef_3d, LowRig_3d)
-                        AcMtext.Width = SupExtPoint3d.DistanceTo(UplLef_3d, LowRig_3d, False)
+                        AcMtext.Rotation = SupExtMath.AngleMath(UplLef_3d, UppRig_3d)
+                        AcMtext.Width = SupExtPoint3d.DistanceTo(UplLef_3d, UppRig_3d, False)
                         AcMtext.SetContentsRtf(RtfBox.Rtf)
                         AcBlkTblRec.AppendEntity(AcMtext)
                         AcTrans.AddNewlyCreatedDBObject(AcMtext, True)

@@ -69,8 +69,8 @@ Public Module SupExtObjectId
       If DotNetSupp.GenStrings.IsValid(ChkObj.ToString) Then
         ' Handle text is parsed at the editor's bit depth. At any other depth the id stays Null.
         If SupExtEditor.BitDepth(SupExtEditor.ActEdt) = 32 Then
-          Dim LngVal As Integer = Integer.Parse(ChkObj.ToString.Replace("'", ""), System.Globalization.NumberStyles.HexNumber)
-          SupExtDatabase.ActDbs.TryGetObjectId(New Teigha.DatabaseServices.Handle(LngVal), ObjOid)
+          Dim IntVal As Integer = Integer.Parse(ChkObj.ToString.Replace("'", ""), System.Globalization.NumberStyles.HexNumber)
+          SupExtDatabase.ActDbs.TryGetObjectId(New Teigha.DatabaseServices.Handle(IntVal), ObjOid)
         ElseIf SupExtEditor.BitDepth(SupExtEditor.ActEdt) = 64 Then
           Dim LngVal As Long = Long.Parse(ChkObj.ToString.Replace("'", ""), System.Globalization.NumberStyles.HexNumber)
           SupExtDatabase.ActDbs.TryGetObjectId(New Teigha.DatabaseServices.Handle(LngVal), ObjOid)

@@ -221,15 +221,15 @@ Public Class SurColorRange
     Private Sub SelObj_Click(sender As Object, e As EventArgs) Handles SelObj.Click
 
         'Select the faces to change
-        Dim SovLst As New List(Of TypedValue)
+        Dim FltLst As New List(Of TypedValue)
         ' DXF group code 0 filters on entity type.
-        SovLst.Add(New TypedValue(0, "3DFACE"))
-        Dim SelFil As New SelectionFilter(SovLst.ToArray)
-        Dim SelOpt As PromptSelectionResult = SupExtEditor.ActEdt.GetSelection(SelFil)
+        FltLst.Add(New TypedValue(0, "3DFACE"))
+        Dim SelFil As New SelectionFilter(FltLst.ToArray)
+        Dim SelRes As PromptSelectionResult = SupExtEditor.ActEdt.GetSelection(SelFil)
 
         'Check the results from the selection object
-        If SelOpt.Status = PromptStatus.OK Then
-            OidLst = New List(Of ObjectId)(SelOpt.Value.GetObjectIds)
+        If SelRes.Status = PromptStatus.OK Then
+            OidLst = New List(Of ObjectId)(SelRes.Value.GetObjectIds)
             ResLbl.Text = "(" & OidLst.Count.ToString & ") Objects Selected" : Accept.Enabled = True
         End If
 

@@ -63,9 +63,9 @@ Public Module SupExtBlockRef
         Return AppLst
     End Function
     Private Sub ExplodedRecursive(ByVal BlkRef As BlockReference, ByVal UseMat As Matrix3d, ByRef AppLst As List(Of Entity))
-        Dim BlkTbl As BlockTableRecord = BlkRef.BlockTableRecord.GetObject(OpenMode.ForRead)
+        Dim BlkRec As BlockTableRecord = BlkRef.BlockTableRecord.GetObject(OpenMode.ForRead)
 
-        For Each ObjId As ObjectId In BlkTbl
+        For Each ObjId As ObjectId In BlkRec
             ' Each entity is a clone that is not in the database. The caller must add it to the
             ' database or dispose of it.
             Dim Ent As Entity = TryCast(ObjId.GetObject(OpenMode.ForRead).Clone, Entity)

@@ -461,8 +461,8 @@ Public Module SupExtDatabase
 				LpyId = DatBas.TextStyleTableId
 				' The indexer throws if StyNam is not in the text style table.
 				LpyId = DirectCast(LpyId.GetObject(OpenMode.ForRead), TextStyleTable).Item(StyNam)
-				Dim TxtTbl As TextStyleTableRecord = LpyId.GetObject(OpenMode.ForRead)
-				.SetShapeStyleAt(0, TxtTbl.ObjectId)
+				Dim TxtRec As TextStyleTableRecord = LpyId.GetObject(OpenMode.ForRead)
+				.SetShapeStyleAt(0, TxtRec.ObjectId)
 				.SetShapeOffsetAt(0, New Vector2d(0.1, -0.03125))
 				.PatternLength = 0.125 * 24 + 0.185 * TxtStr.Length
 			End With

@@ -29,14 +29,14 @@ Public Module SupExtEntity
                 Using TmpLbl As New MText() 'Our Temporary Label
                     'Setup Temporary MText Object to Access Area Property
                     Dim CurSpc As ObjectId = SupExtDatabase.ActDbs.CurrentSpaceId
-                    Dim BlkTbl As BlockTableRecord = CurSpc.GetObject(OpenMode.ForWrite)
+                    Dim SpcRec As BlockTableRecord = CurSpc.GetObject(OpenMode.ForWrite)
                     ' The id text comes back inside parentheses; they are stripped so the field
                     ' code gets the bare id.
-                    Dim EntOid As String = ChkEnt.ObjectId.ToString.Replace("(", "").Replace(")", "")
+                    Dim OidStr As String = ChkEnt.ObjectId.ToString.Replace("(", "").Replace(")", "")
                     ' The field reads the hatch's Area property; evaluating it writes the result
                     ' into the label text, which is then read back as a number.
-                    TmpLbl.Contents = "%<\AcObjProp Object(%<\_ObjId " & EntOid & ">%).Area>%" 'Set Evaluation
-                    BlkTbl.AppendEntity(TmpLbl) 'Add Entity to Model Space
+                    TmpLbl.Contents = "%<\AcObjProp Object(%<\_ObjId " & OidStr & ">%).Area>%" 'Set Evaluation
+                    SpcRec.AppendEntity(TmpLbl) 'Add Entity to Model Space
                     SupExtEditor.ActTrn.AddNewlyCreatedDBObject(TmpLbl, True) 'Notify New Entity to Transaction
                     'Initialize Field with new Content Codes
                     Dim FldDic As DBDictionary = CType(TmpLbl.ExtensionDictionary.GetObject(OpenMode.ForRead), DBDictionary)
@@ -516,11 +516,11 @@ Public Module SupExtEntity
 
 		' The compare ignores case and only ByLayer is resolved; BYBLOCK comes back as is.
 		If String.Equals(ChkEnt.Linetype, "BYLAYER", StringComparison.OrdinalIgnoreCase) Then
-			Dim LyrTbl As LayerTableRecord = ChkEnt.LayerId.GetObject(OpenMode.ForRead)
+			Dim LyrRec As LayerTableRecord = ChkEnt.LayerId.GetObject(OpenMode.ForRead)
 
-			Dim LtyTbl As LinetypeTableRecord = LyrTbl.LinetypeObjectId.GetObject(OpenMode.ForRead)
+			Dim LtyRec As LinetypeTableRecord = LyrRec.LinetypeObjectId.GetObject(OpenMode.ForRead)
 
-			LtypeShown = LtyTbl.Name
+			LtypeShown = LtyRec.Name
 		Else
 			LtypeShown = ChkEnt.Linetype
 		End If

@@ -1383,12 +1383,12 @@ Public Module Surfaces
         ' The field refers to the label itself, which needs an ObjectId that exists only after
         ' AppendEntity, so the field is set last. The parentheses from ObjectId.ToString are
         ' stripped to leave the bare id.
-        Dim ActOid As String = ConTxt.ObjectId.ToString.Replace("(", "").Replace(")", "")
+        Dim OidStr As String = ConTxt.ObjectId.ToString.Replace("(", "").Replace(")", "")
         Dim ParTop As String = "%<\AcObjProp.16.2 Object(%<\_ObjId "
         ' The precision code takes DecPlc, so the field shows as many decimals as the rounded
         ' elevation.
         Dim ParBot As String = ">%).InsertionPoint \f " & STRINGAPI.InQuotes("%lu2%pt4%pr" & DecPlc.ToString, Chr(34)) & ">%"
-        SetTextAsField(ConTxt, ParTop & ActOid & ParBot)
+        SetTextAsField(ConTxt, ParTop & OidStr & ParBot)
 
         Return ConTxt.ObjectId
 

@@ -223,12 +223,12 @@ Public Module SupExtBlockRef
                                     Prp.Value = PrpDic(Prp.PropertyName)
                                 End If
                             Case 11 'Point Coord
-                                Dim TmpPnt As String = PrpDic(Prp.PropertyName)
+                                Dim PntStr As String = PrpDic(Prp.PropertyName)
                                 ' The point text is expected as "(x,y,z)". "(1,2,0)" gives 1, 2,
                                 ' 0, and fewer than three parts makes the index fail.
-                                Dim LstPnt As New List(Of String)(TmpPnt.Replace("(", "").Replace(")", "").Split(","))
+                                Dim CrdLst As New List(Of String)(PntStr.Replace("(", "").Replace(")", "").Split(","))
 
-                                Prp.Value = New Point3d(CDbl(LstPnt(0)), CDbl(LstPnt(1)), CDbl(LstPnt(2)))
+                                Prp.Value = New Point3d(CDbl(CrdLst(0)), CDbl(CrdLst(1)), CDbl(CrdLst(2)))
                             Case 40
                                 ' CDbl throws on text that is not numeric.
                                 Prp.Value = CDbl(PrpDic(Prp.PropertyName))

@@ -9,8 +9,8 @@ Public Module SupExtDictionary
     <System.Runtime.CompilerServices.Extension()>
     Public Function KeyArray(PrcDic As IDictionary) As String()
         ' Keys must be strings, because the Keys collection has to cast to IEnumerable(Of String).
-        Dim KalLst As New List(Of String)(CType(PrcDic.Keys, IEnumerable(Of String)))
-        Return KalLst.ToArray
+        Dim KeyLst As New List(Of String)(CType(PrcDic.Keys, IEnumerable(Of String)))
+        Return KeyLst.ToArray
     End Function
 
     <System.Runtime.CompilerServices.Extension()>
@@ -73,11 +73,11 @@ Public Module SupExtDictionary
     Public Sub ClearValues(PrcDic As Dictionary(Of String, String))
         ' The keys are copied first because changing a value while enumerating the Dictionary
         ' itself would invalidate the enumerator.
-        Dim KalLst As List(Of String) = PrcDic.KeyList
+        Dim KeyLst As List(Of String) = PrcDic.KeyList
 
-        For Each KalStr As String In KalLst
-            PrcDic(KalStr) = ""
-        Next KalStr
+        For Each KeyStr As String In KeyLst
+            PrcDic(KeyStr) = ""
+        Next KeyStr
 
     End Sub
 

@@ -190,12 +190,12 @@ Public Module SupExtHatch
 		' Any pattern whose name contains SOLID gives an empty list. Only the Line pieces of the
 		' exploded hatch are kept.
 		If Not HatObj.PatternName.ToUpper.Contains("SOLID") Then
-			Dim OgjDbs As New DBObjectCollection
+			Dim ExpDbs As New DBObjectCollection
 
-			HatObj.Explode(OgjDbs)
+			HatObj.Explode(ExpDbs)
 
-			If OgjDbs.Count > 0 Then
-				For Each EleDbs As DBObject In OgjDbs
+			If ExpDbs.Count > 0 Then
+				For Each EleDbs As DBObject In ExpDbs
 					If TypeOf EleDbs Is Line Then
 						Using GenEnt As Line = EleDbs
 							HatSegLst.Add(New Segment(GenEnt.StartPoint, GenEnt.EndPoint))

@@ -16,7 +16,7 @@ Public Enum ShapeType As Integer
   PolygonM = 25 'shpftPolygonM
 End Enum
 #End Region
-#Region "--------------------------------------------------------------- ShapeTypeByClass Function"
+#Region "--------------------------------------------------------------- TypeByClass Function"
 Public Function TypeByClass(ByVal ClsNam As String) As Integer
   Dim Shptyp As Integer = 0
   Select Case ClsNam
@@ -26,7 +26,7 @@ Public Function TypeByClass(ByVal ClsNam As String) As Integer
   Return Shptyp
 End Function
 #End Region
-#Region "--------------------------------------------------------------- ShapeIntypeVal Function"
+#Region "--------------------------------------------------------------- ShapeIntType Function"
 Public Function ShapeIntType(ByVal ShpTyp As Integer) As ShapeType
   Select Case ShpTyp
     Case 1 : Return ShapeType.Point

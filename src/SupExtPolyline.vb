@@ -290,11 +290,11 @@ Public Module SupExtPolyline
             Dim StrPnt As Point3d = PrcDat(0)
             Dim SecPnt As Point3d = PrcDat(1)
             Dim EndPnt As Point3d = PrcDat(PrcDat.Count - 1)
-            Dim MinPnt As Point3d = PrcDat(PrcDat.Count - 2)
+            Dim PenPnt As Point3d = PrcDat(PrcDat.Count - 2)
 
             '#### Build Temp Plines
             Dim RefDir As Double = SupExtMath.Azimuth(StrPnt, SecPnt)
-            Dim EndDir As Double = SupExtMath.Azimuth(EndPnt, MinPnt)
+            Dim EndDir As Double = SupExtMath.Azimuth(EndPnt, PenPnt)
             Dim LinLen As Double = SupExtMath.Distance(StrPnt, EndPnt, False) * 100
             Dim StrHgh As Point3d = SupExtMath.PntPolar(StrPnt, RefDir + 90, LinLen, Double.MinValue)
             Dim StrTip As Point3d = SupExtMath.PntPolar(StrPnt, RefDir + 270, LinLen, Double.MinValue)

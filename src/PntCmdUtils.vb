@@ -47,7 +47,7 @@ Partial Public Module PntCmdUtils
                 Case "Flip"
                   ' A half turn about the centre of the attribute's extents flips the text in
                   ' place.
-                  attRefObj.TransformBy(Matrix3d.Rotation(3.14159265359, New Vector3d(0, 0, 1), SupExtExtents3d.Center(attRefObj.GeometricExtents)))
+                  attRefObj.TransformBy(Matrix3d.Rotation(Math.PI, New Vector3d(0, 0, 1), SupExtExtents3d.Center(attRefObj.GeometricExtents)))
                 Case "Lock"
                   attRefObj.LockPositionInBlock = True
                 Case "Position"
@@ -90,7 +90,7 @@ Partial Public Module PntCmdUtils
                     Dim dblRes As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(widOpts)
                     If dblRes.Status <> PromptStatus.OK Then Exit Select
                     DotNetSupp.GenRegistry.RegPutValue("MapWorks", "PntEdtAtt", "WidVal", dblRes.Value)
-                    attRefObj.WidthFactor = CType(dblRes.Value, Double)
+                    attRefObj.WidthFactor = dblRes.Value
                   End With
               End Select
             End If

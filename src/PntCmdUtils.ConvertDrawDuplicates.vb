@@ -114,10 +114,10 @@ Partial Public Module PntCmdUtils
                                     TipPnt = InpLdr.TipPoint
                                     MtxStr = GetText(InpLdr, False)
                                 Case TypeOf AntEnt Is MLeader
-                                    Dim InpScl As MLeader = CType(AntEnt, MLeader)
-                                    BasPnt = InpScl.BasePoint
-                                    TipPnt = InpScl.TipPoint
-                                    MtxStr = GetText(InpScl, False)
+                                    Dim InpMld As MLeader = CType(AntEnt, MLeader)
+                                    BasPnt = InpMld.BasePoint
+                                    TipPnt = InpMld.TipPoint
+                                    MtxStr = GetText(InpMld, False)
                             End Select
                             ' Nearby text is looked up only when the leader carries no usable text
                             ' of its own.

@@ -260,8 +260,8 @@ Partial Public Module PntCmdUtils
                             ' Each line starts with "DS> " followed by the name, so sorting the
                             ' formatted lines orders them by group name.
                             NamLst.Sort()
-                            For Each GrpNam As String In NamLst
-                                EchoString(ActEdt, GrpNam, True)
+                            For Each GrpLin As String In NamLst
+                                EchoString(ActEdt, GrpLin, True)
                             Next
                         End If
                     Case "Purge"
@@ -436,14 +436,14 @@ Partial Public Module PntCmdUtils
                                 ' looks for a file such as "0042.jpg" in the image folder.
                                 Dim ImgPth As String = ImgFol & "\" & ImgNam & "." & ImgExt.ToLower
                                 If IO.File.Exists(ImgPth) Then
-                                    Dim TmpPth As String = ImgPth
+                                    Dim LnkPth As String = ImgPth
                                     ' The entity is opened for write only once its image file is
                                     ' known to exist.
                                     Dim Ent As Entity = Pnt.ObjectId.GetObject(OpenMode.ForWrite)
                                     If RelPth.ToUpper = "YES" Then
                                         ' The relative path is worked out from the drawing file's
                                         ' path, so it depends on where the drawing is saved.
-                                        TmpPth = GenSystem.GetRelativePath(DwgFil, TmpPth)
+                                        LnkPth = GenSystem.GetRelativePath(DwgFil, LnkPth)
                                     End If
                                     Using Hyp As HyperLinkCollection = Ent.Hyperlinks
                                         Dim HypObj As HyperLink = Nothing
@@ -454,7 +454,7 @@ Partial Public Module PntCmdUtils
                                                 ' twice leaves one link per image and its
                                                 ' description is refreshed. Only the first match is
                                                 ' removed.
-                                                If Obj.Name.ToUpper = TmpPth.ToUpper Then
+                                                If Obj.Name.ToUpper = LnkPth.ToUpper Then
                                                     HypObj = Obj
                                                     Exit For
                                                 End If
@@ -462,10 +462,10 @@ Partial Public Module PntCmdUtils
                                         End If
                                         If HypObj IsNot Nothing Then Hyp.Remove(HypObj)
                                         Using Hyt As New HyperLink
-                                            Hyt.Name = TmpPth
+                                            Hyt.Name = LnkPth
                                             ' The description is the file name without its folder
                                             ' or extension.
-                                            Hyt.Description = IO.Path.GetFileNameWithoutExtension(TmpPth)
+                                            Hyt.Description = IO.Path.GetFileNameWithoutExtension(LnkPth)
                                             Hyp.Add(Hyt)
                                         End Using
                                     End Using

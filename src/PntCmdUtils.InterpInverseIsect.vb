@@ -104,9 +104,9 @@ Partial Public Module PntCmdUtils
 		Using Transact As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
 
 			'will use it later with variable hold the status to redraw polyline or not.
-			Dim Commit As Boolean = False
+			Dim VecDrw As Boolean = False
 
-			Dim Temp As String = CStr(DotNetSupp.GenFormat.FormatStr(CInt(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("LUPREC")), True))
+			Dim LupFmt As String = CStr(DotNetSupp.GenFormat.FormatStr(CInt(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("LUPREC")), True))
 
 			'Set the prompt message
 			Dim PntPrm As New PromptKeywordOptions(vbCr & vbLf & "DS> " & "Method" & " ")
@@ -220,7 +220,7 @@ Partial Public Module PntCmdUtils
 							SupExtEditor.ActEdt.DrawVector(StaPnt.PntLoc, EndPnt.PntLoc, 1, True)
 							' This flags that a vector was drawn, so the redraw after the Select
 							' runs only when at least one pair was inversed.
-							Commit = True
+							VecDrw = True
 
 						Loop
 
@@ -289,7 +289,7 @@ Partial Public Module PntCmdUtils
 
 								'Set the first location with the latest ..
 								StaPnt = EndPnt
-								Commit = True
+								VecDrw = True
 
 							End If
 
@@ -303,7 +303,7 @@ Partial Public Module PntCmdUtils
 			End If
 
 			'Redraw all the selected polylines in the variable
-			If Commit Then
+			If VecDrw Then
 				' This runs only when some inverse drew a vector in the Normal or Sequential
 				' branches.
 				SupExtEditor.Redraw(SupExtEditor.ActEdt, Nothing, 1)
@@ -423,17 +423,17 @@ EndTransaction:
 						If DirTwoRes.Status = PromptStatus.OK Then
 							' This is filled by the intersection call. It stays at the origin when
 							' no intersection is found.
-							Dim ParOne As Point3d = Point3d.Origin
+							Dim IntPnt As Point3d = Point3d.Origin
 							Dim BrgAziTwo As Double = DotNetSupp.GenMath.Math2Azimuth(DirTwoRes.Value)
 							SupExtEditor.DrawArrow(SupExtEditor.ActEdt, PntBasTwo.PntLoc, BrgAziTwo, 10)
 							' Each bearing becomes a line by adding a second point 100 units along
 							' it. The intersection routine receives two points per line.
-							Dim ParTwo As Point3d = SupExtMath.PntPolar(PntBasOne.PntLoc, BrgAziOne, 100, Double.MinValue)
-							Dim ParThr As Point3d = SupExtMath.PntPolar(PntBasTwo.PntLoc, BrgAziTwo, 100, Double.MinValue)
-							Dim ItsRes As Integer = SupExtMath.PntIntDirDir(PntBasOne.PntLoc, ParTwo, PntBasTwo.PntLoc, ParThr, ParOne)
+							Dim DirOnePnt As Point3d = SupExtMath.PntPolar(PntBasOne.PntLoc, BrgAziOne, 100, Double.MinValue)
+							Dim DirTwoPnt As Point3d = SupExtMath.PntPolar(PntBasTwo.PntLoc, BrgAziTwo, 100, Double.MinValue)
+							Dim ItsRes As Integer = SupExtMath.PntIntDirDir(PntBasOne.PntLoc, DirOnePnt, PntBasTwo.PntLoc, DirTwoPnt, IntPnt)
 							If ItsRes > 0 Then
 
-								SupExtEditor.DrawDot(SupExtEditor.ActEdt, ParOne, 10)
+								SupExtEditor.DrawDot(SupExtEditor.ActEdt, IntPnt, 10)
 
 								'New point ..
 								Dim CurSP As New TorneTix.SurveyPoint
@@ -455,8 +455,8 @@ EndTransaction:
 								'Create the points and add them to the database ..
 								Dim SL As New List(Of TorneTix.SurveyPoint)
 								CurSP.Point = TorneTix.Points.GetNext.ToString
-								CurSP.Northing = ParOne.Y
-								CurSP.Easting = ParOne.X
+								CurSP.Northing = IntPnt.Y
+								CurSP.Easting = IntPnt.X
 								SL.Add(CurSP)
 								If TorneTix.Points.Add(SL, True, "").Count < SL.Count Then SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Error Creating One or More Points !!!", True)
 

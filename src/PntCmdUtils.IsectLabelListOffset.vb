@@ -60,7 +60,7 @@ Partial Public Module PntCmdUtils
                                     ' The candidate nearer the pick is kept, and on an exact tie
                                     ' the first candidate wins. IIf evaluates both Distance calls
                                     ' whichever way it goes.
-                                    Dim pntDeisred As Point3d = IIf(Distance(pprNxtPnt.Value, pnt3FrsPnt, False) <= Distance(pprNxtPnt.Value, pnt3SecPnt, False), pnt3FrsPnt, pnt3SecPnt)
+                                    Dim pntDesired As Point3d = IIf(Distance(pprNxtPnt.Value, pnt3FrsPnt, False) <= Distance(pprNxtPnt.Value, pnt3SecPnt, False), pnt3FrsPnt, pnt3SecPnt)
 
                                     ' If the elevation or description prompt is cancelled, the
                                     ' point is still created with that field left unset.
@@ -84,8 +84,8 @@ Partial Public Module PntCmdUtils
                                     ' The point name comes from GetNext here, while the other
                                     ' commands pass "<Auto>".
                                     spPntTp.Point = GetNext().ToString
-                                    spPntTp.Northing = pntDeisred.Y
-                                    spPntTp.Easting = pntDeisred.X
+                                    spPntTp.Northing = pntDesired.Y
+                                    spPntTp.Easting = pntDesired.X
                                     lstPnts.Add(spPntTp)
 
                                     ' Add returns the points it created, so a shorter result than
@@ -214,12 +214,12 @@ Partial Public Module PntCmdUtils
 
                 ' The number format follows LUPREC, so the listed values carry the drawing's
                 ' linear precision.
-                Dim strLuOfb As String = CStr(GenFormat.FormatStr(CInt(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("LUPREC")), True))
+                Dim strLupFmt As String = CStr(GenFormat.FormatStr(CInt(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("LUPREC")), True))
 
                 For Each spPntImp As SurveyPoint In lstPnts
                     ' Fields are separated by two spaces and never by commas, in the order point,
                     ' northing, easting, elevation, description.
-                    EchoString(ActEdt, String.Format("{0}  {1}  {2}  {3}  {4}", spPntImp.Point, spPntImp.Northing.ToString(strLuOfb), spPntImp.Easting.ToString(strLuOfb), spPntImp.Elevation.ToString(strLuOfb), spPntImp.FullDescription), True)
+                    EchoString(ActEdt, String.Format("{0}  {1}  {2}  {3}  {4}", spPntImp.Point, spPntImp.Northing.ToString(strLupFmt), spPntImp.Easting.ToString(strLupFmt), spPntImp.Elevation.ToString(strLupFmt), spPntImp.FullDescription), True)
                 Next
 
             End If
@@ -246,13 +246,13 @@ Partial Public Module PntCmdUtils
                 If ptpSecPnt.ValPik Then
 
                     Dim dAziAlign As Double = Azimuth(ptpFrsPnt.PntLoc, ptpSecPnt.PntLoc)
-                    Dim dSlp2D As Double = Distance(ptpFrsPnt.PntLoc, ptpSecPnt.PntLoc, True)
-                    Dim dSlp3D As Double = Distance(ptpFrsPnt.PntLoc, ptpSecPnt.PntLoc, False)
+                    Dim dSlpDis As Double = Distance(ptpFrsPnt.PntLoc, ptpSecPnt.PntLoc, True)
+                    Dim dHorDis As Double = Distance(ptpFrsPnt.PntLoc, ptpSecPnt.PntLoc, False)
                     ' V is end Z minus begin Z. For example, begin 100.0 and end 98.5 echo
                     ' V:-1.500.
                     Dim dVerDif As Double = ptpSecPnt.PntLoc.Z - ptpFrsPnt.PntLoc.Z
 
-                    EchoString(ActEdt, "(" & ptpFrsPnt.PntNam & ">" & ptpSecPnt.PntNam & ")  S:" & dSlp2D.ToString("0.000") & "  H:" & dSlp3D.ToString("0.000") & "  V:" & dVerDif.ToString("0.000"), True)
+                    EchoString(ActEdt, "(" & ptpFrsPnt.PntNam & ">" & ptpSecPnt.PntNam & ")  S:" & dSlpDis.ToString("0.000") & "  H:" & dHorDis.ToString("0.000") & "  V:" & dVerDif.ToString("0.000"), True)
 
                     Dim spsNewPnt As New List(Of SurveyPoint)
                     Dim blnExit As Boolean = False
@@ -272,26 +272,26 @@ Partial Public Module PntCmdUtils
 
                             ' Distances are not limited to the line length, so a value past the
                             ' end point places the station beyond it.
-                            Dim pntHlfWty As Point3d = PntPolar(ptpFrsPnt.PntLoc, dAziAlign, pdrLntDis.Value, Double.MinValue)
-                            GrDraw(ptpFrsPnt.PntLoc, pntHlfWty, -1, False)
+                            Dim pntAlign As Point3d = PntPolar(ptpFrsPnt.PntLoc, dAziAlign, pdrLntDis.Value, Double.MinValue)
+                            GrDraw(ptpFrsPnt.PntLoc, pntAlign, -1, False)
 
                             ' This azimuth points back from the station to the begin point. The
                             ' left offset is taken at +90 from it and the right offset at +270.
-                            Dim dAziPerFrs As Double = Azimuth(pntHlfWty, ptpFrsPnt.PntLoc)
+                            Dim dAziPerFrs As Double = Azimuth(pntAlign, ptpFrsPnt.PntLoc)
 
-                            GrMarker(pntHlfWty, -1)
-                            GrArrow(pntHlfWty, dAziPerFrs + 90, -1)
+                            GrMarker(pntAlign, -1)
+                            GrArrow(pntAlign, dAziPerFrs + 90, -1)
 
                             Dim pdoLftOfs As New PromptDistanceOptions(ControlChars.NewLine & "DS> Left Offset:")
                             pdoLftOfs.AllowNone = True
                             pdoLftOfs.UseBasePoint = True
-                            pdoLftOfs.BasePoint = pntHlfWty
+                            pdoLftOfs.BasePoint = pntAlign
                             Dim pdrLftOfs As PromptDoubleResult = ActEdt.GetDistance(pdoLftOfs)
                             ' Enter at an offset prompt skips only that side, and the station
                             ' prompt comes round again.
                             If pdrLftOfs.Status = PromptStatus.OK Then
 
-                                Dim pntLftPer As Point3d = PntPolar(pntHlfWty, dAziPerFrs + 90, pdrLftOfs.Value, Double.MinValue)
+                                Dim pntLftPer As Point3d = PntPolar(pntAlign, dAziPerFrs + 90, pdrLftOfs.Value, Double.MinValue)
 
                                 Dim spNewPnt As New SurveyPoint
                                 spNewPnt.Point = "<Auto>"
@@ -299,7 +299,7 @@ Partial Public Module PntCmdUtils
                                 spNewPnt.Easting = pntLftPer.X
                                 ' Elevation is the station's Z unchanged, with no grade term added
                                 ' as OnLine does.
-                                spNewPnt.Elevation = pntHlfWty.Z
+                                spNewPnt.Elevation = pntAlign.Z
                                 spNewPnt.RawDescription = ""
 
                                 DrawDot(ActEdt, spNewPnt.Location, 10)
@@ -311,26 +311,26 @@ Partial Public Module PntCmdUtils
                             ' Same arguments as the marker and arrow drawn before the left prompt.
                             ' These temporary marks are issued in matched pairs, so change both
                             ' calls together.
-                            GrMarker(pntHlfWty, -1)
-                            GrArrow(pntHlfWty, dAziPerFrs + 90, -1)
+                            GrMarker(pntAlign, -1)
+                            GrArrow(pntAlign, dAziPerFrs + 90, -1)
 
-                            GrMarker(pntHlfWty, -1)
-                            GrArrow(pntHlfWty, dAziPerFrs + 270, -1)
+                            GrMarker(pntAlign, -1)
+                            GrArrow(pntAlign, dAziPerFrs + 270, -1)
 
                             Dim pdoRgtOfs As New PromptDistanceOptions(ControlChars.NewLine & "DS> Right Offset:")
                             pdoRgtOfs.AllowNone = True
                             pdoRgtOfs.UseBasePoint = True
-                            pdoRgtOfs.BasePoint = pntHlfWty
+                            pdoRgtOfs.BasePoint = pntAlign
                             Dim pdrRgtOfs As PromptDoubleResult = ActEdt.GetDistance(pdoRgtOfs)
                             If pdrRgtOfs.Status = PromptStatus.OK Then
 
-                                Dim pntRgtPer As Point3d = PntPolar(pntHlfWty, dAziPerFrs + 270, pdrRgtOfs.Value, Double.MinValue)
+                                Dim pntRgtPer As Point3d = PntPolar(pntAlign, dAziPerFrs + 270, pdrRgtOfs.Value, Double.MinValue)
 
                                 Dim spNewPnt As New SurveyPoint
                                 spNewPnt.Point = "<Auto>"
                                 spNewPnt.Northing = pntRgtPer.Y
                                 spNewPnt.Easting = pntRgtPer.X
-                                spNewPnt.Elevation = pntHlfWty.Z
+                                spNewPnt.Elevation = pntAlign.Z
                                 spNewPnt.RawDescription = ""
 
                                 DrawDot(ActEdt, spNewPnt.Location, 10)
@@ -339,11 +339,11 @@ Partial Public Module PntCmdUtils
 
                             End If
 
-                            GrMarker(pntHlfWty, -1)
-                            GrArrow(pntHlfWty, dAziPerFrs + 270, -1)
+                            GrMarker(pntAlign, -1)
+                            GrArrow(pntAlign, dAziPerFrs + 270, -1)
 
                             ' Matches the GrDraw made when the station was placed.
-                            GrDraw(ptpFrsPnt.PntLoc, pntHlfWty, -1, False)
+                            GrDraw(ptpFrsPnt.PntLoc, pntAlign, -1, False)
 
                         Else
                             blnExit = True
@@ -382,11 +382,11 @@ Partial Public Module PntCmdUtils
                 If ptpSecPnt.ValPik Then
 
                     Dim dAziAlign As Double = Azimuth(ptpFrsPnt.PntLoc, ptpSecPnt.PntLoc)
-                    Dim dSlp2D As Double = Distance(ptpFrsPnt.PntLoc, ptpSecPnt.PntLoc, True)
-                    Dim dSlp3D As Double = Distance(ptpFrsPnt.PntLoc, ptpSecPnt.PntLoc, False)
+                    Dim dSlpDis As Double = Distance(ptpFrsPnt.PntLoc, ptpSecPnt.PntLoc, True)
+                    Dim dHorDis As Double = Distance(ptpFrsPnt.PntLoc, ptpSecPnt.PntLoc, False)
                     Dim dVerDif As Double = ptpSecPnt.PntLoc.Z - ptpFrsPnt.PntLoc.Z
 
-                    EchoString(ActEdt, "(" & ptpFrsPnt.PntNam & ">" & ptpSecPnt.PntNam & ")  S:" & dSlp2D.ToString("0.000") & "  H:" & dSlp3D.ToString("0.000") & "  V:" & dVerDif.ToString("0.000"), True)
+                    EchoString(ActEdt, "(" & ptpFrsPnt.PntNam & ">" & ptpSecPnt.PntNam & ")  S:" & dSlpDis.ToString("0.000") & "  H:" & dHorDis.ToString("0.000") & "  V:" & dVerDif.ToString("0.000"), True)
 
                     DrawLine(ActEdt, ptpFrsPnt.PntLoc, ptpSecPnt.PntLoc, 7)
                     DrawTriangle(ActEdt, ptpFrsPnt.PntLoc, 8)
@@ -413,10 +413,10 @@ Partial Public Module PntCmdUtils
                             newPnt.Point = "<Auto>"
                             newPnt.Northing = ptpNewPnt.Y
                             newPnt.Easting = ptpNewPnt.X
-                            ' Adds the share of the rise given by distance over dSlp3D. With
-                            ' dVerDif 2.0, dSlp3D 100 and distance 25, 0.5 is added. If dSlp3D is
+                            ' Adds the share of the rise given by distance over dHorDis. With
+                            ' dVerDif 2.0, dHorDis 100 and distance 25, 0.5 is added. If dHorDis is
                             ' zero, the result is NaN or infinite.
-                            newPnt.Elevation = ptpNewPnt.Z + (dVerDif * (pdrDist.Value / dSlp3D))
+                            newPnt.Elevation = ptpNewPnt.Z + (dVerDif * (pdrDist.Value / dHorDis))
                             newPnt.RawDescription = ptpFrsPnt.PntNam & ":" & ptpSecPnt.PntNam & "@" & pdrDist.Value.ToString("0.00")
 
                             DrawDot(ActEdt, newPnt.Location, 8)
@@ -477,14 +477,14 @@ Partial Public Module PntCmdUtils
                         ' Saved before use, so the next run offers this value as the default.
                         RegPutValue("MapWorks", "AppGenSet", "PerSlp", pdrPerSlp.Value)
 
-                        Dim dVerDis As Double = Distance(ptpFrsPnt.PntLoc, ptpSecPnt.PntLoc, False)
+                        Dim dHorDis As Double = Distance(ptpFrsPnt.PntLoc, ptpSecPnt.PntLoc, False)
 
                         Dim spPntEnd As New SurveyPoint
                         spPntEnd.Point = "<Auto>"
                         spPntEnd.Location = ptpSecPnt.PntLoc
-                        ' Elevation is begin Z plus dVerDis times percent over 100. For example,
+                        ' Elevation is begin Z plus dHorDis times percent over 100. For example,
                         ' 10 percent over 50 gives begin Z + 5.0.
-                        SetElevAbsolute(spPntEnd.Location, ptpFrsPnt.PntLoc.Z + (dVerDis * (pdrPerSlp.Value / 100)))
+                        SetElevAbsolute(spPntEnd.Location, ptpFrsPnt.PntLoc.Z + (dHorDis * (pdrPerSlp.Value / 100)))
 
                         ' A one-point list, so the same Add count check as the other commands
                         ' applies.

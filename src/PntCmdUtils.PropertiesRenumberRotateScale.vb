@@ -213,14 +213,14 @@ Partial Public Module PntCmdUtils
                             Increment.AllowNegative = True
                             Dim IntRes As IntelliCAD.EditorInput.PromptIntegerResult = SupExtEditor.ActEdt.GetInteger(Increment)
                             If IntRes.Status = IntelliCAD.EditorInput.PromptStatus.OK Then
-                                Dim IncrentVal As Integer = IntRes.Value
-                                If IncrentVal <> 0 Then
+                                Dim IncVal As Integer = IntRes.Value
+                                If IncVal <> 0 Then
                                     Dim found As Boolean = False
                                     For Each objPt As SurveyPoint In selectedPnts
                                         ' The new number is computed as an integer and turned back
                                         ' into a string. Example: "105" with -5 gives "100", which
                                         ' is only applied if "100" is not already in the snapshot.
-                                        Dim ptNum As Integer = GenStrings.ToInteger(objPt.Point) + IncrentVal
+                                        Dim ptNum As Integer = GenStrings.ToInteger(objPt.Point) + IncVal
                                         Dim ptStr As String = ptNum.ToString
                                         ' Numbers are compared as strings against the snapshot.
                                         If Not pntList.Contains(ptStr) Then

@@ -191,7 +191,7 @@ Partial Public Module PntCmdUtils
                 If KRes.Status = PromptStatus.OK Then
                   GenRegistry.RegPutValue("MapWorks", ThisFunc, "SurMth", KRes.StringResult)
                   For Each P7 As SurveyPoint In Pnts
-                    Dim Tru As Boolean = False
+                    Dim IsMatch As Boolean = False
                     Dim Ele As Double = Surfaces.ElevAtPoint(P7.Location, SInfo.SurNam)
                     ' Surface elevations of -9999 or below are treated as no surface at the point,
                     ' so such points are never selected under any option.
@@ -200,15 +200,15 @@ Partial Public Module PntCmdUtils
                         Case "Above"
                           ' "Above" means the surface lies above the point, so it selects points
                           ' below the ground. "Below" is the reverse.
-                          Tru = (Ele > P7.Elevation)
+                          IsMatch = (Ele > P7.Elevation)
                         Case "Below"
-                          Tru = (Ele < P7.Elevation)
+                          IsMatch = (Ele < P7.Elevation)
                         Case "Equal"
                           ' "Equal" allows a difference of 0.001 in either direction.
-                          Tru = GenDouble.FuzzEqual(Ele, P7.Elevation, 0.001)
+                          IsMatch = GenDouble.FuzzEqual(Ele, P7.Elevation, 0.001)
                       End Select
                     End If
-                    If Tru Then Ids.Add(P7.ObjectId)
+                    If IsMatch Then Ids.Add(P7.ObjectId)
                   Next
                 End If
               End If
@@ -322,7 +322,7 @@ Partial Public Module PntCmdUtils
         Dim SRes As PromptResult = ActEdt.GetKeywords(SOps)
         If SRes.Status = PromptStatus.OK Then
           'Local points Collection
-          Dim Plcn As New List(Of SurveyPoint)
+          Dim RelLst As New List(Of SurveyPoint)
           GenRegistry.RegPutValue("MapWorks", ThisFunc, "SnpMth", SRes.StringResult)
           Select Case SRes.StringResult
             Case "Line"
@@ -330,8 +330,8 @@ Partial Public Module PntCmdUtils
               EOps.SetRejectMessage(vbNewLine & "DS> Selection Error !")
               Dim ERes As PromptEntityResult = ActEdt.GetEntity(EOps)
               If ERes.Status = PromptStatus.OK Then
-                Dim Obj1 As Entity = ERes.ObjectId.GetObject(OpenMode.ForRead)
-                Dim Lin As Curve = TryCast(Obj1, Curve)
+                Dim SelEnt As Entity = ERes.ObjectId.GetObject(OpenMode.ForRead)
+                Dim Lin As Curve = TryCast(SelEnt, Curve)
                 If Not Lin Is Nothing Then
                   For Each P0 As SurveyPoint In PList
                     ' Passing True extends the curve, so points beyond its ends land on the
@@ -339,7 +339,7 @@ Partial Public Module PntCmdUtils
                     Dim Cp As Point3d = Lin.GetClosestPointTo(P0.Location, True)
                     ' Only X and Y move. Z is reset to the point's own elevation.
                     P0.Location = New Point3d(Cp.X, Cp.Y, P0.Elevation)
-                    Plcn.Add(P0)
+                    RelLst.Add(P0)
                   Next
                 Else
                   EchoString(ActEdt, "DS> Linear Object > Curve Error !!!", True)
@@ -348,10 +348,10 @@ Partial Public Module PntCmdUtils
             Case "Osnap"
               For Each P1 As SurveyPoint In PList
                 Dim Osp As Point3d = GetOsnap(ActEdt, P1.Location, "", True)
-                ' Points with no snap found are left out of Plcn and not moved.
+                ' Points with no snap found are left out of RelLst and not moved.
                 If Osp.IsValid Then
                   P1.Location = New Point3d(Osp.X, Osp.Y, P1.Elevation)
-                  Plcn.Add(P1)
+                  RelLst.Add(P1)
                 End If
               Next
             Case "Samples"
@@ -379,7 +379,7 @@ Partial Public Module PntCmdUtils
                             Using CP As PointOnCurve2d = L.GetClosestPointTo(P.Location.To2D)
                               If Distance(P.Location, CP.Point.To3D, False) <= DRes.Value Then
                                 P.Location = New Point3d(CP.Point.X, CP.Point.Y, P.Elevation)
-                                Plcn.Add(P)
+                                RelLst.Add(P)
                               End If
                             End Using
                           Next
@@ -392,9 +392,9 @@ Partial Public Module PntCmdUtils
                 End If
               End If
           End Select
-          ' Moves are written only here, and only for points collected in Plcn. Points rejected
+          ' Moves are written only here, and only for points collected in RelLst. Points rejected
           ' above keep their position.
-          If Not Points.Relocate(Plcn) Then
+          If Not Points.Relocate(RelLst) Then
             EchoString(ActEdt, "DS> One or more points were not moved !!!", True)
           End If
         End If

@@ -20,7 +20,7 @@ Partial Public Module PntCmdUtils
    ''' </summary>
    Public Sub Status()
       Dim UsedList As List(Of String)
-      Dim UsedCount As Integer
+      Dim UsedMax As Integer
       Dim FreeList As List(Of String)
       Dim NumCtr As Integer
 
@@ -39,10 +39,10 @@ Partial Public Module PntCmdUtils
          UsedList = Points.RangeList(AllRange)
          ' The last entry is taken as the highest used number, so gaps are only searched from 1 up
          ' to it.
-         UsedCount = CInt(UsedList(UsedList.Count - 1))
+         UsedMax = CInt(UsedList(UsedList.Count - 1))
 
-         FreeList = New List(Of String)(UsedCount)
-         For NumCtr = 1 To UsedCount
+         FreeList = New List(Of String)(UsedMax)
+         For NumCtr = 1 To UsedMax
             FreeList.Add(CStr(NumCtr))
          Next
          For Each PntNum As String In UsedList
@@ -55,7 +55,7 @@ Partial Public Module PntCmdUtils
          ' For used points 1-3 and 5, the highest number is 5 and only 4 is left, so this line
          ' gives "4," and the next appends "6-2147483647".
          FreeStr = CStr(IIf(FreeList.Count > 0, Points.RangeString(FreeList) & ",", ""))
-         FreeStr = FreeStr & Format(UsedCount + 1, "") & "-" & Integer.MaxValue.ToString
+         FreeStr = FreeStr & Format(UsedMax + 1, "") & "-" & Integer.MaxValue.ToString
          If FreeList.Count = 0 Then FreeStr = FreeStr.Replace(",", "")
       End If
 
@@ -206,10 +206,10 @@ Partial Public Module PntCmdUtils
       Dim HrzDst As Double
       Dim TotDst As Double
       Dim DeltaZ As Double
-      Dim HypDst As Double
-      Dim Slope1 As Double
-      Dim SlopeA As Double
-      Dim GrdVar As Double
+      Dim RunDst As Double
+      Dim SlpPct As Double
+      Dim SlpAng As Double
+      Dim SlpRat As Double
 
       HrzAzi = SupExtMath.Azimuth(BegPnt, EndPnt)
       HrzDst = SupExtMath.Distance(BegPnt, EndPnt, False)
@@ -217,15 +217,15 @@ Partial Public Module PntCmdUtils
       DeltaZ = EndPnt.Z - BegPnt.Z
       ' This uses the same horizontal distance as HrzDst, so the slopes are rise over run. For a
       ' rise of 2 over 100: 2%, 1.1458°, 50:1.
-      HypDst = SupExtMath.Distance(BegPnt, EndPnt, False)
-      ' A zero run gives 0 instead of dividing by zero. GrdVar does the same for zero rise.
-      Slope1 = CDbl(IIf(HypDst > 0, DeltaZ / HypDst * 100, 0))
-      SlopeA = CDbl(IIf(HypDst > 0, GenConvert.Rad2Deg(Math.Atan(DeltaZ / HypDst)), 0))
-      GrdVar = CDbl(IIf(DeltaZ <> 0, Math.Abs(HypDst) / Math.Abs(DeltaZ), 0))
+      RunDst = SupExtMath.Distance(BegPnt, EndPnt, False)
+      ' A zero run gives 0 instead of dividing by zero. SlpRat does the same for zero rise.
+      SlpPct = CDbl(IIf(RunDst > 0, DeltaZ / RunDst * 100, 0))
+      SlpAng = CDbl(IIf(RunDst > 0, GenConvert.Rad2Deg(Math.Atan(DeltaZ / RunDst)), 0))
+      SlpRat = CDbl(IIf(DeltaZ <> 0, Math.Abs(RunDst) / Math.Abs(DeltaZ), 0))
       SupExtEditor.EchoString(SupExtEditor.ActEdt, String.Format("  BR:{0:F4}  HD:{1:F4}", GenFormat.FmtBearing(HrzAzi, 0, 0), HrzDst), True)
       SupExtEditor.EchoString(SupExtEditor.ActEdt, String.Format("  AZ:{0:F4}  SD:{1:F4}", GenFormat.FmtDmsAng(HrzAzi, 0), TotDst), True)
       SupExtEditor.EchoString(SupExtEditor.ActEdt, String.Format("  DX:{0:F4}  DY:{1:F4}  DZ:{2:F4}", EndPnt.X - BegPnt.X, EndPnt.Y - BegPnt.Y, EndPnt.Z - BegPnt.Z), True)
-      SupExtEditor.EchoString(SupExtEditor.ActEdt, String.Format("  SL:{0:F4}%, {1:F4}°, {2:F4}:1", Slope1, SlopeA, GrdVar), True)
+      SupExtEditor.EchoString(SupExtEditor.ActEdt, String.Format("  SL:{0:F4}%, {1:F4}°, {2:F4}:1", SlpPct, SlpAng, SlpRat), True)
    End Sub
 
    Private Sub InversePoint(ByVal PntNam As String, ByVal PntLoc As Point3d)

@@ -106,7 +106,7 @@ Partial Public Module PntCmdUtils
 			'will use it later with variable hold the status to redraw polyline or not.
 			Dim VecDrw As Boolean = False
 
-			Dim LupFmt As String = CStr(DotNetSupp.GenFormat.FormatStr(CInt(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("LUPREC")), True))
+			Dim LupFmt As String = DotNetSupp.GenFormat.FormatStr(CInt(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("LUPREC")), True)
 
 			'Set the prompt message
 			Dim PntPrm As New PromptKeywordOptions(vbCr & vbLf & "DS> " & "Method" & " ")

@@ -214,7 +214,7 @@ Partial Public Module PntCmdUtils
 
                 ' The number format follows LUPREC, so the listed values carry the drawing's
                 ' linear precision.
-                Dim strLupFmt As String = CStr(GenFormat.FormatStr(CInt(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("LUPREC")), True))
+                Dim strLupFmt As String = GenFormat.FormatStr(CInt(IntelliCAD.ApplicationServices.Core.Application.GetSystemVariable("LUPREC")), True)
 
                 For Each spPntImp As SurveyPoint In lstPnts
                     ' Fields are separated by two spaces and never by commas, in the order point,

@@ -14,7 +14,7 @@ Public Module PointList
         ' E.g. '3','4.5' gives Double and '3','x' gives String.
         Dim AnlDic As New Dictionary(Of String, Type)
         For Each FldStr As String In FieldList(PntLst, True)
-            Dim IsStr As Boolean = True
+            Dim IsNum As Boolean = True
             Dim IsDbl As Boolean = False
             Dim NumRcd As Integer = 0
             For Each SvyPnt As SurveyPoint In PntLst
@@ -28,7 +28,7 @@ Public Module PointList
                                 If IsNumeric(FldVal) Then
                                     If FldVal.Contains(".") Then IsDbl = True
                                 Else
-                                    IsStr = False
+                                    IsNum = False
                                     ' This only leaves the current point's fields. Later points
                                     ' are still scanned, and IsDbl can still be set by them.
                                     Exit For
@@ -38,7 +38,7 @@ Public Module PointList
                     Next
                 End If
             Next
-            If Not IsStr Or NumRcd = 0 Then
+            If Not IsNum Or NumRcd = 0 Then
                 AnlDic.Add(FldStr, GetType(String))
             ElseIf IsDbl Then
                 AnlDic.Add(FldStr, GetType(Double))

@@ -537,7 +537,7 @@ Public Module Points
   ''' that is higher. Tags are compared uppercased here.
   ''' </summary>
   Public Function GetNext() As Integer
-    Dim Current As Long = 0
+    Dim MaxNum As Long = 0
     Dim PntAttNam As New List(Of String)(MapDefault.PntAttNam.Split(","))
     Dim MdlBtr As BlockTableRecord = ModelSpace(ActDbs(), OpenMode.ForRead)
     For Each MdlOid As ObjectId In MdlBtr
@@ -549,7 +549,7 @@ Public Module Points
             Dim AttRef As AttributeReference = AttOid.GetObject(OpenMode.ForRead)
             If PntAttNam.Contains(AttRef.Tag.ToUpper) Then
               If IsNumeric(AttRef.TextString) Then
-                Current = Math.Max(Current, CLng(AttRef.TextString))
+                MaxNum = Math.Max(MaxNum, CLng(AttRef.TextString))
               End If
             End If
           Next AttOid
@@ -557,9 +557,9 @@ Public Module Points
       End If
     Next MdlOid
     Using NxtBuf As ResultBuffer = SupExtDatabase.XRecordGet(ActDbs(), "MapWorks", "PntNext")
-      If NxtBuf IsNot Nothing Then Current = Math.Max(Current, CLng(NxtBuf.AsArray(0).Value) - 1)
+      If NxtBuf IsNot Nothing Then MaxNum = Math.Max(MaxNum, CLng(NxtBuf.AsArray(0).Value) - 1)
     End Using
-    Return Current + 1
+    Return MaxNum + 1
   End Function
 
   ''' <summary>
@@ -720,9 +720,9 @@ Public Module Points
         Dim CrsLen As Double = PickSize(ActEdt()) * 1
         Dim P1 As New Point3d(PntRes.Value.X - CrsLen, PntRes.Value.Y - CrsLen, 0)
         Dim P2 As New Point3d(PntRes.Value.X + CrsLen, PntRes.Value.Y + CrsLen, 0)
-        Dim MinDst As New Extents3d(P1, P2)
+        Dim PikExt As New Extents3d(P1, P2)
         ' With no point inside the square, the raw click is returned under the name "<Pick>".
-        Dim PntLst As List(Of SurveyPoint) = GetCrossing(MinDst)
+        Dim PntLst As List(Of SurveyPoint) = GetCrossing(PikExt)
         ' Find closest point (if any) to PntMin 
         ' If you want to compare a distance against 
         ' other points, you need to start with an 
@@ -1161,15 +1161,15 @@ Public Module Points
   Public Function GroupCopy(ByVal SrcNam As String, ByVal NewNam As String) As Boolean
     Dim RetBol As Boolean = False
     ' The prefix must be added because Drawing1.dwg already contain a group named 'X' 
-    Dim OldNam As String = "DSPG_" & SrcNam
-    Dim NewNam2 As String = "DSPG_" & NewNam
+    Dim SrcGrpNam As String = "DSPG_" & SrcNam
+    Dim NewGrpNam As String = "DSPG_" & NewNam
     ' Process  
     Dim DbsTrn As Transaction = ActDbs().TransactionManager.TopTransaction
     Dim DicGrp As DBDictionary = ActDbs().GroupDictionaryId.GetObject(OpenMode.ForWrite)
-    If DicGrp.Contains(OldNam) AndAlso Not DicGrp.Contains(NewNam2) Then
-      Dim SrcGrp As Group = DicGrp.Item(OldNam).GetObject(OpenMode.ForWrite)
+    If DicGrp.Contains(SrcGrpNam) AndAlso Not DicGrp.Contains(NewGrpNam) Then
+      Dim SrcGrp As Group = DicGrp.Item(SrcGrpNam).GetObject(OpenMode.ForWrite)
       Using NewGrp As New Group(SrcGrp.Description, SrcGrp.Selectable)
-        DicGrp.SetAt(NewNam2, NewGrp)
+        DicGrp.SetAt(NewGrpNam, NewGrp)
         DbsTrn.AddNewlyCreatedDBObject(NewGrp, True)
         For Each GrpOid As ObjectId In SrcGrp.GetAllEntityIds
           NewGrp.Append(GrpOid)
@@ -1332,10 +1332,10 @@ Public Module Points
         SvyGrpLoc = CType(DbsTrn.GetObject(DicGrp(SvyGrpNam), OpenMode.ForWrite), Group)
 
         Dim BlkTbl As BlockTable = ActDbs.BlockTableId.GetObject(OpenMode.ForRead)
-        Dim MlyBtr As BlockTableRecord = DbsTrn.GetObject(BlkTbl(BlockTableRecord.ModelSpace), OpenMode.ForRead, False)
+        Dim MdlBtr As BlockTableRecord = DbsTrn.GetObject(BlkTbl(BlockTableRecord.ModelSpace), OpenMode.ForRead, False)
         Dim PntAttNam As New List(Of String)(MapDefault.PntAttNam.Split(","))
         Dim BrfOidCol As New ObjectIdCollection
-        For Each BtrOid As ObjectId In MlyBtr
+        For Each BtrOid As ObjectId In MdlBtr
           Dim BtrEnt As Entity = DbsTrn.GetObject(BtrOid, OpenMode.ForRead)
           If TypeOf BtrEnt Is BlockReference Then
             Dim PntBlk As BlockReference = BtrEnt
@@ -1530,13 +1530,13 @@ Public Module Points
   Public Function GroupRename(ByVal OldNam As String, ByVal NewNam As String) As Boolean
     Dim RetBol As Boolean = False
     ' The prefix must be added because Drawing1.dwg already contain a group named 'X'
-    Dim OldNam2 As String = "DSPG_" & OldNam
-    Dim NewNam2 As String = "DSPG_" & NewNam
+    Dim OldGrpNam As String = "DSPG_" & OldNam
+    Dim NewGrpNam As String = "DSPG_" & NewNam
     '
     Dim DbsTrn As Transaction = SupExtDatabase.ActDbs().TransactionManager.TopTransaction
     Dim DicGrp As DBDictionary = DbsTrn.GetObject(SupExtDatabase.ActDbs().GroupDictionaryId, OpenMode.ForWrite)
-    If DicGrp.Contains(OldNam2) AndAlso Not DicGrp.Contains(NewNam2) Then
-      DirectCast(DbsTrn.GetObject(DicGrp.Item(OldNam2), OpenMode.ForWrite), Group).Name = NewNam2
+    If DicGrp.Contains(OldGrpNam) AndAlso Not DicGrp.Contains(NewGrpNam) Then
+      DirectCast(DbsTrn.GetObject(DicGrp.Item(OldGrpNam), OpenMode.ForWrite), Group).Name = NewGrpNam
       RetBol = True
     End If
     Return RetBol
@@ -1736,13 +1736,13 @@ Public Module Points
     Dim RetDic As New SortedDictionary(Of String, Integer)
     For Idx As Integer = 0 To PntLst.Count - 1
       Dim SvyPnt As SurveyPoint = PntLst(Idx)
-      Dim TmpStr As String = ""
+      Dim KeyStr As String = ""
       If IsNumeric(SvyPnt.Point) Then
-        TmpStr = Format(Val(SvyPnt.Point), "0000000000")
+        KeyStr = Format(Val(SvyPnt.Point), "0000000000")
       Else
-        TmpStr = SvyPnt.Point
+        KeyStr = SvyPnt.Point
       End If
-      If Not RetDic.ContainsKey(TmpStr) Then RetDic.Add(TmpStr, Idx)
+      If Not RetDic.ContainsKey(KeyStr) Then RetDic.Add(KeyStr, Idx)
     Next Idx
     Return RetDic
   End Function

@@ -48,11 +48,11 @@ Public Class PntAutoDraw
         Dim GrpCle As String
         Dim GrpNam As String
         Dim GrpVls As String
-        Dim HatOrd As Double
+        Dim MidOrdDis As Double
         Dim IndPnt As Integer
         Dim IseBox As Boolean
         Dim InsLst As List(Of Point3d)
-        Dim InsOrd As List(Of Double)
+        Dim BulLst As List(Of Double)
         Dim KvpVal As KeyValuePair(Of String, String)
         Dim LayNam As String
         Dim LinStr As String
@@ -83,7 +83,7 @@ Public Class PntAutoDraw
         Dim SymScl As Double
         Dim TblSqs As List(Of String)
         Dim TagStr As String
-        Dim TmpLst As List(Of Double)
+        Dim ElvLst As List(Of Double)
         Dim TmpStr As String
         Dim TypeList As List(Of TypedValue)
         ' Everything happens in this one transaction: erasing old geometry, adding entities and
@@ -443,16 +443,16 @@ ParHit:                         Next CurRow
                                 ' 2DPoly when IsFlat finds all its elevations flat, otherwise
                                 ' 3DPoly.
                                 If RowCnt = -1 Then
-                                    TmpLst = New List(Of Double)
+                                    ElvLst = New List(Of Double)
                                     For Each LinStr In Points.RangeList(KvpVal.Value)
                                         IndPnt = PointList.IndexOf(CvsLst, LinStr)
                                         If IndPnt > -1 Then
                                             CurPnt = CvsLst(IndPnt)
-                                            TmpLst.Add(CurPnt.Location.Z)
+                                            ElvLst.Add(CurPnt.Location.Z)
                                         End If
                                     Next
                                     RowCnt = WrkGrd.Rows.Add(True, KvpVal.Key, "", "", "", "Open", False, "", "", "", "")
-                                    WrkGrd("ColDrw", RowCnt).Value = IIf(GenDouble.IsFlat(TmpLst), "2DPoly", "3DPoly")
+                                    WrkGrd("ColDrw", RowCnt).Value = IIf(GenDouble.IsFlat(ElvLst), "2DPoly", "3DPoly")
                                 End If
                                 ' SDMS strings are always flagged O, so they are never closed
                                 ' here.
@@ -587,7 +587,7 @@ ParHit:                         Next CurRow
                     End If
                 End If
                 ' Middle ordinate, read from text and used only to densify arcs for 3DPolyArc.
-                HatOrd = ToDouble(MidOrd.Text)
+                MidOrdDis = ToDouble(MidOrd.Text)
                 For Each ExaEnm In ExaDex
                     TagStr = ExaEnm.Value
                     PnaLst = New List(Of String)(TagStr.Split("¦"))
@@ -607,14 +607,14 @@ ParHit:                         Next CurRow
                     PntLst = New List(Of String)(PnaLst(2).Split(","))
                     If PntLst.Count > 0 Then
                         PtsLin = New List(Of Point3d)
-                        InsOrd = New List(Of Double)
+                        BulLst = New List(Of Double)
                         InsLst = New List(Of Point3d)
                         ' Without braces every point is a straight vertex with bulge 0.
                         If Not TagStr.Contains("{") Then
                             For Each PntCle In PntLst
                                 PntCle = PntCle.Replace("{", "").Replace("}", "")
                                 PtsLin.Add(PointList.LocationOf(CvsLst, PntCle))
-                                InsOrd.Add(0)
+                                BulLst.Add(0)
                             Next
                         Else
                             ' Point names with braces removed, at the same indexes as PntLst, so
@@ -664,23 +664,23 @@ ParHit:                         Next CurRow
                                             ' draws a half circle.
                                             If Not SupExtPoint3d.EndsWith(PtsLin, NewCrv.StartPoint) Then
                                                 PtsLin.Add(NewCrv.StartPoint)
-                                                InsOrd.Add(ExtCircularArc.BulgeFactor(NewCrv))
+                                                BulLst.Add(ExtCircularArc.BulgeFactor(NewCrv))
                                             Else
-                                                InsOrd(InsOrd.Count - 1) = ExtCircularArc.BulgeFactor(NewCrv)
+                                                BulLst(BulLst.Count - 1) = ExtCircularArc.BulgeFactor(NewCrv)
                                             End If
                                             ' The end vertex gets bulge 0, so the next segment is
                                             ' straight unless another arc starts there and
                                             ' overwrites it.
                                             PtsLin.Add(NewCrv.EndPoint)
-                                            InsOrd.Add(0)
+                                            BulLst.Add(0)
                                             If Not SupExtPoint3d.EndsWith(InsLst, NewCrv.StartPoint) Then
                                                 InsLst.Add(NewCrv.StartPoint)
                                             End If
                                             ' InsLst is the densified copy used only by 3DPolyArc.
                                             ' It holds the arc start once, the points
                                             ' ExtCircularArc.Points gives for the middle ordinate
-                                            ' in HatOrd, then the arc end.
-                                            InsLst.AddRange(ExtCircularArc.Points(NewCrv, HatOrd))
+                                            ' in MidOrdDis, then the arc end.
+                                            InsLst.AddRange(ExtCircularArc.Points(NewCrv, MidOrdDis))
                                             InsLst.Add(NewCrv.EndPoint)
                                             NewCrv.Dispose()
                                             ' Skip the run's remaining entries, and the loop step
@@ -696,7 +696,7 @@ ParHit:                         Next CurRow
                                 Else
                                     StaPnt = PointList.LocationOf(CvsLst, NewLys(IndPnt))
                                     PtsLin.Add(StaPnt)
-                                    InsOrd.Add(0)
+                                    BulLst.Add(0)
                                     If Not SupExtPoint3d.EndsWith(InsLst, StaPnt) Then
                                         InsLst.Add(StaPnt)
                                     End If
@@ -713,7 +713,7 @@ ParHit:                         Next CurRow
                             EndPnt = SupExtPolyline.PolyBldgClose(PtsLin)
                             If SupExtPoint3d.IsValid(EndPnt) Then
                                 PtsLin.Add(EndPnt)
-                                InsOrd.Add(0)
+                                BulLst.Add(0)
                                 InsLst.Add(EndPnt)
                                 IseBox = True
                             End If
@@ -728,7 +728,7 @@ ParHit:                         Next CurRow
                                     Using PutLin As New Polyline(PtsLin.Count)
                                         PutLin.SetDatabaseDefaults()
                                         For IndPnt = 0 To PtsLin.Count - 1
-                                            PutLin.AddVertexAt(IndPnt, SupExtPoint3d.To2D(PtsLin(IndPnt)), InsOrd(IndPnt), 0, 0)
+                                            PutLin.AddVertexAt(IndPnt, SupExtPoint3d.To2D(PtsLin(IndPnt)), BulLst(IndPnt), 0, 0)
                                         Next IndPnt
                                         ' A lightweight polyline is planar: To2D drops Z, and the
                                         ' first point's Z becomes the elevation of the whole
@@ -749,7 +749,7 @@ ParHit:                         Next CurRow
                                     End Using
                                 Case "2DPOLYFIT"
                                     ' The fit curve smooths through PtsLin only; the arc bulges in
-                                    ' InsOrd are not passed.
+                                    ' BulLst are not passed.
                                     FitTyp = Poly2dType.FitCurvePoly
                                     CurPts = SupExtPntCollection.ToCollection(PtsLin)
                                     Using PutLin As New Polyline2d(FitTyp, CurPts, PtsLin.Item(0).Z, IseBox, 0, 0, Nothing)
@@ -849,11 +849,11 @@ ParHit:                         Next CurRow
                                         End If
                                         If FilBul Then
                                             Using BlkTbl As BlockTable = ActDbs.BlockTableId.GetObject(OpenMode.ForRead)
-                                                Using TmpSym As New BlockReference(SymPnt, BlkTbl(BlkNam))
-                                                    TmpSym.SetDatabaseDefaults()
-                                                    TmpSym.ScaleFactors = New Scale3d(SymScl, SymScl, SymScl)
-                                                    TmpSym.LayerId = LayerAdd(ActDbs, SymLay, -1)
-                                                    TmpSym.ColorIndex = SupExtColor.String2Index(SymCol)
+                                                Using SymRef As New BlockReference(SymPnt, BlkTbl(BlkNam))
+                                                    SymRef.SetDatabaseDefaults()
+                                                    SymRef.ScaleFactors = New Scale3d(SymScl, SymScl, SymScl)
+                                                    SymRef.LayerId = LayerAdd(ActDbs, SymLay, -1)
+                                                    SymRef.ColorIndex = SupExtColor.String2Index(SymCol)
                                                     ' "!RA" followed by an angle builds a point one unit
                                                     ' away at that angle and measures back to it, so the
                                                     ' rotation follows SupExtMath's angle convention.
@@ -862,18 +862,18 @@ ParHit:                         Next CurRow
                                                     ' at 0.
                                                     If CurPnt.RawDescription.Contains("!RA") Then
                                                         LinTmp = GenStrings.Extract(CurPnt.RawDescription, "!RA", " ")
-                                                        EndPnt = SupExtMath.PntPolar(TmpSym.Position, ToDouble(LinTmp), 1.0, Double.MinValue)
-                                                        TmpSym.Rotation = SupExtMath.AngleMath(TmpSym.Position, EndPnt)
+                                                        EndPnt = SupExtMath.PntPolar(SymRef.Position, ToDouble(LinTmp), 1.0, Double.MinValue)
+                                                        SymRef.Rotation = SupExtMath.AngleMath(SymRef.Position, EndPnt)
                                                     ElseIf CurPnt.RawDescription.Contains("!RP") Then
                                                         LinTmp = GenStrings.Extract(CurPnt.RawDescription, "!RP", " ")
                                                         EndPnt = PointList.LocationOf(CvsLst, LinTmp)
                                                         If SupExtPoint3d.IsValid(EndPnt) Then
-                                                            TmpSym.Rotation = SupExtMath.AngleMath(TmpSym.Position, EndPnt)
+                                                            SymRef.Rotation = SupExtMath.AngleMath(SymRef.Position, EndPnt)
                                                         End If
                                                     End If
-                                                    BlkTblRec.AppendEntity(TmpSym)
-                                                    TraAct.AddNewlyCreatedDBObject(TmpSym, True)
-                                                    ObjIds.Add(TmpSym.ObjectId)
+                                                    BlkTblRec.AppendEntity(SymRef)
+                                                    TraAct.AddNewlyCreatedDBObject(SymRef, True)
+                                                    ObjIds.Add(SymRef.ObjectId)
                                                 End Using
                                             End Using
                                         End If

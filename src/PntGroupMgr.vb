@@ -355,20 +355,20 @@ Public Class PntGroupMgr
             GrpSum = GrpSum & "<td>" & "<b>Description</b>" & "</td>"
             GrpSum = GrpSum & "<td>" & "<b>Points</b>" & "</td></tr>"
 
-            For Each GrpNam1 As String In GrpNam
+            For Each GrpItm As String In GrpNam
 
-                Dim GrpSur As String = Points.GroupRange(GrpNam1)
-                Dim GrpDes As String = Points.GroupDescGet(GrpNam1)
+                Dim GrpRng As String = Points.GroupRange(GrpItm)
+                Dim GrpDes As String = Points.GroupDescGet(GrpItm)
 
                 GrpSum = GrpSum & "<tr>"
 
-                GrpSum = GrpSum & "<td>" & GrpNam1 & "</td>"
+                GrpSum = GrpSum & "<td>" & GrpItm & "</td>"
                 GrpSum = GrpSum & "<td>" & GrpDes & "</td>"
-                GrpSum = GrpSum & "<td>" & GrpSur & "</td>"
+                GrpSum = GrpSum & "<td>" & GrpRng & "</td>"
 
                 GrpSum = GrpSum & "</tr>"
 
-            Next GrpNam1
+            Next GrpItm
 
             GrpSum = GrpSum & "</table>"
             GrpSum = GrpSum & "</font>"
@@ -377,11 +377,11 @@ Public Class PntGroupMgr
 
             ' Uses a fixed name, so each summary overwrites the last. Process.Start opens the file
             ' with the default handler for .htm files.
-            Dim GrpTmp As String = Path.GetTempPath & "tempfile.htm"
+            Dim HtmFil As String = Path.GetTempPath & "tempfile.htm"
 
-            File.WriteAllText(GrpTmp, GrpSum)
+            File.WriteAllText(HtmFil, GrpSum)
 
-            System.Diagnostics.Process.Start(GrpTmp)
+            System.Diagnostics.Process.Start(HtmFil)
 
         End If
 

@@ -65,7 +65,7 @@ Public Class PntFileHarvest
     If Paths.Count = 0 Then MsgBox("No Qualifying Files Found", MsgBoxStyle.Exclamation, Text) : Return
     Dim Survey As New List(Of SurveyPoint)
     For Each FilPth As String In Paths
-      Dim Points As New List(Of SurveyPoint)
+      Dim FilPnts As New List(Of SurveyPoint)
       Dim Direct As String = Path.GetDirectoryName(FilPth)
       Dim File As String = Path.GetFileName(FilPth)
       Dim FileCode As String = ""
@@ -107,23 +107,23 @@ Public Class PntFileHarvest
                   FileCode = CStr(XRecord.AsArray(1).Value)
                 End If
               End If
-              For Each ObjSS As ObjectId In ModSpc
+              For Each MdlOid As ObjectId In ModSpc
                 ' The last argument opens entities on locked layers too, so blocks there are still
                 ' harvested.
-                Dim Ent As DBObject = ObjSS.GetObject(OpenMode.ForRead, False, True)
+                Dim Ent As DBObject = MdlOid.GetObject(OpenMode.ForRead, False, True)
                 If TypeOf Ent Is BlockReference Then
                   Dim Blk As BlockReference = CType(Ent, BlockReference)
-                  For Each ObjGi As ObjectId In Blk.AttributeCollection
-                    Dim AttRef As AttributeReference = CType(ObjGi.GetObject(OpenMode.ForRead), AttributeReference)
+                  For Each AttOid As ObjectId In Blk.AttributeCollection
+                    Dim AttRef As AttributeReference = CType(AttOid.GetObject(OpenMode.ForRead), AttributeReference)
                     ' A block counts as a point when any attribute tag is in PntAttNam. Exit For
                     ' keeps a block with several matching tags from being added twice.
                     If PntAttNam.Contains(AttRef.Tag.ToUpper) Then
-                      Points.Add(Block2Survey(Blk))
+                      FilPnts.Add(Block2Survey(Blk))
                       Exit For
                     End If
-                  Next ObjGi
+                  Next AttOid
                 End If
-              Next ObjSS
+              Next MdlOid
             End Using
           End Using
           ' Runs after the side database is disposed, so the editor ends up working on its active
@@ -135,10 +135,10 @@ Public Class PntFileHarvest
           EchoString(ActEdt, "DS> " + Skip, True)
         End If
       Else
-        Points = PntFileRead(FilPth)
+        FilPnts = PntFileRead(FilPth)
       End If
-      If Points.Count > 0 Then
-        For Each SurPnt In Points
+      If FilPnts.Count > 0 Then
+        For Each SurPnt In FilPnts
           ' From here on every collected point has Extended set and carries FILEPATH, FILENAME and
           ' FILECODE. Later code relies on this.
           If SurPnt.Extended Is Nothing Then SurPnt.Extended = New Dictionary(Of String, String)

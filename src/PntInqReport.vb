@@ -33,13 +33,13 @@ Public Class PntInqReport
         GenRegistry.RegPutValue("MapWorks", ObjKey, "RepTit", RepTit)
 
         'save field settings
-        Dim PntCnt As Integer = 0                               'field count
+        Dim FldCnt As Integer = 0                               'field count
         For FldIdx As Integer = 0 To FldGrd.RowCount - 1                'loop through all rows
             ' Rows tagged "X" are extended fields, rebuilt on every group change, so they are
             ' never saved. Saved keys are numbered without gaps (Fld000, Fld001, ...) so FldCnt
             ' matches the keys that load reads back.
             If FldGrd.Rows(FldIdx).Tag <> "X" Then
-                Dim OutKey As String = "Fld" & Format(PntCnt, "000")
+                Dim OutKey As String = "Fld" & Format(FldCnt, "000")
                 ' The stored value is "name¦flag¦header", for example "PntNum¦1¦Point". The grid
                 ' shows names with a trailing colon, which load adds back. VB converts True to -1,
                 ' so Abs stores 1 and False stores 0. A header containing ¦ would split wrongly on
@@ -47,12 +47,12 @@ Public Class PntInqReport
                 Dim OutVal As String = FldGrd(0, FldIdx).Value.ToString.Replace(":", "") &
                                        "¦" & Math.Abs(CType(FldGrd(1, FldIdx).Value, Integer)) & "¦" & FldGrd(2, FldIdx).Value
                 GenRegistry.RegPutValue("MapWorks", ObjKey, OutKey, OutVal)
-                PntCnt += 1                                     'increment field counter
+                FldCnt += 1                                     'increment field counter
             End If
         Next FldIdx
 
         'save field count
-        GenRegistry.RegPutValue("MapWorks", ObjKey, "FldCnt", PntCnt)
+        GenRegistry.RegPutValue("MapWorks", ObjKey, "FldCnt", FldCnt)
     End Sub
 
 
@@ -217,10 +217,10 @@ Public Class PntInqReport
 
                 'add point details to data table 
                 Dim CnvIdx As Integer = 0                                       'cnvpts index
-                For Each NamLst In NamIdx
+                For Each NamItm In NamIdx
 
                     'get survey point
-                    Dim SrvPnt As SurveyPoint = PntLst(NamLst.Value)
+                    Dim SrvPnt As SurveyPoint = PntLst(NamItm.Value)
 
                     'check alignment tolerance
                     Dim SrvSta As Double, SrvOff As Double
@@ -288,7 +288,7 @@ Public Class PntInqReport
                         End If
                     Next FldItm
                     CnvIdx += 1
-                Next NamLst
+                Next NamItm
 
                 'write the report
                 SupExtWebBrowser.ReportGenerate(WebWin, RepTit, RepHdr, RepTbl, RepFtr)
@@ -327,8 +327,8 @@ Public Class PntInqReport
                         ' Extended rows are named "X:0000:", "X:0001:" and so on, and start
                         ' unchecked. The "X" tag keeps them out of the saved settings and marks
                         ' them for removal on the next group change.
-                        Dim FldIdx2 As Integer = FldGrd.Rows.Add("X:" & FldIdx.ToString("0000") & ":", False, XFldLst(FldIdx))
-                        FldGrd.Rows(FldIdx2).Tag = "X"
+                        Dim NewRow As Integer = FldGrd.Rows.Add("X:" & FldIdx.ToString("0000") & ":", False, XFldLst(FldIdx))
+                        FldGrd.Rows(NewRow).Tag = "X"
                     Next FldIdx
                 End If
 

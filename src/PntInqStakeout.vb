@@ -139,7 +139,7 @@ Public Class PntInqStakeout
 
                             'Skip Occupy and Backsight Points
                             If CurPnt.Point <> OccNam.Text AndAlso CurPnt.Point <> BakNam.Text Then
-                                Dim AliOff As Boolean = False
+                                Dim InTol As Boolean = False
                                 Dim AliSta As Double, AliOfs As Double
 
                                 If AliLst.SelectedIndex > -1 Then
@@ -148,7 +148,7 @@ Public Class PntInqStakeout
                                     ' tolerance. With a tolerance of 250 and an offset of -300,
                                     ' those cells stay empty.
                                     If Alignments.StationOffset(AliInf.HorOid, CurPnt.Northing, CurPnt.Easting, AliSta, AliOfs) AndAlso
-                                            Math.Abs(AliOfs) <= AliTol.Value Then AliOff = True
+                                            Math.Abs(AliOfs) <= AliTol.Value Then InTol = True
                                 End If
 
                                 Dim RepRow As DataRow = RepTbl.Rows.Add
@@ -163,11 +163,11 @@ Public Class PntInqStakeout
                                             Case "AliSta:"
                                                 ' Station is stored preformatted, which is why
                                                 ' "AliSta:" is in TxtCol.
-                                                If AliOff Then RepRow.Item(FldGrd.Item(2, FldIdx).Value) = AliSta.ToString(MapDefault.AliStaFmt)
+                                                If InTol Then RepRow.Item(FldGrd.Item(2, FldIdx).Value) = AliSta.ToString(MapDefault.AliStaFmt)
                                             Case "AliOfs:"
-                                                If AliOff Then RepRow.Item(FldGrd.Item(2, FldIdx).Value) = AliOfs
+                                                If InTol Then RepRow.Item(FldGrd.Item(2, FldIdx).Value) = AliOfs
                                             Case "AliNam:"
-                                                If AliOff Then RepRow.Item(FldGrd.Item(2, FldIdx).Value) = AliLst.Text.Replace("<none> | ", "")
+                                                If InTol Then RepRow.Item(FldGrd.Item(2, FldIdx).Value) = AliLst.Text.Replace("<none> | ", "")
                                             Case "AngRgt:"
                                                 RepRow.Item(FldGrd.Item(2, FldIdx).Value) = FmtDmsAng(Angle3P(OccPnt.Location, BakPnt.Location, CurPnt.Location, True), 0)
                                             Case "AngAzi:"

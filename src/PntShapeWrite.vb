@@ -276,21 +276,21 @@ Public Class PntShapeWrite
 			Dim FldLst As List(Of String) = PointList.FieldList(PntLst, False)
 			FldGrd.Rows.Clear()
 
-			For Each FldNam As String In FldLst
+			For Each FldHdr As String In FldLst
 
 				' *** Derive Field Name ***
 
-				Dim FldHdr As String = StripSpecial(FldNam.ToUpper, "")
+				Dim FldNam As String = StripSpecial(FldHdr.ToUpper, "")
 				Dim FldTyp As String = "String"
 
-				If (FldHdr.Length > 10) Then
+				If (FldNam.Length > 10) Then
 					' Over-long names keep the first and last five characters, e.g. RAWDESCRIPTION
 					' (14) becomes RAWDEPTION. Two names can shorten to the same result, which the
 					' duplicate check on accept catches.
-					FldHdr = FldHdr.Substring(0, 5) & FldHdr.Substring(FldHdr.Length - 5, 5)
+					FldNam = FldNam.Substring(0, 5) & FldNam.Substring(FldNam.Length - 5, 5)
 				End If
 
-				Select Case FldNam.ToUpper
+				Select Case FldHdr.ToUpper
 					Case "POINT", "DESCRIPTION", "RAWDESCRIPTION", "FULLDESCRIPTION"
 						FldTyp = "String"
 					Case "NORTHING", "EASTING", "ELEVATION"
@@ -301,7 +301,7 @@ Public Class PntShapeWrite
 								For Each Pair As KeyValuePair(Of String, String) In Pnt.Extended
 									Dim Key As String = Pair.Key.ToUpper
 									Dim Value As String = Pair.Value
-									If (Key.Equals(FldNam.ToUpper)) Then
+									If (Key.Equals(FldHdr.ToUpper)) Then
 										If (IsNumeric(Value)) Then
 										End If
 									End If
@@ -312,7 +312,7 @@ Public Class PntShapeWrite
 
 				' *** Add Grid Row ***
 
-				FldGrd.Rows.Add(New Object() {IIf(FldGrd.RowCount < 5, True, False), FldNam, FldHdr, FldTyp})
+				FldGrd.Rows.Add(New Object() {IIf(FldGrd.RowCount < 5, True, False), FldHdr, FldNam, FldTyp})
 
 			Next
 			FldGrd.CurrentCell = Nothing

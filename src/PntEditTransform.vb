@@ -168,20 +168,20 @@ Partial Public Class PntEditTransform
 
         If RotNum.Text.Length>0 Then
             OldBas = PointList.LocationOf(AllPts, RotNum.Text)
-            Dim RotPnt As Point3d, TarPnt As Point3d
+            Dim RefPnt As Point3d, TarPnt As Point3d
             ' Point numbers take priority over typed azimuths. Their azimuths are written back
             ' into RefAng and TarAng for display.
             If RefNum.Text.Length>0 And TarNum.Text.Length>0 Then
-                RotPnt = PointList.LocationOf(AllPts, RefNum.Text)
-                RefAng.Text = Azimuth(OldBas, RotPnt)
+                RefPnt = PointList.LocationOf(AllPts, RefNum.Text)
+                RefAng.Text = Azimuth(OldBas, RefPnt)
                 TarPnt = PointList.LocationOf(AllPts, TarNum.Text)
                 TarAng.Text = Azimuth(OldBas, TarPnt)
-                UseAng = Angle3P(OldBas, RotPnt, TarPnt)
+                UseAng = Angle3P(OldBas, RefPnt, TarPnt)
                 RotAng.Text = UseAng.ToString
             ElseIf RefAng.Text.Length>0 And TarAng.Text.Length>0 Then
-                RotPnt = PntPolar(OldBas, RefAng.Text)
+                RefPnt = PntPolar(OldBas, RefAng.Text)
                 TarPnt = PntPolar(OldBas, TarAng.Text)
-                UseAng = Angle3P(OldBas, RotPnt, TarPnt)
+                UseAng = Angle3P(OldBas, RefPnt, TarPnt)
             ElseIf RotAng.Text.Length>0 Then
                 UseAng = ToDouble(RotAng.Text)
             End If
@@ -282,11 +282,11 @@ Partial Public Class PntEditTransform
             ' Scale is target separation divided by source separation, so 100.05 over 100.00 gives
             ' 1.0005. Coincident source points give a zero divisor.
             UseScl = Distance(NewBas, TscPnt) / Distance(OldBas, SscPnt)
-            Dim newpnt As New Point3d
+            Dim IntPnt As New Point3d
             ' A non-positive return leaves the rotation at zero, so only scale and shift are
             ' applied.
-            If PntIntDirDir(SscPnt, OldBas, TscPnt, NewBas, newpnt) > 0 Then
-                UseAng = Angle3P(newpnt, OldBas, NewBas)
+            If PntIntDirDir(SscPnt, OldBas, TscPnt, NewBas, IntPnt) > 0 Then
+                UseAng = Angle3P(IntPnt, OldBas, NewBas)
             Else
                 UseAng = 0.0
             End If

@@ -354,7 +354,7 @@ Public Class PntInqCompare
           For Each PrcPnt As String In PrcKvp.Value
             Dim TopSpt As TorneTix.SurveyPoint = SvyLst(PointList.IndexOf(SvyLst, PrcPnt))
             ' Each label sits midway between the two points.
-            Dim RowPnt As Point3d = HalfWayTo(BasSpt.Location, TopSpt.Location)
+            Dim MidPnt As Point3d = HalfWayTo(BasSpt.Location, TopSpt.Location)
             Dim DltXin As Double = GenDouble.Subtract(TopSpt.Location.X, BasSpt.Location.X)
             Dim DltYin As Double = GenDouble.Subtract(TopSpt.Location.Y, BasSpt.Location.Y)
             ' A zero difference would read W or S, but the text is blanked below whenever the
@@ -369,7 +369,7 @@ Public Class PntInqCompare
 
             ValLst.Add("VERT", IIf(Math.Abs(DltYin) > 0, Math.Abs(DltYin).ToString("0.000") & " " & DirDsY, ""))
             ValLst.Add("HORZ", IIf(Math.Abs(DltXin) > 0, Math.Abs(DltXin).ToString("0.000") & " " & DirDsX, ""))
-            EntBrf = AddInsert(SpcRec, BlkRec, RowPnt, ActDbs.Textsize, 0, ValLst)
+            EntBrf = AddInsert(SpcRec, BlkRec, MidPnt, ActDbs.Textsize, 0, ValLst)
             IdLst.Add(EntBrf.ObjectId)
           Next
         Next

@@ -51,7 +51,7 @@ Public Class PntConvText
     ''' </summary>
     Private Sub Accept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Accept.Click
 
-        Dim CheBed As New List(Of CheckVector)
+        Dim BetLst As New List(Of CheckVector)
         Dim SrvCol As New List(Of SurveyPoint) : Dim ObjCol As New List(Of ObjectId)
         Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
             Dim MdlSpc As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
@@ -61,9 +61,9 @@ Public Class PntConvText
             ' Only Number, Elevation (1) and Description take a value from the text here; the
             ' other choices still place a bare point at the text.
             If OthNon.Checked = True Then
-                For Each Iteeng As ObjectId In TxtCol
+                For Each IteOid As ObjectId In TxtCol
                     Dim TxtStr As String = "" : Dim CreSrv As New SurveyPoint
-                    Dim SelEty As Entity = Iteeng.GetObject(OpenMode.ForRead)
+                    Dim SelEty As Entity = IteOid.GetObject(OpenMode.ForRead)
                     If TypeOf SelEty Is MText Then
                         Dim ActMtx As MText = CType(SelEty, MText)
                         CreSrv.Location = ActMtx.Location : TxtStr = ActMtx.Text
@@ -78,66 +78,66 @@ Public Class PntConvText
                     ElseIf TxtDes.Checked = True Then
                         CreSrv.RawDescription = TxtStr
                     End If
-                    SrvCol.Add(CreSrv) : ObjCol.Add(Iteeng)
+                    SrvCol.Add(CreSrv) : ObjCol.Add(IteOid)
                 Next
             Else
                 ' Text goes to TxtBnd, everything else to GeoCol, and every selected object is
                 ' listed for deletion.
                 Dim GeoCol As New List(Of ObjectId) : Dim TxtBnd As New List(Of TextBounds)
-                For Each Iteeng As ObjectId In TxtCol ' Build 1. Text Bounds 2. Text Bound String 3. Geometry and Selection List
-                    Dim SelEty As Entity = Trans.GetObject(Iteeng, OpenMode.ForRead) : Dim TxtBap As New TextBounds
+                For Each IteOid As ObjectId In TxtCol ' Build 1. Text Bounds 2. Text Bound String 3. Geometry and Selection List
+                    Dim SelEty As Entity = Trans.GetObject(IteOid, OpenMode.ForRead) : Dim CurBnd As New TextBounds
                     If TypeOf SelEty Is MText Then
                         Dim ActMtx As MText = CType(SelEty, MText)
                         ' MText line breaks become "|" so that Num/Elev can later take the number
                         ' from the first line and the elevation from the last.
                         Dim MtxStr As String = ActMtx.Text : MtxStr = MtxStr.Replace(vbNewLine, "|")
-                        TxtBap.BndPts = Boundary(ActMtx) : TxtBap.TxtStr = MtxStr : TxtBnd.Add(TxtBap)
+                        CurBnd.BndPts = Boundary(ActMtx) : CurBnd.TxtStr = MtxStr : TxtBnd.Add(CurBnd)
                     ElseIf TypeOf SelEty Is DBText Then ' Build 1. Text Bounds and 2. Text String
                         Dim ActDbx As DBText = CType(SelEty, DBText)
-                        TxtBap.BndPts = Boundary(ActDbx) : TxtBap.TxtStr = ActDbx.TextString : TxtBnd.Add(TxtBap)
-                    Else : GeoCol.Add(Iteeng)
-                    End If : ObjCol.Add(Iteeng)
+                        CurBnd.BndPts = Boundary(ActDbx) : CurBnd.TxtStr = ActDbx.TextString : TxtBnd.Add(CurBnd)
+                    Else : GeoCol.Add(IteOid)
+                    End If : ObjCol.Add(IteOid)
                 Next : Dim PntCol As New List(Of Point3d)
 
                 If OthNod.Checked = True Then
-                    For Each Iteeng As ObjectId In GeoCol
-                        Dim SelEty As Entity = Trans.GetObject(Iteeng, OpenMode.ForRead)
+                    For Each IteOid As ObjectId In GeoCol
+                        Dim SelEty As Entity = Trans.GetObject(IteOid, OpenMode.ForRead)
                         If TypeOf SelEty Is Circle Then
-                            Dim CirEty As Circle = CType(SelEty, Circle) : PntCol.Add(CirEty.Center)
+                            Dim NodEty As Circle = CType(SelEty, Circle) : PntCol.Add(NodEty.Center)
                         ElseIf TypeOf SelEty Is Ellipse Then
-                            Dim CirEty As Ellipse = CType(SelEty, Ellipse) : PntCol.Add(CirEty.Center)
+                            Dim NodEty As Ellipse = CType(SelEty, Ellipse) : PntCol.Add(NodEty.Center)
                         ElseIf TypeOf SelEty Is BlockReference Then
-                            Dim CirEty As BlockReference = CType(SelEty, BlockReference) : PntCol.Add(CirEty.Position)
+                            Dim NodEty As BlockReference = CType(SelEty, BlockReference) : PntCol.Add(NodEty.Position)
                         ElseIf TypeOf SelEty Is DBPoint Then
-                            Dim CirEty As DBPoint = CType(SelEty, DBPoint) : PntCol.Add(CirEty.Position)
-                        End If : ObjCol.Add(Iteeng)
+                            Dim NodEty As DBPoint = CType(SelEty, DBPoint) : PntCol.Add(NodEty.Position)
+                        End If : ObjCol.Add(IteOid)
                     Next
 
                 ElseIf OthLin.Checked = True Then
                     ' A length that is not a number throws here, before any point is added.
                     Dim MaxLen As Double : MaxLen = CType(LinLen.Text, Double)
                     Dim ChkVec As New Dictionary(Of ObjectId, CheckVector)
-                    For Each Iteeng As ObjectId In GeoCol
+                    For Each IteOid As ObjectId In GeoCol
                         ' Objects that are not lines, e.g. from a selection made under another
                         ' option, take no part in the crossing test.
-                        Dim ActLin As Line = TryCast(Trans.GetObject(Iteeng, OpenMode.ForRead), Line)
+                        Dim ActLin As Line = TryCast(Trans.GetObject(IteOid, OpenMode.ForRead), Line)
                         ' Only lines whose 2D length is within the limit take part in the crossing
                         ' test; longer ones are still listed for deletion.
                         If ActLin IsNot Nothing AndAlso SupExtLine.Length2D(ActLin) <= MaxLen Then
                             Dim ChkBet As New CheckVector
-                            ChkBet.BegPnt = ActLin.StartPoint : ChkBet.EndPnt = ActLin.EndPoint : ChkVec.Add(Iteeng, ChkBet)
-                        End If : ObjCol.Add(Iteeng)
+                            ChkBet.BegPnt = ActLin.StartPoint : ChkBet.EndPnt = ActLin.EndPoint : ChkVec.Add(IteOid, ChkBet)
+                        End If : ObjCol.Add(IteOid)
                     Next
                     ' Each pair is tested both ways round, so the Contains check below keeps the
                     ' second, identical crossing out.
-                    For Each Ocjeng As ObjectId In GeoCol
-                        If ChkVec.ContainsKey(Ocjeng) Then
-                            Dim ChkBet1 As CheckVector = ChkVec.Item(Ocjeng)
-                            For Each Iteeng As ObjectId In GeoCol
-                                If Not Ocjeng.Equals(Iteeng) Then
+                    For Each OutOid As ObjectId In GeoCol
+                        If ChkVec.ContainsKey(OutOid) Then
+                            Dim ChkBet1 As CheckVector = ChkVec.Item(OutOid)
+                            For Each IteOid As ObjectId In GeoCol
+                                If Not OutOid.Equals(IteOid) Then
                                     Dim IntPnt As Point3d : IntPnt = New Point3d
-                                    If ChkVec.ContainsKey(Iteeng) Then
-                                        Dim ChkBet2 As CheckVector = ChkVec.Item(Iteeng)
+                                    If ChkVec.ContainsKey(IteOid) Then
+                                        Dim ChkBet2 As CheckVector = ChkVec.Item(IteOid)
                                         If PntIntDirDir(ChkBet1.BegPnt, ChkBet1.EndPnt, ChkBet2.BegPnt, ChkBet2.EndPnt, IntPnt) = 1 Then
                                             ' Z is taken from the lines only when both are flat
                                             ' and at one level, e.g. two lines at Z 12.5 give a
@@ -155,8 +155,8 @@ Public Class PntConvText
                     Next
                 ElseIf OthCen.Checked = True Then
                     Dim MaxLen As Double : MaxLen = CType(LinLen.Text, Double)
-                    For Each Iteeng As ObjectId In GeoCol
-                        Dim ActExt As Extents3d = DirectCast(Iteeng.GetObject(OpenMode.ForRead), Entity).GeometricExtents
+                    For Each IteOid As ObjectId In GeoCol
+                        Dim ActExt As Extents3d = DirectCast(IteOid.GetObject(OpenMode.ForRead), Entity).GeometricExtents
                         ' A shape counts only when its extents are no wider and no taller than the
                         ' length, e.g. with 5.0 a 4 by 6 box is skipped.
                         If SupExtExtents3d.Width(ActExt) <= MaxLen AndAlso SupExtExtents3d.Height(ActExt) <= MaxLen Then PntCol.Add(SupExtExtents3d.Center(ActExt))
@@ -179,10 +179,10 @@ Public Class PntConvText
 
                         ' "<Auto>" stays as the number when no text is matched.
                         Dim PntNum As String = "<Auto>" : Dim PntDes As String = "" : Dim TxtEle As String = ""
-                        Dim TxtBts As New List(Of Point3d)
+                        Dim TxtPts As New List(Of Point3d)
                         ' With None chosen, points are placed without any text lookup.
                         If TxtNon.Checked = False Then
-                            Dim TxtRes As String = "" : Dim NeaBet As Double = Double.MaxValue
+                            Dim TxtRes As String = "" : Dim NeaDis As Double = Double.MaxValue
                             If TxtEl2.Checked = False Then
                                 Dim NeaPnt As Point3d = New Point3d
                                 For Each IteBnd As TextBounds In TxtBnd
@@ -191,14 +191,14 @@ Public Class PntConvText
                                         ' text, not to its insertion point; at equal distance a
                                         ' later text replaces an earlier one.
                                         Dim CurDis As Double : CurDis = Distance(IteCen, ChkPnt, False)
-                                        If CurDis <= MaxLmt AndAlso CurDis <= NeaBet Then
-                                            TxtRes = IteBnd.TxtStr : NeaPnt = ChkPnt : NeaBet = CurDis
+                                        If CurDis <= MaxLmt AndAlso CurDis <= NeaDis Then
+                                            TxtRes = IteBnd.TxtStr : NeaPnt = ChkPnt : NeaDis = CurDis
                                         End If
                                     Next
                                 Next
                                 ' An empty result means either no text was in range or the nearest
                                 ' text was empty.
-                                If TxtRes.Length > 0 Then TxtBts.Add(NeaPnt)
+                                If TxtRes.Length > 0 Then TxtPts.Add(NeaPnt)
                             Else
                                 ' Elevation (2) combines the two nearest texts, taking the nearest
                                 ' point of each text.
@@ -207,8 +207,8 @@ Public Class PntConvText
                                     Dim NeaPnt As Point3d = New Point3d
                                     For Each ChkPnt As Point3d In IteBnd.BndPts
                                         Dim CurDis As Double : CurDis = Distance(IteCen, ChkPnt, False)
-                                        If CurDis <= MaxLmt AndAlso CurDis <= NeaBet Then
-                                            NeaPnt = ChkPnt : NeaBet = CurDis
+                                        If CurDis <= MaxLmt AndAlso CurDis <= NeaDis Then
+                                            NeaPnt = ChkPnt : NeaDis = CurDis
                                         End If
                                     Next
                                     ' NeaPnt stays the default point when none of this text's
@@ -218,19 +218,19 @@ Public Class PntConvText
                                         ' Equal distances would collide as keys, so a tie is
                                         ' nudged by 0.00000001, e.g. two texts 2.0 away get keys
                                         ' 2.0 and 2.00000001.
-                                        If Not SorDic.ContainsKey(NeaBet) Then
-                                            SorDic.Add(NeaBet, ActDob)
+                                        If Not SorDic.ContainsKey(NeaDis) Then
+                                            SorDic.Add(NeaDis, ActDob)
                                         Else
-                                            NeaBet = NeaBet + 0.00000001
-                                            Do While SorDic.ContainsKey(NeaBet)
-                                                NeaBet = NeaBet + 0.00000001
+                                            NeaDis = NeaDis + 0.00000001
+                                            Do While SorDic.ContainsKey(NeaDis)
+                                                NeaDis = NeaDis + 0.00000001
                                             Loop
-                                            SorDic.Add(NeaBet, ActDob)
+                                            SorDic.Add(NeaDis, ActDob)
                                         End If
                                     End If
                                     ' Reset so the next text is measured on its own, not against
                                     ' this text's best distance.
-                                    NeaBet = Double.MaxValue
+                                    NeaDis = Double.MaxValue
                                 Next
                                 ' With fewer than two texts in range no elevation text is made.
                                 If SorDic.Count >= 2 Then
@@ -241,7 +241,7 @@ Public Class PntConvText
                                     ' lies left of the point, e.g. "102" left and "45" right give
                                     ' "102.45".
                                     If St1Dob.FndPnt.X < IteCen.X Then TxtRes = St1Dob.FndStr & "." & St2Dob.FndStr Else TxtRes = St2Dob.FndStr & "." & St1Dob.FndStr
-                                    TxtBts.Add(St1Dob.FndPnt) : TxtBts.Add(St2Dob.FndPnt)
+                                    TxtPts.Add(St1Dob.FndPnt) : TxtPts.Add(St2Dob.FndPnt)
                                 End If
                             End If
                             If TxtRes.Length > 0 Then
@@ -271,9 +271,9 @@ Public Class PntConvText
                         SrvPnt.Point = PntNum : SrvPnt.Location = IteCen : SrvPnt.RawDescription = PntDes : SrvCol.Add(SrvPnt)
                         ' One link line per matched text, drawn only when Add Line Between is
                         ' chosen.
-                        For Each IteBet As Point3d In TxtBts
+                        For Each IteBet As Point3d In TxtPts
                             Dim ChkBet As CheckVector
-                            ChkBet.BegPnt = IteCen : ChkBet.EndPnt = IteBet : CheBed.Add(ChkBet)
+                            ChkBet.BegPnt = IteCen : ChkBet.EndPnt = IteBet : BetLst.Add(ChkBet)
                         Next
                         Call ProgressBump(ActEdt)
 
@@ -291,7 +291,7 @@ Public Class PntConvText
             If TxtDel.Checked = True Then
                 ObjectErase(ActDbs, ObjCol)
             ElseIf TxtBet.Checked = True Then
-                For Each IteBet As CheckVector In CheBed
+                For Each IteBet As CheckVector In BetLst
                     Using NewEty As New Line ' Graphic Settings
                         NewEty.SetDatabaseDefaults() : NewEty.ColorIndex = 1 : NewEty.StartPoint = IteBet.BegPnt : NewEty.EndPoint = IteBet.EndPnt
                         MdlSpc.AppendEntity(NewEty) : Trans.AddNewlyCreatedDBObject(NewEty, True)

@@ -157,13 +157,13 @@ Public Class PntEditClusters
                     'Apply Changes
                     If RefPnts.Count > 1 Then
                         Dim DesStr As String = ""
-                        ' N and H are positions in RefPnts, not point numbers. Both are used for
+                        ' LowIdx and HigIdx are positions in RefPnts, not point numbers. Both are used for
                         ' the number, coordinate and description rules.
-                        Dim N = PointList.IndexOf(RefPnts, PointList.LowNumber(RefPnts))
-                        Dim H = PointList.IndexOf(RefPnts, PointList.HighNumber(RefPnts))
-                        ' PntHgh and PntNew both resolve to the highest-numbered point. NH is read
+                        Dim LowIdx = PointList.IndexOf(RefPnts, PointList.LowNumber(RefPnts))
+                        Dim HigIdx = PointList.IndexOf(RefPnts, PointList.HighNumber(RefPnts))
+                        ' PntHgh and PntNew both resolve to the highest-numbered point. KepIdx is read
                         ' only when existing points are kept.
-                        Dim NH As Integer = IIf(PntLow.Checked, N, H)
+                        Dim KepIdx As Integer = IIf(PntLow.Checked, LowIdx, HigIdx)
                         If DesCmb.Checked Then
                             For Each Pnt In RefPnts
                                 Dim HldStr As String = Pnt.FullDescription.Trim
@@ -177,9 +177,9 @@ Public Class PntEditClusters
                             Next
                         Else
                             If DesLon.Checked Then
-                                DesStr = RefPnts(N).FullDescription
+                                DesStr = RefPnts(LowIdx).FullDescription
                             Else
-                                DesStr = RefPnts(H).FullDescription
+                                DesStr = RefPnts(HigIdx).FullDescription
                             End If
                         End If
                         Dim Xnt As New Extents3d
@@ -195,9 +195,9 @@ Public Class PntEditClusters
                         If CrdAvg.Checked Then
                             CrdPnt = CtrPnt
                         ElseIf CrdLon.Checked Then
-                            CrdPnt = RefPnts(N).Location
+                            CrdPnt = RefPnts(LowIdx).Location
                         ElseIf CrdHin.Checked Then
-                            CrdPnt = RefPnts(H).Location
+                            CrdPnt = RefPnts(HigIdx).Location
                         ElseIf CrdLov.Checked Then
                             ' The min and max points take each axis separately. The result can
                             ' pair the Y of one point with the X of another, matching no surveyed
@@ -211,9 +211,9 @@ Public Class PntEditClusters
                             ' replaces the Z taken from the chosen coordinates.
                             SupExtPoint3d.SetElevAbsolute(CrdPnt, CtrPnt.Z)
                         ElseIf ElvLon.Checked Then
-                            SupExtPoint3d.SetElevAbsolute(CrdPnt, RefPnts(N).Location.Z)
+                            SupExtPoint3d.SetElevAbsolute(CrdPnt, RefPnts(LowIdx).Location.Z)
                         ElseIf ElvHin.Checked Then
-                            SupExtPoint3d.SetElevAbsolute(CrdPnt, RefPnts(H).Location.Z)
+                            SupExtPoint3d.SetElevAbsolute(CrdPnt, RefPnts(HigIdx).Location.Z)
                         ElseIf ElvLov.Checked Then
                             SupExtPoint3d.SetElevAbsolute(CrdPnt, Xnt.MinPoint.Z)
                         ElseIf ElvHiv.Checked Then
@@ -236,7 +236,7 @@ Public Class PntEditClusters
                                 ' Points whose number is not numeric get no row in the grid.
                                 If IsNumeric(RefSrv.Point) Then
                                     'If this is not a centermost point delete else Update
-                                    If R <> NH Then
+                                    If R <> KepIdx Then
                                         ' The "X" rows mark points to delete, and "C" marks the
                                         ' one point kept and moved. Accept acts on these letters.
                                         WrkGrd.Rows.Add("X", RefSrv.Point, Loc.Y, Loc.X, Loc.Z, "", "", "", "", "", "", DesStr)

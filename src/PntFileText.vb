@@ -20,24 +20,24 @@ Public Class PntFileText
                 GenSystem.DoEvents()
                 Dim GuessOpt As Integer = 0
                 Dim RawCont As String = ""
-                Dim Li As String
+                Dim LinStr As String
 
                 Using SR As New IO.StreamReader(PriFil.Text, System.Text.Encoding.Default)
                     While SR.Peek() >= 0
-                        Li = SR.ReadLine
+                        LinStr = SR.ReadLine
                         ' Only the first line that holds a delimiter sets the guess. Comma wins
                         ' over tab, and tab over the Other text, which is checked only when it is
                         ' non-empty.
                         If GuessOpt = 0 Then
-                            If InStr(Li, ",") Then
+                            If InStr(LinStr, ",") Then
                                 GuessOpt = 1
-                            ElseIf InStr(Li, vbTab) Then
+                            ElseIf InStr(LinStr, vbTab) Then
                                 GuessOpt = 2
-                            ElseIf GenStrings.IsValid(FldOth.Text) And InStr(Li, FldOth.Text) Then
+                            ElseIf GenStrings.IsValid(FldOth.Text) And InStr(LinStr, FldOth.Text) Then
                                 GuessOpt = 3
                             End If
                         End If
-                        RawCont &= Li
+                        RawCont &= LinStr
                         ' Appends CrLf only once something is in the buffer, so blank lines before
                         ' the first text are dropped and every later line ends with CrLf.
                         ' Process_Click splits on vbCrLf, so the two must stay in step.
@@ -76,7 +76,7 @@ Public Class PntFileText
             Dim RowStr, PntStr, NorStr, EasStr, ElvStr, DesStr As String
             Dim LinCnt As Short
             Dim DelStr As String
-            Dim FldDel() As String
+            Dim FldArr() As String
             ' Each run replaces the grid, so processing again never appends duplicate rows.
             ResGrd.Rows.Clear()
             Cursor = Cursors.WaitCursor
@@ -113,13 +113,13 @@ Public Class PntFileText
                         Else
                             ' Only the first character of the delimiter text is used. Adjacent
                             ' delimiters give empty fields.
-                            FldDel = RowStr.Split(CChar(DelStr))
+                            FldArr = RowStr.Split(CChar(DelStr))
                             ' Field numbers entered by the user are 1-based.
-                            PntStr = If(GenStrings.IsValid(PntFld.Text), Trim(FldDel(PntFld.Text - 1)), Format(LinCnt, "0"))
-                            NorStr = Trim(FldDel(CInt(NorFld.Text) - 1))
-                            EasStr = Trim(FldDel(CInt(EasFld.Text) - 1))
+                            PntStr = If(GenStrings.IsValid(PntFld.Text), Trim(FldArr(PntFld.Text - 1)), Format(LinCnt, "0"))
+                            NorStr = Trim(FldArr(CInt(NorFld.Text) - 1))
+                            EasStr = Trim(FldArr(CInt(EasFld.Text) - 1))
                             If GenStrings.IsValid(ElvFld.Text) Then
-                                ElvStr = Trim(FldDel(CInt(ElvFld.Text) - 1))
+                                ElvStr = Trim(FldArr(CInt(ElvFld.Text) - 1))
                             Else
                                 ' A delimited file with no elevation field gets "0.00".
                                 ElvStr = "0.00"
@@ -127,8 +127,8 @@ Public Class PntFileText
                             DesStr = ""
                             ' The description is read only when the row has at least 5 fields,
                             ' whatever field number is given.
-                            If GenStrings.IsValid(DesFld.Text) AndAlso FldDel.Length >= 5 Then
-                                DesStr = Trim(FldDel(DesFld.Text - 1))
+                            If GenStrings.IsValid(DesFld.Text) AndAlso FldArr.Length >= 5 Then
+                                DesStr = Trim(FldArr(DesFld.Text - 1))
                             End If
                         End If
                         ' This order must match the grid columns and the 0 to 4 indexes read in

@@ -133,11 +133,11 @@ Public Class PntConvBlock
                     ' with all its members. If no group qualifies, the insert stays in the
                     ' drawing.
                     If Bref.Name.ToUpper = "SRVPNO1" Then
-                        Dim GpLoid As List(Of ObjectId) = SupExtGroup.GroupOwnerIds(Oid)
-                        For Each GpL As ObjectId In GpLoid
-                            Dim CurOpt As Group = GpL.GetObject(OpenMode.ForWrite)
-                            If Not CurOpt.Name.StartsWith("DSPG") And CurOpt.NumEntities = 3 Then
-                                For Each EntOid As ObjectId In SupExtGroup.ObjectIds(CurOpt)
+                        Dim GrpOids As List(Of ObjectId) = SupExtGroup.GroupOwnerIds(Oid)
+                        For Each GrpOid As ObjectId In GrpOids
+                            Dim CurGrp As Group = GrpOid.GetObject(OpenMode.ForWrite)
+                            If Not CurGrp.Name.StartsWith("DSPG") And CurGrp.NumEntities = 3 Then
+                                For Each EntOid As ObjectId In SupExtGroup.ObjectIds(CurGrp)
                                     ' Ids that are no longer valid are skipped so Erase is not
                                     ' called on them.
                                     If EntOid.IsValid Then
@@ -145,7 +145,7 @@ Public Class PntConvBlock
                                         CurEnt.Erase()
                                     End If
                                 Next
-                                CurOpt.Erase()
+                                CurGrp.Erase()
                             End If
                         Next
                     Else

@@ -18,8 +18,8 @@ Public Class PntFileImport
     ''' transaction, then closes the dialog.
     ''' </summary>
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
-        Dim Pter As SurveyPoint
-        Dim Tter As SurveyPoint
+        Dim SrcPnt As SurveyPoint
+        Dim AddPnt As SurveyPoint
         Dim PntCnt As Integer = 0
         Dim PntExt As New TD.Extents3d
         Dim PntWin As New TD.Extents3d(New Teigha.Geometry.Point3d(Double.NegativeInfinity, Double.NegativeInfinity, Double.NegativeInfinity),
@@ -69,11 +69,11 @@ Public Class PntFileImport
                     If GrpFil.Checked Then PntGrn = IO.Path.GetFileNameWithoutExtension(FilNam)
 
                     If PntSrc.Count > 0 Then
-                        For Each Pter In PntSrc
+                        For Each SrcPnt In PntSrc
                             VldPnt = True
 
                             If MatApp.Checked Then
-                                VldPnt = PntWin.Encloses(Pter.Location)
+                                VldPnt = PntWin.Encloses(SrcPnt.Location)
 
                                 If NumRng.Text.Length > 0 Then
                                     Dim VldLst As List(Of String) = Points.RangeList(NumRng.Text)
@@ -83,7 +83,7 @@ Public Class PntFileImport
                                     For N As Integer = 0 To VldLst.Count - 1
                                         ' Point numbers may be alphanumeric, so matching is by
                                         ' string, ignoring case.
-                                        If VldLst(N).ToUpper() = Pter.Point.ToUpper() Then
+                                        If VldLst(N).ToUpper() = SrcPnt.Point.ToUpper() Then
                                             VldNum = True
                                             Exit For
                                         End If
@@ -95,20 +95,20 @@ Public Class PntFileImport
                                 ' The description filter is tested only when both the pattern and
                                 ' the point's description are non-empty; the pattern uses VB Like
                                 ' wildcards.
-                                If DesLik.Text.Length > 0 AndAlso Pter.RawDescription.ToString().Length > 0 Then _
-                                    VldPnt = VldPnt AndAlso (Pter.RawDescription Like DesLik.Text)
+                                If DesLik.Text.Length > 0 AndAlso SrcPnt.RawDescription.ToString().Length > 0 Then _
+                                    VldPnt = VldPnt AndAlso (SrcPnt.RawDescription Like DesLik.Text)
                             End If
 
                             If VldPnt Then
                                 ' Only numeric point numbers are offset, e.g. "105" with 1000
                                 ' added becomes "1105"; alphanumeric numbers are kept as read.
-                                If AddNum.Text.Length > 0 AndAlso IsNumeric(Pter.Point) Then _
-                                    Pter.Point = CStr(GenStrings.ToInteger(Pter.Point) + GenStrings.ToInteger(AddNum.Text))
+                                If AddNum.Text.Length > 0 AndAlso IsNumeric(SrcPnt.Point) Then _
+                                    SrcPnt.Point = CStr(GenStrings.ToInteger(SrcPnt.Point) + GenStrings.ToInteger(AddNum.Text))
 
                                 ' An empty or non-numeric flatten value leaves the file's
                                 ' elevations as read.
-                                If IsNumeric(FltElv.Text) Then Pter.Elevation = GenStrings.ToDouble(FltElv.Text)
-                                PntLst.Add(Pter)
+                                If IsNumeric(FltElv.Text) Then SrcPnt.Elevation = GenStrings.ToDouble(FltElv.Text)
+                                PntLst.Add(SrcPnt)
                             End If
                         Next
                     Else
@@ -120,8 +120,8 @@ Public Class PntFileImport
                         ' is updated.
                         Points.Add(PntLst, ExiIgn.Checked, PntGrn)
 
-                        For Each Tter In PntLst
-                            PntExt.AddPoint(Tter.Location)
+                        For Each AddPnt In PntLst
+                            PntExt.AddPoint(AddPnt.Location)
                         Next
 
                         PntCnt += PntLst.Count
@@ -263,17 +263,17 @@ Public Class PntFileImport
 
             If .ShowDialog() = DialogResult.OK Then
                 Dim Pth As String
-                Dim Tdy As String
-                Dim Pewtern As String
+                Dim FilTxt As String
+                Dim FilSpc As String
 
-                For Each Pewtern In .FileNames
+                For Each FilSpc In .FileNames
                     ' The trailing "\" lets Accept_Click rebuild the full name by plain
                     ' concatenation.
-                    Pth = IO.Path.GetDirectoryName(Pewtern) & "\"
-                    Tdy = IO.Path.GetFileName(Pewtern)
+                    Pth = IO.Path.GetDirectoryName(FilSpc) & "\"
+                    FilTxt = IO.Path.GetFileName(FilSpc)
 
-                    PrcGrd.Rows.Add(New Object() {Tdy, Pth})
-                Next Pewtern
+                    PrcGrd.Rows.Add(New Object() {FilTxt, Pth})
+                Next FilSpc
 
                 ' Accept is enabled only once files are listed; TbrNew disables it again.
                 Accept.Enabled = True

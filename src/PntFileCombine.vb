@@ -26,7 +26,7 @@ Public Class PntFileCombine
 
             ' Read in the points from each of the points files in the list (keeping
             ' track of the overall progress)
-            Dim Outlst As New List(Of SurveyPoint), FilPth As String, Outpnt As String = OutFil.Text
+            Dim Outlst As New List(Of SurveyPoint), FilPth As String, OutPth As String = OutFil.Text
 
             ' Scrolls the row into view and selects it so the file being read is visible.
             ' MultiSelect is off, so selecting this row clears the previous selection.
@@ -82,10 +82,10 @@ Public Class PntFileCombine
             Next
 
             ' Write the survey points file
-            StaFrm.Text = "Writing File [" & Outpnt & "]"
+            StaFrm.Text = "Writing File [" & OutPth & "]"
             ' The output is written only once, after every file has been merged. A write failure
             ' is shown only as a message box.
-            If Not PointSupport.PntFileWrite(Outpnt, Outlst) Then _
+            If Not PointSupport.PntFileWrite(OutPth, Outlst) Then _
                 MsgBox("Error Writing File", vbExclamation, "MapWorks")
 
             ' Exit the form
@@ -184,18 +184,18 @@ Public Class PntFileCombine
 
         ' Create a new save file dialog and set the filters to the
         ' allowed MapWorks formats.
-        Dim flgSav As New SaveFileDialog
+        Dim SavDlg As New SaveFileDialog
         ' The same filter list fills ExpFmt, so an extension picked here matches an item in the
         ' format combobox.
-        flgSav.Filter = ExtFilters(PointSupport.PntExportFilters())
-        flgSav.Title = "Select Output File"
+        SavDlg.Filter = ExtFilters(PointSupport.PntExportFilters())
+        SavDlg.Title = "Select Output File"
 
         ' If the user didn't select a file, we are done, otherwise
         '  set the output file name
-        If flgSav.ShowDialog() <> Windows.Forms.DialogResult.OK Then flgSav.Dispose() : Return
+        If SavDlg.ShowDialog() <> Windows.Forms.DialogResult.OK Then SavDlg.Dispose() : Return
 
         ' Set the output file name 
-        OutFil.Text = flgSav.FileName : flgSav.Dispose()
+        OutFil.Text = SavDlg.FileName : SavDlg.Dispose()
 
     End Sub
 
@@ -232,26 +232,26 @@ Public Class PntFileCombine
     Private Sub PrcAdd_Click(sender As Object, e As EventArgs) Handles PrcAdd.Click
 
         ' Create and open the file dialog
-        Dim flgOpn As New OpenFileDialog
-        flgOpn.Filter = ExtFilters(PointSupport.PntImportFilters)
+        Dim OpnDlg As New OpenFileDialog
+        OpnDlg.Filter = ExtFilters(PointSupport.PntImportFilters)
         ' Multiselect lets several point files be added in one pass.
-        flgOpn.Title = "Select Data Files" : flgOpn.Multiselect = True
-        If flgOpn.ShowDialog() = DialogResult.OK Then
+        OpnDlg.Title = "Select Data Files" : OpnDlg.Multiselect = True
+        If OpnDlg.ShowDialog() = DialogResult.OK Then
 
             ' Populate the information associated with the selected file name
             Dim FilDir As String, FilNme As String
-            For Each flgNme As String In flgOpn.FileNames
+            For Each FilSpc As String In OpnDlg.FileNames
                 ' The trailing backslash is needed because Accept_Click builds each input path by
                 ' joining the Path column and the Name column with no separator between them.
-                FilDir = IO.Path.GetDirectoryName(flgNme) & "\"
-                FilNme = IO.Path.GetFileName(flgNme)
+                FilDir = IO.Path.GetDirectoryName(FilSpc) & "\"
+                FilNme = IO.Path.GetFileName(FilSpc)
                 ' Rows are added in the order the dialog returns the files. Duplicates are not
                 ' checked, so the same file can be listed twice.
                 PrcGrd.Rows.Add({FilNme, FilDir})
             Next
 
         End If
-        flgOpn.Dispose()
+        OpnDlg.Dispose()
 
         ' Set the accept button as the default response
         Accept.Focus()

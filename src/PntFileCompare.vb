@@ -64,11 +64,11 @@ Public Class PntFileCompare
     '-----------------------------------------------------------------------------------------------------------
     Private Sub Process_Click(sender As Object, e As EventArgs) Handles Process.Click
 
-        Dim R$, S$, T$, V$, F$, C% : Dim B As SurveyPoint, A As SurveyPoint
+        Dim PntNam$, PriNor$, PriEas$, PriElv$, NumFmt$, C% : Dim SecPnt As SurveyPoint, PriPnt As SurveyPoint
 
         ' Builds a fixed-point format from the report decimals; "3" gives "F3", so 12.3456 shows
         ' as 12.346.
-        F = "F" & Me.RepDec.Text
+        NumFmt = "F" & Me.RepDec.Text
 
         C = GenStrings.ToInteger(Me.CmpDec.Text)
 
@@ -91,12 +91,12 @@ Public Class PntFileCompare
 
                 For P = 0 To PriLst.Count - 1
 
-                    A = PriLst(P)
+                    PriPnt = PriLst(P)
 
-                    R = A.Point
-                    S = A.Northing.ToString(F)
-                    T = A.Easting.ToString(F)
-                    V = A.Elevation.ToString(F)
+                    PntNam = PriPnt.Point
+                    PriNor = PriPnt.Northing.ToString(NumFmt)
+                    PriEas = PriPnt.Easting.ToString(NumFmt)
+                    PriElv = PriPnt.Elevation.ToString(NumFmt)
 
                     Dim FilNor$ = ""
                     Dim FilEas$ = ""
@@ -109,51 +109,51 @@ Public Class PntFileCompare
 
                     For Q = 0 To SecLst.Count - 1
 
-                        B = SecLst(Q)
+                        SecPnt = SecLst(Q)
 
                         ' Only the first secondary point with the same name is used, because every
                         ' path through this block ends with Exit For.
-                        If B.Point = A.Point Then
+                        If SecPnt.Point = PriPnt.Point Then
 
-                            FilNor = B.Northing.ToString(F)
-                            FilEas = B.Easting.ToString(F)
-                            FilElv = B.Elevation.ToString(F)
+                            FilNor = SecPnt.Northing.ToString(NumFmt)
+                            FilEas = SecPnt.Easting.ToString(NumFmt)
+                            FilElv = SecPnt.Elevation.ToString(NumFmt)
 
                             ' Deltas are filled only when the two values differ once rounded to
                             ' the CmpDec decimals; otherwise the cell stays blank. With C = 2,
                             ' 100.004 and 100.001 both round to 100.00, so no DeltaX is shown.
-                            If Math.Round(B.Easting, C) <> Math.Round(A.Easting, C) Then
+                            If Math.Round(SecPnt.Easting, C) <> Math.Round(PriPnt.Easting, C) Then
 
                                 ' The sign is secondary minus primary: primary 100.000 and
                                 ' secondary 100.025 give 0.025.
-                                DelEas = GenDouble.Subtract(B.Easting, A.Easting).ToString(F)
+                                DelEas = GenDouble.Subtract(SecPnt.Easting, PriPnt.Easting).ToString(NumFmt)
 
                             End If
 
-                            If Math.Round(B.Northing, C) <> Math.Round(A.Northing, C) Then
+                            If Math.Round(SecPnt.Northing, C) <> Math.Round(PriPnt.Northing, C) Then
 
-                                DelNor = GenDouble.Subtract(B.Northing, A.Northing).ToString(F)
-
-                            End If
-
-                            If Math.Round(B.Elevation, C) <> Math.Round(A.Elevation, C) Then
-
-                                DelElv = GenDouble.Subtract(B.Elevation, A.Elevation).ToString(F)
+                                DelNor = GenDouble.Subtract(SecPnt.Northing, PriPnt.Northing).ToString(NumFmt)
 
                             End If
 
-                            Dim DisVal As Double = Distance(A.Location, B.Location, True)
+                            If Math.Round(SecPnt.Elevation, C) <> Math.Round(PriPnt.Elevation, C) Then
+
+                                DelElv = GenDouble.Subtract(SecPnt.Elevation, PriPnt.Elevation).ToString(NumFmt)
+
+                            End If
+
+                            Dim DisVal As Double = Distance(PriPnt.Location, SecPnt.Location, True)
 
                             ' A NaN or zero distance leaves Direction and Distance blank, but the
                             ' secondary coordinates and any deltas set above are kept.
                             If Double.IsNaN(DisVal) Then Exit For
                             If DisVal = 0.0 Then Exit For
 
-                            Dim DirAng As Double = Azimuth(A.Location, B.Location)
+                            Dim DirAng As Double = Azimuth(PriPnt.Location, SecPnt.Location)
 
                             DirVal = GenFormat.FmtDmsAng(DirAng, 0)
 
-                            DirDis = DisVal.ToString(F)
+                            DirDis = DisVal.ToString(NumFmt)
 
                             Exit For
 
@@ -164,7 +164,7 @@ Public Class PntFileCompare
                     ' Values are placed by position, so this order must follow the designer's
                     ' column order: the easting delta goes in DeltaX and the northing delta in
                     ' DeltaY.
-                    Me.ResGrd.Rows.Add(R, S, T, V, FilNor, FilEas, FilElv, DelEas, DelNor, DelElv, DirVal, DirDis)
+                    Me.ResGrd.Rows.Add(PntNam, PriNor, PriEas, PriElv, FilNor, FilEas, FilElv, DelEas, DelNor, DelElv, DirVal, DirDis)
 
                 Next
 
@@ -174,13 +174,13 @@ Public Class PntFileCompare
 
                     Dim found As Boolean = False
 
-                    B = SecLst(Q)
+                    SecPnt = SecLst(Q)
 
                     For P = 0 To PriLst.Count - 1
 
-                        A = PriLst(P)
+                        PriPnt = PriLst(P)
 
-                        If B.Point = A.Point Then
+                        If SecPnt.Point = PriPnt.Point Then
 
                             found = True
 
@@ -192,12 +192,12 @@ Public Class PntFileCompare
 
                     If Not found Then
 
-                        R = B.Point
-                        Dim FilNor$ = B.Northing.ToString(F)
-                        Dim FilEas$ = B.Easting.ToString(F)
-                        Dim FilElv$ = B.Elevation.ToString(F)
+                        PntNam = SecPnt.Point
+                        Dim FilNor$ = SecPnt.Northing.ToString(NumFmt)
+                        Dim FilEas$ = SecPnt.Easting.ToString(NumFmt)
+                        Dim FilElv$ = SecPnt.Elevation.ToString(NumFmt)
 
-                        Me.ResGrd.Rows.Add(R, "", "", "", FilNor, FilEas, FilElv, "", "", "", "", "")
+                        Me.ResGrd.Rows.Add(PntNam, "", "", "", FilNor, FilEas, FilElv, "", "", "", "", "")
 
                     End If
 

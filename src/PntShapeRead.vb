@@ -144,9 +144,9 @@ Public Class PntShapeRead
 
         Using AppTrn As Transaction = SupExtDatabase.ActDbs().TransactionManager.StartTransaction()
 
-            Dim LayNam As List(Of String) = Points.GroupNames()
+            Dim GrpNams As List(Of String) = Points.GroupNames()
 
-            If LayNam.Count > 0 Then GrpLst.Items.AddRange(LayNam.ToArray)
+            If GrpNams.Count > 0 Then GrpLst.Items.AddRange(GrpNams.ToArray)
 
         End Using
 
@@ -190,14 +190,14 @@ Public Class PntShapeRead
 
                     Dim FldLst As List(Of DotNetSupp.GenDataTable.DataField) = DotNetSupp.GenDataTable.DbfFields(DbfFil)
 
-                    For Each FldNdx As DotNetSupp.GenDataTable.DataField In FldLst
-                        PntFld.Items.Add(FldNdx.FldNam)
-                        NorFld.Items.Add(FldNdx.FldNam)
-                        EasFld.Items.Add(FldNdx.FldNam)
-                        ElvFld.Items.Add(FldNdx.FldNam)
-                        DesFld.Items.Add(FldNdx.FldNam)
-                        ExtGrd.Rows.Add(True, FldNdx.FldNam, FldNdx.FldTyp, FldNdx.FldLen, FldNdx.FldDec)
-                    Next FldNdx
+                    For Each FldDef As DotNetSupp.GenDataTable.DataField In FldLst
+                        PntFld.Items.Add(FldDef.FldNam)
+                        NorFld.Items.Add(FldDef.FldNam)
+                        EasFld.Items.Add(FldDef.FldNam)
+                        ElvFld.Items.Add(FldDef.FldNam)
+                        DesFld.Items.Add(FldDef.FldNam)
+                        ExtGrd.Rows.Add(True, FldDef.FldNam, FldDef.FldTyp, FldDef.FldLen, FldDef.FldDec)
+                    Next FldDef
 
                     ExtGrd.CurrentCell = Nothing
 

@@ -68,44 +68,44 @@ Public Class PntFileConvert
 
         ' This is stored with a trailing "\" so that Accept can rebuild the full name by plain
         ' concatenation.
-        Dim NFlPat As String
-        Dim NFlNam As String
+        Dim FilDir As String
+        Dim FilNam As String
 
         'Instantiate a new openfile dialog
         '-------------------------------------------------------------------------------------
-        Dim FlgFile As New OpenFileDialog
+        Dim OpnDlg As New OpenFileDialog
 
         'List the acceptable point file types
         '-------------------------------------------------------------------------------------
-        FlgFile.Filter = ExtFilters(PointSupport.PntImportFilters())
-        FlgFile.Title = "Select Data Files"
+        OpnDlg.Filter = ExtFilters(PointSupport.PntImportFilters())
+        OpnDlg.Title = "Select Data Files"
         ' Each chosen file becomes its own row. Rows are not checked for duplicates, so a file
         ' picked twice is converted twice.
-        FlgFile.Multiselect = True
+        OpnDlg.Multiselect = True
 
         'Load the files into the dialog then decided what to do
         '-------------------------------------------------------------------------------------
-        If FlgFile.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+        If OpnDlg.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
 
             'Load each file into the grid
             '-------------------------------------------------------------------------------------
-            For Each NamStr As String In FlgFile.FileNames
+            For Each NamStr As String In OpnDlg.FileNames
 
                 'Get the directory name
                 '----------------------------------------------------------------------------------------
-                NFlPat = Path.GetDirectoryName(NamStr) & "\"
+                FilDir = Path.GetDirectoryName(NamStr) & "\"
 
                 'Get the file name
                 '----------------------------------------------------------------------------------------
-                NFlNam = Path.GetFileName(NamStr)
+                FilNam = Path.GetFileName(NamStr)
 
                 'Add the files to the grid 
                 '----------------------------------------------------------------------------------------
-                PrcGrd.Rows.Add(NFlNam, NFlPat)
+                PrcGrd.Rows.Add(FilNam, FilDir)
             Next
 
         End If
-        FlgFile.Dispose()
+        OpnDlg.Dispose()
 
         'Move the focus to the OK button
         '-------------------------------------------------------------------------------------
@@ -123,11 +123,11 @@ Public Class PntFileConvert
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
 
         ' This is joined as Path & File, which depends on the Path cell already ending in "\".
-        Dim PntFleLod As String
-        ' The output keeps the source folder and base name and only swaps the extension. SavFlr is
+        Dim InpPth As String
+        ' The output keeps the source folder and base name and only swaps the extension. SavExt is
         ' the extension between "*." and the closing bracket of the format text, so a text ending
         ' "(*.XLSX)" gives "xlsx".
-        Dim P3dFleSav As String
+        Dim SavPth As String
 
         'Make sure an export format has been selected
         '-------------------------------------------------------------------------------------
@@ -138,7 +138,7 @@ Public Class PntFileConvert
             If PrcGrd.RowCount > 0 Then
 
                 'Get the file extension being converted to
-                Dim SavFlr As String = ExpFmt.Text.Substring(ExpFmt.Text.LastIndexOf("*.") + 2).TrimEnd(")"c).ToLower
+                Dim SavExt As String = ExpFmt.Text.Substring(ExpFmt.Text.LastIndexOf("*.") + 2).TrimEnd(")"c).ToLower
 
                 'Begin looping thru each file
                 '-------------------------------------------------------------------------------------
@@ -155,29 +155,29 @@ Public Class PntFileConvert
 
                     'Create the source point file path and name
                     '-------------------------------------------------------------------------------------
-                    PntFleLod = PrcGrd(1, idx).Value & PrcGrd(0, idx).Value
+                    InpPth = PrcGrd(1, idx).Value & PrcGrd(0, idx).Value
 
                     'Create the output point file path and name
                     '-------------------------------------------------------------------------------------
-                    P3dFleSav = Path.GetDirectoryName(PntFleLod) & "\" & Path.GetFileNameWithoutExtension(PntFleLod) & "." & SavFlr
+                    SavPth = Path.GetDirectoryName(InpPth) & "\" & Path.GetFileNameWithoutExtension(InpPth) & "." & SavExt
 
                     'Start the import process
                     '-------------------------------------------------------------------------------------
                     Dim PntLst As List(Of SurveyPoint)
 
                     ' The group box caption serves as the status line for the file being read.
-                    StaFrm.Text = "Reading File [" & PntFleLod & "]"
+                    StaFrm.Text = "Reading File [" & InpPth & "]"
 
-                    PntLst = PointSupport.PntFileRead(PntFleLod)
+                    PntLst = PointSupport.PntFileRead(InpPth)
 
                     ' A file that yields no points produces no output file, and the loop moves on
                     ' to the next row.
                     If PntLst.Count > 0 Then
 
-                        StaFrm.Text = "Writing File [" & P3dFleSav & "]"
+                        StaFrm.Text = "Writing File [" & SavPth & "]"
 
                         ' The output is written into the source file's own folder.
-                        PointSupport.PntFileWrite(P3dFleSav, PntLst)
+                        PointSupport.PntFileWrite(SavPth, PntLst)
 
                     End If
 

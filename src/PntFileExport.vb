@@ -18,14 +18,14 @@ Public Class PntFileExport
             EchoString(ActEdt, "DS> Exporting Points ... ", False)
             DoEvents()
             Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
-                Dim Grp As List(Of SurveyPoint) = GetGroup(GrpLst.Text)
-                If Grp.Count > 0 Then
+                Dim GrpPts As List(Of SurveyPoint) = GetGroup(GrpLst.Text)
+                If GrpPts.Count > 0 Then
                     Cursor = Cursors.WaitCursor
                     ' Coordinates are rounded only when the decimals text passes IsValid;
                     ' otherwise the points are written unchanged.
                     If GenStrings.IsValid(DecLst.Text) Then
                         Dim Dec As Integer = GenStrings.ToInteger(DecLst.Text)
-                        For Each Pt As SurveyPoint In Grp
+                        For Each Pt As SurveyPoint In GrpPts
                             Pt.Northing = RoundTo(Pt.Northing, Dec)
                             Pt.Easting = RoundTo(Pt.Easting, Dec)
                             Pt.Elevation = RoundTo(Pt.Elevation, Dec)
@@ -34,7 +34,7 @@ Public Class PntFileExport
                             Pt.Location = New Point3d(Pt.Easting, Pt.Northing, Pt.Elevation)
                         Next
                     End If
-                    If Not PntFileWrite(OutFil.Text, Grp) Then MsgBox("Error Creating Output File", MsgBoxStyle.Exclamation, Text)
+                    If Not PntFileWrite(OutFil.Text, GrpPts) Then MsgBox("Error Creating Output File", MsgBoxStyle.Exclamation, Text)
                     ' The temporary group exists only for this export and is removed once the file
                     ' is written.
                     If GrpLst.Items.Contains("TempPointGroup") Then GroupDelete("TempPointGroup")

@@ -7,9 +7,9 @@ Public Class PntInqTable
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
         SupExtEditor.FormHide(SupExtEditor.ActEdt, Me, False)
         Dim LocPrs As New IntelliCAD.EditorInput.PromptPointOptions(vbCrLf + "DS> Table Insertion (Upper Left):")
-        Dim LocPnt As IntelliCAD.EditorInput.PromptPointResult = SupExtEditor.ActEdt.GetPoint(LocPrs)
+        Dim LocRes As IntelliCAD.EditorInput.PromptPointResult = SupExtEditor.ActEdt.GetPoint(LocPrs)
         ' If the point prompt is cancelled, the dialog closes without inserting anything.
-        If LocPnt.Status = IntelliCAD.EditorInput.PromptStatus.OK Then
+        If LocRes.Status = IntelliCAD.EditorInput.PromptStatus.OK Then
             Dim ObjIdt As Teigha.DatabaseServices.ObjectId = Teigha.DatabaseServices.ObjectId.Null
             ' If the transaction ends without Commit, disposing it aborts every change made here.
             Using ActTrn As Teigha.DatabaseServices.Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction()
@@ -18,7 +18,7 @@ Public Class PntInqTable
                 Dim ModSpc As Teigha.DatabaseServices.BlockTableRecord = SupExtDatabase.ModelSpace(SupExtDatabase.ActDbs, Teigha.DatabaseServices.OpenMode.ForWrite)
                 Dim BlkTbl As Teigha.DatabaseServices.BlockTable = SupExtDatabase.ActDbs.BlockTableId.GetObject(Teigha.DatabaseServices.OpenMode.ForWrite)
                 Dim BlkRcd As Teigha.DatabaseServices.BlockTableRecord = BlkTbl(BlkNam).GetObject(Teigha.DatabaseServices.OpenMode.ForWrite, False)
-                Dim BlkRef As New Teigha.DatabaseServices.BlockReference(LocPnt.Value, BlkTbl(BlkNam))
+                Dim BlkRef As New Teigha.DatabaseServices.BlockReference(LocRes.Value, BlkTbl(BlkNam))
                 BlkRef.SetDatabaseDefaults()
                 ' The template is scaled by the drawing text size. For example, a text size of 2.5
                 ' makes the table 2.5 times its template size.

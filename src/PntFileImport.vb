@@ -185,7 +185,7 @@ Public Class PntFileImport
 
     Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        If SupExtEditor.DarkTheme(ActEdt) Then GenForms.SetDark(CType(Me, System.Windows.Forms.Control), AppUseBlu)
+        If SupExtEditor.DarkTheme(ActEdt) Then GenForms.SetDark(Me, AppUseBlu)
 
         '' Update Version Information Unless In Debugger
 

@@ -77,7 +77,7 @@ Public Class PntGroupMgr
                     PntDes = WrkGrd.Item(4, Num).Value.ToString
 
                     If PntDes.Contains(FldOne.Text) OrElse _
-                      PntDes Like CStr(FldOne.Text) Then
+                      PntDes Like FldOne.Text Then
 
                         WrkGrd.Rows(Num).Selected = Sel
 

@@ -24,8 +24,8 @@ Module SecCmdUtils
         '''''''''''''''''''''''''
         ' Select LeftAcrossRiverBankLine 
         '''''''''''''''''''''''''
-        Dim objOid9 As ObjectId = Nothing
-        Dim objOid10 As ObjectId = Nothing
+        Dim lftBankOid As ObjectId = Nothing
+        Dim rgtBankOid As ObjectId = Nothing
         Dim objFltr As New List(Of TypedValue)
         EchoString(ActEdt, "DS> Optional Bank Polylines ...", True)
         objFltr.Add(New TypedValue(DxfCode.Start, "LWPOLYLINE"))
@@ -48,12 +48,12 @@ Module SecCmdUtils
                             myTot += myOfs
                         Next
                         ' A bank line is put on a side by the sign of its summed vertex offsets: a
-                        ' negative total goes to the left (objOid9), anything else to the right.
+                        ' negative total goes to the left (lftBankOid), anything else to the right.
                         ' With several lines on one side, the last one selected wins.
                         If myTot < 0 Then
-                            objOid9 = CType(acPoly, DBObject).ObjectId
+                            lftBankOid = CType(acPoly, DBObject).ObjectId
                         Else
-                            objOid10 = CType(acPoly, DBObject).ObjectId
+                            rgtBankOid = CType(acPoly, DBObject).ObjectId
                         End If
                     End If
                 Next
@@ -85,7 +85,7 @@ Module SecCmdUtils
                     Dim isReversed As Boolean = (endOfAlignmentElevation > startOfAlignmentElevation)
                     'Reverse Bank Line
                     If isReversed Then
-                        GenSystem.SwapWith(objOid9, objOid10)
+                        GenSystem.SwapWith(lftBankOid, rgtBankOid)
                     End If
                     '''''''''''''''''''''''''
                     ' Get All Samples Based on Series
@@ -152,10 +152,10 @@ Module SecCmdUtils
                         lstRpt.Add("")
                         Dim myCnt As Integer = 0
                         Dim lastSta As Double = 0
-                        Dim lastPnt1 As Point3d = Nothing
-                        Dim lastPnt2 As Point3d = Nothing
-                        Dim lastPnt9 As Point3d = Nothing
-                        Dim lastPnt10 As Point3d = Nothing
+                        Dim prevLftPnt As Point3d = Nothing
+                        Dim prevRgtPnt As Point3d = Nothing
+                        Dim lastLftPnt As Point3d = Nothing
+                        Dim lastRgtPnt As Point3d = Nothing
                         For Each secItm As KeyValuePair(Of Double, ObjectId) In secLst
                             '''''''''''''''''''''''''''''''''''''''''''''''''''''
                             ' Ensure no duplicates by removing intersection point.
@@ -205,15 +205,15 @@ Module SecCmdUtils
                             lstRpt.Add("    STREAM ID: " + streamID)
                             lstRpt.Add("    REACH ID: " + aliUserData.AliNam)
                             lstRpt.Add(String.Format("    STATION: {0:F2}", secItm.Key))
-                            If objOid9.IsValid Or objOid10.IsValid Then
+                            If lftBankOid.IsValid Or rgtBankOid.IsValid Then
                                 Dim leftBank As Double = -1
                                 Dim rightBank As Double = -1
                                 Dim reachLft As Double = 0
                                 Dim reachRgt As Double = 0
                                 Using secLine As Polyline = SupExtPoint3d.ToPolyline(SupExtPoint3d.Flattened(secPnts, 0))
-                                    If objOid9.IsValid Then
+                                    If lftBankOid.IsValid Then
                                         Dim acList As New Point3dCollection
-                                        Dim lftBankPoly As Polyline = objOid9.GetObject(OpenMode.ForRead)
+                                        Dim lftBankPoly As Polyline = lftBankOid.GetObject(OpenMode.ForRead)
                                         ' ExtendArgument lets a bank line that stops short of the cut
                                         ' line still count as a crossing. Only a single crossing
                                         ' is accepted.
@@ -223,24 +223,24 @@ Module SecCmdUtils
                                             ' length. A bank crossing 30 along a 120-long cut line
                                             ' gives 0.2500.
                                             leftBank = secLine.GetDistAtPoint(acList(0)) / secLine.Length
-                                            lastPnt9 = acList(0)
+                                            lastLftPnt = acList(0)
                                             If myCnt > 0 Then
                                                 ' The left reach length is measured along the bank
                                                 ' line between the previous section's crossing and
                                                 ' this one.
-                                                reachLft = SupExtCurve.Between(lftBankPoly, lastPnt1, lastPnt9)
+                                                reachLft = SupExtCurve.Between(lftBankPoly, prevLftPnt, lastLftPnt)
                                             End If
                                         End If
                                     End If
-                                    If objOid10.IsValid Then
+                                    If rgtBankOid.IsValid Then
                                         Dim acList As New Point3dCollection
-                                        Dim rgtBankPoly As Polyline = objOid10.GetObject(OpenMode.ForRead)
+                                        Dim rgtBankPoly As Polyline = rgtBankOid.GetObject(OpenMode.ForRead)
                                         secLine.IntersectWith(rgtBankPoly, Intersect.ExtendArgument, acList, Nothing, Nothing)
                                         If acList.Count = 1 Then
                                             rightBank = secLine.GetDistAtPoint(acList(0)) / secLine.Length
-                                            lastPnt10 = acList(0)
+                                            lastRgtPnt = acList(0)
                                             If myCnt > 0 Then
-                                                reachRgt = SupExtCurve.Between(rgtBankPoly, lastPnt2, lastPnt10)
+                                                reachRgt = SupExtCurve.Between(rgtBankPoly, prevRgtPnt, lastRgtPnt)
                                             End If
                                         End If
                                     End If
@@ -292,12 +292,12 @@ Module SecCmdUtils
                             lstRpt.Add("  END:")
                             lstRpt.Add("")
                             lstRpt.Add("")
-                            ' lastPnt9 and lastPnt10 are never reset per section. If a section
+                            ' lastLftPnt and lastRgtPnt are never reset per section. If a section
                             ' misses a bank line, the next reach length on that bank is measured
                             ' from the last crossing that was found.
                             lastSta = secItm.Key
-                            lastPnt1 = lastPnt9
-                            lastPnt2 = lastPnt10
+                            prevLftPnt = lastLftPnt
+                            prevRgtPnt = lastRgtPnt
                             myCnt += 1
                         Next
                         lstRpt.Add("END CROSS-SECTIONS:")
@@ -396,10 +396,10 @@ Module SecCmdUtils
                         Dim acBlkRec As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
 
                         For Each secItm In sectList
-                            Dim secNam9 As String = secItm.Key
+                            Dim secLbl As String = secItm.Key
                             Dim secSta As String = ""
                             If secItm.Key.Contains("|") Then
-                                secNam9 = GenStrings.SplitFirst(secItm.Key, "|")
+                                secLbl = GenStrings.SplitFirst(secItm.Key, "|")
                                 secSta = GenStrings.SplitLast(secItm.Key, "|")
                                 ' Station labels are formatted as stations. REACH ID and PROFILE
                                 ' ID labels stay as plain text.
@@ -408,7 +408,7 @@ Module SecCmdUtils
                                 End If
                             End If
                             Dim objEnt As Entity = acBlkRec.AddPolylineX(secItm.Value, Nothing)
-                            objEnt.LayerId = ActDbs.LayerAdd(baseNam & " (" & secNam9 & ")", -1)
+                            objEnt.LayerId = ActDbs.LayerAdd(baseNam & " (" & secLbl & ")", -1)
 
                             If GenStrings.IsValid(secSta) Then
                                 ' The label sits at the first vertex, rotated along the first

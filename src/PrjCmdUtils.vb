@@ -692,11 +692,11 @@ Public Module PrjCmdUtils
 		EchoString(ActEdt, "DS> Spherical Approximation: " & sAzi & " " & sNum & " distance of " & sDst, True)
 
 		' Get Azimuth and Distance and Elevation
-		Dim d0 As Double = SupExtMath.Azimuth(resA.Value, resB.Value)
-		Dim d1 As Double = SupExtMath.Distance(resA.Value, resB.Value, False)
+		Dim dPlnAzi As Double = SupExtMath.Azimuth(resA.Value, resB.Value)
+		Dim dPlnDst As Double = SupExtMath.Distance(resA.Value, resB.Value, False)
 		' Process the data
-		sNum = IIf(MapDefault.GenUseAzi = True, GenFormat.FmtDmsAng(d0, 0), GenFormat.FmtBearing(d0, 0, 0))
-		sDst = d1.ToString("0.000") & " " & SupExtUnits.UnitName(intSys)
+		sNum = IIf(MapDefault.GenUseAzi = True, GenFormat.FmtDmsAng(dPlnAzi, 0), GenFormat.FmtBearing(dPlnAzi, 0, 0))
+		sDst = dPlnDst.ToString("0.000") & " " & SupExtUnits.UnitName(intSys)
 
 		' Echo Convert
 		EchoString(ActEdt, "DS> Planar Coordinate Data: " & sAzi & " " & sNum & " distance of " & sDst, True)

@@ -298,10 +298,10 @@ Public Class PrjDwgHarvest
                                     WrkRec = WrkRec & DwgDat.MaxPnt.X.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
                                     WrkRec = WrkRec & DwgDat.MaxPnt.Z.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
                                     If DwgDat.PrpDat IsNot Nothing Then
-                                        For Each Dictionar As KeyValuePair(Of String, String) In DwgDat.PrpDat
+                                        For Each PrpKvp As KeyValuePair(Of String, String) In DwgDat.PrpDat
                                             ' Properties share the last column, separated by
                                             ' spaces.
-                                            WrkRec = WrkRec & Dictionar.Key & Dictionar.Value & " "
+                                            WrkRec = WrkRec & PrpKvp.Key & PrpKvp.Value & " "
                                         Next
                                     End If
 
@@ -372,8 +372,8 @@ Public Class PrjDwgHarvest
                                         DwgTxt = DwgTxt & "MaxEast: " & DwgDat.MaxPnt.X & "\P"
                                         DwgTxt = DwgTxt & "MaxElev: " & DwgDat.MaxPnt.Z & "\P"
                                         If DwgDat.PrpDat IsNot Nothing Then
-                                            For Each Dictionar As KeyValuePair(Of String, String) In DwgDat.PrpDat
-                                                DwgTxt = DwgTxt & Dictionar.Key & " " & Dictionar.Value & "\P"
+                                            For Each PrpKvp As KeyValuePair(Of String, String) In DwgDat.PrpDat
+                                                DwgTxt = DwgTxt & PrpKvp.Key & " " & PrpKvp.Value & "\P"
                                             Next
                                         End If
                                         ' The label lists the drawing's own untransformed
@@ -505,8 +505,8 @@ Public Class PrjDwgHarvest
                                     '...add properties ...
                                     If DwgDat.PrpDat IsNot Nothing Then
                                         TxtKml.Append("<tr><td><hr></td><td><hr></td></tr>")
-                                        For Each Dictionar As KeyValuePair(Of String, String) In DwgDat.PrpDat
-                                            Dim WrkStr As String = "<tr><td nowrap align='right'>" & System.Net.WebUtility.HtmlEncode(Dictionar.Key) & "</td><td><b>" & System.Net.WebUtility.HtmlEncode(Dictionar.Value) & "</b></td></tr>"
+                                        For Each PrpKvp As KeyValuePair(Of String, String) In DwgDat.PrpDat
+                                            Dim WrkStr As String = "<tr><td nowrap align='right'>" & System.Net.WebUtility.HtmlEncode(PrpKvp.Key) & "</td><td><b>" & System.Net.WebUtility.HtmlEncode(PrpKvp.Value) & "</b></td></tr>"
                                             TxtKml.Append(WrkStr)
                                         Next
                                     End If

@@ -659,8 +659,8 @@ Public Module PrjCmdUtils
 
 		Dim lat1 As Double = GenDouble.ToRadians(pt0.Y)
 		Dim lat2 As Double = GenDouble.ToRadians(pt1.Y)
-		Dim dLat As Double = GenDouble.ToRadians(CDbl(pt1.Y - pt0.Y))
-		Dim dLon As Double = GenDouble.ToRadians(CDbl(pt1.X - pt0.X))
+		Dim dLat As Double = GenDouble.ToRadians(pt1.Y - pt0.Y)
+		Dim dLon As Double = GenDouble.ToRadians(pt1.X - pt0.X)
 
 		' This is the haversine formula for the central angle between the two points.
 		Dim dHav As Double = _

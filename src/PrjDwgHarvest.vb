@@ -316,7 +316,7 @@ Public Class PrjDwgHarvest
                             End Using
 
                             '   Report
-                            EchoString(ActEdt, "DS> Total of (" & CStr(PrvLst.Count.ToString) & ") records written to file.", True)
+                            EchoString(ActEdt, "DS> Total of (" & PrvLst.Count.ToString & ") records written to file.", True)
 
                         ElseIf Me.TarDwg.Checked Then
 
@@ -618,7 +618,7 @@ Public Class PrjDwgHarvest
                             End Using
 
                             '   Report
-                            EchoString(ActEdt, "DS> Total of (" & CStr(PrvLst.Count.ToString) & ") records written to file.", True)
+                            EchoString(ActEdt, "DS> Total of (" & PrvLst.Count.ToString & ") records written to file.", True)
 
                         End If
 

@@ -221,7 +221,7 @@ Public Class PrjObjectTran : Inherits System.Windows.Forms.Form
                     If Chk <> 0 Then
                         ' Only entities with bounds add to the extents; the rest still count as
                         ' selected.
-                        If CType(Objs, Teigha.GraphicsInterface.Drawable).Bounds.HasValue Then Ext3d.AddExtents(Objs.GeometricExtents)
+                        If Objs.Bounds.HasValue Then Ext3d.AddExtents(Objs.GeometricExtents)
                     End If
                 Next
                 TmpTrs.Commit()

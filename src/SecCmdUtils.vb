@@ -51,9 +51,9 @@ Module SecCmdUtils
                         ' negative total goes to the left (lftBankOid), anything else to the right.
                         ' With several lines on one side, the last one selected wins.
                         If myTot < 0 Then
-                            lftBankOid = CType(acPoly, DBObject).ObjectId
+                            lftBankOid = acPoly.ObjectId
                         Else
-                            rgtBankOid = CType(acPoly, DBObject).ObjectId
+                            rgtBankOid = acPoly.ObjectId
                         End If
                     End If
                 Next
@@ -247,7 +247,7 @@ Module SecCmdUtils
                                 End Using
                                 ' BANK POSITIONS is written only when both banks were found. A
                                 ' missing bank keeps its -1.
-                                If leftBank > -1 AndAlso CDbl(rightBank.ToString()) > -1 Then
+                                If leftBank > -1 AndAlso rightBank > -1 Then
                                     lstRpt.Add(String.Format("    BANK POSITIONS: {0:F4}, {1:F4}", leftBank, rightBank))
                                 End If
                                 If myCnt > 0 Then
@@ -682,7 +682,7 @@ Module SecCmdUtils
                     '''''''''''''''''''''''''''''''''''''''''''
                     ' Transforms Polyline3d into Sample
                     '''''''''''''''''''''''''''''''''''''''''''
-                    Dim acPnts As List(Of Point3d) = SupExtTransform.GetPoints(CType(acPoly, DBObject).ObjectId)
+                    Dim acPnts As List(Of Point3d) = SupExtTransform.GetPoints(acPoly.ObjectId)
                     Using aliPoly As Polyline = SupExtPoint3d.ToPolyline(SupExtPoint3d.Flattened(acPnts, 0))
                         Dim secList As New Point3dCollection
                         aliPlin.IntersectWith(aliPoly, Intersect.OnBothOperands, secList, Nothing, Nothing)
@@ -732,7 +732,7 @@ Module SecCmdUtils
                                         ' example, 25.5 is stored as "-25.50".
                                         acRslt.Add(New TypedValue(1000, "-" & secLft.ToString("0.00"))) 'Left Tot
                                         acRslt.Add(New TypedValue(1000, secRgt.ToString("0.00"))) 'Right Tot
-                                        CType(acPoly, DBObject).XData = acRslt
+                                        acPoly.XData = acRslt
                                     End Using
                                     alrFlag = True
                                 End If

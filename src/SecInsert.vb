@@ -213,7 +213,7 @@ Public Class SecInsert
 
     Private Sub MainForm_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
-        If DarkTheme(ActEdt) Then SetDark(CType(Me, Control), AppUseBlu)
+        If DarkTheme(ActEdt) Then SetDark(Me, AppUseBlu)
 
         DrwMth.Text = RegGetValue("MapWorks", ObjKey, "DrwMth", DrwMth.Items(0))
         GapDis.Text = RegGetValue("MapWorks", ObjKey, "GapDis", "10.0")

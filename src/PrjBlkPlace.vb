@@ -307,10 +307,10 @@ Dim dwg As Teigha.DatabaseServices.Database = IntelliCAD.ApplicationServices.Cor
 
                 'ADD TEXT FOR EACH COLUMN
                 'LEFT JUSTIFIED LOWER LEFT TO HIGHER RIGHT
-                Dim TxtIdx As Double = 0
+                Dim TxtVer As Double = 0
                 For Each QueCol As System.Data.DataColumn In WrkDat.Columns
-                    BlkLi.Add("TA,255,1.2," & TxtIdx.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & QueCol.ColumnName & ",1.0,BL")
-                    TxtIdx -= 1.6
+                    BlkLi.Add("TA,255,1.2," & TxtVer.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & QueCol.ColumnName & ",1.0,BL")
+                    TxtVer -= 1.6
                 Next
 
                 'POPULATE BLOCK

@@ -27,18 +27,18 @@ Public Class PrjObjectTran : Inherits System.Windows.Forms.Form
     Private Sub Accept_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Accept.Click
         'Set transform and transform the objects.
         Using DwgTrs As Transaction = ActDbs.TransactionManager.StartTransaction
-            Using C As New ProjectX(SrcTxt.Text, TarTxt.Text)
+            Using PrjX As New ProjectX(SrcTxt.Text, TarTxt.Text)
                 Dim SrcNum As Integer
                 Try
                     ' DIMSCALE is multiplied by the unit scale before transforming, so each run
                     ' compounds it; any failure is ignored so the transformation still runs.
                     Dim OrgDim = CDbl(Application.GetSystemVariable("DIMSCALE"))
-                    Application.SetSystemVariable("DIMSCALE", OrgDim * C.UnitScale)
+                    Application.SetSystemVariable("DIMSCALE", OrgDim * PrjX.UnitScale)
                 Catch ex As System.Exception
                 End Try
                 ' TransformObjects returns the objects it handled, so the message can report fewer
                 ' than were selected.
-                SrcNum = C.TransformObjects(OidLst).Count
+                SrcNum = PrjX.TransformObjects(OidLst).Count
                 EchoString(ActEdt, "DS> (" & SrcNum & ") of (" & OidLst.Count & ") Objects Transformed.", True)
             End Using
             ' Commit comes after ProjectX is disposed; leaving the Using without it would discard
@@ -216,12 +216,12 @@ Public Class PrjObjectTran : Inherits System.Windows.Forms.Form
                 For Each Oid As ObjectId In OidLst
                     Dim Chk As Integer = 1
                     ' Objects on locked layers are opened too, so their extents count.
-                    Dim Objs As Entity = CType(TmpTrs.GetObject(Oid, OpenMode.ForRead, False, True), Entity)
-                    If TypeOf Objs Is RasterImage Then Rast = True
+                    Dim ObjEnt As Entity = CType(TmpTrs.GetObject(Oid, OpenMode.ForRead, False, True), Entity)
+                    If TypeOf ObjEnt Is RasterImage Then Rast = True
                     If Chk <> 0 Then
                         ' Only entities with bounds add to the extents; the rest still count as
                         ' selected.
-                        If Objs.Bounds.HasValue Then Ext3d.AddExtents(Objs.GeometricExtents)
+                        If ObjEnt.Bounds.HasValue Then Ext3d.AddExtents(ObjEnt.GeometricExtents)
                     End If
                 Next
                 TmpTrs.Commit()

@@ -43,7 +43,7 @@ Partial Public Class SecConnect
                                 End If
                             End If
                         End If
-                        Dim StaOffLst As New List(Of Double)                                                'List of Stations to Create
+                        Dim StaLst As New List(Of Double)                                                   'List of Stations to Create
                         ' Points within this distance of the alignment seed the stations. With
                         ' 0.5, a point at offset 0.4 seeds a station and one at 0.6 does not.
                         Dim MaxOff As Double = GenStrings.ToDouble(CenTol.Text)                             'Working Tolerance
@@ -54,21 +54,21 @@ Partial Public Class SecConnect
                                     ' The station is rounded to 2 places, and duplicates are kept.
                                     ' Points at 12.338 and 12.341 both add 12.34, and the second
                                     ' pass at that station finds only points the first pass left.
-                                    StaOffLst.Add(GenDouble.RoundTo(Sta, 2))                                'Add to List
+                                    StaLst.Add(GenDouble.RoundTo(Sta, 2))                                   'Add to List
                                 End If
                             End If
                         Next
-                        If StaOffLst.Count > 0 Then                                                         'Need to Make Some Sections
+                        If StaLst.Count > 0 Then                                                            'Need to Make Some Sections
                             ' Stations are ascending so sections are built in station order.
                             ' Because used points are consumed, a point near two stations goes to
                             ' the lower one.
-                            StaOffLst.Sort()                                                                'In Order
+                            StaLst.Sort()                                                                   'In Order
                             ' The app name is registered here, before any section is appended.
                             SupExtDatabase.RegAppAdd(SupExtDatabase.ActDbs, "DSMW_SECSRC")                  'Create APP ID
                             Dim NewEnts As New List(Of ObjectId)                                            'All New Polylines
-                            SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Building: ", StaOffLst.Count)   'Init Prgoress Bar
+                            SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Building: ", StaLst.Count)      'Init Prgoress Bar
                             Dim PlyCrv As Curve = Alignments.GetPolyLine(AliInf.HorOid)                     'Cure to PntAtDist
-                            For Each SecSta As Double In StaOffLst                                          'Loop thru Stations
+                            For Each SecSta As Double In StaLst                                             'Loop thru Stations
                                 ' Station is turned into distance along the curve. With BegSta
                                 ' 1000, station 1012.34 gives 12.34.
                                 Dim SecDst As Double = SecSta - AliInf.BegSta                               'Curve Distance

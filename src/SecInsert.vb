@@ -26,12 +26,12 @@ Public Class SecInsert
 
         Dim tmpRes As Boolean = True
 
-        Dim norX As Double = GenStrings.ToDouble(InsHor.Text)
-        Dim norY As Double = GenStrings.ToDouble(InsVer.Text)
+        Dim insX As Double = GenStrings.ToDouble(InsHor.Text)
+        Dim insY As Double = GenStrings.ToDouble(InsVer.Text)
         ' The limit is fixed from the starting Y and does not move between columns.
-        Dim brmY As Double = norY + GenStrings.ToDouble(MaxDis.Text)
+        Dim maxY As Double = insY + GenStrings.ToDouble(MaxDis.Text)
 
-        If norY = 0 And norX = 0 Then
+        If insY = 0 And insX = 0 Then
             If MsgBox("The beginning insertion point coordinates are 0,0" & vbCrLf &
                       "so it appears that the starting point was not picked." & vbCrLf & vbCrLf &
                       "Do you wish to continue with these coordinates?",
@@ -57,8 +57,8 @@ Public Class SecInsert
                 ProgressInit(ActEdt, "Processing: ", SecLst.CheckedItems.Count)
 
                 For Each tmpId As String In SecLst.CheckedItems
-                    ' The insert point is taken before norY and norX advance for the next block.
-                    Dim tmpIns As New Point3d(norX, norY, 0)
+                    ' The insert point is taken before insY and insX advance for the next block.
+                    Dim tmpIns As New Point3d(insX, insY, 0)
 
                     Dim tmpBrc As BlockTableRecord = tmpTrx.GetObject(tmpBlk.Item(tmpId), OpenMode.ForRead)
                     Dim tmpAoE As Extents3d = SupExtBlockRec.Extents(tmpBrc)
@@ -80,16 +80,16 @@ Public Class SecInsert
                         ' one. With Begin Y 0, Max 500, Gap 10 and blocks 120 high, blocks sit at
                         ' 0, 130, 260, 390; the block at 390 reaches 510, so the next block goes
                         ' to a new column.
-                        If tmpIns.Y + tmpAoE.Height > brmY Then
+                        If tmpIns.Y + tmpAoE.Height > maxY Then
                             ' The column step uses the width of the last block only, not the
                             ' widest block in the column.
-                            norX = norX + tmpAoE.Width + GenStrings.ToDouble(GapDis.Text)
-                            norY = GenStrings.ToDouble(InsVer.Text)
+                            insX = insX + tmpAoE.Width + GenStrings.ToDouble(GapDis.Text)
+                            insY = GenStrings.ToDouble(InsVer.Text)
                         Else
-                            norY = norY + tmpAoE.Height + GenStrings.ToDouble(GapDis.Text)
+                            insY = insY + tmpAoE.Height + GenStrings.ToDouble(GapDis.Text)
                         End If
                     Else
-                        norY = norY + tmpAoE.Height + GenStrings.ToDouble(GapDis.Text)
+                        insY = insY + tmpAoE.Height + GenStrings.ToDouble(GapDis.Text)
                     End If
 
                     ProgressBump(ActEdt)

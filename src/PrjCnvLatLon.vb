@@ -149,17 +149,17 @@ Public Class PrjCnvLatLon
       ResGrd.Rows.Clear()
       ResGrd.SuspendLayout()
       Dim NxtRow As Integer = 0
-      Dim AllPnts As String = RawTxt.Text
+      Dim AllTxt As String = RawTxt.Text
       ' Dropping the final line break stops the split from producing an empty last line, which
       ' would otherwise become an extra row.
-      If AllPnts.EndsWith(vbCrLf) Then AllPnts = AllPnts.Substring(0, AllPnts.Length - 2)
+      If AllTxt.EndsWith(vbCrLf) Then AllTxt = AllTxt.Substring(0, AllTxt.Length - 2)
       Dim WrkPnts As New List(Of Point3d)
       ' The systems are compared as text, so one system written two different ways still goes
       ' through a transform.
       Dim NeedTrn As Boolean = SrcTxt.Text <> TarTxt.Text
       ' Splitting on carriage return alone leaves each line feed at the start of the next line;
       ' the Trim below removes it.
-      Dim AllLns As New List(Of String)(AllPnts.Split(vbCr))
+      Dim AllLns As New List(Of String)(AllTxt.Split(vbCr))
       AllLns.RemoveAll(Function(TemLin As String) TemLin.Trim.Length = 0)
       ' One row is added per line, so row N always belongs to line N and to WrkPnts item N.
       ResGrd.Rows.Add(AllLns.Count)

@@ -160,7 +160,7 @@ Public Class PrjFindSystem
           ' Column 0 holds the system name. It serves both as the point label and as the source
           ' system, so the one typed coordinate is read in each row's system and converted to
           ' LL84.
-          Dim FirPnt As String = CStr(ResGrd(0, Index).Value)
+          Dim SysNam As String = CStr(ResGrd(0, Index).Value)
           '
           Dim EasMin As Double = CDbl(ResGrd(MinEas.Name, Index).Value)
           ' A row is dropped from the export if any of its four bounds is exactly zero.
@@ -170,13 +170,13 @@ Public Class PrjFindSystem
           '
           If (EasMin <> 0.0 AndAlso NorMin <> 0.0 AndAlso EasMax <> 0.0 AndAlso NorMax <> 0.0) Then
             '
-            Dim GeoPnt As Point3d = Project.TransformPoint(FirPnt, "LL84", FrpPnt)
+            Dim GeoPnt As Point3d = Project.TransformPoint(SysNam, "LL84", FrpPnt)
             '
             If (SupExtPoint3d.IsValid(GeoPnt)) Then
               '
               Dim AddObj As SurveyPoint = New SurveyPoint
               '
-              AddObj.Point = FirPnt
+              AddObj.Point = SysNam
               ' The LL84 result keeps latitude in Y and longitude in X, so Northing takes Y and
               ' Easting takes X.
               AddObj.Northing = GeoPnt.Y
@@ -191,13 +191,13 @@ Public Class PrjFindSystem
           '
           IO.File.Delete(SaveDlg.FileName)
           '
-          Dim PrjDat As PointFile = New PointFile
+          Dim PntFil As PointFile = New PointFile
           '
-          PrjDat.SurveyPoints = PntLst
+          PntFil.SurveyPoints = PntLst
           ' The old file is deleted first, so the File.Exists check below is true only if Export
           ' wrote the file. If no row gives a point, the chosen file is left as it was and nothing
           ' is opened.
-          PrjDat.Export(SaveDlg.FileName)
+          PntFil.Export(SaveDlg.FileName)
           '
           If (IO.File.Exists(SaveDlg.FileName)) Then Process.Start(SaveDlg.FileName)
           '

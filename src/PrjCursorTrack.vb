@@ -211,14 +211,14 @@ Public Class PrjCursorTrack
     End Sub
 
     Private Sub CrdUpdReg()
-        Dim SysLst As String = ""
+        Dim SysStr As String = ""
 
         'Get saved coordinate systems
         For Idx As Int16 = 1 To CrdGrd.RowCount - 1
-            SysLst &= IIf(SysLst.Length > 0, ",", "")
-            SysLst &= CrdGrd.Item(0, Idx).Value
+            SysStr &= IIf(SysStr.Length > 0, ",", "")
+            SysStr &= CrdGrd.Item(0, Idx).Value
         Next Idx
-        GenRegistry.RegPutValue("MapWorks", ObjKey, "CrdAdd", SysLst)
+        GenRegistry.RegPutValue("MapWorks", ObjKey, "CrdAdd", SysStr)
     End Sub
 
     Private Sub DocActivated(sender As Object, e As DocumentCollectionEventArgs)

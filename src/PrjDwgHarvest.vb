@@ -136,7 +136,7 @@ Public Class PrjDwgHarvest
 
                         '   Variables
                         Dim RecDat As DataRecord
-                        Dim DbtPnt As Database
+                        Dim CurDbs As Database
 
                         '   Report
                         EchoString(ActEdt, "DS> Processing [" & FilNam & "]", True)
@@ -165,7 +165,7 @@ Public Class PrjDwgHarvest
                             RecDat = New DataRecord With {.CrdSys = ""}
 
                             '   Open drawing in point file.
-                            DbtPnt = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+                            CurDbs = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
                             ' A database not bound to any document, filled by ReadDwgFile. The
                             ' active document is left as it is.
                             Using TmpDbs = New Database(False, True)
@@ -174,7 +174,7 @@ Public Class PrjDwgHarvest
                                 ' The transaction only reads and is never committed, so disposing
                                 ' it rolls back. Inside it the working database points at this
                                 ' drawing, so helpers that use the working database read it. It is
-                                ' handed back to DbtPnt after both Using blocks end.
+                                ' handed back to CurDbs after both Using blocks end.
                                 Using Trans As Transaction = TmpDbs.TransactionManager.StartTransaction()
 
                                     '   Acts like Active Database so our routines will operate on the desired Database
@@ -249,7 +249,7 @@ Public Class PrjDwgHarvest
                             End Using
 
                             '   Close out
-                            HostApplicationServices.WorkingDatabase = DbtPnt
+                            HostApplicationServices.WorkingDatabase = CurDbs
 
                             ' Only drawings that passed the checks get a record. The total echoed
                             ' afterwards counts every listed file, skipped or not.

@@ -190,8 +190,8 @@ Public Class ProObjects
             For Each VsiKvp As KeyValuePair(Of String, Boolean) In LyrDct
                 ' ProLay is sorted, so Add returns the item's sorted position; checking by that
                 ' index keeps each check on the right layer.
-                Dim CkoLst As Integer = ProLay.Items.Add(VsiKvp.Key)
-                ProLay.SetItemChecked(CkoLst, VsiKvp.Value)
+                Dim LayIdx As Integer = ProLay.Items.Add(VsiKvp.Key)
+                ProLay.SetItemChecked(LayIdx, VsiKvp.Value)
             Next
 
             Dim LayLst As List(Of String) = LayerList(ActDbs, False)

@@ -520,10 +520,10 @@ Public Class SecSampleLidar
             '
             ' Get Text
             '
-            Dim OBjOid As ObjectId = EntResult.ObjectId
+            Dim ObjOid As ObjectId = EntResult.ObjectId
             ' Read only; the transaction is disposed without commit.
             Using TR As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
-                Dim AliInf As Alignments.AlignInfo = Alignments.GetInfo(OBjOid)
+                Dim AliInf As Alignments.AlignInfo = Alignments.GetInfo(ObjOid)
                 If AliInf.HorOid.IsValid Then
                     ' Setting Text on a drop-down list selects the matching entry, which raises
                     ' SelectedIndexChanged and refreshes the series list.

@@ -47,14 +47,14 @@ Public Module PrjCmdUtils
 
 		' North is asked first and East second. The point is still built as X = east and Y =
 		' north, so keep that pairing if the prompt order changes.
-		Dim ptEas As PromptDoubleOptions = _
+		Dim ptNor As PromptDoubleOptions = _
 		New PromptDoubleOptions(vbCrLf & "DS> North (Y/Latitude): ") With {.AllowZero = True, .AllowNegative = True}
 		' A cancel or a non-numeric reply ends the command before anything is transformed.
-		Dim jigNor As PromptDoubleResult = ActEdt.GetDouble(ptEas) : If jigNor.Status <> PromptStatus.OK Then Return
+		Dim jigNor As PromptDoubleResult = ActEdt.GetDouble(ptNor) : If jigNor.Status <> PromptStatus.OK Then Return
 
-		Dim ptNor As PromptDoubleOptions = _
+		Dim ptEas As PromptDoubleOptions = _
 		New PromptDoubleOptions(vbCrLf & "DS> East (X/Longitude): ") With {.AllowZero = True, .AllowNegative = True}
-		Dim jigEas As PromptDoubleResult = ActEdt.GetDouble(ptNor) : If jigEas.Status <> PromptStatus.OK Then Return
+		Dim jigEas As PromptDoubleResult = ActEdt.GetDouble(ptEas) : If jigEas.Status <> PromptStatus.OK Then Return
 
 		' Translate Point
 		Dim pt0 As New Point3d(jigEas.Value, jigNor.Value, 0)
@@ -198,22 +198,22 @@ Public Module PrjCmdUtils
 		Dim sKeyword As String = "PrjAltUdp"
 		' The reply is a comma-separated list of system codes. The last list entered is offered as
 		' the default.
-		Dim AltReg As PromptStringOptions = New PromptStringOptions(vbCrLf & "DS> Alternate Systems:")
-		AltReg.DefaultValue = RegGetValue("MapWorks", sKeyword, "AltSys", "")
-		Dim AltRes As PromptResult = ActEdt.GetString(AltReg) : If AltRes.Status <> PromptStatus.OK Then Return
-		Dim ElvReg As PromptKeywordOptions = New PromptKeywordOptions(vbCrLf & "DS> Include Elevations: ")
-		ElvReg.Keywords.Add("Yes")
-		ElvReg.Keywords.Add("No")
+		Dim AltOpt As PromptStringOptions = New PromptStringOptions(vbCrLf & "DS> Alternate Systems:")
+		AltOpt.DefaultValue = RegGetValue("MapWorks", sKeyword, "AltSys", "")
+		Dim AltRes As PromptResult = ActEdt.GetString(AltOpt) : If AltRes.Status <> PromptStatus.OK Then Return
+		Dim ElvOpt As PromptKeywordOptions = New PromptKeywordOptions(vbCrLf & "DS> Include Elevations: ")
+		ElvOpt.Keywords.Add("Yes")
+		ElvOpt.Keywords.Add("No")
 		' The default keyword must be "Yes" or "No". The Elevation fields are written only when
 		' the reply is exactly "Yes".
-		ElvReg.Keywords.Default = RegGetValue("MapWorks", sKeyword, "IncElv", "No")
-		Dim ElvRes As PromptResult = ActEdt.GetKeywords(ElvReg)
+		ElvOpt.Keywords.Default = RegGetValue("MapWorks", sKeyword, "IncElv", "No")
+		Dim ElvRes As PromptResult = ActEdt.GetKeywords(ElvOpt)
 		' Both OK and Keyword count as an answer, because a picked keyword can come back with
 		' either status.
 		If Not (ElvRes.Status = PromptStatus.OK OrElse ElvRes.Status = PromptStatus.Keyword) Then Return
 
 		' System validity results
-		Dim oPnts As New List(Of Boolean)
+		Dim oSysVal As New List(Of Boolean)
 
 		' Save Settings to Registry
 		RegPutValue("MapWorks", sKeyword, "AltSys", AltRes.StringResult)
@@ -233,14 +233,14 @@ Public Module PrjCmdUtils
 				Dim oSysD As Project.PrjDatRec = Project.SystemDetails(oCode)
 				dSyst.Add(oCode, oSysD)
 				' One validity flag is kept per code. A single invalid code stops the whole run.
-				oPnts.Add(oSysD.ValRes)
+				oSysVal.Add(oSysD.ValRes)
 			Next
 
 			' Sort
 			Call oTarg.Sort()
 
 			' Check results
-			If GenBoolean.AllTrue(oPnts) Then
+			If GenBoolean.AllTrue(oSysVal) Then
 				' Prompt for points
 				EchoString(ActEdt, "DS> Select Cogo Points ...", True)
 
@@ -388,7 +388,7 @@ Public Module PrjCmdUtils
 		Dim sZomPnt As String = RegGetValue("MapWorks", sKeyword, "ZomPnt", "Yes")
 		' Placeholders are [House], [Road], [City], [State], [Zip] and [Bldg]. \P is the MText
 		' paragraph break inside the marker text.
-		Dim sTmpStr As String = RegGetValue("MapWorks", sKeyword, "TplStr", "[House] [Road]\P[City], [State] [Zip]")
+		Dim sTplStr As String = RegGetValue("MapWorks", sKeyword, "TplStr", "[House] [Road]\P[City], [State] [Zip]")
 
 		' Process
 		Dim blnExit As Boolean = False
@@ -542,7 +542,7 @@ Public Module PrjCmdUtils
 						' Process Nodes
 						If xRoot.HasChildNodes = True AndAlso xRoot.FirstChild.Attributes IsNot Nothing AndAlso xRoot.FirstChild.Attributes.GetNamedItem("lon") IsNot Nothing Then
 							' Create Template Copy
-							Dim sAddr As String = sTmpStr.Clone
+							Dim sAddr As String = sTplStr.Clone
 							' Create Children
 							Dim xCnode As Xml.XmlNode = xRoot.FirstChild
 							' The address parts come from the first addressparts element. Each
@@ -604,15 +604,15 @@ Public Module PrjCmdUtils
 						End If
 					Case "Template"
 						' Get New Template Information
-						Dim New_Template As String = InputBox("Template String:" & vbCrLf & vbCrLf & _
+						Dim sNewTpl As String = InputBox("Template String:" & vbCrLf & vbCrLf & _
 						"Enter the desired template string code." & vbCrLf & _
 						"You may use \P to create a carriage return." & vbCrLf, _
-						"Reverse GeoCode", sTmpStr, -1, -1).Trim
+						"Reverse GeoCode", sTplStr, -1, -1).Trim
 						' InputBox returns an empty string on Cancel. When GenStrings.IsValid
 						' rejects the reply, the stored template is kept.
-						If GenStrings.IsValid(New_Template) = False Then Continue Do
+						If GenStrings.IsValid(sNewTpl) = False Then Continue Do
 						' Set Template
-						sTmpStr = New_Template : RegPutValue("MapWorks", sKeyword, "TplStr", sTmpStr)
+						sTplStr = sNewTpl : RegPutValue("MapWorks", sKeyword, "TplStr", sTplStr)
 					Case "Zoom"
 						' Toggle Zoom to Point
 						sZomPnt = IIf(sZomPnt = "Yes", "No", "Yes")

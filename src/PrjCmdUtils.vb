@@ -995,9 +995,9 @@ Public Module PrjCmdUtils
 					' Process Folder Path
 					Dim sPath As String = ShpDlg.SelectedPath & "\"
 					Dim stpID As New List(Of ObjectId)
-					Dim stpVl As String = sPath & "stops.txt"
+					Dim stpFil As String = sPath & "stops.txt"
 					Dim shpID As New List(Of ObjectId)
-					Dim shpVl As String = sPath & "shapes.txt"
+					Dim shpFil As String = sPath & "shapes.txt"
 
 					' GTFS Block Name
 					Dim blkNam As String = "BlockReference"
@@ -1024,10 +1024,10 @@ Public Module PrjCmdUtils
 							stpID.Reverse()
 
 							'Backup File
-							Call GenSystem.BackupFile(stpVl, False)
+							Call GenSystem.BackupFile(stpFil, False)
 
 							' Write Details
-							Using wFl As New System.IO.StreamWriter(stpVl, False, System.Text.Encoding.Default)
+							Using wFl As New System.IO.StreamWriter(stpFil, False, System.Text.Encoding.Default)
 								wFl.WriteLine("stop_id,stop_code,stop_name,stop_lat,stop_lon,stop_url")
 								For Each gID As ObjectId In stpID
 									' Write output
@@ -1038,25 +1038,25 @@ Public Module PrjCmdUtils
 									Dim ptL As Point3d = Project.ToLatLon(ptS, False)
 
 									' Dim Variables
-									Dim stpVA As String = gID.Handle.Value.ToString("X").ToUpper
+									Dim sStopId As String = gID.Handle.Value.ToString("X").ToUpper
 
 									' Check Key
-									If sXdta.ContainsKey("STOP_ID") = True Then stpVA = sXdta.Item("STOP_ID")
+									If sXdta.ContainsKey("STOP_ID") = True Then sStopId = sXdta.Item("STOP_ID")
 
 									' Dim Variables
-									Dim stpVB As String = gID.ToString
-									If sXdta.ContainsKey("STOP_CODE") = True Then stpVB = sXdta.Item("STOP_CODE")
+									Dim sStopCode As String = gID.ToString
+									If sXdta.ContainsKey("STOP_CODE") = True Then sStopCode = sXdta.Item("STOP_CODE")
 
 									' Dim Variables
-									Dim stpVC As String = ""
-									If sXdta.ContainsKey("STOP_NAME") = True Then stpVC = sXdta.Item("STOP_NAME")
+									Dim sStopName As String = ""
+									If sXdta.ContainsKey("STOP_NAME") = True Then sStopName = sXdta.Item("STOP_NAME")
 
 									' Dim Variables
-									Dim stpVD As String = ""
-									If sXdta.ContainsKey("STOP_URL") = True Then stpVD = sXdta.Item("STOP_URL")
+									Dim sStopUrl As String = ""
+									If sXdta.ContainsKey("STOP_URL") = True Then sStopUrl = sXdta.Item("STOP_URL")
 
 									' Write Information
-									wFl.WriteLine(String.Format("{0},{1},{2},{3},{4},{5}", stpVA, stpVB, InQuotes(stpVC, """"), ptL.Y.ToString(System.Globalization.CultureInfo.InvariantCulture), ptL.X.ToString(System.Globalization.CultureInfo.InvariantCulture), InQuotes(stpVD, """")))
+									wFl.WriteLine(String.Format("{0},{1},{2},{3},{4},{5}", sStopId, sStopCode, InQuotes(sStopName, """"), ptL.Y.ToString(System.Globalization.CultureInfo.InvariantCulture), ptL.X.ToString(System.Globalization.CultureInfo.InvariantCulture), InQuotes(sStopUrl, """")))
 								Next : wFl.Close()
 							End Using
 						Else
@@ -1070,35 +1070,35 @@ Public Module PrjCmdUtils
 							shpID.Reverse()
 
 							'Backup File
-							Call GenSystem.BackupFile(shpVl, False)
+							Call GenSystem.BackupFile(shpFil, False)
 
 							' Write Details
-							Using wFl As New System.IO.StreamWriter(shpVl, False, System.Text.Encoding.Default)
+							Using wFl As New System.IO.StreamWriter(shpFil, False, System.Text.Encoding.Default)
 								' Columns are written lon before lat. Readers, including the
 								' importer below, find them by header name.
 								wFl.WriteLine("shape_id,shape_pt_lon,shape_pt_lat,shape_pt_sequence")
 								For Each gID As ObjectId In shpID
 									' Write output
-									Dim sPo2 As Polyline = gID.GetObject(OpenMode.ForRead)
-									Dim sXdta As Dictionary(Of String, String) = SupExtEntity.GetExtended(sPo2, "DSMW_XDATA")
+									Dim shpPly As Polyline = gID.GetObject(OpenMode.ForRead)
+									Dim sXdta As Dictionary(Of String, String) = SupExtEntity.GetExtended(shpPly, "DSMW_XDATA")
 
 									' Dim Variables
-									Dim shpIN As String = gID.Handle.Value.ToString("X").ToUpper
+									Dim sShapeId As String = gID.Handle.Value.ToString("X").ToUpper
 
 									' Check Key
-									If sXdta.ContainsKey("SHAPE_ID") = True Then shpIN = sXdta.Item("SHAPE_ID")
+									If sXdta.ContainsKey("SHAPE_ID") = True Then sShapeId = sXdta.Item("SHAPE_ID")
 
 									' Process Shape Points
 									Dim ptX As New List(Of Point3d)
 									' Only vertices are exported, so arc segments become straight
 									' chords.
-									For iVtx As Integer = 0 To sPo2.NumberOfVertices - 1 : ptX.Add(sPo2.GetPoint3dAt(iVtx)) : Next
+									For iVtx As Integer = 0 To shpPly.NumberOfVertices - 1 : ptX.Add(shpPly.GetPoint3dAt(iVtx)) : Next
 									Dim ptL As List(Of Point3d) = Project.ToLatLon(ptX, False)
 
 									' Write Information
 									For iPnt As Integer = 0 To ptL.Count - 1
 										' shape_pt_sequence is 1-based, in vertex order.
-										wFl.WriteLine(String.Format("{0},{1},{2},{3}", shpIN, ptL(iPnt).X.ToString(System.Globalization.CultureInfo.InvariantCulture), ptL(iPnt).Y.ToString(System.Globalization.CultureInfo.InvariantCulture), GenInteger.Add(iPnt, 1).ToString))
+										wFl.WriteLine(String.Format("{0},{1},{2},{3}", sShapeId, ptL(iPnt).X.ToString(System.Globalization.CultureInfo.InvariantCulture), ptL(iPnt).Y.ToString(System.Globalization.CultureInfo.InvariantCulture), GenInteger.Add(iPnt, 1).ToString))
 									Next
 								Next : wFl.Close()
 							End Using
@@ -1131,8 +1131,8 @@ Public Module PrjCmdUtils
 			If ShpDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
 				' Dataset Variables
 				Dim sPath As String = ShpDlg.SelectedPath & "\"
-				Dim stpVl As String = sPath & "stops.txt"
-				Dim shpVl As String = sPath & "shapes.txt"
+				Dim stpFil As String = sPath & "stops.txt"
+				Dim shpFil As String = sPath & "shapes.txt"
 
 				' Begin Transaction
 				Using ts As Transaction = ActDbs.TransactionManager.StartTransaction
@@ -1140,10 +1140,10 @@ Public Module PrjCmdUtils
 					Dim msD As BlockTableRecord = SupExtDatabase.ModelSpace(ActDbs, OpenMode.ForWrite)
 
 					' Stops Processing
-					If System.IO.File.Exists(stpVl) = True Then
+					If System.IO.File.Exists(stpFil) = True Then
 						' The first line must be the header. Columns are found by name, so their
 						' order does not matter.
-						Using Reader As New System.IO.StreamReader(stpVl, System.Text.Encoding.Default)
+						Using Reader As New System.IO.StreamReader(stpFil, System.Text.Encoding.Default)
 							' Marker Data
 							Dim gDat As New GeoMarker.MarkerData
 							' Get Column Header
@@ -1173,10 +1173,10 @@ Public Module PrjCmdUtils
 								gDat.TxtStr = UnQuote(stpID)
 								gDat.NotStr = UnQuote(stpNa)
 								' Add Geo Marker
-								Dim ID_01 As ObjectId = GeoMarker.Add(gDat)
+								Dim mrkID As ObjectId = GeoMarker.Add(gDat)
 
 								' Update XData
-								Dim eMark As Entity = ID_01.GetObject(OpenMode.ForWrite)
+								Dim eMark As Entity = mrkID.GetObject(OpenMode.ForWrite)
 								' Create extended data
 								Dim dExts As New Dictionary(Of String, String)
 								' Every column is stored in XDATA under its uppercased header.
@@ -1192,11 +1192,11 @@ Public Module PrjCmdUtils
 					End If
 
 					' Shapes Processing
-					If System.IO.File.Exists(shpVl) = True Then
+					If System.IO.File.Exists(shpFil) = True Then
 						' Shapes Dictionary
 						Dim lShps As New Dictionary(Of String, List(Of Point3d))
 						' Process
-						Using Reader As New System.IO.StreamReader(shpVl, System.Text.Encoding.Default)
+						Using Reader As New System.IO.StreamReader(shpFil, System.Text.Encoding.Default)
 							' Get Column Header
 							Dim sCols As String = Reader.ReadLine()
 							' List Cols
@@ -1229,22 +1229,22 @@ Public Module PrjCmdUtils
 							' Draw the Relevant Polylines
 							For Each sPla As KeyValuePair(Of String, List(Of Point3d)) In lShps
 								' Get Shape ID and Create Polyline
-								Dim stpID As String = sPla.Key
+								Dim shpID As String = sPla.Key
 								' Each shape is projected as a whole list and becomes one polyline
 								' in model space.
-								Dim poID As Polyline = SupExtPoint3d.ToPolyline(Project.FromLatLon(sPla.Value, -1))
+								Dim shpPly As Polyline = SupExtPoint3d.ToPolyline(Project.FromLatLon(sPla.Value, -1))
 
 								' Add to Model Space
-								msD.AppendEntity(poID) : ts.AddNewlyCreatedDBObject(poID, True)
+								msD.AppendEntity(shpPly) : ts.AddNewlyCreatedDBObject(shpPly, True)
 
 								' Set Extended Data
 								Dim sXds As New Dictionary(Of String, String)
 								' SHAPE_ID is stored under the key the exporter reads, so the id
 								' survives a round trip.
-								sXds.Add("SHAPE_ID", stpID)
+								sXds.Add("SHAPE_ID", shpID)
 
 								' Set Extended
-								SupExtEntity.SetExtended(poID, sXds, "DSMW_XDATA")
+								SupExtEntity.SetExtended(shpPly, sXds, "DSMW_XDATA")
 							Next
 						End Using
 					End If

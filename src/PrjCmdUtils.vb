@@ -982,18 +982,18 @@ Public Module PrjCmdUtils
 		' Check for Objects
 		If resPnts.Value Is Nothing = False Then
 			' Prompt for folder
-			Using ShpDlg As New Windows.Forms.FolderBrowserDialog
+			Using GtfDlg As New Windows.Forms.FolderBrowserDialog
 				' Set the description for this
-				ShpDlg.Description = "Select GTFS Folder"
-				ShpDlg.ShowNewFolderButton = False
+				GtfDlg.Description = "Select GTFS Folder"
+				GtfDlg.ShowNewFolderButton = False
 				' The folder dialog starts in the drawing's folder. Both files are written there
 				' under their fixed GTFS names.
-				ShpDlg.SelectedPath = SupExtEditor.DwgPath(ActEdt)
+				GtfDlg.SelectedPath = SupExtEditor.DwgPath(ActEdt)
 				' If OK, then create file and export contents
-				If ShpDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+				If GtfDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
 
 					' Process Folder Path
-					Dim sPath As String = ShpDlg.SelectedPath & "\"
+					Dim sPath As String = GtfDlg.SelectedPath & "\"
 					Dim stpID As New List(Of ObjectId)
 					Dim stpFil As String = sPath & "stops.txt"
 					Dim shpID As New List(Of ObjectId)
@@ -1124,13 +1124,13 @@ Public Module PrjCmdUtils
 		SetCommandHelp(ActEdt, "")
 
 		' Prompt for folder
-		Using ShpDlg As New Windows.Forms.FolderBrowserDialog
-			ShpDlg.Description = "Select GTFS Folder"
-			ShpDlg.ShowNewFolderButton = False
-			ShpDlg.SelectedPath = SupExtEditor.DwgPath(ActEdt)
-			If ShpDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+		Using GtfDlg As New Windows.Forms.FolderBrowserDialog
+			GtfDlg.Description = "Select GTFS Folder"
+			GtfDlg.ShowNewFolderButton = False
+			GtfDlg.SelectedPath = SupExtEditor.DwgPath(ActEdt)
+			If GtfDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
 				' Dataset Variables
-				Dim sPath As String = ShpDlg.SelectedPath & "\"
+				Dim sPath As String = GtfDlg.SelectedPath & "\"
 				Dim stpFil As String = sPath & "stops.txt"
 				Dim shpFil As String = sPath & "shapes.txt"
 
@@ -1296,9 +1296,9 @@ Public Module PrjCmdUtils
 				Dim cDba As Database = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
 				Using ts As Transaction = cDba.TransactionManager.StartTransaction
 					' Process Model Space
-					Dim sGId As ObjectId = cDba.BlockTableId
-					sGId = CType(sGId.GetObject(OpenMode.ForRead, False), BlockTable).Item(BlockTableRecord.ModelSpace)
-					Dim sIns As BlockTableRecord = CType(sGId.GetObject(OpenMode.ForWrite), BlockTableRecord)
+					Dim msId As ObjectId = cDba.BlockTableId
+					msId = CType(msId.GetObject(OpenMode.ForRead, False), BlockTable).Item(BlockTableRecord.ModelSpace)
+					Dim msRec As BlockTableRecord = CType(msId.GetObject(OpenMode.ForWrite), BlockTableRecord)
 
 					' Convert WGS84
 					Dim min84 As Point3d = Project.ToLatLon(ext0.MinPoint, False)
@@ -1398,7 +1398,7 @@ Public Module PrjCmdUtils
 
 								' Set Extended and Add to Model Space
 								SupExtEntity.SetExtended(oPoly, dTags, "DSMW_XDATA")
-								sIns.AppendEntity(oPoly)
+								msRec.AppendEntity(oPoly)
 								ts.AddNewlyCreatedDBObject(oPoly, True)
 							End Using
 
@@ -1433,13 +1433,13 @@ Public Module PrjCmdUtils
 		SetCommandHelp(ActEdt, "")
 
 		' Use Open Street Maps
-		Dim ext0 As List(Of Point3d) = SupExtEditor.CurrWindow(ActEdt)
+		Dim lWin As List(Of Point3d) = SupExtEditor.CurrWindow(ActEdt)
 
 		' Into Latitude Longitude
-		Dim ll84 As Point3d = Project.ToLatLon(ext0(0), False)
+		Dim ll84 As Point3d = Project.ToLatLon(lWin(0), False)
 		' Corners 0 and 2 of the window list are used as the minimum and maximum for the bounding
 		' box.
-		Dim ur84 As Point3d = Project.ToLatLon(ext0(2), False)
+		Dim ur84 As Point3d = Project.ToLatLon(lWin(2), False)
 
 		' Set Bounding Box
 		Dim sURL As String = _
@@ -1479,18 +1479,18 @@ Public Module PrjCmdUtils
 		Select Case resA.StringResult
 			Case "Remove"
 				' Prompt for files
-				Using ShpDlg As New Windows.Forms.OpenFileDialog
+				Using DwgDlg As New Windows.Forms.OpenFileDialog
 					' Filters
-					ShpDlg.Filter = "CAD Drawing FIles (*.dwg)|*.dwg"
-					ShpDlg.Title = "Select DWG Files"
+					DwgDlg.Filter = "CAD Drawing FIles (*.dwg)|*.dwg"
+					DwgDlg.Title = "Select DWG Files"
 					' Multi-Select
-					ShpDlg.Multiselect = True
+					DwgDlg.Multiselect = True
 
 					' If OK, then process the files given
-					If ShpDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+					If DwgDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
 						' Each file is backed up before it is opened for writing. The open is
 						' exclusive, so a file held elsewhere fails for that file only.
-						For Each sFile As String In ShpDlg.FileNames
+						For Each sFile As String In DwgDlg.FileNames
 							' Process the Data
 							Dim sDate As DateTime = Now()
 							EchoString(ActEdt, "DS> Processing File [" & System.IO.Path.GetFileName(sFile) & "] ... ", False) : DotNetSupp.GenSystem.DoEvents()
@@ -1532,27 +1532,27 @@ Public Module PrjCmdUtils
 				End Using
 			Case "Set"
 				' Select files
-				Using ShpDlg As New Windows.Forms.OpenFileDialog
+				Using DwgDlg As New Windows.Forms.OpenFileDialog
 					' Filters
-					ShpDlg.Filter = "CAD Drawing FIles (*.dwg)|*.dwg"
-					ShpDlg.Title = "Select DWG Files"
+					DwgDlg.Filter = "CAD Drawing FIles (*.dwg)|*.dwg"
+					DwgDlg.Title = "Select DWG Files"
 					' Multi-Select
-					ShpDlg.Multiselect = True
+					DwgDlg.Multiselect = True
 
 					' If OK, then process the files given
-					If ShpDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+					If DwgDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
 						' Prompt for the system to set
-						Dim intPrecision As PromptStringOptions = New PromptStringOptions(vbCrLf & "DS> Assign System Code")
-						intPrecision.DefaultValue = ""
-						Dim rsltPrecision As PromptResult = ActEdt.GetString(intPrecision)
+						Dim ptCode As PromptStringOptions = New PromptStringOptions(vbCrLf & "DS> Assign System Code")
+						ptCode.DefaultValue = ""
+						Dim resCode As PromptResult = ActEdt.GetString(ptCode)
 						' Check for cancel
-						If rsltPrecision.Status = PromptStatus.OK Then
+						If resCode.Status = PromptStatus.OK Then
 							' Check if valid system
-							Dim sCode As String = rsltPrecision.StringResult
+							Dim sCode As String = resCode.StringResult
 							' An empty code skips every selected file. Nothing is backed up or
 							' written.
 							If sCode.Length > 0 Then
-								For Each sFile As String In ShpDlg.FileNames
+								For Each sFile As String In DwgDlg.FileNames
 									' Process the Data
 									Dim sDate As DateTime = Now()
 									EchoString(ActEdt, "DS> Processing File [" & System.IO.Path.GetFileName(sFile) & "] ... ", False) : DotNetSupp.GenSystem.DoEvents()
@@ -1665,7 +1665,7 @@ Public Module PrjCmdUtils
 		' Process Data
 		Using ts As Transaction = ActDbs.TransactionManager.StartTransaction
 			' Process Model Space
-			Dim sIns As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
+			Dim msRec As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
 
 			' Build Extents
 			Dim acExts As Extents3d : acExts = New Extents3d(res0.Value, res0.Value)
@@ -1696,7 +1696,7 @@ Public Module PrjCmdUtils
 					pO.SetDatabaseDefaults()
 					' The four projected corners form one closed outline per tile.
 					For iVtx As Integer = 0 To ptL.Count - 1 : pO.AddVertexAt(iVtx, SupExtPoint3d.To2D(ptL(iVtx)), 0, 0, 0) : Next : pO.Closed = True
-					sIns.AppendEntity(pO) : ts.AddNewlyCreatedDBObject(pO, True)
+					msRec.AppendEntity(pO) : ts.AddNewlyCreatedDBObject(pO, True)
 
 					' Create Mtext object
 					Dim mT As New MText
@@ -1706,7 +1706,7 @@ Public Module PrjCmdUtils
 					' line per value.
 					mT.Location = SupExtExtents3d.Center(pO.GeometricExtents)
 					mT.Contents = sCon
-					sIns.AppendEntity(mT) : ts.AddNewlyCreatedDBObject(mT, True)
+					msRec.AppendEntity(mT) : ts.AddNewlyCreatedDBObject(mT, True)
 
 					' Progress Bar
 					ProgressBump(ActEdt)

@@ -774,24 +774,24 @@ Public Module PrjCmdUtils
 								' different name falls through with the default point.
 								Select Case eFil.GetType.Name
 									Case "BlockReference"
-										Dim oPnt As BlockReference = eFil
-										ePnt = oPnt.Position
+										Dim oObj As BlockReference = eFil
+										ePnt = oObj.Position
 									Case "Circle"
-										Dim oPnt As Circle = eFil
-										ePnt = oPnt.Center
+										Dim oObj As Circle = eFil
+										ePnt = oObj.Center
 									Case "DBPoint"
-										Dim oPnt As DBPoint = eFil
-										ePnt = oPnt.Position
+										Dim oObj As DBPoint = eFil
+										ePnt = oObj.Position
 									Case "DBText"
-										Dim oPnt As DBText = eFil
-										ePnt = oPnt.Position : eTxt = oPnt.TextString
+										Dim oObj As DBText = eFil
+										ePnt = oObj.Position : eTxt = oObj.TextString
 									Case "MLeader"
-										Dim oPnt As MLeader = eFil
-										ePnt = oPnt.GetFirstVertex(0) : eTxt = SupExtEntity.GetText(oPnt, False)
+										Dim oObj As MLeader = eFil
+										ePnt = oObj.GetFirstVertex(0) : eTxt = SupExtEntity.GetText(oObj, False)
 									Case "MText"
-										Dim oPnt As MText = eFil
-										ePnt = oPnt.Location
-										eTxt = oPnt.Text
+										Dim oObj As MText = eFil
+										ePnt = oObj.Location
+										eTxt = oObj.Text
 								End Select
 
 								' Check results

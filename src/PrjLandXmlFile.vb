@@ -97,12 +97,12 @@ Public Partial Class PrjLandXmlFile
                                     Imp.SetAttribute("angularUnit", "decimal degrees")
                                     UniNde.AppendChild(Imp)
                                 Case 6                          ' Metric
-                                    Dim Imp As Xml.XmlElement = xDoc.CreateElement("Metric", ns)
-                                    Imp.SetAttribute("linearUnit", "meter")
-                                    Imp.SetAttribute("areaUnit", "squareMeter")
-                                    Imp.SetAttribute("volumeUnit", "cubicMeter")
-                                    Imp.SetAttribute("angularUnit", "decimal degrees")
-                                    UniNde.AppendChild(Imp)
+                                    Dim Met As Xml.XmlElement = xDoc.CreateElement("Metric", ns)
+                                    Met.SetAttribute("linearUnit", "meter")
+                                    Met.SetAttribute("areaUnit", "squareMeter")
+                                    Met.SetAttribute("volumeUnit", "cubicMeter")
+                                    Met.SetAttribute("angularUnit", "decimal degrees")
+                                    UniNde.AppendChild(Met)
                             End Select
                         End If
 
@@ -144,8 +144,8 @@ Public Partial Class PrjLandXmlFile
                         ' ---------------------------------
                         ' Convert Alignments
                         ' ---------------------------------
-                        For Each azz As Xml.XmlNode In xEle.SelectNodes(".//lx:Alignments", xNmr)
-                            For Each alg As Xml.XmlNode In azz.SelectNodes(".//lx:Alignment", xNmr)
+                        For Each grp As Xml.XmlNode In xEle.SelectNodes(".//lx:Alignments", xNmr)
+                            For Each alg As Xml.XmlNode In grp.SelectNodes(".//lx:Alignment", xNmr)
 
                                 ' Adjust Alignment Attributes
                                 With alg.Attributes
@@ -349,11 +349,11 @@ Public Partial Class PrjLandXmlFile
                         ' ---------------------------------
                         ' Convert Parcels
                         ' ---------------------------------
-                        For Each azz As Xml.XmlNode In xEle.SelectNodes(".//lx:Parcels", xNmr)
-                            For Each alg As Xml.XmlNode In azz.SelectNodes(".//lx:Parcel", xNmr)
+                        For Each grp As Xml.XmlNode In xEle.SelectNodes(".//lx:Parcels", xNmr)
+                            For Each prc As Xml.XmlNode In grp.SelectNodes(".//lx:Parcel", xNmr)
 
                                 ' Adjust Parcel Attributes
-                                With alg.Attributes
+                                With prc.Attributes
                                     ' The area is removed because it is not recalculated for the
                                     ' projected outline.
                                     .RemoveNamedItem("area")
@@ -361,7 +361,7 @@ Public Partial Class PrjLandXmlFile
 
                                 ' Adjust Coordinates
                                 For Each olm As Xml.XmlNode In
-                                    alg.SelectSingleNode(".//lx:CoordGeom", xNmr).ChildNodes
+                                    prc.SelectSingleNode(".//lx:CoordGeom", xNmr).ChildNodes
 
                                     Select Case olm.Name
 
@@ -432,11 +432,11 @@ Public Partial Class PrjLandXmlFile
                         ' ---------------------------------
                         ' Convert Pipe Networks
                         ' ---------------------------------
-                        For Each azz As Xml.XmlNode In xEle.SelectNodes(".//lx:PipeNetworks", xNmr)
-                            For Each alg As Xml.XmlNode In azz.SelectNodes(".//lx:PipeNetwork", xNmr)
+                        For Each grp As Xml.XmlNode In xEle.SelectNodes(".//lx:PipeNetworks", xNmr)
+                            For Each pnw As Xml.XmlNode In grp.SelectNodes(".//lx:PipeNetwork", xNmr)
 
-                                Dim stcNde As Xml.XmlNode = alg.SelectSingleNode(".//lx:Structs", xNmr)
-                                Dim pipNde As Xml.XmlNode = alg.SelectSingleNode(".//lx:Pipes", xNmr)
+                                Dim stcNde As Xml.XmlNode = pnw.SelectSingleNode(".//lx:Structs", xNmr)
+                                Dim pipNde As Xml.XmlNode = pnw.SelectSingleNode(".//lx:Pipes", xNmr)
 
                                 ' A network is changed only when it has both Structs and Pipes;
                                 ' otherwise it is left as read.
@@ -483,15 +483,15 @@ Public Partial Class PrjLandXmlFile
                         ' ---------------------------------
                         ' Convert Plan Features
                         ' ---------------------------------
-                        For Each azz As Xml.XmlNode In xEle.SelectNodes(".//lx:PlanFeatures", xNmr)
-                            For Each alg As Xml.XmlNode In azz.SelectNodes(".//lx:PlanFeature", xNmr)
+                        For Each grp As Xml.XmlNode In xEle.SelectNodes(".//lx:PlanFeatures", xNmr)
+                            For Each pft As Xml.XmlNode In grp.SelectNodes(".//lx:PlanFeature", xNmr)
 
                                 ' Adjust Plan Feature Attributes
-                                alg.Attributes.RemoveNamedItem("area")
+                                pft.Attributes.RemoveNamedItem("area")
 
                                 ' Adjust Coordinates
                                 For Each olm As Xml.XmlNode In
-                                    alg.SelectSingleNode(".//lx:CoordGeom", xNmr).ChildNodes
+                                    pft.SelectSingleNode(".//lx:CoordGeom", xNmr).ChildNodes
 
                                     Select Case olm.Name
 
@@ -562,9 +562,9 @@ Public Partial Class PrjLandXmlFile
                         ' ---------------------------------
                         ' Convert Surfaces
                         ' ---------------------------------
-                        For Each azz As Xml.XmlNode In xEle.SelectNodes(".//lx:Surfaces", xNmr)
+                        For Each grp As Xml.XmlNode In xEle.SelectNodes(".//lx:Surfaces", xNmr)
                             ' Work Through Each Surface Definition
-                            For Each sfc As Xml.XmlNode In azz.SelectNodes(".//lx:Surface", xNmr)
+                            For Each sfc As Xml.XmlNode In grp.SelectNodes(".//lx:Surface", xNmr)
 
                                 ' Initialise Elevation
                                 Dim minElv As Double = Double.MaxValue

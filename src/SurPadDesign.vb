@@ -44,10 +44,10 @@ Public Class SurPadDesign
                     ' Ratio text must hold a colon pair, and the factor is the second part over
                     ' the first. For example, "1:2" gives 2 / 1 = 2.0 and "2:1" gives 0.5.
                     Case "Ratio"
-                        Dim TmpStr As List(Of String) = New List(Of String)(CutSlp.Text.Split(":"c))
-                        BldObj.CutFac = TmpStr.Item(1) / TmpStr.Item(0)
-                        TmpStr = New List(Of String)(FilSlp.Text.Split(":"c))
-                        BldObj.FilFac = TmpStr.Item(1) / TmpStr.Item(0)
+                        Dim SlpPrt As List(Of String) = New List(Of String)(CutSlp.Text.Split(":"c))
+                        BldObj.CutFac = SlpPrt.Item(1) / SlpPrt.Item(0)
+                        SlpPrt = New List(Of String)(FilSlp.Text.Split(":"c))
+                        BldObj.FilFac = SlpPrt.Item(1) / SlpPrt.Item(0)
                 End Select
                 BldObj.LinSpc = GenStrings.ToDouble(LinSpc.Text)
                 BldObj.VecLen = GenStrings.ToDouble(VecLen.Text)
@@ -252,7 +252,7 @@ Public Class SurPadDesign
                           ByVal BndLst As List(Of Geometry.Point3d), ByVal PadOid As ObjectId)
         Dim RetLst As New List(Of ObjectId)
         ' This date-time key names the group entry in the group dictionary.
-        Dim MyGk1 As String = GenDateTime.DateTimeKey(Nothing)
+        Dim GrpKey As String = GenDateTime.DateTimeKey(Nothing)
         Using Trans1 As Transaction = ActDbs.TransactionManager.StartTransaction()
             Dim BtbRec As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
             Dim PadObj As Entity = PadOid.GetObject(OpenMode.ForWrite)
@@ -284,7 +284,7 @@ Public Class SurPadDesign
             If GrpRes.Checked Then
                 Dim DbsDic As DBDictionary = CType(ActDbs.GroupDictionaryId.GetObject(OpenMode.ForWrite), DBDictionary)
                 Dim ObjGrp As New Group("Added: " & Format(Now, ""), True)
-                DbsDic.SetAt(MyGk1, ObjGrp)
+                DbsDic.SetAt(GrpKey, ObjGrp)
                 ActTrn.AddNewlyCreatedDBObject(ObjGrp, True)
                 ObjGrp.Append(RetLst.ToCollection)
             End If
@@ -296,7 +296,7 @@ Public Class SurPadDesign
     End Sub
     Private Sub DrawFaces(ByVal TriLst As List(Of Triangle), ByVal LayOid As ObjectId)
         Dim RetLst As New List(Of ObjectId)
-        Dim MyGk1 As String = GenDateTime.DateTimeKey(Nothing)
+        Dim GrpKey As String = GenDateTime.DateTimeKey(Nothing)
         Using Trans1 As Transaction = ActDbs.TransactionManager.StartTransaction()
             Dim BtbRec As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
             For Each Tri As Triangle In TriLst
@@ -318,7 +318,7 @@ Public Class SurPadDesign
             If GrpRes.Checked Then
                 Dim DbsDic As DBDictionary = CType(ActDbs.GroupDictionaryId.GetObject(OpenMode.ForWrite), DBDictionary)
                 Dim ObjGrp As New Group("Added: " & Format(Now, ""), True)
-                DbsDic.SetAt(MyGk1, ObjGrp)
+                DbsDic.SetAt(GrpKey, ObjGrp)
                 ActTrn.AddNewlyCreatedDBObject(ObjGrp, True)
                 ObjGrp.Append(RetLst.ToCollection)
             End If

@@ -297,9 +297,9 @@ Public Class SurPlotAll
                     Dim TmpPtm1 As Point3d
                     Dim TmpPtm2 As Point3d
                     Dim TmpPtm3 As Point3d
-                    Dim TmpPnt1 As Integer
-                    Dim TmpPnt2 As Integer
-                    Dim TmpPnt3 As Integer
+                    Dim PntIdx1 As Integer
+                    Dim PntIdx2 As Integer
+                    Dim PntIdx3 As Integer
                     Dim TmpPnts As New List(Of Point3d)
                     Dim SubFac As New Int32Collection
                     For CurTri As UInteger = 0 To TinHed.NumTri - 1
@@ -317,17 +317,17 @@ Public Class SurPlotAll
                             SupExtPoint3d.CheckAdd(TmpPnts, TmpPtm2)
                             SupExtPoint3d.CheckAdd(TmpPnts, TmpPtm3)
 
-                            TmpPnt1 = TmpPnts.IndexOf(TmpPtm1)
-                            TmpPnt2 = TmpPnts.IndexOf(TmpPtm2)
-                            TmpPnt3 = TmpPnts.IndexOf(TmpPtm3)
+                            PntIdx1 = TmpPnts.IndexOf(TmpPtm1)
+                            PntIdx2 = TmpPnts.IndexOf(TmpPtm2)
+                            PntIdx3 = TmpPnts.IndexOf(TmpPtm3)
                             ' A corner not found in TmpPnts gives -1 and the face is left out.
                             ' Each kept face is a count of 3 followed by three 0-based indices
                             ' into TmpPnts.
-                            If TmpPnt1 > -1 AndAlso TmpPnt2 > -1 AndAlso TmpPnt3 > -1 Then
+                            If PntIdx1 > -1 AndAlso PntIdx2 > -1 AndAlso PntIdx3 > -1 Then
                                 SubFac.Add(3)
-                                SubFac.Add(TmpPnt1)
-                                SubFac.Add(TmpPnt2)
-                                SubFac.Add(TmpPnt3)
+                                SubFac.Add(PntIdx1)
+                                SubFac.Add(PntIdx2)
+                                SubFac.Add(PntIdx3)
                             End If
                         End If
                     Next
@@ -745,24 +745,24 @@ Public Class SurPlotAll
                 Next
             Next
             ' Face records number vertices from 1 in the order they were appended, row by row.
-            ' With ColCnt 3, the first face of row 0 uses vertices 1, 2, 5, 4, and One and Two
-            ' then advance by 3 for the next row.
-            Dim One As Integer = 1
-            Dim Two As Integer = WrkDat.ColCnt + 1
+            ' With ColCnt 3, the first face of row 0 uses vertices 1, 2, 5, 4, and RowIdx and
+            ' NxtIdx then advance by 3 for the next row.
+            Dim RowIdx As Integer = 1
+            Dim NxtIdx As Integer = WrkDat.ColCnt + 1
             For CurRw As Integer = 0 To WrkDat.RowCnt - 2
                 For currc As Integer = 0 To WrkDat.ColCnt - 2
-                    Dim wh1 As Integer = One + currc + 0
-                    Dim wh2 As Integer = One + currc + 1
-                    Dim wh3 As Integer = Two + currc + 0
-                    Dim wh4 As Integer = Two + currc + 1
-                    ' The order wh1, wh2, wh4, wh3 walks round the cell instead of across its
-                    ' diagonal.
-                    Dim CurRec As New FaceRecord(wh1, wh2, wh4, wh3)
+                    Dim CurLft As Integer = RowIdx + currc + 0
+                    Dim CurRgt As Integer = RowIdx + currc + 1
+                    Dim NxtLft As Integer = NxtIdx + currc + 0
+                    Dim NxtRgt As Integer = NxtIdx + currc + 1
+                    ' The order CurLft, CurRgt, NxtRgt, NxtLft walks round the cell instead of
+                    ' across its diagonal.
+                    Dim CurRec As New FaceRecord(CurLft, CurRgt, NxtRgt, NxtLft)
                     TmpMesh.AppendFaceRecord(CurRec)
                     DbsTrn.AddNewlyCreatedDBObject(CurRec, True)
                 Next
-                One += WrkDat.ColCnt
-                Two += WrkDat.ColCnt
+                RowIdx += WrkDat.ColCnt
+                NxtIdx += WrkDat.ColCnt
             Next
             PolyMeshAdd = TmpMesh.ObjectId
         ElseIf WrkDat.Type = 3 Then
@@ -775,23 +775,23 @@ Public Class SurPlotAll
             Next
             ' SubDMesh face lists index the point collection from 0. With ColCnt 3, the first face
             ' is written as 4, 0, 1, 4, 3: a side count followed by the corner indices.
-            Dim One As Integer = 0
-            Dim Two As Integer = WrkDat.ColCnt
+            Dim RowIdx As Integer = 0
+            Dim NxtIdx As Integer = WrkDat.ColCnt
             For CurRw As Integer = 0 To WrkDat.RowCnt - 2
                 For currc As Integer = 0 To WrkDat.ColCnt - 2
-                    Dim wh1 As Integer = One + currc + 0
-                    Dim wh2 As Integer = One + currc + 1
-                    Dim wh3 As Integer = Two + currc + 0
-                    Dim wh4 As Integer = Two + currc + 1
+                    Dim CurLft As Integer = RowIdx + currc + 0
+                    Dim CurRgt As Integer = RowIdx + currc + 1
+                    Dim NxtLft As Integer = NxtIdx + currc + 0
+                    Dim NxtRgt As Integer = NxtIdx + currc + 1
 
                     SdmFac.Add(4)        'number of sides (270)
-                    SdmFac.Add(wh1)      'pt index (271)
-                    SdmFac.Add(wh2)
-                    SdmFac.Add(wh4)
-                    SdmFac.Add(wh3)
+                    SdmFac.Add(CurLft)   'pt index (271)
+                    SdmFac.Add(CurRgt)
+                    SdmFac.Add(NxtRgt)
+                    SdmFac.Add(NxtLft)
                 Next
-                One += WrkDat.ColCnt
-                Two += WrkDat.ColCnt
+                RowIdx += WrkDat.ColCnt
+                NxtIdx += WrkDat.ColCnt
             Next
             Dim NewSdm As New SubDMesh
             NewSdm.SetDatabaseDefaults()

@@ -108,31 +108,31 @@ Public Class SurTinRecon
                 Trans.Commit()
             End Using
         Else
-            Dim Rnd As Integer = 0
+            Dim VtxIdx As Integer = 0
             Dim FacVxs As New List(Of List(Of Point3d))
             Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
                 'Get 3d Points
-                Dim Pts2d As New List(Of Point3d)
-                Dim Find As ObjectId
+                Dim FacPts As New List(Of Point3d)
+                Dim FacOid As ObjectId
                 Dim Pt3d As New Point3d
 
-                For Each Find In OidLst
-                    Dim Ent As Entity = Find.GetObject(OpenMode.ForRead)
+                For Each FacOid In OidLst
+                    Dim Ent As Entity = FacOid.GetObject(OpenMode.ForRead)
                     If TypeOf Ent Is Face Then
                         Dim Fac As Face = Ent
-                        Pts2d = SupExtFace.UniquePoints(Fac)
+                        FacPts = SupExtFace.UniquePoints(Fac)
                     ElseIf TypeOf Ent Is Solid Then
                         Dim Sod As Solid = Ent
-                        Pts2d = SupExtSolid2d.UniquePoints(Sod)
+                        FacPts = SupExtSolid2d.UniquePoints(Sod)
                     Else
                         Continue For
                     End If
                     ' Every face list is brought to one vertex order before its indices are taken.
-                    If Not SupExtPoint3d.Clockwise(Pts2d) Then Pts2d.Reverse()
+                    If Not SupExtPoint3d.Clockwise(FacPts) Then FacPts.Reverse()
 
                     Pt3d = New Point3d
                     Dim TriVtxs As New List(Of Point3d)
-                    For Each Pt3d In Pts2d
+                    For Each Pt3d In FacPts
                         ' Corners shared by neighbouring faces must be rounded identically so that
                         ' PurgeDups merges them and the search below finds them.
                         Pt3d = SupExtPoint3d.Rounded(Pt3d, 6)
@@ -151,7 +151,7 @@ Public Class SurTinRecon
                 For Each VtxPtr As Point3d In FacVxLst
                     ' BinarySearch finds a vertex only if TinVtxLst is ordered by Compare3dByXY. A
                     ' miss returns a negative number, and that number is stored here as an index.
-                    Rnd = TinVtxLst.BinarySearch(VtxPtr, Cmp3D) : VtxIdLst.Add(Rnd)
+                    VtxIdx = TinVtxLst.BinarySearch(VtxPtr, Cmp3D) : VtxIdLst.Add(VtxIdx)
                 Next
                 Dim TinTri As New TinTriangle
                 If FacVxLst.Count = 3 Then

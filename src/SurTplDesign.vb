@@ -167,56 +167,56 @@ Public Class SurTplDesign
                             ' Each ray is probed 100 units out; a ray from (-5,0) to (-7,-1) has
                             ' grade -0.5, so the probe end sits 100 units left and 50 below the
                             ' break point.
-                            Dim nfz As Double = 100
-                            Dim lfo As Integer = 0
+                            Dim PrbDis As Double = 100
+                            Dim LftOfs As Integer = 0
                             For Each cray As KeyValuePair(Of Point2d, Point2d) In crays
-                                Dim lfr As Point2d = cray.Key
-                                Dim rtr As Point2d = cray.Value
-                                Dim mdp As Integer = -1
-                                Dim hdf As Double = 0.0
-                                ' A vertical ray has equal X and leaves mdp at -1, so it is
+                                Dim RayBeg As Point2d = cray.Key
+                                Dim RayEnd As Point2d = cray.Value
+                                Dim BrkIdx As Integer = -1
+                                Dim RayAng As Double = 0.0
+                                ' A vertical ray has equal X and leaves BrkIdx at -1, so it is
                                 ' ignored.
-                                If rtr.X < lfr.X Then
-                                    hdf = LefAng
+                                If RayEnd.X < RayBeg.X Then
+                                    RayAng = LefAng
                                     ' Leftward rays bind to the first matching break point and
                                     ' rightward rays to the last, for break points that occur more
                                     ' than once.
-                                    mdp = BrkPnt.IndexOf(lfr)
-                                ElseIf rtr.X > lfr.X Then
-                                    hdf = RgtAng
-                                    mdp = BrkPnt.LastIndexOf(lfr)
+                                    BrkIdx = BrkPnt.IndexOf(RayBeg)
+                                ElseIf RayEnd.X > RayBeg.X Then
+                                    RayAng = RgtAng
+                                    BrkIdx = BrkPnt.LastIndexOf(RayBeg)
                                 End If
-                                If mdp > -1 Then
-                                    Dim crp As Point3d = RevPnts(mdp + lfo)
-                                    Dim nfl As Double = ElevAtPoint(crp, SurNam.Text)
+                                If BrkIdx > -1 Then
+                                    Dim crp As Point3d = RevPnts(BrkIdx + LftOfs)
+                                    Dim SurElv As Double = ElevAtPoint(crp, SurNam.Text)
 
-                                    Dim dlt As Double = rtr.Y - lfr.Y
-                                    Dim dst As Double = rtr.X - lfr.X
+                                    Dim dlt As Double = RayEnd.Y - RayBeg.Y
+                                    Dim dst As Double = RayEnd.X - RayBeg.X
                                     Dim grd As Double = dlt / Math.Abs(dst)
-                                    Dim rse As Double = nfz * grd
-                                    Dim otp As Point3d = PntPolar(crp, hdf, nfz, crp.Z + rse)
-                                    Dim ipt As Point3d = Intersection(SurNam.Text, crp, otp)
+                                    Dim rse As Double = PrbDis * grd
+                                    Dim PrbPnt As Point3d = PntPolar(crp, RayAng, PrbDis, crp.Z + rse)
+                                    Dim HitPnt As Point3d = Intersection(SurNam.Text, crp, PrbPnt)
 
                                     ' A hit returned at the origin is treated as no intersection.
-                                    If ipt.Equals(New Point3d) = False Then
+                                    If HitPnt.Equals(New Point3d) = False Then
                                         ' Only hits from the first or last break point are kept;
                                         ' rays from inner break points add nothing.
-                                        If mdp = 0 Then
-                                            RevPnts.Insert(0, ipt)
-                                            lfo += 1
+                                        If BrkIdx = 0 Then
+                                            RevPnts.Insert(0, HitPnt)
+                                            LftOfs += 1
                                             Dim txt As String = TxtKey & "LFT"
                                             If dicobj.ContainsKey(txt) = False Then
-                                                dicobj.Add(txt, New List(Of Point3d)(New Point3d() {ipt}))
+                                                dicobj.Add(txt, New List(Of Point3d)(New Point3d() {HitPnt}))
                                             Else
-                                                dicobj(txt).Add(ipt)
+                                                dicobj(txt).Add(HitPnt)
                                             End If
-                                        ElseIf mdp = BrkPnt.Count - 1 Then
-                                            RevPnts.Add(ipt)
+                                        ElseIf BrkIdx = BrkPnt.Count - 1 Then
+                                            RevPnts.Add(HitPnt)
                                             Dim txt As String = TxtKey & "RGT"
                                             If dicobj.ContainsKey(txt) = False Then
-                                                dicobj.Add(txt, New List(Of Point3d)(New Point3d() {ipt}))
+                                                dicobj.Add(txt, New List(Of Point3d)(New Point3d() {HitPnt}))
                                             Else
-                                                dicobj(txt).Add(ipt)
+                                                dicobj(txt).Add(HitPnt)
                                             End If
                                         End If
                                     End If

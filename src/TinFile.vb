@@ -577,15 +577,15 @@ Public Class TinFile
                             TinStr.BaseStream.Seek(0, SeekOrigin.Begin)
                             While TinStr.PeekChar <> (-1)
                                 Dim Act As Integer = TinStr.ReadByte  'Action
-                                Dim Art As Integer = TinStr.ReadByte  'Length to End
-                                Dim Lil As Integer = TinStr.ReadByte  'Length of String (if Present)
+                                Dim EndLen As Integer = TinStr.ReadByte  'Length to End
+                                Dim StrLen As Integer = TinStr.ReadByte  'Length of String (if Present)
                                 Select Case Act
                                     Case 0  'Info
-                                        Dim Grd As Byte() = TinStr.ReadBytes(254)
-                                        Dim Inf As String = Encoding.ASCII.GetString(Grd)
-                                        Dim Rya As String = Inf.Substring(0, Lil)
-                                        Dim Mor As String = Rya.Replace(vbNullChar, "")
-                                        If Not Mor.StartsWith("Carlson DTM") Then
+                                        Dim InfByt As Byte() = TinStr.ReadBytes(254)
+                                        Dim InfStr As String = Encoding.ASCII.GetString(InfByt)
+                                        Dim InfSub As String = InfStr.Substring(0, StrLen)
+                                        Dim InfTxt As String = InfSub.Replace(vbNullChar, "")
+                                        If Not InfTxt.StartsWith("Carlson DTM") Then
                                             Exit While
                                         End If
                                     Case 1  'Point
@@ -599,15 +599,15 @@ Public Class TinFile
                                         _PntLst.Add(Pt1)
                                     Case 4  'Triangle
                                         TinStr.BaseStream.Seek(-1, SeekOrigin.Current)
-                                        Dim Tid As New TinTriangle
-                                        Tid.Id1 = CUInt(TinStr.ReadInt32 - 1)   'First Point
-                                        Tid.Id2 = CUInt(TinStr.ReadInt32 - 1)   'Second Point
-                                        Tid.Id3 = CUInt(TinStr.ReadInt32 - 1)   'Third Point
+                                        Dim NewTri As New TinTriangle
+                                        NewTri.Id1 = CUInt(TinStr.ReadInt32 - 1)   'First Point
+                                        NewTri.Id2 = CUInt(TinStr.ReadInt32 - 1)   'Second Point
+                                        NewTri.Id3 = CUInt(TinStr.ReadInt32 - 1)   'Third Point
                                         Dim Txx As Byte = TinStr.ReadByte  'Unknown
-                                        _TriLst.Add(Tid)
+                                        _TriLst.Add(NewTri)
                                     Case Else
                                         TinStr.BaseStream.Seek(-1, SeekOrigin.Current)
-                                        TinStr.ReadBytes(Art)
+                                        TinStr.ReadBytes(EndLen)
                                 End Select
                             End While
                             _ValSur = True

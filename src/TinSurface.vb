@@ -170,12 +170,12 @@ Public Class TinSurface
                                         Dim Pt2 As Point3d = NewSur._PntLst(NewTriEnt.Id2)
                                         Dim Pt3 As Point3d = NewSur._PntLst(NewTriEnt.Id3)
                                         Dim OutLst As New List(Of Point3d) From {Pt1, Pt2, Pt3}
-                                        Dim TriLen As Double = Math.Abs(SupExtPoint3d.Area(OutLst))
+                                        Dim TriAre As Double = Math.Abs(SupExtPoint3d.Area(OutLst))
                                         ' Slivers of 0.0001 square units or less are dropped. The
                                         ' new triangle ids are found by looking up each 2D
                                         ' position in _PntLst, where every added crossing has
                                         ' already been stored.
-                                        If TriLen > 0.0001 Then         'Of area greater than 1 sqcm
+                                        If TriAre > 0.0001 Then         'Of area greater than 1 sqcm
                                             Dim SveTri As New TinTriangle
                                             SveTri.Id1 = SupExtPoint3d.IndexOf(_PntLst, SupExtPoint3d.To2D(Pt1))
                                             SveTri.Id2 = SupExtPoint3d.IndexOf(_PntLst, SupExtPoint3d.To2D(Pt2))

@@ -205,17 +205,17 @@ Public Class Triangle
     ''' </summary>
     Public Function Contours(ByVal ConInt As Double) As List(Of Segment)
         Dim A As Double, B As Double, C As Double
-        Dim ContPnts As New List(Of Segment)
-        Dim zElev As Double = Double.MaxValue, zRElev As Double = Double.MinValue
-        zElev = Math.Min(_P1.Z, zElev)
-        zRElev = Math.Max(_P1.Z, zRElev)
-        zElev = Math.Min(_P2.Z, zElev)
-        zRElev = Math.Max(_P2.Z, zRElev)
-        zElev = Math.Min(_P3.Z, zElev)
-        zRElev = Math.Max(_P3.Z, zRElev)
-        Dim zCnpv As Double = GenDouble.RoundBy(zElev, ConInt)
-        Dim zCxpv As Double = GenDouble.RoundBy(zRElev, -ConInt)
-        For zEval As Double = zCnpv To zCxpv Step ConInt
+        Dim ContSegs As New List(Of Segment)
+        Dim zMin As Double = Double.MaxValue, zMax As Double = Double.MinValue
+        zMin = Math.Min(_P1.Z, zMin)
+        zMax = Math.Max(_P1.Z, zMax)
+        zMin = Math.Min(_P2.Z, zMin)
+        zMax = Math.Max(_P2.Z, zMax)
+        zMin = Math.Min(_P3.Z, zMin)
+        zMax = Math.Max(_P3.Z, zMax)
+        Dim zBeg As Double = GenDouble.RoundBy(zMin, ConInt)
+        Dim zEnd As Double = GenDouble.RoundBy(zMax, -ConInt)
+        For zEval As Double = zBeg To zEnd Step ConInt
             A = _P1.Z - zEval
             B = _P2.Z - zEval
             C = _P3.Z - zEval
@@ -231,7 +231,7 @@ Public Class Triangle
                 Dim yBeg As Double = _P1.Y - (A * (_P3.Y - _P1.Y) / (C - A))
                 Dim xEnd As Double = _P1.X - (A * (_P2.X - _P1.X) / (B - A))
                 Dim yEnd As Double = _P1.Y - (A * (_P2.Y - _P1.Y) / (B - A))
-                ContPnts.Add(New Segment(xBeg, yBeg, zEval, xEnd, yEnd, zEval))
+                ContSegs.Add(New Segment(xBeg, yBeg, zEval, xEnd, yEnd, zEval))
 
             ElseIf Not Math.Sign(B) = Math.Sign(A) AndAlso
                Not Math.Sign(B) = Math.Sign(C) Then
@@ -240,7 +240,7 @@ Public Class Triangle
                 Dim yBeg As Double = _P2.Y - (B * (_P3.Y - _P2.Y) / (C - B))
                 Dim xEnd As Double = _P2.X - (B * (_P1.X - _P2.X) / (A - B))
                 Dim yEnd As Double = _P2.Y - (B * (_P1.Y - _P2.Y) / (A - B))
-                ContPnts.Add(New Segment(xBeg, yBeg, zEval, xEnd, yEnd, zEval))
+                ContSegs.Add(New Segment(xBeg, yBeg, zEval, xEnd, yEnd, zEval))
 
             ElseIf Not Math.Sign(C) = Math.Sign(A) AndAlso
                Not Math.Sign(C) = Math.Sign(B) Then
@@ -249,11 +249,11 @@ Public Class Triangle
                 Dim yBeg As Double = _P3.Y - (C * (_P1.Y - _P3.Y) / (A - C))
                 Dim xEnd As Double = _P3.X - (C * (_P2.X - _P3.X) / (B - C))
                 Dim yEnd As Double = _P3.Y - (C * (_P2.Y - _P3.Y) / (B - C))
-                ContPnts.Add(New Segment(xBeg, yBeg, zEval, xEnd, yEnd, zEval))
+                ContSegs.Add(New Segment(xBeg, yBeg, zEval, xEnd, yEnd, zEval))
 
             End If
         Next
-        Return ContPnts
+        Return ContSegs
     End Function
     Public ReadOnly Property ElevationAt(ByVal ChkPnt As Point3d) As Double
         Get
@@ -330,45 +330,45 @@ Public Class Triangle
                 ' Segments builds new segments, so this reversal leaves the triangle untouched.
                 ' Running uphill lets the bisection assume the grade rises along the edge.
                 If TriSeg.IsUphill() = False Then TriSeg.Reverse()
-                Dim pe As Double = 0.0, ps As Double = 1.0, pt As Double = 0.5, pgrd As Double
-                Do While pe < ps
-                    pt = (pe + ps) * 0.5
-                    InPnt = SupExtMath.PntOnLine(TriSeg.BegPnt, TriSeg.EndPnt, SegLen * pt)
+                Dim LowPar As Double = 0.0, HigPar As Double = 1.0, MidPar As Double = 0.5, RndGrd As Double
+                Do While LowPar < HigPar
+                    MidPar = (LowPar + HigPar) * 0.5
+                    InPnt = SupExtMath.PntOnLine(TriSeg.BegPnt, TriSeg.EndPnt, SegLen * MidPar)
                     GrdInt = SupExtMath.GradePerc(IntPnt, InPnt)
                     ' This stops the bisection once the parameter interval is narrower than 1e-8
                     ' of the edge.
-                    If GenDouble.FuzzEqual(ps, pe, 0.00000001) Then Exit Do
-                    pgrd = GenDouble.RoundTo(GrdInt, DecMth)
-                    If pgrd.Equals(ExtGrd) Then
+                    If GenDouble.FuzzEqual(HigPar, LowPar, 0.00000001) Then Exit Do
+                    RndGrd = GenDouble.RoundTo(GrdInt, DecMth)
+                    If RndGrd.Equals(ExtGrd) Then
                         InPnts.Add(InPnt)
                         iexts += 1
                         Exit Do
                     Else
                         If GrdInt < ExtGrd Then
-                            pe = pt
+                            LowPar = MidPar
                         ElseIf GrdInt > ExtGrd Then
-                            ps = pt
+                            HigPar = MidPar
                         End If
                     End If
                 Loop
                 ' A second search on absolute grades runs only when the signed search found
                 ' nothing.
                 If iexts = 0 Then
-                    pe = 0.0 : ps = 1.0 : pt = 0.5
-                    Do While pe < ps
-                        pt = (pe + ps) * 0.5
-                        InPnt = SupExtMath.PntOnLine(TriSeg.BegPnt, TriSeg.EndPnt, SegLen * pt)
+                    LowPar = 0.0 : HigPar = 1.0 : MidPar = 0.5
+                    Do While LowPar < HigPar
+                        MidPar = (LowPar + HigPar) * 0.5
+                        InPnt = SupExtMath.PntOnLine(TriSeg.BegPnt, TriSeg.EndPnt, SegLen * MidPar)
                         GrdInt = SupExtMath.GradePerc(IntPnt, InPnt)
-                        If GenDouble.FuzzEqual(ps, pe, 0.00000001) Then Exit Do
-                        pgrd = GenDouble.RoundTo(GrdInt, DecMth)
-                        If pgrd.Equals(ExtGrd) Then
+                        If GenDouble.FuzzEqual(HigPar, LowPar, 0.00000001) Then Exit Do
+                        RndGrd = GenDouble.RoundTo(GrdInt, DecMth)
+                        If RndGrd.Equals(ExtGrd) Then
                             InPnts.Add(InPnt)
                             Exit Do
                         Else
                             If Math.Abs(GrdInt) < Math.Abs(ExtGrd) Then
-                                pe = pt
+                                LowPar = MidPar
                             ElseIf Math.Abs(GrdInt) > Math.Abs(ExtGrd) Then
-                                ps = pt
+                                HigPar = MidPar
                             End If
                         End If
                     Loop
@@ -406,25 +406,25 @@ Public Class Triangle
         _P3 = New Point3d(_P3.X, _P3.Y, 0.0)
     End Sub
     ''' <summary>
-    ''' The first item is the lowest sampled grade and the second is the highest, whatever the
-    ''' variable names suggest. Each edge is sampled at steps of 5 percent of its length.
+    ''' The first item is the lowest sampled grade and the second is the highest. Each edge is
+    ''' sampled at steps of 5 percent of its length.
     ''' </summary>
     Public Function GradeRange(ByVal ChkPnt As Point3d, ByVal ExtGrd As Double) As List(Of Double)
         GradeRange = New List(Of Double)
-        Dim MxGrd As Double = Double.MaxValue, MnGrd As Double = Double.MinValue
+        Dim MinGrd As Double = Double.MaxValue, MaxGrd As Double = Double.MinValue
         For Each TriSeg As Segment In Segments
             Dim PntSeg As New Point3d()
             Dim GrdLvl As Double = 0.0
-            Dim SegLen As Double = TriSeg.Length2D, dma As Double = 0.0
+            Dim SegLen As Double = TriSeg.Length2D, SegFac As Double = 0.0
             Do
-                PntSeg = SupExtMath.PntOnLine(TriSeg.BegPnt, TriSeg.EndPnt, SegLen * dma)
+                PntSeg = SupExtMath.PntOnLine(TriSeg.BegPnt, TriSeg.EndPnt, SegLen * SegFac)
                 GrdLvl = SupExtMath.GradePerc(ChkPnt, PntSeg)
-                MxGrd = Math.Min(MxGrd, GrdLvl)
-                MnGrd = Math.Max(MnGrd, GrdLvl)
-                dma += 0.05
-            Loop Until dma > 1.0
+                MinGrd = Math.Min(MinGrd, GrdLvl)
+                MaxGrd = Math.Max(MaxGrd, GrdLvl)
+                SegFac += 0.05
+            Loop Until SegFac > 1.0
         Next
-        GradeRange.Add(MxGrd) : GradeRange.Add(MnGrd)
+        GradeRange.Add(MinGrd) : GradeRange.Add(MaxGrd)
     End Function
     Public Function Intersect(ByVal BegPnt As Point3d, ByVal EndPnt As Point3d) As Point3d
         Dim IntPnt As New Point3d
@@ -448,18 +448,18 @@ Public Class Triangle
         End Using
     End Function
     Public Function MaxElev() As Double
-        Dim pcd As Double = Double.MinValue
-        pcd = Math.Max(_P1.Z, pcd)
-        pcd = Math.Max(_P2.Z, pcd)
-        pcd = Math.Max(_P3.Z, pcd)
-        Return pcd
+        Dim MaxElv As Double = Double.MinValue
+        MaxElv = Math.Max(_P1.Z, MaxElv)
+        MaxElv = Math.Max(_P2.Z, MaxElv)
+        MaxElv = Math.Max(_P3.Z, MaxElv)
+        Return MaxElv
     End Function
     Public Function MinElev() As Double
-        Dim pcd As Double = Double.MaxValue
-        pcd = Math.Min(_P1.Z, pcd)
-        pcd = Math.Min(_P2.Z, pcd)
-        pcd = Math.Min(_P3.Z, pcd)
-        Return pcd
+        Dim MinElv As Double = Double.MaxValue
+        MinElv = Math.Min(_P1.Z, MinElv)
+        MinElv = Math.Min(_P2.Z, MinElv)
+        MinElv = Math.Min(_P3.Z, MinElv)
+        Return MinElv
     End Function
     ''' <summary>
     ''' This is the unit cross product of AB and AC. It points up when the triangle is
@@ -493,22 +493,22 @@ Public Class Triangle
     Public Function OrthoCenter() As Point3d
         OrthoCenter = New Point3d()
         If Clockwise() = True Then Reverse()
-        Dim pnto As Double = SupExtMath.Distance(_P1, _P2, False) * 0.5
-        Dim nnto As Double = SupExtMath.Distance(_P2, _P3, False) * 0.5
-        Dim mnto As Double = SupExtMath.Distance(_P3, _P1, False) * 0.5
-        Dim p1ab As Point3d = SupExtPoint3d.PointLeft(_P1, _P2, pnto, 1)
-        Dim p2ab As Point3d = SupExtPoint3d.PointRight(_P1, _P2, pnto, 1)
-        Dim p1bc As Point3d = SupExtPoint3d.PointLeft(_P2, _P3, nnto, 1)
-        Dim p2bc As Point3d = SupExtPoint3d.PointRight(_P2, _P3, nnto, 1)
-        Dim p1ca As Point3d = SupExtPoint3d.PointLeft(_P3, _P1, mnto, 1)
-        Dim p2ca As Point3d = SupExtPoint3d.PointRight(_P3, _P1, mnto, 1)
-        Dim popn As Point3d
-        SupExtMath.PntIntDirDir(_P3, _P3 + (p1ab - p2ab), _P1, _P1 + (p1bc - p2bc), popn)
-        Dim nopn As Point3d
-        SupExtMath.PntIntDirDir(_P1, _P1 + (p1bc - p2bc), _P2, _P2 + (p1ca - p2ca), nopn)
-        Dim mopn As Point3d
-        SupExtMath.PntIntDirDir(_P2, _P2 + (p1ca - p2ca), _P3, _P3 + (p1ab - p2ab), mopn)
-        If SupExtPoint3d.FuzzEquals(popn, nopn, True) AndAlso SupExtPoint3d.FuzzEquals(nopn, mopn, True) Then OrthoCenter = popn
+        Dim HlfAB As Double = SupExtMath.Distance(_P1, _P2, False) * 0.5
+        Dim HlfBC As Double = SupExtMath.Distance(_P2, _P3, False) * 0.5
+        Dim HlfCA As Double = SupExtMath.Distance(_P3, _P1, False) * 0.5
+        Dim p1ab As Point3d = SupExtPoint3d.PointLeft(_P1, _P2, HlfAB, 1)
+        Dim p2ab As Point3d = SupExtPoint3d.PointRight(_P1, _P2, HlfAB, 1)
+        Dim p1bc As Point3d = SupExtPoint3d.PointLeft(_P2, _P3, HlfBC, 1)
+        Dim p2bc As Point3d = SupExtPoint3d.PointRight(_P2, _P3, HlfBC, 1)
+        Dim p1ca As Point3d = SupExtPoint3d.PointLeft(_P3, _P1, HlfCA, 1)
+        Dim p2ca As Point3d = SupExtPoint3d.PointRight(_P3, _P1, HlfCA, 1)
+        Dim OrtOne As Point3d
+        SupExtMath.PntIntDirDir(_P3, _P3 + (p1ab - p2ab), _P1, _P1 + (p1bc - p2bc), OrtOne)
+        Dim OrtTwo As Point3d
+        SupExtMath.PntIntDirDir(_P1, _P1 + (p1bc - p2bc), _P2, _P2 + (p1ca - p2ca), OrtTwo)
+        Dim OrtTre As Point3d
+        SupExtMath.PntIntDirDir(_P2, _P2 + (p1ca - p2ca), _P3, _P3 + (p1ab - p2ab), OrtTre)
+        If SupExtPoint3d.FuzzEquals(OrtOne, OrtTwo, True) AndAlso SupExtPoint3d.FuzzEquals(OrtTwo, OrtTre, True) Then OrthoCenter = OrtOne
     End Function
     ''' <summary>
     ''' This is a new list, so editing it does not change the triangle.

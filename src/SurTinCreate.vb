@@ -283,7 +283,7 @@ Public Class SurTinCreate
 
     ' Apply the Dark Theme
     If DarkTheme(ActEdt()) = True Then
-      SetDark(CType(Me, Control), AppUseBlu)
+      SetDark(Me, AppUseBlu)
     End If
 
     ' Check if Debugger is attached

@@ -143,7 +143,7 @@ Public Class SurVolumes
                     Case "BasPg3" ''Plane
                         ResGrd.Rows.Add("Base Plane:", BasElv.Text)
                     Case "BasPg4" ''Surface
-                        ResGrd.Rows.Add("Base Surface:", CType(BasGrd.SelectedCells(0), DataGridViewCell).Value)
+                        ResGrd.Rows.Add("Base Surface:", BasGrd.SelectedCells(0).Value)
                     End Select
                     Select Case CmpCon.SelectedTab.Name
                     Case "CmpPg1" ''File
@@ -153,7 +153,7 @@ Public Class SurVolumes
                     Case "CmpPg3" ''Plane
                         ResGrd.Rows.Add("Compare Plane:", CmpElv.Text)
                     Case "CmpPg4" ''Surface
-                        ResGrd.Rows.Add("Compare Surface:", CType(CmpGrd.SelectedCells(0), DataGridViewCell).Value)
+                        ResGrd.Rows.Add("Compare Surface:", CmpGrd.SelectedCells(0).Value)
                     End Select
                     Select Case LinUni.Text
                     Case "Feet"
@@ -215,7 +215,7 @@ Public Class SurVolumes
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim BasCur As String
         Dim CmpCur As String
-        If DarkTheme(ActEdt) Then Call SetDark(CType(Me, Control), AppUseBlu)
+        If DarkTheme(ActEdt) Then Call SetDark(Me, AppUseBlu)
         ' The product prefix is added to the title only when no debugger is attached.
         If Not Debugger.IsAttached Then Me.Text = "MapWorks " & Me.Text
         ' The default is the File page when nothing has been stored yet.

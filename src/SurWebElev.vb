@@ -98,7 +98,7 @@ Public Class SurWebElev
                         points = FromLatLon(pydatlst, 2)
                     Else
                         EchoString(ActEdt, "", True)
-                        MsgBox("Web Service Returned Fewer Elevations Than Requested", MsgBoxStyle.Exclamation, CType(Me, Form).Text)
+                        MsgBox("Web Service Returned Fewer Elevations Than Requested", MsgBoxStyle.Exclamation, Me.Text)
                         Exit Sub
                     End If
 
@@ -201,7 +201,7 @@ Public Class SurWebElev
             ' Closing raises FormClosing, which saves the settings.
             Me.Close()
         Else
-            MsgBox(stMsg, MsgBoxStyle.Exclamation, CType(Me, Form).Text)
+            MsgBox(stMsg, MsgBoxStyle.Exclamation, Me.Text)
         End If
     End Sub
 
@@ -251,10 +251,10 @@ Public Class SurWebElev
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         If SupExtEditor.DarkTheme(SupExtEditor.ActEdt) Then
-            SetDark(DirectCast(Me, Control), AppUseBlu)
+            SetDark(Me, AppUseBlu)
         End If
 
-        If Debugger.IsAttached = False Then CType(Me, Form).Text = "MapWorks " & CType(Me, Form).Text
+        If Debugger.IsAttached = False Then Me.Text = "MapWorks " & Me.Text
 
         ' Setting the index raises SelectedIndexChanged, which sets KeyReq and the ApiKey box
         ' before the method is known.
@@ -295,9 +295,9 @@ Public Class SurWebElev
 
             If GenStrings.IsValid(DwgCod) Then
                 Dim oPdr As PrjDatRec = SystemDetails(DwgCod)
-                CType(Me, Form).Text &= " - " & DisplayDescription(oPdr)
+                Me.Text &= " - " & DisplayDescription(oPdr)
             Else
-                MsgBox("Current Drawing System Not Assigned!", MsgBoxStyle.Exclamation, CType(Me, Form).Text)
+                MsgBox("Current Drawing System Not Assigned!", MsgBoxStyle.Exclamation, Me.Text)
                 ' Without a drawing system neither the LL84 conversion nor the surface project
                 ' code can work, so Accept stays disabled.
                 Accept.Enabled = False
@@ -383,8 +383,8 @@ Public Class SurWebElev
         End If
 
         IcApp.SetSystemVariable("SNAPUNIT", snu2d)
-        IcApp.SetSystemVariable("SNAPMODE", CType(smpVal, Short))
-        IcApp.SetSystemVariable("OSMODE", CType(osmOde, Short))
+        IcApp.SetSystemVariable("SNAPMODE", smpVal)
+        IcApp.SetSystemVariable("OSMODE", osmOde)
 
         ' Reports the kept count even when the pick was cancelled.
         EchoString(ActEdt, "DS> Total of (" & WrkPts.Count.ToString & ") Ortho Grid Points", True)

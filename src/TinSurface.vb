@@ -750,7 +750,7 @@ Public Class TinSurface
     ''' and Area2D is measured from that run.
     ''' </summary>
     Public Function GetBorder() As List(Of Point3d)
-        Dim BrdLst As New List(Of Point3d), BrdSeg As New List(Of Segment)
+        Dim BrdSeg As New List(Of Segment)
         If _EdgLst.Count = 0 Then SetEdges()
         For IdxEdg = 0 To _EdgLst.Count - 1
             If _EdgLst(IdxEdg).Int = False Then
@@ -759,8 +759,7 @@ Public Class TinSurface
                 BrdSeg.Add(New Segment(PntOne, PntTwo, 0))
             End If
         Next
-        BrdLst = SegmentList.JoinVectors(BrdSeg)(0)
-        Return BrdLst
+        Return SegmentList.JoinVectors(BrdSeg)(0)
     End Function
     Public Function GetEdges() As List(Of TinEdge)
         If _EdgLst.Count = 0 Then SetEdges()

@@ -71,8 +71,7 @@ Public Class Triangle
             Dim xp As Double = b * f - e * c
             Dim yp As Double = -1 * (a * f - d * c)
             Dim zp As Double = a * e - d * b
-            Dim m As Double = 0.5 * Math.Sqrt(xp * xp + yp * yp + zp * zp)
-            Return m
+            Return 0.5 * Math.Sqrt(xp * xp + yp * yp + zp * zp)
         End Get
     End Property
     ''' <summary>

@@ -126,8 +126,8 @@ Public Class SurGradePath
                             End If
                         Else
                             EchoString(ActEdt, "DS> Unable to find " & Grade.ToString & " grade at this point!", True)
-                            Dim Boundary As List(Of Double) = ExiTri.GradeRange(BegPnt, Grade)
-                            EchoString(ActEdt, "DS> Grade range at this point is " & Boundary(0).ToString("F2") & " to " & Boundary(1).ToString("F2"), True)
+                            Dim GrdRng As List(Of Double) = ExiTri.GradeRange(BegPnt, Grade)
+                            EchoString(ActEdt, "DS> Grade range at this point is " & GrdRng(0).ToString("F2") & " to " & GrdRng(1).ToString("F2"), True)
                         End If
                     Else
                         EchoString(ActEdt, "DS> Unable To Locate Beginning Triangle !!!", True)
@@ -213,32 +213,32 @@ Public Class SurGradePath
                                 End If
                             Else 'Do not pick direction
                                 'Find direction closest to expected
-                                Dim SmlTol As Double = -1
+                                Dim SmlAng As Double = -1
                                 'Create list of candidate azimuths around the selected direction
                                 'Do with 0.05 interval to +/- 2.5
-                                Dim LenAry As New List(Of Double)
+                                Dim AngAry As New List(Of Double)
                                 ' The fan is finest near SelAng: 0.05 within 2.5 degrees, 0.1 to
                                 ' 5, 0.25 to 15, 0.5 to 90 either side. Candidates are tested at
                                 ' HorVal, not at 1 unit.
-                                GenDouble.AddRange(LenAry, SelAng - 2.5, SelAng + 2.5, 0.05)
+                                GenDouble.AddRange(AngAry, SelAng - 2.5, SelAng + 2.5, 0.05)
                                 'Do with 0.1 interval from +/- 2.5 to +/- 5
-                                GenDouble.AddRange(LenAry, SelAng - 5, SelAng - 2.5, 0.1)
-                                GenDouble.AddRange(LenAry, SelAng + 2.5, SelAng + 5, 0.1)
+                                GenDouble.AddRange(AngAry, SelAng - 5, SelAng - 2.5, 0.1)
+                                GenDouble.AddRange(AngAry, SelAng + 2.5, SelAng + 5, 0.1)
                                 'Do with 0.25 interval from +/- 5 to +/- 15
-                                GenDouble.AddRange(LenAry, SelAng - 10, SelAng - 5, 0.25)
-                                GenDouble.AddRange(LenAry, SelAng + 5, SelAng + 10, 0.25)
-                                GenDouble.AddRange(LenAry, SelAng - 15, SelAng - 10, 0.25)
-                                GenDouble.AddRange(LenAry, SelAng + 10, SelAng + 15, 0.25)
+                                GenDouble.AddRange(AngAry, SelAng - 10, SelAng - 5, 0.25)
+                                GenDouble.AddRange(AngAry, SelAng + 5, SelAng + 10, 0.25)
+                                GenDouble.AddRange(AngAry, SelAng - 15, SelAng - 10, 0.25)
+                                GenDouble.AddRange(AngAry, SelAng + 10, SelAng + 15, 0.25)
                                 'Do with 0.5 interval from +/- 15 to +/- 45
-                                GenDouble.AddRange(LenAry, SelAng - 45, SelAng - 15, 0.5)
-                                GenDouble.AddRange(LenAry, SelAng + 15, SelAng + 45, 0.5)
+                                GenDouble.AddRange(AngAry, SelAng - 45, SelAng - 15, 0.5)
+                                GenDouble.AddRange(AngAry, SelAng + 15, SelAng + 45, 0.5)
                                 'Do with 0.5 interval from +/- 45 to +/- 90
-                                GenDouble.AddRange(LenAry, SelAng - 90, SelAng - 45, 0.5)
-                                GenDouble.AddRange(LenAry, SelAng + 45, SelAng + 90, 0.5)
-                                'Step through LenAry to find the azimuth closest to the design grade
+                                GenDouble.AddRange(AngAry, SelAng - 90, SelAng - 45, 0.5)
+                                GenDouble.AddRange(AngAry, SelAng + 45, SelAng + 90, 0.5)
+                                'Step through AngAry to find the azimuth closest to the design grade
 
                                 Dim SmlDif As Double = Double.MaxValue
-                                For Each TemAng As Double In LenAry
+                                For Each TemAng As Double In AngAry
                                     Dim NewPnt As Point3d = BegPnt.PntPolar(TemAng, DedDis, Double.MinValue)
                                     SurElv = Surfaces.ElevAtPoint(NewPnt, SurNam.Text)
                                     If SurElv > -32000 Then
@@ -250,7 +250,7 @@ Public Class SurGradePath
                                         ' the candidate must also be inside tolerance.
                                         If NewTol < DedTol AndAlso NewTol < SmlDif Then
                                             SmlDif = NewTol
-                                            SmlTol = TemAng
+                                            SmlAng = TemAng
                                         End If
                                     End If
                                 Next
@@ -259,7 +259,7 @@ Public Class SurGradePath
                                 If SmlDif < Double.MaxValue Then
                                     'Draw that element
 
-                                    SelAng = SmlTol
+                                    SelAng = SmlAng
                                     Dim NewPnt As Point3d = BegPnt.PntPolar(SelAng, DedDis, -9999)
                                     SurElv = Surfaces.ElevAtPoint(NewPnt, SurNam.Text)
                                     SetStatus(ActEdt, "Current Elevation: " & SurElv.ToString("F2"))

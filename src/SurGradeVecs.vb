@@ -41,9 +41,7 @@ Public Class SurGradeVecs
         Dim SelFltr As New SelectionFilter(TypVals.ToArray)
         Dim SelRes As PromptSelectionResult = GemEditor.ActEdt.GetSelection(SelFltr)
         If SelRes.Status = PromptStatus.OK Then
-            ' From here to the end of this branch, BlkLst means the selected ids, not the block
-            ' combo box.
-            Dim BlkLst As New List(Of TDB.ObjectId)(SelRes.Value.GetObjectIds)
+            Dim SelIds As New List(Of TDB.ObjectId)(SelRes.Value.GetObjectIds)
             '---
             'Process Selection
             Using GemTrans As TDB.Transaction = GemDatabase.ActDbs.TransactionManager.StartTransaction
@@ -88,8 +86,8 @@ Public Class SurGradeVecs
                     ' Line/block id pairs are kept so xdata can be attached after the loop.
                     Dim LinLst As New List(Of GemObjectId.ObjectIdPair)
                     'Create Grade Vectors
-                    GemEditor.ProgressInit(GemEditor.ActEdt, "Processing:", BlkLst.Count)
-                    For Each BlkID As TDB.ObjectId In BlkLst
+                    GemEditor.ProgressInit(GemEditor.ActEdt, "Processing:", SelIds.Count)
+                    For Each BlkID As TDB.ObjectId In SelIds
                         Dim BlkRef As TDB.BlockReference = BlkID.GetObject(TDB.OpenMode.ForRead)
                         Dim DefDic As Dictionary(Of String, String) = GemBlockRef.GetAttributes(BlkRef)
                         ' The block's rotation gives the grade direction.

@@ -53,13 +53,13 @@ Public Class SurSpotAnno
                             Dim PrmSel As PromptSelectionResult = ActEdt.SelectAll(New SelectionFilter(SelLst.ToArray))
                             If PrmSel.Value IsNot Nothing Then
                                 For Each ObjId As ObjectId In PrmSel.Value.GetObjectIds
-                                    Dim SelSur As Boolean = False
+                                    Dim SelTyp As Boolean = False
                                     Dim SelHnd As Boolean = False
                                     Dim DSMW As BlockReference = CType(ObjId.GetObject(OpenMode.ForRead), BlockReference)
                                     For Each RbfTyp As TypedValue In DSMW.GetXDataForApplication("DSMW_UPDATE")
                                         If RbfTyp.TypeCode = 1000 Then
                                             If RbfTyp.Value = SurAbv Then
-                                                SelSur = True
+                                                SelTyp = True
                                             End If
                                         ElseIf RbfTyp.TypeCode = 1005 Then
                                             If RbfTyp.HandleEquals(SurOId) Then
@@ -71,9 +71,9 @@ Public Class SurSpotAnno
                                     ' points to this surface by handle. If the handle is missing
                                     ' or differs, the stored SURNAM is compared case-insensitively
                                     ' instead.
-                                    If SelSur AndAlso SelHnd Then
+                                    If SelTyp AndAlso SelHnd Then
                                         EraLst.CheckAdd(ObjId)
-                                    ElseIf SelSur And Not SelHnd Then
+                                    ElseIf SelTyp And Not SelHnd Then
                                         Dim SurDct As Dictionary(Of String, String) = DSMW.GetExtended("DSMW_XDATA")
                                         If SurDct.ContainsKey("SURNAM") Then
                                             If SurDct("SURNAM").ToUpper = SurNam.Text.ToUpper Then

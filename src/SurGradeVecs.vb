@@ -147,15 +147,15 @@ Public Class SurGradeVecs
                             End If
                             '---
                             'Add Handle
-                            If GenStrings.IsValid(HndLst.Text) Then DefDic.Item(HndLst.Text) = CStr(BlkRef.Handle.Value.ToString("X"))
+                            If GenStrings.IsValid(HndLst.Text) Then DefDic.Item(HndLst.Text) = BlkRef.Handle.Value.ToString("X")
                             '---
                             'Add distance
                             If GenStrings.IsValid(LenLst.Text) Then DefDic.Item(LenLst.Text) = (GemMath.Distance(PriPnt, TarPnt, True)).ToString("0.000")
                             '---
                             'Add Coorinates
-                            If GenStrings.IsValid(NorLst.Text) Then DefDic.Item(NorLst.Text) = CStr(TarPnt.Y.ToString("0.000"))
-                            If GenStrings.IsValid(EasLst.Text) Then DefDic.Item(EasLst.Text) = CStr(TarPnt.X.ToString("0.000"))
-                            If GenStrings.IsValid(ElvLst.Text) Then DefDic.Item(ElvLst.Text) = CStr(TarPnt.Z.ToString("0.000"))
+                            If GenStrings.IsValid(NorLst.Text) Then DefDic.Item(NorLst.Text) = TarPnt.Y.ToString("0.000")
+                            If GenStrings.IsValid(EasLst.Text) Then DefDic.Item(EasLst.Text) = TarPnt.X.ToString("0.000")
+                            If GenStrings.IsValid(ElvLst.Text) Then DefDic.Item(ElvLst.Text) = TarPnt.Z.ToString("0.000")
                         End If
                         '---
                         'Apply Attribute Values To Block

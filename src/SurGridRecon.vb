@@ -187,7 +187,7 @@ Public Class SurGridRecon
 
 
         If (ToDouble(CelHgt.Text) > 0.0) Then
-            Row = CDbl(MaxPnt.Y - MinPnt.Y) / ToDouble(CelHgt.Text)
+            Row = (MaxPnt.Y - MinPnt.Y) / ToDouble(CelHgt.Text)
 
             ' Nodes are spans plus one. CInt rounds half to even, so extent 100 with cell 10 gives
             ' 11 rows, and extent 95 with cell 10 gives 9.5 + 1 = 10.5, which becomes 10.
@@ -202,15 +202,13 @@ Public Class SurGridRecon
 
     Private Sub CelWid_Validated(sender As Object, e As EventArgs) Handles CelWid.Validated
         Dim Col As Double
-        Dim Txt As String
 
         '--------------------------------------------------
         If (ToDouble(CelWid.Text) > 0.0) Then
             ' Same rule as rows: extent 50 with width 5 gives 11 columns.
             Col = (MaxPnt.X - MinPnt.X) / ToDouble(CelWid.Text)
 
-            Txt = CStr(CInt(Col + 1.0))
-            NumCol.Text = Txt
+            NumCol.Text = CStr(CInt(Col + 1.0))
         Else
             NumCol.Text = ""
         End If
@@ -219,7 +217,7 @@ Public Class SurGridRecon
     Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
 
         ' Saved on every close and read back at load, defaulting to checked.
-        Call RegPutValue("MapWorks", ObjKey, "IgnZer", CBool(IgnZer.Checked))
+        Call RegPutValue("MapWorks", ObjKey, "IgnZer", IgnZer.Checked)
     End Sub
 
     Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load

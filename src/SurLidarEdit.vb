@@ -632,9 +632,9 @@ Public Class SurLidarEdit
                         SupExtEntity.XdataGet(DBP, AppNam, CTP, CVP)
                         ' Slot 1 holds the CurDic key written by PlotPoint. Only the layer is
                         ' reassigned; position and colour stay as plotted.
-                        Dim PNT As Integer = CInt(CVP(1))
+                        Dim IDX As Integer = CInt(CVP(1))
 
-                        Dim LAY As String = Format(CurDic.Item(PNT).C, "00")
+                        Dim LAY As String = Format(CurDic.Item(IDX).C, "00")
 
                         DBP.LayerId = SupExtDatabase.LayerAdd(SupExtDatabase.ActDbs, LAY, -1)
                     Next

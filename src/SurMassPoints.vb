@@ -479,11 +479,11 @@ Public Class SurMassPoints
         Next
 
         Dim MinElv As Double
-        Dim MinElvY As Double
-        Dim MinElvX As Double
+        Dim MinNor As Double
+        Dim MinEas As Double
         Dim MaxElv As Double
-        Dim MaxElvY As Double
-        Dim MaxElvX As Double
+        Dim MaxNor As Double
+        Dim MaxEas As Double
 
         ' While a boundary is active, the extents become the boundary's plan box with the
         ' elevation limits, or the full Double range, as Z. The reading stage then drops points
@@ -491,13 +491,13 @@ Public Class SurMassPoints
         If Me.BndApp.Checked AndAlso Me.BndPts.Count > 0 Then
             MinElv = IIf(Me.ElvApp.Checked, Me.ElvMin.Value, Double.MinValue)
             MaxElv = IIf(Me.ElvApp.Checked, Me.ElvMax.Value, Double.MaxValue)
-            MinElvY = Me.BndExt.MinPoint.Y
-            MinElvX = Me.BndExt.MinPoint.X
-            MaxElvY = Me.BndExt.MaxPoint.Y
-            MaxElvX = Me.BndExt.MaxPoint.X
+            MinNor = Me.BndExt.MinPoint.Y
+            MinEas = Me.BndExt.MinPoint.X
+            MaxNor = Me.BndExt.MaxPoint.Y
+            MaxEas = Me.BndExt.MaxPoint.X
 
-            Dim MinPnt As New Point3d(MinElvX, MinElvY, MinElv)
-            Dim MaxPnt As New Point3d(MaxElvX, MaxElvY, MaxElv)
+            Dim MinPnt As New Point3d(MinEas, MinNor, MinElv)
+            Dim MaxPnt As New Point3d(MaxEas, MaxNor, MaxElv)
 
             Me.BndExt = New Extents3d(MinPnt, MaxPnt)
         Else
@@ -782,11 +782,11 @@ Public Class SurMassPoints
                         Using ColRdr As New BinaryReader(File.Open(WrkFil, FileMode.Open, FileAccess.Read))
                             For i As Integer = 0 To CInt(Cnt - 1)
                                 Call ColRdr.ReadByte()
-                                DblY = ColRdr.ReadDouble
                                 DblX = ColRdr.ReadDouble
+                                DblY = ColRdr.ReadDouble
                                 DblZ = ColRdr.ReadDouble
 
-                                OutPts.Add(New Point3d(DblY, DblX, DblZ))
+                                OutPts.Add(New Point3d(DblX, DblY, DblZ))
                             Next
 
                             ColRdr.Close()
@@ -834,11 +834,11 @@ Public Class SurMassPoints
                     Using ColRdr As New BinaryReader(File.Open(WrkFil, FileMode.Open, FileAccess.Read))
                         For i As Integer = 0 To CInt(Cnt - 1)
                             Call ColRdr.ReadByte()
-                            DblY = ColRdr.ReadDouble
                             DblX = ColRdr.ReadDouble
+                            DblY = ColRdr.ReadDouble
                             DblZ = ColRdr.ReadDouble
 
-                            OutPts.Add(New Point3d(DblY, DblX, DblZ))
+                            OutPts.Add(New Point3d(DblX, DblY, DblZ))
                         Next
 
                         ColRdr.Close()
@@ -1213,7 +1213,7 @@ Public Class SurMassPoints
         Dim MinDst As Double = Me.DisTol.Value
         Dim SqrDst As Double = MinDst * MinDst
         Dim WrkNam As String = IO.Path.GetTempFileName
-        Dim YesAdd As Boolean = IIf(Me.DisMod.Text = "2D", True, False)
+        Dim Use2D As Boolean = IIf(Me.DisMod.Text = "2D", True, False)
 
         If Me.DisRel.SelectedIndex = 0 Then
             Dim MinY As Double = Double.MaxValue
@@ -1254,11 +1254,11 @@ Public Class SurMassPoints
                 If DifX / GrdX > 990 Then GrdX = DifX / 990
             End If
 
-            Dim PtX1 As Integer
-            Dim PtY1 As Integer
-            Dim PtX0, PtX2 As Integer
-            Dim PtY0, PtY2 As Integer
-            Dim PtX, PtY As Integer
+            Dim RowMid As Integer
+            Dim ColMid As Integer
+            Dim RowLow, RowHig As Integer
+            Dim ColLow, ColHig As Integer
+            Dim RowIdx, ColIdx As Integer
             Dim GrdKey As String
             Dim GrdPnt As New GenDouble.DoubleTrio
 
@@ -1276,25 +1276,25 @@ Public Class SurMassPoints
 
                         ' The first key index comes from Y and the second from X. The stored trio
                         ' holds Y, X, Z in that order, so Item1 is compared with PntY below.
-                        PtX1 = CInt((PntY - MinY) / GrdY)
-                        PtY1 = CInt((PntX - MinX) / GrdX)
-                        PtX0 = PtX1 - 1
-                        PtY0 = PtY1 - 1
-                        PtX2 = PtX1 + 1
-                        PtY2 = PtY1 + 1
+                        RowMid = CInt((PntY - MinY) / GrdY)
+                        ColMid = CInt((PntX - MinX) / GrdX)
+                        RowLow = RowMid - 1
+                        ColLow = ColMid - 1
+                        RowHig = RowMid + 1
+                        ColHig = ColMid + 1
 
                         ' Nothing has been kept yet for the first point, so it is always written.
                         If GrdSto.Count > 0 Then
-                            For PtX = PtX0 To PtX2
-                                For PtY = PtY0 To PtY2
-                                    GrdKey = PtX.ToString("000") & PtY.ToString("000")
+                            For RowIdx = RowLow To RowHig
+                                For ColIdx = ColLow To ColHig
+                                    GrdKey = RowIdx.ToString("000") & ColIdx.ToString("000")
 
                                     If GrdSto.ContainsKey(GrdKey) Then
                                         For Each GrdPnt In GrdSto(GrdKey)
                                             DifY = GrdPnt.Item1 - PntY
                                             DifX = GrdPnt.Item2 - PntX
 
-                                            If YesAdd Then
+                                            If Use2D Then
                                                 If (DifX * DifX) + (DifY * DifY) < SqrDst Then
                                                     DoAdd = False
                                                     Exit For
@@ -1324,7 +1324,7 @@ Public Class SurMassPoints
                             GenBinary.WriteDouble(ColWrt, PntZ, 1)
                             ' Only kept points enter the cell store, so a dropped point never
                             ' blocks a later one.
-                            GrdKey = PtX1.ToString("000") & PtY1.ToString("000")
+                            GrdKey = RowMid.ToString("000") & ColMid.ToString("000")
 
                             If Not GrdSto.ContainsKey(GrdKey) Then
                                 Dim NewDat As New List(Of GenDouble.DoubleTrio)

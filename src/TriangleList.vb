@@ -110,7 +110,7 @@ Public Module TriangleList
         FindAllNeighbors = New List(Of List(Of Integer))
         'For each triangle ... 
         For I As Integer = 0 To TriLst.Count - 1
-            Dim SegLst As New List(Of Integer)
+            Dim NbrLst As New List(Of Integer)
             Dim PriSgs As List(Of Segment) = TriLst(I).Segments
             'Now run through and search each of the remaining triangles for matching segments ... 
             For J As Integer = 0 To TriLst.Count - 1
@@ -131,10 +131,10 @@ Public Module TriangleList
                         If SecNdx > -1 Then Exit For
                     Next
                     'If we found it, add it to the list of neighbors ... 
-                    If SecNdx > -1 Then SegLst.Add(SecNdx)
+                    If SecNdx > -1 Then NbrLst.Add(SecNdx)
                 End If
             Next
-            FindAllNeighbors.Add(SegLst)
+            FindAllNeighbors.Add(NbrLst)
         Next
         EchoString(ActEdt(), "DS> Determining Neighbors ... " & Now.Subtract(StrTim).TotalSeconds.ToString("0.0000 Seconds"), True)
         DoEvents()
@@ -209,14 +209,14 @@ Public Module TriangleList
                 ' The key uses only X and Y at two decimals, so Z is ignored and ends that agree
                 ' to two decimals count as the same edge. The first segment seen under a key is
                 ' the one kept.
-                Dim TrnStr As String = ActSeg.BegPnt.X.ToString("0.00") & "|" & ActSeg.BegPnt.Y.ToString("0.00") & "|" & _
+                Dim SegKey As String = ActSeg.BegPnt.X.ToString("0.00") & "|" & ActSeg.BegPnt.Y.ToString("0.00") & "|" & _
                     ActSeg.EndPnt.X.ToString("0.00") & "|" & ActSeg.EndPnt.Y.ToString("0.00")
-                If Not NamCnt.ContainsKey(TrnStr) Then
-                    NamCnt.Add(TrnStr, 1)
-                    SegLst.Add(TrnStr, ActSeg)
+                If Not NamCnt.ContainsKey(SegKey) Then
+                    NamCnt.Add(SegKey, 1)
+                    SegLst.Add(SegKey, ActSeg)
                 Else
-                    Dim CurCnt As Integer = NamCnt.Item(TrnStr)
-                    NamCnt(TrnStr) = CurCnt + 1
+                    Dim CurCnt As Integer = NamCnt.Item(SegKey)
+                    NamCnt(SegKey) = CurCnt + 1
                 End If
             Next
         Next
@@ -473,7 +473,7 @@ Public Module TriangleList
         SupExtPoint3d.PurgeDups(IndLst, False)
         IndLst.Sort(AddressOf Point3dByXY)
         'This code is exclusive to MapWorks ... 
-        Dim PriInd As Integer, SecInd As Integer, TriInd As Integer, ElvSca As Integer = InsUnits(ActEdt())
+        Dim PriInd As Integer, SecInd As Integer, TriInd As Integer, InsUni As Integer = InsUnits(ActEdt())
         ' False overwrites any existing file. Encoding.Default is the system ANSI code page.
         Using ActStr As New StreamWriter(FilNam, False, Encoding.Default)
             'Write the header information to the file ... 
@@ -482,9 +482,9 @@ Public Module TriangleList
                 "xsi:schemaLocation='http://www.landxml.org/schema/LandXML-1.2 http://www.landxml.org/schema/LandXML-1.2/LandXML-1.2.xsd' " & _
                 "date='2020-06-29' time='18:14:22' version='1.2' language='English' readOnly='false'>")
             ActStr.WriteLine("  <Project name='" & System.Security.SecurityElement.Escape(Path.GetFileNameWithoutExtension(FilNam)) & "'/>")
-            If ElvSca > 0 Then
+            If InsUni > 0 Then
                 ActStr.WriteLine("  <Units>")
-                Select Case ElvSca
+                Select Case InsUni
                     Case 2
                         ActStr.WriteLine(StrDup(4, " ") & "<Imperial linearUnit='foot' areaUnit='squareFoot' volumeUnit='cubicYard' angularUnit='decimal degrees' directionUnit='decimal degrees' temperatureUnit='fahrenheit' pressureUnit='inHG'/>")
                     Case 6

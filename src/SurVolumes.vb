@@ -25,10 +25,10 @@ Public Class SurVolumes
                 If ImportType(BasFil.Text) = "TIN" Then
                     Call BasTin.LoadFile(BasFil.Text)
                 ElseIf ImportType(BasFil.Text) = "GRD" Then
-                    Dim BasGrd As New GridSurface
-                    Call BasGrd.LoadFile(BasFil.Text)
-                    Call BasTin.ConvertGrid(BasGrd)
-                    BasGrd = Nothing
+                    Dim GrdSur As New GridSurface
+                    Call GrdSur.LoadFile(BasFil.Text)
+                    Call BasTin.ConvertGrid(GrdSur)
+                    GrdSur = Nothing
                 End If
             Case "BasPg2" ''Objects
                 BasLyr = ListBoxChecked(BasLay)
@@ -70,10 +70,10 @@ Public Class SurVolumes
                 If ImportType(CmpFil.Text) = "TIN" Then
                     Call CmpTin.LoadFile(CmpFil.Text)
                 ElseIf ImportType(CmpFil.Text) = "GRD" Then
-                    Dim CmpGrd As New GridSurface
-                    Call CmpGrd.LoadFile(CmpFil.Text)
-                    Call CmpTin.ConvertGrid(CmpGrd)
-                    CmpGrd = Nothing
+                    Dim GrdSur As New GridSurface
+                    Call GrdSur.LoadFile(CmpFil.Text)
+                    Call CmpTin.ConvertGrid(GrdSur)
+                    GrdSur = Nothing
                 End If
             Case "CmpPg2" ''Objects
                 CmpLyr = ListBoxChecked(CmpLay)

@@ -591,7 +591,7 @@ Public Class SurMassPoints
                                 CldFnd += 1
                             End If
 
-                            UpdatePerc(CShort(CDbl(i / LasCnt * 100)))
+                            UpdatePerc(CShort(i / LasCnt * 100))
                         Next
 
                         ' The Points column shows the points in the file, not how many were kept.
@@ -934,7 +934,7 @@ Public Class SurMassPoints
 
                                 ' The bar is touched only when the whole percent changes, to avoid
                                 ' a UI call per point. LstPer was reset to 0 before output.
-                                CurPrc = CInt(CDbl(i / Cnt) * 100)
+                                CurPrc = CInt(i / Cnt * 100)
 
                                 If CurPrc <> Me.LstPer Then
                                     GenForms.SetValue(Me.OutPro, CurPrc)

@@ -776,7 +776,7 @@ Public Class SurMassPoints
                         Me.StaLab.Text = "Creating Surface File ..."
                         SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Creating Surface File ... ", False)
                         GenSystem.DoEvents()
-                        Dim OutPts As New List(Of Point3d)
+                        Dim OutLst As New List(Of Point3d)
                         Dim DblX, DblY, DblZ As Double
 
                         Using ColRdr As New BinaryReader(File.Open(WrkFil, FileMode.Open, FileAccess.Read))
@@ -786,14 +786,14 @@ Public Class SurMassPoints
                                 DblY = ColRdr.ReadDouble
                                 DblZ = ColRdr.ReadDouble
 
-                                OutPts.Add(New Point3d(DblX, DblY, DblZ))
+                                OutLst.Add(New Point3d(DblX, DblY, DblZ))
                             Next
 
                             ColRdr.Close()
                         End Using
 
                         Dim TinSro As New TinSurface
-                        TinSro.SetPoints(OutPts)
+                        TinSro.SetPoints(OutLst)
                         TinSro.Build(True)
 
                         ' The triangulation is clipped to the same boundary used for filtering, so
@@ -828,7 +828,7 @@ Public Class SurMassPoints
                     Me.StaLab.Text = "Creating Surface File ..."
                     SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Creating Surface File ... ", False)
                     GenSystem.DoEvents()
-                    Dim OutPts As New List(Of Point3d)
+                    Dim OutLst As New List(Of Point3d)
                     Dim DblX, DblY, DblZ As Double
 
                     Using ColRdr As New BinaryReader(File.Open(WrkFil, FileMode.Open, FileAccess.Read))
@@ -838,14 +838,14 @@ Public Class SurMassPoints
                             DblY = ColRdr.ReadDouble
                             DblZ = ColRdr.ReadDouble
 
-                            OutPts.Add(New Point3d(DblX, DblY, DblZ))
+                            OutLst.Add(New Point3d(DblX, DblY, DblZ))
                         Next
 
                         ColRdr.Close()
                     End Using
 
                     Dim TinSro As New TinSurface
-                    TinSro.SetPoints(OutPts)
+                    TinSro.SetPoints(OutLst)
                     TinSro.Build(True)
 
                     If Me.BndApp.Checked AndAlso Me.BndPts.Count > 0 Then
@@ -901,7 +901,7 @@ Public Class SurMassPoints
                             End If
                         Next
 
-                        Dim PntLay As ObjectId = SupExtDatabase.LayerAdd(SupExtDatabase.ActDbs, Me.PntLay.Text, -1)
+                        Dim LayOid As ObjectId = SupExtDatabase.LayerAdd(SupExtDatabase.ActDbs, Me.PntLay.Text, -1)
                         Dim PntTyp As Byte = 0
                         Dim PntX As Double = 0.0
                         Dim PntY As Double = 0.0
@@ -917,7 +917,7 @@ Public Class SurMassPoints
                                 Using ThsPnt As New DBPoint
                                     ThsPnt.SetDatabaseDefaults()
                                     ThsPnt.Position = New Point3d(PntX, PntY, PntZ)
-                                    ThsPnt.LayerId = PntLay
+                                    ThsPnt.LayerId = LayOid
                                     ' Colour index 256 is ByLayer, so each point takes the colour
                                     ' of its class layer.
                                     ThsPnt.ColorIndex = 256
@@ -960,7 +960,7 @@ Public Class SurMassPoints
                     GenSystem.DoEvents()
                 ElseIf Me.OutTin.Checked Then
                     Dim OutSta As DateTime = Now
-                    Dim OutPts As New List(Of Point3d)
+                    Dim OutLst As New List(Of Point3d)
                     Me.StaLab.Text = "Preparing Data ..."
                     SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Preparing Data (" & Cnt.ToString("N0") & ") Points ... ", False)
                     GenSystem.DoEvents()
@@ -977,7 +977,7 @@ Public Class SurMassPoints
                             PntY = ColRdr.ReadDouble
                             PntZ = ColRdr.ReadDouble
 
-                            OutPts.Add(New Point3d(PntX, PntY, PntZ))
+                            OutLst.Add(New Point3d(PntX, PntY, PntZ))
                         Next
 
                         ColRdr.Close()
@@ -985,7 +985,7 @@ Public Class SurMassPoints
 
                     ' Duplicates are removed before triangulating. The counts in the messages
                     ' still show the number before the purge.
-                    SupExtPoint3d.PurgeDups(OutPts, False)
+                    SupExtPoint3d.PurgeDups(OutLst, False)
                     DspTim = Now
                     DspSpn = DspTim.Subtract(OutSta)
                     DspSec = DspSpn.TotalSeconds
@@ -1000,7 +1000,7 @@ Public Class SurMassPoints
                     Using ActTrn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                         Dim TinSro As New TinSurface
                         TinSro.Name = Me.TinNam.Text
-                        TinSro.SetPoints(OutPts)
+                        TinSro.SetPoints(OutLst)
                         TinSro.Build(True)
                         TinSro.SaveTin(Me.TinNam.Text)
                         TinSro.DoDrawables()

@@ -43,17 +43,17 @@ Public Class TinSurface
                 BndPts = BndEnt.Value
                 If Not BndPts Is Nothing Then
                     If BndPts.Count > 2 Then
-                        Dim KeeTri As Boolean = False, TriPnt As New List(Of Point3d), DelLst As New List(Of TinTriangle)
+                        Dim InsBnd As Boolean = False, TriPnt As New List(Of Point3d), DelLst As New List(Of TinTriangle)
                         Dim SurExt As Extents3d = SupExtPoint3d.Extents(BndPts)
                         For Each TriEnt In _TriLst
                             TriPnt.Clear()
                             TriPnt.Add(_PntLst(TriEnt.Id1))
                             TriPnt.Add(_PntLst(TriEnt.Id2))
                             TriPnt.Add(_PntLst(TriEnt.Id3))
-                            KeeTri = SupExtMath.PntInPoly(SupExtPoint3d.Centroid(TriPnt, SupExtPoint3d.CentroidMethod.Standard), SurExt, BndPts, False)
-                            If KydVal = 1 And KeeTri = False Then       'Outside Bounds
+                            InsBnd = SupExtMath.PntInPoly(SupExtPoint3d.Centroid(TriPnt, SupExtPoint3d.CentroidMethod.Standard), SurExt, BndPts, False)
+                            If KydVal = 1 And InsBnd = False Then       'Outside Bounds
                                 DelLst.Add(TriEnt)
-                            ElseIf KydVal = 2 And KeeTri = True Then    'Inside Bounds
+                            ElseIf KydVal = 2 And InsBnd = True Then    'Inside Bounds
                                 DelLst.Add(TriEnt)
                             End If
                         Next
@@ -71,20 +71,20 @@ Public Class TinSurface
                         GenInteger.PurgeDups(KeePnt, False)
                         ' When every point is still in use, no remapping is needed.
                         If KeePnt.Count < _PntLst.Count Then
-                            Dim OrgPnt As New List(Of Point3d), NewLst As New Dictionary(Of Integer, Integer)
+                            Dim NewPts As New List(Of Point3d), NewIdx As New Dictionary(Of Integer, Integer)
                             For Idx = 0 To _PntLst.Count - 1
                                 If KeePnt.Contains(Idx) Then
-                                    NewLst.Add(Idx, OrgPnt.Count)
-                                    OrgPnt.Add(_PntLst(Idx))
+                                    NewIdx.Add(Idx, NewPts.Count)
+                                    NewPts.Add(_PntLst(Idx))
                                 End If
                             Next
                             _PntLst.Clear()
-                            _PntLst.AddRange(OrgPnt.ToArray)
+                            _PntLst.AddRange(NewPts.ToArray)
                             For Idx = 0 To _TriLst.Count - 1
                                 Dim SwpTri As TinTriangle = _TriLst(Idx)
-                                SwpTri.Id1 = NewLst(SwpTri.Id1)
-                                SwpTri.Id2 = NewLst(SwpTri.Id2)
-                                SwpTri.Id3 = NewLst(SwpTri.Id3)
+                                SwpTri.Id1 = NewIdx(SwpTri.Id1)
+                                SwpTri.Id2 = NewIdx(SwpTri.Id2)
+                                SwpTri.Id3 = NewIdx(SwpTri.Id3)
                                 _TriLst(Idx) = SwpTri
                             Next
                         End If
@@ -111,8 +111,8 @@ Public Class TinSurface
             ' break segment that matches one of them is left alone and counted in SegCnt.
             Dim SegLst As New List(Of Segment)              'Surface Segment List for Boundaries
             Dim PntLst As List(Of Point3d) = Points
-            For Each TriEnt In GetEdges()
-                SegLst.Add(New Segment(PntLst(TriEnt.Id1), PntLst(TriEnt.Id2)))
+            For Each EdgEnt In GetEdges()
+                SegLst.Add(New Segment(PntLst(EdgEnt.Id1), PntLst(EdgEnt.Id2)))
             Next
             For Each BrkEnt As KeyValuePair(Of Integer, List(Of Point3d)) In BrkLst
                 Dim BrkPnt As List(Of Point3d) = BrkEnt.Value
@@ -267,15 +267,15 @@ Public Class TinSurface
                         ' is then joined to the new point to form new triangles.
                         For PntIdx = 0 To PntCnt - 1
                             Dim IdxTri As Int64 = 0, EdgCnt As UInteger = 0, PriPnt As Point3d = .Item(PntIdx)
-                            Dim AxsDis, AxsExp, AxsBox As Double
+                            Dim DisSqr, DifX, DifY As Double
                             Do While IdxTri < TriLstIdx
-                                AxsExp = InsTriXCen(IdxTri) - PriPnt.X
-                                AxsBox = InsTriYCen(IdxTri) - PriPnt.Y
-                                AxsDis = (AxsExp * AxsExp) + (AxsBox * AxsBox)
+                                DifX = InsTriXCen(IdxTri) - PriPnt.X
+                                DifY = InsTriYCen(IdxTri) - PriPnt.Y
+                                DisSqr = (DifX * DifX) + (DifY * DifY)
                                 ' A point strictly inside the stored squared radius invalidates
                                 ' the triangle. Its three edges are kept for the hole outline, and
                                 ' the last live triangle is moved into this slot to fill it.
-                                If AxsDis < InsTriDstSq(IdxTri) Then
+                                If DisSqr < InsTriDstSq(IdxTri) Then
                                     InsEdgLst1(EdgCnt) = InsTriEdg1(IdxTri)
                                     InsEdgLst2(EdgCnt) = InsTriEdg2(IdxTri)
                                     EdgCnt += 1
@@ -399,7 +399,7 @@ Public Class TinSurface
     Public Function Contours(ByVal ConInt As List(Of Double), _
                              Optional ByVal BndCol As List(Of KeyValuePair(Of Integer, List(Of Point3d))) = Nothing) As List(Of List(Of Point3d))
         Dim SegLst As List(Of Segment), PntOne As Point3d, PntTwo As Point3d, PntTre As Point3d
-        Dim ElvOne As Double, ElvTwo As Double, ElvTre As Double, PntExp As List(Of Double)
+        Dim ElvOne As Double, ElvTwo As Double, ElvTre As Double, ElvLst As List(Of Double)
         Dim CotVal, XPos, YPos, XEnd, YEnd, AxsOne, AxsTwo, AxsTre As Double, APtCnt As Integer
         Dim SegNew As Segment
         Dim BegStp As Date = Now, CotOut As New List(Of List(Of Point3d))
@@ -419,10 +419,10 @@ Public Class TinSurface
                     ElvOne = PntOne.Z
                     ElvTwo = PntTwo.Z
                     ElvTre = PntTre.Z
-                    PntExp = New List(Of Double)({ElvOne, ElvTwo, ElvTre})
+                    ElvLst = New List(Of Double)({ElvOne, ElvTwo, ElvTre})
                     ' Only triangles whose Z range takes in the level are examined. Axs values are
                     ' each vertex's height minus the level.
-                    If GenDouble.Between(CotVal, GenDouble.Minimum(PntExp), GenDouble.Maximum(PntExp)) = True Then
+                    If GenDouble.Between(CotVal, GenDouble.Minimum(ElvLst), GenDouble.Maximum(ElvLst)) = True Then
                         AxsOne = (ElvOne - CotVal)
                         AxsTwo = (ElvTwo - CotVal)
                         AxsTre = (ElvTre - CotVal)
@@ -432,7 +432,7 @@ Public Class TinSurface
                         ' the level, drawn from the triangle whose third vertex is below it.
                         If AxsOne >= 0 And AxsTwo >= 0 And AxsTre >= 0 Then
                             APtCnt = 0
-                        ElseIf AxsOne <= 0 And AxsTwo <= 0 And AxsTre <= 0 And PntExp.FindAll(Function(E) E = CotVal).Count < 2 Then
+                        ElseIf AxsOne <= 0 And AxsTwo <= 0 And AxsTre <= 0 And ElvLst.FindAll(Function(E) E = CotVal).Count < 2 Then
                             APtCnt = 0
                         ElseIf (AxsOne >= 0) <> (AxsTwo >= 0) AndAlso _
                                 (AxsOne >= 0) <> (AxsTre >= 0) Then

@@ -178,20 +178,20 @@ Public Class SurPlotAll
                                 TopPtm.Add(New Point3d(CurX, CurY, CurZ))
                             Next
                             If PrjAct Then TopPtm = Project.TransformPoints(SrcTxt.Text, DwgCod, TopPtm)
-                            Dim CurPtm As Point3d, CurTwo As Point3d, CurFor As Point3d, CurOne As Point3d
+                            Dim CorOne As Point3d, CorTwo As Point3d, CorTre As Point3d, CorFor As Point3d
                             ' Each quad takes bottom-left, top-left, top-right, bottom-right, so
                             ' its edges go round the cell. The face is skipped if any corner fails
                             ' CheckPoint.
                             For CurPnt As UInteger = 0 To GrdHed.NumCol - 2
-                                CurPtm = BtmPtm(CurPnt)
-                                CurTwo = TopPtm(CurPnt)
-                                CurFor = TopPtm(CurPnt + 1)
-                                CurOne = BtmPtm(CurPnt + 1)
-                                If CheckPoint(CurPtm) AndAlso CheckPoint(CurTwo) AndAlso CheckPoint(CurFor) AndAlso CheckPoint(CurOne) Then
-                                    Dim ptm1 As New Point3d(CurPtm.X, CurPtm.Y, CurPtm.Z)
-                                    Dim ptm2 As New Point3d(CurTwo.X, CurTwo.Y, CurTwo.Z)
-                                    Dim ptm3 As New Point3d(CurFor.X, CurFor.Y, CurFor.Z)
-                                    Dim ptm4 As New Point3d(CurOne.X, CurOne.Y, CurOne.Z)
+                                CorOne = BtmPtm(CurPnt)
+                                CorTwo = TopPtm(CurPnt)
+                                CorTre = TopPtm(CurPnt + 1)
+                                CorFor = BtmPtm(CurPnt + 1)
+                                If CheckPoint(CorOne) AndAlso CheckPoint(CorTwo) AndAlso CheckPoint(CorTre) AndAlso CheckPoint(CorFor) Then
+                                    Dim ptm1 As New Point3d(CorOne.X, CorOne.Y, CorOne.Z)
+                                    Dim ptm2 As New Point3d(CorTwo.X, CorTwo.Y, CorTwo.Z)
+                                    Dim ptm3 As New Point3d(CorTre.X, CorTre.Y, CorTre.Z)
+                                    Dim ptm4 As New Point3d(CorFor.X, CorFor.Y, CorFor.Z)
                                     Dim NewFac As New Face(ptm1, ptm2, ptm3, ptm4, True, True, True, True)
                                     NewFac.ColorIndex = 256
                                     BtrNow.AppendEntity(NewFac)
@@ -270,22 +270,22 @@ Public Class SurPlotAll
                     SupExtEditor.ProgressStop(SupExtEditor.ActEdt)
                 ElseIf DrwFac.Checked Then
                     For CurTri As UInteger = 0 To TinHed.NumTri - 1
-                        Dim CurPtm As Point3d = TinPts(TinLnk(CurTri).Id1)
-                        Dim CurTwo As Point3d = TinPts(TinLnk(CurTri).Id2)
-                        Dim CurFor As Point3d = TinPts(TinLnk(CurTri).Id3)
+                        Dim CorOne As Point3d = TinPts(TinLnk(CurTri).Id1)
+                        Dim CorTwo As Point3d = TinPts(TinLnk(CurTri).Id2)
+                        Dim CorTre As Point3d = TinPts(TinLnk(CurTri).Id3)
                         If PrjAct Then
-                            CurPtm = Project.TransformPoint(SrcTxt.Text, DwgCod, CurPtm)
-                            CurTwo = Project.TransformPoint(SrcTxt.Text, DwgCod, CurTwo)
-                            CurFor = Project.TransformPoint(SrcTxt.Text, DwgCod, CurFor)
+                            CorOne = Project.TransformPoint(SrcTxt.Text, DwgCod, CorOne)
+                            CorTwo = Project.TransformPoint(SrcTxt.Text, DwgCod, CorTwo)
+                            CorTre = Project.TransformPoint(SrcTxt.Text, DwgCod, CorTre)
                         End If
                         ' A 3D face needs four corners, so repeating the third corner (A, B, C, C)
                         ' makes it a triangle.
-                        Dim CurOne As Point3d = CurFor 'Do Three Triangles On Screen!
-                        If CheckPoint(CurPtm) AndAlso CheckPoint(CurTwo) AndAlso CheckPoint(CurFor) AndAlso CheckPoint(CurOne) Then
-                            Dim ptm1 As New Point3d(CurPtm.X, CurPtm.Y, CurPtm.Z)
-                            Dim ptm2 As New Point3d(CurTwo.X, CurTwo.Y, CurTwo.Z)
-                            Dim ptm3 As New Point3d(CurFor.X, CurFor.Y, CurFor.Z)
-                            Dim ptm4 As New Point3d(CurOne.X, CurOne.Y, CurOne.Z)
+                        Dim CorFor As Point3d = CorTre 'Do Three Triangles On Screen!
+                        If CheckPoint(CorOne) AndAlso CheckPoint(CorTwo) AndAlso CheckPoint(CorTre) AndAlso CheckPoint(CorFor) Then
+                            Dim ptm1 As New Point3d(CorOne.X, CorOne.Y, CorOne.Z)
+                            Dim ptm2 As New Point3d(CorTwo.X, CorTwo.Y, CorTwo.Z)
+                            Dim ptm3 As New Point3d(CorTre.X, CorTre.Y, CorTre.Z)
+                            Dim ptm4 As New Point3d(CorFor.X, CorFor.Y, CorFor.Z)
                             Dim NewFac As New Face(ptm1, ptm2, ptm3, ptm4, True, True, True, True)
                             NewFac.ColorIndex = 256
                             BtrNow.AppendEntity(NewFac)

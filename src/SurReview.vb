@@ -65,16 +65,16 @@ Private Sub DirTreAdd(ByVal ParNod As TreeNode)
 			' Folder nodes are keyed by their full path, so Name can be opened directly as a
 			' directory.
 			Dim DirFol As New IO.DirectoryInfo(ParNod.Name)
-			Dim AttNam As New List(Of Integer)
+			Dim AttVal As New List(Of Integer)
 
 			' The whole attribute value must equal one of these FileAttributes combinations
 			' (Directory, alone or with ReadOnly, Archive or NotContentIndexed). Any other flag
 			' excludes the folder; Directory|Hidden is 18 and is not listed.
-			AttNam.AddRange({16, 17, 48, 8208, 8240})
+			AttVal.AddRange({16, 17, 48, 8208, 8240})
 
 			'Add Current List of Subdirectories
 			For Each ChdFol As IO.DirectoryInfo In DirFol.GetDirectories()
-				If AttNam.Contains(CInt(ChdFol.Attributes)) Then
+				If AttVal.Contains(CInt(ChdFol.Attributes)) Then
 
 					'Create New Node
 					NodFol = ParNod.Nodes.Add(ChdFol.FullName, ChdFol.Name, 5, 5)

@@ -45,7 +45,7 @@ Public Class SurTinCreate
     Dim Filter As SelectionFilter
     Dim Result As PromptSelectionResult
     Dim PstLst As List(Of Point3d)
-    Dim LenSpc As Extents3d
+    Dim PntExt As Extents3d
 
     ' Hide The Form
     FormHide(ActEdt(), Me, False)
@@ -94,9 +94,9 @@ Public Class SurTinCreate
       SrcRes.Text = "(" & PntLst.Count.ToString & ") Points Extracted"
 
       ' Update Variables
-      LenSpc = SupExtPoint3d.Extents(PstLst)
-      MinPnt = LenSpc.MinPoint
-      MaxPnt = LenSpc.MaxPoint
+      PntExt = SupExtPoint3d.Extents(PstLst)
+      MinPnt = PntExt.MinPoint
+      MaxPnt = PntExt.MaxPoint
 
       ' Update Control
       Accept.Enabled = True

@@ -190,7 +190,7 @@ Public Class TinFile
     End Sub
 
     Public Sub Import(FilNam As String, Optional HdrOnl As Boolean = False)
-        Dim FilExt As String, Num As Integer, Ind As Integer, Lyr As String, Tmp() As String, TemStr As String
+        Dim FilExt As String, Num As Integer, Ind As Integer, LinStr As String, Tmp() As String, TemStr As String
         Dim Par1 As Double, Par2 As Double, Par3 As Single, Par4 As Double
         Dim TmpTri As TinTriangle
         Dim StpTim As Date = Now
@@ -425,13 +425,13 @@ Public Class TinFile
                 Dim SecLst As New List(Of String) From {"NODES", "EDGES", "TRIANGLES"}
                 Using NetIO As New StreamReader(FilNam, Encoding.Default)
                     While NetIO.Peek >= 0
-                        Lyr = NetIO.ReadLine.Trim.ToUpper
-                        If SecLst.Contains(Lyr) Then
-                            ActSec = Lyr
+                        LinStr = NetIO.ReadLine.Trim.ToUpper
+                        If SecLst.Contains(LinStr) Then
+                            ActSec = LinStr
                             Continue While
                         Else
-                            Lyr = GenStrings.StripDouble(Lyr)
-                            Tmp = Lyr.Split(" "c)
+                            LinStr = GenStrings.StripDouble(LinStr)
+                            Tmp = LinStr.Split(" "c)
                             Num = CInt(Tmp(0))
                         End If
                         Select Case ActSec

@@ -413,8 +413,7 @@ Private Sub MainForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles 
 
 	'Set Dark
 	If DarkTheme(ActEdt()) = True Then
-		Dim DlgFrm As Control = Me
-        SetDark(DlgFrm, AppUseBlu)
+        SetDark(Me, AppUseBlu)
 	End If
 
 	'Check Debugger

@@ -95,10 +95,10 @@ Public Class SurGridCreate
 
                             ' This local PntLst shadows the field for the rest of the block, so
                             ' the surveyed points in the field are left as they were.
-                            Dim PntLst As List(Of KeyValuePair(Of Integer, List(Of Point3d)))
-                            PntLst = Surfaces.GetTaggedData(OidLst, "DSMW_BOUNDTAG", "")
+                            Dim BndLst As List(Of KeyValuePair(Of Integer, List(Of Point3d)))
+                            BndLst = Surfaces.GetTaggedData(OidLst, "DSMW_BOUNDTAG", "")
 
-                            For Each TagKvp As KeyValuePair(Of Integer, List(Of Point3d)) In PntLst
+                            For Each TagKvp As KeyValuePair(Of Integer, List(Of Point3d)) In BndLst
                                 Dim PntTag As Integer = TagKvp.Key
                                 Dim PntVal As List(Of Point3d) = TagKvp.Value
 
@@ -194,10 +194,10 @@ Public Class SurGridCreate
                             EchoString(ActEdt, "DS> Applying Boundaries ... ", False)
                             GenSystem.DoEvents()
 
-                            Dim PntLst As List(Of KeyValuePair(Of Integer, List(Of Point3d)))
-                            PntLst = Surfaces.GetTaggedData(OidLst, "DSMW_BOUNDTAG", "")
+                            Dim BndLst As List(Of KeyValuePair(Of Integer, List(Of Point3d)))
+                            BndLst = Surfaces.GetTaggedData(OidLst, "DSMW_BOUNDTAG", "")
 
-                            For Each TagKvp As KeyValuePair(Of Integer, List(Of Point3d)) In PntLst
+                            For Each TagKvp As KeyValuePair(Of Integer, List(Of Point3d)) In BndLst
                                 Dim PntTag As Integer = TagKvp.Key
                                 Dim PntVal As List(Of Point3d) = TagKvp.Value
 

@@ -89,13 +89,13 @@ Public Class SurWebElev
                     ' Elevations are paired with locations by position. If the counts differ, a
                     ' message is shown, nothing is written and the form stays open.
                     If elevs.Count = locations.Count Then
-                        Dim pydatlst As New List(Of Point3d)
+                        Dim GeoPts As New List(Of Point3d)
                         For i As Integer = 0 To locations.Count - 1
                             ' Keeps the lat/lon X and Y so FromLatLon can convert back to drawing
                             ' coordinates.
-                            pydatlst.Add(New Point3d(locations(i).X, locations(i).Y, elevs(i)))
+                            GeoPts.Add(New Point3d(locations(i).X, locations(i).Y, elevs(i)))
                         Next
-                        points = FromLatLon(pydatlst, 2)
+                        points = FromLatLon(GeoPts, 2)
                     Else
                         EchoString(ActEdt, "", True)
                         MsgBox("Web Service Returned Fewer Elevations Than Requested", MsgBoxStyle.Exclamation, Me.Text)

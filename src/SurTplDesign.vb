@@ -54,7 +54,7 @@ Public Class SurTplDesign
             UsrPyo.AddAllowedClass(GetType(Polyline2d), True)
             UsrPyo.AddAllowedClass(GetType(Polyline3d), True)
             Dim UsrPyr As PromptEntityResult = ActEdt.GetEntity(UsrPyo)
-            If UsrPyr.Status = 5100 Then
+            If UsrPyr.Status = PromptStatus.OK Then
                 Dim Ids As New List(Of ObjectId)
                 Dim Key As String = DateTimeKey(Nothing)
 

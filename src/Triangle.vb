@@ -564,8 +564,7 @@ Public Class Triangle
             Dim xp As Double = (_P2.Y - _P1.Y) * (_P3.Z - _P1.Z) - (_P3.Y - _P1.Y) * (_P2.Z - _P1.Z)
             Dim yp As Double = (_P2.Z - _P1.Z) * (_P3.X - _P1.X) - (_P3.Z - _P1.Z) * (_P2.X - _P1.X)
             Dim zp As Double = (_P2.X - _P1.X) * (_P3.Y - _P1.Y) - (_P3.X - _P1.X) * (_P2.Y - _P1.Y)
-            Dim tanP As Double = 100 * (Math.Pow(Math.Pow(xp, 2) + Math.Pow(yp, 2), 0.5) / zp)
-            Slope = tanP
+            Slope = 100 * (Math.Pow(Math.Pow(xp, 2) + Math.Pow(yp, 2), 0.5) / zp)
         End Get
     End Property
 End Class

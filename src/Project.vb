@@ -502,7 +502,7 @@ Public Module Project
 End Module
 
 Namespace HelpSupport
-    ''' <summary>The name MapPublish.2.vb imports as Project; it hands on to TorneTix.Project.</summary>
+    ''' <summary>The name MapPublish.Handlers.vb imports as Project; it hands on to TorneTix.Project.</summary>
     Public Module Project
         Public Function DwgCodeGet() As String
             Return Global.TorneTix.Project.DwgCodeGet()

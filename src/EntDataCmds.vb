@@ -13,31 +13,31 @@ Public Module EntDataCmds
 
     Public Sub Break()
         ActEdt.SetCommandHelp("")
-        Dim PromptSelectionOptions1 As New PromptEntityOptions(vbLf + "DS> Select Object to Break:")
-        PromptSelectionOptions1.SetRejectMessage(vbLf + "DS> Selection Error !")
-        Dim selectionRes2 As PromptEntityResult = ActEdt.GetEntity(PromptSelectionOptions1)
-        If selectionRes2.Status <> PromptStatus.OK Then Exit Sub
+        Dim PromptEntityOptions1 As New PromptEntityOptions(vbLf + "DS> Select Object to Break:")
+        PromptEntityOptions1.SetRejectMessage(vbLf + "DS> Selection Error !")
+        Dim entityRes1 As PromptEntityResult = ActEdt.GetEntity(PromptEntityOptions1)
+        If entityRes1.Status <> PromptStatus.OK Then Exit Sub
         Using trx1 As Transaction = ActDbs.TransactionManager.StartTransaction
             Dim MSpace1 As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
-            Dim Curve1 As Curve = TryCast(selectionRes2.ObjectId.GetObject(OpenMode.ForWrite), Curve)
+            Dim Curve1 As Curve = TryCast(entityRes1.ObjectId.GetObject(OpenMode.ForWrite), Curve)
             If Curve1 Is Nothing Then
                 EchoString(ActEdt, "DS> Selected object is not linear !!!", True)
                 ' Nothing has been changed at this point, so committing here only ends the
                 ' transaction.
                 trx1.Commit() : Exit Sub
             End If
-            Dim PromptSelectionOptions2 As New PromptPointOptions(vbCrLf + "DS> First Break Point:")
-            Dim PointResult1 As PromptPointResult = ActEdt.GetPoint(PromptSelectionOptions2)
+            Dim PromptPointOptions1 As New PromptPointOptions(vbCrLf + "DS> First Break Point:")
+            Dim PointResult1 As PromptPointResult = ActEdt.GetPoint(PromptPointOptions1)
             If PointResult1.Status <> PromptStatus.OK Then trx1.Commit() : Exit Sub
-            Dim PromptSelectionOptions3 As New PromptPointOptions(vbCrLf + "DS> Second Break Point:")
-            Dim PointResult2 As PromptPointResult = ActEdt.GetPoint(PromptSelectionOptions3)
+            Dim PromptPointOptions2 As New PromptPointOptions(vbCrLf + "DS> Second Break Point:")
+            Dim PointResult2 As PromptPointResult = ActEdt.GetPoint(PromptPointOptions2)
             If PointResult2.Status <> PromptStatus.OK Then trx1.Commit() : Exit Sub
             ' If a failure happens before the erase, the original object stays in the drawing.
             Try
                 ' The table names are read here, and the data is later read from the selected
                 ' object's id. This only works while the original still exists, so it has to come
                 ' before the erase below.
-                Dim sFldNames As List(Of String) = EntityData.TableList(selectionRes2.ObjectId)
+                Dim sDatKeys As List(Of String) = EntityData.TableList(entityRes1.ObjectId)
                 ' Passing False means the picked points are not projected onto an extension of the
                 ' curve, so both split points lie on the curve itself.
                 Dim bPnt1 As Point3d = Curve1.GetClosestPointTo(PointResult1.Value, False)
@@ -52,9 +52,9 @@ Public Module EntDataCmds
                     For Each Entity1 As DBObject In DBObjectCollection1
                         MSpace1.AppendEntity(Entity1)
                         trx1.AddNewlyCreatedDBObject(Entity1, True)
-                        For Each sFldName As String In sFldNames
-                            Dim DataD1 As Dictionary(Of String, String) = EntityData.GetDataDict(selectionRes2.ObjectId, sFldName)
-                            EntityData.SetDataDict(Entity1.ObjectId, sFldName, DataD1)
+                        For Each sDatKey As String In sDatKeys
+                            Dim DataD1 As Dictionary(Of String, String) = EntityData.GetDataDict(entityRes1.ObjectId, sDatKey)
+                            EntityData.SetDataDict(Entity1.ObjectId, sDatKey, DataD1)
                         Next
                     Next Entity1
                 End If
@@ -69,19 +69,19 @@ Public Module EntDataCmds
 
     Public Sub Copy()
         ActEdt.SetCommandHelp("")
-        Dim PromptSelectionOptions1 As New PromptEntityOptions(vbLf + "DS> Select Source Object:")
-        Dim selectionRes2 As PromptEntityResult = ActEdt.GetEntity(PromptSelectionOptions1)
-        If selectionRes2.Status <> PromptStatus.OK Then Exit Sub
+        Dim PromptEntityOptions1 As New PromptEntityOptions(vbLf + "DS> Select Source Object:")
+        Dim entityRes1 As PromptEntityResult = ActEdt.GetEntity(PromptEntityOptions1)
+        If entityRes1.Status <> PromptStatus.OK Then Exit Sub
         ActEdt.WriteMessage(vbLf + "DS> Select Target Objects ...")
         Dim FType1 As New List(Of TypedValue)
         ' A start filter of "*" matches every entity type, so the selection is not restricted.
         FType1.Add(New TypedValue(DxfCode.Start, "*"))
-        Dim antLayer As New SelectionFilter(FType1.ToArray)
-        Dim selectionRes3 As PromptSelectionResult = ActEdt.GetSelection(antLayer)
-        If selectionRes3.Status <> PromptStatus.OK Then Exit Sub
+        Dim SelFil As New SelectionFilter(FType1.ToArray)
+        Dim selectionRes1 As PromptSelectionResult = ActEdt.GetSelection(SelFil)
+        If selectionRes1.Status <> PromptStatus.OK Then Exit Sub
         Using trx1 As Transaction = ActDbs.TransactionManager.StartTransaction
-            For Each ObjId As ObjectId In selectionRes3.Value.GetObjectIds
-                EntityData.CopyData(selectionRes2.ObjectId, ObjId)
+            For Each ObjId As ObjectId In selectionRes1.Value.GetObjectIds
+                EntityData.CopyData(entityRes1.ObjectId, ObjId)
             Next
             trx1.Commit()
         End Using
@@ -93,8 +93,8 @@ Public Module EntDataCmds
         ActEdt.WriteMessage(vbLf + "DS> Select Objects ...")
         Dim FType1 As New List(Of TypedValue)
         FType1.Add(New TypedValue(DxfCode.Start, "*"))
-        Dim antLayer As New SelectionFilter(FType1.ToArray)
-        Dim selectionRes2 As PromptSelectionResult = ActEdt.GetSelection(antLayer)
+        Dim SelFil As New SelectionFilter(FType1.ToArray)
+        Dim selectionRes2 As PromptSelectionResult = ActEdt.GetSelection(SelFil)
         If selectionRes2.Status <> PromptStatus.OK Then Exit Sub
         Dim PromptKeywordOptions1 As New PromptKeywordOptions(vbCrLf + "DS> Remove Field Names:")
         PromptKeywordOptions1.Keywords.Add("Yes")
@@ -108,22 +108,22 @@ Public Module EntDataCmds
         GenRegistry.RegPutValue("MapWorks", sCommand, "RemFld", PromptResult1.StringResult)
         Using trx1 As Transaction = ActDbs.TransactionManager.StartTransaction
             For Each ObjId As ObjectId In selectionRes2.Value.GetObjectIds
-                Dim sFldNames As List(Of String) = EntityData.TableList(ObjId)
-                For Each sFldName As String In sFldNames
-                    Dim DataD1 As Dictionary(Of String, String) = EntityData.GetDataDict(ObjId, sFldName)
+                Dim sDatKeys As List(Of String) = EntityData.TableList(ObjId)
+                For Each sDatKey As String In sDatKeys
+                    Dim DataD1 As Dictionary(Of String, String) = EntityData.GetDataDict(ObjId, sDatKey)
                     ' "Yes" removes the whole table from the object. "No" keeps the field names
                     ' and blanks their values.
-                    If PromptResult1.StringResult = "Yes" Then EntityData.TableRemove(sFldName, ObjId)
+                    If PromptResult1.StringResult = "Yes" Then EntityData.TableRemove(sDatKey, ObjId)
                     If PromptResult1.StringResult = "No" Then
                         Dim DataD2 As New Dictionary(Of String, String)
                         For Each kvPair As KeyValuePair(Of String, String) In DataD1
                             DataD2.Add(kvPair.Key, "")
                         Next kvPair
-                        EntityData.SetDataDict(ObjId, sFldName, DataD2)
+                        EntityData.SetDataDict(ObjId, sDatKey, DataD2)
                     End If
                     ' This counts once per data table on each object, not once per object.
                     iDatCnt += 1
-                Next sFldName
+                Next sDatKey
             Next ObjId
             trx1.Commit()
         End Using
@@ -135,15 +135,15 @@ Public Module EntDataCmds
         ActEdt.WriteMessage(vbLf + "DS> Select Objects ...")
         Dim FType1 As New List(Of TypedValue)
         FType1.Add(New TypedValue(DxfCode.Start, "*"))
-        Dim antLayer As New SelectionFilter(FType1.ToArray)
-        Dim selectionRes2 As PromptSelectionResult = ActEdt.GetSelection(antLayer)
+        Dim SelFil As New SelectionFilter(FType1.ToArray)
+        Dim selectionRes2 As PromptSelectionResult = ActEdt.GetSelection(SelFil)
         If selectionRes2.Status <> PromptStatus.OK Then Exit Sub
         Dim iElevCnt As Integer = 0
         Using trx1 As Transaction = ActDbs.TransactionManager.StartTransaction
             Dim MSpace1 As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
             ' Only the first table name is used to build the field list and to read values.
-            Dim sFldNames As List(Of String) = EntityData.TableList(ObjectId.Null)
-            Dim sList As List(Of String) = GenDataTable.Names(EntityData.FieldList(sFldNames(0)))
+            Dim sDatKeys As List(Of String) = EntityData.TableList(ObjectId.Null)
+            Dim sList As List(Of String) = GenDataTable.Names(EntityData.FieldList(sDatKeys(0)))
             ' The list is sorted before it is shown, so the choice number matches the order the
             ' user sees.
             sList.Sort()
@@ -152,7 +152,7 @@ Public Module EntDataCmds
             Dim sKey As String = sList(PromptIntegerResult1.Value - 1)
             For Each ObjId As ObjectId In selectionRes2.Value.GetObjectIds
                 Dim Entity1 As Entity = ObjId.GetObject(OpenMode.ForWrite)
-                Dim DataD1 As Dictionary(Of String, String) = EntityData.GetDataDict(ObjId, sFldNames(0))
+                Dim DataD1 As Dictionary(Of String, String) = EntityData.GetDataDict(ObjId, sDatKeys(0))
                 ' Objects that lack the chosen field are left at their current elevation and are
                 ' not counted.
                 If DataD1.ContainsKey(sKey) Then
@@ -171,14 +171,14 @@ Public Module EntDataCmds
         ActEdt.WriteMessage(vbLf + "DS> Select Objects to Explode ...")
         Dim FType1 As New List(Of TypedValue)
         FType1.Add(New TypedValue(DxfCode.Start, "*"))
-        Dim antLayer As New SelectionFilter(FType1.ToArray)
-        Dim selectionRes2 As PromptSelectionResult = ActEdt.GetSelection(antLayer)
+        Dim SelFil As New SelectionFilter(FType1.ToArray)
+        Dim selectionRes2 As PromptSelectionResult = ActEdt.GetSelection(SelFil)
         If selectionRes2.Status <> PromptStatus.OK Then Exit Sub
         Using trx1 As Transaction = ActDbs.TransactionManager.StartTransaction
             Dim MSpace1 As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
             For Each ObjId As ObjectId In selectionRes2.Value.GetObjectIds
                 Dim SFigure1 As Entity = ObjId.GetObject(OpenMode.ForWrite)
-                Dim sFldNames As List(Of String) = EntityData.TableList(ObjId)
+                Dim sDatKeys As List(Of String) = EntityData.TableList(ObjId)
                 ' Each object gets its own Try block, so a failure on one object does not stop the
                 ' others.
                 Try
@@ -188,12 +188,12 @@ Public Module EntDataCmds
                     If DBObjectCollection1.Count > 0 Then
                         For Each Entity1 As DBObject In DBObjectCollection1
                             MSpace1.AppendEntity(Entity1) : trx1.AddNewlyCreatedDBObject(Entity1, True)
-                            For Each sFldName As String In sFldNames
-                                Dim DataD1 As Dictionary(Of String, String) = EntityData.GetDataDict(ObjId, sFldName)
+                            For Each sDatKey As String In sDatKeys
+                                Dim DataD1 As Dictionary(Of String, String) = EntityData.GetDataDict(ObjId, sDatKey)
                                 ' Data is copied from the original id, which stays valid until the
                                 ' erase that follows the loop.
                                 EntityData.CopyData(ObjId, Entity1.ObjectId)
-                            Next sFldName
+                            Next sDatKey
                         Next Entity1
                         SFigure1.Erase()
                     End If
@@ -209,8 +209,8 @@ Public Module EntDataCmds
         ActEdt.WriteMessage(vbLf + "DS> Select Objects to Evaluate ...")
         Dim FType1 As New List(Of TypedValue)
         FType1.Add(New TypedValue(DxfCode.Start, "*"))
-        Dim antLayer As New SelectionFilter(FType1.ToArray)
-        Dim selectionRes1 As PromptSelectionResult = ActEdt.GetSelection(antLayer)
+        Dim SelFil As New SelectionFilter(FType1.ToArray)
+        Dim selectionRes1 As PromptSelectionResult = ActEdt.GetSelection(SelFil)
         If selectionRes1.Status <> PromptStatus.OK Then Exit Sub
         Dim PromptStringOptions1 As New PromptStringOptions(vbCrLf + "DS> Field Name: ")
         ' The default "*" makes the Like test below accept every field name.
@@ -226,9 +226,9 @@ Public Module EntDataCmds
         Using trx1 As Transaction = ActDbs.TransactionManager.StartTransaction
             Dim MSpace As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
             For Each ObjId As ObjectId In selectionRes1.Value.GetObjectIds
-                Dim sFldNames As List(Of String) = EntityData.TableList(ObjId)
-                For Each sFldName As String In sFldNames
-                    Dim DataD1 As Dictionary(Of String, String) = EntityData.GetDataDict(ObjId, sFldName)
+                Dim sDatKeys As List(Of String) = EntityData.TableList(ObjId)
+                For Each sDatKey As String In sDatKeys
+                    Dim DataD1 As Dictionary(Of String, String) = EntityData.GetDataDict(ObjId, sDatKey)
                     If DataD1.Count > 0 Then
                         For Each kvPair As KeyValuePair(Of String, String) In DataD1
                             Dim sName As String = kvPair.Key : Dim sData As String = kvPair.Value
@@ -243,7 +243,7 @@ Public Module EntDataCmds
                             End If
                         Next kvPair
                     End If
-                Next sFldName
+                Next sDatKey
             Next ObjId
             trx1.Commit()
         End Using
@@ -267,34 +267,34 @@ Public Module EntDataCmds
         ActEdt.WriteMessage(vbLf + "DS> Select Objects to Evaluate ...")
         Dim FType1 As New List(Of TypedValue)
         FType1.Add(New TypedValue(DxfCode.Start, "*"))
-        Dim antLayer As New SelectionFilter(FType1.ToArray)
-        Dim selectionRes2 As PromptSelectionResult = ActEdt.GetSelection(antLayer)
+        Dim SelFil As New SelectionFilter(FType1.ToArray)
+        Dim selectionRes2 As PromptSelectionResult = ActEdt.GetSelection(SelFil)
         If selectionRes2.Status <> PromptStatus.OK Then Exit Sub
-        Dim sCntX As Integer = 0
+        Dim iSelCnt As Integer = 0
         Using trx1 As Transaction = ActDbs.TransactionManager.StartTransaction
             For Each ObjId As ObjectId In selectionRes2.Value.GetObjectIds
                 ' The flag is reset for each object, so one object's result never carries over to
                 ' the next.
                 Dim bSelect As Boolean = (PromptResult1.StringResult = "Absent")
-                Dim sFlds As List(Of String) = EntityData.TableList(ObjId)
-                For Each sField As String In sFlds
-                    Dim DataD1 As Dictionary(Of String, String) = EntityData.GetDataDict(ObjId, sField)
+                Dim sDatKeys As List(Of String) = EntityData.TableList(ObjId)
+                For Each sDatKey As String In sDatKeys
+                    Dim DataD1 As Dictionary(Of String, String) = EntityData.GetDataDict(ObjId, sDatKey)
                     If DataD1.Count > 0 Then
                         Select Case PromptResult1.StringResult
                             Case "Present" : bSelect = IIf(DataD1.Count > 0, True, False)
                             Case "Absent" : bSelect = IIf(DataD1.Count = 0, True, False) : Exit Select
                         End Select
                     End If
-                Next sField
+                Next sDatKey
                 Dim Entity1 As Entity = ObjId.GetObject(OpenMode.ForWrite)
                 ' Objects that do not qualify are explicitly unhighlighted, which clears any
                 ' highlight left by an earlier run.
                 If bSelect = True Then Entity1.Highlight() Else Entity1.Unhighlight()
-                sCntX += IIf(bSelect = True, 1, 0)
+                iSelCnt += IIf(bSelect = True, 1, 0)
             Next ObjId
             trx1.Commit()
         End Using
-        EchoString(ActEdt, "DS> " + sCntX.ToString + " Qualifying Objects Found.", True)
+        EchoString(ActEdt, "DS> " + iSelCnt.ToString + " Qualifying Objects Found.", True)
     End Sub
 
 End Module

@@ -45,7 +45,7 @@ Public Class EntDataLabel
                 End If
                 ' The application name must be registered before XData using it is attached below.
                 RegAppAdd(ActDbs, AppNam)
-                Dim Cnt As Integer = 0 : Dim Now As Integer, Sve As Integer
+                Dim Cnt As Integer = 0 : Dim CurPct As Integer, Sve As Integer
                 ' MText reads "\P" as a paragraph break, so each template line becomes its own
                 ' line in every label; this is done once, before any field values are substituted.
                 Dim Tpl As String = DatTpl.Text.Replace(Chr(13) & Chr(10), "\P")
@@ -85,10 +85,10 @@ Public Class EntDataLabel
                     End If
                     ' The bar gets 100 steps and is bumped only when the whole percentage changes.
                     ' For example, with 250 objects, the 3rd gives 1.2, stored as 1.
-                    Cnt += 1 : Now = Cnt / ObjIdL.Count * 100
-                    If Now <> Sve Then
+                    Cnt += 1 : CurPct = Cnt / ObjIdL.Count * 100
+                    If CurPct <> Sve Then
                         ProgressBump(ActEdt)
-                        Sve = Now : DoEvents()
+                        Sve = CurPct : DoEvents()
                     End If
                 Next
                 ProgressStop(ActEdt)

@@ -21,9 +21,9 @@ Module EpaSwmmCmdUtils
         Dim SelIdList As List(Of Teigha.DatabaseServices.ObjectId) = New List(Of Teigha.DatabaseServices.ObjectId)(SS.Value.GetObjectIds())
 
         Dim AreaIdNames As List(Of String) = New List(Of String)
-        Dim AreaNames As New Dictionary(Of String, Double)(StringComparer.CurrentCultureIgnoreCase)
+        Dim AreaValues As New Dictionary(Of String, Double)(StringComparer.CurrentCultureIgnoreCase)
         Dim AreaPoints As New Dictionary(Of String, List(Of Teigha.Geometry.Point3d))(StringComparer.CurrentCultureIgnoreCase)
-        Dim AreaEquaiv As New Dictionary(Of String, Dictionary(Of String, String))(StringComparer.CurrentCultureIgnoreCase)
+        Dim AreaData As New Dictionary(Of String, Dictionary(Of String, String))(StringComparer.CurrentCultureIgnoreCase)
 
         SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Evaluating (" & SelIdList.Count & ") Objects ... ", False)
         ' Lets the prompt echo appear before the loop runs.
@@ -41,9 +41,9 @@ Module EpaSwmmCmdUtils
                     Case "AcDbPolyline"
                         Dim ObjPLin As Teigha.DatabaseServices.Polyline = DirectCast(TmpObjId.GetObject(Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.Polyline)
                         For Each Table As String In EntityData.TableList(ObjPLin.ObjectId)
-                            Dim Credentials As Dictionary(Of String, String) = EntityData.GetDataDict(ObjPLin.ObjectId, Table)
-                            If Credentials.ContainsKey("Name") Then
-                                AreaId = Credentials("Name").ToUpper : Exit For
+                            Dim DataDict As Dictionary(Of String, String) = EntityData.GetDataDict(ObjPLin.ObjectId, Table)
+                            If DataDict.ContainsKey("Name") Then
+                                AreaId = DataDict("Name").ToUpper : Exit For
                             End If
                         Next
                         ' A name repeated across polylines keeps only the first polyline's area
@@ -52,7 +52,7 @@ Module EpaSwmmCmdUtils
                         ' dictionary keys, and the Add calls below cannot hit a duplicate key.
                         If Not AreaIdNames.Contains(AreaId) Then
                             AreaIdNames.Add(AreaId)
-                            AreaNames.Add(AreaId, ObjPLin.Area)
+                            AreaValues.Add(AreaId, ObjPLin.Area)
                             AreaPoints.Add(AreaId, SupExtEntity.Points(ObjPLin, 0))
                         End If
 
@@ -61,8 +61,8 @@ Module EpaSwmmCmdUtils
                 Dim TableList As List(Of String) = EntityData.TableList(TmpObjId)
                 ' Attributes come only from the first attached table, even when "Name" was found
                 ' in a later one. The first object seen with a given ID wins.
-                If TableList.Count > 0 AndAlso Not AreaEquaiv.ContainsKey(AreaId) Then
-                    AreaEquaiv.Add(AreaId, EntityData.GetDataDict(TmpObjId, TableList.Item(0)))
+                If TableList.Count > 0 AndAlso Not AreaData.ContainsKey(AreaId) Then
+                    AreaData.Add(AreaId, EntityData.GetDataDict(TmpObjId, TableList.Item(0)))
                 End If
             Next
             ' Commits the transaction that was opened for reading the selected objects.
@@ -159,7 +159,7 @@ Module EpaSwmmCmdUtils
                     For Each AreaName As String In AreaIdNames
                         Dim TmpStr As String = ""
 
-                        Dim TmpVal As Double = GenDouble.DivideBy(AreaNames.Item(AreaName), AreaDiv)
+                        Dim TmpVal As Double = GenDouble.DivideBy(AreaValues.Item(AreaName), AreaDiv)
                         TmpStr = TmpVal.ToString("0.000", System.Globalization.CultureInfo.InvariantCulture)
 
                         ' These defaults are written when a subcatchment has no data or lacks a
@@ -173,19 +173,19 @@ Module EpaSwmmCmdUtils
                         Dim SlopeTag As String = "%Slope"
                         Dim Width As String = "0"
                         Dim WidthTag = "Width"
-                        If AreaEquaiv.ContainsKey(AreaName) Then
-                            Dim Credentials As Dictionary(Of String, String) = AreaEquaiv.Item(AreaName)
-                            If Credentials.ContainsKey(PImpcTag) Then
-                                Pimpe = Credentials.Item(PImpcTag)
+                        If AreaData.ContainsKey(AreaName) Then
+                            Dim DataDict As Dictionary(Of String, String) = AreaData.Item(AreaName)
+                            If DataDict.ContainsKey(PImpcTag) Then
+                                Pimpe = DataDict.Item(PImpcTag)
                             End If
-                            If Credentials.ContainsKey(OutleTag) Then
-                                Outle = Credentials.Item(OutleTag)
+                            If DataDict.ContainsKey(OutleTag) Then
+                                Outle = DataDict.Item(OutleTag)
                             End If
-                            If Credentials.ContainsKey(SlopeTag) Then
-                                Slope = Credentials.Item(SlopeTag)
+                            If DataDict.ContainsKey(SlopeTag) Then
+                                Slope = DataDict.Item(SlopeTag)
                             End If
-                            If Credentials.ContainsKey(WidthTag) Then
-                                Width = Credentials.Item(WidthTag)
+                            If DataDict.ContainsKey(WidthTag) Then
+                                Width = DataDict.Item(WidthTag)
                             End If
                         End If
 

@@ -68,17 +68,17 @@ Public Class EpaSwmmImport
 
 					DasNam = DasNam.Replace("<Name>", PgoGon.Key)
 					If DatSet.Tables.Contains("SUBCATCHMENTS") Then
-						Dim Tmp7Db = DatSet.Tables("SUBCATCHMENTS")
-						Dim Tmp7Drs As DataRow() = Tmp7Db.Select("Name = '" & PgoGon.Key.Replace("'", "''") & "'")
+						Dim SubTab = DatSet.Tables("SUBCATCHMENTS")
+						Dim SubRows As DataRow() = SubTab.Select("Name = '" & PgoGon.Key.Replace("'", "''") & "'")
 						' Attributes and leader data are used only when exactly one row matches
 						' the name.
-						If Tmp7Drs.Length = 1 Then
+						If SubRows.Length = 1 Then
 							Dim HndStr As String = PolId.Handle.Value.ToString("X")
 							Dim TmpDtr As DataRow = DasTab.Rows.Add(HndStr)
-							For Each Col As DataColumn In Tmp7Db.Columns
+							For Each Col As DataColumn In SubTab.Columns
 								Dim TmpNam As String = Col.ColumnName
-								If Not IsDBNull(Tmp7Drs(0).Item(TmpNam)) Then
-									Dim TmpVal As String = CStr(Tmp7Drs(0).Item(TmpNam))
+								If Not IsDBNull(SubRows(0).Item(TmpNam)) Then
+									Dim TmpVal As String = CStr(SubRows(0).Item(TmpNam))
 									If DasTab.Columns.Contains(TmpNam) Then TmpDtr.Item(TmpNam) = TmpVal
 									' Each "<Column>" placeholder takes the value, and a null
 									' value leaves its placeholder in the text.
@@ -86,7 +86,7 @@ Public Class EpaSwmmImport
 								End If
 								If TmpNam.Equals("Name") Then
 									' Item(0) is the Name column, since Name is the first header.
-									Dim NamStr As String = CStr(Tmp7Drs(0).Item(0))
+									Dim NamStr As String = CStr(SubRows(0).Item(0))
 									If DasDic.ContainsKey(NamStr) AndAlso CrdDic.ContainsKey(DasDic(NamStr)) Then InsPnt = CrdDic(DasDic(NamStr))
 								End If
 							Next

@@ -113,9 +113,9 @@ Public Module ExtProperties
 
                             'check the handle valid to oid and type
 
-                            Dim Pi() As PropertyInfo = Ent.GetType.GetProperties
+                            Dim PiAry() As PropertyInfo = Ent.GetType.GetProperties
                             Dim PiDict As New Dictionary(Of String, PropertyInfo)
-                            For Each p In Pi
+                            For Each p In PiAry
                                 PiDict.Add(p.Name, p)
                             Next
                             ' Starts at 1 because Handle is always the first key added, so it is

@@ -53,7 +53,7 @@ Public Module DrwParkMod
                         Dim prompt_opts_double As PromptDoubleOptions = New PromptDoubleOptions(vbNewLine & "DS> Stall Length:")
                         prompt_opts_double.DefaultValue = Default_StallLength
                         Dim prompt_resu_double As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(prompt_opts_double)
-                        If CType(prompt_resu_double.Status, IntelliCAD.EditorInput.PromptStatus) = IntelliCAD.EditorInput.PromptStatus.OK Then
+                        If prompt_resu_double.Status = IntelliCAD.EditorInput.PromptStatus.OK Then
                             Default_StallLength = prompt_resu_double.Value
                         End If
                     Case "PARAMS"
@@ -92,7 +92,7 @@ Public Module DrwParkMod
                         filterlist.Add(New TypedValue(DxfCode.Operator, "AND>"))
                         Dim the_filter As New SelectionFilter(filterlist.ToArray)
                         Dim the_result As PromptSelectionResult = SupExtEditor.ActEdt.GetSelection(the_filter)
-                        If (CType(the_result.Status, IntelliCAD.EditorInput.PromptStatus) = IntelliCAD.EditorInput.PromptStatus.OK) Then
+                        If (the_result.Status = IntelliCAD.EditorInput.PromptStatus.OK) Then
                             Dim stall_area_tot As Double = 0
                             Dim stall_count_tot As Integer = 0
                             ' The transaction is needed to open the selected references. It only
@@ -138,14 +138,14 @@ Public Module DrwParkMod
                         Dim prompt_opts_double As PromptDoubleOptions = New PromptDoubleOptions(vbNewLine & "DS> Stripe Width:")
                         prompt_opts_double.DefaultValue = Default_StripeWidth
                         Dim prompt_resu_double As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(prompt_opts_double)
-                        If CType(prompt_resu_double.Status, IntelliCAD.EditorInput.PromptStatus) = IntelliCAD.EditorInput.PromptStatus.OK Then
+                        If prompt_resu_double.Status = IntelliCAD.EditorInput.PromptStatus.OK Then
                             Default_StripeWidth = prompt_resu_double.Value
                         End If
                     Case "WIDTH"
                         Dim prompt_opts_double As PromptDoubleOptions = New PromptDoubleOptions(vbNewLine & "DS> Stall Width:")
                         prompt_opts_double.DefaultValue = Default_StallWidth
                         Dim prompt_resu_double As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(prompt_opts_double)
-                        If CType(prompt_resu_double.Status, IntelliCAD.EditorInput.PromptStatus) = IntelliCAD.EditorInput.PromptStatus.OK Then
+                        If prompt_resu_double.Status = IntelliCAD.EditorInput.PromptStatus.OK Then
                             Default_StallWidth = prompt_resu_double.Value
                         End If
                     ' Of the offered keywords, only Double and Single fall through to here.

@@ -18,7 +18,7 @@ Public Class DrwTxtAlongForm
 
     Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Applied on Load so the dialog is themed before it first paints.
-        If SupExtEditor.DarkTheme(SupExtEditor.ActEdt()) Then GenForms.SetDark(CType(Me, Control), AppSupport.AppUseBlu)
+        If SupExtEditor.DarkTheme(SupExtEditor.ActEdt()) Then GenForms.SetDark(Me, AppSupport.AppUseBlu)
     End Sub
 
     Private Sub MainForm_Shown(sender As System.Object, e As System.EventArgs) Handles Me.Shown

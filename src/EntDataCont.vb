@@ -255,7 +255,7 @@ Public Class EntDataCont
 
     Private Sub MainForm_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         If DarkTheme(SupExtEditor.ActEdt()) Then
-            SupExt.GenForms.SetDark(CType(Me, Control), AppSupport.AppUseBlu)
+            SupExt.GenForms.SetDark(Me, AppSupport.AppUseBlu)
         End If
         'Add AppLabel here ... assuming main form
         If Not System.Diagnostics.Debugger.IsAttached Then

@@ -275,8 +275,8 @@ Module EpaSwmmCmdUtils
                     For Each AreaName As String In AreaIdNames
                         Dim PointList As List(Of Teigha.Geometry.Point3d) = AreaPoints.Item(AreaName)
                         For Each TmpPnt As Teigha.Geometry.Point3d In PointList
-                            Dim TmpStrX As String = CStr(TmpPnt.X.ToString("0.000", System.Globalization.CultureInfo.InvariantCulture))
-                            Dim TmpStrY As String = CStr(TmpPnt.Y.ToString("0.000", System.Globalization.CultureInfo.InvariantCulture))
+                            Dim TmpStrX As String = TmpPnt.X.ToString("0.000", System.Globalization.CultureInfo.InvariantCulture)
+                            Dim TmpStrY As String = TmpPnt.Y.ToString("0.000", System.Globalization.CultureInfo.InvariantCulture)
                             writer.Write(LeftSet(AreaName, 16, " ") & vbTab)
                             writer.Write(LeftSet(TmpStrX, 18, " ") & vbTab)
                             writer.Write(LeftSet(TmpStrY, 18, " "))

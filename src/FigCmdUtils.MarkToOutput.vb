@@ -179,7 +179,7 @@ Partial Module FigCmdUtils
 
                             Case "Dot"
                                 For Each p3d As Point3d In lst3dp
-                                    SupExtEditor.DrawDot(SupExtEditor.ActEdt(), p3d, CInt(SymSiz))
+                                    SupExtEditor.DrawDot(SupExtEditor.ActEdt(), p3d, SymSiz)
                                 Next p3d
 
                             Case "Point"
@@ -191,23 +191,23 @@ Partial Module FigCmdUtils
                                         If lstInt(ii) >= 0 Then
                                             SupExtEditor.DrawPointer(SupExtEditor.ActEdt(), lst3dp(ii), lstInt(ii), SymSiz)
                                         Else
-                                            SupExtEditor.DrawPlus(SupExtEditor.ActEdt(), lst3dp(ii), CInt(SymSiz))
+                                            SupExtEditor.DrawPlus(SupExtEditor.ActEdt(), lst3dp(ii), SymSiz)
                                         End If
                                     Next ii
                                 Else
                                     For Each p3d As Point3d In lst3dp
-                                        SupExtEditor.DrawPlus(SupExtEditor.ActEdt(), p3d, CInt(SymSiz))
+                                        SupExtEditor.DrawPlus(SupExtEditor.ActEdt(), p3d, SymSiz)
                                     Next p3d
                                 End If
 
                             Case "Square"
                                 For Each p3d As Point3d In lst3dp
-                                    SupExtEditor.DrawSquare(SupExtEditor.ActEdt(), p3d, CInt(SymSiz))
+                                    SupExtEditor.DrawSquare(SupExtEditor.ActEdt(), p3d, SymSiz)
                                 Next p3d
 
                             Case "Triangle"
                                 For Each p3d As Point3d In lst3dp
-                                    SupExtEditor.DrawTriangle(SupExtEditor.ActEdt(), p3d, CInt(SymSiz))
+                                    SupExtEditor.DrawTriangle(SupExtEditor.ActEdt(), p3d, SymSiz)
                                 Next p3d
 
                         End Select

@@ -26,9 +26,7 @@ Public Module ExtCircularArc
     Public Function ArcLength(ByVal CirArc As CircularArc2d) As Double
 
         ' Radius 10 with a sweep of π/2 gives 15.708.
-        Dim ArcLen As Double = CirArc.Radius * CirArc.EndAngle
-
-        Return ArcLen
+        Return CirArc.Radius * CirArc.EndAngle
 
     End Function
     '---------------------------------------------------------------------------------------------
@@ -61,8 +59,7 @@ Public Module ExtCircularArc
     Public Function ChordDistance(ByVal CirArc As CircularArc2d) As Double
 
         ' Radius 10 with a sweep of π/2 gives a chord of 14.142.
-        Dim ChdLen As Double = 2 * CirArc.Radius * Math.Sin(CirArc.EndAngle * 0.5)
-        Return ChdLen
+        Return 2 * CirArc.Radius * Math.Sin(CirArc.EndAngle * 0.5)
 
     End Function
     <System.Runtime.CompilerServices.Extension>
@@ -84,8 +81,7 @@ Public Module ExtCircularArc
         Dim CntPt2d As Point2d = CirArc.Center
         Dim MidPt2d As Point2d = CirArc.EvaluatePoint(CirArc.EndAngle * 0.5)
         ' Points from the center through the arc middle, toward the outside of the curve.
-        Dim PrmDir As Double = CntPt2d.To3D.Azimuth(MidPt2d.To3D)
-        Return PrmDir
+        Return CntPt2d.To3D.Azimuth(MidPt2d.To3D)
 
 
     End Function
@@ -113,9 +109,7 @@ Public Module ExtCircularArc
     Public Function MiddleOrdinate(ByVal CirArc As CircularArc2d) As Double
 
         ' Radius 10 with a sweep of π/2 gives 2.929.
-        Dim MidOrd As Double = CirArc.Radius * (1 - Math.Cos(CirArc.EndAngle * 0.5))
-
-        Return MidOrd
+        Return CirArc.Radius * (1 - Math.Cos(CirArc.EndAngle * 0.5))
 
     End Function
     <System.Runtime.CompilerServices.Extension>
@@ -131,9 +125,7 @@ Public Module ExtCircularArc
 
         ' Radius times tan of half the sweep: radius 10 with a sweep of π/2 gives 10. Near a sweep
         ' of π the cosine approaches 0 and the length grows without bound.
-        Dim TanLen As Double = Math.Abs(Math.Sin(CirArc.EndAngle * 0.5) / Math.Cos(CirArc.EndAngle * 0.5) * CirArc.Radius)
-
-        Return TanLen
+        Return Math.Abs(Math.Sin(CirArc.EndAngle * 0.5) / Math.Cos(CirArc.EndAngle * 0.5) * CirArc.Radius)
 
     End Function
     <System.Runtime.CompilerServices.Extension>
@@ -147,8 +139,7 @@ Public Module ExtCircularArc
         Dim MulPrm As Double = Math.Tan(CirArc.EndAngle * 0.25)
         ' (1/t − t)/2 with t = tan(sweep/4) is the cotangent of half the sweep: a quarter circle
         ' gives t = 0.4142 and a result of 1. A sweep of 0 makes t zero.
-        Dim TanLen As Double = (1 / MulPrm - MulPrm) * 0.5
-        Return TanLen
+        Return (1 / MulPrm - MulPrm) * 0.5
 
     End Function
     <System.Runtime.CompilerServices.Extension>
@@ -193,15 +184,13 @@ Public Module ExtCircularArc
     <System.Runtime.CompilerServices.Extension>
     Public Function ChordAzimuth(ByVal CirArc As CircularArc3d) As Double
 
-        Dim ChdDir As Double = SupExtMath.Azimuth(CirArc.StartPoint, CirArc.EndPoint)
-        Return ChdDir
+        Return SupExtMath.Azimuth(CirArc.StartPoint, CirArc.EndPoint)
 
     End Function
     <System.Runtime.CompilerServices.Extension>
     Public Function ChordDistance(ByVal CirArc As CircularArc3d) As Double
 
-        Dim ChdLen As Double = 2 * CirArc.Radius * Math.Sin(CirArc.EndAngle * 0.5)
-        Return ChdLen
+        Return 2 * CirArc.Radius * Math.Sin(CirArc.EndAngle * 0.5)
 
     End Function
     <System.Runtime.CompilerServices.Extension>
@@ -257,8 +246,7 @@ Public Module ExtCircularArc
     <System.Runtime.CompilerServices.Extension>
     Public Function MiddleOrdinate(ByVal CirArc As CircularArc3d) As Double
 
-        Dim MidOrd As Double = CirArc.Radius * (1 - Math.Cos(CirArc.EndAngle * 0.5))
-        Return MidOrd
+        Return CirArc.Radius * (1 - Math.Cos(CirArc.EndAngle * 0.5))
 
     End Function
 
@@ -427,9 +415,7 @@ Public Module ExtCircularArc
     <System.Runtime.CompilerServices.Extension>
     Public Function TangentLength(ByVal CirArc As CircularArc3d) As Double
 
-        Dim TanLen As Double = Math.Abs(Math.Sin(CirArc.EndAngle * 0.5) / Math.Cos(CirArc.EndAngle * 0.5) * CirArc.Radius)
-
-        Return TanLen
+        Return Math.Abs(Math.Sin(CirArc.EndAngle * 0.5) / Math.Cos(CirArc.EndAngle * 0.5) * CirArc.Radius)
 
     End Function
     <System.Runtime.CompilerServices.Extension>

@@ -67,12 +67,12 @@ Public Module ExtCircularArc
 
         ' The middle point is needed because the two ends alone cannot tell which way the arc
         ' turns.
-        Dim TmpPnt2d = New List(Of Point3d)
-        TmpPnt2d.Add(CirArc.StartPoint.To3D)
-        TmpPnt2d.Add(CirArc.ArcMidPoint.To3D)
-        TmpPnt2d.Add(CirArc.EndPoint.To3D)
+        Dim PntLst = New List(Of Point3d)
+        PntLst.Add(CirArc.StartPoint.To3D)
+        PntLst.Add(CirArc.ArcMidPoint.To3D)
+        PntLst.Add(CirArc.EndPoint.To3D)
 
-        Return TmpPnt2d.Clockwise
+        Return PntLst.Clockwise
 
     End Function
     <System.Runtime.CompilerServices.Extension>
@@ -271,21 +271,21 @@ Public Module ExtCircularArc
     <System.Runtime.CompilerServices.Extension>
     Public Function Points(ByVal CirArc As CircularArc3d, Optional ByVal MidOrd As Double = 10 / 100) As List(Of Point3d)
 
-        ' TmpAng is the arc length of a piece whose middle ordinate equals MidOrd: radius 10 and
+        ' PceLen is the arc length of a piece whose middle ordinate equals MidOrd: radius 10 and
         ' MidOrd 0.1 give 2·acos(0.99) = 0.2831 radians, times 10 = 2.831. A MidOrd above twice
         ' the radius puts acos out of range.
-        Dim TmpAng As Double = CirArc.Radius * 2 * GenMath.ArcCosine((CirArc.Radius - MidOrd) / CirArc.Radius)
+        Dim PceLen As Double = CirArc.Radius * 2 * GenMath.ArcCosine((CirArc.Radius - MidOrd) / CirArc.Radius)
         Dim TotAng As Double = CirArc.EndAngle
-        Dim TotSeg As Double = CirArc.ArcLength3D()
-        ' Fix truncates the piece count, so each step spans at least TmpAng; SegLen is that step
+        Dim TotLen As Double = CirArc.ArcLength3D()
+        ' Fix truncates the piece count, so each step spans at least PceLen; SegAng is that step
         ' in radians.
-        Dim SegLen As Double = TotAng / Fix(TotSeg / TmpAng)
+        Dim SegAng As Double = TotAng / Fix(TotLen / PceLen)
 
         Dim TotPntLst = New List(Of Point3d)
 
         ' Starts one step in and stops just short of EndAngle, so only interior points are
         ' returned; the start and end points are left out.
-        For i As Double = SegLen To CirArc.EndAngle - 0.0000001 Step SegLen
+        For i As Double = SegAng To CirArc.EndAngle - 0.0000001 Step SegAng
             TotPntLst.Add(CirArc.EvaluatePoint(i))
         Next i
 

@@ -313,25 +313,17 @@ Public Module ExtCircularArc
     <System.Runtime.CompilerServices.Extension>
     Public Function SecantArea(ByVal CirArc As CircularArc3d) As Double
 
-        Dim Result As Double
-
         ' R²·θ/2, the area between the two radii and the arc: radius 10 with a sweep of π/2 gives
         ' 78.54.
-        Result = Math.Abs((CirArc.Radius * CirArc.Radius * CirArc.EndAngle) / 2)
-
-        Return Result
+        Return Math.Abs((CirArc.Radius * CirArc.Radius * CirArc.EndAngle) / 2)
 
     End Function
     <System.Runtime.CompilerServices.Extension>
     Public Function SegmentArea(ByVal CirArc As CircularArc3d) As Double
 
-        Dim Result As Double
-
         ' The area between chord and arc, R²·(θ − sinθ)/2: radius 10 with a sweep of π/2 gives
         ' 28.54.
-        Result = Math.Abs((CirArc.Radius * CirArc.Radius * (CirArc.EndAngle - Math.Sin(CirArc.EndAngle))) / 2)
-
-        Return Result
+        Return Math.Abs((CirArc.Radius * CirArc.Radius * (CirArc.EndAngle - Math.Sin(CirArc.EndAngle))) / 2)
 
     End Function
     <System.Runtime.CompilerServices.Extension>

@@ -75,11 +75,11 @@ Public Class ProjectJig
         End If
     End Function
     Public Function Run() As PromptStatus
-        Dim XDg As PromptResult = SupExtEditor.ActEdt.Drag(Me)
+        Dim DrgRes As PromptResult = SupExtEditor.ActEdt.Drag(Me)
         ' MODEMACRO is cleared whatever the drag status is, so the readout never outlives the
         ' command.
         Application.SetSystemVariable("MODEMACRO", "")
-        Return XDg.Status
+        Return DrgRes.Status
     End Function
 End Class
 Partial Module FigCmdUtils
@@ -98,21 +98,21 @@ Partial Module FigCmdUtils
             Dim PmtDbl As New PromptDoubleOptions("" & vbCrLf & "DS> Deflection Angle:")
             PmtDbl.AllowNone = True
             PmtDbl.DefaultValue = DotNetSupp.GenRegistry.RegGetValue("MapWorks", "FigVtxWed", "DefAng", 2.0)
-            Dim DufAng As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(PmtDbl)
-            If DufAng.Status = PromptStatus.OK Then
-                Dim PmtDbx As New PromptDoubleOptions("" & vbCrLf & "DS> Minimum Distance:")
-                PmtDbx.AllowNone = True
-                PmtDbx.DefaultValue = DotNetSupp.GenRegistry.RegGetValue("MapWorks", "FigVtxWed", "MinDis", 5.0)
-                Dim MinDis As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(PmtDbx)
+            Dim DefAng As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(PmtDbl)
+            If DefAng.Status = PromptStatus.OK Then
+                Dim PmtMin As New PromptDoubleOptions("" & vbCrLf & "DS> Minimum Distance:")
+                PmtMin.AllowNone = True
+                PmtMin.DefaultValue = DotNetSupp.GenRegistry.RegGetValue("MapWorks", "FigVtxWed", "MinDis", 5.0)
+                Dim MinDis As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(PmtMin)
                 If MinDis.Status = PromptStatus.OK Then
-                    Dim PmtDby As New PromptDoubleOptions("" & vbCrLf & "DS> Maximum Distance:")
-                    PmtDby.AllowNone = True
-                    PmtDby.DefaultValue = DotNetSupp.GenRegistry.RegGetValue("MapWorks", "FigVtxWed", "MaxDis", 10.0)
-                    Dim MaxDis As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(PmtDby)
+                    Dim PmtMax As New PromptDoubleOptions("" & vbCrLf & "DS> Maximum Distance:")
+                    PmtMax.AllowNone = True
+                    PmtMax.DefaultValue = DotNetSupp.GenRegistry.RegGetValue("MapWorks", "FigVtxWed", "MaxDis", 10.0)
+                    Dim MaxDis As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(PmtMax)
                     If MaxDis.Status = PromptStatus.OK Then
                         ' The settings are saved only after all three prompts succeed, so a
                         ' cancel part-way leaves the stored defaults untouched.
-                        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigVtxWed", "DefAng", DufAng.Value)
+                        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigVtxWed", "DefAng", DefAng.Value)
                         DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigVtxWed", "MinDis", MinDis.Value)
                         DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigVtxWed", "MaxDis", MaxDis.Value)
                         Dim NewCnt As UInteger = Nothing
@@ -127,7 +127,7 @@ Partial Module FigCmdUtils
                                     Dim VtxLst As New List(Of Vertex3d)
                                     ' The point list is weeded in place, so the same list is
                                     ' both written back and counted.
-                                    SupExtPoint3d.Weed(VtxPnt, DufAng.Value, MinDis.Value, MaxDis.Value)
+                                    SupExtPoint3d.Weed(VtxPnt, DefAng.Value, MinDis.Value, MaxDis.Value)
                                     For Each Ptx As Point3d In VtxPnt
                                         VtxLst.Add(New Vertex3d(Ptx))
                                     Next

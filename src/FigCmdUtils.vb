@@ -16,12 +16,12 @@ Partial Module FigCmdUtils
         If PENRes.Status = IntelliCAD.EditorInput.PromptStatus.OK Then
             Using T As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                 Dim Ent As Entity = PENRes.ObjectId.GetObject(OpenMode.ForRead)
-                Dim Dot As List(Of Vertex3d) = GenFigures.GetData(Ent)
+                Dim VtxLst As List(Of Vertex3d) = GenFigures.GetData(Ent)
                 ' The pick is not filtered by type, so an entity that is not a Curve is treated
                 ' as not closed.
                 Dim Cur As Curve = TryCast(Ent, Curve)
                 If Cur IsNot Nothing AndAlso Cur.Closed Then
-                    Dim Ara As Double = Vertex3dList.Area(Dot)
+                    Dim Ara As Double = Vertex3dList.Area(VtxLst)
                     SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Current Area: " & Ara.ToString("N4"), True)
                     Dim Itr As Integer = 0
                     Dim Fnd As Boolean = False
@@ -30,19 +30,19 @@ Partial Module FigCmdUtils
                     Dim Seg As List(Of Integer) = SupExtCurve.SegmentKeys(Cur, PENRes.PickedPoint)
                     ' Bearings and lengths are taken once, before any move, because the loop
                     ' overwrites the corners at keys 1 and 2.
-                    Dim Az0 As Double = SupExtMath.Azimuth(Dot(Seg.Item(0)).Point, Dot(Seg.Item(1)).Point)
-                    Dim Az1 As Double = SupExtMath.Azimuth(Dot(Seg.Item(3)).Point, Dot(Seg.Item(2)).Point)
-                    Dim Dis0 As Double = SupExtMath.Distance(Dot(Seg.Item(0)).Point, Dot(Seg.Item(1)).Point, False)
-                    Dim Dis1 As Double = SupExtMath.Distance(Dot(Seg.Item(3)).Point, Dot(Seg.Item(2)).Point, False)
+                    Dim Az0 As Double = SupExtMath.Azimuth(VtxLst(Seg.Item(0)).Point, VtxLst(Seg.Item(1)).Point)
+                    Dim Az1 As Double = SupExtMath.Azimuth(VtxLst(Seg.Item(3)).Point, VtxLst(Seg.Item(2)).Point)
+                    Dim Dis0 As Double = SupExtMath.Distance(VtxLst(Seg.Item(0)).Point, VtxLst(Seg.Item(1)).Point, False)
+                    Dim Dis1 As Double = SupExtMath.Distance(VtxLst(Seg.Item(3)).Point, VtxLst(Seg.Item(2)).Point, False)
                     If MapDefault.DisGlyTog Then
-                        SupExtEditor.DrawDot(SupExtEditor.ActEdt, Dot(Seg.Item(0)).Point, 8)
-                        SupExtEditor.DrawPointer(SupExtEditor.ActEdt, Dot(Seg.Item(1)).Point, Az0, 8)
-                        SupExtEditor.DrawPointer(SupExtEditor.ActEdt, Dot(Seg.Item(1)).Point, Az0 + 180.0, 8)
-                        SupExtEditor.DrawDot(SupExtEditor.ActEdt, Dot(Seg.Item(1)).Point, 8)
-                        SupExtEditor.DrawDot(SupExtEditor.ActEdt, Dot(Seg.Item(3)).Point, 8)
-                        SupExtEditor.DrawPointer(SupExtEditor.ActEdt, Dot(Seg.Item(2)).Point, Az1, 8)
-                        SupExtEditor.DrawPointer(SupExtEditor.ActEdt, Dot(Seg.Item(2)).Point, Az1 + 180.0, 8)
-                        SupExtEditor.DrawDot(SupExtEditor.ActEdt, Dot(Seg.Item(2)).Point, 8)
+                        SupExtEditor.DrawDot(SupExtEditor.ActEdt, VtxLst(Seg.Item(0)).Point, 8)
+                        SupExtEditor.DrawPointer(SupExtEditor.ActEdt, VtxLst(Seg.Item(1)).Point, Az0, 8)
+                        SupExtEditor.DrawPointer(SupExtEditor.ActEdt, VtxLst(Seg.Item(1)).Point, Az0 + 180.0, 8)
+                        SupExtEditor.DrawDot(SupExtEditor.ActEdt, VtxLst(Seg.Item(1)).Point, 8)
+                        SupExtEditor.DrawDot(SupExtEditor.ActEdt, VtxLst(Seg.Item(3)).Point, 8)
+                        SupExtEditor.DrawPointer(SupExtEditor.ActEdt, VtxLst(Seg.Item(2)).Point, Az1, 8)
+                        SupExtEditor.DrawPointer(SupExtEditor.ActEdt, VtxLst(Seg.Item(2)).Point, Az1 + 180.0, 8)
+                        SupExtEditor.DrawDot(SupExtEditor.ActEdt, VtxLst(Seg.Item(2)).Point, 8)
                     End If
                     Dim DblOpt As New IntelliCAD.EditorInput.PromptDoubleOptions(ControlChars.CrLf & "DS> Target Area:")
                     DblOpt.DefaultValue = GenRegistry.RegGetValue("MapWorks", "FigAraSld", "TarVal", 43560.0)
@@ -64,9 +64,9 @@ Partial Module FigCmdUtils
                             ' Each pass rebuilds both moving corners from the fixed corners and
                             ' the original side lengths. Ofs is therefore the total extension, not
                             ' a step added to the last position.
-                            Dot(Seg.Item(1)).Point = SupExtMath.PntPolar(Dot(Seg.Item(0)).Point, Az0, Dis0 + Ofs, Double.MinValue)
-                            Dot(Seg.Item(2)).Point = SupExtMath.PntPolar(Dot(Seg.Item(3)).Point, Az1, Dis1 + Ofs, Double.MinValue)
-                            ChkArea = Vertex3dList.Area(Dot)
+                            VtxLst(Seg.Item(1)).Point = SupExtMath.PntPolar(VtxLst(Seg.Item(0)).Point, Az0, Dis0 + Ofs, Double.MinValue)
+                            VtxLst(Seg.Item(2)).Point = SupExtMath.PntPolar(VtxLst(Seg.Item(3)).Point, Az1, Dis1 + Ofs, Double.MinValue)
+                            ChkArea = Vertex3dList.Area(VtxLst)
                             ' The correction is a thousandth of the remaining area error, so steps
                             ' shrink as the area closes in. For example, being 50 units short adds
                             ' 0.05 to Ofs.
@@ -87,8 +87,8 @@ Partial Module FigCmdUtils
                         If Fnd Then
                             SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Final Area " & ChkArea.ToString("0.0000") & " (" & GenDouble.Variance(ChkArea, DblRes.Value).ToString("0.00") & "% Variance) in " & Itr & " Iterations", True)
                             ' The figure is written back only on success; otherwise the slid
-                            ' vertices exist only in Dot.
-                            GenFigures.SetData(Ent, Dot)
+                            ' vertices exist only in VtxLst.
+                            GenFigures.SetData(Ent, VtxLst)
                         Else
                             SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Sliding Side Area Failed!", True)
                         End If
@@ -129,7 +129,7 @@ Partial Module FigCmdUtils
                 GenRegistry.RegPutValue("MapWorks", "FigGeoAud", "PriOpt", KWORes.StringResult)
 
                 Dim Key As String = KWORes.StringResult
-                Dim DotNot As New List(Of KeyValuePair(Of String, Extents3d))
+                Dim ErrLst As New List(Of KeyValuePair(Of String, Extents3d))
                 Using T As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                     For Each Id As ObjectId In Res.Value.GetObjectIds
                         Dim Ent As Entity = Id.GetObject(OpenMode.ForRead)
@@ -142,14 +142,14 @@ Partial Module FigCmdUtils
                             If Not SupExtEntity.IsClosed(Ent) And Vertex3dList.ClosesBad(Vert) Then
                                 ' "\P" is an MText paragraph break, which puts each word of the
                                 ' marker on its own line.
-                                DotNot.Add(New KeyValuePair(Of String, Extents3d)("Improperly\PClosed\PFigure", Ent.GeometricExtents))
+                                ErrLst.Add(New KeyValuePair(Of String, Extents3d)("Improperly\PClosed\PFigure", Ent.GeometricExtents))
                             End If
                         End If
 
                         'Check For Duplicate Vertices
                         If (Key = "All" Or Key = "Duplicates") Then
                             If Vertex3dList.HasDuplicates(Vert) Then
-                                DotNot.Add(New KeyValuePair(Of String, Extents3d)("Duplicate\PVertices\PDetected", Ent.GeometricExtents))
+                                ErrLst.Add(New KeyValuePair(Of String, Extents3d)("Duplicate\PVertices\PDetected", Ent.GeometricExtents))
                             End If
                         End If
 
@@ -186,7 +186,7 @@ Partial Module FigCmdUtils
                                 Next
                             Next
                             If Fnd Then
-                                DotNot.Add(New KeyValuePair(Of String, Extents3d)("Self\PIntersecting\PFigure", Ent.GeometricExtents))
+                                ErrLst.Add(New KeyValuePair(Of String, Extents3d)("Self\PIntersecting\PFigure", Ent.GeometricExtents))
                             End If
                         End If
 
@@ -201,7 +201,7 @@ Partial Module FigCmdUtils
                                 ' propagate.
                                 Region.CreateFromCurves(DBOC).Dispose()
                             Catch ex As Teigha.Runtime.Exception
-                                DotNot.Add(New KeyValuePair(Of String, Extents3d)("Region\PCheck\PFailed", Ent.GeometricExtents))
+                                ErrLst.Add(New KeyValuePair(Of String, Extents3d)("Region\PCheck\PFailed", Ent.GeometricExtents))
                             End Try
 
                         End If
@@ -211,9 +211,9 @@ Partial Module FigCmdUtils
 
                 ' Markers are drawn after the commit at the centre of each figure's extents, so
                 ' several errors on one figure stack at the same spot.
-                If DotNot.Count > 0 Then
+                If ErrLst.Count > 0 Then
                     'Mark Geometry
-                    For Each Itm As KeyValuePair(Of String, Extents3d) In DotNot
+                    For Each Itm As KeyValuePair(Of String, Extents3d) In ErrLst
                         SupExtEditor.DrawText(SupExtEditor.ActEdt, SupExtExtents3d.Center(Itm.Value), Itm.Key, SupExtDatabase.ActDbs.Textsize, 0.0, 1)
                     Next
                     SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Use the GMCLEAR command to remove markers.", True)
@@ -280,16 +280,16 @@ Partial Module FigCmdUtils
                                 Dim ObjPnt As New List(Of Point3d)
                                 Using T As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                                     Dim Ent As Entity = Id.GetObject(OpenMode.ForRead)
-                                    Dim Dot As List(Of Point3d) = Vertex3dList.Points(GenFigures.GetData(Ent))
+                                    Dim PntLst As List(Of Point3d) = Vertex3dList.Points(GenFigures.GetData(Ent))
                                     ' Flat figures yield no break points, and Break is then called
                                     ' with an empty list.
-                                    If Not SupExtPoint3d.IsFlat(Dot, -1) Then
+                                    If Not SupExtPoint3d.IsFlat(PntLst, -1) Then
                                         ' Repeating the first point brings the closing segment
                                         ' into the scan.
-                                        If SupExtEntity.IsClosed(Ent) Then Dot.Add(Dot.Item(0))
-                                        For i As Integer = 0 To Dot.Count - 2
-                                            Dim P0 As Point3d = Dot.Item(i + 0)
-                                            Dim P1 As Point3d = Dot.Item(i + 1)
+                                        If SupExtEntity.IsClosed(Ent) Then PntLst.Add(PntLst.Item(0))
+                                        For i As Integer = 0 To PntLst.Count - 2
+                                            Dim P0 As Point3d = PntLst.Item(i + 0)
+                                            Dim P1 As Point3d = PntLst.Item(i + 1)
                                             ' A segment gives a break point only where the target
                                             ' elevation lies between its end elevations.
                                             If GenDouble.Between(DblRes.Value, P0.Z, P1.Z) Then
@@ -317,10 +317,10 @@ Partial Module FigCmdUtils
                                 For Each Id As ObjectId In Res.Value.GetObjectIds
                                     ObjPnt.Clear()
                                     Dim Ent As Entity = Id.GetObject(OpenMode.ForRead)
-                                    Dim Dot As List(Of Point3d) = Vertex3dList.Points(GenFigures.GetData(Ent))
-                                    For i As Integer = 0 To Dot.Count - 2
-                                        Dim P0 As Point3d = Dot.Item(i + 0)
-                                        Dim P1 As Point3d = Dot.Item(i + 1)
+                                    Dim PntLst As List(Of Point3d) = Vertex3dList.Points(GenFigures.GetData(Ent))
+                                    For i As Integer = 0 To PntLst.Count - 2
+                                        Dim P0 As Point3d = PntLst.Item(i + 0)
+                                        Dim P1 As Point3d = PntLst.Item(i + 1)
                                         Dim Pnt As Point3d = Surfaces.Intersection(SurInf.SurNam, P0, P1)
                                         ' Only intersections that pass IsValid become break
                                         ' points.
@@ -423,7 +423,7 @@ Partial Module FigCmdUtils
                         ' This builds a greedy nearest-neighbour chain. From the picked point, it
                         ' repeatedly takes the closest unused matching point until none is left.
                         Do Until FndBst
-                            Dim BstkEY As Integer = -1
+                            Dim BstKey As Integer = -1
                             Dim BstDis As Double = Double.MaxValue
                             For k As Integer = 0 To SurPnt.Count - 1
                                 If Not lstKey.Contains(k) Then
@@ -434,14 +434,14 @@ Partial Module FigCmdUtils
                                         ' points are equally near.
                                         If dis < BstDis Then
                                             pSeg1 = SrvPnt.Location
-                                            BstkEY = k
+                                            BstKey = k
                                             BstDis = dis
                                         End If
                                     End If
                                 End If
                             Next
-                            If BstkEY > -1 Then
-                                lstKey.Add(BstkEY)
+                            If BstKey > -1 Then
+                                lstKey.Add(BstKey)
                                 segPnt.Add(pSeg1)
                                 pSeg0 = pSeg1
                             Else

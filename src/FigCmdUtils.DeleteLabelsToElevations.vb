@@ -248,7 +248,7 @@ Partial Module FigCmdUtils
 
     Public Sub DivideNumber()
         SetCommandHelp(ActEdt, "")
-        Dim ActCmtMth As String = "FigDivAre"
+        Dim ActCmdMth As String = "FigDivAre"
         Dim edtFigOpt As New PromptEntityOptions(vbNewLine & "DS> Select Figure: ")
         'Create a TypedValue array to define the filter criteria
         Dim acTypValAr0 As New List(Of TypedValue)()
@@ -266,10 +266,10 @@ Partial Module FigCmdUtils
 
             If edtLinOpt.Status = PromptStatus.OK Then
                 Dim edtAreOpt As New PromptIntegerOptions(vbNewLine & "DS> Subdivide Count:")
-                edtAreOpt.DefaultValue = CInt(GenRegistry.RegGetValue("MapWorks", ActCmtMth, "DivCnt", 5))
+                edtAreOpt.DefaultValue = CInt(GenRegistry.RegGetValue("MapWorks", ActCmdMth, "DivCnt", 5))
                 Dim edtAreInt As PromptIntegerResult = ActEdt.GetInteger(edtAreOpt)
                 If edtAreInt.Status = PromptStatus.OK Then
-                    GenRegistry.RegPutValue("MapWorks", ActCmtMth, "DivCnt", edtAreInt.Value)
+                    GenRegistry.RegPutValue("MapWorks", ActCmdMth, "DivCnt", edtAreInt.Value)
                     Dim edtFigOid As ObjectId = edtFigEnt.ObjectId
                     Dim edtLinOid As ObjectId = edtLinOpt.ObjectId
                     Using dbsTrns As Transaction = ActDbs.TransactionManager.StartTransaction

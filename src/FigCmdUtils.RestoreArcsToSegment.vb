@@ -97,7 +97,7 @@ Partial Module FigCmdUtils
 
                 If IntPrs.Count > 0 Then
 
-                    Dim Truth As Boolean = False
+                    Dim DoSave As Boolean = False
 
                     Dim RngNdcs As New List(Of Integer)
                     Dim Vtcs As New List(Of Vertex3d)
@@ -172,7 +172,7 @@ Partial Module FigCmdUtils
 
                                     DoAdd = False
 
-                                    Truth = True
+                                    DoSave = True
 
                                     ObjCnt += 1
 
@@ -196,7 +196,7 @@ Partial Module FigCmdUtils
 
                     ' Figures where no arc fitted keep their vertices and colour. Colour 1 marks
                     ' the figures that were changed.
-                    If Truth Then
+                    If DoSave Then
                         GenFigures.SetData(Fig, Vtcs)
                         '-to here-
                         Fig.ColorIndex = 1
@@ -454,7 +454,7 @@ Partial Module FigCmdUtils
 
         If FigRes.Status <> PromptStatus.OK Then Exit Sub
 
-        Dim Truth As Boolean = True
+        Dim DoSave As Boolean = True
 
         Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
 
@@ -572,9 +572,9 @@ Partial Module FigCmdUtils
                                     ' The elevation change divided by the slope gives the extra
                                     ' plan distance along the same bearing. With a slope of 0.1,
                                     ' raising the end by 2 extends it 20.
-                                    Dim Elvsdf As Double = NewRes.Value - SatPnt.Z
-                                    Dim Delnsn As Double = Elvsdf / SegSlp
-                                    Dim TotLen As Double = SegLen + Delnsn
+                                    Dim ElvDif As Double = NewRes.Value - SatPnt.Z
+                                    Dim LenDif As Double = ElvDif / SegSlp
+                                    Dim TotLen As Double = SegLen + LenDif
                                     Dim NewPnt As Point3d = SupExtMath.PntPolar(EndPnt, SegAzm, TotLen, NewRes.Value)
 
                                     Vtcs(SatIdx).Point = NewPnt
@@ -583,8 +583,8 @@ Partial Module FigCmdUtils
 
                                     EchoString(ActEdt, "DS> Flat Segment, Elevation Option Not Applicable !!!", True)
 
-                                    ' Clearing Truth keeps the vertices from being written back.
-                                    Truth = False
+                                    ' Clearing DoSave keeps the vertices from being written back.
+                                    DoSave = False
 
                                 End If
 
@@ -610,7 +610,7 @@ Partial Module FigCmdUtils
 
                         End Select
 
-                        If Truth Then SetData(Fig, Vtcs)
+                        If DoSave Then SetData(Fig, Vtcs)
 
                     End If
 

@@ -52,8 +52,8 @@ Public Class GenLtpMan
                             Dim LttFnt As String = SymTok(1)
                             ' Val reads the leading number, so "-0.10" gives -0.1. In a linetype
                             ' pattern a negative length is a gap, not a drawn dash.
-                            Dim LttFtz As Double = Val(SymTok(4))
-                            Dim LtpStx As Double = Val(SymTok(5))
+                            Dim LtpGap As Double = Val(SymTok(4))
+                            Dim LtpOfs As Double = Val(SymTok(5))
                             Dim LtpStr As String = ""
                             '
                             If (SymTok(0).StartsWith("&H")) Then
@@ -117,14 +117,14 @@ Public Class GenLtpMan
                             TrcLtp.NumDashes = 3
                             TrcLtp.SetDashLengthAt(0, 0.5)
                             ltpLen += 0.5
-                            TrcLtp.SetDashLengthAt(1, LttFtz)
-                            ltpLen += Math.Abs(LttFtz)
+                            TrcLtp.SetDashLengthAt(1, LtpGap)
+                            ltpLen += Math.Abs(LtpGap)
                             ' Shape number 0 together with SetTextAt makes this element a text
                             ' string in the given style.
                             TrcLtp.SetShapeNumberAt(1, 0)
                             ' The glyph is shifted back by half its gap and down by the entry's y
                             ' offset. With -0.10 and -0.05 the offset is (-0.05, -0.05).
-                            TrcLtp.SetShapeOffsetAt(1, New Vector2d(LttFtz * 0.5, LtpStx))
+                            TrcLtp.SetShapeOffsetAt(1, New Vector2d(LtpGap * 0.5, LtpOfs))
                             TrcLtp.SetShapeScaleAt(1, 0.1)
                             ' Not UCS-oriented, so the rotation of 0 is measured along the line
                             ' direction.
@@ -135,8 +135,8 @@ Public Class GenLtpMan
                             ' must come first.
                             TrcLtp.SetShapeStyleAt(1, StlTbl(LtpSty))
                             TrcLtp.SetTextAt(1, LtpStr)
-                            TrcLtp.SetDashLengthAt(2, LttFtz)
-                            ltpLen += Math.Abs(LttFtz)
+                            TrcLtp.SetDashLengthAt(2, LtpGap)
+                            ltpLen += Math.Abs(LtpGap)
                             ' PatternLength is the sum of the absolute dash lengths. For a dash
                             ' length of -0.10 it is 0.5 + 0.1 + 0.1 = 0.7, and for -0.13 it is
                             ' 0.76.

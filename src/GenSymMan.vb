@@ -152,7 +152,7 @@ Public Class GenSymMan
 
     Private Sub FillGrid()
         If IsInit Then Exit Sub
-        Dim StaTus As Single = CType(SclFac.Text, Single)
+        Dim SclVal As Single = CType(SclFac.Text, Single)
         Dim DwgLst As String() = IO.Directory.GetFiles(SymFol & "\" & FolLst.Text, "*.dwg")
         FilGrd.SuspendLayout()
         For Each Row As DataGridViewRow In FilGrd.Rows
@@ -163,7 +163,7 @@ Public Class GenSymMan
         FilGrd.Rows.Clear()
         If DwgLst.Length > 0 Then
             For Each Fil As String In DwgLst
-                Dim BmpMap As Bitmap = DwgBitmap(Fil, StaTus)
+                Dim BmpMap As Bitmap = DwgBitmap(Fil, SclVal)
                 FilGrd.Rows.Add(BmpMap, IO.Path.GetFileNameWithoutExtension(Fil))
                 FilGrd.Item(1, FilGrd.RowCount - 1).Tag = Fil
                 If BmpMap Is Nothing Then Continue For

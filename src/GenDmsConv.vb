@@ -34,9 +34,9 @@ Public Class GenDmsConv
     End Sub
 
     Private Sub DecPst_Click(sender As Object, e As EventArgs) Handles DecPst.Click
-        Dim Val As String = ""
-        Val = DecOpt.Text.Replace("Lat",DecLat.Text).Replace("Lon",DecLon.Text)
-        SupExtEditor.SendCommand(SupExtEditor.ActEdt,Val.Replace("(CR)","" & vbCrLf & ""),False,True,True)
+        Dim CmdStr As String = ""
+        CmdStr = DecOpt.Text.Replace("Lat",DecLat.Text).Replace("Lon",DecLon.Text)
+        SupExtEditor.SendCommand(SupExtEditor.ActEdt,CmdStr.Replace("(CR)","" & vbCrLf & ""),False,True,True)
     End Sub
 
     Private Sub DecHlp_Click(sender As Object, e As EventArgs) Handles DecHlp.Click
@@ -101,9 +101,9 @@ Public Class GenDmsConv
     End Sub
 
     Private Sub DmsPst_Click(sender As Object, e As EventArgs) Handles DmsPst.Click
-        Dim Val As String = ""
-        Val = DmsOpt.Text.Replace("Lat",DmsLat.Text).Replace("Lon",DmsLon.Text)
-        SupExtEditor.SendCommand(SupExtEditor.ActEdt,Val.Replace("(CR)","" & vbCrLf & ""),False,True,True)
+        Dim CmdStr As String = ""
+        CmdStr = DmsOpt.Text.Replace("Lat",DmsLat.Text).Replace("Lon",DmsLon.Text)
+        SupExtEditor.SendCommand(SupExtEditor.ActEdt,CmdStr.Replace("(CR)","" & vbCrLf & ""),False,True,True)
     End Sub
 
     Private Sub DmsHlp_Click(sender As Object, e As EventArgs) Handles DmsHlp.Click

@@ -22,9 +22,9 @@ Public Class EntDataCont
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
 
         If BndLst.Count > 0 Then
-            Dim Atn As Integer
+            Dim RowCnt As Integer
             ProgressInit(ActEdt(), "Processing:", BndLst.Count)
-            Atn = 0
+            RowCnt = 0
             Dim SccBld As New StringBuilder
             SccBld.AppendLine("Name" & vbTab & "Slope" & vbTab & "Distance")
             Using AcTrn As Transaction = ActDbs.TransactionManager.StartTransaction
@@ -123,7 +123,7 @@ Public Class EntDataCont
                             'build the simple text report
                             For SlpNdx As Integer = 0 To SlpLst.Count - 1
                                 SccBld.AppendLine(BndNam & vbTab & SlpLst.Item(SlpNdx) & vbTab & DisLst.Item(SlpNdx))
-                                Atn = Atn + 1
+                                RowCnt = RowCnt + 1
                             Next
                         End If
                         'Replace the EdtFld field with the new value and add to the list
@@ -188,12 +188,12 @@ Public Class EntDataCont
                 AcTrn.Commit()
             End Using
 
-            ' Atn counts report rows, not boundaries. The clipboard is replaced only when at least
+            ' RowCnt counts report rows, not boundaries. The clipboard is replaced only when at least
             ' one row was added.
-            If Atn > 0 Then
+            If RowCnt > 0 Then
                 Windows.Forms.Clipboard.Clear()
                 Windows.Forms.Clipboard.SetText(SccBld.ToString)
-                SupExtEditor.EchoString(SupExtEditor.ActEdt(), "DS> Copied (" & Atn & ") Detail Records to Clipboard", True)
+                SupExtEditor.EchoString(SupExtEditor.ActEdt(), "DS> Copied (" & RowCnt & ") Detail Records to Clipboard", True)
             End If
             ProgressStop(ActEdt)
             Me.Close()

@@ -38,8 +38,8 @@ Partial Module FigCmdUtils
             ' ToUpper makes the match independent of how the keyword was typed.
             Select Case PriOpt.StringResult.ToUpper
                Case "AREA"
-                  Dim DistMin, DistMax As Double
-                  Dim GotDst As Boolean = False
+                  Dim AreaMin, AreaMax As Double
+                  Dim GotArea As Boolean = False
                   Dim DblOpt0 As New PromptDoubleOptions(vbCrLf & "DS> Minimum Area:")
                   DblOpt0.DefaultValue = 0.0
                   Dim Res0 As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(DblOpt0)
@@ -49,17 +49,17 @@ Partial Module FigCmdUtils
                      DblOpt1.DefaultValue = 2147483647.0
                      Dim Res1 As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(DblOpt1)
                      If Res1.Status = PromptStatus.OK Then
-                        DistMin = Res0.Value : DistMax = Res1.Value
-                        GotDst = True
+                        AreaMin = Res0.Value : AreaMax = Res1.Value
+                        GotArea = True
                      End If
                   End If
-                  If GotDst Then
+                  If GotArea Then
                      Using Tx As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction()
                         For Each oId As ObjectId In SelFig.Value.GetObjectIds()
-                           Dim Var As Double = SupExtCurve.Area2D(oId.GetObject(OpenMode.ForRead))
+                           Dim FigArea As Double = SupExtCurve.Area2D(oId.GetObject(OpenMode.ForRead))
                            ' Both bounds are inclusive. A minimum above the maximum selects
                            ' nothing.
-                           If Var >= DistMin AndAlso Var <= DistMax Then FigIds.Add(oId)
+                           If FigArea >= AreaMin AndAlso FigArea <= AreaMax Then FigIds.Add(oId)
                         Next
                         Tx.Commit()
                      End Using
@@ -132,8 +132,8 @@ Partial Module FigCmdUtils
                   If GotDst Then
                      Using Tx As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction()
                         For Each oId As ObjectId In SelFig.Value.GetObjectIds()
-                           Dim Var As Double = SupExtCurve.Length2D(oId.GetObject(OpenMode.ForRead))
-                           If Var >= DistMin AndAlso Var <= DistMax Then FigIds.Add(oId)
+                           Dim FigLen As Double = SupExtCurve.Length2D(oId.GetObject(OpenMode.ForRead))
+                           If FigLen >= DistMin AndAlso FigLen <= DistMax Then FigIds.Add(oId)
                         Next
                         Tx.Commit()
                      End Using

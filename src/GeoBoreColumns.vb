@@ -53,7 +53,7 @@ Public Class GeoBoreColumns
                     ' Column 0 must name a hole in WrkDic. A name from a loaded sequence that is
                     ' not in the drawing throws KeyNotFoundException. Names must also be unique in
                     ' the grid, because InsDic.Add below throws on a repeated key.
-                    Dim Deh As String = CStr(SeqGrd.Item(0, CurInd).Value)
+                    Dim BorKey As String = CStr(SeqGrd.Item(0, CurInd).Value)
                     Dim Ofs As String = CStr(SeqGrd.Item(1, CurInd).Value)
                     Dim Fld As String = CStr(SeqGrd.Item(2, CurInd).Value)
 
@@ -65,15 +65,15 @@ Public Class GeoBoreColumns
                     End If
 
                     'Fetch Borhepole Info ...
-                    Dim BorFig = WrkDic(Deh)
+                    Dim BorFig = WrkDic(BorKey)
                     Dim BorRef As BlockReference = DirectCast(TR.GetObject(BorFig, OpenMode.ForWrite), BlockReference)
 
                     'Fetch BORE-HEAD & DATA Record if Any ...
                     '-------------------------------------------------------------------
-                    Dim BorHed = GeoBoreSupport.GetBoreHead(WrkDic(Deh))
+                    Dim BorHed = GeoBoreSupport.GetBoreHead(WrkDic(BorKey))
                     ' BorDat rows are taken in order from the top downward and must hold Code and
                     ' Thick columns.
-                    Dim BorDat = GeoBoreSupport.GetBoreData(WrkDic(Deh))
+                    Dim BorDat = GeoBoreSupport.GetBoreData(WrkDic(BorKey))
 
                     'Set Label Font
                     '-------------------------------------------------------------------
@@ -81,7 +81,7 @@ Public Class GeoBoreColumns
 
                     'Get Borehole Corner Position
                     '-------------------------------------------------------------------
-                    Dim BorNam = "BORE_" & Deh
+                    Dim BorNam = "BORE_" & BorKey
                     ' The Z of the borehole insert is taken as the top elevation, and every layer
                     ' is stepped downward from it.
                     Dim VerSrt As Double = BorRef.Position.Z
@@ -111,7 +111,7 @@ Public Class GeoBoreColumns
                     ' doubles the hole name, \P starts a new line, and \H0.5x halves that doubled
                     ' height, so the elevation returns to the base height. With a label size of
                     ' 0.8 the name is 1.6 high and the elevation 0.8.
-                    Dim HedStr As String = LabFntDef & "\H2.0x;" & Deh & "\P" & "\H0.5x" & VerSrt.ToString("F2")
+                    Dim HedStr As String = LabFntDef & "\H2.0x;" & BorKey & "\P" & "\H0.5x" & VerSrt.ToString("F2")
                     Dim HedOid = SupExtBlockRec.AddMtext(BorBtr, HedPnt, 0, AttachmentPoint.BottomCenter, HedStr)
                     DirectCast(TR.GetObject(HedOid, OpenMode.ForWrite), MText).TextHeight = LblSiz.Tag
 
@@ -571,8 +571,8 @@ Public Class GeoBoreColumns
             'Populate Borehole Block Control
             WrkDic = GeoBoreSupport.CoresInDrawing
             If WrkDic.Count > 0 Then
-                For Each Deh In WrkDic
-                    CorLst.Items.Add(Deh.Key)
+                For Each BorItm In WrkDic
+                    CorLst.Items.Add(BorItm.Key)
                 Next
                 CorLst.Sorted = True
                 Call CorAll_Click(Nothing, Nothing)

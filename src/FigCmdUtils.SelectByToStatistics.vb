@@ -46,7 +46,7 @@ Partial Module FigCmdUtils
                   If Res0.Status = PromptStatus.OK Then
                      Dim DblOpt1 As New PromptDoubleOptions(vbCrLf & "DS> Maximum Area:")
                      ' Int32.MaxValue as the default works as having no upper limit.
-                     DblOpt1.DefaultValue = 2147483647.0
+                     DblOpt1.DefaultValue = Integer.MaxValue
                      Dim Res1 As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(DblOpt1)
                      If Res1.Status = PromptStatus.OK Then
                         AreaMin = Res0.Value : AreaMax = Res1.Value
@@ -80,11 +80,11 @@ Partial Module FigCmdUtils
                         Dim DblOpt0 As New PromptDoubleOptions(vbCrLf & "DS> Minimum Elevation:")
                         ' Int32.MinValue and Int32.MaxValue as defaults let Range accept any
                         ' elevation unless narrowed.
-                        DblOpt0.DefaultValue = -2147483648.0
+                        DblOpt0.DefaultValue = Integer.MinValue
                         Dim Res0 As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(DblOpt0)
                         If Res0.Status = PromptStatus.OK Then
                            Dim DblOpt1 As New PromptDoubleOptions(vbCrLf & "DS> Maximum Elevation:")
-                           DblOpt1.DefaultValue = 2147483647.0
+                           DblOpt1.DefaultValue = Integer.MaxValue
                            Dim Res1 As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(DblOpt1)
                            If Res1.Status = PromptStatus.OK Then
                               MinElv = Res0.Value : MaxElv = Res1.Value
@@ -122,7 +122,7 @@ Partial Module FigCmdUtils
                   Dim Res0 As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(DblOpt0)
                   If Res0.Status = PromptStatus.OK Then
                      Dim DblOpt1 As New PromptDoubleOptions(vbCrLf & "DS> Maximum Length:")
-                     DblOpt1.DefaultValue = 2147483647.0
+                     DblOpt1.DefaultValue = Integer.MaxValue
                      Dim Res1 As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(DblOpt1)
                      If Res1.Status = PromptStatus.OK Then
                         DistMin = Res0.Value : DistMax = Res1.Value

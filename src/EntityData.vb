@@ -214,9 +214,9 @@ Public Module EntityData
                 For Each EntOid As ObjectId In EntArr
                     Dim Xdaary As Array = CType(EntOid.GetObject(OpenMode.ForRead), Entity).GetXDataForApplication(TblNam).AsArray()
                     If Xdaary.Length > 0 Then
-                        For Each HdlKey As TypedValue In Xdaary
-                            If HdlKey.TypeCode = CInt(DxfCode.ExtendedDataAsciiString) Then
-                                Dim Str As String = HdlKey.Value
+                        For Each XdaVal As TypedValue In Xdaary
+                            If XdaVal.TypeCode = CInt(DxfCode.ExtendedDataAsciiString) Then
+                                Dim Str As String = XdaVal.Value
                                 Dim Idx As Integer = Str.IndexOf("¦")
                                 If Idx > 0 Then
                                     Dim ColNam As String = Str.Substring(0, Idx)
@@ -321,11 +321,11 @@ Public Module EntityData
                 Dim SnaLst As List(Of String) = GenDataTable.Names(FieldList(DatKey))
                 Using rb As ResultBuffer = New ResultBuffer
                     rb.Add(New TypedValue(CInt(DxfCode.ExtendedDataRegAppName), XdaNam))
-                    For Each HdlKey As String In SnaLst
+                    For Each ColNam As String In SnaLst
                         ' Each field starts empty, e.g. field "LENGTH" is stored as "LENGTH¦".
                         ' Field names come from every object already carrying data, so new objects
                         ' get the same columns.
-                        Dim Str As String = (HdlKey & "¦") & ""
+                        Dim Str As String = (ColNam & "¦") & ""
                         rb.Add(New TypedValue(CInt(DxfCode.ExtendedDataAsciiString), Str))
                     Next
                     XdaEnt.UpgradeOpen()

@@ -119,7 +119,7 @@ Public Class GenSymMan
         Dim WebFil As String = WebFol & ZipFil
         Dim AppFil As String = IO.Path.GetTempPath & ZipFil
         IO.File.Delete(AppFil)
-        Dim [StaTic] As Date = Now
+        Dim TicBeg As Date = Now
         EchoString(ActEdt, "DS> Downloading Library ... ", False)
         GenSystem.DoEvents()
         Try
@@ -128,7 +128,7 @@ Public Class GenSymMan
             EchoString(ActEdt, "DS> Unable To Download Library !!!", True)
             Exit Sub
         End Try
-        EchoString(ActEdt, "DS> Downloading Library ... " & Now.Subtract([StaTic]).TotalSeconds.ToString("0.000 Seconds"), True)
+        EchoString(ActEdt, "DS> Downloading Library ... " & Now.Subtract(TicBeg).TotalSeconds.ToString("0.000 Seconds"), True)
         GenSystem.DoEvents()
 
         If IO.File.Exists(AppFil) Then
@@ -136,7 +136,7 @@ Public Class GenSymMan
             GenSystem.DoEvents()
             GenCompression.DecompressZip(AppFil, SymFol)
             IO.File.Delete(AppFil)
-            EchoString(ActEdt, "DS> Extracting Library ... " & Now.Subtract([StaTic]).TotalSeconds.ToString("0.000 Seconds"), True)
+            EchoString(ActEdt, "DS> Extracting Library ... " & Now.Subtract(TicBeg).TotalSeconds.ToString("0.000 Seconds"), True)
             GenSystem.DoEvents()
             FillList()
             If FolLst.Items.Count > 0 Then

@@ -26,9 +26,7 @@ Public Module ExtCircularArc
     Public Function ArcLength(ByVal CirArc As CircularArc2d) As Double
 
         ' Radius 10 with a sweep of π/2 gives 15.708.
-        Dim ArcLen As Double = CirArc.Radius * CirArc.EndAngle
-
-        Return ArcLen
+        Return CirArc.Radius * CirArc.EndAngle
 
     End Function
     '---------------------------------------------------------------------------------------------
@@ -61,8 +59,7 @@ Public Module ExtCircularArc
     Public Function ChordDistance(ByVal CirArc As CircularArc2d) As Double
 
         ' Radius 10 with a sweep of π/2 gives a chord of 14.142.
-        Dim ChdLen As Double = 2 * CirArc.Radius * Math.Sin(CirArc.EndAngle * 0.5)
-        Return ChdLen
+        Return 2 * CirArc.Radius * Math.Sin(CirArc.EndAngle * 0.5)
 
     End Function
     <System.Runtime.CompilerServices.Extension>
@@ -70,12 +67,12 @@ Public Module ExtCircularArc
 
         ' The middle point is needed because the two ends alone cannot tell which way the arc
         ' turns.
-        Dim TmpPnt2d = New List(Of Point3d)
-        TmpPnt2d.Add(CirArc.StartPoint.To3D)
-        TmpPnt2d.Add(CirArc.ArcMidPoint.To3D)
-        TmpPnt2d.Add(CirArc.EndPoint.To3D)
+        Dim PntLst = New List(Of Point3d)
+        PntLst.Add(CirArc.StartPoint.To3D)
+        PntLst.Add(CirArc.ArcMidPoint.To3D)
+        PntLst.Add(CirArc.EndPoint.To3D)
 
-        Return TmpPnt2d.Clockwise
+        Return PntLst.Clockwise
 
     End Function
     <System.Runtime.CompilerServices.Extension>
@@ -84,8 +81,7 @@ Public Module ExtCircularArc
         Dim CntPt2d As Point2d = CirArc.Center
         Dim MidPt2d As Point2d = CirArc.EvaluatePoint(CirArc.EndAngle * 0.5)
         ' Points from the center through the arc middle, toward the outside of the curve.
-        Dim PrmDir As Double = CntPt2d.To3D.Azimuth(MidPt2d.To3D)
-        Return PrmDir
+        Return CntPt2d.To3D.Azimuth(MidPt2d.To3D)
 
 
     End Function
@@ -113,9 +109,7 @@ Public Module ExtCircularArc
     Public Function MiddleOrdinate(ByVal CirArc As CircularArc2d) As Double
 
         ' Radius 10 with a sweep of π/2 gives 2.929.
-        Dim MidOrd As Double = CirArc.Radius * (1 - Math.Cos(CirArc.EndAngle * 0.5))
-
-        Return MidOrd
+        Return CirArc.Radius * (1 - Math.Cos(CirArc.EndAngle * 0.5))
 
     End Function
     <System.Runtime.CompilerServices.Extension>
@@ -131,9 +125,7 @@ Public Module ExtCircularArc
 
         ' Radius times tan of half the sweep: radius 10 with a sweep of π/2 gives 10. Near a sweep
         ' of π the cosine approaches 0 and the length grows without bound.
-        Dim TanLen As Double = Math.Abs(Math.Sin(CirArc.EndAngle * 0.5) / Math.Cos(CirArc.EndAngle * 0.5) * CirArc.Radius)
-
-        Return TanLen
+        Return Math.Abs(Math.Sin(CirArc.EndAngle * 0.5) / Math.Cos(CirArc.EndAngle * 0.5) * CirArc.Radius)
 
     End Function
     <System.Runtime.CompilerServices.Extension>
@@ -147,8 +139,7 @@ Public Module ExtCircularArc
         Dim MulPrm As Double = Math.Tan(CirArc.EndAngle * 0.25)
         ' (1/t − t)/2 with t = tan(sweep/4) is the cotangent of half the sweep: a quarter circle
         ' gives t = 0.4142 and a result of 1. A sweep of 0 makes t zero.
-        Dim TanLen As Double = (1 / MulPrm - MulPrm) * 0.5
-        Return TanLen
+        Return (1 / MulPrm - MulPrm) * 0.5
 
     End Function
     <System.Runtime.CompilerServices.Extension>
@@ -193,15 +184,13 @@ Public Module ExtCircularArc
     <System.Runtime.CompilerServices.Extension>
     Public Function ChordAzimuth(ByVal CirArc As CircularArc3d) As Double
 
-        Dim ChdDir As Double = SupExtMath.Azimuth(CirArc.StartPoint, CirArc.EndPoint)
-        Return ChdDir
+        Return SupExtMath.Azimuth(CirArc.StartPoint, CirArc.EndPoint)
 
     End Function
     <System.Runtime.CompilerServices.Extension>
     Public Function ChordDistance(ByVal CirArc As CircularArc3d) As Double
 
-        Dim ChdLen As Double = 2 * CirArc.Radius * Math.Sin(CirArc.EndAngle * 0.5)
-        Return ChdLen
+        Return 2 * CirArc.Radius * Math.Sin(CirArc.EndAngle * 0.5)
 
     End Function
     <System.Runtime.CompilerServices.Extension>
@@ -257,8 +246,7 @@ Public Module ExtCircularArc
     <System.Runtime.CompilerServices.Extension>
     Public Function MiddleOrdinate(ByVal CirArc As CircularArc3d) As Double
 
-        Dim MidOrd As Double = CirArc.Radius * (1 - Math.Cos(CirArc.EndAngle * 0.5))
-        Return MidOrd
+        Return CirArc.Radius * (1 - Math.Cos(CirArc.EndAngle * 0.5))
 
     End Function
 
@@ -283,21 +271,21 @@ Public Module ExtCircularArc
     <System.Runtime.CompilerServices.Extension>
     Public Function Points(ByVal CirArc As CircularArc3d, Optional ByVal MidOrd As Double = 10 / 100) As List(Of Point3d)
 
-        ' TmpAng is the arc length of a piece whose middle ordinate equals MidOrd: radius 10 and
+        ' PceLen is the arc length of a piece whose middle ordinate equals MidOrd: radius 10 and
         ' MidOrd 0.1 give 2·acos(0.99) = 0.2831 radians, times 10 = 2.831. A MidOrd above twice
         ' the radius puts acos out of range.
-        Dim TmpAng As Double = CirArc.Radius * 2 * GenMath.ArcCosine((CirArc.Radius - MidOrd) / CirArc.Radius)
+        Dim PceLen As Double = CirArc.Radius * 2 * GenMath.ArcCosine((CirArc.Radius - MidOrd) / CirArc.Radius)
         Dim TotAng As Double = CirArc.EndAngle
-        Dim TotSeg As Double = CirArc.ArcLength3D()
-        ' Fix truncates the piece count, so each step spans at least TmpAng; SegLen is that step
+        Dim TotLen As Double = CirArc.ArcLength3D()
+        ' Fix truncates the piece count, so each step spans at least PceLen; SegAng is that step
         ' in radians.
-        Dim SegLen As Double = TotAng / Fix(TotSeg / TmpAng)
+        Dim SegAng As Double = TotAng / Fix(TotLen / PceLen)
 
         Dim TotPntLst = New List(Of Point3d)
 
         ' Starts one step in and stops just short of EndAngle, so only interior points are
         ' returned; the start and end points are left out.
-        For i As Double = SegLen To CirArc.EndAngle - 0.0000001 Step SegLen
+        For i As Double = SegAng To CirArc.EndAngle - 0.0000001 Step SegAng
             TotPntLst.Add(CirArc.EvaluatePoint(i))
         Next i
 
@@ -325,25 +313,17 @@ Public Module ExtCircularArc
     <System.Runtime.CompilerServices.Extension>
     Public Function SecantArea(ByVal CirArc As CircularArc3d) As Double
 
-        Dim Result As Double
-
         ' R²·θ/2, the area between the two radii and the arc: radius 10 with a sweep of π/2 gives
         ' 78.54.
-        Result = Math.Abs((CirArc.Radius * CirArc.Radius * CirArc.EndAngle) / 2)
-
-        Return Result
+        Return Math.Abs((CirArc.Radius * CirArc.Radius * CirArc.EndAngle) / 2)
 
     End Function
     <System.Runtime.CompilerServices.Extension>
     Public Function SegmentArea(ByVal CirArc As CircularArc3d) As Double
 
-        Dim Result As Double
-
         ' The area between chord and arc, R²·(θ − sinθ)/2: radius 10 with a sweep of π/2 gives
         ' 28.54.
-        Result = Math.Abs((CirArc.Radius * CirArc.Radius * (CirArc.EndAngle - Math.Sin(CirArc.EndAngle))) / 2)
-
-        Return Result
+        Return Math.Abs((CirArc.Radius * CirArc.Radius * (CirArc.EndAngle - Math.Sin(CirArc.EndAngle))) / 2)
 
     End Function
     <System.Runtime.CompilerServices.Extension>
@@ -427,9 +407,7 @@ Public Module ExtCircularArc
     <System.Runtime.CompilerServices.Extension>
     Public Function TangentLength(ByVal CirArc As CircularArc3d) As Double
 
-        Dim TanLen As Double = Math.Abs(Math.Sin(CirArc.EndAngle * 0.5) / Math.Cos(CirArc.EndAngle * 0.5) * CirArc.Radius)
-
-        Return TanLen
+        Return Math.Abs(Math.Sin(CirArc.EndAngle * 0.5) / Math.Cos(CirArc.EndAngle * 0.5) * CirArc.Radius)
 
     End Function
     <System.Runtime.CompilerServices.Extension>

@@ -119,7 +119,7 @@ Public Class GenSymMan
         Dim WebFil As String = WebFol & ZipFil
         Dim AppFil As String = IO.Path.GetTempPath & ZipFil
         IO.File.Delete(AppFil)
-        Dim [StaTic] As Date = Now
+        Dim TicBeg As Date = Now
         EchoString(ActEdt, "DS> Downloading Library ... ", False)
         GenSystem.DoEvents()
         Try
@@ -128,7 +128,7 @@ Public Class GenSymMan
             EchoString(ActEdt, "DS> Unable To Download Library !!!", True)
             Exit Sub
         End Try
-        EchoString(ActEdt, "DS> Downloading Library ... " & Now.Subtract([StaTic]).TotalSeconds.ToString("0.000 Seconds"), True)
+        EchoString(ActEdt, "DS> Downloading Library ... " & Now.Subtract(TicBeg).TotalSeconds.ToString("0.000 Seconds"), True)
         GenSystem.DoEvents()
 
         If IO.File.Exists(AppFil) Then
@@ -136,7 +136,7 @@ Public Class GenSymMan
             GenSystem.DoEvents()
             GenCompression.DecompressZip(AppFil, SymFol)
             IO.File.Delete(AppFil)
-            EchoString(ActEdt, "DS> Extracting Library ... " & Now.Subtract([StaTic]).TotalSeconds.ToString("0.000 Seconds"), True)
+            EchoString(ActEdt, "DS> Extracting Library ... " & Now.Subtract(TicBeg).TotalSeconds.ToString("0.000 Seconds"), True)
             GenSystem.DoEvents()
             FillList()
             If FolLst.Items.Count > 0 Then
@@ -152,7 +152,7 @@ Public Class GenSymMan
 
     Private Sub FillGrid()
         If IsInit Then Exit Sub
-        Dim StaTus As Single = CType(SclFac.Text, Single)
+        Dim SclVal As Single = CType(SclFac.Text, Single)
         Dim DwgLst As String() = IO.Directory.GetFiles(SymFol & "\" & FolLst.Text, "*.dwg")
         FilGrd.SuspendLayout()
         For Each Row As DataGridViewRow In FilGrd.Rows
@@ -163,7 +163,7 @@ Public Class GenSymMan
         FilGrd.Rows.Clear()
         If DwgLst.Length > 0 Then
             For Each Fil As String In DwgLst
-                Dim BmpMap As Bitmap = DwgBitmap(Fil, StaTus)
+                Dim BmpMap As Bitmap = DwgBitmap(Fil, SclVal)
                 FilGrd.Rows.Add(BmpMap, IO.Path.GetFileNameWithoutExtension(Fil))
                 FilGrd.Item(1, FilGrd.RowCount - 1).Tag = Fil
                 If BmpMap Is Nothing Then Continue For

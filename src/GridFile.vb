@@ -139,39 +139,39 @@ Public Class GridFile
         Dim Inx3 As Integer = SurInd(i + 1, j + 1)
         Dim Inx4 As Integer = SurInd(i, j + 1)
 
-        Dim Find11 As Boolean = CType(IIf(Inx1 > -1, True, False), Boolean)
-        Dim Find12 As Boolean = CType(IIf(Inx2 > -1, True, False), Boolean)
-        Dim Find13 As Boolean = CType(IIf(Inx3 > -1, True, False), Boolean)
-        Dim Find14 As Boolean = CType(IIf(Inx4 > -1, True, False), Boolean)
-        Dim Bol11 As Boolean = False
-        Dim Bol12 As Boolean = False
-        Dim Bol13 As Boolean = False
-        Dim Bol14 As Boolean = False
-        If Find11 And Find12 And Find13 And Find14 Then
-          Bol11 = True
-          Bol12 = True
+        Dim Has1 As Boolean = CType(IIf(Inx1 > -1, True, False), Boolean)
+        Dim Has2 As Boolean = CType(IIf(Inx2 > -1, True, False), Boolean)
+        Dim Has3 As Boolean = CType(IIf(Inx3 > -1, True, False), Boolean)
+        Dim Has4 As Boolean = CType(IIf(Inx4 > -1, True, False), Boolean)
+        Dim Add123 As Boolean = False
+        Dim Add134 As Boolean = False
+        Dim Add124 As Boolean = False
+        Dim Add234 As Boolean = False
+        If Has1 And Has2 And Has3 And Has4 Then
+          Add123 = True
+          Add134 = True
         Else
-          If Find11 And Find12 And Find13 Then Bol11 = True
-          If Find11 And Find13 And Find14 Then Bol12 = True
-          If Find11 And Find12 And Find14 Then Bol13 = True
-          If Find12 And Find13 And Find14 Then Bol14 = True
+          If Has1 And Has2 And Has3 Then Add123 = True
+          If Has1 And Has3 And Has4 Then Add134 = True
+          If Has1 And Has2 And Has4 Then Add124 = True
+          If Has2 And Has3 And Has4 Then Add234 = True
         End If
-        If Bol11 = True Then
+        If Add123 = True Then
           Dim TinTri As New TinSupport.TinTriangle
           TinTri.Id1 = Inx1 : TinTri.Id2 = Inx2 : TinTri.Id3 = Inx3
           TriLst.Add(TinTri)
         End If
-        If Bol12 = True Then
+        If Add134 = True Then
           Dim TinTri As New TinSupport.TinTriangle
           TinTri.Id1 = Inx1 : TinTri.Id2 = Inx3 : TinTri.Id3 = Inx4
           TriLst.Add(TinTri)
         End If
-        If Bol13 = True Then
+        If Add124 = True Then
           Dim TinTri As New TinSupport.TinTriangle
           TinTri.Id1 = Inx1 : TinTri.Id2 = Inx2 : TinTri.Id3 = Inx4
           TriLst.Add(TinTri)
         End If
-        If Bol14 = True Then
+        If Add234 = True Then
           Dim TinTri As New TinSupport.TinTriangle
           TinTri.Id1 = Inx2 : TinTri.Id2 = Inx3 : TinTri.Id3 = Inx4
           TriLst.Add(TinTri)
@@ -554,12 +554,12 @@ Public Class GridFile
           _NumRow = Mid(FilTyp, 282, 4)
           _NumCol = Mid(FilTyp, 286, 4)
           FilTyp = InputString(1, 2700)
-          Dim cs As String = System.IO.Path.GetExtension(FilNam).ToUpper.TrimStart("."c)
-          If cs = "DT0" Then
+          Dim FilExt As String = System.IO.Path.GetExtension(FilNam).ToUpper.TrimStart("."c)
+          If FilExt = "DT0" Then
             _CelWid = 1000 : _CelHgt = 1000
-          ElseIf cs = "DT1" Then
+          ElseIf FilExt = "DT1" Then
             _CelWid = 100 : _CelHgt = 100
-          ElseIf cs = "DT2" Then
+          ElseIf FilExt = "DT2" Then
             _CelWid = 30 : _CelHgt = 30
           End If
           _MaxEas = _MinEas + (_CelWid * (_NumCol - 1))
@@ -756,12 +756,12 @@ Public Class GridFile
             _MinNor += _CelHgt * 0.5 : _MaxNor += _CelHgt * 0.5
             _MinEas += _CelWid * 0.5 : _MaxEas += _CelWid * 0.5
             If HdrOnl = False Then
-              Dim CurStr As Long = 8
+              Dim StrInd As Long = 8
               ReDim _ElvDat(_NumRow - 1, _NumCol - 1)
               For i As Long = 0 To _NumRow - 1
                 For j As Long = 0 To _NumCol - 1
-                  CurStr += 1
-                  Dim CurVal As Double = GenStrings.ToDouble(StrVal(CurStr))
+                  StrInd += 1
+                  Dim CurVal As Double = GenStrings.ToDouble(StrVal(StrInd))
                   If CurVal < _MinElv Or CurVal > _MaxElv Then
                     _ElvDat(i, j) = _NulVal
                   Else

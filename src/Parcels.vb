@@ -201,8 +201,7 @@ Public Module Parcels
 	End Function
 	''' <summary> Get the details of all stored parcels </summary>
 	Public Function Details() As List(Of ParcelInfo)
-		Dim RetLst As List(Of ParcelInfo) = New List(Of ParcelInfo)
-		Return RetLst
+		Return New List(Of ParcelInfo)
 	End Function
 	''' <summary> Returns the dictionary makeup of the parcel groups </summary>
 	Public Function Dictionary() As Dictionary(Of String, ObjectId)
@@ -349,7 +348,7 @@ Public Module Parcels
 		Return AllLst
 	End Function
 	''' <summary> Removes an object from the parcel </summary>
-	Public Function ObjectRemove(ByVal ParNam As String, ByVal AddOid As ObjectId) As Boolean
+	Public Function ObjectRemove(ByVal ParNam As String, ByVal RemOid As ObjectId) As Boolean
 		Dim RetBol As Boolean = False
 		Dim GrpNam As String = $"{ParPre}{ParNam}"
 		Dim AcTrn As Transaction = ActDbs.TransactionManager.TopTransaction
@@ -358,8 +357,8 @@ Public Module Parcels
 			Dim AcGrp As Group = AcTrn.GetObject(GrpDic.Item(GrpNam), OpenMode.ForWrite)
 			Dim GrpOids As List(Of ObjectId) = New List(Of ObjectId)(AcGrp.GetAllEntityIds)
 			' Removing a non-member is skipped but still returns True.
-			If GrpOids.Contains(AddOid) Then
-				Dim AddOids As ObjectIdCollection = New ObjectIdCollection : AddOids.Add(AddOid) : AcGrp.Remove(AddOids)
+			If GrpOids.Contains(RemOid) Then
+				Dim RemOids As ObjectIdCollection = New ObjectIdCollection : RemOids.Add(RemOid) : AcGrp.Remove(RemOids)
 			End If
 			RetBol = True
 		End If
@@ -381,8 +380,7 @@ Public Module Parcels
 		Return RetBol
 	End Function
 	Public Function GetObjectId(ParNam As String) As ObjectId
-		Dim RetOid As ObjectId = ObjectId.Null
-		Return RetOid
+		Return ObjectId.Null
 	End Function
 	''------------------------ Public Structures -----------------------------''
 	''' <summary> The structure holding information </summary>

@@ -136,7 +136,7 @@ Public Class PrjDwgHarvest
 
                         '   Variables
                         Dim RecDat As DataRecord
-                        Dim DbtPnt As Database
+                        Dim CurDbs As Database
 
                         '   Report
                         EchoString(ActEdt, "DS> Processing [" & FilNam & "]", True)
@@ -165,7 +165,7 @@ Public Class PrjDwgHarvest
                             RecDat = New DataRecord With {.CrdSys = ""}
 
                             '   Open drawing in point file.
-                            DbtPnt = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+                            CurDbs = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
                             ' A database not bound to any document, filled by ReadDwgFile. The
                             ' active document is left as it is.
                             Using TmpDbs = New Database(False, True)
@@ -174,7 +174,7 @@ Public Class PrjDwgHarvest
                                 ' The transaction only reads and is never committed, so disposing
                                 ' it rolls back. Inside it the working database points at this
                                 ' drawing, so helpers that use the working database read it. It is
-                                ' handed back to DbtPnt after both Using blocks end.
+                                ' handed back to CurDbs after both Using blocks end.
                                 Using Trans As Transaction = TmpDbs.TransactionManager.StartTransaction()
 
                                     '   Acts like Active Database so our routines will operate on the desired Database
@@ -249,7 +249,7 @@ Public Class PrjDwgHarvest
                             End Using
 
                             '   Close out
-                            HostApplicationServices.WorkingDatabase = DbtPnt
+                            HostApplicationServices.WorkingDatabase = CurDbs
 
                             ' Only drawings that passed the checks get a record. The total echoed
                             ' afterwards counts every listed file, skipped or not.
@@ -298,10 +298,10 @@ Public Class PrjDwgHarvest
                                     WrkRec = WrkRec & DwgDat.MaxPnt.X.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
                                     WrkRec = WrkRec & DwgDat.MaxPnt.Z.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
                                     If DwgDat.PrpDat IsNot Nothing Then
-                                        For Each Dictionar As KeyValuePair(Of String, String) In DwgDat.PrpDat
+                                        For Each PrpKvp As KeyValuePair(Of String, String) In DwgDat.PrpDat
                                             ' Properties share the last column, separated by
                                             ' spaces.
-                                            WrkRec = WrkRec & Dictionar.Key & Dictionar.Value & " "
+                                            WrkRec = WrkRec & PrpKvp.Key & PrpKvp.Value & " "
                                         Next
                                     End If
 
@@ -316,7 +316,7 @@ Public Class PrjDwgHarvest
                             End Using
 
                             '   Report
-                            EchoString(ActEdt, "DS> Total of (" & CStr(PrvLst.Count.ToString) & ") records written to file.", True)
+                            EchoString(ActEdt, "DS> Total of (" & PrvLst.Count.ToString & ") records written to file.", True)
 
                         ElseIf Me.TarDwg.Checked Then
 
@@ -372,8 +372,8 @@ Public Class PrjDwgHarvest
                                         DwgTxt = DwgTxt & "MaxEast: " & DwgDat.MaxPnt.X & "\P"
                                         DwgTxt = DwgTxt & "MaxElev: " & DwgDat.MaxPnt.Z & "\P"
                                         If DwgDat.PrpDat IsNot Nothing Then
-                                            For Each Dictionar As KeyValuePair(Of String, String) In DwgDat.PrpDat
-                                                DwgTxt = DwgTxt & Dictionar.Key & " " & Dictionar.Value & "\P"
+                                            For Each PrpKvp As KeyValuePair(Of String, String) In DwgDat.PrpDat
+                                                DwgTxt = DwgTxt & PrpKvp.Key & " " & PrpKvp.Value & "\P"
                                             Next
                                         End If
                                         ' The label lists the drawing's own untransformed
@@ -505,8 +505,8 @@ Public Class PrjDwgHarvest
                                     '...add properties ...
                                     If DwgDat.PrpDat IsNot Nothing Then
                                         TxtKml.Append("<tr><td><hr></td><td><hr></td></tr>")
-                                        For Each Dictionar As KeyValuePair(Of String, String) In DwgDat.PrpDat
-                                            Dim WrkStr As String = "<tr><td nowrap align='right'>" & System.Net.WebUtility.HtmlEncode(Dictionar.Key) & "</td><td><b>" & System.Net.WebUtility.HtmlEncode(Dictionar.Value) & "</b></td></tr>"
+                                        For Each PrpKvp As KeyValuePair(Of String, String) In DwgDat.PrpDat
+                                            Dim WrkStr As String = "<tr><td nowrap align='right'>" & System.Net.WebUtility.HtmlEncode(PrpKvp.Key) & "</td><td><b>" & System.Net.WebUtility.HtmlEncode(PrpKvp.Value) & "</b></td></tr>"
                                             TxtKml.Append(WrkStr)
                                         Next
                                     End If
@@ -618,7 +618,7 @@ Public Class PrjDwgHarvest
                             End Using
 
                             '   Report
-                            EchoString(ActEdt, "DS> Total of (" & CStr(PrvLst.Count.ToString) & ") records written to file.", True)
+                            EchoString(ActEdt, "DS> Total of (" & PrvLst.Count.ToString & ") records written to file.", True)
 
                         End If
 

@@ -63,9 +63,9 @@ Public Module SupExtBlockRef
         Return AppLst
     End Function
     Private Sub ExplodedRecursive(ByVal BlkRef As BlockReference, ByVal UseMat As Matrix3d, ByRef AppLst As List(Of Entity))
-        Dim BlkTbl As BlockTableRecord = BlkRef.BlockTableRecord.GetObject(OpenMode.ForRead)
+        Dim BlkRec As BlockTableRecord = BlkRef.BlockTableRecord.GetObject(OpenMode.ForRead)
 
-        For Each ObjId As ObjectId In BlkTbl
+        For Each ObjId As ObjectId In BlkRec
             ' Each entity is a clone that is not in the database. The caller must add it to the
             ' database or dispose of it.
             Dim Ent As Entity = TryCast(ObjId.GetObject(OpenMode.ForRead).Clone, Entity)
@@ -223,12 +223,12 @@ Public Module SupExtBlockRef
                                     Prp.Value = PrpDic(Prp.PropertyName)
                                 End If
                             Case 11 'Point Coord
-                                Dim TmpPnt As String = PrpDic(Prp.PropertyName)
+                                Dim PntStr As String = PrpDic(Prp.PropertyName)
                                 ' The point text is expected as "(x,y,z)". "(1,2,0)" gives 1, 2,
                                 ' 0, and fewer than three parts makes the index fail.
-                                Dim LstPnt As New List(Of String)(TmpPnt.Replace("(", "").Replace(")", "").Split(","))
+                                Dim CrdLst As New List(Of String)(PntStr.Replace("(", "").Replace(")", "").Split(","))
 
-                                Prp.Value = New Point3d(CDbl(LstPnt(0)), CDbl(LstPnt(1)), CDbl(LstPnt(2)))
+                                Prp.Value = New Point3d(CDbl(CrdLst(0)), CDbl(CrdLst(1)), CDbl(CrdLst(2)))
                             Case 40
                                 ' CDbl throws on text that is not numeric.
                                 Prp.Value = CDbl(PrpDic(Prp.PropertyName))

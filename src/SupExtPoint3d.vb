@@ -203,9 +203,9 @@ Public Module SupExtPoint3d
     ''' <remarks></remarks>
     Public Function Nudged(ByVal OrgPnt As Point3d, Optional UseFac As Double = 0.0001) As Point3d
 
-        Dim intVal As New Random
+        Dim RndGen As New Random
         ' The offset lies in [0, UseFac * 10), so the default of 0.0001 allows up to 0.001.
-        Dim offDis As Double = intVal.NextDouble * UseFac * 10
+        Dim offDis As Double = RndGen.NextDouble * UseFac * 10
 
         ' Direction depends on the clock: seconds 31 to 59 move +X and -Y, otherwise -X and +Y.
         ' Elevation is never changed.
@@ -1630,25 +1630,25 @@ Public Module SupExtPoint3d
         retLst.Add(begPnt)
         ' The start is the point with the smallest X; on a tie the first such point is used.
         begInt = 0
-        'Calculate a point to the east from the first found point
-        Dim eastPnt As Point3d = SupExtMath.PntPolar(retLst(retLst.Count - 1), 0.0, 1.0, Double.MinValue)
+        'Calculate a reference point north (azimuth 0) of the first found point
+        Dim refPnt As Point3d = SupExtMath.PntPolar(retLst(retLst.Count - 1), 0.0, 1.0, Double.MinValue)
 
         Do
 
             begInt = -1
-            Dim maxVal As Double = 0.0
+            Dim chkAng As Double = 0.0
             Dim minVal As Double = 360.0
 
             For intCnt As Integer = 0 To hulPts.Count - 1
                 'Verify that the current point to calculate does not equal
-                'the last point found in the return list, or the calculated point east
-                If SupExtMath.PntEqual(hulPts(intCnt), retLst(retLst.Count - 1), False, 0.00000001) = False AndAlso SupExtMath.PntEqual(hulPts(intCnt), eastPnt, False, 0.00000001) = False Then
+                'the last point found in the return list, or the reference point
+                If SupExtMath.PntEqual(hulPts(intCnt), retLst(retLst.Count - 1), False, 0.00000001) = False AndAlso SupExtMath.PntEqual(hulPts(intCnt), refPnt, False, 0.00000001) = False Then
                     ' The angle at the last hull point is measured from the reference point to
                     ' each candidate. After the first step the reference becomes the previous hull
                     ' point.
-                    maxVal = SupExtMath.Angle3P(retLst(retLst.Count - 1), eastPnt, hulPts(intCnt), True)
-                    If maxVal < minVal Then
-                        minVal = maxVal
+                    chkAng = SupExtMath.Angle3P(retLst(retLst.Count - 1), refPnt, hulPts(intCnt), True)
+                    If chkAng < minVal Then
+                        minVal = chkAng
                         begInt = intCnt
                     End If
                 End If
@@ -1658,8 +1658,8 @@ Public Module SupExtPoint3d
             If begInt > -1 Then
                 'Make sure the new point is not equal to the first point in the list (done)
                 If SupExtMath.PntEqual(hulPts(begInt), retLst(0), True, 0.00000001) = False Then
-                    'Assign the east point as the last point in the list to keep it out of calculations
-                    eastPnt = retLst(retLst.Count - 1)
+                    'Assign the reference point as the last point in the list to keep it out of calculations
+                    refPnt = retLst(retLst.Count - 1)
                     'Add the point to the list
                     retLst.Add(hulPts(begInt))
                 Else
@@ -1744,34 +1744,34 @@ Public Module SupExtPoint3d
 
     Public Function InteriorPts(ByVal PntLst As List(Of Point3d)) As List(Of Point3d)
 
-        ' Each slot keeps the point furthest along one diagonal. Eas minimises X + Y, Nor
-        ' maximises X - Y, Wes maximises Y - X and Sou maximises X + Y. Strict comparisons keep
+        ' Each slot keeps the point furthest along one diagonal. SouWes minimises X + Y, SouEas
+        ' maximises X - Y, NorWes maximises Y - X and NorEas maximises X + Y. Strict comparisons keep
         ' the earlier point on ties.
-        Dim Eas As Point3d = PntLst(0)
-        Dim Nor As Point3d = PntLst(0)
-        Dim Wes As Point3d = PntLst(0)
-        Dim Sou As Point3d = PntLst(0)
+        Dim SouWes As Point3d = PntLst(0)
+        Dim SouEas As Point3d = PntLst(0)
+        Dim NorWes As Point3d = PntLst(0)
+        Dim NorEas As Point3d = PntLst(0)
 
         'Get the limiting points from the database
         For anyPnt As Integer = 0 To PntLst.Count - 1
 
             Dim curPnt As Point3d = PntLst(anyPnt)
 
-            If -curPnt.X - curPnt.Y > -Eas.X - Eas.Y Then Eas = curPnt
-            If curPnt.X - curPnt.Y > Nor.X - Nor.Y Then Nor = curPnt
-            If -curPnt.X + curPnt.Y > -Wes.X + Wes.Y Then Wes = curPnt
-            If curPnt.X + curPnt.Y > Sou.X + Sou.Y Then Sou = curPnt
+            If -curPnt.X - curPnt.Y > -SouWes.X - SouWes.Y Then SouWes = curPnt
+            If curPnt.X - curPnt.Y > SouEas.X - SouEas.Y Then SouEas = curPnt
+            If -curPnt.X + curPnt.Y > -NorWes.X + NorWes.Y Then NorWes = curPnt
+            If curPnt.X + curPnt.Y > NorEas.X + NorEas.Y Then NorEas = curPnt
         Next
 
         'Create a list of the four extreme values and return
-        Return New List(Of Point3d)({Wes, Eas, Nor, Sou})
+        Return New List(Of Point3d)({NorWes, SouWes, SouEas, NorEas})
 
     End Function
 
     Public Function InteriorExt(ByVal PntLst As List(Of Point3d)) As Extents3d
 
         Dim intPts As List(Of Point3d) = InteriorPts(PntLst)
-        ' Reads the list as returned: index 0 is Wes, 1 is Eas, 2 is Nor, 3 is Sou.
+        ' Reads the list as returned: index 0 is NorWes, 1 is SouWes, 2 is SouEas, 3 is NorEas.
         Dim greX As Double = intPts(1).X
         Dim greY As Double = intPts(1).Y
         Dim lesX As Double = intPts(2).X
@@ -1880,8 +1880,8 @@ Public Module SupExtPoint3d
                 Dim chkElv As Double = GenDouble.RoundTo(ChkPnt.Z, RndDec)
 
                 For Each wrkPnt As Point3d In ChkLst
-                    Dim usePnt As Double = GenDouble.RoundTo(wrkPnt.Z, RndDec)
-                    If Math.Abs(usePnt - chkElv) > 0.0 Then
+                    Dim useElv As Double = GenDouble.RoundTo(wrkPnt.Z, RndDec)
+                    If Math.Abs(useElv - chkElv) > 0.0 Then
                         IsFlat = False
                         Exit Function
                     End If
@@ -3071,7 +3071,7 @@ Public Module SupExtPoint3d
         Else
             ' dy / (|dx| + |dy|) stays between -1 and 1. Its sign alone gives the upper or lower
             ' half-plane.
-            tAngle = CDbl(dy) / (ax + ay)
+            tAngle = dy / (ax + ay)
         End If
 
         'Adjust for quadrant

@@ -361,14 +361,14 @@ Public Module SurCmdUtils
                                                 If Verts2.Count = 3 Then
                                                    Dim Comm As List(Of Point3d) = SupExtPoint3d.Contains(Verts, Verts2)
                                                    If Comm.Count = 2 Then
-                                                      Dim Area1 As Double = Math.Abs(SupExtPoint3d.Area(Verts)) + Math.Abs(SupExtPoint3d.Area(Verts2))
+                                                      Dim SumArea As Double = Math.Abs(SupExtPoint3d.Area(Verts)) + Math.Abs(SupExtPoint3d.Area(Verts2))
                                                       Verts2.Remove(Comm(0)) : Verts2.Remove(Comm(1))
-                                                      Dim Next3 As New List(Of Point3d)
+                                                      Dim QadLst As New List(Of Point3d)
                                                       For N As Integer = 1 To 3
-                                                         Next3 = New List(Of Point3d)(Verts.ToArray())
-                                                         Next3.Insert(N, Verts2(0))
-                                                         If GenDouble.FuzzEqual(Math.Abs(SupExtPoint3d.Area(Next3)), Area1, 0.0001) Then
-                                                            SupExtTransform.SetPoints(Face.ObjectId, Next3, 1.0)
+                                                         QadLst = New List(Of Point3d)(Verts.ToArray())
+                                                         QadLst.Insert(N, Verts2(0))
+                                                         If GenDouble.FuzzEqual(Math.Abs(SupExtPoint3d.Area(QadLst)), SumArea, 0.0001) Then
+                                                            SupExtTransform.SetPoints(Face.ObjectId, QadLst, 1.0)
                                                             Face.ColorIndex = 1
                                                             DidIt.Add(FcId) : ToRemove.Add(FcId2)
                                                          End If
@@ -735,23 +735,23 @@ Public Module SurCmdUtils
             Dim Tin As New TinSurface(SurInfo.KeyNam)
             Dim Scale As Double = 10000.0
             Dim Tins As List(Of Triangle) = Tin.GetTrianglesBasic
-            Dim Aclip As New ClipEngine.Clipper(0)
+            Dim Aclip As New ClipperLib.Clipper(0)
             For Each Tri As Triangle In Tins
-               Dim Pnts As New List(Of ClipEngine.IntPoint)
+               Dim Pnts As New List(Of ClipperLib.IntPoint)
                ' Coordinates are scaled by 10000 and truncated to integers for the clipper, which
                ' gives a resolution of 0.0001 units. For example X 1234.56789 becomes 12345679 and
                ' comes back as 1234.5679.
-               Pnts.Add(New ClipEngine.IntPoint(CLng(Tri.PointA.X * Scale), CLng(Tri.PointA.Y * Scale)))
-               Pnts.Add(New ClipEngine.IntPoint(CLng(Tri.PointB.X * Scale), CLng(Tri.PointB.Y * Scale)))
-               Pnts.Add(New ClipEngine.IntPoint(CLng(Tri.PointC.X * Scale), CLng(Tri.PointC.Y * Scale)))
-               Aclip.AddPath(Pnts, ClipEngine.PolyType.ptSubject, True)
+               Pnts.Add(New ClipperLib.IntPoint(CLng(Tri.PointA.X * Scale), CLng(Tri.PointA.Y * Scale)))
+               Pnts.Add(New ClipperLib.IntPoint(CLng(Tri.PointB.X * Scale), CLng(Tri.PointB.Y * Scale)))
+               Pnts.Add(New ClipperLib.IntPoint(CLng(Tri.PointC.X * Scale), CLng(Tri.PointC.Y * Scale)))
+               Aclip.AddPath(Pnts, ClipperLib.PolyType.ptSubject, True)
             Next
-            Dim Solut As New List(Of List(Of ClipEngine.IntPoint))
+            Dim Solut As New List(Of List(Of ClipperLib.IntPoint))
             ' The union of all TIN triangles gives the surface outline. Each path in the result
             ' becomes its own closed polyline.
-            If Aclip.Execute(ClipEngine.ClipType.ctUnion, Solut, ClipEngine.PolyFillType.pftEvenOdd) Then
+            If Aclip.Execute(ClipperLib.ClipType.ctUnion, Solut, ClipperLib.PolyFillType.pftEvenOdd) Then
                If Solut.Count > 0 Then
-                  For Each PntCol As List(Of ClipEngine.IntPoint) In Solut
+                  For Each PntCol As List(Of ClipperLib.IntPoint) In Solut
                      Dim Pnts As New List(Of Point3d)
                      Dim Plin As New Polyline
                      For N As Integer = 0 To PntCol.Count - 1
@@ -1143,9 +1143,9 @@ Public Module SurCmdUtils
                         ' start.
                         For N As Double = CurElev To MaxElv Step Intv
                            SupExtEditor.EchoString(SupExtEditor.ActEdt(), "DS> Primary Evaluation:" & N.ToString("0.00"), False)
-                           Dim Cnt As List(Of List(Of Point3d)) = Surfaces.Contours(SurInfo.SurNam, N)
-                           If Cnt.Count > 0 Then
-                              For Each Plin As List(Of Point3d) In Cnt
+                           Dim ConLst As List(Of List(Of Point3d)) = Surfaces.Contours(SurInfo.SurNam, N)
+                           If ConLst.Count > 0 Then
+                              For Each Plin As List(Of Point3d) In ConLst
                                  Dim Stored As Boolean = False
                                  If SupExtPoint3d.IsClosed(Plin) Then
                                     If SupExtPoint3d.Encloses(Plin, LowPnt) Then ValConts.Add(Plin) : LowElev = N : Stored = True
@@ -1164,9 +1164,9 @@ Public Module SurCmdUtils
                         For N As Double = LowElev + 0.01 To MaxElv Step 0.01
                            SupExtEditor.EchoString(SupExtEditor.ActEdt(), "DS> Secondary Evaluation: " & N.ToString("0.00"), False)
                            Dim SecLoop As Boolean = False
-                           Dim Cnt As List(Of List(Of Point3d)) = Surfaces.Contours(SurInfo.SurNam, N)
-                           If Cnt.Count > 0 Then
-                              For Each Plin As List(Of Point3d) In Cnt
+                           Dim ConLst As List(Of List(Of Point3d)) = Surfaces.Contours(SurInfo.SurNam, N)
+                           If ConLst.Count > 0 Then
+                              For Each Plin As List(Of Point3d) In ConLst
                                  If SupExtPoint3d.IsClosed(Plin) Then
                                     If SupExtPoint3d.Encloses(Plin, LowPnt) Then LowValid = New List(Of Point3d)(Plin.ToArray()) : LowElev = N
                                  End If

@@ -25,10 +25,10 @@ Public Class SurVolumes
                 If ImportType(BasFil.Text) = "TIN" Then
                     Call BasTin.LoadFile(BasFil.Text)
                 ElseIf ImportType(BasFil.Text) = "GRD" Then
-                    Dim BasGrd As New GridSurface
-                    Call BasGrd.LoadFile(BasFil.Text)
-                    Call BasTin.ConvertGrid(BasGrd)
-                    BasGrd = Nothing
+                    Dim GrdSur As New GridSurface
+                    Call GrdSur.LoadFile(BasFil.Text)
+                    Call BasTin.ConvertGrid(GrdSur)
+                    GrdSur = Nothing
                 End If
             Case "BasPg2" ''Objects
                 BasLyr = ListBoxChecked(BasLay)
@@ -70,10 +70,10 @@ Public Class SurVolumes
                 If ImportType(CmpFil.Text) = "TIN" Then
                     Call CmpTin.LoadFile(CmpFil.Text)
                 ElseIf ImportType(CmpFil.Text) = "GRD" Then
-                    Dim CmpGrd As New GridSurface
-                    Call CmpGrd.LoadFile(CmpFil.Text)
-                    Call CmpTin.ConvertGrid(CmpGrd)
-                    CmpGrd = Nothing
+                    Dim GrdSur As New GridSurface
+                    Call GrdSur.LoadFile(CmpFil.Text)
+                    Call CmpTin.ConvertGrid(GrdSur)
+                    GrdSur = Nothing
                 End If
             Case "CmpPg2" ''Objects
                 CmpLyr = ListBoxChecked(CmpLay)
@@ -143,7 +143,7 @@ Public Class SurVolumes
                     Case "BasPg3" ''Plane
                         ResGrd.Rows.Add("Base Plane:", BasElv.Text)
                     Case "BasPg4" ''Surface
-                        ResGrd.Rows.Add("Base Surface:", CType(BasGrd.SelectedCells(0), DataGridViewCell).Value)
+                        ResGrd.Rows.Add("Base Surface:", BasGrd.SelectedCells(0).Value)
                     End Select
                     Select Case CmpCon.SelectedTab.Name
                     Case "CmpPg1" ''File
@@ -153,7 +153,7 @@ Public Class SurVolumes
                     Case "CmpPg3" ''Plane
                         ResGrd.Rows.Add("Compare Plane:", CmpElv.Text)
                     Case "CmpPg4" ''Surface
-                        ResGrd.Rows.Add("Compare Surface:", CType(CmpGrd.SelectedCells(0), DataGridViewCell).Value)
+                        ResGrd.Rows.Add("Compare Surface:", CmpGrd.SelectedCells(0).Value)
                     End Select
                     Select Case LinUni.Text
                     Case "Feet"
@@ -215,7 +215,7 @@ Public Class SurVolumes
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim BasCur As String
         Dim CmpCur As String
-        If DarkTheme(ActEdt) Then Call SetDark(CType(Me, Control), AppUseBlu)
+        If DarkTheme(ActEdt) Then Call SetDark(Me, AppUseBlu)
         ' The product prefix is added to the title only when no debugger is attached.
         If Not Debugger.IsAttached Then Me.Text = "MapWorks " & Me.Text
         ' The default is the File page when nothing has been stored yet.

@@ -1383,12 +1383,12 @@ Public Module Surfaces
         ' The field refers to the label itself, which needs an ObjectId that exists only after
         ' AppendEntity, so the field is set last. The parentheses from ObjectId.ToString are
         ' stripped to leave the bare id.
-        Dim ActOid As String = ConTxt.ObjectId.ToString.Replace("(", "").Replace(")", "")
+        Dim OidStr As String = ConTxt.ObjectId.ToString.Replace("(", "").Replace(")", "")
         Dim ParTop As String = "%<\AcObjProp.16.2 Object(%<\_ObjId "
         ' The precision code takes DecPlc, so the field shows as many decimals as the rounded
         ' elevation.
         Dim ParBot As String = ">%).InsertionPoint \f " & STRINGAPI.InQuotes("%lu2%pt4%pr" & DecPlc.ToString, Chr(34)) & ">%"
-        SetTextAsField(ConTxt, ParTop & ActOid & ParBot)
+        SetTextAsField(ConTxt, ParTop & OidStr & ParBot)
 
         Return ConTxt.ObjectId
 
@@ -1403,11 +1403,11 @@ Public Module Surfaces
 
         GetTaggedData = New List(Of KeyValuePair(Of Integer, List(Of Point3d)))
 
-        Dim LadNeteLst As List(Of String) = New List(Of String)
+        Dim LayNamLst As List(Of String) = New List(Of String)
         If STRINGAPI.IsValid(LayNam) Then
             ' LayNam is a comma-separated list. Both sides are uppercased so the layer test
             ' ignores case.
-            LadNeteLst.AddRange(LayNam.ToUpper.Split(Chr(44)))
+            LayNamLst.AddRange(LayNam.ToUpper.Split(Chr(44)))
         End If
 
         Dim Dbs As Database = ActDbs()
@@ -1440,7 +1440,7 @@ Public Module Surfaces
                 Dim EntObj As Entity = EntOid.GetObject(OpenMode.ForRead)
                 Dim DoProc As Boolean = True
                 If STRINGAPI.IsValid(LayNam) Then
-                    DoProc = LadNeteLst.Contains(EntObj.Layer.ToUpper)
+                    DoProc = LayNamLst.Contains(EntObj.Layer.ToUpper)
                 End If
                 If DoProc Then
                     If SupExtEntity.XdataGet(EntObj, AppNam, XDatArr, XValArr) Then

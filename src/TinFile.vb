@@ -190,7 +190,7 @@ Public Class TinFile
     End Sub
 
     Public Sub Import(FilNam As String, Optional HdrOnl As Boolean = False)
-        Dim FilExt As String, Num As Integer, Ind As Integer, Lyr As String, Tmp() As String, TemStr As String
+        Dim FilExt As String, Num As Integer, Ind As Integer, LinStr As String, Tmp() As String, TemStr As String
         Dim Par1 As Double, Par2 As Double, Par3 As Single, Par4 As Double
         Dim TmpTri As TinTriangle
         Dim StpTim As Date = Now
@@ -425,13 +425,13 @@ Public Class TinFile
                 Dim SecLst As New List(Of String) From {"NODES", "EDGES", "TRIANGLES"}
                 Using NetIO As New StreamReader(FilNam, Encoding.Default)
                     While NetIO.Peek >= 0
-                        Lyr = NetIO.ReadLine.Trim.ToUpper
-                        If SecLst.Contains(Lyr) Then
-                            ActSec = Lyr
+                        LinStr = NetIO.ReadLine.Trim.ToUpper
+                        If SecLst.Contains(LinStr) Then
+                            ActSec = LinStr
                             Continue While
                         Else
-                            Lyr = GenStrings.StripDouble(Lyr)
-                            Tmp = Lyr.Split(" "c)
+                            LinStr = GenStrings.StripDouble(LinStr)
+                            Tmp = LinStr.Split(" "c)
                             Num = CInt(Tmp(0))
                         End If
                         Select Case ActSec
@@ -577,15 +577,15 @@ Public Class TinFile
                             TinStr.BaseStream.Seek(0, SeekOrigin.Begin)
                             While TinStr.PeekChar <> (-1)
                                 Dim Act As Integer = TinStr.ReadByte  'Action
-                                Dim Art As Integer = TinStr.ReadByte  'Length to End
-                                Dim Lil As Integer = TinStr.ReadByte  'Length of String (if Present)
+                                Dim EndLen As Integer = TinStr.ReadByte  'Length to End
+                                Dim StrLen As Integer = TinStr.ReadByte  'Length of String (if Present)
                                 Select Case Act
                                     Case 0  'Info
-                                        Dim Grd As Byte() = TinStr.ReadBytes(254)
-                                        Dim Inf As String = Encoding.ASCII.GetString(Grd)
-                                        Dim Rya As String = Inf.Substring(0, Lil)
-                                        Dim Mor As String = Rya.Replace(vbNullChar, "")
-                                        If Not Mor.StartsWith("Carlson DTM") Then
+                                        Dim InfByt As Byte() = TinStr.ReadBytes(254)
+                                        Dim InfStr As String = Encoding.ASCII.GetString(InfByt)
+                                        Dim InfSub As String = InfStr.Substring(0, StrLen)
+                                        Dim InfTxt As String = InfSub.Replace(vbNullChar, "")
+                                        If Not InfTxt.StartsWith("Carlson DTM") Then
                                             Exit While
                                         End If
                                     Case 1  'Point
@@ -599,15 +599,15 @@ Public Class TinFile
                                         _PntLst.Add(Pt1)
                                     Case 4  'Triangle
                                         TinStr.BaseStream.Seek(-1, SeekOrigin.Current)
-                                        Dim Tid As New TinTriangle
-                                        Tid.Id1 = CUInt(TinStr.ReadInt32 - 1)   'First Point
-                                        Tid.Id2 = CUInt(TinStr.ReadInt32 - 1)   'Second Point
-                                        Tid.Id3 = CUInt(TinStr.ReadInt32 - 1)   'Third Point
+                                        Dim NewTri As New TinTriangle
+                                        NewTri.Id1 = CUInt(TinStr.ReadInt32 - 1)   'First Point
+                                        NewTri.Id2 = CUInt(TinStr.ReadInt32 - 1)   'Second Point
+                                        NewTri.Id3 = CUInt(TinStr.ReadInt32 - 1)   'Third Point
                                         Dim Txx As Byte = TinStr.ReadByte  'Unknown
-                                        _TriLst.Add(Tid)
+                                        _TriLst.Add(NewTri)
                                     Case Else
                                         TinStr.BaseStream.Seek(-1, SeekOrigin.Current)
-                                        TinStr.ReadBytes(Art)
+                                        TinStr.ReadBytes(EndLen)
                                 End Select
                             End While
                             _ValSur = True

@@ -466,14 +466,14 @@ Partial Public Class MapFile
 
 					CordSrtx = IniStr.IndexOf("COORDINATES")
 					While CordSrtx > -1
-						Dim Sx1 As String = "" : Dim Sx2 As String = ""
+						Dim CurChr As String = "" : Dim PrvChr As String = ""
 						Dim SposSubStr As String = IniStr.Substring(CordSrtx, IniStr.IndexOf("}", CordSrtx + 10) - CordSrtx + 1)
 						For x As Int32 = 0 To SposSubStr.Length - 1
-							Sx1 = SposSubStr.Substring(x, 1)
-							If Sx2 = "," And Sx1 = " " Then
+							CurChr = SposSubStr.Substring(x, 1)
+							If PrvChr = "," And CurChr = " " Then
 								IniStr = IniStr.Remove(CordSrtx + x, 1).Insert(CordSrtx + x, "~")
 							End If
-							Sx2 = Sx1
+							PrvChr = CurChr
 						Next
 						CordSrtx = IniStr.IndexOf("COORDINATES", CordSrtx + 10)
 					End While
@@ -564,9 +564,9 @@ Partial Public Class MapFile
 				Dim _NmsMgr As Xml.XmlNamespaceManager = New Xml.XmlNamespaceManager(_XmlDoc.NameTable)
 				_NmsMgr.AddNamespace("gml", _XmlDoc.DocumentElement.NamespaceURI)
 
-				Dim Lid01 As ObjectId = LayerAdd(ActDbs, LayNam + "_Polygons")
-				Dim Lid02 As ObjectId = LayerAdd(ActDbs, LayNam + "_LineStrings")
-				Dim Lid03 As ObjectId = LayerAdd(ActDbs, LayNam + "_Points")
+				Dim PgnLid As ObjectId = LayerAdd(ActDbs, LayNam + "_Polygons")
+				Dim LinLid As ObjectId = LayerAdd(ActDbs, LayNam + "_LineStrings")
+				Dim PntLid As ObjectId = LayerAdd(ActDbs, LayNam + "_Points")
 
 				_XmlDic = New Dictionary(Of String, String)(System.StringComparer.OrdinalIgnoreCase)
 				_XmlExc = New List(Of String) From {
@@ -591,7 +591,7 @@ Partial Public Class MapFile
 											Plline.AddVertexAt(i, SupExtPoint3d.To2D(Geom3d(i)), 0, 0, 0)
 										Next
 										Plline.Elevation = Geom3d(0).Z
-										Plline.LayerId = Lid01
+										Plline.LayerId = PgnLid
 										Plline.ColorIndex = 256
 										Plline.Closed = True
 										If _ExtDat Then
@@ -618,7 +618,7 @@ Partial Public Class MapFile
 								Plline.AddVertexAt(i, SupExtPoint3d.To2D(Geom3d(i)), 0, 0, 0)
 							Next
 							Plline.Elevation = Geom3d(0).Z
-							Plline.LayerId = Lid02
+							Plline.LayerId = LinLid
 							Plline.ColorIndex = 256
 							If _ExtDat Then
 								_XmlDic.Clear()
@@ -635,7 +635,7 @@ Partial Public Class MapFile
 					Dim Geom3d As List(Of Point3d) = Coordinates(Node)
 					Dim DbPnt As New DBPoint(Geom3d(0))
 					DbPnt.SetDatabaseDefaults()
-					DbPnt.LayerId = Lid03
+					DbPnt.LayerId = PntLid
 					DbPnt.ColorIndex = 256
 					If _ExtDat Then
 						_XmlDic.Clear()
@@ -681,7 +681,7 @@ Partial Public Class MapFile
 				_NmsMgr.AddNamespace("gml", _XmlDoc.DocumentElement.NamespaceURI)
 
 				EchoString(ActEdt, "DS> [" + LayNam + "] Decompressing, Opening, Extracting ...", False)
-				Dim ltrl As New List(Of String) From {
+				Dim MbrLst As New List(Of String) From {
 					"addressPointMember", "boundaryMember",
 					"cartographicMember", "networkMember",
 					"roadInformationMember", "topographicMember"
@@ -704,14 +704,14 @@ Partial Public Class MapFile
 							MulTxt.ColorIndex = 256
 							_EntLst.Add(MulTxt)
 						End If
-					ElseIf ltrl.Contains(Node.LocalName) Then
+					ElseIf MbrLst.Contains(Node.LocalName) Then
 						Dim CrdArr As List(Of String) = ExtractList(Node.InnerXml, "<gml:coordinates>", "</gml:coordinates>")
-						For Each PtLst As String In CrdArr
-							PtLst = PtLst.Trim
-							If PtLst.Length > 0 Then
-								If Not PtLst.Contains(" "c) Then
-									If PtLst.Contains(","c) Then ' 380680,610680
-										Dim XY As List(Of String) = New List(Of String)(PtLst.Split(","c))
+						For Each CrdStr As String In CrdArr
+							CrdStr = CrdStr.Trim
+							If CrdStr.Length > 0 Then
+								If Not CrdStr.Contains(" "c) Then
+									If CrdStr.Contains(","c) Then ' 380680,610680
+										Dim XY As List(Of String) = New List(Of String)(CrdStr.Split(","c))
 										Dim Ptxy As New Point3d(CDbl(XY(0)), CDbl(XY(1)), 0.0)
 										Dim DbPnt As New DBPoint(Ptxy)
 										DbPnt.SetDatabaseDefaults()
@@ -719,8 +719,8 @@ Partial Public Class MapFile
 										DbPnt.ColorIndex = 256
 										_EntLst.Add(DbPnt)
 									End If
-								ElseIf PtLst.Contains(" "c) Then ' 379020,606050 380680,606050 380680,610680 379020,610680 379020,606050 
-									Dim XYZ As List(Of Point3d) = PntParseStr(PtLst, "X,Y,Z")
+								ElseIf CrdStr.Contains(" "c) Then ' 379020,606050 380680,606050 380680,610680 379020,610680 379020,606050 
+									Dim XYZ As List(Of Point3d) = PntParseStr(CrdStr, "X,Y,Z")
 									If XYZ.Count > 1 Then
 										Dim Plline As New Polyline(XYZ.Count)
 										Plline.SetDatabaseDefaults()
@@ -988,9 +988,9 @@ Partial Public Class MapFile
 					DecompressZip(FilNam, Tmpfif)
 					IniStr = Tmpfif + "\doc.kml"
 					If File.Exists(IniStr) = False Then
-						Dim AllFiels As String() = Directory.GetFiles(Tmpfif, "*.kml")
-						If AllFiels.Length = 1 Then
-							IniStr = AllFiels(0)
+						Dim AllFils As String() = Directory.GetFiles(Tmpfif, "*.kml")
+						If AllFils.Length = 1 Then
+							IniStr = AllFils(0)
 						End If
 					End If
 				End If
@@ -1786,8 +1786,8 @@ Partial Public Class MapFile
 
 				Dim AlgmId As ObjectId = LayerAdd(ActDbs, LayNam + "-Alignments")
 
-				Dim _AlingXml As Xml.XmlNodeList = Nods.SelectNodes(".//lx:Alignments", _NmsMgr)
-				For Each Node_Ali As Xml.XmlNode In _AlingXml
+				Dim _AlignsXml As Xml.XmlNodeList = Nods.SelectNodes(".//lx:Alignments", _NmsMgr)
+				For Each Node_Ali As Xml.XmlNode In _AlignsXml
 					Dim _AlignXml As Xml.XmlNodeList = Node_Ali.SelectNodes(".//lx:Alignment", _NmsMgr)
 					For Each Node_Ar As Xml.XmlNode In _AlignXml
 						Dim _CoordGmXml As Xml.XmlNodeList = Node_Ar.SelectSingleNode(".//lx:CoordGeom", _NmsMgr).ChildNodes

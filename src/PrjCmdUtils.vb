@@ -47,14 +47,14 @@ Public Module PrjCmdUtils
 
 		' North is asked first and East second. The point is still built as X = east and Y =
 		' north, so keep that pairing if the prompt order changes.
-		Dim ptEas As PromptDoubleOptions = _
+		Dim ptNor As PromptDoubleOptions = _
 		New PromptDoubleOptions(vbCrLf & "DS> North (Y/Latitude): ") With {.AllowZero = True, .AllowNegative = True}
 		' A cancel or a non-numeric reply ends the command before anything is transformed.
-		Dim jigNor As PromptDoubleResult = ActEdt.GetDouble(ptEas) : If jigNor.Status <> PromptStatus.OK Then Return
+		Dim jigNor As PromptDoubleResult = ActEdt.GetDouble(ptNor) : If jigNor.Status <> PromptStatus.OK Then Return
 
-		Dim ptNor As PromptDoubleOptions = _
+		Dim ptEas As PromptDoubleOptions = _
 		New PromptDoubleOptions(vbCrLf & "DS> East (X/Longitude): ") With {.AllowZero = True, .AllowNegative = True}
-		Dim jigEas As PromptDoubleResult = ActEdt.GetDouble(ptNor) : If jigEas.Status <> PromptStatus.OK Then Return
+		Dim jigEas As PromptDoubleResult = ActEdt.GetDouble(ptEas) : If jigEas.Status <> PromptStatus.OK Then Return
 
 		' Translate Point
 		Dim pt0 As New Point3d(jigEas.Value, jigNor.Value, 0)
@@ -198,22 +198,22 @@ Public Module PrjCmdUtils
 		Dim sKeyword As String = "PrjAltUdp"
 		' The reply is a comma-separated list of system codes. The last list entered is offered as
 		' the default.
-		Dim AltReg As PromptStringOptions = New PromptStringOptions(vbCrLf & "DS> Alternate Systems:")
-		AltReg.DefaultValue = RegGetValue("MapWorks", sKeyword, "AltSys", "")
-		Dim AltRes As PromptResult = ActEdt.GetString(AltReg) : If AltRes.Status <> PromptStatus.OK Then Return
-		Dim ElvReg As PromptKeywordOptions = New PromptKeywordOptions(vbCrLf & "DS> Include Elevations: ")
-		ElvReg.Keywords.Add("Yes")
-		ElvReg.Keywords.Add("No")
+		Dim AltOpt As PromptStringOptions = New PromptStringOptions(vbCrLf & "DS> Alternate Systems:")
+		AltOpt.DefaultValue = RegGetValue("MapWorks", sKeyword, "AltSys", "")
+		Dim AltRes As PromptResult = ActEdt.GetString(AltOpt) : If AltRes.Status <> PromptStatus.OK Then Return
+		Dim ElvOpt As PromptKeywordOptions = New PromptKeywordOptions(vbCrLf & "DS> Include Elevations: ")
+		ElvOpt.Keywords.Add("Yes")
+		ElvOpt.Keywords.Add("No")
 		' The default keyword must be "Yes" or "No". The Elevation fields are written only when
 		' the reply is exactly "Yes".
-		ElvReg.Keywords.Default = RegGetValue("MapWorks", sKeyword, "IncElv", "No")
-		Dim ElvRes As PromptResult = ActEdt.GetKeywords(ElvReg)
+		ElvOpt.Keywords.Default = RegGetValue("MapWorks", sKeyword, "IncElv", "No")
+		Dim ElvRes As PromptResult = ActEdt.GetKeywords(ElvOpt)
 		' Both OK and Keyword count as an answer, because a picked keyword can come back with
 		' either status.
 		If Not (ElvRes.Status = PromptStatus.OK OrElse ElvRes.Status = PromptStatus.Keyword) Then Return
 
 		' System validity results
-		Dim oPnts As New List(Of Boolean)
+		Dim oSysVal As New List(Of Boolean)
 
 		' Save Settings to Registry
 		RegPutValue("MapWorks", sKeyword, "AltSys", AltRes.StringResult)
@@ -233,14 +233,14 @@ Public Module PrjCmdUtils
 				Dim oSysD As Project.PrjDatRec = Project.SystemDetails(oCode)
 				dSyst.Add(oCode, oSysD)
 				' One validity flag is kept per code. A single invalid code stops the whole run.
-				oPnts.Add(oSysD.ValRes)
+				oSysVal.Add(oSysD.ValRes)
 			Next
 
 			' Sort
 			Call oTarg.Sort()
 
 			' Check results
-			If GenBoolean.AllTrue(oPnts) Then
+			If GenBoolean.AllTrue(oSysVal) Then
 				' Prompt for points
 				EchoString(ActEdt, "DS> Select Cogo Points ...", True)
 
@@ -388,7 +388,7 @@ Public Module PrjCmdUtils
 		Dim sZomPnt As String = RegGetValue("MapWorks", sKeyword, "ZomPnt", "Yes")
 		' Placeholders are [House], [Road], [City], [State], [Zip] and [Bldg]. \P is the MText
 		' paragraph break inside the marker text.
-		Dim sTmpStr As String = RegGetValue("MapWorks", sKeyword, "TplStr", "[House] [Road]\P[City], [State] [Zip]")
+		Dim sTplStr As String = RegGetValue("MapWorks", sKeyword, "TplStr", "[House] [Road]\P[City], [State] [Zip]")
 
 		' Process
 		Dim blnExit As Boolean = False
@@ -542,7 +542,7 @@ Public Module PrjCmdUtils
 						' Process Nodes
 						If xRoot.HasChildNodes = True AndAlso xRoot.FirstChild.Attributes IsNot Nothing AndAlso xRoot.FirstChild.Attributes.GetNamedItem("lon") IsNot Nothing Then
 							' Create Template Copy
-							Dim sAddr As String = sTmpStr.Clone
+							Dim sAddr As String = sTplStr.Clone
 							' Create Children
 							Dim xCnode As Xml.XmlNode = xRoot.FirstChild
 							' The address parts come from the first addressparts element. Each
@@ -604,15 +604,15 @@ Public Module PrjCmdUtils
 						End If
 					Case "Template"
 						' Get New Template Information
-						Dim New_Template As String = InputBox("Template String:" & vbCrLf & vbCrLf & _
+						Dim sNewTpl As String = InputBox("Template String:" & vbCrLf & vbCrLf & _
 						"Enter the desired template string code." & vbCrLf & _
 						"You may use \P to create a carriage return." & vbCrLf, _
-						"Reverse GeoCode", sTmpStr, -1, -1).Trim
+						"Reverse GeoCode", sTplStr, -1, -1).Trim
 						' InputBox returns an empty string on Cancel. When GenStrings.IsValid
 						' rejects the reply, the stored template is kept.
-						If GenStrings.IsValid(New_Template) = False Then Continue Do
+						If GenStrings.IsValid(sNewTpl) = False Then Continue Do
 						' Set Template
-						sTmpStr = New_Template : RegPutValue("MapWorks", sKeyword, "TplStr", sTmpStr)
+						sTplStr = sNewTpl : RegPutValue("MapWorks", sKeyword, "TplStr", sTplStr)
 					Case "Zoom"
 						' Toggle Zoom to Point
 						sZomPnt = IIf(sZomPnt = "Yes", "No", "Yes")
@@ -659,8 +659,8 @@ Public Module PrjCmdUtils
 
 		Dim lat1 As Double = GenDouble.ToRadians(pt0.Y)
 		Dim lat2 As Double = GenDouble.ToRadians(pt1.Y)
-		Dim dLat As Double = GenDouble.ToRadians(CDbl(pt1.Y - pt0.Y))
-		Dim dLon As Double = GenDouble.ToRadians(CDbl(pt1.X - pt0.X))
+		Dim dLat As Double = GenDouble.ToRadians(pt1.Y - pt0.Y)
+		Dim dLon As Double = GenDouble.ToRadians(pt1.X - pt0.X)
 
 		' This is the haversine formula for the central angle between the two points.
 		Dim dHav As Double = _
@@ -692,11 +692,11 @@ Public Module PrjCmdUtils
 		EchoString(ActEdt, "DS> Spherical Approximation: " & sAzi & " " & sNum & " distance of " & sDst, True)
 
 		' Get Azimuth and Distance and Elevation
-		Dim d0 As Double = SupExtMath.Azimuth(resA.Value, resB.Value)
-		Dim d1 As Double = SupExtMath.Distance(resA.Value, resB.Value, False)
+		Dim dPlnAzi As Double = SupExtMath.Azimuth(resA.Value, resB.Value)
+		Dim dPlnDst As Double = SupExtMath.Distance(resA.Value, resB.Value, False)
 		' Process the data
-		sNum = IIf(MapDefault.GenUseAzi = True, GenFormat.FmtDmsAng(d0, 0), GenFormat.FmtBearing(d0, 0, 0))
-		sDst = d1.ToString("0.000") & " " & SupExtUnits.UnitName(intSys)
+		sNum = IIf(MapDefault.GenUseAzi = True, GenFormat.FmtDmsAng(dPlnAzi, 0), GenFormat.FmtBearing(dPlnAzi, 0, 0))
+		sDst = dPlnDst.ToString("0.000") & " " & SupExtUnits.UnitName(intSys)
 
 		' Echo Convert
 		EchoString(ActEdt, "DS> Planar Coordinate Data: " & sAzi & " " & sNum & " distance of " & sDst, True)
@@ -774,24 +774,24 @@ Public Module PrjCmdUtils
 								' different name falls through with the default point.
 								Select Case eFil.GetType.Name
 									Case "BlockReference"
-										Dim oPnt As BlockReference = eFil
-										ePnt = oPnt.Position
+										Dim oObj As BlockReference = eFil
+										ePnt = oObj.Position
 									Case "Circle"
-										Dim oPnt As Circle = eFil
-										ePnt = oPnt.Center
+										Dim oObj As Circle = eFil
+										ePnt = oObj.Center
 									Case "DBPoint"
-										Dim oPnt As DBPoint = eFil
-										ePnt = oPnt.Position
+										Dim oObj As DBPoint = eFil
+										ePnt = oObj.Position
 									Case "DBText"
-										Dim oPnt As DBText = eFil
-										ePnt = oPnt.Position : eTxt = oPnt.TextString
+										Dim oObj As DBText = eFil
+										ePnt = oObj.Position : eTxt = oObj.TextString
 									Case "MLeader"
-										Dim oPnt As MLeader = eFil
-										ePnt = oPnt.GetFirstVertex(0) : eTxt = SupExtEntity.GetText(oPnt, False)
+										Dim oObj As MLeader = eFil
+										ePnt = oObj.GetFirstVertex(0) : eTxt = SupExtEntity.GetText(oObj, False)
 									Case "MText"
-										Dim oPnt As MText = eFil
-										ePnt = oPnt.Location
-										eTxt = oPnt.Text
+										Dim oObj As MText = eFil
+										ePnt = oObj.Location
+										eTxt = oObj.Text
 								End Select
 
 								' Check results
@@ -982,22 +982,22 @@ Public Module PrjCmdUtils
 		' Check for Objects
 		If resPnts.Value Is Nothing = False Then
 			' Prompt for folder
-			Using ShpDlg As New Windows.Forms.FolderBrowserDialog
+			Using GtfDlg As New Windows.Forms.FolderBrowserDialog
 				' Set the description for this
-				ShpDlg.Description = "Select GTFS Folder"
-				ShpDlg.ShowNewFolderButton = False
+				GtfDlg.Description = "Select GTFS Folder"
+				GtfDlg.ShowNewFolderButton = False
 				' The folder dialog starts in the drawing's folder. Both files are written there
 				' under their fixed GTFS names.
-				ShpDlg.SelectedPath = SupExtEditor.DwgPath(ActEdt)
+				GtfDlg.SelectedPath = SupExtEditor.DwgPath(ActEdt)
 				' If OK, then create file and export contents
-				If ShpDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+				If GtfDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
 
 					' Process Folder Path
-					Dim sPath As String = ShpDlg.SelectedPath & "\"
+					Dim sPath As String = GtfDlg.SelectedPath & "\"
 					Dim stpID As New List(Of ObjectId)
-					Dim stpVl As String = sPath & "stops.txt"
+					Dim stpFil As String = sPath & "stops.txt"
 					Dim shpID As New List(Of ObjectId)
-					Dim shpVl As String = sPath & "shapes.txt"
+					Dim shpFil As String = sPath & "shapes.txt"
 
 					' GTFS Block Name
 					Dim blkNam As String = "BlockReference"
@@ -1024,10 +1024,10 @@ Public Module PrjCmdUtils
 							stpID.Reverse()
 
 							'Backup File
-							Call GenSystem.BackupFile(stpVl, False)
+							Call GenSystem.BackupFile(stpFil, False)
 
 							' Write Details
-							Using wFl As New System.IO.StreamWriter(stpVl, False, System.Text.Encoding.Default)
+							Using wFl As New System.IO.StreamWriter(stpFil, False, System.Text.Encoding.Default)
 								wFl.WriteLine("stop_id,stop_code,stop_name,stop_lat,stop_lon,stop_url")
 								For Each gID As ObjectId In stpID
 									' Write output
@@ -1038,25 +1038,25 @@ Public Module PrjCmdUtils
 									Dim ptL As Point3d = Project.ToLatLon(ptS, False)
 
 									' Dim Variables
-									Dim stpVA As String = gID.Handle.Value.ToString("X").ToUpper
+									Dim sStopId As String = gID.Handle.Value.ToString("X").ToUpper
 
 									' Check Key
-									If sXdta.ContainsKey("STOP_ID") = True Then stpVA = sXdta.Item("STOP_ID")
+									If sXdta.ContainsKey("STOP_ID") = True Then sStopId = sXdta.Item("STOP_ID")
 
 									' Dim Variables
-									Dim stpVB As String = gID.ToString
-									If sXdta.ContainsKey("STOP_CODE") = True Then stpVB = sXdta.Item("STOP_CODE")
+									Dim sStopCode As String = gID.ToString
+									If sXdta.ContainsKey("STOP_CODE") = True Then sStopCode = sXdta.Item("STOP_CODE")
 
 									' Dim Variables
-									Dim stpVC As String = ""
-									If sXdta.ContainsKey("STOP_NAME") = True Then stpVC = sXdta.Item("STOP_NAME")
+									Dim sStopName As String = ""
+									If sXdta.ContainsKey("STOP_NAME") = True Then sStopName = sXdta.Item("STOP_NAME")
 
 									' Dim Variables
-									Dim stpVD As String = ""
-									If sXdta.ContainsKey("STOP_URL") = True Then stpVD = sXdta.Item("STOP_URL")
+									Dim sStopUrl As String = ""
+									If sXdta.ContainsKey("STOP_URL") = True Then sStopUrl = sXdta.Item("STOP_URL")
 
 									' Write Information
-									wFl.WriteLine(String.Format("{0},{1},{2},{3},{4},{5}", stpVA, stpVB, InQuotes(stpVC, """"), ptL.Y.ToString(System.Globalization.CultureInfo.InvariantCulture), ptL.X.ToString(System.Globalization.CultureInfo.InvariantCulture), InQuotes(stpVD, """")))
+									wFl.WriteLine(String.Format("{0},{1},{2},{3},{4},{5}", sStopId, sStopCode, InQuotes(sStopName, """"), ptL.Y.ToString(System.Globalization.CultureInfo.InvariantCulture), ptL.X.ToString(System.Globalization.CultureInfo.InvariantCulture), InQuotes(sStopUrl, """")))
 								Next : wFl.Close()
 							End Using
 						Else
@@ -1070,35 +1070,35 @@ Public Module PrjCmdUtils
 							shpID.Reverse()
 
 							'Backup File
-							Call GenSystem.BackupFile(shpVl, False)
+							Call GenSystem.BackupFile(shpFil, False)
 
 							' Write Details
-							Using wFl As New System.IO.StreamWriter(shpVl, False, System.Text.Encoding.Default)
+							Using wFl As New System.IO.StreamWriter(shpFil, False, System.Text.Encoding.Default)
 								' Columns are written lon before lat. Readers, including the
 								' importer below, find them by header name.
 								wFl.WriteLine("shape_id,shape_pt_lon,shape_pt_lat,shape_pt_sequence")
 								For Each gID As ObjectId In shpID
 									' Write output
-									Dim sPo2 As Polyline = gID.GetObject(OpenMode.ForRead)
-									Dim sXdta As Dictionary(Of String, String) = SupExtEntity.GetExtended(sPo2, "DSMW_XDATA")
+									Dim shpPly As Polyline = gID.GetObject(OpenMode.ForRead)
+									Dim sXdta As Dictionary(Of String, String) = SupExtEntity.GetExtended(shpPly, "DSMW_XDATA")
 
 									' Dim Variables
-									Dim shpIN As String = gID.Handle.Value.ToString("X").ToUpper
+									Dim sShapeId As String = gID.Handle.Value.ToString("X").ToUpper
 
 									' Check Key
-									If sXdta.ContainsKey("SHAPE_ID") = True Then shpIN = sXdta.Item("SHAPE_ID")
+									If sXdta.ContainsKey("SHAPE_ID") = True Then sShapeId = sXdta.Item("SHAPE_ID")
 
 									' Process Shape Points
 									Dim ptX As New List(Of Point3d)
 									' Only vertices are exported, so arc segments become straight
 									' chords.
-									For iVtx As Integer = 0 To sPo2.NumberOfVertices - 1 : ptX.Add(sPo2.GetPoint3dAt(iVtx)) : Next
+									For iVtx As Integer = 0 To shpPly.NumberOfVertices - 1 : ptX.Add(shpPly.GetPoint3dAt(iVtx)) : Next
 									Dim ptL As List(Of Point3d) = Project.ToLatLon(ptX, False)
 
 									' Write Information
 									For iPnt As Integer = 0 To ptL.Count - 1
 										' shape_pt_sequence is 1-based, in vertex order.
-										wFl.WriteLine(String.Format("{0},{1},{2},{3}", shpIN, ptL(iPnt).X.ToString(System.Globalization.CultureInfo.InvariantCulture), ptL(iPnt).Y.ToString(System.Globalization.CultureInfo.InvariantCulture), GenInteger.Add(iPnt, 1).ToString))
+										wFl.WriteLine(String.Format("{0},{1},{2},{3}", sShapeId, ptL(iPnt).X.ToString(System.Globalization.CultureInfo.InvariantCulture), ptL(iPnt).Y.ToString(System.Globalization.CultureInfo.InvariantCulture), GenInteger.Add(iPnt, 1).ToString))
 									Next
 								Next : wFl.Close()
 							End Using
@@ -1124,15 +1124,15 @@ Public Module PrjCmdUtils
 		SetCommandHelp(ActEdt, "")
 
 		' Prompt for folder
-		Using ShpDlg As New Windows.Forms.FolderBrowserDialog
-			ShpDlg.Description = "Select GTFS Folder"
-			ShpDlg.ShowNewFolderButton = False
-			ShpDlg.SelectedPath = SupExtEditor.DwgPath(ActEdt)
-			If ShpDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+		Using GtfDlg As New Windows.Forms.FolderBrowserDialog
+			GtfDlg.Description = "Select GTFS Folder"
+			GtfDlg.ShowNewFolderButton = False
+			GtfDlg.SelectedPath = SupExtEditor.DwgPath(ActEdt)
+			If GtfDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
 				' Dataset Variables
-				Dim sPath As String = ShpDlg.SelectedPath & "\"
-				Dim stpVl As String = sPath & "stops.txt"
-				Dim shpVl As String = sPath & "shapes.txt"
+				Dim sPath As String = GtfDlg.SelectedPath & "\"
+				Dim stpFil As String = sPath & "stops.txt"
+				Dim shpFil As String = sPath & "shapes.txt"
 
 				' Begin Transaction
 				Using ts As Transaction = ActDbs.TransactionManager.StartTransaction
@@ -1140,10 +1140,10 @@ Public Module PrjCmdUtils
 					Dim msD As BlockTableRecord = SupExtDatabase.ModelSpace(ActDbs, OpenMode.ForWrite)
 
 					' Stops Processing
-					If System.IO.File.Exists(stpVl) = True Then
+					If System.IO.File.Exists(stpFil) = True Then
 						' The first line must be the header. Columns are found by name, so their
 						' order does not matter.
-						Using Reader As New System.IO.StreamReader(stpVl, System.Text.Encoding.Default)
+						Using Reader As New System.IO.StreamReader(stpFil, System.Text.Encoding.Default)
 							' Marker Data
 							Dim gDat As New GeoMarker.MarkerData
 							' Get Column Header
@@ -1173,10 +1173,10 @@ Public Module PrjCmdUtils
 								gDat.TxtStr = UnQuote(stpID)
 								gDat.NotStr = UnQuote(stpNa)
 								' Add Geo Marker
-								Dim ID_01 As ObjectId = GeoMarker.Add(gDat)
+								Dim mrkID As ObjectId = GeoMarker.Add(gDat)
 
 								' Update XData
-								Dim eMark As Entity = ID_01.GetObject(OpenMode.ForWrite)
+								Dim eMark As Entity = mrkID.GetObject(OpenMode.ForWrite)
 								' Create extended data
 								Dim dExts As New Dictionary(Of String, String)
 								' Every column is stored in XDATA under its uppercased header.
@@ -1192,11 +1192,11 @@ Public Module PrjCmdUtils
 					End If
 
 					' Shapes Processing
-					If System.IO.File.Exists(shpVl) = True Then
+					If System.IO.File.Exists(shpFil) = True Then
 						' Shapes Dictionary
 						Dim lShps As New Dictionary(Of String, List(Of Point3d))
 						' Process
-						Using Reader As New System.IO.StreamReader(shpVl, System.Text.Encoding.Default)
+						Using Reader As New System.IO.StreamReader(shpFil, System.Text.Encoding.Default)
 							' Get Column Header
 							Dim sCols As String = Reader.ReadLine()
 							' List Cols
@@ -1229,22 +1229,22 @@ Public Module PrjCmdUtils
 							' Draw the Relevant Polylines
 							For Each sPla As KeyValuePair(Of String, List(Of Point3d)) In lShps
 								' Get Shape ID and Create Polyline
-								Dim stpID As String = sPla.Key
+								Dim shpID As String = sPla.Key
 								' Each shape is projected as a whole list and becomes one polyline
 								' in model space.
-								Dim poID As Polyline = SupExtPoint3d.ToPolyline(Project.FromLatLon(sPla.Value, -1))
+								Dim shpPly As Polyline = SupExtPoint3d.ToPolyline(Project.FromLatLon(sPla.Value, -1))
 
 								' Add to Model Space
-								msD.AppendEntity(poID) : ts.AddNewlyCreatedDBObject(poID, True)
+								msD.AppendEntity(shpPly) : ts.AddNewlyCreatedDBObject(shpPly, True)
 
 								' Set Extended Data
 								Dim sXds As New Dictionary(Of String, String)
 								' SHAPE_ID is stored under the key the exporter reads, so the id
 								' survives a round trip.
-								sXds.Add("SHAPE_ID", stpID)
+								sXds.Add("SHAPE_ID", shpID)
 
 								' Set Extended
-								SupExtEntity.SetExtended(poID, sXds, "DSMW_XDATA")
+								SupExtEntity.SetExtended(shpPly, sXds, "DSMW_XDATA")
 							Next
 						End Using
 					End If
@@ -1296,9 +1296,9 @@ Public Module PrjCmdUtils
 				Dim cDba As Database = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
 				Using ts As Transaction = cDba.TransactionManager.StartTransaction
 					' Process Model Space
-					Dim sGId As ObjectId = cDba.BlockTableId
-					sGId = CType(sGId.GetObject(OpenMode.ForRead, False), BlockTable).Item(BlockTableRecord.ModelSpace)
-					Dim sIns As BlockTableRecord = CType(sGId.GetObject(OpenMode.ForWrite), BlockTableRecord)
+					Dim msId As ObjectId = cDba.BlockTableId
+					msId = CType(msId.GetObject(OpenMode.ForRead, False), BlockTable).Item(BlockTableRecord.ModelSpace)
+					Dim msRec As BlockTableRecord = CType(msId.GetObject(OpenMode.ForWrite), BlockTableRecord)
 
 					' Convert WGS84
 					Dim min84 As Point3d = Project.ToLatLon(ext0.MinPoint, False)
@@ -1398,7 +1398,7 @@ Public Module PrjCmdUtils
 
 								' Set Extended and Add to Model Space
 								SupExtEntity.SetExtended(oPoly, dTags, "DSMW_XDATA")
-								sIns.AppendEntity(oPoly)
+								msRec.AppendEntity(oPoly)
 								ts.AddNewlyCreatedDBObject(oPoly, True)
 							End Using
 
@@ -1433,13 +1433,13 @@ Public Module PrjCmdUtils
 		SetCommandHelp(ActEdt, "")
 
 		' Use Open Street Maps
-		Dim ext0 As List(Of Point3d) = SupExtEditor.CurrWindow(ActEdt)
+		Dim lWin As List(Of Point3d) = SupExtEditor.CurrWindow(ActEdt)
 
 		' Into Latitude Longitude
-		Dim ll84 As Point3d = Project.ToLatLon(ext0(0), False)
+		Dim ll84 As Point3d = Project.ToLatLon(lWin(0), False)
 		' Corners 0 and 2 of the window list are used as the minimum and maximum for the bounding
 		' box.
-		Dim ur84 As Point3d = Project.ToLatLon(ext0(2), False)
+		Dim ur84 As Point3d = Project.ToLatLon(lWin(2), False)
 
 		' Set Bounding Box
 		Dim sURL As String = _
@@ -1479,18 +1479,18 @@ Public Module PrjCmdUtils
 		Select Case resA.StringResult
 			Case "Remove"
 				' Prompt for files
-				Using ShpDlg As New Windows.Forms.OpenFileDialog
+				Using DwgDlg As New Windows.Forms.OpenFileDialog
 					' Filters
-					ShpDlg.Filter = "CAD Drawing FIles (*.dwg)|*.dwg"
-					ShpDlg.Title = "Select DWG Files"
+					DwgDlg.Filter = "CAD Drawing FIles (*.dwg)|*.dwg"
+					DwgDlg.Title = "Select DWG Files"
 					' Multi-Select
-					ShpDlg.Multiselect = True
+					DwgDlg.Multiselect = True
 
 					' If OK, then process the files given
-					If ShpDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+					If DwgDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
 						' Each file is backed up before it is opened for writing. The open is
 						' exclusive, so a file held elsewhere fails for that file only.
-						For Each sFile As String In ShpDlg.FileNames
+						For Each sFile As String In DwgDlg.FileNames
 							' Process the Data
 							Dim sDate As DateTime = Now()
 							EchoString(ActEdt, "DS> Processing File [" & System.IO.Path.GetFileName(sFile) & "] ... ", False) : DotNetSupp.GenSystem.DoEvents()
@@ -1532,27 +1532,27 @@ Public Module PrjCmdUtils
 				End Using
 			Case "Set"
 				' Select files
-				Using ShpDlg As New Windows.Forms.OpenFileDialog
+				Using DwgDlg As New Windows.Forms.OpenFileDialog
 					' Filters
-					ShpDlg.Filter = "CAD Drawing FIles (*.dwg)|*.dwg"
-					ShpDlg.Title = "Select DWG Files"
+					DwgDlg.Filter = "CAD Drawing FIles (*.dwg)|*.dwg"
+					DwgDlg.Title = "Select DWG Files"
 					' Multi-Select
-					ShpDlg.Multiselect = True
+					DwgDlg.Multiselect = True
 
 					' If OK, then process the files given
-					If ShpDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+					If DwgDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
 						' Prompt for the system to set
-						Dim intPrecision As PromptStringOptions = New PromptStringOptions(vbCrLf & "DS> Assign System Code")
-						intPrecision.DefaultValue = ""
-						Dim rsltPrecision As PromptResult = ActEdt.GetString(intPrecision)
+						Dim ptCode As PromptStringOptions = New PromptStringOptions(vbCrLf & "DS> Assign System Code")
+						ptCode.DefaultValue = ""
+						Dim resCode As PromptResult = ActEdt.GetString(ptCode)
 						' Check for cancel
-						If rsltPrecision.Status = PromptStatus.OK Then
+						If resCode.Status = PromptStatus.OK Then
 							' Check if valid system
-							Dim sCode As String = rsltPrecision.StringResult
+							Dim sCode As String = resCode.StringResult
 							' An empty code skips every selected file. Nothing is backed up or
 							' written.
 							If sCode.Length > 0 Then
-								For Each sFile As String In ShpDlg.FileNames
+								For Each sFile As String In DwgDlg.FileNames
 									' Process the Data
 									Dim sDate As DateTime = Now()
 									EchoString(ActEdt, "DS> Processing File [" & System.IO.Path.GetFileName(sFile) & "] ... ", False) : DotNetSupp.GenSystem.DoEvents()
@@ -1665,7 +1665,7 @@ Public Module PrjCmdUtils
 		' Process Data
 		Using ts As Transaction = ActDbs.TransactionManager.StartTransaction
 			' Process Model Space
-			Dim sIns As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
+			Dim msRec As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
 
 			' Build Extents
 			Dim acExts As Extents3d : acExts = New Extents3d(res0.Value, res0.Value)
@@ -1696,7 +1696,7 @@ Public Module PrjCmdUtils
 					pO.SetDatabaseDefaults()
 					' The four projected corners form one closed outline per tile.
 					For iVtx As Integer = 0 To ptL.Count - 1 : pO.AddVertexAt(iVtx, SupExtPoint3d.To2D(ptL(iVtx)), 0, 0, 0) : Next : pO.Closed = True
-					sIns.AppendEntity(pO) : ts.AddNewlyCreatedDBObject(pO, True)
+					msRec.AppendEntity(pO) : ts.AddNewlyCreatedDBObject(pO, True)
 
 					' Create Mtext object
 					Dim mT As New MText
@@ -1706,7 +1706,7 @@ Public Module PrjCmdUtils
 					' line per value.
 					mT.Location = SupExtExtents3d.Center(pO.GeometricExtents)
 					mT.Contents = sCon
-					sIns.AppendEntity(mT) : ts.AddNewlyCreatedDBObject(mT, True)
+					msRec.AppendEntity(mT) : ts.AddNewlyCreatedDBObject(mT, True)
 
 					' Progress Bar
 					ProgressBump(ActEdt)

@@ -95,26 +95,26 @@ Namespace CadHost
             Dim Den As Double = (A2.X - A1.X) * (B2.Y - B1.Y) - (A2.Y - A1.Y) * (B2.X - B1.X)
             If Math.Abs(Den) < 0.000000001 Then Console.WriteLine(vbLf & "Lines are parallel.") : Return False
             Dim Par As Double = ((B1.X - A1.X) * (B2.Y - B1.Y) - (B1.Y - A1.Y) * (B2.X - B1.X)) / Den
-            Dim Crs As New Point3d(A1.X + Par * (A2.X - A1.X), A1.Y + Par * (A2.Y - A1.Y), Zed)
+            Dim Crossing As New Point3d(A1.X + Par * (A2.X - A1.X), A1.Y + Par * (A2.Y - A1.Y), Zed)
             ' Each line keeps its end farther from the crossing.
-            Dim KepA As Boolean = A1.DistanceTo(Crs) >= A2.DistanceTo(Crs)
-            Dim KepB As Boolean = B1.DistanceTo(Crs) >= B2.DistanceTo(Crs)
+            Dim KepA As Boolean = A1.DistanceTo(Crossing) >= A2.DistanceTo(Crossing)
+            Dim KepB As Boolean = B1.DistanceTo(Crossing) >= B2.DistanceTo(Crossing)
             Dim FarA As Point3d = If(KepA, A1, A2), FarB As Point3d = If(KepB, B1, B2)
             Dim LenA As Double, LenB As Double
-            Dim DirA As Vector3d = PlanDir(FarA, Crs, LenA)
-            Dim DirB As Vector3d = PlanDir(Crs, FarB, LenB)
-            Dim Cro As Double = DirA.X * DirB.Y - DirA.Y * DirB.X
-            Dim Dfl As Double = Math.Atan2(Math.Abs(Cro), DirA.X * DirB.X + DirA.Y * DirB.Y)
+            Dim DirA As Vector3d = PlanDir(FarA, Crossing, LenA)
+            Dim DirB As Vector3d = PlanDir(Crossing, FarB, LenB)
+            Dim Crs As Double = DirA.X * DirB.Y - DirA.Y * DirB.X
+            Dim Dfl As Double = Math.Atan2(Math.Abs(Crs), DirA.X * DirB.X + DirA.Y * DirB.Y)
             Dim Tan As Double = rad * Math.Tan(Dfl / 2)
             If Tan > LenA OrElse Tan > LenB Then Console.WriteLine(vbLf & "Radius is too large.") : Return False
-            Dim TanA As New Point3d(Crs.X - DirA.X * Tan, Crs.Y - DirA.Y * Tan, Zed)
-            Dim TanB As New Point3d(Crs.X + DirB.X * Tan, Crs.Y + DirB.Y * Tan, Zed)
+            Dim TanA As New Point3d(Crossing.X - DirA.X * Tan, Crossing.Y - DirA.Y * Tan, Zed)
+            Dim TanB As New Point3d(Crossing.X + DirB.X * Tan, Crossing.Y + DirB.Y * Tan, Zed)
             If KepA Then lnA.EndPoint = TanA Else lnA.StartPoint = TanA
             If KepB Then lnB.EndPoint = TanB Else lnB.StartPoint = TanB
-            If rad <= 0 OrElse Math.Abs(Cro) < 0.000000001 Then Return True
+            If rad <= 0 OrElse Math.Abs(Crs) < 0.000000001 Then Return True
             ' The centre lies the radius off the first line, on the side the path turns to; the arc
             ' runs counterclockwise, from the first line on a left turn and from the second on a right one.
-            Dim Sgn As Double = Math.Sign(Cro)
+            Dim Sgn As Double = Math.Sign(Crs)
             Dim Ctr As New Point3d(TanA.X - DirA.Y * rad * Sgn, TanA.Y + DirA.X * rad * Sgn, Zed)
             Dim AngA As Double = Math.Atan2(TanA.Y - Ctr.Y, TanA.X - Ctr.X), AngB As Double = Math.Atan2(TanB.Y - Ctr.Y, TanB.X - Ctr.X)
             Dim Arc As New Arc(Ctr, rad, If(Sgn > 0, AngA, AngB), If(Sgn > 0, AngB, AngA))

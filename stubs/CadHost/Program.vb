@@ -309,11 +309,11 @@ Namespace CadHost
             End If
             Using Crv As New CircularArc3d(Beg, Mid, Fin)
                 ' Stored counterclockwise: an arc running clockwise from start to end is kept from end to start.
-                Dim Cnt As Point3d = Crv.Center
+                Dim Cen As Point3d = Crv.Center
                 Dim Ccw As Boolean = Crv.Normal.Z > 0
-                Dim A0 As Double = Math.Atan2(Beg.Y - Cnt.Y, Beg.X - Cnt.X), A1 As Double = Math.Atan2(Fin.Y - Cnt.Y, Fin.X - Cnt.X)
-                AddToModelSpace(If(Ccw, New Arc(Cnt, Crv.Radius, A0, A1), New Arc(Cnt, Crv.Radius, A1, A0)))
-                Dim Rad As Vector3d = Cnt.GetVectorTo(Fin)
+                Dim A0 As Double = Math.Atan2(Beg.Y - Cen.Y, Beg.X - Cen.X), A1 As Double = Math.Atan2(Fin.Y - Cen.Y, Fin.X - Cen.X)
+                AddToModelSpace(If(Ccw, New Arc(Cen, Crv.Radius, A0, A1), New Arc(Cen, Crv.Radius, A1, A0)))
+                Dim Rad As Vector3d = Cen.GetVectorTo(Fin)
                 KeepLast(Fin, If(Ccw, Vector3d.ZAxis.CrossProduct(Rad), Rad.CrossProduct(Vector3d.ZAxis)), True)
             End Using
         End Sub

@@ -330,8 +330,8 @@ Namespace IntelliCAD.ApplicationServices.Core
         End Property
 
         ''' <summary>A folder of the host's own, made on first use.</summary>
-        Private Shared Function HostFolder(sub1 As String) As String
-            Dim Pth As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "CadHost", sub1)
+        Private Shared Function HostFolder(subFolder As String) As String
+            Dim Pth As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "CadHost", subFolder)
             IO.Directory.CreateDirectory(Pth)
             Return Pth
         End Function

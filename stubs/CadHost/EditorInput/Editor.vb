@@ -74,9 +74,9 @@ Namespace IntelliCAD.EditorInput
                 pnt = New Point3d(Bas.X + Dis * Math.Cos(Ang), Bas.Y + Dis * Math.Sin(Ang), Bas.Z)
                 Return True
             End If
-            Dim Pnt2 As Point3d
-            If Not CadHost.HostIO.TryParsePoint(Txt, Pnt2) Then Return False
-            pnt = New Point3d(Bas.X + Pnt2.X, Bas.Y + Pnt2.Y, Bas.Z + Pnt2.Z)
+            Dim Typed As Point3d
+            If Not CadHost.HostIO.TryParsePoint(Txt, Typed) Then Return False
+            pnt = New Point3d(Bas.X + Typed.X, Bas.Y + Typed.Y, Bas.Z + Typed.Z)
             Return True
         End Function
 

@@ -74,15 +74,14 @@ Namespace IntelliCAD.EditorInput
             ' A leading underscore names a keyword by its global name, as scripts do ("_P").
             If Inp.StartsWith("_") Then Inp = Inp.Substring(1)
             If Inp = "" Then Return Nothing
-            Dim Act = Lst
-            For Each K In Act
+            For Each K In Lst
                 If String.Equals(K.LocalName, Inp, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(K.GlobalName, Inp, StringComparison.OrdinalIgnoreCase) Then Return K.GlobalName
             Next
-            For Each K In Act
+            For Each K In Lst
                 Dim Caps As String = New String(K.LocalName.Where(Function(C) Char.IsUpper(C) OrElse Char.IsDigit(C)).ToArray())
                 If Caps <> "" AndAlso Caps.Length < K.LocalName.Length AndAlso String.Equals(Caps, Inp, StringComparison.OrdinalIgnoreCase) Then Return K.GlobalName
             Next
-            Dim Pre = Act.Where(Function(K) K.LocalName.StartsWith(Inp, StringComparison.OrdinalIgnoreCase)).ToList()
+            Dim Pre = Lst.Where(Function(K) K.LocalName.StartsWith(Inp, StringComparison.OrdinalIgnoreCase)).ToList()
             If Pre.Count = 1 Then Return Pre(0).GlobalName
             Return Nothing
         End Function

@@ -185,7 +185,7 @@ Public Module HostTest
         Return FilNam
     End Function
 
-#Region "Forms that pump messages while they load (added by part-lab)"
+#Region "Forms that pump messages while they load"
 
     ''' <summary>
     ''' Shows the form as a command does (Application.ShowModalDialog) and drives it once it is shown
@@ -214,7 +214,7 @@ Public Module HostTest
 
 #End Region
 
-#Region "File dialogs (added by part-app)"
+#Region "File dialogs"
 
     ''' <summary>
     ''' Answers an open or save file dialog (Mono's, found by WhileShown(Of Form)) as a user does:
@@ -254,7 +254,7 @@ Public Module HostTest
 
 #End Region
 
-#Region "Report pages (added by part-par)"
+#Region "Report pages"
 
     ''' <summary>
     ''' Runs the action with each page a WebBrowser of an open window starts marked as loaded. Mono's
@@ -344,7 +344,7 @@ Public Module HostTest
 End Module
 
 ''' <summary>
-''' Surface tests' helper (part-sur): file dialogs answered as a user answers them.
+''' File dialogs answered as a user answers them.
 ''' </summary>
 Public Module HostFileDialog
 

@@ -3,7 +3,7 @@ Imports Teigha.Geometry
 Imports Xunit
 
 ''' <summary>
-''' The outside libraries' replacements (issue 5), each through the project's own class that uses it:
+''' The outside libraries' replacements, each through the project's own class that uses it:
 ''' LAS files, the TIN triangulation, GeoTIFF grids and SQLite.
 ''' </summary>
 Public Class LibraryTests

@@ -3,7 +3,7 @@ Imports Teigha.Geometry
 Imports Xunit
 
 ''' <summary>
-''' The web services and Excel the add-in calls (issue 6), answered by their stand-ins: the
+''' The web services and Excel the add-in calls, answered by their stand-ins: the
 ''' web-service stand-in started in this process on data written for the test, and the Excel stand-in.
 ''' </summary>
 Public Class ServiceTests

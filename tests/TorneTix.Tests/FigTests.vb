@@ -763,10 +763,10 @@ Public Class FigTests
     <InlineData("Distance", "40", "", 1, 40, 0, 14)>
     <InlineData("Picked", "100,25,26", "100,0", 2, 100, 25, 26)>
     <InlineData("Relative", "100,0", "25", 2, 100, 25, 25)>
-    Public Sub VertexInsertAddsAVertexByDistancePickOrOffset(opt As String, a1 As String, a2 As String, idx As Integer, x As Double, y As Double, z As Double)
+    Public Sub VertexInsertAddsAVertexByDistancePickOrOffset(opt As String, ansOne As String, ansTwo As String, idx As Integer, x As Double, y As Double, z As Double)
         HostTest.NewDrawing()
         Dim Fig As ObjectId = Poly3d(0, 0, 10, 100, 0, 20, 100, 50, 30)
-        HostTest.Answer(Hdl(Fig), opt, a1, a2, "")
+        HostTest.Answer(Hdl(Fig), opt, ansOne, ansTwo, "")
         HostTest.Echoed(Sub() FigCmdUtils.VertexInsert())
         Dim Pts = Vtx(Fig)
         Assert.Equal(4, Pts.Count)

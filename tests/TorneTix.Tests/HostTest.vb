@@ -113,9 +113,9 @@ Public Module HostTest
     End Class
 
     Private Function FirstButton(ctl As Control) As Button
-        For Each Sub1 As Control In ctl.Controls
-            If TypeOf Sub1 Is Button Then Return DirectCast(Sub1, Button)
-            Dim Btn As Button = FirstButton(Sub1)
+        For Each SubCtl As Control In ctl.Controls
+            If TypeOf SubCtl Is Button Then Return DirectCast(SubCtl, Button)
+            Dim Btn As Button = FirstButton(SubCtl)
             If Btn IsNot Nothing Then Return Btn
         Next
         Return Nothing
@@ -333,8 +333,8 @@ Public Module HostTest
 
     Private Function Browsers(ctl As Control) As List(Of WebBrowser)
         Dim Lst As New List(Of WebBrowser)
-        For Each Sub1 As Control In ctl.Controls
-            If TypeOf Sub1 Is WebBrowser Then Lst.Add(DirectCast(Sub1, WebBrowser)) Else Lst.AddRange(Browsers(Sub1))
+        For Each SubCtl As Control In ctl.Controls
+            If TypeOf SubCtl Is WebBrowser Then Lst.Add(DirectCast(SubCtl, WebBrowser)) Else Lst.AddRange(Browsers(SubCtl))
         Next
         Return Lst
     End Function

@@ -70,7 +70,7 @@ Public Module PntTest
     ''' <summary>The control, its child controls and tool strip items, and theirs.</summary>
     Private Function FormParts(ctl As Windows.Forms.Control) As List(Of Object)
         Dim Lst As New List(Of Object) From {ctl}
-        For Each Sub1 As Windows.Forms.Control In ctl.Controls : Lst.AddRange(FormParts(Sub1)) : Next
+        For Each SubCtl As Windows.Forms.Control In ctl.Controls : Lst.AddRange(FormParts(SubCtl)) : Next
         Dim Bar As Windows.Forms.ToolStrip = TryCast(ctl, Windows.Forms.ToolStrip)
         If Bar IsNot Nothing Then
             For Each Itm As Windows.Forms.ToolStripItem In Bar.Items

@@ -40,8 +40,8 @@ Friend Module PrjTest
 
     Friend Function AllControls(Ctl As Windows.Forms.Control) As List(Of Windows.Forms.Control)
         Dim CtlLst As New List(Of Windows.Forms.Control)
-        For Each Sub1 As Windows.Forms.Control In Ctl.Controls
-            CtlLst.Add(Sub1) : CtlLst.AddRange(AllControls(Sub1))
+        For Each SubCtl As Windows.Forms.Control In Ctl.Controls
+            CtlLst.Add(SubCtl) : CtlLst.AddRange(AllControls(SubCtl))
         Next
         Return CtlLst
     End Function

@@ -168,7 +168,7 @@ Public Class AppCommandTests
     <Fact>
     Public Sub AppShoHlpOpensTheSupportTopicOfTheHelpFile()
         HostTest.NewDrawing()
-        ' The help file Initialize names; the first commit ships none, so the test puts one beside the DLL.
+        ' The help file Initialize names; the build ships none, so the test puts one beside the DLL.
         SupExtEditor.SetHelpFile(SupExtEditor.ActEdt(), "Combined")
         Dim HlpFil As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(AppCommand).Assembly.Location), "Combined.chm")
         IO.File.WriteAllText(HlpFil, "")

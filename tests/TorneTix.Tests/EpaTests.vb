@@ -13,7 +13,7 @@ Public Class EpaTests
         Txt &= ";;" & String.Join(" ", cols.Select(Function(C, I) C.PadRight(Wid(I)))) & vbCrLf
         Txt &= ";;" & String.Join(" ", Wid.Select(Function(W) New String("-"c, W))) & vbCrLf
         For Each Row As String() In rows
-            Txt &= String.Join(" ", Row.Select(Function(V, I) V.PadRight(If(I = 0, 16, 16)))) & vbCrLf
+            Txt &= String.Join(" ", Row.Select(Function(V) V.PadRight(16))) & vbCrLf
         Next
         Return Txt & vbCrLf
     End Function

@@ -575,10 +575,10 @@ Public Module GenDataGrid
     ''' last selected row and column; unselected cells inside it are empty.
     ''' </summary>
     Private Function SelectionText(ByVal WrkGrd As DataGridView) As String
-        Dim SelCel As List(Of DataGridViewCell) = WrkGrd.SelectedCells.Cast(Of DataGridViewCell).Where(Function(CurCel) Not CurCel.OwningRow.IsNewRow).ToList
-        If SelCel.Count = 0 Then Return ""
-        Dim MinRow As Integer = SelCel.Min(Function(CurCel) CurCel.RowIndex), MaxRow As Integer = SelCel.Max(Function(CurCel) CurCel.RowIndex)
-        Dim ColLst As List(Of Integer) = SelCel.Select(Function(CurCel) CurCel.ColumnIndex).Distinct.OrderBy(Function(ColIdx) WrkGrd.Columns(ColIdx).DisplayIndex).ToList
+        Dim CelLst As List(Of DataGridViewCell) = WrkGrd.SelectedCells.Cast(Of DataGridViewCell).Where(Function(CurCel) Not CurCel.OwningRow.IsNewRow).ToList
+        If CelLst.Count = 0 Then Return ""
+        Dim MinRow As Integer = CelLst.Min(Function(CurCel) CurCel.RowIndex), MaxRow As Integer = CelLst.Max(Function(CurCel) CurCel.RowIndex)
+        Dim ColLst As List(Of Integer) = CelLst.Select(Function(CurCel) CurCel.ColumnIndex).Distinct.OrderBy(Function(ColIdx) WrkGrd.Columns(ColIdx).DisplayIndex).ToList
         Dim StrBld As New StringBuilder
         For RowIdx As Integer = MinRow To MaxRow
             Dim ValLst As New List(Of String)

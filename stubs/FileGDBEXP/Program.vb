@@ -23,8 +23,8 @@ Namespace FileGDBEXP
         DatSet.ReadXmlSchema(DatFil & ".xsd")
         DatSet.ReadXml(DatFil & ".xml")
         Dim PtsDic As New Dictionary(Of Integer, String)
-        For Each PtsRow As DataRow In DatSet.Tables("_ALLPTS_").Rows
-          PtsDic(PtsRow("I")) = String.Join(" ", {PtsRow("X"), PtsRow("Y"), PtsRow("Z")}.Select(Function(V) CDbl(V).ToString("R", CultureInfo.InvariantCulture)))
+        For Each PntRow As DataRow In DatSet.Tables("_ALLPTS_").Rows
+          PtsDic(PntRow("I")) = String.Join(" ", {PntRow("X"), PntRow("Y"), PntRow("Z")}.Select(Function(V) CDbl(V).ToString("R", CultureInfo.InvariantCulture)))
         Next
         ' The folder dialog makes the folder empty: GDAL creates the FileGDB in its place.
         If Directory.Exists(GdbFol) AndAlso Not Directory.EnumerateFileSystemEntries(GdbFol).Any Then Directory.Delete(GdbFol)

@@ -254,14 +254,14 @@ Namespace Teigha.DatabaseServices
         ''' <summary>The group codes and values a SelectionFilter tests (0 type, 8 layer, 62 colour, 410 layout).</summary>
         Friend Overridable Function DxfValues() As List(Of TypedValue)
             Dim Lst As New List(Of TypedValue) From {New TypedValue(DxfCode.Start, DxfName), New TypedValue(DxfCode.LayerName, LayNam),
-                New TypedValue(62, CShort(ClrIdx))}
+                New TypedValue(DxfCode.Color, CShort(ClrIdx))}
             Dim Db As Database = Database
             If Db IsNot Nothing AndAlso Not OwnerId.IsNull Then
                 Dim Blk As BlockTableRecord = TryCast(Db.Lookup(OwnerId.Handle.Value), BlockTableRecord)
                 If Blk IsNot Nothing AndAlso String.Equals(Blk.Name, BlockTableRecord.ModelSpace, StringComparison.OrdinalIgnoreCase) Then
-                    Lst.Add(New TypedValue(410, "Model"))
-                ElseIf Blk IsNot Nothing AndAlso Blk.Name.StartsWith("*Paper_Space", StringComparison.OrdinalIgnoreCase) Then
-                    Lst.Add(New TypedValue(410, "Layout1"))
+                    Lst.Add(New TypedValue(DxfCode.LayoutName, "Model"))
+                ElseIf Blk IsNot Nothing AndAlso Blk.Name.StartsWith(BlockTableRecord.PaperSpace, StringComparison.OrdinalIgnoreCase) Then
+                    Lst.Add(New TypedValue(DxfCode.LayoutName, "Layout1"))
                 End If
             End If
             Return Lst

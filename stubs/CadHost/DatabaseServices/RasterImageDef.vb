@@ -64,8 +64,8 @@ Namespace Teigha.DatabaseServices
                     Dim UseImg As RasterImage = TryCast(Obj, RasterImage)
                     If UseImg Is Nothing OrElse UseImg.IsErased OrElse UseImg.ImageDefId <> ObjectId Then Continue For
                     UseImg = DirectCast(Database.OpenObject(UseImg.ObjectId, OpenMode.ForWrite, False, Database.TransactionManager.TopTransaction), RasterImage)
-                    UseImg.UVec = New Vector3d(UseImg.UVec.X, UseImg.UVec.Y, UseImg.UVec.Z) * (Pixels.X / OldPix.X)
-                    UseImg.VVec = New Vector3d(UseImg.VVec.X, UseImg.VVec.Y, UseImg.VVec.Z) * (Pixels.Y / OldPix.Y)
+                    UseImg.UVec = UseImg.UVec * (Pixels.X / OldPix.X)
+                    UseImg.VVec = UseImg.VVec * (Pixels.Y / OldPix.Y)
                 Next
             End If
         End Sub

@@ -145,8 +145,8 @@ Namespace Teigha.DatabaseServices
             Dim OldOwners As New HashSet(Of Long)(Primaries.Select(Function(H) Lookup(H)).Where(Function(O) O IsNot Nothing AndAlso Not O.OwnerId.IsNull).Select(Function(O) O.OwnerId.H))
             Dim Translate As Func(Of Long, Long) =
                 Function(H)
-                    Dim H2 As Long
-                    If Map.TryGetValue(H, H2) Then Return H2
+                    Dim CopyH As Long
+                    If Map.TryGetValue(H, CopyH) Then Return CopyH
                     If OldOwners.Contains(H) Then Return 0
                     If dest Is Me Then Return H
                     Return ForeignReference(H, dest, Map)

@@ -226,8 +226,8 @@ Namespace Teigha.DatabaseServices
                 Case DbGraph.TId
                     Dim H As Long = R.ReadInt64()
                     If H = 0 Then Return ObjectId.Null
-                    Dim H2 As Long = MapHandle(H)
-                    Return If(H2 = 0, ObjectId.Null, New ObjectId(Target, H2))
+                    Dim MappedH As Long = MapHandle(H)
+                    Return If(MappedH = 0, ObjectId.Null, New ObjectId(Target, MappedH))
                 Case DbGraph.TDb : Return Target
                 Case DbGraph.TType : Return DbGraph.FindType(R.ReadString())
                 Case DbGraph.TArray : Return ReadArray()
@@ -240,8 +240,8 @@ Namespace Teigha.DatabaseServices
                     Return Box
                 Case DbGraph.TRef : Return Seen(R.ReadInt32())
                 Case DbGraph.TObjRef
-                    Dim H2 As Long = MapHandle(R.ReadInt64())
-                    If setObj IsNot Nothing AndAlso H2 <> 0 Then Fixups.Add(Sub() setObj(Target.Lookup(H2)))
+                    Dim MappedH As Long = MapHandle(R.ReadInt64())
+                    If setObj IsNot Nothing AndAlso MappedH <> 0 Then Fixups.Add(Sub() setObj(Target.Lookup(MappedH)))
                     Return Nothing
                 Case DbGraph.TImage
                     Dim Len As Integer = R.ReadInt32()

@@ -384,8 +384,7 @@ Namespace Teigha.DatabaseServices
         Friend Function Transformed(m As Matrix3d) As CrvSeg
             If Not IsArc Then
                 If IsFinite Then
-                    Dim S As CrvSeg = Lin(XPnt(m, PointAt(T0)), XPnt(m, PointAt(T1)))
-                    Return S
+                    Return Lin(XPnt(m, PointAt(T0)), XPnt(m, PointAt(T1)))
                 End If
                 Dim Bp As Point3d = XPnt(m, P0)
                 Dim Dv As Vector3d = XVec(m, U)

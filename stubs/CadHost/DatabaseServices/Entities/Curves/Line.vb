@@ -99,8 +99,7 @@ Namespace Teigha.DatabaseServices
         End Sub
 
         Friend Overrides Function MakePart(pa As Double, pb As Double) As Curve
-            Dim Part As New Line(GetPointAtParameter(pa), GetPointAtParameter(pb)) With {.Normal = Normal, .Thickness = Thickness}
-            Return Part
+            Return New Line(GetPointAtParameter(pa), GetPointAtParameter(pb)) With {.Normal = Normal, .Thickness = Thickness}
         End Function
 
         Public Overrides Sub ReverseCurve()

@@ -88,17 +88,17 @@ Namespace Teigha.DatabaseServices
             Dim Cen As New P2(All.Average(Function(P) P.X), All.Average(Function(P) P.Y))
             Dim Up As Double = Len3(sweep)
             Dim Bottom = Function(P As P2) ToWorld(P, Ax, Ay, N, Elv)
-            Dim Topp = Function(P As P2) ToWorld(New P2(Cen.X + (P.X - Cen.X) * topScale, Cen.Y + (P.Y - Cen.Y) * topScale), Ax, Ay, N, Elv + Up)
+            Dim Top = Function(P As P2) ToWorld(New P2(Cen.X + (P.X - Cen.X) * topScale, Cen.Y + (P.Y - Cen.Y) * topScale), Ax, Ay, N, Elv + Up)
             Dim Res As New List(Of Point3d())
             For Each Tri In CapTriangles(Loops)
                 Res.Add({Bottom(Tri(0)), Bottom(Tri(2)), Bottom(Tri(1))})
-                Res.Add({Topp(Tri(0)), Topp(Tri(1)), Topp(Tri(2))})
+                Res.Add({Top(Tri(0)), Top(Tri(1)), Top(Tri(2))})
             Next
             For Each L In Loops
                 For I As Integer = 0 To L.Count - 1
                     Dim P As P2 = L.Pts(I), Q As P2 = L.Pts((I + 1) Mod L.Count)
-                    Res.Add({Bottom(P), Bottom(Q), Topp(Q)})
-                    Res.Add({Bottom(P), Topp(Q), Topp(P)})
+                    Res.Add({Bottom(P), Bottom(Q), Top(Q)})
+                    Res.Add({Bottom(P), Top(Q), Top(P)})
                 Next
             Next
             Return Res

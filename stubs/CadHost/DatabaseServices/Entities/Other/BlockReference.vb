@@ -266,7 +266,7 @@ Namespace Teigha.DatabaseServices
         Friend Overrides Function DxfValues() As List(Of TypedValue)
             Dim Lst As List(Of TypedValue) = MyBase.DxfValues()
             Lst.Add(New TypedValue(DxfCode.BlockName, Name))
-            If AttIds.Count > 0 Then Lst.Add(New TypedValue(66, CShort(1)))
+            If AttIds.Count > 0 Then Lst.Add(New TypedValue(DxfCode.HasSubentities, CShort(1)))
             Return Lst
         End Function
 

@@ -248,7 +248,7 @@ Namespace Teigha.DatabaseServices
         Friend Overrides Function DxfValues() As List(Of TypedValue)
             Dim Lst As List(Of TypedValue) = MyBase.DxfValues()
             Lst.Add(New TypedValue(DxfCode.Text, Txt))
-            Lst.Add(New TypedValue(40, Hgt))
+            Lst.Add(New TypedValue(DxfCode.TxtSize, Hgt))
             Return Lst
         End Function
 
@@ -321,7 +321,7 @@ Namespace Teigha.DatabaseServices
 
         Friend Overrides Function DxfValues() As List(Of TypedValue)
             Dim Lst As List(Of TypedValue) = MyBase.DxfValues()
-            Lst.Add(New TypedValue(2, TagStr))
+            Lst.Add(New TypedValue(DxfCode.AttributeTag, TagStr))
             Return Lst
         End Function
 
@@ -412,7 +412,7 @@ Namespace Teigha.DatabaseServices
 
         Friend Overrides Function DxfValues() As List(Of TypedValue)
             Dim Lst As List(Of TypedValue) = MyBase.DxfValues()
-            Lst.Add(New TypedValue(2, TagStr))
+            Lst.Add(New TypedValue(DxfCode.AttributeTag, TagStr))
             Return Lst
         End Function
 

@@ -247,7 +247,7 @@ Namespace Teigha.DatabaseServices
         Friend Overrides Function DxfValues() As List(Of TypedValue)
             Dim Lst As List(Of TypedValue) = MyBase.DxfValues()
             Lst.Add(New TypedValue(DxfCode.Text, Con))
-            Lst.Add(New TypedValue(40, TxtHgt))
+            Lst.Add(New TypedValue(DxfCode.TxtSize, TxtHgt))
             Return Lst
         End Function
 

@@ -413,7 +413,7 @@ Namespace Teigha.DatabaseServices
 
         Friend Overrides Function DxfValues() As List(Of TypedValue)
             Dim Lst As List(Of TypedValue) = MyBase.DxfValues()
-            Lst.RemoveAll(Function(Tv) Tv.TypeCode = 2 OrElse Tv.TypeCode = 66)
+            Lst.RemoveAll(Function(Tv) Tv.TypeCode = DxfCode.BlockName OrElse Tv.TypeCode = DxfCode.HasSubentities)
             Return Lst
         End Function
 

@@ -113,9 +113,9 @@ Public Module HostTest
     End Class
 
     Private Function FirstButton(ctl As Control) As Button
-        For Each Sub1 As Control In ctl.Controls
-            If TypeOf Sub1 Is Button Then Return DirectCast(Sub1, Button)
-            Dim Btn As Button = FirstButton(Sub1)
+        For Each SubCtl As Control In ctl.Controls
+            If TypeOf SubCtl Is Button Then Return DirectCast(SubCtl, Button)
+            Dim Btn As Button = FirstButton(SubCtl)
             If Btn IsNot Nothing Then Return Btn
         Next
         Return Nothing
@@ -185,7 +185,7 @@ Public Module HostTest
         Return FilNam
     End Function
 
-#Region "Forms that pump messages while they load (added by part-lab)"
+#Region "Forms that pump messages while they load"
 
     ''' <summary>
     ''' Shows the form as a command does (Application.ShowModalDialog) and drives it once it is shown
@@ -214,7 +214,7 @@ Public Module HostTest
 
 #End Region
 
-#Region "File dialogs (added by part-app)"
+#Region "File dialogs"
 
     ''' <summary>
     ''' Answers an open or save file dialog (Mono's, found by WhileShown(Of Form)) as a user does:
@@ -254,7 +254,7 @@ Public Module HostTest
 
 #End Region
 
-#Region "Report pages (added by part-par)"
+#Region "Report pages"
 
     ''' <summary>
     ''' Runs the action with each page a WebBrowser of an open window starts marked as loaded. Mono's
@@ -333,8 +333,8 @@ Public Module HostTest
 
     Private Function Browsers(ctl As Control) As List(Of WebBrowser)
         Dim Lst As New List(Of WebBrowser)
-        For Each Sub1 As Control In ctl.Controls
-            If TypeOf Sub1 Is WebBrowser Then Lst.Add(DirectCast(Sub1, WebBrowser)) Else Lst.AddRange(Browsers(Sub1))
+        For Each SubCtl As Control In ctl.Controls
+            If TypeOf SubCtl Is WebBrowser Then Lst.Add(DirectCast(SubCtl, WebBrowser)) Else Lst.AddRange(Browsers(SubCtl))
         Next
         Return Lst
     End Function
@@ -344,7 +344,7 @@ Public Module HostTest
 End Module
 
 ''' <summary>
-''' Surface tests' helper (part-sur): file dialogs answered as a user answers them.
+''' File dialogs answered as a user answers them.
 ''' </summary>
 Public Module HostFileDialog
 

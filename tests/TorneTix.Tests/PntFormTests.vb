@@ -31,6 +31,22 @@ Public Class PntFormTests
         End Using
     End Sub
 
+    ''' <summary>Runs a PntGrpMgr command on the group FENCE, then cancels the dialog; returns the points the group showed.</summary>
+    Private Shared Function CancelledGroupCommand(Cmd As String) As String
+        Dim PtsTxt As String = ""
+        Dim Errs As List(Of String) = HostTest.LoopErrors(
+            Sub() HostTest.WhenIdle(Of TorneTix.PntGroupMgr)(Sub() PntTest.Shown(New TorneTix.PntGroupMgr),
+                Sub(Frm)
+                    Frm.GrpLst.SelectedItem = "FENCE"
+                    Frm.CmdLst.SelectedItem = Cmd
+                    Frm.CmdBeg.PerformClick()
+                    PtsTxt = Frm.GrpPts.Text
+                    Frm.Cancel.PerformClick()
+                End Sub))
+        Assert.Empty(Errs)
+        Return PtsTxt
+    End Function
+
     <Fact>
     Public Sub PntGrpMgrAddsThePointsInsideANotchedBoundary()
         ' Point 1 lies level with the bottom of the notch, point 2 in the notch.
@@ -38,36 +54,14 @@ Public Class PntFormTests
         PntTest.Group("FENCE")
         Dim Bnd As String = LabData.Add(LabData.Pline(True, 0, 0, 30, 0, 30, 30, 20, 10, 10, 30, 0, 30))
         HostTest.Answer(Bnd)
-        Dim PtsTxt As String = ""
-        Dim Errs As List(Of String) = HostTest.LoopErrors(
-            Sub() HostTest.WhenIdle(Of TorneTix.PntGroupMgr)(Sub() PntTest.Shown(New TorneTix.PntGroupMgr),
-                Sub(Frm)
-                    Frm.GrpLst.SelectedItem = "FENCE"
-                    Frm.CmdLst.SelectedItem = "Add Inside Object"
-                    Frm.CmdBeg.PerformClick()
-                    PtsTxt = Frm.GrpPts.Text
-                    Frm.Cancel.PerformClick()
-                End Sub))
-        Assert.Empty(Errs)
-        Assert.Equal("1,3", PtsTxt)
+        Assert.Equal("1,3", CancelledGroupCommand("Add Inside Object"))
     End Sub
 
     <Fact>
     Public Sub PntGrpMgrCancelLeavesTheGroupsAsTheyWere()
         PntTest.DrawingWith("1,0,0,10,A", "2,0,10,12,B")
         PntTest.Group("FENCE", "1")
-        Dim PtsTxt As String = ""
-        Dim Errs As List(Of String) = HostTest.LoopErrors(
-            Sub() HostTest.WhenIdle(Of TorneTix.PntGroupMgr)(Sub() PntTest.Shown(New TorneTix.PntGroupMgr),
-                Sub(Frm)
-                    Frm.GrpLst.SelectedItem = "FENCE"
-                    Frm.CmdLst.SelectedItem = "Add All"
-                    Frm.CmdBeg.PerformClick()
-                    PtsTxt = Frm.GrpPts.Text
-                    Frm.Cancel.PerformClick()
-                End Sub))
-        Assert.Empty(Errs)
-        Assert.Equal("1-2", PtsTxt)
+        Assert.Equal("1-2", CancelledGroupCommand("Add All"))
         Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
         Using Trn As Transaction = Db.TransactionManager.StartTransaction()
             Assert.Equal("1", TorneTix.Points.GroupRange("FENCE"))

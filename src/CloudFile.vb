@@ -549,7 +549,7 @@ Public Class CloudFile
                     binRdr.ReadBytes(2) 'Flags
                     clsVal = binRdr.ReadByte 'Classification Value
                     datRec.C = CloudSupport.ClassValue(clsVal)
-                    binRdr.ReadBytes(recLen - 24) 'Skip remaining fields
+                    binRdr.ReadBytes(recLen - 23) 'Skip remaining fields
                     ' 16-bit colour is reduced to a byte by integer division: 65280 \ 256 = 255.
                     datRec.R = CByte(binRdr.ReadUInt16 \ 256) 'Red
                     datRec.G = CByte(binRdr.ReadUInt16 \ 256) 'Green

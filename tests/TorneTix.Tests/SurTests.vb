@@ -430,6 +430,34 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub SurMulPrcReadsALas14FileOfPointFormat7()
+        HostTest.NewDrawing()
+        ' LAS 1.4, point format 7 in 36-byte records (x, y, z, intensity, two flag bytes, class, user data,
+        ' scan angle, source id, GPS time, RGB), scale 1 and offset 0.
+        Dim LasNam As String = TempName("MulSeven.las")
+        Using W As New IO.BinaryWriter(IO.File.Create(LasNam))
+            W.Write("LASF".ToCharArray()) : W.Write(New Byte(19) {}) : W.Write({CByte(1), CByte(4)}) : W.Write(New Byte(67) {})
+            W.Write(CUShort(375)) : W.Write(375UI) : W.Write(0UI) : W.Write(CByte(7)) : W.Write(CUShort(36)) : W.Write(0UI) : W.Write(New Byte(19) {})
+            For Each V As Double In {1, 1, 1, 0, 0, 0, 10, 0, 10, 0, 3, 1} : W.Write(V) : Next
+            W.Write(New Byte(19) {}) : W.Write(4UL) : W.Write(New Byte(119) {})
+            For Each P In {({0, 0, 1}), ({10, 0, 1}), ({10, 10, 3}), ({0, 10, 3})}
+                W.Write(P(0)) : W.Write(P(1)) : W.Write(P(2)) : W.Write(CUShort(50)) : W.Write(New Byte(1) {}) : W.Write(CByte(2)) : W.Write(New Byte(12) {})
+                W.Write({CUShort(65280), CUShort(0), CUShort(0)}.SelectMany(Function(C) BitConverter.GetBytes(C)).ToArray())
+            Next
+        End Using
+        Dim Msgs = HostTest.WhileShown(Of SurMultiProc)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMultiProc()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilAdd.PerformClick(), LasNam)
+                Frm.PrcEac.Checked = True
+                Frm.WinChk.Checked = False
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"0,0,1", "0,10,3", "10,0,1", "10,10,3"}, New TinSurface("TIN[MULSEVEN]EMB").Points.Select(Function(P) P.X & "," & P.Y & "," & P.Z).OrderBy(Function(S) S).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub SurMulPrcKeepsOnlyThePointsInTheWindowForTheNamedSurface()
         HostTest.NewDrawing()
         Dim One As String = TempName("MulWin.xyz")

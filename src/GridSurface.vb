@@ -294,11 +294,11 @@ Public Class GridSurface
                 For Each SrcPnt As Point3d In PntLst
                     If Distance(SrcPnt, New Point3d(PntDis, PntHgt, 0), False) <= SrcRad Then
                         ' A point within SamTol in both X and Y is taken as is, which also
-                        ' keeps a zero distance out of the division. ElvTot = -1 tells the
+                        ' keeps a zero distance out of the division. WgtTot = 0 tells the
                         ' averaging step below to keep that elevation.
                         If Math.Abs(SrcPnt.X - PntDis) < SamTol And Math.Abs(SrcPnt.Y - PntHgt) < SamTol Then
                             UseElv = SrcPnt.Z
-                            ElvTot = -1
+                            WgtTot = 0
                             Exit For
                         End If
                         Dim DelX As Double = SrcPnt.X - PntDis
@@ -308,7 +308,7 @@ Public Class GridSurface
                         WgtTot += (1.0 / DisVal)
                     End If
                 Next
-                If ElvTot > -1 And WgtTot > 0 Then UseElv = ElvTot / WgtTot
+                If WgtTot > 0 Then UseElv = ElvTot / WgtTot
                 If UseElv <> -32767 Then
                     MinVal = Math.Min(MinVal, UseElv)
                     MaxVal = Math.Max(MaxVal, UseElv)

@@ -611,6 +611,31 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub SurGrdMakGridsPointsBelowZeroByInverseDistance()
+        HostTest.NewDrawing()
+        ' A plane falling from -10 on the south edge to -20 on the north; the centre node is no point.
+        AddPoints("0,0,-10", "10,0,-10", "10,10,-20", "0,10,-20")
+        HostTest.WhileShown(Of SurGridCreate)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridCreate()),
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.SngPag
+                Frm.SngObj.Checked = True
+                HostTest.Answer("ALL")
+                Frm.SrcSel.PerformClick()
+                Frm.MthInv.Checked = True
+                Frm.InvVal.Text = "2" : Frm.InvRad.Text = ""
+                Frm.CelSiz.Text = "5"
+                Frm.AppBnd.Checked = False
+                Frm.SngDwg.Checked = True
+                Frm.SngNam.Text = "GrdLow"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadGrid("GRD[GrdLow]EMB"))
+        Assert.Equal(-15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
+    End Sub
+
+    <Fact>
     Public Sub SurGrdMakGridsATriangulationFileOverItsExtents()
         HostTest.NewDrawing()
         ' The plane z = 100 + 0.5x over (0,0)-(80,60).

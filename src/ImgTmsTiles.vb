@@ -473,7 +473,7 @@ Public Class ImgTmsTiles
 				ImgMap.Save(Me.TmpFil, FormatByExt(Me.TmpFil))
 
 				Using TmpSrm As New FileStream(Me.TmpFil, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-					VuePic.Image = Image.FromStream(TmpSrm)
+					VuePic.Image = New Bitmap(Image.FromStream(TmpSrm))
 					TmpSrm.Close()
 				End Using
 			End Using

@@ -61,7 +61,7 @@ Public Class ImgSymbols
                                     For Each KeyVal As Generic.KeyValuePair(Of String, String) In ItmDir
                                         Dim SubStr As String = ""
                                         Dim LftBrk As Integer = LayNam.IndexOf("[")
-                                        If LftBrk > 0 Then
+                                        If LftBrk >= 0 Then
                                             Dim RgtBrk As Integer = LayNam.IndexOf("]", LftBrk)
                                             SubStr = LayNam.Substring(LftBrk, RgtBrk - LftBrk + 1)
                                             If SubStr.Contains(",") Then

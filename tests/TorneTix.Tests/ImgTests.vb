@@ -277,12 +277,14 @@ Public Class ImgTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub ImgSymPlcPlacesACameraAtEachPhotosPositionLinkedToThePhoto()
+    <Theory>
+    <InlineData("PHOTOS", "PHOTOS")>
+    <InlineData("[3]-PHOTOS", "W-PHOTOS")>
+    Public Sub ImgSymPlcPlacesACameraAtEachPhotosPositionLinkedToThePhoto(layTpl As String, layNam As String)
         NewDrawingIn("UTM84-10N")
         Dim ImgFil As String = GpsJpeg("IMG_0042.jpg", 45, -123, 100)
         Db().SaveAs(IO.Path.Combine(IO.Path.GetDirectoryName(ImgFil), "Site.dwg"), DwgVersion.Current)
-        For Each KeyVal As Object() In {({"BlkLay", "PHOTOS"}), ({"BlkScl", "2"}), ({"AddHyp", True}), ({"AddAtt", False}), ({"UseRel", True}), ({"NonIgn", True}), ({"NonCrd", False})}
+        For Each KeyVal As Object() In {({"BlkLay", layTpl}), ({"BlkScl", "2"}), ({"AddHyp", True}), ({"AddAtt", False}), ({"UseRel", True}), ({"NonIgn", True}), ({"NonCrd", False})}
             DotNetSupp.GenRegistry.RegPutValue("MapWorks", "ImgSymPlc", CStr(KeyVal(0)), KeyVal(1))
         Next
         Dim RowTxt As String = ""
@@ -298,7 +300,8 @@ Public Class ImgTests
         Using Trn = Db().TransactionManager.StartTransaction()
             Dim Cam = Entities(Of BlockReference)(Trn).Single()
             Assert.Equal("GpsCamera", Cam.Name)
-            Assert.Equal("PHOTOS", Cam.Layer)
+            ' A bracketed tag id takes the photo's value of that tag (3, the longitude's reference).
+            Assert.Equal(layNam, Cam.Layer)
             Assert.Equal(2.0, Cam.ScaleFactors.X, 6)
             Assert.Equal(100.0, Cam.Position.Z, 6)
             ' The link names the photo beside the drawing.

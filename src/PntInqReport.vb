@@ -216,7 +216,6 @@ Public Class PntInqReport
                 Next FldItm
 
                 'add point details to data table 
-                Dim CnvIdx As Integer = 0                                       'cnvpts index
                 For Each NamItm In NamIdx
 
                     'get survey point
@@ -266,11 +265,11 @@ Public Class PntInqReport
                                     ' CnvPts is empty when no coordinate system is assigned, so
                                     ' latitude and longitude stay blank.
                                     If CnvPts.Count > 0 Then
-                                        DatRow.Item(FldGrd.Item(2, FldItm).Value) = GenFormat.FmtLatitude(CnvPts.Item(CnvIdx).Y, 2)
+                                        DatRow.Item(FldGrd.Item(2, FldItm).Value) = GenFormat.FmtLatitude(CnvPts.Item(NamItm.Value).Y, 2)
                                     End If
                                 Case "PntLon:"
                                     If CnvPts.Count > 0 Then
-                                        DatRow.Item(FldGrd.Item(2, FldItm).Value) = GenFormat.FmtLongitude(CnvPts.Item(CnvIdx).X, 2)
+                                        DatRow.Item(FldGrd.Item(2, FldItm).Value) = GenFormat.FmtLongitude(CnvPts.Item(NamItm.Value).X, 2)
                                     End If
                                 Case "PntLay:"
                                     DatRow.Item(FldGrd.Item(2, FldItm).Value) = SrvPnt.Layer
@@ -287,7 +286,6 @@ Public Class PntInqReport
                             End Select
                         End If
                     Next FldItm
-                    CnvIdx += 1
                 Next NamItm
 
                 'write the report

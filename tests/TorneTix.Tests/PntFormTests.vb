@@ -145,6 +145,35 @@ Public Class PntFormTests
     End Sub
 
     <Fact>
+    Public Sub PntInqRepGivesEachPointItsOwnLatitudeAndLongitude()
+        ' The group lists 10A first (names compared as text), the report point 9 first (by number).
+        PntTest.DrawingWith("10A,3800000,500000,0,B", "9,3700000,400000,0,A")
+        TorneTix.Project.DwgCodeSet("UTM84-11N")
+        Dim OutNam As String = HostTest.TempFile("latlon.csv")
+        Dim Msgs As New List(Of String)
+        HostTest.WithPagesLoaded(
+            Sub() Msgs = HostTest.WhenIdle(Of TorneTix.PntInqReport)(Sub() PntTest.Shown(New TorneTix.PntInqReport),
+                Sub(Frm)
+                    Dim GeoRows = Frm.FldGrd.Rows.Cast(Of Windows.Forms.DataGridViewRow)().Where(Function(R) CStr(R.Cells(0).Value) = "PntLat:" OrElse CStr(R.Cells(0).Value) = "PntLon:").ToList()
+                    For Each Row In GeoRows : Row.Cells(1).Value = True : Next
+                    Frm.GenRep.PerformClick()
+                    HostFileDialog.FileDialogAnswered(Sub() Frm.TbrExp.PerformClick(), OutNam)
+                    ' Unchecked again, so the fields the dialog saves stay the defaults.
+                    For Each Row In GeoRows : Row.Cells(1).Value = False : Next
+                End Sub))
+        Assert.Empty(Msgs)
+        Dim Geo As Func(Of Double, Double, String) =
+            Function(Nor, Eas)
+                Using Trn As Transaction = IcApp.DocumentManager.MdiActiveDocument.Database.TransactionManager.StartTransaction()
+                    Dim LatLon As Point3d = TorneTix.Project.ToLatLon(New Point3d(Eas, Nor, 0))
+                    Return """" & DotNetSupp.GenFormat.FmtLatitude(LatLon.Y, 2).Replace("""", """""") & """,""" & DotNetSupp.GenFormat.FmtLongitude(LatLon.X, 2).Replace("""", """""") & """"
+                End Using
+            End Function
+        Assert.Equal({"Point,Northing,Easting,Elevation,Description,Latitude,Longitude",
+                      "9,3700000,400000,0,A," & Geo(3700000, 400000), "10A,3800000,500000,0,B," & Geo(3800000, 500000)}, IO.File.ReadAllLines(OutNam))
+    End Sub
+
+    <Fact>
     Public Sub PntInqStkReportsTheAngleAndDistanceToEachPointFromAnOccupiedPoint()
         PntTest.DrawingWith("1,0,0,10,OCC", "2,100,0,11,BS", "3,0,50,12,STAKE")
         Dim Html As String = ""

@@ -331,7 +331,7 @@ Public Class PntInqReport
                 End If
 
                 'get geographic coordinates
-                If Project.SystemAssigned Then CnvPts = Project.ToLatLon(PointList.Locations(PntLst), False)
+                If Project.SystemAssigned Then CnvPts = Project.ToLatLon(PntLst.Select(Function(SvyPnt) SvyPnt.Location).ToList(), False)
 
                 TX.Commit()
 

@@ -146,8 +146,9 @@ Public Class PntFormTests
 
     <Fact>
     Public Sub PntInqRepGivesEachPointItsOwnLatitudeAndLongitude()
-        ' The group lists 10A first (names compared as text), the report point 9 first (by number).
-        PntTest.DrawingWith("10A,3800000,500000,0,B", "9,3700000,400000,0,A")
+        ' The group lists 10A first (names compared as text), the report point 9 first (by number);
+        ' point 11 stands where point 9 does.
+        PntTest.DrawingWith("10A,3800000,500000,0,B", "9,3700000,400000,0,A", "11,3700000,400000,0,C")
         TorneTix.Project.DwgCodeSet("UTM84-11N")
         Dim OutNam As String = HostTest.TempFile("latlon.csv")
         Dim Msgs As New List(Of String)
@@ -170,7 +171,8 @@ Public Class PntFormTests
                 End Using
             End Function
         Assert.Equal({"Point,Northing,Easting,Elevation,Description,Latitude,Longitude",
-                      "9,3700000,400000,0,A," & Geo(3700000, 400000), "10A,3800000,500000,0,B," & Geo(3800000, 500000)}, IO.File.ReadAllLines(OutNam))
+                      "9,3700000,400000,0,A," & Geo(3700000, 400000),
+                      "11,3700000,400000,0,C," & Geo(3700000, 400000), "10A,3800000,500000,0,B," & Geo(3800000, 500000)}, IO.File.ReadAllLines(OutNam))
     End Sub
 
     <Fact>

@@ -49,9 +49,6 @@ Partial Public Class ParLegWriter
             RtfPan.Dock = DockStyle.Fill
             TooTip.SetToolTip(ActMod, "Configuration Editor")
         End If
-        ' This runs after both branches, so the description text is cleared on every switch, in
-        ' either direction.
-        RtfBox.Clear()
     End Sub
 
     ''' <summary>

@@ -193,6 +193,26 @@ Public Class ParTests
 
 
     <Fact>
+    Public Sub LegalWriterKeepsTheEditedDescriptionAcrossTheConfigurationEditor()
+        HostTest.NewDrawing()
+        TwoParcels()
+        Dim Desc As String = Nothing
+        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of ParLegWriter)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ParLegWriter),
+            Sub(Frm)
+                Frm.ParLst.SelectedItem = "12"
+                Frm.RtfBox.AppendText(" Subject to easements of record.")
+                Frm.ActMod.PerformClick()
+                Frm.ActMod.PerformClick()
+                Desc = Frm.RtfBox.Text
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Contains(Parcel12Legal, Desc)
+        Assert.EndsWith(" Subject to easements of record.", Desc)
+    End Sub
+
+
+    <Fact>
     Public Sub LegalReaderReadsBackTheWrittenDescriptionAndDrawsIt()
         HostTest.NewDrawing()
         Dim Rows As New List(Of String)

@@ -135,6 +135,7 @@ Public Class PntInqCompare
     Next
 
     BasLst.Clear()
+    WrkGrd.Rows.Clear()
 
     If PrcDic.Count > 0 Then
       Dim BegTim As Date = Now
@@ -155,7 +156,6 @@ Public Class PntInqCompare
       End If
 
       WrkGrd.SuspendLayout()
-      WrkGrd.Rows.Clear()
 
       Dim UseGra As Boolean = False
       ' The Finally disposes the transaction, so an exception while building rows ends it without

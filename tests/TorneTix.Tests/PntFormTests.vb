@@ -200,6 +200,7 @@ Public Class PntFormTests
     Public Sub PntInqCmpListsThePointsWithinTheRadiusOfEachOther()
         PntTest.DrawingWith("1,100,200,10,IP", "2,100.3,200.4,10.5,IP2", "3,500,500,0,FAR")
         Dim Rows As New List(Of String)
+        Dim NoPair As Integer = -1
         Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntInqCompare)(Sub() PntTest.Shown(New TorneTix.PntInqCompare),
             Sub(Frm)
                 Frm.GrpLst.SelectedItem = "_All Points"
@@ -208,9 +209,14 @@ Public Class PntFormTests
                 For Each Row As Windows.Forms.DataGridViewRow In Frm.WrkGrd.Rows
                     Rows.Add(String.Join("|", Row.Cells.Cast(Of Windows.Forms.DataGridViewCell).Select(Function(C) CStr(C.Value))))
                 Next
+                ' A radius that pairs no points leaves no rows of the last report.
+                Frm.FndRad.Text = "0.1"
+                Frm.GenRep.PerformClick()
+                NoPair = Frm.WrkGrd.Rows.Count
             End Sub)
         Assert.Empty(Msgs)
         Assert.Equal({"1|100.000|200.000|10.000|IP|||||", "2|100.300|200.400|10.500|IP2|0.400|0.300|0.500|53" & ChrW(176) & "07'48""|0.500"}, Rows)
+        Assert.Equal(0, NoPair)
     End Sub
 
     <Fact>

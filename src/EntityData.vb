@@ -328,7 +328,7 @@ Public Module EntityData
                         Dim Str As String = (ColNam & "¦") & ""
                         rb.Add(New TypedValue(CInt(DxfCode.ExtendedDataAsciiString), Str))
                     Next
-                    XdaEnt.UpgradeOpen()
+                    If Not XdaEnt.IsWriteEnabled Then XdaEnt.UpgradeOpen()
                     XdaEnt.XData = rb
                     Initialize = True
                 End Using

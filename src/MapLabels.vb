@@ -936,7 +936,7 @@ Public Module MapLabels
             Dim rbf As New Teigha.DatabaseServices.ResultBuffer
             rbf.Add(New Teigha.DatabaseServices.TypedValue(Dc.ExtendedDataRegAppName, "DSMW_UPDATE"))
             rbf.Add(New Teigha.DatabaseServices.TypedValue(Dc.ExtendedDataAsciiString, "CL1"))
-            BlkRef.UpgradeOpen()
+            If Not BlkRef.IsWriteEnabled Then BlkRef.UpgradeOpen()
             BlkRef.XData = rbf
         End If
         Return BlkRef.ObjectId
@@ -1002,7 +1002,7 @@ Public Module MapLabels
         Dim rbf As New Teigha.DatabaseServices.ResultBuffer
         rbf.Add(New Teigha.DatabaseServices.TypedValue(Dc.ExtendedDataRegAppName, "DSMW_UPDATE"))
         rbf.Add(New Teigha.DatabaseServices.TypedValue(Dc.ExtendedDataAsciiString, "DD1"))
-        BlkRef.UpgradeOpen()
+        If Not BlkRef.IsWriteEnabled Then BlkRef.UpgradeOpen()
         BlkRef.XData = rbf
         Return BlkRef.ObjectId
     End Function
@@ -1183,7 +1183,7 @@ Public Module MapLabels
             rbf = New Teigha.DatabaseServices.ResultBuffer
             rbf.Add(New Teigha.DatabaseServices.TypedValue(Dc.ExtendedDataRegAppName, "DSMW_UPDATE"))
             rbf.Add(New Teigha.DatabaseServices.TypedValue(Dc.ExtendedDataAsciiString, "SL1"))
-            TxtDim.UpgradeOpen()
+            If Not TxtDim.IsWriteEnabled Then TxtDim.UpgradeOpen()
             TxtDim.XData = rbf
         End Using
         Return DimOid
@@ -1227,7 +1227,7 @@ Public Module MapLabels
         rbf.Add(New Teigha.DatabaseServices.TypedValue(Dc.ExtendedDataRegAppName, "DSMW_UPDATE"))
         rbf.Add(New Teigha.DatabaseServices.TypedValue(Dc.ExtendedDataAsciiString, TagStr))
         rbf.Add(New Teigha.DatabaseServices.TypedValue(Dc.ExtendedDataHandle, ObjOid.Handle))
-        BlkRef.UpgradeOpen()
+        If Not BlkRef.IsWriteEnabled Then BlkRef.UpgradeOpen()
         BlkRef.XData = rbf
         Return BlkRef.ObjectId
     End Function

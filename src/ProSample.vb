@@ -269,7 +269,7 @@ Public Class ProSample
         ' Each vertex gets its own station so the profile breaks at path corners; Contains needs
         ' an exact match.
         For Each PrfPnt As Point3d In PntLst
-            Dim PrmStn As Double = ResPoly.GetDistAtPoint(PrfPnt)
+            Dim PrmStn As Double = ResPoly.GetDistAtPoint(SupExtPoint3d.Flattened(PrfPnt))
             If SrvInt.Contains(PrmStn) = False Then
                 SrvInt.Add(PrmStn)
             End If

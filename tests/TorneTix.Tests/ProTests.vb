@@ -251,12 +251,14 @@ Public Class ProTests
         Surfaces.QuickMakeTin(Pts, SurNam)
     End Sub
 
-    <Fact>
-    Public Sub ProSmpSurDrawsTheProfileOfASurfaceAlongAPath()
+    <Theory>
+    <InlineData("0,0", "100,0")>
+    <InlineData("0,0,5", "100,0,5")>
+    Public Sub ProSmpSurDrawsTheProfileOfASurfaceAlongAPath(BegPnt As String, EndPnt As String)
         HostTest.NewDrawing()
         Slope("Ground")
         Dim Txt As String = Nothing
-        HostTest.Answer("0,0", "100,0", "0,-50")
+        HostTest.Answer(BegPnt, EndPnt, "0,-50")
         HostTest.WhileShown(Of ProSample)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ProSample),
             Sub(Frm)

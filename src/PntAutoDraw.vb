@@ -297,7 +297,7 @@ Public Class PntAutoDraw
                                 End If
                                 For CurRow = 0 To WrkGrd.Rows.Count - 2
                                     If WrkGrd("ColTog", CurRow).Value = True Then
-                                        GrpNam = WrkGrd("ColCls", CurRow).Value
+                                        GrpNam = WrkGrd("ColCls", CurRow).Value.ToString.Substring(0, 1)
                                         PntCle = WrkGrd("ColCod", CurRow).Value.ToString.ToUpper
                                         If GenStrings.IsValid(WrkGrd("ColDrw", CurRow).Value.ToString.ToUpper) Then
                                             For Each SymNam In PnaLst

@@ -403,13 +403,15 @@ Public Class PntFormTests
         Assert.Equal({"31,100,200,10.5,IP", "32,110,210,11,MH"}, PntTest.Rows())
     End Sub
 
-    <Fact>
-    Public Sub PntDrwAutConnectsThePointsOfACodeWithLinework()
+    <Theory>
+    <InlineData("Generic Connect", "Open", False)>
+    <InlineData("FBK Style Coding", "Close", True)>
+    Public Sub PntDrwAutConnectsThePointsOfACodeWithLinework(Mth As String, Cls As String, Closed As Boolean)
         PntTest.DrawingWith("1,0,0,10,FENCE", "2,0,10,11,TREE", "3,10,10,12,FENCE", "4,10,20,13,FENCE GATE")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAutoDraw)(Sub() PntTest.Shown(New TorneTix.PntAutoDraw),
             Sub(Frm)
                 Frm.OptGrp.Checked = True : Frm.GrpLst.SelectedItem = "_All Points"
-                Frm.PrcMth.Text = "Generic Connect"
+                Frm.PrcMth.Text = Mth
                 Frm.WrkGrd.Rows.Clear()
                 Dim Row As Integer = Frm.WrkGrd.Rows.Add()
                 For Each Cel As Windows.Forms.DataGridViewCell In Frm.WrkGrd.Rows(Row).Cells
@@ -418,12 +420,14 @@ Public Class PntFormTests
                 Frm.WrkGrd("ColFlt", Row).Value = False
                 Frm.WrkGrd("ColCod", Row).Value = "FENCE"
                 Frm.WrkGrd("ColDrw", Row).Value = "3DPoly"
+                Frm.WrkGrd("ColCls", Row).Value = Cls
                 Frm.WrkGrd("ColLay", Row).Value = "V-FENCE"
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
         Dim Pln As Polyline3d = Assert.Single(HostTest.Ents(Of Polyline3d)())
         Assert.Equal("V-FENCE", Pln.Layer)
+        Assert.Equal(Closed, Pln.Closed)
         Dim Vtx As New List(Of Point3d)
         Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
         Using Trn As Transaction = Db.TransactionManager.StartTransaction()

@@ -108,7 +108,7 @@ Public Class PntFileText
                             PntStr = If(GenStrings.IsValid(PntBeg.Text), Trim(Mid(RowStr, CInt(PntBeg.Text), CInt(PntWid.Text))), Format(LinCnt, "0"))
                             NorStr = Trim(Mid(RowStr, CInt(NorBeg.Text), CInt(NorWid.Text)))
                             EasStr = Trim(Mid(RowStr, CInt(EasBeg.Text), CInt(EasWid.Text)))
-                            ElvStr = IIf(GenStrings.IsValid(ElvBeg.Text), Trim(Mid(RowStr, CInt(ElvBeg.Text), CInt(ElvWid.Text))), Trim(Mid(RowStr, CInt(ElvBeg.Text), CInt(ElvWid.Text))))
+                            ElvStr = If(GenStrings.IsValid(ElvBeg.Text), Trim(Mid(RowStr, CInt(ElvBeg.Text), CInt(ElvWid.Text))), "0.00")
                             DesStr = If(GenStrings.IsValid(DesBeg.Text), Trim(Mid(RowStr, CInt(DesBeg.Text), CInt(DesWid.Text))), "")
                         Else
                             ' Only the first character of the delimiter text is used. Adjacent

@@ -117,8 +117,10 @@ Public Class PntFileTests
         Assert.Equal({"7,5000.25,3000.5,101.5,CURB", "8,5010,3010,102,IP"}, IO.File.ReadAllLines(OutNam))
     End Sub
 
-    <Fact>
-    Public Sub PntFilTxtCutsFixedWidthColumnsAndNumbersRowsWithoutAPointColumn()
+    <Theory>
+    <InlineData("20", "101.50", "102.00")>
+    <InlineData("", "0.00", "0.00")>
+    Public Sub PntFilTxtCutsFixedWidthColumnsAndNumbersRowsWithoutAPointColumn(ElvBeg As String, Elv1 As String, Elv2 As String)
         HostTest.NewDrawing()
         Dim SrcNam As String = HostTest.TempFile("fixed.prn", "  5000.25   3000.50  101.50", "  5010.00   3010.00  102.00")
         Dim Rows As New List(Of String)
@@ -130,13 +132,13 @@ Public Class PntFileTests
                 Assert.True(Frm.TypSpc.Checked)
                 Frm.HdrIgn.Text = "0"
                 Frm.PntBeg.Text = "" : Frm.NorBeg.Text = "1" : Frm.NorWid.Text = "9"
-                Frm.EasBeg.Text = "10" : Frm.EasWid.Text = "10" : Frm.ElvBeg.Text = "20" : Frm.ElvWid.Text = "8" : Frm.DesBeg.Text = ""
+                Frm.EasBeg.Text = "10" : Frm.EasWid.Text = "10" : Frm.ElvBeg.Text = ElvBeg : Frm.ElvWid.Text = "8" : Frm.DesBeg.Text = ""
                 Frm.Process.PerformClick()
                 For Each Row As Windows.Forms.DataGridViewRow In Frm.ResGrd.Rows
                     Rows.Add(String.Join("|", Row.Cells.Cast(Of Windows.Forms.DataGridViewCell).Select(Function(C) CStr(C.Value))))
                 Next
             End Sub)
-        Assert.Equal({"1|5000.25|3000.50|101.50|", "2|5010.00|3010.00|102.00|"}, Rows)
+        Assert.Equal({"1|5000.25|3000.50|" & Elv1 & "|", "2|5010.00|3010.00|" & Elv2 & "|"}, Rows)
     End Sub
 
     <Fact>

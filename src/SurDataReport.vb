@@ -349,6 +349,9 @@ Public Class SurDataReport
 
     Private Sub RngBld_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RngBld.Click
 
+        ' A zero interval gives no steps, so the ranges already built are kept.
+        If CDbl(IntVal.Text) = 0 Then Exit Sub
+
         WrkGrd.Rows.Clear()
         WrkGrd.SuspendLayout()
 

@@ -682,6 +682,9 @@ Public Class SurTests
             Sub(Frm)
                 Frm.MinVal.Text = "0" : Frm.MaxVal.Text = "100" : Frm.IntVal.Text = "25"
                 Frm.RngBld.PerformClick()
+                ' A zero interval builds no ranges and leaves those built.
+                Frm.IntVal.Text = "0"
+                Frm.RngBld.PerformClick()
                 HostTest.Answer("ALL")
                 Frm.ObjSel.PerformClick()
                 MinMax = Frm.MinFnd.Text & "-" & Frm.MaxFnd.Text

@@ -236,7 +236,7 @@ Public Module SurCmdUtils
                               Dim Res2 As PromptSelectionResult = SupExtEditor.ActEdt.SelectAll(Filter2)
                               If Res2.Status = PromptStatus.OK Then
                                  For Each Id As ObjectId In Res2.Value.GetObjectIds
-                                    Dim Fce As Face = T.GetObject(Id, OpenMode.ForRead)
+                                    Dim Fce As Face = T.GetObject(Id, OpenMode.ForWrite)
                                     For N As Short = 0 To 3 : Fce.MakeEdgeVisibleAt(N) : Next
                                  Next
                               End If
@@ -248,7 +248,7 @@ Public Module SurCmdUtils
                               Dim Res2 As PromptSelectionResult = SupExtEditor.ActEdt.SelectAll(Filter2)
                               If Res2.Status = PromptStatus.OK Then
                                  For Each Id As ObjectId In Res2.Value.GetObjectIds
-                                    Dim Fce As Face = T.GetObject(Id, OpenMode.ForRead)
+                                    Dim Fce As Face = T.GetObject(Id, OpenMode.ForWrite)
                                     For N As Short = 0 To 3 : Fce.MakeEdgeInvisibleAt(N) : Next
                                  Next
                               End If

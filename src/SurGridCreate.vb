@@ -484,8 +484,8 @@ Public Class SurGridCreate
                 MaxPnt = ObjExt.MaxPoint
 
                 SrcInf.Text = "(" & PntLst.Count & ") Points Extracted"
-                FormShow(ActEdt(), Me, False)
             End If
+            FormShow(ActEdt(), Me, False)
         ElseIf SngTin.Checked Then
             Dim SrcFil As New OpenFileDialog
 

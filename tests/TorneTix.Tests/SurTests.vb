@@ -611,15 +611,20 @@ Public Class SurTests
     End Sub
 
     <Fact>
-    Public Sub SurGrdMakGridsPointsBelowZeroByInverseDistance()
+    Public Sub SurGrdMakGridsPointsBelowZeroAfterACancelledPick()
         HostTest.NewDrawing()
         ' A plane falling from -10 on the south edge to -20 on the north; the centre node is no point.
         AddPoints("0,0,-10", "10,0,-10", "10,10,-20", "0,10,-20")
+        Dim Hidden As Boolean
         HostTest.WhileShown(Of SurGridCreate)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridCreate()),
             Sub(Frm)
                 Frm.TabCon.SelectedTab = Frm.SngPag
                 Frm.SngObj.Checked = True
+                HostTest.Answer("*Cancel*")
+                Frm.SrcSel.PerformClick()
+                ' A dialog left hidden is closed here, else the test would wait on it.
+                If Not Frm.Visible Then Hidden = True : Frm.Close() : Return
                 HostTest.Answer("ALL")
                 Frm.SrcSel.PerformClick()
                 Frm.MthInv.Checked = True
@@ -630,6 +635,7 @@ Public Class SurTests
                 Frm.SngNam.Text = "GrdLow"
                 Frm.Accept.PerformClick()
             End Sub)
+        Assert.False(Hidden)
         Dim Grd As New GridSurface()
         Assert.True(Grd.LoadGrid("GRD[GrdLow]EMB"))
         Assert.Equal(-15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)

@@ -1241,7 +1241,7 @@ Public Module SurCmdUtils
                   If PR2.Status = PromptStatus.OK Then Ptns = PR2.Value : GenRegistry.RegPutValue("MapWorks", SurKey, "DenVal", Ptns)
                Case "Interval"
                   Dim PO2 As New PromptDoubleOptions(vbCrLf & "DS> Standard Contour Interval:")
-                  PO2.AllowZero = True : PO2.AllowNone = True : PO2.DefaultValue = Intv : Dim PR2 As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(PO2)
+                  PO2.AllowZero = False : PO2.AllowNone = True : PO2.DefaultValue = Intv : Dim PR2 As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(PO2)
                   If PR2.Status = PromptStatus.OK Then Intv = PR2.Value : GenRegistry.RegPutValue("MapWorks", SurKey, "ConInt", Intv)
                Case "Project"
                   Dim PO2 As New PromptDoubleOptions(vbCrLf & "DS> Spillway Project Distance:")

@@ -300,7 +300,8 @@ Public Class SurTests
         MakeTin("Pond", Pts.ToArray())
         DotNetSupp.GenRegistry.RegPutValue("MapWorks", "SurPndSpl", "ShoRep", False)
         DotNetSupp.GenRegistry.RegPutValue("MapWorks", "SurPndSpl", "ConInt", 0.5)
-        HostTest.Answer("15,15", "25,25", "")
+        ' A zero contour interval is refused and the next one taken.
+        HostTest.Answer("Interval", "0", "0.5", "15,15", "25,25", "")
         Dim Out As String = HostTest.Echoed(Sub() SurCmdUtils.SpillPoint())
         Assert.Contains("DS> Lowest Point (20.00,20.00,100.00) Shown", Out)
         Dim Fin As Double = CDbl(System.Text.RegularExpressions.Regex.Match(Out, "Final Elevation: ([0-9.]+)").Groups(1).Value)

@@ -688,6 +688,7 @@ Public Module SurCmdUtils
                Dim PO2 As New PromptDistanceOptions(vbCrLf & "DS> Distance Along Interval:")
                PO2.DefaultValue = GenRegistry.RegGetValue("MapWorks", ValFilSet, "IntVal", 10.0)
                PO2.AllowNone = True
+               PO2.AllowZero = False
                Dim PR2 As PromptDoubleResult = SupExtEditor.ActEdt.GetDistance(PO2)
                If PR2.Status = PromptStatus.OK Then
                   Dim Pgon As Curve = Nothing

@@ -1269,6 +1269,7 @@ Public Module SurCmdUtils
             ' Only TIN surfaces can be sampled to a grid.
             If SurInfo.SurTyp = "TIN" Then
                Dim PO2 As New PromptDoubleOptions(vbCrLf & "DS> Grid Interval: ") : PO2.DefaultValue = GenRegistry.RegGetValue("MapWorks", TinGrdSet, "GrdInt", 5.0)
+               PO2.AllowZero = False : PO2.AllowNegative = False
                Dim PR2 As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(PO2)
                If PR2.Status = PromptStatus.OK Then
                   GenRegistry.RegPutValue("MapWorks", TinGrdSet, "GrdInt", PR2.Value)

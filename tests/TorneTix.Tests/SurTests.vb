@@ -255,7 +255,8 @@ Public Class SurTests
         HostTest.NewDrawing()
         MakeTin("EG", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
         Dim FilNam As String = TempName("SurTinGrd.asc")
-        HostTest.Answer("5", "0,0", "10,10")
+        ' A zero interval is refused and the next one taken.
+        HostTest.Answer("0", "5", "0,0", "10,10")
         HostFileDialog.FileDialogAnswered(Sub() SurCmdUtils.TinToGrid(), FilNam)
         Dim Grd As New GridSurface()
         Assert.True(Grd.LoadFile(FilNam))

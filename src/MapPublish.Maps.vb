@@ -107,56 +107,67 @@ Partial Public Class MapPublish
                                                 Dim ImgFil As String = KmlGrd.Item("ImgFil", Rec).Value
                                                 Dim ImgScl As Single = KmlGrd.Item("ImgScl", Rec).Value
                                                 Dim ImgMap As Boolean = KmlGrd.Item("ImgCol", Rec).Value
-                                                Stb.AppendLine(StrDup(3, vbTab) & "<Placemark>")
-                                                Stb.AppendLine(StrDup(4, vbTab) & "<name></name>")
-                                                ' Extended data entries come first. A hyperlink
-                                                ' whose display string matches an existing key is
-                                                ' skipped, not overwritten.
-                                                Dim DatTbl As Dictionary(Of String, String) = SupExtEntity.GetExtended(Bkr, "DSMW_XDATA")
-                                                For Each HypLnk As HyperLink In Bkr.Hyperlinks
-                                                    If Not DatTbl.ContainsKey(HypLnk.DisplayString) Then DatTbl.Add(HypLnk.DisplayString, HypLnk.Name)
-                                                Next
-                                                ' The description is written only when there is at
-                                                ' least one field.
-                                                If DatTbl.Count > 0 Then
-                                                    Stb.Append(StrDup(4, vbTab) & "<description><![CDATA[<table>")
-                                                    For Each KvpDat As KeyValuePair(Of String, String) In DatTbl
-                                                        Dim STyle As String = ""
-                                                        Dim FldNam As String = KvpDat.Key
-                                                        Dim FldVal As String = KvpDat.Value
-                                                        Stb.Append("<tr><td " & STyle & ">" & FldNam & ":</td><td><b>" & FldVal & "</b></td></tr>")
+                                                ' The KML form is for Google Earth. This page is a script, so
+                                                ' the block is drawn there as a marker showing the row's image
+                                                ' at its position.
+                                                If OutKml.Checked Then
+                                                    Stb.AppendLine(StrDup(3, vbTab) & "<Placemark>")
+                                                    Stb.AppendLine(StrDup(4, vbTab) & "<name></name>")
+                                                    ' Extended data entries come first. A hyperlink
+                                                    ' whose display string matches an existing key is
+                                                    ' skipped, not overwritten.
+                                                    Dim DatTbl As Dictionary(Of String, String) = SupExtEntity.GetExtended(Bkr, "DSMW_XDATA")
+                                                    For Each HypLnk As HyperLink In Bkr.Hyperlinks
+                                                        If Not DatTbl.ContainsKey(HypLnk.DisplayString) Then DatTbl.Add(HypLnk.DisplayString, HypLnk.Name)
                                                     Next
-                                                    Stb.Append("</table>]]></description>" & vbNewLine)
+                                                    ' The description is written only when there is at
+                                                    ' least one field.
+                                                    If DatTbl.Count > 0 Then
+                                                        Stb.Append(StrDup(4, vbTab) & "<description><![CDATA[<table>")
+                                                        For Each KvpDat As KeyValuePair(Of String, String) In DatTbl
+                                                            Dim STyle As String = ""
+                                                            Dim FldNam As String = KvpDat.Key
+                                                            Dim FldVal As String = KvpDat.Value
+                                                            Stb.Append("<tr><td " & STyle & ">" & FldNam & ":</td><td><b>" & FldVal & "</b></td></tr>")
+                                                        Next
+                                                        Stb.Append("</table>]]></description>" & vbNewLine)
+                                                    End If
+                                                    Stb.AppendLine(StrDup(5, vbTab) & "<Style>")
+                                                    Stb.AppendLine(StrDup(6, vbTab) & "<IconStyle>")
+                                                    ' Only rows with the colour box ticked tint the icon
+                                                    ' with the entity colour. KML expects the colour in
+                                                    ' ABGR order.
+                                                    If ImgMap Then
+                                                        Stb.AppendLine(StrDup(6, vbTab) & "<color>" & GenColor.ToEarthABGR(GenColor.Adjust(SupExtEntity.TrueColor(Ent), System.Convert.ToSingle(ColAdj.Value))) & "</color>")
+                                                        Stb.AppendLine(StrDup(6, vbTab) & "<colorMode>normal</colorMode>")
+                                                    End If
+                                                    ' Converts the counter-clockwise radians to a
+                                                    ' clockwise heading. For example, a rotation of pi/2
+                                                    ' gives 90 degrees and a heading of 270. A rotation
+                                                    ' of 0 gives 360.
+                                                    Dim ImgRot As Double = 360 - GenConvert.Rad2Deg(Bkr.Rotation)
+                                                    Stb.AppendLine(StrDup(7, vbTab) & "<scale>" & ImgScl.ToString & "</scale>")
+                                                    Stb.AppendLine(StrDup(7, vbTab) & "<heading>" & ImgRot.ToString & "</heading>")
+                                                    Stb.AppendLine(StrDup(7, vbTab) & "<Icon>")
+                                                    Stb.AppendLine(StrDup(8, vbTab) & "<href>" & ImgFil & "</href>")
+                                                    Stb.AppendLine(StrDup(7, vbTab) & "</Icon>")
+                                                    Stb.AppendLine(StrDup(6, vbTab) & "</IconStyle>")
+                                                    Stb.AppendLine(StrDup(5, vbTab) & "</Style>")
+                                                    Stb.AppendLine(StrDup(4, vbTab) & "<Point>")
+                                                    Stb.AppendLine(StrDup(5, vbTab) & "<coordinates>")
+                                                    ' X comes first, so longitude precedes latitude as
+                                                    ' KML coordinates require.
+                                                    Stb.AppendLine(StrDup(6, vbTab) & BkrPnt.ToStringXY(""))
+                                                    Stb.AppendLine(StrDup(5, vbTab) & "</coordinates>")
+                                                    Stb.AppendLine(StrDup(4, vbTab) & "</Point>")
+                                                    Stb.AppendLine(StrDup(3, vbTab) & "</Placemark>")
+                                                Else
+                                                    Stb.AppendLine(StrDup(4, vbTab) & "var MrkObj = new google.maps.Marker({")
+                                                    Stb.AppendLine(StrDup(5, vbTab) & "position: new google.maps.LatLng(" & BkrPnt.ToStringYX & "),")
+                                                    Stb.AppendLine(StrDup(5, vbTab) & "icon: '" & System.Web.HttpUtility.JavaScriptStringEncode(ImgFil) & "'")
+                                                    Stb.AppendLine(StrDup(4, vbTab) & "});")
+                                                    Stb.AppendLine(StrDup(4, vbTab) & "MrkObj.setMap(map);")
                                                 End If
-                                                Stb.AppendLine(StrDup(5, vbTab) & "<Style>")
-                                                Stb.AppendLine(StrDup(6, vbTab) & "<IconStyle>")
-                                                ' Only rows with the colour box ticked tint the icon
-                                                ' with the entity colour. KML expects the colour in
-                                                ' ABGR order.
-                                                If ImgMap Then
-                                                    Stb.AppendLine(StrDup(6, vbTab) & "<color>" & GenColor.ToEarthABGR(GenColor.Adjust(SupExtEntity.TrueColor(Ent), System.Convert.ToSingle(ColAdj.Value))) & "</color>")
-                                                    Stb.AppendLine(StrDup(6, vbTab) & "<colorMode>normal</colorMode>")
-                                                End If
-                                                ' Converts the counter-clockwise radians to a
-                                                ' clockwise heading. For example, a rotation of pi/2
-                                                ' gives 90 degrees and a heading of 270. A rotation
-                                                ' of 0 gives 360.
-                                                Dim ImgRot As Double = 360 - GenConvert.Rad2Deg(Bkr.Rotation)
-                                                Stb.AppendLine(StrDup(7, vbTab) & "<scale>" & ImgScl.ToString & "</scale>")
-                                                Stb.AppendLine(StrDup(7, vbTab) & "<heading>" & ImgRot.ToString & "</heading>")
-                                                Stb.AppendLine(StrDup(7, vbTab) & "<Icon>")
-                                                Stb.AppendLine(StrDup(8, vbTab) & "<href>" & ImgFil & "</href>")
-                                                Stb.AppendLine(StrDup(7, vbTab) & "</Icon>")
-                                                Stb.AppendLine(StrDup(6, vbTab) & "</IconStyle>")
-                                                Stb.AppendLine(StrDup(5, vbTab) & "</Style>")
-                                                Stb.AppendLine(StrDup(4, vbTab) & "<Point>")
-                                                Stb.AppendLine(StrDup(5, vbTab) & "<coordinates>")
-                                                ' X comes first, so longitude precedes latitude as
-                                                ' KML coordinates require.
-                                                Stb.AppendLine(StrDup(6, vbTab) & BkrPnt.ToStringXY(""))
-                                                Stb.AppendLine(StrDup(5, vbTab) & "</coordinates>")
-                                                Stb.AppendLine(StrDup(4, vbTab) & "</Point>")
-                                                Stb.AppendLine(StrDup(3, vbTab) & "</Placemark>")
                                                 ' Marks the block as written so it skips the
                                                 ' polyline fallback below.
                                                 Hnd = True : Exit For

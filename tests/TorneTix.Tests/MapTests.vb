@@ -213,6 +213,44 @@ Public Class MapTests
         End Using
     End Sub
 
+    <Theory>
+    <InlineData("OutGmp", "new google\.maps\.Marker\(\{\s+position: new google\.maps\.LatLng\(45\.0090\d*,-122\.98731\d*\),\s+icon: 'Icons\\\\tree\.png'\s+\}\);\s+MrkObj\.setMap\(map\);")>
+    Public Sub MapFilPubWritesABlockOfTheBlockGridAsAMarkerOfTheWebPage(OutOpt As String, MrkPat As String)
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim BlkDef As New BlockTableRecord With {.Name = "Tree"}
+            CType(Trn.GetObject(Db().BlockTableId, OpenMode.ForWrite), BlockTable).Add(BlkDef) : Trn.AddNewlyCreatedDBObject(BlkDef, True)
+            Dim Cir As New Circle(Point3d.Origin, Vector3d.ZAxis, 1) : BlkDef.AppendEntity(Cir) : Trn.AddNewlyCreatedDBObject(Cir, True)
+            Dim Ms As BlockTableRecord = Trn.GetObject(Db().ModelSpaceId, OpenMode.ForWrite)
+            Dim Tre As New BlockReference(New Point3d(501000, 4983950.4, 0), BlkDef.ObjectId)
+            Ms.AppendEntity(Tre) : Trn.AddNewlyCreatedDBObject(Tre, True)
+            Trn.Commit()
+        End Using
+        ' The block grid as the last settings file left it: the tree block shown by an icon beside the page.
+        Dim SetFil As String = IO.Path.Combine(DirNam, "Icons.txt")
+        IO.File.WriteAllText(SetFil, "MapPublish KML Settings 1.0" & vbCrLf & "1" & vbCrLf & String.Join(ChrW(166), "Tree", "Icons\tree.png", "1", "False") & vbCrLf, System.Text.Encoding.Default)
+        RegSet("MapFilPub", "OutKml", False, "OutLea", OutOpt = "OutLea", "OutGmp", OutOpt = "OutGmp", "GmpKey", "Key", "GeoUsd", False, "GeoUsl", True, "LeaBak", "<None>", "LstSet", SetFil, "ShoNow", False)
+        Dim PagFil As String = IO.Path.Combine(DirNam, "Drawing.htm")
+        HostTest.WhileShown(Of MapPublish)(
+            Sub()
+                Using Frm As New MapPublish()
+                    IcApp.ShowModalDialog(Frm)
+                End Using
+            End Sub,
+            Sub(Frm)
+                Frm.FilNam.Text = PagFil
+                ' Begin, geometry, (Leaflet,) web page, finish.
+                For StpIdx As Integer = 1 To If(OutOpt = "OutLea", 5, 4)
+                    Frm.PrgFor.PerformClick()
+                Next
+            End Sub)
+        Dim PagTxt As String = IO.File.ReadAllText(PagFil)
+        ' The page's script draws the block as a marker with its icon, in the script's own language.
+        Assert.DoesNotContain("<Placemark>", PagTxt)
+        AssertHas(MrkPat, PagTxt)
+    End Sub
+
     <Fact>
     Public Sub MapShpManImportsTheShapefilesOfTheImportFolderWithTheirData()
         NewDrawingIn("UTM84-10N")

@@ -218,49 +218,58 @@ Partial Public Class MapPublish
                                                     Dim imgStr As String = .Item("ImgFil", rowIdx).Value
                                                     Dim imgScl As Single = .Item("ImgScl", rowIdx).Value
                                                     Dim imgCol As Boolean = .Item("ImgCol", rowIdx).Value
-                                                    strBld.AppendLine(StrDup(3, vbTab) & "<Placemark>")
-                                                    strBld.AppendLine(StrDup(4, vbTab) & "<name></name>")
-                                                    ' XData stored under DSMW_XDATA comes first. A
-                                                    ' hyperlink is added only when its display string is
-                                                    ' not already a key, so XData wins on duplicate
-                                                    ' keys.
-                                                    Dim xDays As Dictionary(Of String, String) = SupExtEntity.GetExtended(pntBlk, "DSMW_XDATA")
-                                                    For Each lnk As HyperLink In pntBlk.Hyperlinks
-                                                        If Not xDays.ContainsKey(lnk.DisplayString) Then xDays.Add(lnk.DisplayString, lnk.Name)
-                                                    Next
-                                                    If xDays.Count > 0 Then
-                                                        strBld.Append(StrDup(4, vbTab) & "<description><![CDATA[<table>")
-                                                        For Each xdtKvp As KeyValuePair(Of String, String) In xDays
-                                                            Dim attrNam As String = ""
-                                                            Dim dspStr As String = xdtKvp.Key
-                                                            Dim urlStr As String = xdtKvp.Value
-                                                            strBld.Append("<tr><td " & attrNam & ">" & dspStr & ":</td><td><b>" & urlStr & "</b></td></tr>")
+                                                    ' The KML form is for Google Earth. This page is a
+                                                    ' script, so the block is drawn there as a marker
+                                                    ' showing the row's image at its position.
+                                                    If OutKml.Checked Then
+                                                        strBld.AppendLine(StrDup(3, vbTab) & "<Placemark>")
+                                                        strBld.AppendLine(StrDup(4, vbTab) & "<name></name>")
+                                                        ' XData stored under DSMW_XDATA comes first. A
+                                                        ' hyperlink is added only when its display string is
+                                                        ' not already a key, so XData wins on duplicate
+                                                        ' keys.
+                                                        Dim xDays As Dictionary(Of String, String) = SupExtEntity.GetExtended(pntBlk, "DSMW_XDATA")
+                                                        For Each lnk As HyperLink In pntBlk.Hyperlinks
+                                                            If Not xDays.ContainsKey(lnk.DisplayString) Then xDays.Add(lnk.DisplayString, lnk.Name)
                                                         Next
-                                                        strBld.Append("</table>]]></description>" & vbCrLf)
+                                                        If xDays.Count > 0 Then
+                                                            strBld.Append(StrDup(4, vbTab) & "<description><![CDATA[<table>")
+                                                            For Each xdtKvp As KeyValuePair(Of String, String) In xDays
+                                                                Dim attrNam As String = ""
+                                                                Dim dspStr As String = xdtKvp.Key
+                                                                Dim urlStr As String = xdtKvp.Value
+                                                                strBld.Append("<tr><td " & attrNam & ">" & dspStr & ":</td><td><b>" & urlStr & "</b></td></tr>")
+                                                            Next
+                                                            strBld.Append("</table>]]></description>" & vbCrLf)
+                                                        End If
+                                                        strBld.AppendLine(StrDup(5, vbTab) & "<Style>")
+                                                        strBld.AppendLine(StrDup(6, vbTab) & "<IconStyle>")
+                                                        If imgCol Then
+                                                            strBld.AppendLine(StrDup(6, vbTab) & "<color>" & GenColor.ToEarthABGR(GenColor.Adjust(SupExtEntity.TrueColor(ent), ColAdj.Value)) & "</color>")
+                                                            strBld.AppendLine(StrDup(6, vbTab) & "<colorMode>normal</colorMode>")
+                                                        End If
+                                                        ' Heading is written as 360 minus the rotation in
+                                                        ' degrees. For example, a block rotated by pi/2 (90
+                                                        ' degrees) gets a heading of 270.
+                                                        Dim ang As Double = 360.0 - GenConvert.Rad2Deg(pntBlk.Rotation)
+                                                        strBld.AppendLine(StrDup(7, vbTab) & "<scale>" & imgScl.ToString & "</scale>")
+                                                        strBld.AppendLine(StrDup(7, vbTab) & "<heading>" & ang.ToString & "</heading>")
+                                                        strBld.AppendLine(StrDup(7, vbTab) & "<Icon>")
+                                                        strBld.AppendLine(StrDup(8, vbTab) & "<href>" & imgStr & "</href>")
+                                                        strBld.AppendLine(StrDup(7, vbTab) & "</Icon>")
+                                                        strBld.AppendLine(StrDup(6, vbTab) & "</IconStyle>")
+                                                        strBld.AppendLine(StrDup(5, vbTab) & "</Style>")
+                                                        strBld.AppendLine(StrDup(4, vbTab) & "<Point>")
+                                                        strBld.AppendLine(StrDup(5, vbTab) & "<coordinates>")
+                                                        strBld.AppendLine(StrDup(6, vbTab) & blkPnt.ToStringXY(""))
+                                                        strBld.AppendLine(StrDup(5, vbTab) & "</coordinates>")
+                                                        strBld.AppendLine(StrDup(4, vbTab) & "</Point>")
+                                                        strBld.AppendLine(StrDup(3, vbTab) & "</Placemark>")
+                                                    Else
+                                                        strBld.AppendLine(StrDup(3, vbTab) & "L.marker([" & blkPnt.ToStringYX & "],{")
+                                                        strBld.AppendLine(StrDup(4, vbTab) & "icon: L.icon({iconUrl: '" & System.Web.HttpUtility.JavaScriptStringEncode(imgStr) & "'})")
+                                                        strBld.AppendLine(StrDup(3, vbTab) & "}).addTo(map);")
                                                     End If
-                                                    strBld.AppendLine(StrDup(5, vbTab) & "<Style>")
-                                                    strBld.AppendLine(StrDup(6, vbTab) & "<IconStyle>")
-                                                    If imgCol Then
-                                                        strBld.AppendLine(StrDup(6, vbTab) & "<color>" & GenColor.ToEarthABGR(GenColor.Adjust(SupExtEntity.TrueColor(ent), ColAdj.Value)) & "</color>")
-                                                        strBld.AppendLine(StrDup(6, vbTab) & "<colorMode>normal</colorMode>")
-                                                    End If
-                                                    ' Heading is written as 360 minus the rotation in
-                                                    ' degrees. For example, a block rotated by pi/2 (90
-                                                    ' degrees) gets a heading of 270.
-                                                    Dim ang As Double = 360.0 - GenConvert.Rad2Deg(pntBlk.Rotation)
-                                                    strBld.AppendLine(StrDup(7, vbTab) & "<scale>" & imgScl.ToString & "</scale>")
-                                                    strBld.AppendLine(StrDup(7, vbTab) & "<heading>" & ang.ToString & "</heading>")
-                                                    strBld.AppendLine(StrDup(7, vbTab) & "<Icon>")
-                                                    strBld.AppendLine(StrDup(8, vbTab) & "<href>" & imgStr & "</href>")
-                                                    strBld.AppendLine(StrDup(7, vbTab) & "</Icon>")
-                                                    strBld.AppendLine(StrDup(6, vbTab) & "</IconStyle>")
-                                                    strBld.AppendLine(StrDup(5, vbTab) & "</Style>")
-                                                    strBld.AppendLine(StrDup(4, vbTab) & "<Point>")
-                                                    strBld.AppendLine(StrDup(5, vbTab) & "<coordinates>")
-                                                    strBld.AppendLine(StrDup(6, vbTab) & blkPnt.ToStringXY(""))
-                                                    strBld.AppendLine(StrDup(5, vbTab) & "</coordinates>")
-                                                    strBld.AppendLine(StrDup(4, vbTab) & "</Point>")
-                                                    strBld.AppendLine(StrDup(3, vbTab) & "</Placemark>")
                                                     blkFlg = True
                                                     Exit For
                                                 End If

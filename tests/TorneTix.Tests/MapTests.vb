@@ -214,6 +214,7 @@ Public Class MapTests
     End Sub
 
     <Theory>
+    <InlineData("OutLea", "L\.marker\(\[45\.0090\d*,-122\.98731\d*\],\{\s+icon: L\.icon\(\{iconUrl: 'Icons\\\\tree\.png'\}\)\s+\}\)\.addTo\(map\);")>
     <InlineData("OutGmp", "new google\.maps\.Marker\(\{\s+position: new google\.maps\.LatLng\(45\.0090\d*,-122\.98731\d*\),\s+icon: 'Icons\\\\tree\.png'\s+\}\);\s+MrkObj\.setMap\(map\);")>
     Public Sub MapFilPubWritesABlockOfTheBlockGridAsAMarkerOfTheWebPage(OutOpt As String, MrkPat As String)
         NewDrawingIn("UTM84-10N")

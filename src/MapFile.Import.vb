@@ -889,7 +889,7 @@ Partial Public Class MapFile
 						If ChldNods.Count > 0 Then
 							Dim XDataAry As New Dictionary(Of String, String)
 							For Each ChldNod As Xml.XmlNode In ChldNods
-								If ChldNod.InnerText.Length < 256 Then XDataAry.Add(ChldNod.Name, ChldNod.InnerText)
+								If ChldNod.InnerText.Length < 256 AndAlso XDataAry.ContainsKey(ChldNod.Name) = False Then XDataAry.Add(ChldNod.Name, ChldNod.InnerText)
 							Next
 							SupExtEntity.SetExtended(Plline, XDataAry, "DSMW_XDATA")
 						End If
@@ -933,7 +933,7 @@ Partial Public Class MapFile
 								If ChldNods.Count > 0 Then
 									Dim XDataAry As New Dictionary(Of String, String)
 									For Each ChldNod As Xml.XmlNode In ChldNods
-										If ChldNod.InnerText.Length < 256 Then XDataAry.Add(ChldNod.Name, ChldNod.InnerText)
+										If ChldNod.InnerText.Length < 256 AndAlso XDataAry.ContainsKey(ChldNod.Name) = False Then XDataAry.Add(ChldNod.Name, ChldNod.InnerText)
 									Next
 									SupExtEntity.SetExtended(Plline, XDataAry, "DSMW_XDATA")
 								End If
@@ -965,7 +965,7 @@ Partial Public Class MapFile
 							}
 						For Each ChldNod As Xml.XmlNode In ChldNods
 							If Not ChldNod.LocalName.ToUpper.Equals("ELE") Then
-								If ChldNod.InnerText.Length < 256 Then XDataAry.Add(ChldNod.Name, ChldNod.InnerText)
+								If ChldNod.InnerText.Length < 256 AndAlso XDataAry.ContainsKey(ChldNod.Name) = False Then XDataAry.Add(ChldNod.Name, ChldNod.InnerText)
 							End If
 						Next
 						SupExtEntity.SetExtended(DbPnt, XDataAry, "DSMW_XDATA")

@@ -153,6 +153,26 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub MapFilImpReadsTheRouteTrackAndWaypointOfAGpxWithTheirNames()
+        HostTest.NewDrawing()
+        ' A route of two points, a track of two climbing segments and a waypoint with two links.
+        Dim GpxFil As String = HostTest.TempFile("Walk.gpx", "<gpx version=""1.1"" creator=""Test"" xmlns=""http://www.topografix.com/GPX/1/1"">",
+                                                  "<wpt lat=""45.5"" lon=""-122.5""><name>Gate</name><link href=""http://a.example/1""/><link href=""http://a.example/2""/></wpt>",
+                                                  "<rte><name>Road</name><rtept lat=""45.1"" lon=""-122.1""/><rtept lat=""45.2"" lon=""-122.2""/></rte>",
+                                                  "<trk><name>Hike</name><trkseg><trkpt lat=""45.3"" lon=""-122.3""><ele>20</ele></trkpt><trkpt lat=""45.4"" lon=""-122.4""><ele>25</ele></trkpt></trkseg>",
+                                                  "<trkseg><trkpt lat=""45.4"" lon=""-122.4""><ele>25</ele></trkpt><trkpt lat=""45.45"" lon=""-122.45""><ele>30</ele></trkpt></trkseg></trk>",
+                                                  "</gpx>")
+        ImportFile(GpxFil)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Assert.Equal("Road", SupExtEntity.GetExtended(Entities(Of Polyline)(Trn).Single(), "DSMW_XDATA")("name"))
+            Assert.Equal({"Hike", "Hike"}, Entities(Of Polyline3d)(Trn).Select(Function(P) SupExtEntity.GetExtended(P, "DSMW_XDATA")("name")))
+            ' The waypoint comes in as a point symbol carrying the file's name.
+            Assert.Equal("Walk", SupExtEntity.GetExtended(Entities(Of BlockReference)(Trn).Single(), "DSMW_XDATA")("FILE"))
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MapFilExtDrawsTheExtentsOfEachMapFileWithItsName()
         HostTest.NewDrawing()
         Dim BlnFil As String = PrjTest.TempFile(".bln", "3,1" & vbCrLf & "100,200" & vbCrLf & "150,260" & vbCrLf & "120,210" & vbCrLf &

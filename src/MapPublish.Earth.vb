@@ -234,7 +234,6 @@ Partial Public Class MapPublish
                                     Else
                                         dicTop(kvp.Key) = kvp.Value
                                     End If
-                                    sb.Append("<tr><td align='right'>" & kvp.Key.Replace("&", "&amp;") & ":</td><td><b>" & kvp.Value.Replace("&", "&amp;") & "</b></td></tr>")
                                 Next
                             End If
                             Select Case strTyp

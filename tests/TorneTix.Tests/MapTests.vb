@@ -198,6 +198,10 @@ Public Class MapTests
         NewDrawingIn("UTM84-10N")
         Dim DirNam As String = DrawingInTempFolder()
         Pline("500000,4982950.4", "500000,4983950.4", "501000,4983950.4")
+        Using Trn = Db().TransactionManager.StartTransaction()
+            SupExtEntity.SetExtended(Trn.GetObject(HostTest.ModelSpaceIds().Single(), OpenMode.ForWrite), New Dictionary(Of String, String) From {{"OWNER", "Smith"}})
+            Trn.Commit()
+        End Using
         RegSet("MapFilPub", "OutKml", True, "OutLea", False, "OutGmp", False, "KmlAsc", True, "KmlZip", False, "GeoUsd", False, "GeoUsl", True, "LstSet", "", "ShoNow", False)
         Dim KmlFil As String = ""
         Dim Msgs = HostTest.WhileShown(Of MapPublish)(
@@ -219,6 +223,9 @@ Public Class MapTests
         Dim KmlTxt As String = IO.File.ReadAllText(KmlFil)
         ' The line in longitude, latitude: on the central meridian at latitude 45, then 1 km north and east.
         AssertHas("<coordinates>\s+-123,44\.99999\d*\s+-123,45\.0090\d*\s+-122\.98731\d*,45\.0090\d*\s+</coordinates>", KmlTxt)
+        ' The line's data is a row of its placemark's description, and no table row stands in the document itself.
+        AssertHas("(?s)<description><!\[CDATA\[<table>.*OWNER:</td><td><b>Smith</b>.*</description>", KmlTxt)
+        Assert.Empty(XDocument.Parse(KmlTxt).Descendants().Where(Function(Elm) Elm.Name.LocalName = "tr"))
 
         NewDrawingIn("UTM84-10N")
         ImportFile(KmlFil, Sub(Frm) Frm.PrcGrd.Item(2, 0).Value = "LL84")

@@ -185,22 +185,7 @@ Public Class ParTests
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ParLegWriter),
             Sub(Frm)
                 Frm.ParLst.SelectedItem = "12"
-                Desc = Frm.RtfBox.Text
-            End Sub)
-        Assert.Empty(Msgs)
-        Assert.Contains(Parcel12Legal, Desc)
-    End Sub
-
-
-    <Fact>
-    Public Sub LegalWriterKeepsTheEditedDescriptionAcrossTheConfigurationEditor()
-        HostTest.NewDrawing()
-        TwoParcels()
-        Dim Desc As String = Nothing
-        Dim Msgs As List(Of String) = HostTest.WhenIdle(Of ParLegWriter)(
-            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ParLegWriter),
-            Sub(Frm)
-                Frm.ParLst.SelectedItem = "12"
+                ' A written line stays through a look at the configuration editor and back.
                 Frm.RtfBox.AppendText(" Subject to easements of record.")
                 Frm.ActMod.PerformClick()
                 Frm.ActMod.PerformClick()

@@ -236,7 +236,7 @@ Public Module SurCmdUtils
                               Dim Res2 As PromptSelectionResult = SupExtEditor.ActEdt.SelectAll(Filter2)
                               If Res2.Status = PromptStatus.OK Then
                                  For Each Id As ObjectId In Res2.Value.GetObjectIds
-                                    Dim Fce As Face = T.GetObject(Id, OpenMode.ForRead)
+                                    Dim Fce As Face = T.GetObject(Id, OpenMode.ForWrite)
                                     For N As Short = 0 To 3 : Fce.MakeEdgeVisibleAt(N) : Next
                                  Next
                               End If
@@ -248,7 +248,7 @@ Public Module SurCmdUtils
                               Dim Res2 As PromptSelectionResult = SupExtEditor.ActEdt.SelectAll(Filter2)
                               If Res2.Status = PromptStatus.OK Then
                                  For Each Id As ObjectId In Res2.Value.GetObjectIds
-                                    Dim Fce As Face = T.GetObject(Id, OpenMode.ForRead)
+                                    Dim Fce As Face = T.GetObject(Id, OpenMode.ForWrite)
                                     For N As Short = 0 To 3 : Fce.MakeEdgeInvisibleAt(N) : Next
                                  Next
                               End If
@@ -688,6 +688,7 @@ Public Module SurCmdUtils
                Dim PO2 As New PromptDistanceOptions(vbCrLf & "DS> Distance Along Interval:")
                PO2.DefaultValue = GenRegistry.RegGetValue("MapWorks", ValFilSet, "IntVal", 10.0)
                PO2.AllowNone = True
+               PO2.AllowZero = False
                Dim PR2 As PromptDoubleResult = SupExtEditor.ActEdt.GetDistance(PO2)
                If PR2.Status = PromptStatus.OK Then
                   Dim Pgon As Curve = Nothing
@@ -1241,7 +1242,7 @@ Public Module SurCmdUtils
                   If PR2.Status = PromptStatus.OK Then Ptns = PR2.Value : GenRegistry.RegPutValue("MapWorks", SurKey, "DenVal", Ptns)
                Case "Interval"
                   Dim PO2 As New PromptDoubleOptions(vbCrLf & "DS> Standard Contour Interval:")
-                  PO2.AllowZero = True : PO2.AllowNone = True : PO2.DefaultValue = Intv : Dim PR2 As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(PO2)
+                  PO2.AllowZero = False : PO2.AllowNone = True : PO2.DefaultValue = Intv : Dim PR2 As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(PO2)
                   If PR2.Status = PromptStatus.OK Then Intv = PR2.Value : GenRegistry.RegPutValue("MapWorks", SurKey, "ConInt", Intv)
                Case "Project"
                   Dim PO2 As New PromptDoubleOptions(vbCrLf & "DS> Spillway Project Distance:")
@@ -1268,6 +1269,7 @@ Public Module SurCmdUtils
             ' Only TIN surfaces can be sampled to a grid.
             If SurInfo.SurTyp = "TIN" Then
                Dim PO2 As New PromptDoubleOptions(vbCrLf & "DS> Grid Interval: ") : PO2.DefaultValue = GenRegistry.RegGetValue("MapWorks", TinGrdSet, "GrdInt", 5.0)
+               PO2.AllowZero = False : PO2.AllowNegative = False
                Dim PR2 As PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(PO2)
                If PR2.Status = PromptStatus.OK Then
                   GenRegistry.RegPutValue("MapWorks", TinGrdSet, "GrdInt", PR2.Value)

@@ -153,6 +153,26 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub MapFilImpReadsTheRouteTrackAndWaypointOfAGpxWithTheirNames()
+        HostTest.NewDrawing()
+        ' A route of two points, a track of two climbing segments and a waypoint with two links.
+        Dim GpxFil As String = HostTest.TempFile("Walk.gpx", "<gpx version=""1.1"" creator=""Test"" xmlns=""http://www.topografix.com/GPX/1/1"">",
+                                                  "<wpt lat=""45.5"" lon=""-122.5""><name>Gate</name><link href=""http://a.example/1""/><link href=""http://a.example/2""/></wpt>",
+                                                  "<rte><name>Road</name><rtept lat=""45.1"" lon=""-122.1""/><rtept lat=""45.2"" lon=""-122.2""/></rte>",
+                                                  "<trk><name>Hike</name><trkseg><trkpt lat=""45.3"" lon=""-122.3""><ele>20</ele></trkpt><trkpt lat=""45.4"" lon=""-122.4""><ele>25</ele></trkpt></trkseg>",
+                                                  "<trkseg><trkpt lat=""45.4"" lon=""-122.4""><ele>25</ele></trkpt><trkpt lat=""45.45"" lon=""-122.45""><ele>30</ele></trkpt></trkseg></trk>",
+                                                  "</gpx>")
+        ImportFile(GpxFil)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Assert.Equal("Road", SupExtEntity.GetExtended(Entities(Of Polyline)(Trn).Single(), "DSMW_XDATA")("name"))
+            Assert.Equal({"Hike", "Hike"}, Entities(Of Polyline3d)(Trn).Select(Function(P) SupExtEntity.GetExtended(P, "DSMW_XDATA")("name")))
+            ' The waypoint comes in as a point symbol carrying the file's name.
+            Assert.Equal("Walk", SupExtEntity.GetExtended(Entities(Of BlockReference)(Trn).Single(), "DSMW_XDATA")("FILE"))
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MapFilExtDrawsTheExtentsOfEachMapFileWithItsName()
         HostTest.NewDrawing()
         Dim BlnFil As String = PrjTest.TempFile(".bln", "3,1" & vbCrLf & "100,200" & vbCrLf & "150,260" & vbCrLf & "120,210" & vbCrLf &
@@ -178,6 +198,10 @@ Public Class MapTests
         NewDrawingIn("UTM84-10N")
         Dim DirNam As String = DrawingInTempFolder()
         Pline("500000,4982950.4", "500000,4983950.4", "501000,4983950.4")
+        Using Trn = Db().TransactionManager.StartTransaction()
+            SupExtEntity.SetExtended(Trn.GetObject(HostTest.ModelSpaceIds().Single(), OpenMode.ForWrite), New Dictionary(Of String, String) From {{"OWNER", "Smith"}})
+            Trn.Commit()
+        End Using
         RegSet("MapFilPub", "OutKml", True, "OutLea", False, "OutGmp", False, "KmlAsc", True, "KmlZip", False, "GeoUsd", False, "GeoUsl", True, "LstSet", "", "ShoNow", False)
         Dim KmlFil As String = ""
         Dim Msgs = HostTest.WhileShown(Of MapPublish)(
@@ -199,6 +223,9 @@ Public Class MapTests
         Dim KmlTxt As String = IO.File.ReadAllText(KmlFil)
         ' The line in longitude, latitude: on the central meridian at latitude 45, then 1 km north and east.
         AssertHas("<coordinates>\s+-123,44\.99999\d*\s+-123,45\.0090\d*\s+-122\.98731\d*,45\.0090\d*\s+</coordinates>", KmlTxt)
+        ' The line's data is a row of its placemark's description, and no table row stands in the document itself.
+        AssertHas("(?s)<description><!\[CDATA\[<table>.*OWNER:</td><td><b>Smith</b>.*</description>", KmlTxt)
+        Assert.Empty(XDocument.Parse(KmlTxt).Descendants().Where(Function(Elm) Elm.Name.LocalName = "tr"))
 
         NewDrawingIn("UTM84-10N")
         ImportFile(KmlFil, Sub(Frm) Frm.PrcGrd.Item(2, 0).Value = "LL84")
@@ -211,6 +238,45 @@ Public Class MapTests
             Assert.Equal(4983950.4, Pln.GetPoint2dAt(2).Y, 3)
             Trn.Commit()
         End Using
+    End Sub
+
+    <Theory>
+    <InlineData("OutLea", "L\.marker\(\[45\.0090\d*,-122\.98731\d*\],\{\s+icon: L\.icon\(\{iconUrl: 'Icons\\\\tree\.png'\}\)\s+\}\)\.addTo\(map\);")>
+    <InlineData("OutGmp", "new google\.maps\.Marker\(\{\s+position: new google\.maps\.LatLng\(45\.0090\d*,-122\.98731\d*\),\s+icon: 'Icons\\\\tree\.png'\s+\}\);\s+MrkObj\.setMap\(map\);")>
+    Public Sub MapFilPubWritesABlockOfTheBlockGridAsAMarkerOfTheWebPage(OutOpt As String, MrkPat As String)
+        NewDrawingIn("UTM84-10N")
+        Dim DirNam As String = DrawingInTempFolder()
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim BlkDef As New BlockTableRecord With {.Name = "Tree"}
+            CType(Trn.GetObject(Db().BlockTableId, OpenMode.ForWrite), BlockTable).Add(BlkDef) : Trn.AddNewlyCreatedDBObject(BlkDef, True)
+            Dim Cir As New Circle(Point3d.Origin, Vector3d.ZAxis, 1) : BlkDef.AppendEntity(Cir) : Trn.AddNewlyCreatedDBObject(Cir, True)
+            Dim Ms As BlockTableRecord = Trn.GetObject(Db().ModelSpaceId, OpenMode.ForWrite)
+            Dim Tre As New BlockReference(New Point3d(501000, 4983950.4, 0), BlkDef.ObjectId)
+            Ms.AppendEntity(Tre) : Trn.AddNewlyCreatedDBObject(Tre, True)
+            Trn.Commit()
+        End Using
+        ' The block grid as the last settings file left it: the tree block shown by an icon beside the page.
+        Dim SetFil As String = IO.Path.Combine(DirNam, "Icons.txt")
+        IO.File.WriteAllText(SetFil, "MapPublish KML Settings 1.0" & vbCrLf & "1" & vbCrLf & String.Join(ChrW(166), "Tree", "Icons\tree.png", "1", "False") & vbCrLf, System.Text.Encoding.Default)
+        RegSet("MapFilPub", "OutKml", False, "OutLea", OutOpt = "OutLea", "OutGmp", OutOpt = "OutGmp", "GmpKey", "Key", "GeoUsd", False, "GeoUsl", True, "LeaBak", "<None>", "LstSet", SetFil, "ShoNow", False)
+        Dim PagFil As String = IO.Path.Combine(DirNam, "Drawing.htm")
+        HostTest.WhileShown(Of MapPublish)(
+            Sub()
+                Using Frm As New MapPublish()
+                    IcApp.ShowModalDialog(Frm)
+                End Using
+            End Sub,
+            Sub(Frm)
+                Frm.FilNam.Text = PagFil
+                ' Begin, geometry, (Leaflet,) web page, finish.
+                For StpIdx As Integer = 1 To If(OutOpt = "OutLea", 5, 4)
+                    Frm.PrgFor.PerformClick()
+                Next
+            End Sub)
+        Dim PagTxt As String = IO.File.ReadAllText(PagFil)
+        ' The page's script draws the block as a marker with its icon, in the script's own language.
+        Assert.DoesNotContain("<Placemark>", PagTxt)
+        AssertHas(MrkPat, PagTxt)
     End Sub
 
     <Fact>

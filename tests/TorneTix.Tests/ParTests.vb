@@ -185,10 +185,15 @@ Public Class ParTests
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ParLegWriter),
             Sub(Frm)
                 Frm.ParLst.SelectedItem = "12"
+                ' A written line stays through a look at the configuration editor and back.
+                Frm.RtfBox.AppendText(" Subject to easements of record.")
+                Frm.ActMod.PerformClick()
+                Frm.ActMod.PerformClick()
                 Desc = Frm.RtfBox.Text
             End Sub)
         Assert.Empty(Msgs)
         Assert.Contains(Parcel12Legal, Desc)
+        Assert.EndsWith(" Subject to easements of record.", Desc)
     End Sub
 
 

@@ -145,6 +145,37 @@ Public Class PntFormTests
     End Sub
 
     <Fact>
+    Public Sub PntInqRepGivesEachPointItsOwnLatitudeAndLongitude()
+        ' The group lists 10A first (names compared as text), the report point 9 first (by number);
+        ' point 11 stands where point 9 does.
+        PntTest.DrawingWith("10A,3800000,500000,0,B", "9,3700000,400000,0,A", "11,3700000,400000,0,C")
+        TorneTix.Project.DwgCodeSet("UTM84-11N")
+        Dim OutNam As String = HostTest.TempFile("latlon.csv")
+        Dim Msgs As New List(Of String)
+        HostTest.WithPagesLoaded(
+            Sub() Msgs = HostTest.WhenIdle(Of TorneTix.PntInqReport)(Sub() PntTest.Shown(New TorneTix.PntInqReport),
+                Sub(Frm)
+                    Dim GeoRows = Frm.FldGrd.Rows.Cast(Of Windows.Forms.DataGridViewRow)().Where(Function(R) CStr(R.Cells(0).Value) = "PntLat:" OrElse CStr(R.Cells(0).Value) = "PntLon:").ToList()
+                    For Each Row In GeoRows : Row.Cells(1).Value = True : Next
+                    Frm.GenRep.PerformClick()
+                    HostFileDialog.FileDialogAnswered(Sub() Frm.TbrExp.PerformClick(), OutNam)
+                    ' Unchecked again, so the fields the dialog saves stay the defaults.
+                    For Each Row In GeoRows : Row.Cells(1).Value = False : Next
+                End Sub))
+        Assert.Empty(Msgs)
+        Dim Geo As Func(Of Double, Double, String) =
+            Function(Nor, Eas)
+                Using Trn As Transaction = IcApp.DocumentManager.MdiActiveDocument.Database.TransactionManager.StartTransaction()
+                    Dim LatLon As Point3d = TorneTix.Project.ToLatLon(New Point3d(Eas, Nor, 0))
+                    Return """" & DotNetSupp.GenFormat.FmtLatitude(LatLon.Y, 2).Replace("""", """""") & """,""" & DotNetSupp.GenFormat.FmtLongitude(LatLon.X, 2).Replace("""", """""") & """"
+                End Using
+            End Function
+        Assert.Equal({"Point,Northing,Easting,Elevation,Description,Latitude,Longitude",
+                      "9,3700000,400000,0,A," & Geo(3700000, 400000),
+                      "11,3700000,400000,0,C," & Geo(3700000, 400000), "10A,3800000,500000,0,B," & Geo(3800000, 500000)}, IO.File.ReadAllLines(OutNam))
+    End Sub
+
+    <Fact>
     Public Sub PntInqStkReportsTheAngleAndDistanceToEachPointFromAnOccupiedPoint()
         PntTest.DrawingWith("1,0,0,10,OCC", "2,100,0,11,BS", "3,0,50,12,STAKE")
         Dim Html As String = ""
@@ -169,6 +200,7 @@ Public Class PntFormTests
     Public Sub PntInqCmpListsThePointsWithinTheRadiusOfEachOther()
         PntTest.DrawingWith("1,100,200,10,IP", "2,100.3,200.4,10.5,IP2", "3,500,500,0,FAR")
         Dim Rows As New List(Of String)
+        Dim NoPair As Integer = -1
         Dim Msgs As List(Of String) = HostTest.WhenIdle(Of TorneTix.PntInqCompare)(Sub() PntTest.Shown(New TorneTix.PntInqCompare),
             Sub(Frm)
                 Frm.GrpLst.SelectedItem = "_All Points"
@@ -177,9 +209,14 @@ Public Class PntFormTests
                 For Each Row As Windows.Forms.DataGridViewRow In Frm.WrkGrd.Rows
                     Rows.Add(String.Join("|", Row.Cells.Cast(Of Windows.Forms.DataGridViewCell).Select(Function(C) CStr(C.Value))))
                 Next
+                ' A radius that pairs no points leaves no rows of the last report.
+                Frm.FndRad.Text = "0.1"
+                Frm.GenRep.PerformClick()
+                NoPair = Frm.WrkGrd.Rows.Count
             End Sub)
         Assert.Empty(Msgs)
         Assert.Equal({"1|100.000|200.000|10.000|IP|||||", "2|100.300|200.400|10.500|IP2|0.400|0.300|0.500|53" & ChrW(176) & "07'48""|0.500"}, Rows)
+        Assert.Equal(0, NoPair)
     End Sub
 
     <Fact>
@@ -366,13 +403,15 @@ Public Class PntFormTests
         Assert.Equal({"31,100,200,10.5,IP", "32,110,210,11,MH"}, PntTest.Rows())
     End Sub
 
-    <Fact>
-    Public Sub PntDrwAutConnectsThePointsOfACodeWithLinework()
+    <Theory>
+    <InlineData("Generic Connect", "Open", False)>
+    <InlineData("FBK Style Coding", "Close", True)>
+    Public Sub PntDrwAutConnectsThePointsOfACodeWithLinework(Mth As String, Cls As String, Closed As Boolean)
         PntTest.DrawingWith("1,0,0,10,FENCE", "2,0,10,11,TREE", "3,10,10,12,FENCE", "4,10,20,13,FENCE GATE")
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAutoDraw)(Sub() PntTest.Shown(New TorneTix.PntAutoDraw),
             Sub(Frm)
                 Frm.OptGrp.Checked = True : Frm.GrpLst.SelectedItem = "_All Points"
-                Frm.PrcMth.Text = "Generic Connect"
+                Frm.PrcMth.Text = Mth
                 Frm.WrkGrd.Rows.Clear()
                 Dim Row As Integer = Frm.WrkGrd.Rows.Add()
                 For Each Cel As Windows.Forms.DataGridViewCell In Frm.WrkGrd.Rows(Row).Cells
@@ -381,12 +420,14 @@ Public Class PntFormTests
                 Frm.WrkGrd("ColFlt", Row).Value = False
                 Frm.WrkGrd("ColCod", Row).Value = "FENCE"
                 Frm.WrkGrd("ColDrw", Row).Value = "3DPoly"
+                Frm.WrkGrd("ColCls", Row).Value = Cls
                 Frm.WrkGrd("ColLay", Row).Value = "V-FENCE"
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
         Dim Pln As Polyline3d = Assert.Single(HostTest.Ents(Of Polyline3d)())
         Assert.Equal("V-FENCE", Pln.Layer)
+        Assert.Equal(Closed, Pln.Closed)
         Dim Vtx As New List(Of Point3d)
         Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
         Using Trn As Transaction = Db.TransactionManager.StartTransaction()

@@ -255,7 +255,8 @@ Public Class SurTests
         HostTest.NewDrawing()
         MakeTin("EG", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
         Dim FilNam As String = TempName("SurTinGrd.asc")
-        HostTest.Answer("5", "0,0", "10,10")
+        ' A zero interval is refused and the next one taken.
+        HostTest.Answer("0", "5", "0,0", "10,10")
         HostFileDialog.FileDialogAnswered(Sub() SurCmdUtils.TinToGrid(), FilNam)
         Dim Grd As New GridSurface()
         Assert.True(Grd.LoadFile(FilNam))
@@ -300,7 +301,8 @@ Public Class SurTests
         MakeTin("Pond", Pts.ToArray())
         DotNetSupp.GenRegistry.RegPutValue("MapWorks", "SurPndSpl", "ShoRep", False)
         DotNetSupp.GenRegistry.RegPutValue("MapWorks", "SurPndSpl", "ConInt", 0.5)
-        HostTest.Answer("15,15", "25,25", "")
+        ' A zero contour interval is refused and the next one taken.
+        HostTest.Answer("Interval", "0", "0.5", "15,15", "25,25", "")
         Dim Out As String = HostTest.Echoed(Sub() SurCmdUtils.SpillPoint())
         Assert.Contains("DS> Lowest Point (20.00,20.00,100.00) Shown", Out)
         Dim Fin As Double = CDbl(System.Text.RegularExpressions.Regex.Match(Out, "Final Elevation: ([0-9.]+)").Groups(1).Value)
@@ -427,6 +429,34 @@ Public Class SurTests
         Assert.Empty(Msgs)
         Assert.Equal(4, New TinSurface("TIN[MULONE]EMB").Points.Count)
         Assert.Equal(3, New TinSurface("TIN[MULTWO]EMB").Points.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SurMulPrcReadsALas14FileOfPointFormat7()
+        HostTest.NewDrawing()
+        ' LAS 1.4, point format 7 in 36-byte records (x, y, z, intensity, two flag bytes, class, user data,
+        ' scan angle, source id, GPS time, RGB), scale 1 and offset 0.
+        Dim LasNam As String = TempName("MulSeven.las")
+        Using W As New IO.BinaryWriter(IO.File.Create(LasNam))
+            W.Write("LASF".ToCharArray()) : W.Write(New Byte(19) {}) : W.Write({CByte(1), CByte(4)}) : W.Write(New Byte(67) {})
+            W.Write(CUShort(375)) : W.Write(375UI) : W.Write(0UI) : W.Write(CByte(7)) : W.Write(CUShort(36)) : W.Write(0UI) : W.Write(New Byte(19) {})
+            For Each V As Double In {1, 1, 1, 0, 0, 0, 10, 0, 10, 0, 3, 1} : W.Write(V) : Next
+            W.Write(New Byte(19) {}) : W.Write(4UL) : W.Write(New Byte(119) {})
+            For Each P In {({0, 0, 1}), ({10, 0, 1}), ({10, 10, 3}), ({0, 10, 3})}
+                W.Write(P(0)) : W.Write(P(1)) : W.Write(P(2)) : W.Write(CUShort(50)) : W.Write(New Byte(1) {}) : W.Write(CByte(2)) : W.Write(New Byte(12) {})
+                W.Write({CUShort(65280), CUShort(0), CUShort(0)}.SelectMany(Function(C) BitConverter.GetBytes(C)).ToArray())
+            Next
+        End Using
+        Dim Msgs = HostTest.WhileShown(Of SurMultiProc)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMultiProc()),
+            Sub(Frm)
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilAdd.PerformClick(), LasNam)
+                Frm.PrcEac.Checked = True
+                Frm.WinChk.Checked = False
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Assert.Equal({"0,0,1", "0,10,3", "10,0,1", "10,10,3"}, New TinSurface("TIN[MULSEVEN]EMB").Points.Select(Function(P) P.X & "," & P.Y & "," & P.Z).OrderBy(Function(S) S).ToArray())
     End Sub
 
     <Fact>
@@ -583,6 +613,37 @@ Public Class SurTests
     End Sub
 
     <Fact>
+    Public Sub SurGrdMakGridsPointsBelowZeroAfterACancelledPick()
+        HostTest.NewDrawing()
+        ' A plane falling from -10 on the south edge to -20 on the north; the centre node is no point.
+        AddPoints("0,0,-10", "10,0,-10", "10,10,-20", "0,10,-20")
+        Dim Hidden As Boolean
+        HostTest.WhileShown(Of SurGridCreate)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridCreate()),
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.SngPag
+                Frm.SngObj.Checked = True
+                HostTest.Answer("*Cancel*")
+                Frm.SrcSel.PerformClick()
+                ' A dialog left hidden is closed here, else the test would wait on it.
+                If Not Frm.Visible Then Hidden = True : Frm.Close() : Return
+                HostTest.Answer("ALL")
+                Frm.SrcSel.PerformClick()
+                Frm.MthInv.Checked = True
+                Frm.InvVal.Text = "2" : Frm.InvRad.Text = ""
+                Frm.CelSiz.Text = "5"
+                Frm.AppBnd.Checked = False
+                Frm.SngDwg.Checked = True
+                Frm.SngNam.Text = "GrdLow"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.False(Hidden)
+        Dim Grd As New GridSurface()
+        Assert.True(Grd.LoadGrid("GRD[GrdLow]EMB"))
+        Assert.Equal(-15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
+    End Sub
+
+    <Fact>
     Public Sub SurGrdMakGridsATriangulationFileOverItsExtents()
         HostTest.NewDrawing()
         ' The plane z = 100 + 0.5x over (0,0)-(80,60).
@@ -628,6 +689,9 @@ Public Class SurTests
             Sub() HostTest.WithPagesLoaded(Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurDataReport())),
             Sub(Frm)
                 Frm.MinVal.Text = "0" : Frm.MaxVal.Text = "100" : Frm.IntVal.Text = "25"
+                Frm.RngBld.PerformClick()
+                ' A zero interval builds no ranges and leaves those built.
+                Frm.IntVal.Text = "0"
                 Frm.RngBld.PerformClick()
                 HostTest.Answer("ALL")
                 Frm.ObjSel.PerformClick()

@@ -1197,7 +1197,6 @@ Public Class TinFile
                     GenBinary.WriteInt32(TtmBin, StpVrp, 1)
                     GenBinary.WriteInt32(TtmBin, _TriLst.Count, 1)
                     GenBinary.WriteInt16(TtmBin, 12, 1)
-                    EndVrp = 240
                     GenBinary.WriteInt32(TtmBin, EndVrp, 1)
                     GenBinary.WriteInt32(TtmBin, _EdgLst.Count, 1)
                     GenBinary.WriteInt16(TtmBin, 4, 1)

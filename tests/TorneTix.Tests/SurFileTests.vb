@@ -11,6 +11,7 @@ Public Class SurFileTests
     <InlineData(".ts")>
     <InlineData(".xml")>
     <InlineData(".itf")>
+    <InlineData(".ttm")>
     Public Sub ATinWrittenInEachExportFormatReadsBackTheSame(ext As String)
         HostTest.NewDrawing()
         Dim Pts As New List(Of Point3d) From {New Point3d(100.25, 200.5, 10), New Point3d(110, 200.5, 12.75), New Point3d(110, 210, 14), New Point3d(100.25, 210, 12), New Point3d(105, 205, 20.125)}

@@ -876,7 +876,7 @@ Public Class CloudFile
           GenBinary.WriteSingle(binWrt, 0.0!, 1) : GenBinary.WriteSingle(binWrt, 0.0!, 1) : GenBinary.WriteByte(binWrt, colUni, 1) 'Support Conversion Options
           GenBinary.WriteUInt32(binWrt, 1, 1) : GenBinary.WriteUInt32(binWrt, CUInt(_DatLst.Count), 1) 'Header fields - Conversion Database - Point Count
           GenBinary.WriteByte(binWrt, 1, 1) 'Convert Units
-          For datInd As UInteger = 0 To _DatLst.Count - 1
+          For datInd As Integer = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
             GenBinary.WriteDouble(binWrt, (datRec.X * facDgt), 1) 'Easting
             GenBinary.WriteDouble(binWrt, (datRec.Y * facDgt), 1) 'Northing
@@ -897,13 +897,13 @@ Public Class CloudFile
           'Check if Classifications Held Exists as XYZClass V XYZ
           If _HasCls = False Then 'No Classification
             txtWrt.WriteLine("X,Y,Z")
-            For datInd As UInteger = 0 To _DatLst.Count - 1
+            For datInd As Integer = 0 To _DatLst.Count - 1
               Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
               txtWrt.WriteLine("{0},{1},{2}", datRec.X, datRec.Y, datRec.Z)
             Next
           Else 'Has Classification
             txtWrt.WriteLine("X,Y,Z,Class")
-            For datInd As UInteger = 0 To _DatLst.Count - 1
+            For datInd As Integer = 0 To _DatLst.Count - 1
               Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
               txtWrt.WriteLine("{0},{1},{2},{3}", datRec.X, datRec.Y, datRec.Z, datRec.C)
             Next
@@ -956,7 +956,7 @@ Public Class CloudFile
           GenBinary.WriteDouble(binWrt, _MinElv, 1) 'Elevation - Min
           Dim endEls As Integer = CInt(binWrt.BaseStream.Position)
           'Point Data Records
-          For datInd As UInteger = 0 To _DatLst.Count - 1
+          For datInd As Integer = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
             GenBinary.WriteInt32(binWrt, CInt(((datRec.X - _MinEas) / setFac)), 1) 'Easting
             GenBinary.WriteInt32(binWrt, CInt(((datRec.Y - _MinNor) / setFac)), 1) 'Northing
@@ -996,7 +996,7 @@ Public Class CloudFile
         lazFlg = lasOut.open_writer(FilNam, True)
         If lazFlg <> 0 Then Exit Select 'Error opening file for writing
         Dim datPnt(0 To 2) As Double
-        For datInd As UInteger = 0 To _DatLst.Count - 1
+        For datInd As Integer = 0 To _DatLst.Count - 1
           Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
           datPnt(0) = datRec.X : datPnt(1) = datRec.Y : datPnt(2) = datRec.Z
           lasOut.set_coordinates(datPnt)
@@ -1023,7 +1023,7 @@ Public Class CloudFile
           binWrt.Write(_MaxEas) '08 Bytes - Maximum Easting
           binWrt.Write(_MaxNor) '08 Bytes - Maximum Northing
           binWrt.Write(_MaxElv) '08 Bytes - Maximum Elevation
-          For datInd As UInteger = 0 To _DatLst.Count - 1
+          For datInd As Integer = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
             GenBinary.WriteDouble(binWrt, datRec.X, 1) 'Easting
             GenBinary.WriteDouble(binWrt, datRec.Y, 1) 'Northing
@@ -1053,12 +1053,12 @@ Public Class CloudFile
           txtWrt.WriteLine("POINTS " & Me._DatLst.Count)
           txtWrt.WriteLine("DATA ascii")
           If Me._HasCol = False Then 'No Color - No R, G, B
-            For datInd As UInteger = 0 To Me._DatLst.Count - 1
+            For datInd As Integer = 0 To Me._DatLst.Count - 1
               Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
               txtWrt.WriteLine("{0} {1} {2}", datRec.X, datRec.Y, datRec.Z)
             Next
           Else 'Color - R,G,B
-            For datInd As UInteger = 0 To Me._DatLst.Count - 1
+            For datInd As Integer = 0 To Me._DatLst.Count - 1
               Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
               ' Packs R, G and B into one integer in the layout the PCD reader unpacks: 255, 128,
               ' 0 gives &HFF8000 = 16744448.
@@ -1072,7 +1072,7 @@ Public Class CloudFile
       Case ".PTS"
         Using txtWrt As New IO.StreamWriter(FilNam, False, System.Text.Encoding.ASCII)
           txtWrt.WriteLine(_DatLst.Count)
-          For datInd As UInteger = 0 To _DatLst.Count - 1
+          For datInd As Integer = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
             ' Seven fields in the order the PTS reader takes them, after the count on the first
             ' line.
@@ -1084,7 +1084,7 @@ Public Class CloudFile
       Case ".XYZ"
         Using txtWrt As New IO.StreamWriter(FilNam, False, System.Text.Encoding.ASCII)
           'Use Simple X-Y-Z (Excel compatible)
-          For datInd As UInteger = 0 To _DatLst.Count - 1
+          For datInd As Integer = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
             txtWrt.WriteLine("{0} {1} {2}", datRec.X, datRec.Y, datRec.Z)
           Next
@@ -1093,7 +1093,7 @@ Public Class CloudFile
         Export = True
       Case ".XYZC"
         Using txtWrt As New IO.StreamWriter(FilNam, False, System.Text.Encoding.ASCII)
-          For datInd As UInteger = 0 To _DatLst.Count - 1
+          For datInd As Integer = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
             txtWrt.WriteLine("{0},{1},{2},{3}", datRec.X, datRec.Y, datRec.Z, datRec.C) 'Classification Value
           Next
@@ -1102,7 +1102,7 @@ Public Class CloudFile
         Export = True
       Case ".XYZI"
         Using txtWrt As New IO.StreamWriter(FilNam, False, System.Text.Encoding.ASCII)
-          For datInd As UInteger = 0 To _DatLst.Count - 1
+          For datInd As Integer = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
             txtWrt.WriteLine("{0},{1},{2},{3}", datRec.X, datRec.Y, datRec.Z, datRec.I) 'Intensity Value
           Next

@@ -107,12 +107,23 @@ Public Class SurFileTests
     <InlineData(".mpb")>
     <InlineData(".cl3")>
     <InlineData(".las")>
-    Public Sub APointCloudWrittenInEachExportFormatReadsBackTheSame(ext As String)
+    <InlineData(".csv", 0)>
+    <InlineData(".xyz", 0)>
+    <InlineData(".xyzc", 0)>
+    <InlineData(".xyzi", 0)>
+    <InlineData(".pts", 0)>
+    <InlineData(".pcd", 0)>
+    <InlineData(".mpb", 0)>
+    <InlineData(".cl3", 0)>
+    <InlineData(".las", 0)>
+    Public Sub APointCloudWrittenInEachExportFormatReadsBackTheSame(ext As String, Optional count As Integer = 3)
         HostTest.NewDrawing()
-        Dim FilNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "SurFileTests", "Cloud" & ext)
+        Dim FilNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "SurFileTests", "Cloud" & count & ext)
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FilNam))
         If IO.File.Exists(FilNam) Then IO.File.Delete(FilNam)
         Dim Pts As New List(Of CloudSupport.CloudPoint) From {New CloudSupport.CloudPoint(2, 2000.25, 1000.5, 10.75), New CloudSupport.CloudPoint(6, 2010, 1020, 30), New CloudSupport.CloudPoint(2, 2005, 1010.25, 12)}
+        ' An empty cloud (count 0), as all points filtered away leave it, writes a file with no points.
+        Pts = Pts.Take(count).ToList()
         Using Cld As New CloudFile
             Cld.AddList(Pts)
             Assert.True(Cld.Export(FilNam))

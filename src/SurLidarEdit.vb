@@ -341,15 +341,16 @@ Public Class SurLidarEdit
                     Dim RGB() As UInt16 = .point.rgb
                     ' Colour channels above 256 are taken as 16-bit and scaled to 8-bit by
                     ' dividing by 256, so 51200 becomes 200. All three channels are scaled
-                    ' together, so one high channel rescales the whole colour.
+                    ' together, so one high channel rescales the whole colour. Rounding can give
+                    ' 256 (65535 / 256 = 255.996), so each channel is held to 255.
                     If RGB(0) > 256 OrElse RGB(1) > 256 OrElse RGB(2) > 256 Then
                         RGB(0) = CUShort(RGB(0) / 256)
                         RGB(1) = CUShort(RGB(1) / 256)
                         RGB(2) = CUShort(RGB(2) / 256)
                     End If
-                    REC.R = CByte(RGB(0))
-                    REC.G = CByte(RGB(1))
-                    REC.B = CByte(RGB(2))
+                    REC.R = CByte(Math.Min(RGB(0), 255))
+                    REC.G = CByte(Math.Min(RGB(1), 255))
+                    REC.B = CByte(Math.Min(RGB(2), 255))
 
                     ' Keys run 0 to CNT-1 in read order. The xdata on plotted points refers to
                     ' these keys.

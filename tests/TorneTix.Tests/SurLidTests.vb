@@ -95,6 +95,25 @@ Public Class SurLidTests
         Return FilNam
     End Function
 
+    ''' <summary>Writes the points as a LAS file of point format 2 as other programs write it, each point coloured rgb in all three 16-bit channels.</summary>
+    Friend Shared Function WriteLasRgb(name As String, rgb As UShort, ParamArray pts As CloudSupport.CloudPoint()) As String
+        Dim FilNam As String = TempName(name)
+        Dim Las As New LASzip.Net.laszip
+        Las.header.point_data_format = 2
+        Las.header.number_of_point_records = CUInt(pts.Length)
+        Las.header.min_x = pts.Min(Function(P) P.X) : Las.header.min_y = pts.Min(Function(P) P.Y) : Las.header.min_z = pts.Min(Function(P) P.Z)
+        Las.header.max_x = pts.Max(Function(P) P.X) : Las.header.max_y = pts.Max(Function(P) P.Y) : Las.header.max_z = pts.Max(Function(P) P.Z)
+        Las.open_writer(FilNam, False)
+        For Each P In pts
+            Las.set_coordinates({P.X, P.Y, P.Z})
+            Las.point.classification = CByte(P.C)
+            Las.point.rgb = {rgb, rgb, rgb, 0US}
+            Las.write_point()
+        Next
+        Las.close_writer()
+        Return FilNam
+    End Function
+
     ''' <summary>The points of a LAS file, as the lidar reader reads them.</summary>
     Friend Shared Function ReadLas(filNam As String) As List(Of CloudSupport.CloudPoint)
         Dim Res As New List(Of CloudSupport.CloudPoint)
@@ -261,10 +280,13 @@ Public Class SurLidTests
         Assert.Equal({"255,0,0", "0,0,255", "0,0,0"}, Pts.Select(Function(P) P.R & "," & P.G & "," & P.B).ToArray())
     End Sub
 
-    <Fact>
-    Public Sub SurLidEdtClassesThePointsInTheElevationRangeAndPlotsThemOnTheirClassLayer()
+    <Theory>
+    <InlineData(0)>
+    <InlineData(65535)>
+    Public Sub SurLidEdtClassesThePointsInTheElevationRangeAndPlotsThemOnTheirClassLayer(rgb As Integer)
         HostTest.NewDrawing()
-        Dim LasNam As String = WriteLas("Edit.las", Sample)
+        ' A file the project writes (no colour), or one written elsewhere with white 16-bit colours.
+        Dim LasNam As String = If(rgb = 0, WriteLas("Edit.las", Sample), WriteLasRgb("EditRgb.las", CUShort(rgb), Sample))
         Dim Pal As New IntelliCAD.Windows.PaletteSet("SurLidEdt", New Guid("A515518E-6847-4603-9422-6DA10870940E"))
         Dim LidCtl As New SurLidarEdit()
         Pal.Add("SurLidEdt", LidCtl)
@@ -289,6 +311,7 @@ Public Class SurLidTests
         Dim Pts = Ents(Of DBPoint)()
         Assert.Equal({"02", "02", "09", "09", "09"}, Pts.Select(Function(P) P.Layer).OrderBy(Function(L) L).ToArray())
         Assert.True(Pts.All(Function(P) P.XData IsNot Nothing))
+        If rgb > 0 Then Assert.True(Pts.All(Function(P) P.Color.ColorValue.ToArgb() = System.Drawing.Color.White.ToArgb()))
     End Sub
 
     <Fact>

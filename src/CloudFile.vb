@@ -530,9 +530,13 @@ Public Class CloudFile
                     datRec.C = CloudSupport.ClassValue(clsVal)
                     Dim uskDat As Byte = binRdr.ReadByte 'User Data
                     Dim pntSrc As UInt16 = binRdr.ReadUInt16 'Point Source ID
-                    datRec.R = CByte(binRdr.ReadUInt16) 'Red
-                    datRec.G = CByte(binRdr.ReadUInt16) 'Green
-                    datRec.B = CByte(binRdr.ReadUInt16) ' Blue
+                    ' Export writes colours of 0-255; other programs write 16-bit ones, reduced to a
+                    ' byte by integer division (65535 \ 256 = 255) when any channel is above 255.
+                    Dim colRed As UInt16 = binRdr.ReadUInt16, colGrn As UInt16 = binRdr.ReadUInt16, colBlu As UInt16 = binRdr.ReadUInt16
+                    Dim colDiv As Integer = If(colRed > 255 OrElse colGrn > 255 OrElse colBlu > 255, 256, 1)
+                    datRec.R = CByte(colRed \ colDiv) 'Red
+                    datRec.G = CByte(colGrn \ colDiv) 'Green
+                    datRec.B = CByte(colBlu \ colDiv) ' Blue
                   ElseIf recTyp = 2 AndAlso recLen = 26 Then
                     datRec.I = binRdr.ReadUInt16
                     binRdr.ReadBytes(1) 'Flags
@@ -541,9 +545,13 @@ Public Class CloudFile
                     Dim scnAng As Byte = binRdr.ReadByte 'Scanner Angle Range
                     Dim uskDat As Byte = binRdr.ReadByte 'User Data
                     Dim pntSrc As UInt16 = binRdr.ReadUInt16 'Point Source ID
-                    datRec.R = CByte(binRdr.ReadUInt16) 'Red
-                    datRec.G = CByte(binRdr.ReadUInt16) 'Green
-                    datRec.B = CByte(binRdr.ReadUInt16) ' Blue
+                    ' Export writes colours of 0-255; other programs write 16-bit ones, reduced to a
+                    ' byte by integer division (65535 \ 256 = 255) when any channel is above 255.
+                    Dim colRed As UInt16 = binRdr.ReadUInt16, colGrn As UInt16 = binRdr.ReadUInt16, colBlu As UInt16 = binRdr.ReadUInt16
+                    Dim colDiv As Integer = If(colRed > 255 OrElse colGrn > 255 OrElse colBlu > 255, 256, 1)
+                    datRec.R = CByte(colRed \ colDiv) 'Red
+                    datRec.G = CByte(colGrn \ colDiv) 'Green
+                    datRec.B = CByte(colBlu \ colDiv) ' Blue
                   ElseIf recTyp = 7 Then
                     datRec.I = binRdr.ReadUInt16
                     binRdr.ReadBytes(2) 'Flags

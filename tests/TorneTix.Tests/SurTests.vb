@@ -418,10 +418,12 @@ Public Class SurTests
         Dim One As String = TempName("MulOne.xyz"), Two As String = TempName("MulTwo.xyz")
         IO.File.WriteAllText(One, "0 0 1" & vbLf & "10 0 1" & vbLf & "10 10 1" & vbLf & "0 10 1" & vbLf)
         IO.File.WriteAllText(Two, "0 0 2" & vbLf & "10 0 2" & vbLf & "10 10 2" & vbLf)
+        ' A LAS file of point format 2 as other programs write it, its points white in 16-bit colour.
+        Dim Three As String = SurLidTests.WriteLasRgb("MulThree.las", 65535, {New CloudSupport.CloudPoint(2, 0, 0, 3), New CloudSupport.CloudPoint(2, 0, 10, 3), New CloudSupport.CloudPoint(2, 10, 10, 3), New CloudSupport.CloudPoint(2, 10, 0, 3)})
         Dim Msgs = HostTest.WhileShown(Of SurMultiProc)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMultiProc()),
             Sub(Frm)
-                HostFileDialog.FileDialogAnswered(Sub() Frm.FilAdd.PerformClick(), """" & One & """ """ & Two & """")
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilAdd.PerformClick(), """" & One & """ """ & Two & """ """ & Three & """")
                 Frm.PrcEac.Checked = True
                 Frm.WinChk.Checked = False
                 Frm.Accept.PerformClick()
@@ -429,6 +431,7 @@ Public Class SurTests
         Assert.Empty(Msgs)
         Assert.Equal(4, New TinSurface("TIN[MULONE]EMB").Points.Count)
         Assert.Equal(3, New TinSurface("TIN[MULTWO]EMB").Points.Count)
+        Assert.Equal(4, New TinSurface("TIN[MULTHREE]EMB").Points.Count)
     End Sub
 
     <Fact>

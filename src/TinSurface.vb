@@ -379,6 +379,7 @@ Public Class TinSurface
                     Next
                     Dim NewMesh As TNM.IMesh = New TNM.GenericMesher().Triangulate(InsVtx)
                     Dim NewTri As New TinTriangle
+                    _TriLst.Clear()
                     For Each TriEnt As TNT.Triangle In NewMesh.Triangles
                         NewTri.Id1 = CType(TriEnt.GetVertex(0), TNG.Point).ID
                         NewTri.Id2 = CType(TriEnt.GetVertex(1), TNG.Point).ID

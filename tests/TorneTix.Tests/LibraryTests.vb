@@ -90,6 +90,9 @@ Public Class LibraryTests
         Assert.Equal(2, TriLst.Count)
         Assert.Equal({0UI, 1UI, 2UI, 3UI}, TriLst.SelectMany(Function(T) {T.Id1, T.Id2, T.Id3}).Distinct().OrderBy(Function(I) I).ToArray())
         Assert.Equal(100.0, Tin.Area2D, 6)
+        ' A second Build replaces the triangles, it does not add to them.
+        Assert.True(Tin.Build(False))
+        Assert.Equal(2, Tin.GetTriangleIds().Count)
     End Sub
 
     <Fact>

@@ -241,6 +241,7 @@ Public Class ProSample
     Private Sub PolyPathSample(ByVal PntLst As List(Of Point3d))
         WrkCol.Clear()
         DrwLst.Clear()
+        Accept.Enabled = False
 
         ' Start at the opposite extremes so the first valid sample sets each bound.
         MinSta = Double.MaxValue
@@ -320,7 +321,7 @@ Public Class ProSample
             Call Surfaces.Deactivate()
         Next
 
-        If WrkCol.Count > 0 Then
+        If DrwLst.Count > 0 Then
             ElvMin.Tag = MinElv
             ElvMin.Text = Format(ElvMin.Tag, "0.00")
             ElvMax.Tag = MaxElv

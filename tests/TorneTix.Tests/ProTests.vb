@@ -258,12 +258,20 @@ Public Class ProTests
         HostTest.NewDrawing()
         Slope("Ground")
         Dim Txt As String = Nothing
-        HostTest.Answer(BegPnt, EndPnt, "0,-50")
+        HostTest.Answer("0,300", "100,300", BegPnt, EndPnt, "0,300", "100,300", BegPnt, EndPnt, "0,-50")
         HostTest.WhileShown(Of ProSample)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ProSample),
             Sub(Frm)
                 Assert.Equal({"Ground"}, Frm.SurLst.CheckedItems.Cast(Of String)().ToArray())
                 Frm.SmpDis.Text = "25" : Frm.HorInt.Text = "10" : Frm.VerInt.Text = "5" : Frm.VerScl.Text = "1"
+                ' A path off the surface samples nothing: no elevations, and OK is disabled, also
+                ' after a path that sampled.
+                Frm.PikPts.PerformClick()
+                Assert.Equal("0.00", Frm.ElvMin.Text)
+                Assert.False(Frm.Accept.Enabled)
+                Frm.PikPts.PerformClick()
+                Frm.PikPts.PerformClick()
+                Assert.False(Frm.Accept.Enabled)
                 Frm.DrwPts.Checked = True
                 Frm.PikPts.PerformClick()
                 Txt = Frm.ElvMin.Text & " " & Frm.ElvMax.Text & " " & Frm.GrdRgt.Text & " " & Frm.GrdBot.Text & " " & Frm.GrdTop.Text

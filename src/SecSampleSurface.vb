@@ -279,6 +279,8 @@ Public Class SecSampleSurface
 
     Private Sub SerPik_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SmpPik.Click
 
+        SupExtEditor.FormHide(SupExtEditor.ActEdt, Me, False)
+
         Dim Opt As New PromptEntityOptions(ControlChars.Lf & "DS> Select Alignment: ")
 
         Opt.SetRejectMessage(ControlChars.Lf & "DS> Selection Error !")
@@ -301,6 +303,8 @@ Public Class SecSampleSurface
             End Using
 
         End If
+
+        SupExtEditor.FormShow(SupExtEditor.ActEdt, Me, False)
 
     End Sub
 

@@ -88,6 +88,17 @@ Public Class SecTests
         Next
         ' Run again, the sections of the series are replaced.
         Assert.Equal(6, SampleSurface(AliId).Count)
+        ' The series pick hides the dialog while a section is picked, and takes the section's series.
+        Dim Hid As Boolean
+        HostTest.Answer(ComSections.GetAllSectionIds(AliId).First().Handle.ToString())
+        HostTest.WhileShown(Of SecSampleSurface)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SecSampleSurface),
+            Sub(Frm)
+                AddHandler Frm.VisibleChanged, Sub() Hid = Hid OrElse Not Frm.Visible
+                Frm.SmpPik.PerformClick()
+                Assert.True(Hid)
+                Assert.Equal("Road-001-Ground", Frm.SerNam.Text)
+            End Sub)
     End Sub
 
 

@@ -336,9 +336,9 @@ Public Class SurGradePath
 
         Dim DisRes As PromptDoubleResult = ActEdt.GetDistance(DisOpt)
         If DisRes.Status = PromptStatus.OK Then
-            ' HorVal accepts only 0.1 to 500; a picked distance outside that range makes
-            ' NumericUpDown throw.
-            HorVal.Value = DisRes.Value
+            ' HorVal accepts only 0.1 to 500; a picked distance outside that range is taken
+            ' as the nearer limit, as a typed one is.
+            HorVal.Value = Math.Min(HorVal.Maximum, Math.Max(HorVal.Minimum, CDec(DisRes.Value)))
         End If
 
         FormShow(ActEdt, Me, False)

@@ -1107,6 +1107,11 @@ Public Class SurTests
         Dim Msgs = HostTest.WhileShown(Of SurGradePath)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGradePath()),
             Sub(Frm)
+                ' A picked distance past the control's maximum is taken as the maximum.
+                Frm.MthPol.Checked = True
+                HostTest.Answer("1000")
+                Frm.HorPik.PerformClick()
+                Assert.Equal(500D, Frm.HorVal.Value)
                 Frm.MthTin.Checked = byTriangles
                 Frm.MthPol.Checked = Not byTriangles
                 Frm.PerGrd.Value = 5

@@ -51,9 +51,9 @@ Public Class SurGridEdit
 
         'set factor value
         If (FacOpt.Text <> "Blank") Then
-            ' Every option but Blank needs a value. On invalid input nothing is applied and no
+            ' Every option but Blank needs a number. On invalid input nothing is applied and no
             ' message is shown.
-            If (FacVal.Text = "") Then
+            If Not IsNumeric(FacVal.Text) Then
                 vld = False
             ElseIf (FacOpt.Text = "Divide") Then
                 ' The text is converted to a number for this test, so it must parse as one. A zero

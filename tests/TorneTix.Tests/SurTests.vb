@@ -964,6 +964,9 @@ Public Class SurTests
                 Frm.WrkGrd.ClearSelection()
                 Frm.WrkGrd.Item(0, 1).Selected = True
                 Frm.FacOpt.Text = "Add"
+                ' A factor that is no number is refused quietly.
+                Frm.FacVal.Text = "ten"
+                Frm.FacPrc.PerformClick()
                 Frm.FacVal.Text = "10"
                 Frm.FacPrc.PerformClick()
                 HostFileDialog.FileDialogAnswered(Sub() Frm.FilSav.PerformClick(), OutNam)

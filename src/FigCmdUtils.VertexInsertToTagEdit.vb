@@ -497,7 +497,9 @@ Partial Module FigCmdUtils
                         Dim oMT As Teigha.DatabaseServices.MText = idTag.GetObject(OpenMode.ForWrite)
                         Dim sgcList() As Short = Nothing
                         Dim cdaList() As Object = Nothing
-                        XdataGet(oMT, APPNAME, sgcList, cdaList)
+                        ' An MText that is not one of the tags has no xdata under APPNAME: the
+                        ' prompt comes back.
+                        If Not XdataGet(oMT, APPNAME, sgcList, cdaList) Then Continue While
                         ' The stored handle is turned back into the figure's ObjectId so its
                         ' current elevations can be read.
                         oFig = SupExtObjectId.ObjMix2Oid(cdaList(1))

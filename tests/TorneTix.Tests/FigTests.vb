@@ -787,13 +787,14 @@ Public Class FigTests
     Public Sub VertexTagEditSetsThePickedTagsVertexElevationAndRemovesTheTags()
         HostTest.NewDrawing()
         Dim Fig As ObjectId = Fig3d()
-        ' The tag of the second vertex is picked as soon as it is drawn.
+        Dim Note As ObjectId = CadHost.HostCommands.AddToModelSpace(New MText() With {.Contents = "Note"})
+        ' An ordinary MText, then the tag of the second vertex, are picked as soon as the tag is drawn.
         Dim Tags As New List(Of ObjectId)
         Dim OnAdd As ObjectEventHandler =
             Sub(S, E)
                 If Not TypeOf E.DBObject Is MText Then Return
                 Tags.Add(E.DBObject.ObjectId)
-                If Tags.Count = 2 Then HostTest.Answer(Hdl(Tags(1)), "9.5", "")
+                If Tags.Count = 2 Then HostTest.Answer(Hdl(Note), Hdl(Tags(1)), "9.5", "")
             End Sub
         AddHandler Fig.Database.ObjectAppended, OnAdd
         HostTest.Answer(Hdl(Fig))
@@ -806,7 +807,7 @@ Public Class FigTests
         Assert.Equal(4, Tags.Count)
         Assert.Contains("New Elevation <12>", Out)
         Assert.Equal({10.0, 9.5, 14.0, 12.0}, Vtx(Fig).Select(Function(P) P.Z))
-        Assert.Equal({Fig}, HostTest.ModelSpaceIds())
+        Assert.Equal({Fig, Note}, HostTest.ModelSpaceIds())
     End Sub
 
     <Fact>

@@ -265,9 +265,8 @@ Partial Module FigCmdUtils
                                         pnlLst.Add(seg.EndPnt)
                                     Next
                                     SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> [" & sdeSid & "] Building, Projecting, Edging, Drawing ... ", False)
-                                    ' Catch points are ordered by distance from the first one
-                                    ' before they are joined into the open catch line.
-                                    SupExtPoint3d.SortByDist(pnlLst, pnlLst(0))
+                                    ' Catch points are joined into the open catch line in the
+                                    ' figure's order, one for each point along it.
                                     Using pnlNew As New Polyline3d(Poly3dType.SimplePoly, SupExtPntCollection.ToCollection(pnlLst), False)
                                         pnlNew.SetDatabaseDefaults()
                                         pnlNew.SetPropertiesFrom(serCrv)

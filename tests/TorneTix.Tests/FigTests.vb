@@ -232,6 +232,13 @@ Public Class FigTests
             Dim GrpDic = CType(Trn.GetObject(Fig.Database.GroupDictionaryId, OpenMode.ForRead), DBDictionary)
             Assert.Equal(1, GrpDic.Count)
         End Using
+        ' A hairpin: the catch line follows the figure round, not the distance from its first point.
+        Dim Hpn As ObjectId = Poly3d(0, 0, 110, 100, 0, 110, 100, 50, 110, 0, 50, 110)
+        HostTest.Answer(Hdl(Hpn), "50,-10")
+        HostTest.Echoed(Sub() FigCmdUtils.Daylight())
+        Dim D As Double = 40 / Math.Sqrt(2)
+        Near({New Point3d(0, -40, 100), New Point3d(100 + D, -D, 100), New Point3d(100 + D, 50 + D, 100), New Point3d(0, 90, 100)},
+             Vtx(HostTest.ModelSpaceIds().Last(Function(I) TypeOf Ent(I) Is Polyline3d)))
     End Sub
 
     ''' <summary>An MText label linked to the figure as the label commands link theirs: DSMW_UPDATE xdata with its handle.</summary>

@@ -149,11 +149,14 @@ Partial Module FigCmdUtils
                         Dim vtxs As New List(Of Vertex3d)
                         ' The figure is rebuilt from each temporary line's ends plus the chord
                         ' points of any arc touching that line's end. Lines and arcs are then
-                        ' queued for erasing.
+                        ' queued for erasing. Each is opened again in this transaction, as the
+                        ' ones that opened them have ended and FILLET has changed the lines since.
                         For Each ent0 In ent0s
+                            ent0 = ent0.ObjectId.GetObject(OpenMode.ForRead)
                             vtxs.Add(New Vertex3d(ent0.StartPoint))
                             vtxs.Add(New Vertex3d(ent0.EndPoint))
                             For Each arc In ents
+                                arc = arc.ObjectId.GetObject(OpenMode.ForRead)
                                 If FuzzEquals(arc.StartPoint, ent0.EndPoint, True) Then
                                     Dim ca3d As New CircularArc3d(arc.StartPoint, SupExtArc.MidPoint(arc), arc.EndPoint)
                                     ' The middle ordinate is the chord tolerance, so a smaller

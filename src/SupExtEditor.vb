@@ -405,7 +405,7 @@ Public Module SupExtEditor
 
         ' A cancel or any other non-OK status returns an empty list and copies nothing.
         If LocRes.Status = PromptStatus.OK Then
-            Dim NewVec As Matrix3d = Matrix3d.Displacement(NewLoc.GetVectorTo(LocRes.Value))
+            Dim NewVec As Matrix3d = Matrix3d.Displacement(BasPnt.GetVectorTo(LocRes.Value))
             For Each CurOid As ObjectId In SelSet.GetObjectIds
                 Dim CurEnt As Entity = CurOid.GetObject(OpenMode.ForRead).Clone
                 ' Each clone is added to the current space and to the top transaction, which must

@@ -818,6 +818,19 @@ Public Class FigTests
     End Sub
 
     <Fact>
+    Public Sub DragCopyCopiesByTheOffsetFromTheBasePointToThePick()
+        HostTest.NewDrawing()
+        Dim Lin As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(10, 10, 5), New Point3d(20, 10, 5)))
+        HostTest.Answer("15,12")
+        Dim Ids As List(Of ObjectId)
+        Using Trn = Lin.Database.TransactionManager.StartTransaction()
+            Ids = SupExtEditor.DragCopy(SupExtEditor.ActEdt, IntelliCAD.EditorInput.SelectionSet.FromObjectIds({Lin}), New Point3d(10, 10, 0))
+            Trn.Commit()
+        End Using
+        Near({New Point3d(15, 12, 5), New Point3d(25, 12, 5)}, Vtx(Ids.Single()))
+    End Sub
+
+    <Fact>
     Public Sub VertexWeedThinsStraightRunsAndKeepsTheEnds()
         HostTest.NewDrawing()
         Dim Xyz As New List(Of Double)

@@ -799,6 +799,7 @@ ParHit:                         Next CurRow
                                         PutLin.ColorIndex = SupExtColor.String2Index(ClrNam)
                                         BlkTblRec.AppendEntity(PutLin)
                                         TraAct.AddNewlyCreatedDBObject(PutLin, True)
+                                        ObjIds.Add(PutLin.ObjectId)
                                     End Using
                             End Select
                         End If

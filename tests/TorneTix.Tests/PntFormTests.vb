@@ -404,35 +404,45 @@ Public Class PntFormTests
     End Sub
 
     <Theory>
-    <InlineData("Generic Connect", "Open", False)>
-    <InlineData("FBK Style Coding", "Close", True)>
-    Public Sub PntDrwAutConnectsThePointsOfACodeWithLinework(Mth As String, Cls As String, Closed As Boolean)
+    <InlineData("Generic Connect", "Open", "3DPoly", False)>
+    <InlineData("FBK Style Coding", "Close", "3DPoly", True)>
+    <InlineData("Generic Connect", "Open", "Spline", False)>
+    Public Sub PntDrwAutConnectsThePointsOfACodeWithLinework(Mth As String, Cls As String, Drw As String, Closed As Boolean)
         PntTest.DrawingWith("1,0,0,10,FENCE", "2,0,10,11,TREE", "3,10,10,12,FENCE", "4,10,20,13,FENCE GATE")
-        Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAutoDraw)(Sub() PntTest.Shown(New TorneTix.PntAutoDraw),
-            Sub(Frm)
-                Frm.OptGrp.Checked = True : Frm.GrpLst.SelectedItem = "_All Points"
-                Frm.PrcMth.Text = Mth
-                Frm.WrkGrd.Rows.Clear()
-                Dim Row As Integer = Frm.WrkGrd.Rows.Add()
-                For Each Cel As Windows.Forms.DataGridViewCell In Frm.WrkGrd.Rows(Row).Cells
-                    If Cel.Value Is Nothing Then Cel.Value = ""
-                Next
-                Frm.WrkGrd("ColFlt", Row).Value = False
-                Frm.WrkGrd("ColCod", Row).Value = "FENCE"
-                Frm.WrkGrd("ColDrw", Row).Value = "3DPoly"
-                Frm.WrkGrd("ColCls", Row).Value = Cls
-                Frm.WrkGrd("ColLay", Row).Value = "V-FENCE"
-                Frm.Accept.PerformClick()
-            End Sub)
-        Assert.Empty(Msgs)
-        Dim Pln As Polyline3d = Assert.Single(HostTest.Ents(Of Polyline3d)())
-        Assert.Equal("V-FENCE", Pln.Layer)
-        Assert.Equal(Closed, Pln.Closed)
+        ' Run twice: with delete-old checked the second run replaces the first run's linework.
+        For Run As Integer = 1 To 2
+            Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntAutoDraw)(Sub() PntTest.Shown(New TorneTix.PntAutoDraw),
+                Sub(Frm)
+                    Frm.OptGrp.Checked = True : Frm.GrpLst.SelectedItem = "_All Points"
+                    Frm.PrcMth.Text = Mth
+                    Frm.DelOld.Checked = True
+                    Frm.WrkGrd.Rows.Clear()
+                    Dim Row As Integer = Frm.WrkGrd.Rows.Add()
+                    For Each Cel As Windows.Forms.DataGridViewCell In Frm.WrkGrd.Rows(Row).Cells
+                        If Cel.Value Is Nothing Then Cel.Value = ""
+                    Next
+                    Frm.WrkGrd("ColFlt", Row).Value = False
+                    Frm.WrkGrd("ColCod", Row).Value = "FENCE"
+                    Frm.WrkGrd("ColDrw", Row).Value = Drw
+                    Frm.WrkGrd("ColCls", Row).Value = Cls
+                    Frm.WrkGrd("ColLay", Row).Value = "V-FENCE"
+                    Frm.Accept.PerformClick()
+                End Sub)
+            Assert.Empty(Msgs)
+        Next
+        Dim Crv As Curve = Assert.Single(HostTest.Ents(Of Curve)())
+        Assert.Equal("V-FENCE", Crv.Layer)
+        Assert.Equal(Closed, Crv.Closed)
         Dim Vtx As New List(Of Point3d)
-        Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
-        Using Trn As Transaction = Db.TransactionManager.StartTransaction()
-            For Each VId As ObjectId In Pln : Vtx.Add(CType(Trn.GetObject(VId, OpenMode.ForRead), PolylineVertex3d).Position) : Next
-        End Using
+        Dim Spl As Spline = TryCast(Crv, Spline)
+        If Spl IsNot Nothing Then
+            For Idx As Integer = 0 To Spl.NumFitPoints - 1 : Vtx.Add(Spl.GetFitPointAt(Idx)) : Next
+        Else
+            Dim Db As Database = IcApp.DocumentManager.MdiActiveDocument.Database
+            Using Trn As Transaction = Db.TransactionManager.StartTransaction()
+                For Each VId As ObjectId In CType(Crv, Polyline3d) : Vtx.Add(CType(Trn.GetObject(VId, OpenMode.ForRead), PolylineVertex3d).Position) : Next
+            End Using
+        End If
         Assert.Equal({New Point3d(0, 0, 10), New Point3d(10, 10, 12), New Point3d(20, 10, 13)}, Vtx)
     End Sub
 

@@ -359,11 +359,12 @@ Public Class PntFileHarvest
           Dim Used As String = "(No Points)"
           Dim Unused As String = "(All Points)"
           If UsedLst.Count > 0 Then
-            ' The highest point number after sorting sets the range of free numbers. If used is
-            ' {1,2,5}, then LastUsd is 5 and FreeArr keeps 3 and 4. The free text then ends with
+            ' The highest point number after sorting sets the range of free numbers; names that
+            ' are not numbers, which sort after them, are passed over. If used is {1,2,5,CP1},
+            ' then LastUsd is 5 and FreeArr keeps 3 and 4. The free text then ends with
             ' ",6-2147483647".
             SortNumericAlpha(UsedLst)
-            Dim LastUsd As Integer = CInt(UsedLst(UsedLst.Count - 1))
+            Dim LastUsd As Integer = GenStrings.ToInteger(UsedLst.FindLast(Function(P) IsNumeric(P)))
             Dim FreeArr As New List(Of String)(LastUsd)
             For I As Integer = 1 To LastUsd
               FreeArr.Add(CStr(I))

@@ -375,7 +375,7 @@ Public Class PntFileHarvest
               FreeArr.Remove(CStr(GenStrings.ToInteger(Point)))
             Next Point
             Used = Points.RangeString(UsedLst)
-            If FreeArr.Count > 0 Then Unused = CStr(IIf(FreeArr.Count > 0, Points.RangeString(FreeArr) + ",", "")) + Strings.Format(LastUsd + 1, "") + "-" + Integer.MaxValue.ToString
+            If LastUsd > 0 Then Unused = CStr(IIf(FreeArr.Count > 0, Points.RangeString(FreeArr) + ",", "")) + Strings.Format(LastUsd + 1, "") + "-" + Integer.MaxValue.ToString
           End If
           ColRow(2) = Used
           ColRow(3) = Unused

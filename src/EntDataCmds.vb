@@ -148,6 +148,7 @@ Public Module EntDataCmds
             ' user sees.
             sList.Sort()
             Dim PromptIntegerResult1 As PromptIntegerResult = ListSelect(ActEdt, sList, "Enter Choice")
+            If PromptIntegerResult1.Status <> PromptStatus.OK OrElse PromptIntegerResult1.Value > sList.Count Then Exit Sub
             ' The choice is 1-based, so choice 1 selects sList(0).
             Dim sKey As String = sList(PromptIntegerResult1.Value - 1)
             For Each ObjId As ObjectId In selectionRes2.Value.GetObjectIds

@@ -168,6 +168,11 @@ Public Class EntDatTests
         Assert.Equal(12.5, HostTest.Ents(Of Line)()(0).StartPoint.Z)
         Assert.Equal(7, HostTest.Ents(Of Circle)().Single().Center.Z)
         Assert.Equal(3, HostTest.Ents(Of Line)()(1).StartPoint.Z)
+        ' A choice past the two fields, or a cancelled one, elevates nothing.
+        HostTest.Answer("ALL", "3")
+        EntDataCmds.Elevate()
+        HostTest.Answer("ALL", "*Cancel*")
+        EntDataCmds.Elevate()
     End Sub
 
     <Fact>

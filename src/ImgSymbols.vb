@@ -46,6 +46,7 @@ Public Class ImgSymbols
                             Using BlkRef As New BlockReference(PntLoc, BlkDef.ObjectId)
                                 BlkRef.SetDatabaseDefaults(ActDbs)
                                 BlkRef.ScaleFactors = New Scale3d(System.Convert.ToDouble(BlkScl.Value), System.Convert.ToDouble(BlkScl.Value), System.Convert.ToDouble(BlkScl.Value))
+                                BlkRef.Rotation = PntDir
                                 If GenStrings.IsValid(BlkLay.Text) Then
                                     Dim LayNam As String = BlkLay.Text
                                     If LayNam.Contains("[FOLDER]") Then
@@ -132,7 +133,6 @@ Public Class ImgSymbols
                                         End If
                                     Next
                                 End If
-                                BlkRef.Rotation = PntDir
                             End Using
                         End If
                     End If

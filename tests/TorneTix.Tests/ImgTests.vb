@@ -278,13 +278,25 @@ Public Class ImgTests
     End Sub
 
     <Theory>
-    <InlineData("PHOTOS", "PHOTOS")>
-    <InlineData("[3]-PHOTOS", "W-PHOTOS")>
-    Public Sub ImgSymPlcPlacesACameraAtEachPhotosPositionLinkedToThePhoto(layTpl As String, layNam As String)
+    <InlineData("PHOTOS", "PHOTOS", False)>
+    <InlineData("[3]-PHOTOS", "W-PHOTOS", False)>
+    <InlineData("PHOTOS", "PHOTOS", True)>
+    Public Sub ImgSymPlcPlacesACameraAtEachPhotosPositionLinkedToThePhoto(layTpl As String, layNam As String, addAtt As Boolean)
         NewDrawingIn("UTM84-10N")
         Dim ImgFil As String = GpsJpeg("IMG_0042.jpg", 45, -123, 100)
         Db().SaveAs(IO.Path.Combine(IO.Path.GetDirectoryName(ImgFil), "Site.dwg"), DwgVersion.Current)
-        For Each KeyVal As Object() In {({"BlkLay", layTpl}), ({"BlkScl", "2"}), ({"AddHyp", True}), ({"AddAtt", False}), ({"UseRel", True}), ({"NonIgn", True}), ({"NonCrd", False})}
+        If addAtt Then
+            ' The drawing's own camera block, with an ID attribute right of its base.
+            Using Trn = Db().TransactionManager.StartTransaction()
+                Dim BlkTbl = CType(Trn.GetObject(Db().BlockTableId, OpenMode.ForWrite), BlockTable)
+                Dim BlkDef As New BlockTableRecord With {.Name = "GpsCamera"}
+                BlkTbl.Add(BlkDef) : Trn.AddNewlyCreatedDBObject(BlkDef, True)
+                Dim AttDef As New AttributeDefinition(New Point3d(1, 0, 0), "", "ID", "ID", ObjectId.Null) With {.Height = 0.2}
+                BlkDef.AppendEntity(AttDef) : Trn.AddNewlyCreatedDBObject(AttDef, True)
+                Trn.Commit()
+            End Using
+        End If
+        For Each KeyVal As Object() In {({"BlkLay", layTpl}), ({"BlkScl", "2"}), ({"AddHyp", True}), ({"AddAtt", addAtt}), ({"UseRel", True}), ({"NonIgn", True}), ({"NonCrd", False})}
             DotNetSupp.GenRegistry.RegPutValue("MapWorks", "ImgSymPlc", CStr(KeyVal(0)), KeyVal(1))
         Next
         Dim RowTxt As String = ""
@@ -306,6 +318,13 @@ Public Class ImgTests
             Assert.Equal(100.0, Cam.Position.Z, 6)
             ' The link names the photo beside the drawing.
             Assert.Equal("IMG_0042.jpg", IO.Path.GetFileName(Cam.Hyperlinks(0).Name.Replace("\", "/")))
+            If addAtt Then
+                ' The camera faces north (a quarter turn), and its attribute turns with it.
+                Assert.Equal(Math.PI / 2, Cam.Rotation, 6)
+                Dim Att = CType(Trn.GetObject(Cam.AttributeCollection(0), OpenMode.ForRead), AttributeReference)
+                Assert.Equal("42", Att.TextString)
+                Assert.True(Att.Position.IsEqualTo(New Point3d(1, 0, 0).TransformBy(Cam.BlockTransform), New Tolerance(0.001, 0.001)))
+            End If
             Trn.Commit()
         End Using
     End Sub

@@ -206,7 +206,7 @@ Module ComPipes
     DatDic.Add("PIPTHK", PipDat.PipThk)
     DatDic.Add("TYPNAM", PipDat.TypNam)
     SupExtEntity.SetExtended(Pip2d, DatDic, "DSMW_XDATA")
-    Dim NetGrp As TD.Group = NetOid.GetObject(TD.OpenMode.ForRead)
+    Dim NetGrp As TD.Group = NetOid.GetObject(TD.OpenMode.ForWrite)
     NetGrp.Append(Pip2d.ObjectId)
 
     Return Pip2d.ObjectId
@@ -368,7 +368,7 @@ Module ComPipes
     DatDic.Add("SMPELV", StrDat.SmpElv)
     DatDic.Add("TYPNAM", StrDat.TypNam)
     SupExtEntity.SetExtended(Insert, DatDic, "DSMW_XDATA")
-    Dim NetGrp As TD.Group = NetOid.GetObject(TD.OpenMode.ForRead)
+    Dim NetGrp As TD.Group = NetOid.GetObject(TD.OpenMode.ForWrite)
     NetGrp.Append(Insert.ObjectId)
 
     Return Insert.ObjectId

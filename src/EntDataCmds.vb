@@ -143,6 +143,7 @@ Public Module EntDataCmds
             Dim MSpace1 As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
             ' Only the first table name is used to build the field list and to read values.
             Dim sDatKeys As List(Of String) = EntityData.TableList(ObjectId.Null)
+            If sDatKeys.Count = 0 Then Exit Sub
             Dim sList As List(Of String) = GenDataTable.Names(EntityData.FieldList(sDatKeys(0)))
             ' The list is sorted before it is shown, so the choice number matches the order the
             ' user sees.

@@ -160,6 +160,9 @@ Public Class EntDatTests
         Dim Lin As String = LabData.Add(New Line(New Point3d(0, 0, 0), New Point3d(100, 0, 0)))
         Dim Cir As String = Disc()
         LabData.Add(New Line(New Point3d(0, 10, 3), New Point3d(100, 10, 3)))
+        ' With no object data in the drawing yet, nothing is elevated.
+        HostTest.Answer("ALL")
+        EntDataCmds.Elevate()
         Give(Lin, "NAME", "Main St", "ELEV", "12.5")
         Give(Cir, "ELEV", "7")
         ' The fields are listed sorted: 1 ELEV, 2 NAME.

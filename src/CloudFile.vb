@@ -545,8 +545,7 @@ Public Class CloudFile
                     Dim scnAng As Byte = binRdr.ReadByte 'Scanner Angle Range
                     Dim uskDat As Byte = binRdr.ReadByte 'User Data
                     Dim pntSrc As UInt16 = binRdr.ReadUInt16 'Point Source ID
-                    ' Export writes colours of 0-255; other programs write 16-bit ones, reduced to a
-                    ' byte by integer division (65535 \ 256 = 255) when any channel is above 255.
+                    ' Colours as in the branch for 25-byte records above.
                     Dim colRed As UInt16 = binRdr.ReadUInt16, colGrn As UInt16 = binRdr.ReadUInt16, colBlu As UInt16 = binRdr.ReadUInt16
                     Dim colDiv As Integer = If(colRed > 255 OrElse colGrn > 255 OrElse colBlu > 255, 256, 1)
                     datRec.R = CByte(colRed \ colDiv) 'Red

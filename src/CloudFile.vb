@@ -530,9 +530,13 @@ Public Class CloudFile
                     datRec.C = CloudSupport.ClassValue(clsVal)
                     Dim uskDat As Byte = binRdr.ReadByte 'User Data
                     Dim pntSrc As UInt16 = binRdr.ReadUInt16 'Point Source ID
-                    datRec.R = CByte(binRdr.ReadUInt16) 'Red
-                    datRec.G = CByte(binRdr.ReadUInt16) 'Green
-                    datRec.B = CByte(binRdr.ReadUInt16) ' Blue
+                    ' Export writes colours of 0-255; other programs write 16-bit ones, reduced to a
+                    ' byte by integer division (65535 \ 256 = 255) when any channel is above 255.
+                    Dim colRed As UInt16 = binRdr.ReadUInt16, colGrn As UInt16 = binRdr.ReadUInt16, colBlu As UInt16 = binRdr.ReadUInt16
+                    Dim colDiv As Integer = If(colRed > 255 OrElse colGrn > 255 OrElse colBlu > 255, 256, 1)
+                    datRec.R = CByte(colRed \ colDiv) 'Red
+                    datRec.G = CByte(colGrn \ colDiv) 'Green
+                    datRec.B = CByte(colBlu \ colDiv) ' Blue
                   ElseIf recTyp = 2 AndAlso recLen = 26 Then
                     datRec.I = binRdr.ReadUInt16
                     binRdr.ReadBytes(1) 'Flags
@@ -541,9 +545,12 @@ Public Class CloudFile
                     Dim scnAng As Byte = binRdr.ReadByte 'Scanner Angle Range
                     Dim uskDat As Byte = binRdr.ReadByte 'User Data
                     Dim pntSrc As UInt16 = binRdr.ReadUInt16 'Point Source ID
-                    datRec.R = CByte(binRdr.ReadUInt16) 'Red
-                    datRec.G = CByte(binRdr.ReadUInt16) 'Green
-                    datRec.B = CByte(binRdr.ReadUInt16) ' Blue
+                    ' Colours as in the branch for 25-byte records above.
+                    Dim colRed As UInt16 = binRdr.ReadUInt16, colGrn As UInt16 = binRdr.ReadUInt16, colBlu As UInt16 = binRdr.ReadUInt16
+                    Dim colDiv As Integer = If(colRed > 255 OrElse colGrn > 255 OrElse colBlu > 255, 256, 1)
+                    datRec.R = CByte(colRed \ colDiv) 'Red
+                    datRec.G = CByte(colGrn \ colDiv) 'Green
+                    datRec.B = CByte(colBlu \ colDiv) ' Blue
                   ElseIf recTyp = 7 Then
                     datRec.I = binRdr.ReadUInt16
                     binRdr.ReadBytes(2) 'Flags
@@ -876,7 +883,7 @@ Public Class CloudFile
           GenBinary.WriteSingle(binWrt, 0.0!, 1) : GenBinary.WriteSingle(binWrt, 0.0!, 1) : GenBinary.WriteByte(binWrt, colUni, 1) 'Support Conversion Options
           GenBinary.WriteUInt32(binWrt, 1, 1) : GenBinary.WriteUInt32(binWrt, CUInt(_DatLst.Count), 1) 'Header fields - Conversion Database - Point Count
           GenBinary.WriteByte(binWrt, 1, 1) 'Convert Units
-          For datInd As UInteger = 0 To _DatLst.Count - 1
+          For datInd As Integer = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
             GenBinary.WriteDouble(binWrt, (datRec.X * facDgt), 1) 'Easting
             GenBinary.WriteDouble(binWrt, (datRec.Y * facDgt), 1) 'Northing
@@ -897,13 +904,13 @@ Public Class CloudFile
           'Check if Classifications Held Exists as XYZClass V XYZ
           If _HasCls = False Then 'No Classification
             txtWrt.WriteLine("X,Y,Z")
-            For datInd As UInteger = 0 To _DatLst.Count - 1
+            For datInd As Integer = 0 To _DatLst.Count - 1
               Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
               txtWrt.WriteLine("{0},{1},{2}", datRec.X, datRec.Y, datRec.Z)
             Next
           Else 'Has Classification
             txtWrt.WriteLine("X,Y,Z,Class")
-            For datInd As UInteger = 0 To _DatLst.Count - 1
+            For datInd As Integer = 0 To _DatLst.Count - 1
               Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
               txtWrt.WriteLine("{0},{1},{2},{3}", datRec.X, datRec.Y, datRec.Z, datRec.C)
             Next
@@ -956,7 +963,7 @@ Public Class CloudFile
           GenBinary.WriteDouble(binWrt, _MinElv, 1) 'Elevation - Min
           Dim endEls As Integer = CInt(binWrt.BaseStream.Position)
           'Point Data Records
-          For datInd As UInteger = 0 To _DatLst.Count - 1
+          For datInd As Integer = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
             GenBinary.WriteInt32(binWrt, CInt(((datRec.X - _MinEas) / setFac)), 1) 'Easting
             GenBinary.WriteInt32(binWrt, CInt(((datRec.Y - _MinNor) / setFac)), 1) 'Northing
@@ -996,7 +1003,7 @@ Public Class CloudFile
         lazFlg = lasOut.open_writer(FilNam, True)
         If lazFlg <> 0 Then Exit Select 'Error opening file for writing
         Dim datPnt(0 To 2) As Double
-        For datInd As UInteger = 0 To _DatLst.Count - 1
+        For datInd As Integer = 0 To _DatLst.Count - 1
           Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
           datPnt(0) = datRec.X : datPnt(1) = datRec.Y : datPnt(2) = datRec.Z
           lasOut.set_coordinates(datPnt)
@@ -1023,7 +1030,7 @@ Public Class CloudFile
           binWrt.Write(_MaxEas) '08 Bytes - Maximum Easting
           binWrt.Write(_MaxNor) '08 Bytes - Maximum Northing
           binWrt.Write(_MaxElv) '08 Bytes - Maximum Elevation
-          For datInd As UInteger = 0 To _DatLst.Count - 1
+          For datInd As Integer = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
             GenBinary.WriteDouble(binWrt, datRec.X, 1) 'Easting
             GenBinary.WriteDouble(binWrt, datRec.Y, 1) 'Northing
@@ -1053,12 +1060,12 @@ Public Class CloudFile
           txtWrt.WriteLine("POINTS " & Me._DatLst.Count)
           txtWrt.WriteLine("DATA ascii")
           If Me._HasCol = False Then 'No Color - No R, G, B
-            For datInd As UInteger = 0 To Me._DatLst.Count - 1
+            For datInd As Integer = 0 To Me._DatLst.Count - 1
               Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
               txtWrt.WriteLine("{0} {1} {2}", datRec.X, datRec.Y, datRec.Z)
             Next
           Else 'Color - R,G,B
-            For datInd As UInteger = 0 To Me._DatLst.Count - 1
+            For datInd As Integer = 0 To Me._DatLst.Count - 1
               Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
               ' Packs R, G and B into one integer in the layout the PCD reader unpacks: 255, 128,
               ' 0 gives &HFF8000 = 16744448.
@@ -1072,7 +1079,7 @@ Public Class CloudFile
       Case ".PTS"
         Using txtWrt As New IO.StreamWriter(FilNam, False, System.Text.Encoding.ASCII)
           txtWrt.WriteLine(_DatLst.Count)
-          For datInd As UInteger = 0 To _DatLst.Count - 1
+          For datInd As Integer = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
             ' Seven fields in the order the PTS reader takes them, after the count on the first
             ' line.
@@ -1084,7 +1091,7 @@ Public Class CloudFile
       Case ".XYZ"
         Using txtWrt As New IO.StreamWriter(FilNam, False, System.Text.Encoding.ASCII)
           'Use Simple X-Y-Z (Excel compatible)
-          For datInd As UInteger = 0 To _DatLst.Count - 1
+          For datInd As Integer = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
             txtWrt.WriteLine("{0} {1} {2}", datRec.X, datRec.Y, datRec.Z)
           Next
@@ -1093,7 +1100,7 @@ Public Class CloudFile
         Export = True
       Case ".XYZC"
         Using txtWrt As New IO.StreamWriter(FilNam, False, System.Text.Encoding.ASCII)
-          For datInd As UInteger = 0 To _DatLst.Count - 1
+          For datInd As Integer = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
             txtWrt.WriteLine("{0},{1},{2},{3}", datRec.X, datRec.Y, datRec.Z, datRec.C) 'Classification Value
           Next
@@ -1102,7 +1109,7 @@ Public Class CloudFile
         Export = True
       Case ".XYZI"
         Using txtWrt As New IO.StreamWriter(FilNam, False, System.Text.Encoding.ASCII)
-          For datInd As UInteger = 0 To _DatLst.Count - 1
+          For datInd As Integer = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
             txtWrt.WriteLine("{0},{1},{2},{3}", datRec.X, datRec.Y, datRec.Z, datRec.I) 'Intensity Value
           Next

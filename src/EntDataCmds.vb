@@ -143,11 +143,13 @@ Public Module EntDataCmds
             Dim MSpace1 As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
             ' Only the first table name is used to build the field list and to read values.
             Dim sDatKeys As List(Of String) = EntityData.TableList(ObjectId.Null)
+            If sDatKeys.Count = 0 Then Exit Sub
             Dim sList As List(Of String) = GenDataTable.Names(EntityData.FieldList(sDatKeys(0)))
             ' The list is sorted before it is shown, so the choice number matches the order the
             ' user sees.
             sList.Sort()
             Dim PromptIntegerResult1 As PromptIntegerResult = ListSelect(ActEdt, sList, "Enter Choice")
+            If PromptIntegerResult1.Status <> PromptStatus.OK OrElse PromptIntegerResult1.Value > sList.Count Then Exit Sub
             ' The choice is 1-based, so choice 1 selects sList(0).
             Dim sKey As String = sList(PromptIntegerResult1.Value - 1)
             For Each ObjId As ObjectId In selectionRes2.Value.GetObjectIds

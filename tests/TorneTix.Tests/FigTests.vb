@@ -232,6 +232,13 @@ Public Class FigTests
             Dim GrpDic = CType(Trn.GetObject(Fig.Database.GroupDictionaryId, OpenMode.ForRead), DBDictionary)
             Assert.Equal(1, GrpDic.Count)
         End Using
+        ' A hairpin: the catch line follows the figure round, not the distance from its first point.
+        Dim Hpn As ObjectId = Poly3d(0, 0, 110, 100, 0, 110, 100, 50, 110, 0, 50, 110)
+        HostTest.Answer(Hdl(Hpn), "50,-10")
+        HostTest.Echoed(Sub() FigCmdUtils.Daylight())
+        Dim D As Double = 40 / Math.Sqrt(2)
+        Near({New Point3d(0, -40, 100), New Point3d(100 + D, -D, 100), New Point3d(100 + D, 50 + D, 100), New Point3d(0, 90, 100)},
+             Vtx(HostTest.ModelSpaceIds().Last(Function(I) TypeOf Ent(I) Is Polyline3d)))
     End Sub
 
     ''' <summary>An MText label linked to the figure as the label commands link theirs: DSMW_UPDATE xdata with its handle.</summary>
@@ -787,13 +794,14 @@ Public Class FigTests
     Public Sub VertexTagEditSetsThePickedTagsVertexElevationAndRemovesTheTags()
         HostTest.NewDrawing()
         Dim Fig As ObjectId = Fig3d()
-        ' The tag of the second vertex is picked as soon as it is drawn.
+        Dim Note As ObjectId = CadHost.HostCommands.AddToModelSpace(New MText() With {.Contents = "Note"})
+        ' An ordinary MText, then the tag of the second vertex, are picked as soon as the tag is drawn.
         Dim Tags As New List(Of ObjectId)
         Dim OnAdd As ObjectEventHandler =
             Sub(S, E)
                 If Not TypeOf E.DBObject Is MText Then Return
                 Tags.Add(E.DBObject.ObjectId)
-                If Tags.Count = 2 Then HostTest.Answer(Hdl(Tags(1)), "9.5", "")
+                If Tags.Count = 2 Then HostTest.Answer(Hdl(Note), Hdl(Tags(1)), "9.5", "")
             End Sub
         AddHandler Fig.Database.ObjectAppended, OnAdd
         HostTest.Answer(Hdl(Fig))
@@ -806,7 +814,20 @@ Public Class FigTests
         Assert.Equal(4, Tags.Count)
         Assert.Contains("New Elevation <12>", Out)
         Assert.Equal({10.0, 9.5, 14.0, 12.0}, Vtx(Fig).Select(Function(P) P.Z))
-        Assert.Equal({Fig}, HostTest.ModelSpaceIds())
+        Assert.Equal({Fig, Note}, HostTest.ModelSpaceIds())
+    End Sub
+
+    <Fact>
+    Public Sub DragCopyCopiesByTheOffsetFromTheBasePointToThePick()
+        HostTest.NewDrawing()
+        Dim Lin As ObjectId = CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(10, 10, 5), New Point3d(20, 10, 5)))
+        HostTest.Answer("15,12")
+        Dim Ids As List(Of ObjectId)
+        Using Trn = Lin.Database.TransactionManager.StartTransaction()
+            Ids = SupExtEditor.DragCopy(SupExtEditor.ActEdt, IntelliCAD.EditorInput.SelectionSet.FromObjectIds({Lin}), New Point3d(10, 10, 0))
+            Trn.Commit()
+        End Using
+        Near({New Point3d(15, 12, 5), New Point3d(25, 12, 5)}, Vtx(Ids.Single()))
     End Sub
 
     <Fact>

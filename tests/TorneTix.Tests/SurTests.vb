@@ -418,10 +418,12 @@ Public Class SurTests
         Dim One As String = TempName("MulOne.xyz"), Two As String = TempName("MulTwo.xyz")
         IO.File.WriteAllText(One, "0 0 1" & vbLf & "10 0 1" & vbLf & "10 10 1" & vbLf & "0 10 1" & vbLf)
         IO.File.WriteAllText(Two, "0 0 2" & vbLf & "10 0 2" & vbLf & "10 10 2" & vbLf)
+        ' A LAS file of point format 2 as other programs write it, its points white in 16-bit colour.
+        Dim Three As String = SurLidTests.WriteLasRgb("MulThree.las", 65535, {New CloudSupport.CloudPoint(2, 0, 0, 3), New CloudSupport.CloudPoint(2, 0, 10, 3), New CloudSupport.CloudPoint(2, 10, 10, 3), New CloudSupport.CloudPoint(2, 10, 0, 3)})
         Dim Msgs = HostTest.WhileShown(Of SurMultiProc)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurMultiProc()),
             Sub(Frm)
-                HostFileDialog.FileDialogAnswered(Sub() Frm.FilAdd.PerformClick(), """" & One & """ """ & Two & """")
+                HostFileDialog.FileDialogAnswered(Sub() Frm.FilAdd.PerformClick(), """" & One & """ """ & Two & """ """ & Three & """")
                 Frm.PrcEac.Checked = True
                 Frm.WinChk.Checked = False
                 Frm.Accept.PerformClick()
@@ -429,6 +431,7 @@ Public Class SurTests
         Assert.Empty(Msgs)
         Assert.Equal(4, New TinSurface("TIN[MULONE]EMB").Points.Count)
         Assert.Equal(3, New TinSurface("TIN[MULTWO]EMB").Points.Count)
+        Assert.Equal(4, New TinSurface("TIN[MULTHREE]EMB").Points.Count)
     End Sub
 
     <Fact>
@@ -961,6 +964,9 @@ Public Class SurTests
                 Frm.WrkGrd.ClearSelection()
                 Frm.WrkGrd.Item(0, 1).Selected = True
                 Frm.FacOpt.Text = "Add"
+                ' A factor that is no number is refused quietly.
+                Frm.FacVal.Text = "ten"
+                Frm.FacPrc.PerformClick()
                 Frm.FacVal.Text = "10"
                 Frm.FacPrc.PerformClick()
                 HostFileDialog.FileDialogAnswered(Sub() Frm.FilSav.PerformClick(), OutNam)
@@ -1104,6 +1110,11 @@ Public Class SurTests
         Dim Msgs = HostTest.WhileShown(Of SurGradePath)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGradePath()),
             Sub(Frm)
+                ' A picked distance past the control's maximum is taken as the maximum.
+                Frm.MthPol.Checked = True
+                HostTest.Answer("1000")
+                Frm.HorPik.PerformClick()
+                Assert.Equal(500D, Frm.HorVal.Value)
                 Frm.MthTin.Checked = byTriangles
                 Frm.MthPol.Checked = Not byTriangles
                 Frm.PerGrd.Value = 5

@@ -275,10 +275,14 @@ Module ComPipes
       PipeGetInfo.EndPnt = SupExtPoint3d.To2D(MleObj.VertexAt(1))
       PipeGetInfo.BegOid = ObjMix2Oid(CType(XdaArr(2), TD.TypedValue).Value.ToString)
       PipeGetInfo.EndOid = ObjMix2Oid(CType(XdaArr(3), TD.TypedValue).Value.ToString)
-      Dim BegDic As Generic.Dictionary(Of String, String) = SupExtBlockRef.GetAttributes(PipeGetInfo.BegOid.GetObject(TD.OpenMode.ForRead))
-      If BegDic.ContainsKey("NAME") Then PipeGetInfo.BegStr = BegDic("NAME")
-      Dim EndDic As Generic.Dictionary(Of String, String) = SupExtBlockRef.GetAttributes(PipeGetInfo.EndOid.GetObject(TD.OpenMode.ForRead))
-      If EndDic.ContainsKey("NAME") Then PipeGetInfo.EndStr = EndDic("NAME")
+      If PipeGetInfo.BegOid.IsValid Then
+        Dim BegDic As Generic.Dictionary(Of String, String) = SupExtBlockRef.GetAttributes(PipeGetInfo.BegOid.GetObject(TD.OpenMode.ForRead))
+        If BegDic.ContainsKey("NAME") Then PipeGetInfo.BegStr = BegDic("NAME")
+      End If
+      If PipeGetInfo.EndOid.IsValid Then
+        Dim EndDic As Generic.Dictionary(Of String, String) = SupExtBlockRef.GetAttributes(PipeGetInfo.EndOid.GetObject(TD.OpenMode.ForRead))
+        If EndDic.ContainsKey("NAME") Then PipeGetInfo.EndStr = EndDic("NAME")
+      End If
       Dim XdaDic As Generic.Dictionary(Of String, String) = SupExtEntity.GetExtended(MleObj, "DSMW_XDATA")
       If XdaDic.ContainsKey("NAME") Then PipeGetInfo.PipNam = XdaDic("NAME")
       If XdaDic.ContainsKey("DESC") Then PipeGetInfo.PipDes = XdaDic("DESC")

@@ -116,6 +116,19 @@ Public Class PipTests
 
 
     <Fact>
+    Public Sub DrawSolidsDrawsAPipeWithoutEndStructures()
+        HostTest.NewDrawing()
+        Dim Pip As New NetPipe("P1") With {.BegPnt = New Point2d(0, 0), .EndPnt = New Point2d(100, 0), .BegElv = 10, .EndElv = 9, .PipSiz = 0.5, .TypNam = "Cylinder"}
+        Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            ComPipes.NetworkCreate("N1", New Dictionary(Of String, NetStructure), New Dictionary(Of String, NetPipe) From {{"P1", Pip}}, ObjectId.Null, ObjectId.Null)
+            Trn.Commit()
+        End Using
+        HostTest.Answer("ALL", "Solids", "Yes")
+        PipCmdUtils.Draw3DGeom()
+        Assert.Equal(New List(Of String) From {"Solid3d P1"}, Parts3D())
+    End Sub
+
+    <Fact>
     Public Sub ConvertGeometryMakesANetworkOfTheLinesAndCircles()
         HostTest.NewDrawing()
         CadHost.HostCommands.AddToModelSpace(New Line(New Point3d(0, 0, 10), New Point3d(100, 0, 9)))

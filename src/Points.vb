@@ -188,7 +188,7 @@ Public Module Points
           '
           ExiLst.Add(SvyPnt.Point, PntBlkRef.ObjectId)
         ElseIf Not IgnExi Then
-          PntBlkRef = DbsTrn.GetObject(ExiLst.Item(SvyPnt.Point), OpenMode.ForWrite)
+          PntBlkRef = DbsTrn.GetObject(ExiLst.Item(SvyPnt.Point), OpenMode.ForWrite, False, True)
           Dim RelVec As Vector3d = PntBlkRef.Position.GetVectorTo(SvyPnt.Location)
           PntBlkRef.TransformBy(Matrix3d.Displacement(RelVec))
         End If

@@ -836,11 +836,10 @@ Public Module SupExtDatabase
 		ViewByName = Nothing
 		Dim VueTbl As ViewTable = DatBas.ViewTableId.GetObject(OpenMode.ForRead)
 		For Each TabVue As ObjectId In VueTbl
-			Using VueRec As ViewTableRecord = TabVue.GetObject(OpenMode.ForRead)
-				If VueRec.Name.ToUpper = VueNam.ToUpper Then
-					Return VueRec
-				End If
-			End Using
+			Dim VueRec As ViewTableRecord = TabVue.GetObject(OpenMode.ForRead)
+			If VueRec.Name.ToUpper = VueNam.ToUpper Then
+				Return VueRec
+			End If
 		Next TabVue
 	End Function
 

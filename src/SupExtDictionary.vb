@@ -230,11 +230,10 @@ Public Module SupExtDictionary
 
     <System.Runtime.CompilerServices.Extension()>
     Public Function TryGetValue(PrcDic As Dictionary(Of String, Object), FndKey As String, Optional DefRet As Object = Nothing) As Object
-        Dim RetStr As String = CStr(DefRet)
-        ' The stored value goes through CStr, so the result is a String despite the Object return
-        ' type.
-        If PrcDic.ContainsKey(FndKey) Then RetStr = CStr(PrcDic(FndKey))
-        Return RetStr
+        Dim RetVal As Object = DefRet
+        ' The stored value comes back as it is, keeping its type.
+        If PrcDic.ContainsKey(FndKey) Then RetVal = PrcDic(FndKey)
+        Return RetVal
     End Function
 
     <System.Runtime.CompilerServices.Extension()>

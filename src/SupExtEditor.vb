@@ -531,7 +531,7 @@ Public Module SupExtEditor
     Public Sub DrawCircle(ByVal CurEdt As Editor, ByVal CenPnt As Point3d, ByVal RadDis As Double,
                           Optional ByVal DrwCol As Integer = 7)
 
-        Dim AddCir As New Circle(CenPnt, New Vector3d, RadDis)
+        Dim AddCir As New Circle(CenPnt, New Vector3d(0, 0, 1), RadDis)
         AddCir.ColorIndex = DrwCol
         DrawAdd(ActEdt, AddCir)
 

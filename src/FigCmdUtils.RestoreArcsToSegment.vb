@@ -488,8 +488,8 @@ Partial Module FigCmdUtils
                         ' SegRem picks which vertex moves. At 2.3 the pick is nearer vertex 2, so
                         ' vertex 2 moves with vertex 3 as the anchor; at 2.7 vertex 3 moves,
                         ' anchored at vertex 2. A whole number moves that vertex, anchored at the
-                        ' one before it.
-                        EndIdx = CInt(Fix(SegNdx) - 1)
+                        ' one before it; the first vertex, at 0, is anchored at the one after it.
+                        EndIdx = If(SegNdx = 0, 1, CInt(Fix(SegNdx) - 1))
                     ElseIf SegRem < 0.5 Then
                         SatIdx = CInt(Fix(SegNdx) + 0)
                         EndIdx = CInt(Fix(SegNdx) + 1)

@@ -623,6 +623,10 @@ Public Class FigTests
         HostTest.Answer(Hdl(Fig) & " 140,0", "Elevation", "22")
         HostTest.Echoed(Sub() FigCmdUtils.Segment())
         Near({New Point3d(0, 0, 0), New Point3d(50, 0, 10), New Point3d(170, 0, 22)}, Vtx(Fig))
+        ' A pick beyond the first vertex moves the first vertex, anchored at the second.
+        HostTest.Answer(Hdl(Fig) & " -10,0", "Elevation", "-2")
+        HostTest.Echoed(Sub() FigCmdUtils.Segment())
+        Near({New Point3d(-10, 0, -2), New Point3d(50, 0, 10), New Point3d(170, 0, 22)}, Vtx(Fig))
     End Sub
 
     <Fact>

@@ -126,10 +126,9 @@ Partial Module FigCmdUtils
                                     ' distance.
                                     Dim param As Double = flat.GetParameterAtDistance(oCoordRslt.Value)
                                     Dim ptd As New Vertex3d(crv.GetPointAtParameter(param))
-                                    ' Adding a second entry with the same distance throws, so
-                                    ' typing a distance that lands exactly on an existing vertex
-                                    ' stops the command.
-                                    dic.Add(oCoordRslt.Value, ptd)
+                                    ' A distance that lands exactly on an existing vertex adds
+                                    ' nothing, as that vertex is already there.
+                                    If Not dic.ContainsKey(oCoordRslt.Value) Then dic.Add(oCoordRslt.Value, ptd)
                                     oEd.DrawDot(ptd.Point)
                                     pd.Clear()
 
@@ -244,10 +243,9 @@ Partial Module FigCmdUtils
                                         ' at that parameter, so it keeps the figure's elevation.
                                         Dim newPt As Point3d = crv.GetPointAtParameter(flat.GetParameterAtDistance(newDist))
                                         oEd.DrawDot(newPt)
-                                        ' Adding a second entry with the same distance throws, so
-                                        ' an offset ending exactly on an existing vertex stops the
-                                        ' command.
-                                        dic.Add(newDist, New Vertex3d(newPt))
+                                        ' An offset ending exactly on an existing vertex adds
+                                        ' nothing, as that vertex is already there.
+                                        If Not dic.ContainsKey(newDist) Then dic.Add(newDist, New Vertex3d(newPt))
                                         ' ***
                                         pd.Clear()
                                         For Each kvp As KeyValuePair(Of Double, Vertex3d) In dic

@@ -772,6 +772,7 @@ Public Class FigTests
 
     <Theory>
     <InlineData("Distance", "40", "", 1, 40, 0, 14)>
+    <InlineData("Distance", "100", "40", 1, 40, 0, 14)>
     <InlineData("Picked", "100,25,26", "100,0", 2, 100, 25, 26)>
     <InlineData("Relative", "100,0", "25", 2, 100, 25, 25)>
     Public Sub VertexInsertAddsAVertexByDistancePickOrOffset(opt As String, ansOne As String, ansTwo As String, idx As Integer, x As Double, y As Double, z As Double)

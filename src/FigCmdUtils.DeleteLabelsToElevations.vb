@@ -382,7 +382,8 @@ Partial Module FigCmdUtils
                                                     End If
                                                 Next
                                                 ' When no surface point falls inside the figure,
-                                                ' Average receives an empty list.
+                                                ' there is nothing to average and it is left as it is.
+                                                If drwElvLst.Count = 0 Then Continue For
                                                 appElv = GenDouble.Average(drwElvLst)
                                             Case "Centroid"
                                                 ' AlwaysInside keeps the sample point inside the

@@ -301,6 +301,11 @@ Public Class FigTests
         ' Surface elevations under the corners: 100, 110, 110, 100; their mean for every vertex.
         Near({New Point3d(0, 0, 105), New Point3d(100, 0, 105), New Point3d(100, 50, 105), New Point3d(0, 50, 105)}, Vtx(Fig))
         Assert.True(CType(Ent(Fig), Polyline3d).Closed)
+        ' Average of the surface points inside: a figure with none inside keeps its elevations.
+        Dim Sml As ObjectId = Poly3d(10, 10, 5, 40, 10, 6, 40, 40, 7)
+        HostTest.Answer(Hdl(Sml), "Surface", "Average")
+        HostTest.Echoed(Sub() FigCmdUtils.Elevations())
+        Assert.Equal({5.0, 6.0, 7.0}, Vtx(Sml).Select(Function(P) Math.Round(P.Z, 6)))
     End Sub
 
     <Theory>

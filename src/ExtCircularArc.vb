@@ -413,10 +413,10 @@ Public Module ExtCircularArc
     <System.Runtime.CompilerServices.Extension>
     Public Function To2D(ByVal CirArc As CircularArc3d) As CircularArc2d
 
-        ' Drops Z from the center and reference vector and always marks the 2D arc as
-        ' counterclockwise.
+        ' Drops Z from the center and reference vector. An arc whose normal points down runs
+        ' clockwise in plan, so its 2D arc is marked clockwise.
         Return New CircularArc2d(CirArc.Center.To2D, CirArc.Radius, CirArc.StartAngle, CirArc.EndAngle,
-                                 New Vector2d(CirArc.ReferenceVector.X, CirArc.ReferenceVector.Y), False)
+                                 New Vector2d(CirArc.ReferenceVector.X, CirArc.ReferenceVector.Y), CirArc.Normal.Z < 0)
 
     End Function
     ''' <summary>

@@ -370,10 +370,10 @@ Public Module ExtCircularArc
                 RadLst.Add(CirArcTmp.Radius)
             Next
 
-            Dim ArcCnt As Double = GenInteger.ToDouble(ArcLst.Count)
-            Dim YAvg As Double = YAvgTmp / ArcCnt
-            Dim XAvg As Double = XAvgTmp / ArcCnt
-            Dim ZAvg As Double = ZAvgTmp / ArcCnt
+            Dim WgtSum As Double = WgtLst.GetRange(0, ArcLst.Count).Sum()
+            Dim YAvg As Double = YAvgTmp / WgtSum
+            Dim XAvg As Double = XAvgTmp / WgtSum
+            Dim ZAvg As Double = ZAvgTmp / WgtSum
             Dim NewCen As New Point3d(XAvg, YAvg, ZAvg)
             Dim RadAvg As Double = GenDouble.Average(RadLst, WgtLst)
 

@@ -519,7 +519,7 @@ Partial Public Class MapFile
 						ElseIf GjsnStr(n) = "POLYGON" Or GjsnStr(n) = "LINESTRING" Then
 							n += 1
 							Dim CordStr As New List(Of Point3d)
-							While GjsnStr(n).Contains("¦"c) = False
+							While GjsnStr(n).Contains("¦"c) = False AndAlso GjsnStr(n).Contains(","c)
 								Dim CordList As List(Of String) = New List(Of String)(GjsnStr(n).Split(","c))
 								CordStr.Add(New Point3d(CDbl(CordList.Item(0)), CDbl(CordList.Item(1)), 0.0))
 								n += 1

@@ -173,6 +173,22 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub MapFilImpReadsGeoJsonLinesWithEmptyOrNoPropertiesAndThePointBetween()
+        NewDrawingIn("UTM84-10N")
+        ' A line with empty properties, a point with its kind, and a polygon with no properties, last in the file.
+        Dim JsnFil As String = HostTest.TempFile("Site.geojson", "{""type"": ""FeatureCollection"", ""features"": [",
+                                                  "{""type"": ""Feature"", ""geometry"": {""type"": ""LineString"", ""coordinates"": [[-123.0, 45.0], [-123.0, 45.01]]}, ""properties"": {}},",
+                                                  "{""type"": ""Feature"", ""geometry"": {""type"": ""Point"", ""coordinates"": [-123.0, 45.0]}, ""properties"": {""kind"": ""Gate""}},",
+                                                  "{""type"": ""Feature"", ""geometry"": {""type"": ""Polygon"", ""coordinates"": [[[-123.0, 45.0], [-122.99, 45.0], [-122.99, 45.01], [-123.0, 45.0]]]}}]}")
+        ImportFile(JsnFil)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Assert.Equal({2, 3}, Entities(Of Polyline)(Trn).Select(Function(P) P.NumberOfVertices).OrderBy(Function(N) N))
+            Assert.Equal("GATE", SupExtEntity.GetExtended(Entities(Of DBPoint)(Trn).Single(), "DSMW_XDATA")("KIND"))
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MapFilExtDrawsTheExtentsOfEachMapFileWithItsName()
         HostTest.NewDrawing()
         Dim BlnFil As String = PrjTest.TempFile(".bln", "3,1" & vbCrLf & "100,200" & vbCrLf & "150,260" & vbCrLf & "120,210" & vbCrLf &

@@ -455,6 +455,7 @@ Partial Public Class MapFile
 					StrtPrps = IniStr.IndexOf("PROPERTIES")
 					While StrtPrps > -1
 						Dim StrtBrc As Int32 = IniStr.IndexOf("{", StrtPrps)
+						If StrtBrc = -1 Then Exit While
 						EndPrps = IniStr.IndexOf("}", StrtPrps)
 						For i As Int32 = StrtBrc To EndPrps
 							If IniStr.Substring(i, 1) = ":"c Then

@@ -175,11 +175,11 @@ Public Class MapTests
     <Fact>
     Public Sub MapFilImpReadsGeoJsonLinesWithEmptyOrNoPropertiesAndThePointBetween()
         NewDrawingIn("UTM84-10N")
-        ' A line with empty properties, a point with its kind, and a polygon with no properties, last in the file.
+        ' A line with empty properties, a point with its kind, and a polygon with null properties, last in the file.
         Dim JsnFil As String = HostTest.TempFile("Site.geojson", "{""type"": ""FeatureCollection"", ""features"": [",
                                                   "{""type"": ""Feature"", ""geometry"": {""type"": ""LineString"", ""coordinates"": [[-123.0, 45.0], [-123.0, 45.01]]}, ""properties"": {}},",
                                                   "{""type"": ""Feature"", ""geometry"": {""type"": ""Point"", ""coordinates"": [-123.0, 45.0]}, ""properties"": {""kind"": ""Gate""}},",
-                                                  "{""type"": ""Feature"", ""geometry"": {""type"": ""Polygon"", ""coordinates"": [[[-123.0, 45.0], [-122.99, 45.0], [-122.99, 45.01], [-123.0, 45.0]]]}}]}")
+                                                  "{""type"": ""Feature"", ""geometry"": {""type"": ""Polygon"", ""coordinates"": [[[-123.0, 45.0], [-122.99, 45.0], [-122.99, 45.01], [-123.0, 45.0]]]}, ""properties"": null}]}")
         ImportFile(JsnFil)
         Using Trn = Db().TransactionManager.StartTransaction()
             Assert.Equal({2, 3}, Entities(Of Polyline)(Trn).Select(Function(P) P.NumberOfVertices).OrderBy(Function(N) N))

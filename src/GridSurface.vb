@@ -714,6 +714,7 @@ Public Class GridSurface
                         _DatTim = System.IO.Directory.GetLastWriteTime(RelNam)
                         If LoadFile(RelNam) Then
                             _LnkFil = RelNam
+                            _CurNam = KeyNam.Extract("[", "]")
                             _ValSur = True
                         End If
                     End If

@@ -390,7 +390,9 @@ Public Class SurTests
         MakeTin("ManA", "0,0,10", "10,0,10", "10,10,20", "0,10,20")
         MakeTin("ManB", "0,0,1", "10,0,1", "10,10,2", "0,10,2", "5,5,3")
         Dim FilNam As String = TempName("ManB.ts")
-        Dim Rows As String = Nothing, Stats As Integer, Left As Integer
+        Dim GrdNam As String = TempName("ManG.asc")
+        IO.File.WriteAllLines(GrdNam, {"ncols 2", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "1 2", "3 4"})
+        Dim Rows As String = Nothing, Stats As Integer, Left As Integer, LnkNam As String = Nothing
         Dim Msgs = HostTest.WhileShown(Of SurManager)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurManager()),
             Sub(Frm)
@@ -400,6 +402,10 @@ Public Class SurTests
                 HostFileDialog.FileDialogAnswered(Sub() Frm.SurExp.PerformClick(), FilNam)
                 HostFileDialog.FileDialogAnswered(Sub() Frm.SurDel.PerformClick())
                 Left = Frm.SurGrd.Rows.Count
+                ' A grid file attached (linked) shows the name it is listed by.
+                HostFileDialog.FileDialogAnswered(Sub() Frm.SurAtt.PerformClick(), GrdNam)
+                Frm.SurGrd.CurrentCell = Frm.SurGrd.Item(0, 1)
+                LnkNam = Frm.PrpGrd.Rows(0).Cells(0).Value & " " & Frm.PrpGrd.Rows(0).Cells(1).Value
             End Sub)
         Assert.Equal("ManA TIN Drawing;ManB TIN Drawing", Rows)
         Assert.True(Stats > 0)
@@ -410,6 +416,7 @@ Public Class SurTests
         ' Remove asks first; the answer is Yes.
         Assert.Equal(1, Left)
         Assert.False(Surfaces.GetNameDict().ContainsKey("ManB"))
+        Assert.Equal("SurfaceName ManG", LnkNam)
     End Sub
 
     <Fact>

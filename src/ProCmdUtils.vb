@@ -130,17 +130,17 @@ Module ProCmdUtils
 
                                     Using pTrans As Transaction = ActDbs.TransactionManager.StartTransaction
 
+                                        Dim pExtDat As New Extents3d
                                         For Each ObjId As ObjectId In pSelRes.Value.GetObjectIds
 
                                             Dim aryPts As New List(Of Point2d)
-                                            Dim pExtDat As New Extents3d
                                             ' The profile's vertices, X as station and Y as
                                             ' elevation, its layer as name and its colour shown.
                                             Dim pEntPrf As Entity = ObjId.GetObject(OpenMode.ForRead)
                                             For Each pPntPrf As Point3d In SupExtEntity.Points(pEntPrf, 0)
                                                 aryPts.Add(New Point2d(pPntPrf.X, pPntPrf.Y))
                                             Next pPntPrf
-                                            pExtDat = pEntPrf.GeometricExtents
+                                            pExtDat.AddExtents(pEntPrf.GeometricExtents)
 
                                             ' At least three points are needed; otherwise the
                                             ' object is reported and skipped.

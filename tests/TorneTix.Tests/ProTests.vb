@@ -219,22 +219,27 @@ Public Class ProTests
     Public Sub ProExpFilWritesADrawingWithTheProfileOnItsLayerAndFramed()
         HostTest.NewDrawing()
         Dim Id As ObjectId = ProfileLine()
+        ' A second profile further along, on layer 0, picked after the first.
+        Dim Pln2 As New Polyline()
+        Pln2.AddVertexAt(0, New Point2d(90, 101), 0, 0, 0) : Pln2.AddVertexAt(1, New Point2d(120, 104), 0, 0, 0) : Pln2.AddVertexAt(2, New Point2d(150, 102), 0, 0, 0)
+        Dim Id2 As ObjectId = CadHost.HostCommands.AddToModelSpace(Pln2)
         Dim FilNam As String = HostTest.TempFile("profile.dwg")
-        HostTest.Answer("Type", "dWg", "Extents", "Yes", "Proceed", Id.Handle.ToString())
+        HostTest.Answer("Type", "dWg", "Extents", "Yes", "Proceed", Id.Handle.ToString() & " " & Id2.Handle.ToString())
         HostFileDialog.FileDialogAnswered(Sub() ProCmdUtils.ExportFile(), FilNam)
         Using OutDb As New Database(False, True)
             OutDb.ReadDwgFile(FilNam, IO.FileShare.Read, True, "")
             Using Trn = OutDb.TransactionManager.StartTransaction()
                 Dim Ms As BlockTableRecord = Trn.GetObject(SymbolUtilityServices.GetBlockModelSpaceId(OutDb), OpenMode.ForRead)
                 Dim Ents = Ms.Cast(Of ObjectId).Select(Function(I) CType(Trn.GetObject(I, OpenMode.ForRead), Entity)).ToList()
-                Dim Pln As Polyline = Ents.OfType(Of Polyline).Single()
+                Dim Pln As Polyline = Ents.OfType(Of Polyline).First()
                 Assert.Equal("Existing", Pln.Layer)
                 Assert.Equal(New Point2d(50, 105), Pln.GetPoint2dAt(1))
                 Dim Lay As LayerTableRecord = Trn.GetObject(Pln.LayerId, OpenMode.ForRead)
                 Assert.Equal(3, CInt(Lay.Color.ColorIndex))
-                ' The frame: four lines round the profile's extents.
+                ' The frame: four lines round both profiles' extents.
                 Assert.Equal(4, Ents.OfType(Of Line).Count())
                 Assert.Contains(Ents.OfType(Of Line), Function(L) L.StartPoint = New Point3d(0, 100, 0) AndAlso L.EndPoint = New Point3d(0, 105, 0))
+                Assert.Contains(Ents.OfType(Of Line), Function(L) L.StartPoint = New Point3d(150, 105, 0) AndAlso L.EndPoint = New Point3d(150, 100, 0))
             End Using
         End Using
     End Sub

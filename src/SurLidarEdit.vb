@@ -469,7 +469,7 @@ Public Class SurLidarEdit
                         Dim REC As LidarPoint = KVP.Value
                         ' The field order X,Y,Z,I,C,R,G,B must match the "-iparse xyzicRGB"
                         ' argument passed to the packer.
-                        STR.WriteLine(String.Format("{0},{1},{2},{3},{4},{5},{6},{7}", _
+                        STR.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1},{2},{3},{4},{5},{6},{7}", _
                                                     REC.X, REC.Y, REC.Z, REC.I, REC.C, REC.R, REC.G, REC.B))
                     Next
                     STR.Close()

@@ -287,6 +287,7 @@ Public Class SurLidTests
         HostTest.NewDrawing()
         ' A file the project writes (no colour), or one written elsewhere with white 16-bit colours.
         Dim LasNam As String = If(rgb = 0, WriteLas("Edit.las", Sample), WriteLasRgb("EditRgb.las", CUShort(rgb), Sample))
+        Dim SavNam As String = TempName("Edit-Sav.las")
         Dim Pal As New IntelliCAD.Windows.PaletteSet("SurLidEdt", New Guid("A515518E-6847-4603-9422-6DA10870940E"))
         Dim LidCtl As New SurLidarEdit()
         Pal.Add("SurLidEdt", LidCtl)
@@ -304,10 +305,20 @@ Public Class SurLidTests
             HostTest.Answer("-1,-1", "11,11")
             LidCtl.TbrRec.PerformClick()
             Stats = LidCtl.StaLbl.Text
+            ' Saved where the decimal separator is a comma.
+            Dim Cul As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Try
+                HostFileDialog.FileDialogAnswered(Sub() LidCtl.TbrSav.PerformClick(), SavNam)
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = Cul
+            End Try
         Finally
             Pal.Visible = False
         End Try
         Assert.Equal("Showing (5) of (6) Points", Stats)
+        ' The saved file holds each point with its coordinates.
+        Assert.Equal(Sample.Select(Function(P) P.X & "," & P.Y & "," & P.Z).OrderBy(Function(S) S), ReadLas(SavNam).Select(Function(P) P.X & "," & P.Y & "," & P.Z).OrderBy(Function(S) S))
         Dim Pts = Ents(Of DBPoint)()
         Assert.Equal({"02", "02", "09", "09", "09"}, Pts.Select(Function(P) P.Layer).OrderBy(Function(L) L).ToArray())
         Assert.True(Pts.All(Function(P) P.XData IsNot Nothing))

@@ -463,11 +463,15 @@ Public Class ShapeFile
                     ptsZLst.Add(_ShpRed.ReadDouble)
                 Next
 
-                'Get M
-                _ShpRed.BaseStream.Seek(16, SeekOrigin.Current)
-                For PntInd As Integer = 0 To numPnt - 1
-                    ptsMLst.Add(_ShpRed.ReadDouble())
-                Next
+                'Get M (optional: a record that ends after its Z values has none)
+                If _ShpRed.BaseStream.Position - _PosLst(RecInd) + 4 < _ConLst(RecInd) Then
+                    _ShpRed.BaseStream.Seek(16, SeekOrigin.Current)
+                    For PntInd As Integer = 0 To numPnt - 1
+                        ptsMLst.Add(_ShpRed.ReadDouble())
+                    Next
+                Else
+                    GenDouble.AddValues(ptsMLst, numPnt, 0)
+                End If
             Else
                 ' Types without Z or M get zero-filled lists so the part loop indexes them the
                 ' same way.

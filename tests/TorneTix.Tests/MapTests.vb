@@ -77,6 +77,7 @@ Public Class MapTests
         Dim DirNam As String = DrawingInTempFolder()
         CadHost.HostCommands.AddToModelSpace(New DBPoint(New Point3d(500050, 4983000, 12.5)))
         CadHost.HostCommands.AddToModelSpace(New DBPoint(New Point3d(500150, 4983100, 20)))
+        CadHost.HostCommands.AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, New Point3dCollection({New Point3d(500000, 4983000, 10), New Point3d(500100, 4983000, 11), New Point3d(500100, 4983100, 12)}), True))
         Using Trn = Db().TransactionManager.StartTransaction()
             Dim MapExp As New MapFile With {.Entities = Entities(Of Entity)(Trn)}
             MapExp.Export(IO.Path.Combine(DirNam, "Spots.shp"))
@@ -87,6 +88,11 @@ Public Class MapTests
             Shp.Open(IO.Path.Combine(DirNam, "Spots_N3.shp"))
             Assert.Equal(2UI, Shp.Count)
             Assert.Equal(New Point3d(500150, 4983100, 20), Shp.ReadPoint(1))
+        End Using
+        ' The closed line at different heights goes to a polygon Z file (no M values) and reads back with its heights.
+        Using Shp As New ShapeFile
+            Shp.Open(IO.Path.Combine(DirNam, "Spots_P3.shp"))
+            Assert.Equal({10.0, 11.0, 12.0, 10.0}, Shp.ReadPoints(0).Single().Select(Function(P) P.Z))
         End Using
     End Sub
 

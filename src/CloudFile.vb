@@ -906,13 +906,13 @@ Public Class CloudFile
             txtWrt.WriteLine("X,Y,Z")
             For datInd As Integer = 0 To _DatLst.Count - 1
               Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
-              txtWrt.WriteLine("{0},{1},{2}", datRec.X, datRec.Y, datRec.Z)
+              txtWrt.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", datRec.X, datRec.Y, datRec.Z))
             Next
           Else 'Has Classification
             txtWrt.WriteLine("X,Y,Z,Class")
             For datInd As Integer = 0 To _DatLst.Count - 1
               Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
-              txtWrt.WriteLine("{0},{1},{2},{3}", datRec.X, datRec.Y, datRec.Z, datRec.C)
+              txtWrt.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1},{2},{3}", datRec.X, datRec.Y, datRec.Z, datRec.C))
             Next
           End If
           txtWrt.Close()
@@ -1062,7 +1062,7 @@ Public Class CloudFile
           If Me._HasCol = False Then 'No Color - No R, G, B
             For datInd As Integer = 0 To Me._DatLst.Count - 1
               Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
-              txtWrt.WriteLine("{0} {1} {2}", datRec.X, datRec.Y, datRec.Z)
+              txtWrt.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0} {1} {2}", datRec.X, datRec.Y, datRec.Z))
             Next
           Else 'Color - R,G,B
             For datInd As Integer = 0 To Me._DatLst.Count - 1
@@ -1070,7 +1070,7 @@ Public Class CloudFile
               ' Packs R, G and B into one integer in the layout the PCD reader unpacks: 255, 128,
               ' 0 gives &HFF8000 = 16744448.
               Dim RGB As Integer = (CInt(datRec.R) << 16) Or (CInt(datRec.G) << 8) Or (CInt(datRec.B) << 0)
-              txtWrt.WriteLine("{0} {1} {2} {3}", datRec.X, datRec.Y, datRec.Z, RGB)
+              txtWrt.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0} {1} {2} {3}", datRec.X, datRec.Y, datRec.Z, RGB))
             Next
           End If
           txtWrt.Close()
@@ -1083,7 +1083,7 @@ Public Class CloudFile
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
             ' Seven fields in the order the PTS reader takes them, after the count on the first
             ' line.
-            txtWrt.WriteLine("{0} {1} {2} {3} {4} {5} {6}", datRec.X, datRec.Y, datRec.Z, datRec.C, datRec.R, datRec.G, datRec.B)
+            txtWrt.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0} {1} {2} {3} {4} {5} {6}", datRec.X, datRec.Y, datRec.Z, datRec.C, datRec.R, datRec.G, datRec.B))
           Next
           txtWrt.Close()
         End Using
@@ -1093,7 +1093,7 @@ Public Class CloudFile
           'Use Simple X-Y-Z (Excel compatible)
           For datInd As Integer = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
-            txtWrt.WriteLine("{0} {1} {2}", datRec.X, datRec.Y, datRec.Z)
+            txtWrt.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0} {1} {2}", datRec.X, datRec.Y, datRec.Z))
           Next
           txtWrt.Close()
         End Using
@@ -1102,7 +1102,7 @@ Public Class CloudFile
         Using txtWrt As New IO.StreamWriter(FilNam, False, System.Text.Encoding.ASCII)
           For datInd As Integer = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
-            txtWrt.WriteLine("{0},{1},{2},{3}", datRec.X, datRec.Y, datRec.Z, datRec.C) 'Classification Value
+            txtWrt.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1},{2},{3}", datRec.X, datRec.Y, datRec.Z, datRec.C)) 'Classification Value
           Next
           txtWrt.Close()
         End Using
@@ -1111,7 +1111,7 @@ Public Class CloudFile
         Using txtWrt As New IO.StreamWriter(FilNam, False, System.Text.Encoding.ASCII)
           For datInd As Integer = 0 To _DatLst.Count - 1
             Dim datRec As CloudSupport.CloudPoint = _DatLst(datInd)
-            txtWrt.WriteLine("{0},{1},{2},{3}", datRec.X, datRec.Y, datRec.Z, datRec.I) 'Intensity Value
+            txtWrt.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1},{2},{3}", datRec.X, datRec.Y, datRec.Z, datRec.I)) 'Intensity Value
           Next
           txtWrt.Close()
         End Using

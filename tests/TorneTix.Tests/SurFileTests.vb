@@ -116,7 +116,13 @@ Public Class SurFileTests
     <InlineData(".mpb", 0)>
     <InlineData(".cl3", 0)>
     <InlineData(".las", 0)>
-    Public Sub APointCloudWrittenInEachExportFormatReadsBackTheSame(ext As String, Optional count As Integer = 3)
+    <InlineData(".csv", 3, "de-DE")>
+    <InlineData(".xyz", 3, "de-DE")>
+    <InlineData(".xyzc", 3, "de-DE")>
+    <InlineData(".xyzi", 3, "de-DE")>
+    <InlineData(".pts", 3, "de-DE")>
+    <InlineData(".pcd", 3, "de-DE")>
+    Public Sub APointCloudWrittenInEachExportFormatReadsBackTheSame(ext As String, Optional count As Integer = 3, Optional culture As String = "")
         HostTest.NewDrawing()
         Dim FilNam As String = IO.Path.Combine(IO.Path.GetTempPath(), "SurFileTests", "Cloud" & count & ext)
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FilNam))
@@ -124,14 +130,21 @@ Public Class SurFileTests
         Dim Pts As New List(Of CloudSupport.CloudPoint) From {New CloudSupport.CloudPoint(2, 2000.25, 1000.5, 10.75), New CloudSupport.CloudPoint(6, 2010, 1020, 30), New CloudSupport.CloudPoint(2, 2005, 1010.25, 12)}
         ' An empty cloud (count 0), as all points filtered away leave it, writes a file with no points.
         Pts = Pts.Take(count).ToList()
-        Using Cld As New CloudFile
-            Cld.AddList(Pts)
-            Assert.True(Cld.Export(FilNam))
-        End Using
-        Using Back As New CloudFile
-            Back.Import(FilNam)
-            Assert.Equal(Pts.Select(Function(P) New Point3d(P.X, P.Y, P.Z).ToString()).OrderBy(Function(S) S), Back.Points.Select(Function(P) P.ToString()).OrderBy(Function(S) S))
-        End Using
+        ' Written and read back on a machine whose decimal separator is a comma, when a culture is given.
+        Dim OldCul As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        If culture <> "" Then Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(culture)
+        Try
+            Using Cld As New CloudFile
+                Cld.AddList(Pts)
+                Assert.True(Cld.Export(FilNam))
+            End Using
+            Using Back As New CloudFile
+                Back.Import(FilNam)
+                Assert.Equal(Pts.Select(Function(P) New Point3d(P.X, P.Y, P.Z).ToString()).OrderBy(Function(S) S), Back.Points.Select(Function(P) P.ToString()).OrderBy(Function(S) S))
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = OldCul
+        End Try
     End Sub
 
 End Class

@@ -111,7 +111,7 @@ Public Class GeoBoreColumns
                     ' doubles the hole name, \P starts a new line, and \H0.5x halves that doubled
                     ' height, so the elevation returns to the base height. With a label size of
                     ' 0.8 the name is 1.6 high and the elevation 0.8.
-                    Dim HedStr As String = LabFntDef & "\H2.0x;" & BorKey & "\P" & "\H0.5x" & VerSrt.ToString("F2")
+                    Dim HedStr As String = LabFntDef & "\H2.0x;" & BorKey & "\P" & "\H0.5x;" & VerSrt.ToString("F2")
                     Dim HedOid = SupExtBlockRec.AddMtext(BorBtr, HedPnt, 0, AttachmentPoint.BottomCenter, HedStr)
                     DirectCast(TR.GetObject(HedOid, OpenMode.ForWrite), MText).TextHeight = LblSiz.Tag
 

@@ -156,6 +156,9 @@ Public Class GeoTests
                                                "Line 0 100.0 100.0", "Line 0 94.0 100.0", "Line 0 94.0 100.0", "Line 0 99.5 99.5", "Line 0 97.0 97.0", "Line 0 94.0 94.0"}.OrderBy(Function(S) S).ToList(),
                      BlockParts("BORE_BH1"))
         Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            ' The header: the hole name over its collar elevation.
+            Dim Hed As BlockTableRecord = SupExtDatabase.BlockRecByName(SupExtDatabase.ActDbs, "BORE_BH1")
+            Assert.Contains("BH1" & vbCrLf & "100.00", Hed.Cast(Of ObjectId)().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of MText)().Select(Function(M) M.Text))
             Dim Refs As List(Of BlockReference) = HostTest.ModelSpaceIds().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of BlockReference)().Where(Function(R) R.Name.StartsWith("BORE_")).ToList()
             ' Placed along the row 50 apart at scale 10, the highest collar (BH1, 100) at the picked point.
             Assert.Equal(New List(Of String) From {"BORE_BH1 (0,0,0) COLUMNS", "BORE_BH2 (500,-20,0) COLUMNS", "BORE_BH3 (1000,-10,0) COLUMNS"},

@@ -484,8 +484,8 @@ Public Class GeoBoreColumns
         Next
     End Sub
     Private Sub FldDnn_Click(sender As Object, e As EventArgs) Handles FldDnn.Click
-        ' The last field cannot move further down.
-        If FldLst.SelectedIndex < (FldLst.Items.Count - 1) Then
+        ' Nothing moves with no field selected, and the last field cannot move further down.
+        If FldLst.SelectedIndex >= 0 AndAlso FldLst.SelectedIndex < (FldLst.Items.Count - 1) Then
             FldLst.Items.Insert(FldLst.SelectedIndex, FldLst.Items(FldLst.SelectedIndex + 1))
             FldLst.Items.RemoveAt(FldLst.SelectedIndex + 1)
         End If

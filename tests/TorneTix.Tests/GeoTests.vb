@@ -141,6 +141,8 @@ Public Class GeoTests
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GeoBoreColumns),
             Sub(Frm)
                 Frm.InsBor.Checked = False : Frm.ElvBar.Checked = False
+                ' Move down with no field selected moves nothing.
+                Frm.FldNon.PerformClick() : Frm.FldDnn.PerformClick()
                 Frm.FldLst.SetSelected(Frm.FldLst.Items.IndexOf("Code"), True)
                 Frm.CorAdd.PerformClick()
                 For R As Integer = 0 To Frm.SeqGrd.RowCount - 2

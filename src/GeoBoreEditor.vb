@@ -406,9 +406,8 @@ Public Class GeoBoreEditor
     ' When recalculating from a later row, the running depth and elevation carry on from the
     ' previous row's columns 3 and 4, so only rows from BegRow down change.
     If (BegRow > 0) Then TopSum = BorGrd(3, BegRow - 1).Value
-    ' The collar box must hold a number before a recalculation, since CDbl does not accept blank
-    ' text.
-    Dim BotSum As Double = CDbl(BorCol.Text)
+    ' The collar is read as Save reads it, so a blank collar box counts as 0.
+    Dim BotSum As Double = ToDouble(BorCol.Text)
     If (BegRow > 0) Then BotSum = BorGrd(4, BegRow - 1).Value
     ' The last row is the grid's new-row placeholder and is skipped. Depth adds each thickness and
     ' elevation subtracts it; with collar 100 and thicknesses 2.5 and 3, depths are 2.5 and 5.5

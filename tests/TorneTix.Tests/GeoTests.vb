@@ -236,9 +236,12 @@ Public Class GeoTests
                 Dim Msgs As List(Of String) = HostTest.WhenIdle(Of GeoBoreEditor)(
                     Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GeoBoreEditor),
                     Sub(Frm)
-                        Frm.BorNam.Text = "BH4" : Frm.BorNor.Text = "5050" : Frm.BorEas.Text = "1200" : Frm.BorCol.Text = "97"
+                        Frm.BorNam.Text = "BH4" : Frm.BorNor.Text = "5050" : Frm.BorEas.Text = "1200"
                         Frm.HdrGrd.Rows.Add("DRILLER", "Brown")
                         Frm.BorGrd.Rows.Add("TS", "Topsoil", 0.25)
+                        ' Recalculated while the collar is still blank, as a thickness entry does.
+                        Frm.BorCal.PerformClick()
+                        Frm.BorCol.Text = "97"
                         Frm.BorGrd.Rows.Add("CL", "Clay", 2.0)
                         Frm.BorCal.PerformClick()
                         Frm.BorSav.PerformClick()

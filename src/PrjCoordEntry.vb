@@ -390,13 +390,11 @@ Public Class PrjCoordEntry
             ' degrees-minutes-seconds text.
             Select Case UseEnt
                 Case 1, 3
-                    ' CDbl follows the current culture's decimal separator, so typed and picked
-                    ' values must use it too.
-                    North = CDbl(EntOne.Text)
-                    East  = CDbl(EntTwo.Text)
+                    ' TryParse follows the current culture's decimal separator, so typed and picked
+                    ' values must use it too. Text that does not read as a number adds no row.
+                    Valids = Double.TryParse(EntOne.Text, North) And Double.TryParse(EntTwo.Text, East)
                 Case 2, 4
-                    North = CDbl(EntTwo.Text)
-                    East  = CDbl(EntOne.Text)
+                    Valids = Double.TryParse(EntTwo.Text, North) And Double.TryParse(EntOne.Text, East)
                 Case 5
                     ' Dms2DD turns the text into decimal degrees, so 45 degrees 30 minutes 0
                     ' seconds is stored as 45.5, and the grid then shows 45.5000, not the typed

@@ -220,6 +220,9 @@ Public Class PrjFormTests
         HostTest.WhileShown(Of PrjCoordEntry)(
             Sub() IcApp.ShowModalDialog(New PrjCoordEntry()),
             Sub(Frm)
+                ' Text that does not read as a number adds no row.
+                Frm.EntOne.Text = "4S" : Frm.EntTwo.Text = "-123"
+                Frm.PrcEnt.PerformClick()
                 ' Latitude and longitude in decimal degrees, then in degrees, minutes and seconds.
                 Frm.EntOne.Text = "45" : Frm.EntTwo.Text = "-123"
                 Frm.PrcEnt.PerformClick()
@@ -232,6 +235,7 @@ Public Class PrjFormTests
             End Sub)
         AssertHas("^LL84 45\.0000 -123\.0000 UTM84-10N 4982950\.4\d+ 500000\.0000$", RowTxt(0))
         AssertHas("^LL84 45\.0081 -123\.0000 UTM84-10N 498385\d\.\d+ 500000\.0000$", RowTxt(1))
+        Assert.Equal(2, RowTxt.Count)
     End Sub
 
     ''' <summary>Saves a drawing holding a line, assigned the system when one is given; returns its file name.</summary>

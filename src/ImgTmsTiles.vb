@@ -361,8 +361,9 @@ Public Class ImgTmsTiles
 		TileGenerate()
 	End Sub
 	Private Sub GenImg_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GenImg.Click
+		If File.Exists(TmpFil) = True Then File.Delete(TmpFil)
 		TileGenerate()
-		ImgIns.Enabled = True
+		ImgIns.Enabled = File.Exists(TmpFil)
 	End Sub
 	Private Sub ZomLev_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ZomLev.SelectedIndexChanged
 		If Me.IsInit = True Then Exit Sub

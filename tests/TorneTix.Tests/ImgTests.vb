@@ -177,7 +177,7 @@ Public Class ImgTests
         NewDrawingIn("UTM84-10N")
         Dim DirNam As String = DrawingInTempFolder()
         Dim SrvObj = StartServer(Nothing, Nothing, Nothing)
-        Dim TilTxt As String = ""
+        Dim TilTxt As String = "", InsOff As Boolean = False
         Try
             DotNetSupp.GenRegistry.RegPutValue("MapWorks", "AppGenSet", "WebFol", IO.Path.Combine(DirNam, "Cache"))
             For Each KeyVal As String() In {({"SrvKey", "Stand-in"}), ({"SrvCod", "TST"}), ({"SrvUrl", SrvObj.BaseUrl & "tms/[z]/[y]/[x].png"}),
@@ -193,6 +193,9 @@ Public Class ImgTests
                     End Using
                 End Sub,
                 Sub(Frm)
+                    ' Generate with no window picked makes no image to insert.
+                    Frm.GenImg.PerformClick()
+                    InsOff = Not Frm.ImgIns.Enabled
                     ' A 2 km window near latitude 45 on the zone's central meridian, at zoom 10: one tile.
                     HostTest.Answer("499000,4982000", "501000,4984000")
                     Frm.WinPik.PerformClick()
@@ -204,6 +207,7 @@ Public Class ImgTests
         Finally
             SrvObj.Stop()
         End Try
+        Assert.True(InsOff)
         Assert.Equal("TST 1 Rows, 1 Columns, 1 Tiles", TilTxt)
         ' Tile 162/368 of zoom 10 spans longitudes -123.047 to -122.695 and latitudes 44.840 to 45.089.
         Dim TilCrn As List(Of Point3d) = Project.FromLatLon(Project.TileExtents(368, 162, 10), -1)

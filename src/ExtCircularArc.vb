@@ -370,10 +370,10 @@ Public Module ExtCircularArc
                 RadLst.Add(CirArcTmp.Radius)
             Next
 
-            Dim ArcCnt As Double = GenInteger.ToDouble(ArcLst.Count)
-            Dim YAvg As Double = YAvgTmp / ArcCnt
-            Dim XAvg As Double = XAvgTmp / ArcCnt
-            Dim ZAvg As Double = ZAvgTmp / ArcCnt
+            Dim WgtSum As Double = WgtLst.GetRange(0, ArcLst.Count).Sum()
+            Dim YAvg As Double = YAvgTmp / WgtSum
+            Dim XAvg As Double = XAvgTmp / WgtSum
+            Dim ZAvg As Double = ZAvgTmp / WgtSum
             Dim NewCen As New Point3d(XAvg, YAvg, ZAvg)
             Dim RadAvg As Double = GenDouble.Average(RadLst, WgtLst)
 
@@ -413,10 +413,10 @@ Public Module ExtCircularArc
     <System.Runtime.CompilerServices.Extension>
     Public Function To2D(ByVal CirArc As CircularArc3d) As CircularArc2d
 
-        ' Drops Z from the center and reference vector and always marks the 2D arc as
-        ' counterclockwise.
+        ' Drops Z from the center and reference vector. An arc whose normal points down runs
+        ' clockwise in plan, so its 2D arc is marked clockwise.
         Return New CircularArc2d(CirArc.Center.To2D, CirArc.Radius, CirArc.StartAngle, CirArc.EndAngle,
-                                 New Vector2d(CirArc.ReferenceVector.X, CirArc.ReferenceVector.Y), False)
+                                 New Vector2d(CirArc.ReferenceVector.X, CirArc.ReferenceVector.Y), CirArc.Normal.Z < 0)
 
     End Function
     ''' <summary>

@@ -111,7 +111,7 @@ Public Class GeoBoreColumns
                     ' doubles the hole name, \P starts a new line, and \H0.5x halves that doubled
                     ' height, so the elevation returns to the base height. With a label size of
                     ' 0.8 the name is 1.6 high and the elevation 0.8.
-                    Dim HedStr As String = LabFntDef & "\H2.0x;" & BorKey & "\P" & "\H0.5x" & VerSrt.ToString("F2")
+                    Dim HedStr As String = LabFntDef & "\H2.0x;" & BorKey & "\P" & "\H0.5x;" & VerSrt.ToString("F2")
                     Dim HedOid = SupExtBlockRec.AddMtext(BorBtr, HedPnt, 0, AttachmentPoint.BottomCenter, HedStr)
                     DirectCast(TR.GetObject(HedOid, OpenMode.ForWrite), MText).TextHeight = LblSiz.Tag
 
@@ -484,8 +484,8 @@ Public Class GeoBoreColumns
         Next
     End Sub
     Private Sub FldDnn_Click(sender As Object, e As EventArgs) Handles FldDnn.Click
-        ' The last field cannot move further down.
-        If FldLst.SelectedIndex < (FldLst.Items.Count - 1) Then
+        ' Nothing moves with no field selected, and the last field cannot move further down.
+        If FldLst.SelectedIndex >= 0 AndAlso FldLst.SelectedIndex < (FldLst.Items.Count - 1) Then
             FldLst.Items.Insert(FldLst.SelectedIndex, FldLst.Items(FldLst.SelectedIndex + 1))
             FldLst.Items.RemoveAt(FldLst.SelectedIndex + 1)
         End If

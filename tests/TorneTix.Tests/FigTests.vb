@@ -301,6 +301,11 @@ Public Class FigTests
         ' Surface elevations under the corners: 100, 110, 110, 100; their mean for every vertex.
         Near({New Point3d(0, 0, 105), New Point3d(100, 0, 105), New Point3d(100, 50, 105), New Point3d(0, 50, 105)}, Vtx(Fig))
         Assert.True(CType(Ent(Fig), Polyline3d).Closed)
+        ' Average of the surface points inside: a figure with none inside keeps its elevations.
+        Dim Sml As ObjectId = Poly3d(10, 10, 5, 40, 10, 6, 40, 40, 7)
+        HostTest.Answer(Hdl(Sml), "Surface", "Average")
+        HostTest.Echoed(Sub() FigCmdUtils.Elevations())
+        Assert.Equal({5.0, 6.0, 7.0}, Vtx(Sml).Select(Function(P) Math.Round(P.Z, 6)))
     End Sub
 
     <Theory>
@@ -623,6 +628,10 @@ Public Class FigTests
         HostTest.Answer(Hdl(Fig) & " 140,0", "Elevation", "22")
         HostTest.Echoed(Sub() FigCmdUtils.Segment())
         Near({New Point3d(0, 0, 0), New Point3d(50, 0, 10), New Point3d(170, 0, 22)}, Vtx(Fig))
+        ' A pick beyond the first vertex moves the first vertex, anchored at the second.
+        HostTest.Answer(Hdl(Fig) & " -10,0", "Elevation", "-2")
+        HostTest.Echoed(Sub() FigCmdUtils.Segment())
+        Near({New Point3d(-10, 0, -2), New Point3d(50, 0, 10), New Point3d(170, 0, 22)}, Vtx(Fig))
     End Sub
 
     <Fact>
@@ -768,6 +777,7 @@ Public Class FigTests
 
     <Theory>
     <InlineData("Distance", "40", "", 1, 40, 0, 14)>
+    <InlineData("Distance", "100", "40", 1, 40, 0, 14)>
     <InlineData("Picked", "100,25,26", "100,0", 2, 100, 25, 26)>
     <InlineData("Relative", "100,0", "25", 2, 100, 25, 25)>
     Public Sub VertexInsertAddsAVertexByDistancePickOrOffset(opt As String, ansOne As String, ansTwo As String, idx As Integer, x As Double, y As Double, z As Double)

@@ -141,6 +141,8 @@ Public Class GeoTests
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GeoBoreColumns),
             Sub(Frm)
                 Frm.InsBor.Checked = False : Frm.ElvBar.Checked = False
+                ' Move down with no field selected moves nothing.
+                Frm.FldNon.PerformClick() : Frm.FldDnn.PerformClick()
                 Frm.FldLst.SetSelected(Frm.FldLst.Items.IndexOf("Code"), True)
                 Frm.CorAdd.PerformClick()
                 For R As Integer = 0 To Frm.SeqGrd.RowCount - 2
@@ -156,6 +158,9 @@ Public Class GeoTests
                                                "Line 0 100.0 100.0", "Line 0 94.0 100.0", "Line 0 94.0 100.0", "Line 0 99.5 99.5", "Line 0 97.0 97.0", "Line 0 94.0 94.0"}.OrderBy(Function(S) S).ToList(),
                      BlockParts("BORE_BH1"))
         Using Trn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+            ' The header: the hole name over its collar elevation.
+            Dim Hed As BlockTableRecord = SupExtDatabase.BlockRecByName(SupExtDatabase.ActDbs, "BORE_BH1")
+            Assert.Contains("BH1" & vbCrLf & "100.00", Hed.Cast(Of ObjectId)().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of MText)().Select(Function(M) M.Text))
             Dim Refs As List(Of BlockReference) = HostTest.ModelSpaceIds().Select(Function(I) Trn.GetObject(I, OpenMode.ForRead)).OfType(Of BlockReference)().Where(Function(R) R.Name.StartsWith("BORE_")).ToList()
             ' Placed along the row 50 apart at scale 10, the highest collar (BH1, 100) at the picked point.
             Assert.Equal(New List(Of String) From {"BORE_BH1 (0,0,0) COLUMNS", "BORE_BH2 (500,-20,0) COLUMNS", "BORE_BH3 (1000,-10,0) COLUMNS"},
@@ -231,9 +236,12 @@ Public Class GeoTests
                 Dim Msgs As List(Of String) = HostTest.WhenIdle(Of GeoBoreEditor)(
                     Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New GeoBoreEditor),
                     Sub(Frm)
-                        Frm.BorNam.Text = "BH4" : Frm.BorNor.Text = "5050" : Frm.BorEas.Text = "1200" : Frm.BorCol.Text = "97"
+                        Frm.BorNam.Text = "BH4" : Frm.BorNor.Text = "5050" : Frm.BorEas.Text = "1200"
                         Frm.HdrGrd.Rows.Add("DRILLER", "Brown")
                         Frm.BorGrd.Rows.Add("TS", "Topsoil", 0.25)
+                        ' Recalculated while the collar is still blank, as a thickness entry does.
+                        Frm.BorCal.PerformClick()
+                        Frm.BorCol.Text = "97"
                         Frm.BorGrd.Rows.Add("CL", "Clay", 2.0)
                         Frm.BorCal.PerformClick()
                         Frm.BorSav.PerformClick()

@@ -511,12 +511,13 @@ Public Class ShapeFile
                              ShapeSupport.ShapeType.PolygonM
                             newPnts = SupExtPoint3d.Closed(newPnts, True, _ErrDis)
                     End Select
-                    If ptsMLst.Count < newPnts.Count Then
-                        ptsMLst.Add(ptsMLst(0))
-                    ElseIf ptsMLst.Count > newPnts.Count Then
-                        ptsMLst.RemoveAt(ptsMLst.Count - 1)
+                    Dim prtMLst As List(Of Double) = ptsMLst.GetRange(prtStaInd, numPrtPnt)
+                    If prtMLst.Count < newPnts.Count Then
+                        prtMLst.Add(prtMLst(0))
+                    ElseIf prtMLst.Count > newPnts.Count Then
+                        prtMLst.RemoveAt(prtMLst.Count - 1)
                     End If
-                    _MeaLst.Add(ptsMLst)
+                    _MeaLst.Add(prtMLst)
                     tmpLst.Add(newPnts)
                 End If
             Next

@@ -94,6 +94,14 @@ Public Class MapTests
             Shp.Open(IO.Path.Combine(DirNam, "Spots_P3.shp"))
             Assert.Equal({10.0, 11.0, 12.0, 10.0}, Shp.ReadPoints(0).Single().Select(Function(P) P.Z))
         End Using
+        ' A line of two parts with measures, as GDAL writes it: each part reads back its own measures.
+        Dim CsvFil As String = HostTest.TempFile("Two.csv", "WKT,KIND", """MULTILINESTRING ZM ((0 0 1 5,10 0 1 6),(20 0 1 7,30 5 1 8,40 0 1 9))"",Road")
+        SurFileTests.Gdal("ogr2ogr", "-f ""ESRI Shapefile"" -oo KEEP_GEOM_COLUMNS=NO """ & IO.Path.ChangeExtension(CsvFil, ".shp") & """ """ & CsvFil & """")
+        Using Shp As New ShapeFile
+            Shp.Open(IO.Path.ChangeExtension(CsvFil, ".shp"))
+            Assert.Equal(2, Shp.ReadPoints(0).Count)
+            Assert.Equal({"5 6", "7 8 9"}, Shp.Measures.Select(Function(M) String.Join(" ", M)))
+        End Using
     End Sub
 
     <Fact>

@@ -1251,9 +1251,8 @@ Public Module MapLabels
                         Dim AcTagVal As String = AcVals("TAGATT")
                         If AcTagVal.StartsWith(TblTyp) Then
                             ' Substring(1) treats only the first character as the prefix. TblTyp
-                            ' must therefore be one letter, and the rest of the tag must convert
-                            ' with CInt.
-                            TagVal = Max(TagVal, CInt(AcTagVal.Substring(1)))
+                            ' must therefore be one letter; a rest that is no number counts as 0.
+                            TagVal = Max(TagVal, DotNetSupp.GenStrings.ToInteger(AcTagVal.Substring(1)))
                         End If
                     End If
                 Next

@@ -130,6 +130,10 @@ Public Class LabTests
         MapLabels.LineCurveTable("L")
         HostTest.Answer("Check", "ALL")
         Assert.Contains("Duplicate Tag [L7]", HostTest.Echoed(Sub() MapLabels.LineCurveTable("L")))
+        ' A tag edited to free text does not stop the count.
+        SupExtBlockRef.SetAttributes(Tags(0), New Dictionary(Of String, String) From {{"TAGATT", "LOT"}})
+        HostTest.Answer("Status")
+        Assert.Contains("Highest Tag: 7", HostTest.Echoed(Sub() MapLabels.LineCurveTable("L")))
     End Sub
 
     <Theory>

@@ -243,11 +243,11 @@ Partial Public Class MapFile
 						Dim Spl As New List(Of String)(Cordnts.Split(" "c))
 						Dim Pnt3d As New Point3d(ToDouble(Spl(0)), ToDouble(Spl(1)), ToDouble(Spl(2)))
 						PntStr.Add(Pnt3d)
-						If IsNumeric(Cordnts.Substring(0, 1)) = False Then
+						If IsNumeric(MapFl.Item(i).Trim.Substring(0, 1)) = False Then
+							Descript = ""
 							If Spl.Count > 3 Then
-								Descript = ""
 								For j As Int32 = 3 To Spl.Count - 1
-									Descript += " " + Spl.Item(j) + " "
+									Descript += " " + Spl.Item(j)
 								Next
 								Descript = Descript.Trim
 							End If

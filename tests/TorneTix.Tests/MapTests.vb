@@ -167,6 +167,19 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub MapFilImpReadsTheBreaklinesOfAnFltWithTheirDescriptions()
+        HostTest.NewDrawing()
+        ' Each breakline starts at a line marked S; the first carries a description.
+        Dim FltFil As String = PrjTest.TempFile(".flt", String.Join(vbCrLf, "# Autodesk User Defined Breakline File", "S100 200 10 Ridge top", " 150 250 11", "S300 200 12", " 350 250 13", ""))
+        ImportFile(FltFil)
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Lins = Entities(Of Polyline3d)(Trn)
+            Assert.Equal({"Ridge top", ""}, Lins.Select(Function(P) String.Join(",", SupExtEntity.GetExtended(P, "DSMW_XDATA").Values)))
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MapFilImpReadsTheRouteTrackAndWaypointOfAGpxWithTheirNames()
         HostTest.NewDrawing()
         ' A route of two points, a track of two climbing segments and a waypoint with two links.

@@ -210,7 +210,7 @@ Partial Public Class MapFile
 			Case ".FLT"
 
 				Dim Buffer As String = File.ReadAllText(FilNam, System.Text.Encoding.ASCII)
-				Dim MapFl As New List(Of String)(Buffer.Split(vbCrLf))
+				Dim MapFl As New List(Of String)(Buffer.Split(vbLf))
 				If MapFl.Item(0).StartsWith("#") Then
 					MapFl.RemoveAt(0)
 				End If

@@ -171,11 +171,13 @@ Public Class MapTests
         HostTest.NewDrawing()
         ' Each breakline starts at a line marked S; the first carries a description. The file ends its lines with CR LF, then with LF alone.
         For Each NewLin As String In {vbCrLf, vbLf}
-            ImportFile(PrjTest.TempFile(".flt", String.Join(NewLin, "# Autodesk User Defined Breakline File", "S100 200 10 Ridge top", " 150 250 11", "S300 200 12", " 350 250 13", "")))
+            ImportFile(PrjTest.TempFile(".flt", String.Join(NewLin, "# Autodesk User Defined Breakline File", "S100 200 10 Ridge top", " -150 250 11", "S300 200 12", " 350 250 13", "")))
         Next
         Using Trn = Db().TransactionManager.StartTransaction()
             Dim Lins = Entities(Of Polyline3d)(Trn)
             Assert.Equal({"Ridge top", "", "Ridge top", ""}, Lins.Select(Function(P) String.Join(",", SupExtEntity.GetExtended(P, "DSMW_XDATA").Values)))
+            ' A vertex west of the origin stays on its breakline.
+            Assert.Equal(New Point3d(-150, 250, 11), Lins(0).EndPoint)
             Trn.Commit()
         End Using
     End Sub

@@ -125,9 +125,9 @@ Public Class PntFileText
                                 ElvStr = "0.00"
                             End If
                             DesStr = ""
-                            ' The description is read only when the row has at least 5 fields,
-                            ' whatever field number is given.
-                            If GenStrings.IsValid(DesFld.Text) AndAlso FldArr.Length >= 5 Then
+                            ' The description is read only when the row has the field given, so
+                            ' a shorter row gets none.
+                            If GenStrings.IsValid(DesFld.Text) AndAlso FldArr.Length >= CInt(DesFld.Text) Then
                                 DesStr = Trim(FldArr(DesFld.Text - 1))
                             End If
                         End If

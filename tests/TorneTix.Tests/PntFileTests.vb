@@ -100,8 +100,9 @@ Public Class PntFileTests
     <Fact>
     Public Sub PntFilTxtReadsChosenFieldsOfADelimitedFileAndSavesAPointFile()
         HostTest.NewDrawing()
-        Dim SrcNam As String = HostTest.TempFile("shots.csv", "East,North,Elev,Id,Code", "3000.5,5000.25,101.5,7,CURB", "3010,5010,102,8,IP")
+        Dim SrcNam As String = HostTest.TempFile("shots.csv", "East,North,Elev,Id,Code", "3000.5,5000.25,101.5,7,CURB", "3010,5010,102,8,IP,GATE")
         Dim OutNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(SrcNam), "shots.txt")
+        Dim Notes As New List(Of String)
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileText)(
             Sub() PntTest.Shown(New TorneTix.PntFileText),
             Sub(Frm)
@@ -112,9 +113,14 @@ Public Class PntFileTests
                 Frm.PntFld.Text = "4" : Frm.NorFld.Text = "2" : Frm.EasFld.Text = "1" : Frm.ElvFld.Text = "3" : Frm.DesFld.Text = "5"
                 Frm.Process.PerformClick()
                 HostFileDialog.FileDialogAnswered(Sub() Frm.Save.PerformClick(), OutNam)
+                ' A description field past the end of a shorter row gives that row no description.
+                Frm.DesFld.Text = "6"
+                Frm.Process.PerformClick()
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.ResGrd.Rows : Notes.Add(CStr(Row.Cells(4).Value)) : Next
             End Sub)
         Assert.Empty(Msgs)
         Assert.Equal({"7,5000.25,3000.5,101.5,CURB", "8,5010,3010,102,IP"}, IO.File.ReadAllLines(OutNam))
+        Assert.Equal({"", "GATE"}, Notes)
     End Sub
 
     <Theory>

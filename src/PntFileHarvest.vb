@@ -180,6 +180,8 @@ Public Class PntFileHarvest
               Case Else
                 If PntRec.Extended.ContainsKey(Fld) Then Val = PntRec.Extended.Item(Fld).Replace("""", "'")
             End Select
+            ' A value holding a comma is quoted to stay one column; it holds no double quote now.
+            If InStr(Val, ",") > 0 Then Val = InQuotes(Val, """")
             Rec += CStr(IIf(Rec.Length > 0, ",", "")) + Val
           Next Fld
           sw.WriteLine(Rec)

@@ -150,7 +150,7 @@ Public Class PntFileTests
     <Fact>
     Public Sub PntFilHarCollectsThePointsOfTheDrawingsAndPointFilesOfAFolderIntoACsv()
         PntTest.DrawingWith("1,100,200,10,IP", "2,110,210,11,TREE")
-        Dim TxtNam As String = HostTest.TempFile("more.txt", "5,500,600,50,MH")
+        Dim TxtNam As String = HostTest.TempFile("more.txt", "5,500,600,50,MH,NE")
         Dim Fol As String = IO.Path.GetDirectoryName(TxtNam)
         IntelliCAD.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Database.SaveAs(IO.Path.Combine(Fol, "site.dwg"), Teigha.DatabaseServices.DwgVersion.Current)
         HostTest.NewDrawing()
@@ -170,7 +170,7 @@ Public Class PntFileTests
         Dim Lins As String() = IO.File.ReadAllLines(OutNam)
         Assert.Equal("Point,Northing,Easting,Elevation,RawDescription,FullDescription,FILEPATH,FILENAME,FILECODE", Lins(0))
         Assert.Equal({"1,100,200,10,IP,IP,'" & Fol & "','site.dwg',''", "2,110,210,11,TREE,TREE,'" & Fol & "','site.dwg',''",
-                      "5,500,600,50,MH,MH,'" & Fol & "','more.txt',''"}, Lins.Skip(1).OrderBy(Function(L) L))
+                      "5,500,600,50,""MH,NE"",""MH,NE"",'" & Fol & "','more.txt',''"}, Lins.Skip(1).OrderBy(Function(L) L))
     End Sub
 
     <Theory>

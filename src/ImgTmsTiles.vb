@@ -203,6 +203,8 @@ Public Class ImgTmsTiles
 	Private Sub ZoomReset()
 		ZomLev.SelectedIndex = -1
 		ZomLev.Items.Clear()
+		' A new configuration clears the zoom range, which leaves no levels to choose.
+		If GenStrings.IsValid(ZomMin.Text) = False OrElse GenStrings.IsValid(ZomMax.Text) = False Then Exit Sub
 
 		Dim MinVal As Integer = CInt(ZomMin.Text)
 		Dim MaxVal As Integer = CInt(ZomMax.Text)

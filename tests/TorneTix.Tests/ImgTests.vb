@@ -223,6 +223,25 @@ Public Class ImgTests
     End Sub
 
     <Fact>
+    Public Sub ImgTmsTilNewConfigLeavesNoZoomLevelsToChoose()
+        NewDrawingIn("UTM84-10N")
+        Dim LevCnt As Integer = -1
+        HostTest.WhileShown(Of ImgTmsTiles)(
+            Sub()
+                Using Frm As New ImgTmsTiles()
+                    IcApp.ShowModalDialog(Frm)
+                End Using
+            End Sub,
+            Sub(Frm)
+                Frm.TabCon.SelectedIndex = 1
+                Frm.TmsNew.PerformClick()
+                Frm.TabCon.SelectedIndex = 0
+                LevCnt = Frm.ZomLev.Items.Count
+            End Sub)
+        Assert.Equal(0, LevCnt)
+    End Sub
+
+    <Fact>
     Public Sub ImgWmsGetRequestsTheMapOfTheWindowAndInsertsItThere()
         NewDrawingIn("UTM84-10N")
         Dim DirNam As String = DrawingInTempFolder()

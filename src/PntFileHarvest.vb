@@ -39,9 +39,9 @@ Public Class PntFileHarvest
         If GenStrings.IsValid(TopFol.Text) Then
           For Each Crit As String In ExtLst.CheckedItems
             ' Takes the wildcard from the trailing "(*.ext)" of the list text, so every entry must
-            ' end that way with a three-letter extension. For example, "CAD Drawings (*.dwg)"
-            ' gives "*.dwg".
-            Dim Ext = Crit.Substring(Crit.Length - 6, 5)
+            ' end that way. For example, "CAD Drawings (*.dwg)" gives "*.dwg" and "(*.xlsx)"
+            ' gives "*.xlsx".
+            Dim Ext = Crit.Substring(Crit.LastIndexOf("(") + 1).TrimEnd(")"c)
             Dim FilArr = Directory.GetFiles(TopFol.Text, Ext, SearchOption.AllDirectories)
             Paths.AddRange(FilArr)
           Next Crit

@@ -152,6 +152,7 @@ Public Class PntFileTests
         PntTest.DrawingWith("1,100,200,10,IP", "2,110,210,11,TREE")
         Dim TxtNam As String = HostTest.TempFile("more.txt", "5,500,600,50,MH,NE")
         Dim Fol As String = IO.Path.GetDirectoryName(TxtNam)
+        TorneTix.PointSupport.PntFileWrite(IO.Path.Combine(Fol, "book.xlsx"), TorneTix.PointSupport.PntFileRead(HostTest.TempFile("book.txt", "6,600,700,60,LP")))
         IntelliCAD.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Database.SaveAs(IO.Path.Combine(Fol, "site.dwg"), Teigha.DatabaseServices.DwgVersion.Current)
         HostTest.NewDrawing()
         Dim OutNam As String = IO.Path.Combine(Fol, "harvest.csv")
@@ -162,6 +163,7 @@ Public Class PntFileTests
                 Frm.TopFol.Text = Fol
                 Frm.ExtLst.SetItemChecked(Frm.ExtLst.Items.IndexOf("CAD Drawings (*.dwg)"), True)
                 Frm.ExtLst.SetItemChecked(Frm.ExtLst.Items.IndexOf("ASCII Text File (*.txt)"), True)
+                Frm.ExtLst.SetItemChecked(Frm.ExtLst.Items.IndexOf("Microsoft Excel OpenXML Spreadsheet (*.xlsx)"), True)
                 Frm.TarCsv.Checked = True : Frm.TarRun.Checked = False
                 Frm.TarFil.Text = OutNam
                 Frm.Accept.PerformClick()
@@ -170,7 +172,8 @@ Public Class PntFileTests
         Dim Lins As String() = IO.File.ReadAllLines(OutNam)
         Assert.Equal("Point,Northing,Easting,Elevation,RawDescription,FullDescription,FILEPATH,FILENAME,FILECODE", Lins(0))
         Assert.Equal({"1,100,200,10,IP,IP,'" & Fol & "','site.dwg',''", "2,110,210,11,TREE,TREE,'" & Fol & "','site.dwg',''",
-                      "5,500,600,50,""MH,NE"",""MH,NE"",'" & Fol & "','more.txt',''"}, Lins.Skip(1).OrderBy(Function(L) L))
+                      "5,500,600,50,""MH,NE"",""MH,NE"",'" & Fol & "','more.txt',''",
+                      "6,600,700,60,LP,LP,'" & Fol & "','book.xlsx',''"}, Lins.Skip(1).OrderBy(Function(L) L))
     End Sub
 
     <Theory>

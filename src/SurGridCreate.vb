@@ -210,7 +210,7 @@ Public Class SurGridCreate
                             GenSystem.DoEvents()
                         End If
 
-                        GrdHed.DesStr = "[" & LayNam & "] " & GrdDes.Text
+                        DemGrd.Description = "[" & LayNam & "] " & GrdDes.Text
 
                         Dim SavFlg As Boolean = False
                         If MulExt.Checked Then

@@ -620,6 +620,24 @@ Public Class SurTests
         Assert.True(Grd.LoadGrid("GRD[GrdMak]EMB"))
         ' The centre of the plane, by either method (the inverse distances there are symmetric).
         Assert.Equal(15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
+        ' Per layer: the points on layer Topo make grid Topo, described by its layer and the text.
+        Using Trn = HostTest.Db.TransactionManager.StartTransaction()
+            SupExtDatabase.LayerAdd(SupExtDatabase.ActDbs, "Topo")
+            For Each Id In HostTest.ModelSpaceIds() : CType(Trn.GetObject(Id, OpenMode.ForWrite), Entity).Layer = "Topo" : Next
+            Trn.Commit()
+        End Using
+        Msgs = HostTest.WhileShown(Of SurGridCreate)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridCreate()),
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.MulPag
+                Frm.LayLst.SetItemChecked(Frm.LayLst.Items.IndexOf("Topo"), True)
+                Frm.MulDwg.Checked = True : Frm.GrdDes.Text = "Plane"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Grd = New GridSurface()
+        Assert.True(Grd.LoadGrid("GRD[Topo]EMB"))
+        Assert.Equal("[Topo] Plane", Grd.Description)
     End Sub
 
     <Fact>

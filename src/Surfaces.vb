@@ -508,8 +508,8 @@ Public Module Surfaces
 						If NamSrt.ContainsKey(ActNam) Then
 							'' this name is used more than once in the drawing
 							Dim DupNam As String = GenDateTime.DateTimeKey(Nothing)
-							MwkNam = MwkNam.Replace(ActNam, DupNam)
-							MwkEnt.Key = MwkNam
+							MwkNam = MwkNam.Replace("[" & ActNam & "]", "[" & DupNam & "]")
+							MwkDic.SetName(MwkEnt.Key, MwkNam)
 							ActNam = DupNam
 							NamDup = True
 						End If

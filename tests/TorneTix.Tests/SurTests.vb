@@ -417,6 +417,13 @@ Public Class SurTests
         Assert.Equal(1, Left)
         Assert.False(Surfaces.GetNameDict().ContainsKey("ManB"))
         Assert.Equal("SurfaceName ManG", LnkNam)
+        ' A grid named as the TIN but for case is listed by a new name, under which the drawing holds it.
+        Using Trn = HostTest.Db.TransactionManager.StartTransaction()
+            Surfaces.ImportGrid(GrdNam, "mana")
+            Dim DupNam As String = Surfaces.GetNameDict().Keys.Single(Function(K) K <> "ManA" AndAlso K <> "ManG")
+            Assert.Equal("GRD[" & DupNam & "]EMB", Surfaces.KeyName(DupNam))
+            Trn.Commit()
+        End Using
     End Sub
 
     <Fact>

@@ -1144,7 +1144,7 @@ Public Module Surfaces
 					If MwkEnt.Key.ToString.Equals(ActKey) Then
 						Dim SurKey As String = MwkEnt.Key.ToString
 						Dim SurOid As ObjectId = MwkEnt.Value
-                        Dim NewKey As String = SurKey.Replace(OldNam, NewNam)
+                        Dim NewKey As String = SurKey.Replace("[" & STRINGAPI.Extract(SurKey, "[", "]") & "]", "[" & NewNam & "]")
                         ' SetName keeps the same ObjectId under the new key; only the key text
                         ' changes.
                         MwkDic.SetName(SurKey, NewKey)

@@ -422,6 +422,9 @@ Public Class SurTests
             Surfaces.ImportGrid(GrdNam, "mana")
             Dim DupNam As String = Surfaces.GetNameDict().Keys.Single(Function(K) K <> "ManA" AndAlso K <> "ManG")
             Assert.Equal("GRD[" & DupNam & "]EMB", Surfaces.KeyName(DupNam))
+            ' A name that is a letter of the key's prefix renames just the name.
+            Assert.True(Surfaces.Rename("ManA", "T") AndAlso Surfaces.Rename("T", "Top"))
+            Assert.Equal("TIN[Top]EMB", Surfaces.KeyName("Top"))
             Trn.Commit()
         End Using
     End Sub

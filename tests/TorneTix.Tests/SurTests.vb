@@ -621,13 +621,14 @@ Public Class SurTests
                 Frm.CelSiz.Text = "5"
                 Frm.AppBnd.Checked = False : Frm.AppBrk.Checked = False
                 Frm.SngDwg.Checked = True
-                Frm.SngNam.Text = "GrdMak"
+                Frm.SngNam.Text = "GrdMak" : Frm.GrdDes.Text = "Plane"
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
         Assert.Equal("(9) Points Extracted", SrcTxt)
         Dim Grd As New GridSurface()
         Assert.True(Grd.LoadGrid("GRD[GrdMak]EMB"))
+        Assert.Equal("Plane", Grd.Description)
         ' The centre of the plane, by either method (the inverse distances there are symmetric).
         Assert.Equal(15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
         ' Per layer: the points on layer Topo make grid Topo, described by its layer and the text.

@@ -912,8 +912,8 @@ Public Class TinFile
                                     VerBdr = TtmIO.ReadInt16
                             End Select
                             Dim StpEdg As New TinEdge
-                            StpEdg.Id1 = CUInt(VerAdr)
-                            StpEdg.Id2 = CUInt(VerBdr)
+                            StpEdg.Id1 = CUInt(VerAdr - 1)    '1 -> 0
+                            StpEdg.Id2 = CUInt(VerBdr - 1)
                             _EdgLst.Add(StpEdg)
                         Next
                         'Position for Position Record

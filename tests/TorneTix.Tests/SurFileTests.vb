@@ -31,6 +31,9 @@ Public Class SurFileTests
         ' The same triangles, by their corners.
         Dim Tri = Function(Lst As List(Of Point3d), T As TinSupport.TinTriangle) String.Join("|", {Lst(CInt(T.Id1)), Lst(CInt(T.Id2)), Lst(CInt(T.Id3))}.Select(Function(P) P.ToString()).OrderBy(Function(S) S))
         Assert.Equal(Org.GetTriangleIds().Select(Function(T) Tri(Org.Points, T)).OrderBy(Function(S) S), Back.Triangles.Select(Function(T) Tri(Back.Points, T)).OrderBy(Function(S) S))
+        ' The same edges, by their ends, in the formats that carry them.
+        Dim Edg = Function(Lst As List(Of Point3d), E As TinSupport.TinEdge) String.Join("|", {Lst(CInt(E.Id1)), Lst(CInt(E.Id2))}.Select(Function(P) P.ToString()).OrderBy(Function(S) S))
+        If ext = ".net" OrElse ext = ".ttm" Then Assert.Equal(Org.GetEdges().Select(Function(E) Edg(Org.Points, E)).OrderBy(Function(S) S), Back.Edges.Select(Function(E) Edg(Back.Points, E)).OrderBy(Function(S) S))
     End Sub
 
     <Theory>

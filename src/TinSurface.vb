@@ -1354,15 +1354,14 @@ Public Class TinSurface
         End If
     End Function
     ''' <summary>
-    ''' AddPoint grows the current extents to include the header corners. It does not reset them
-    ''' first.
+    ''' The extents are set to the header corners, replacing the ones held before.
     ''' </summary>
     Private Sub GetHeader(ByVal UseHed As OldHeader)
         _DesStr = UseHed.DesStr
         _PrjCod = UseHed.PrjCod.ToString
         _DatTim = UseHed.DatTim
-        _ExtBox.AddPoint(New Point3d(UseHed.EasMin, UseHed.NorMin, UseHed.ElvMin))
-        _ExtBox.AddPoint(New Point3d(UseHed.EasMax, UseHed.NorMax, UseHed.ElvMax))
+        _ExtBox = New Extents3d(New Point3d(UseHed.EasMin, UseHed.NorMin, UseHed.ElvMin), _
+                                New Point3d(UseHed.EasMax, UseHed.NorMax, UseHed.ElvMax))
     End Sub
     Private Sub SetHeader(ByRef UseHed As OldHeader)
         UseHed.CreNam = ""      'CreNam = Creator Name

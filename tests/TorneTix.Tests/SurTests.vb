@@ -32,6 +32,11 @@ Public Class SurTests
         Assert.True(Tin.LoadFile(FilNam))
         Assert.Equal(5, Tin.Points.Count)
         Assert.Equal(4, Tin.GetTriangleIds().Count)
+        ' Loaded again from a smaller surface's file, the TIN takes that file's extents.
+        Dim TsNam As String = TempName("SurTinMakSml.ts")
+        IO.File.WriteAllLines(TsNam, {"GOCAD TSurf 1", "VRTX 1 2 2 11", "VRTX 2 4 2 11", "VRTX 3 4 4 13", "TRGL 1 2 3", "END"})
+        Assert.True(Tin.LoadFile(TsNam))
+        Assert.Equal(New Extents3d(New Point3d(2, 2, 11), New Point3d(4, 4, 13)), Tin.Extents)
     End Sub
 
     <Fact>

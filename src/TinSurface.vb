@@ -198,6 +198,7 @@ Public Class TinSurface
                     End If
                 Next
             Next
+            SetEdges()
             'Display totals
             If SegCnt > 0 Then SupExtEditor.EchoString(SupExtEditor.ActEdt(), "DS> Total of [" & SegCnt & "] Break Segments Ignored !!!", True)
         End If

@@ -1558,6 +1558,13 @@ Public Class SurTests
         Next
         ' Without the breakline the middle lies in the valley; with it, on the ridge.
         Assert.Equal({5.0, 10.0}, Elv.Select(Function(E) Math.Round(E, 6)).ToArray())
+        ' Broken in memory after its edges were read, the TIN's edges are those of its four new triangles.
+        Dim Tin As New TinSurface()
+        Tin.SetPoints(New List(Of Point3d) From {New Point3d(0, 0, 10), New Point3d(10, -3, 5), New Point3d(20, 0, 10), New Point3d(10, 3, 5)})
+        Tin.Build(True)
+        Tin.ApplyBreakLines(Nothing)
+        Assert.Equal(4, Tin.GetTriangleIds().Count)
+        Assert.Equal(8, Tin.GetEdges().Count)
     End Sub
 
     <Fact>

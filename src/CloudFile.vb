@@ -1051,11 +1051,13 @@ Public Class CloudFile
           txtWrt.WriteLine("# .PCD v.7 - Point Cloud Data file format")
           txtWrt.WriteLine("VERSION .7")
           txtWrt.WriteLine("FIELDS x y z" & IIf(Me._HasCol, " rgb", ""))
-          txtWrt.WriteLine("SIZE 4 4 4 4")
-          txtWrt.WriteLine("TYPE F F F F")
-          txtWrt.WriteLine("COUNT 1 1 1 1")
-          txtWrt.WriteLine("WIDTH " & (Me._MaxEas - Me._MinEas))
-          txtWrt.WriteLine("HEIGHT " & (Me._MaxNor - Me._MinNor))
+          ' One size, type and count for each field; the packed rgb integer is unsigned. An unordered
+          ' cloud is one row: WIDTH is the point count and HEIGHT 1.
+          txtWrt.WriteLine("SIZE 4 4 4" & IIf(Me._HasCol, " 4", ""))
+          txtWrt.WriteLine("TYPE F F F" & IIf(Me._HasCol, " U", ""))
+          txtWrt.WriteLine("COUNT 1 1 1" & IIf(Me._HasCol, " 1", ""))
+          txtWrt.WriteLine("WIDTH " & Me._DatLst.Count)
+          txtWrt.WriteLine("HEIGHT 1")
           txtWrt.WriteLine("VIEWPOINT 0 0 0 1 0 0 0")
           txtWrt.WriteLine("POINTS " & Me._DatLst.Count)
           txtWrt.WriteLine("DATA ascii")

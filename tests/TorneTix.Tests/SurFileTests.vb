@@ -141,6 +141,8 @@ Public Class SurFileTests
                 Cld.AddList(Pts)
                 Assert.True(Cld.Export(FilNam))
             End Using
+            ' A PCD header gives each field a size, a type and a count; WIDTH is the count of an unordered cloud, HEIGHT 1.
+            If ext = ".pcd" Then Assert.Equal({"FIELDS x y z", "SIZE 4 4 4", "TYPE F F F", "COUNT 1 1 1", "WIDTH " & count, "HEIGHT 1"}, IO.File.ReadAllLines(FilNam).Skip(2).Take(6))
             Using Back As New CloudFile
                 Back.Import(FilNam)
                 Assert.Equal(Pts.Select(Function(P) New Point3d(P.X, P.Y, P.Z).ToString()).OrderBy(Function(S) S), Back.Points.Select(Function(P) P.ToString()).OrderBy(Function(S) S))

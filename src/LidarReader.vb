@@ -130,8 +130,8 @@ Public Class LidarReader
       _PntElv = _CrdArr(2)
       _PntCla = _LazObj.point.classification
       '
-      If _LazObj.point.intensity > 1024 Then        'Scale
-        _PntInt = CInt(_LazObj.point.intensity / CUShort(1024))
+      If _LazObj.point.intensity > Int16.MaxValue Then        'Held to the Int16 range, keeping the order
+        _PntInt = Int16.MaxValue
       Else
         _PntInt = _LazObj.point.intensity
       End If
@@ -155,7 +155,7 @@ Public Class LidarReader
   End Sub
   '
   Public Function GetRecord() As TorneTix.CloudSupport.CloudPoint
-    ' Unlike GetPoint, intensity is stored raw, without the 1024 scaling. Past the last point, a
+    ' Unlike GetPoint, intensity is stored raw, not held to the Int16 range. Past the last point, a
     ' new record with no fields set is returned.
     Dim FilRec As New TorneTix.CloudSupport.CloudPoint
     '

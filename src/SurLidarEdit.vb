@@ -19,8 +19,8 @@ Public Class SurLidarEdit
     Private AppNam As String = "DSMW_TEMPTAG"
 
     ''' <summary>
-    ''' Intensity and class are held as Short and colour as 8-bit channels; the loader scales larger
-    ''' source values down to fit.
+    ''' Intensity and class are held as Short and colour as 8-bit channels; the loader holds larger
+    ''' intensities to the Short range and scales 16-bit colours down to fit.
     ''' </summary>
     Public Structure LidarPoint
         Public X, Y, Z As Double          ' Point Coordinatates
@@ -329,10 +329,10 @@ Public Class SurLidarEdit
                     REC.Y = XYZ(1)
                     REC.Z = XYZ(2)
 
-                    ' Intensities above 1024 are divided by 1024 to fit the Short field, so 40960
-                    ' becomes 40. Values up to 1024 are kept as read.
-                    If .point.intensity > 1024 Then
-                        REC.I = CShort(.point.intensity / 1024)
+                    ' Intensities above 32767 are held to 32767 to fit the Short field, so their
+                    ' order is kept. Values up to 32767 are kept as read.
+                    If .point.intensity > Short.MaxValue Then
+                        REC.I = Short.MaxValue
                     Else
                         REC.I = CShort(.point.intensity)
                     End If

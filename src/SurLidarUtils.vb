@@ -620,7 +620,7 @@ Public Module SurLidarUtils
   '
   ''' <summary>
   ''' Every point of a lidar file as an active record, read with LidarReader.GetPoint (intensity
-  ''' above 1024 scaled down, colour as 8-bit). A file that yields no points is reported and
+  ''' above 32767 held to 32767, colour as 8-bit). A file that yields no points is reported and
   ''' gives an empty list.
   ''' </summary>
   Private Function LidarRead(ByVal SrcFil As String) As List(Of CloudSupport.CloudPoint)

@@ -5,9 +5,9 @@ Imports Teigha.DatabaseServices
 ''' <summary>Lidar jobs (SurLid*), on small LAS files the tests write, run as their commands run them after the licence check.</summary>
 Public Class SurLidTests
 
-    ''' <summary>Six points: ground (class 2) at the corners of a 10 by 10 square and its centre, one building point (class 6).</summary>
+    ''' <summary>Six points: ground (class 2) at the corners of a 10 by 10 square and its centre (intensity 1025), one building point (class 6).</summary>
     Private Shared ReadOnly Sample As CloudSupport.CloudPoint() = {
-        LidPnt(2, 0, 0, 10), LidPnt(2, 10, 0, 11), LidPnt(2, 10, 10, 12), LidPnt(2, 0, 10, 11), LidPnt(2, 5, 5, 10.5), LidPnt(6, 20, 20, 30)}
+        LidPnt(2, 0, 0, 10), LidPnt(2, 10, 0, 11), LidPnt(2, 10, 10, 12), LidPnt(2, 0, 10, 11), New CloudSupport.CloudPoint(2, 5, 5, 10.5) With {.I = 1025}, LidPnt(6, 20, 20, 30)}
 
     <Fact>
     Public Sub SurLidLstReportsTheHeaderAndTheCountByClass()
@@ -38,6 +38,7 @@ Public Class SurLidTests
         Dim Kept = ReadLas(OutNam)
         Assert.Equal({"0,0,10", "0,10,11", "5,5,10.5"}, Kept.Select(Function(P) P.X & "," & P.Y & "," & P.Z).OrderBy(Function(S) S).ToArray())
         Assert.True(Kept.All(Function(P) P.C = 2))
+        Assert.Equal(1025S, Kept.Single(Function(P) P.X = 5).I)
     End Sub
 
     <Theory>
@@ -319,6 +320,7 @@ Public Class SurLidTests
         Assert.Equal("Showing (5) of (6) Points", Stats)
         ' The saved file holds each point with its coordinates.
         Assert.Equal(Sample.Select(Function(P) P.X & "," & P.Y & "," & P.Z).OrderBy(Function(S) S), ReadLas(SavNam).Select(Function(P) P.X & "," & P.Y & "," & P.Z).OrderBy(Function(S) S))
+        If rgb = 0 Then Assert.Equal(1025S, ReadLas(SavNam).Single(Function(P) P.X = 5).I)
         Dim Pts = Ents(Of DBPoint)()
         Assert.Equal({"02", "02", "09", "09", "09"}, Pts.Select(Function(P) P.Layer).OrderBy(Function(L) L).ToArray())
         Assert.True(Pts.All(Function(P) P.XData IsNot Nothing))

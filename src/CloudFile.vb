@@ -515,7 +515,8 @@ Public Class CloudFile
                   ' Each branch consumes exactly recLen bytes so the next record starts aligned.
                   ' For type 1, length 28, that is the 20 core bytes plus 8 bytes of GPS time.
                   If recTyp = 1 AndAlso recLen = 28 Then
-                    datRec.I = binRdr.ReadUInt16
+                    ' Intensity is held as a Short: a 16-bit one above 32767 is held to 32767.
+                    datRec.I = Math.Min(binRdr.ReadUInt16, Short.MaxValue)
                     binRdr.ReadBytes(1) 'Flags
                     clsVal = binRdr.ReadByte 'Classification Value
                     Dim scnAng As Byte = binRdr.ReadByte 'Scanner Angle Range
@@ -524,7 +525,7 @@ Public Class CloudFile
                     Dim globTik As Double = binRdr.ReadDouble 'GPS Time
                     datRec.C = CloudSupport.ClassValue(clsVal)
                   ElseIf recTyp = 2 AndAlso recLen = 25 Then
-                    datRec.I = binRdr.ReadUInt16
+                    datRec.I = Math.Min(binRdr.ReadUInt16, Short.MaxValue)
                     binRdr.ReadBytes(1) 'Flags
                     clsVal = binRdr.ReadByte 'Classification Value
                     datRec.C = CloudSupport.ClassValue(clsVal)
@@ -538,7 +539,7 @@ Public Class CloudFile
                     datRec.G = CByte(colGrn \ colDiv) 'Green
                     datRec.B = CByte(colBlu \ colDiv) ' Blue
                   ElseIf recTyp = 2 AndAlso recLen = 26 Then
-                    datRec.I = binRdr.ReadUInt16
+                    datRec.I = Math.Min(binRdr.ReadUInt16, Short.MaxValue)
                     binRdr.ReadBytes(1) 'Flags
                     clsVal = binRdr.ReadByte 'Classification Value
                     datRec.C = CloudSupport.ClassValue(clsVal)
@@ -552,7 +553,7 @@ Public Class CloudFile
                     datRec.G = CByte(colGrn \ colDiv) 'Green
                     datRec.B = CByte(colBlu \ colDiv) ' Blue
                   ElseIf recTyp = 7 Then
-                    datRec.I = binRdr.ReadUInt16
+                    datRec.I = Math.Min(binRdr.ReadUInt16, Short.MaxValue)
                     binRdr.ReadBytes(2) 'Flags
                     clsVal = binRdr.ReadByte 'Classification Value
                     datRec.C = CloudSupport.ClassValue(clsVal)

@@ -155,8 +155,8 @@ Public Class LidarReader
   End Sub
   '
   Public Function GetRecord() As TorneTix.CloudSupport.CloudPoint
-    ' Unlike GetPoint, intensity is stored raw, not held to the Int16 range. Past the last point, a
-    ' new record with no fields set is returned.
+    ' Intensity is held to the Int16 range, as in GetPoint. Past the last point, a new record
+    ' with no fields set is returned.
     Dim FilRec As New TorneTix.CloudSupport.CloudPoint
     '
     If _PntInd <= _PntCnt Then
@@ -166,7 +166,7 @@ Public Class LidarReader
       FilRec.Y = _CrdArr(1)
       FilRec.Z = _CrdArr(2)
       FilRec.C = _LazObj.point.classification
-      FilRec.I = _LazObj.point.intensity
+      FilRec.I = Math.Min(_LazObj.point.intensity, Int16.MaxValue)
       Dim RgbArr As UShort() = _LazObj.point.rgb
       If RgbArr(0) > 256 OrElse RgbArr(1) > 256 OrElse RgbArr(2) > 256 Then
         RgbArr(0) = CUShort(RgbArr(0) / 256)

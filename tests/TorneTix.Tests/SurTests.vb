@@ -459,7 +459,7 @@ Public Class SurTests
     <Fact>
     Public Sub SurMulPrcReadsALas14FileOfPointFormat7()
         HostTest.NewDrawing()
-        ' LAS 1.4, point format 7 in 36-byte records (x, y, z, intensity, two flag bytes, class, user data,
+        ' LAS 1.4, point format 7 in 36-byte records (x, y, z, a 16-bit intensity above 32767, two flag bytes, class, user data,
         ' scan angle, source id, GPS time, RGB), scale 1 and offset 0.
         Dim LasNam As String = TempName("MulSeven.las")
         Using W As New IO.BinaryWriter(IO.File.Create(LasNam))
@@ -468,7 +468,7 @@ Public Class SurTests
             For Each V As Double In {1, 1, 1, 0, 0, 0, 10, 0, 10, 0, 3, 1} : W.Write(V) : Next
             W.Write(New Byte(19) {}) : W.Write(4UL) : W.Write(New Byte(119) {})
             For Each P In {({0, 0, 1}), ({10, 0, 1}), ({10, 10, 3}), ({0, 10, 3})}
-                W.Write(P(0)) : W.Write(P(1)) : W.Write(P(2)) : W.Write(CUShort(50)) : W.Write(New Byte(1) {}) : W.Write(CByte(2)) : W.Write(New Byte(12) {})
+                W.Write(P(0)) : W.Write(P(1)) : W.Write(P(2)) : W.Write(CUShort(40000)) : W.Write(New Byte(1) {}) : W.Write(CByte(2)) : W.Write(New Byte(12) {})
                 W.Write({CUShort(65280), CUShort(0), CUShort(0)}.SelectMany(Function(C) BitConverter.GetBytes(C)).ToArray())
             Next
         End Using

@@ -2292,7 +2292,7 @@ Public Module SupExtEditor
                     Case TypeOf CurEnt Is MLeader 'Multileader
 
                         Dim CurMld As MLeader = CurEnt
-                        If CurMld.GetLeaderIndexes(0) > 0 AndAlso
+                        If CurMld.GetLeaderIndexes().Count > 0 AndAlso
                             CurMld.ContentType = ContentType.MTextContent Then
                             Using NewMtx As MText = CurMld.MText
                                 If GenStrings.IsValid(NewMtx.Text) Then

@@ -180,7 +180,14 @@ Public Class ParTests
     Public Sub LegalWriterDescribesTheSelectedParcel()
         HostTest.NewDrawing()
         TwoParcels()
+        ' A multileader's text at parcel 7's south east corner (leader 0) describes that corner.
+        Dim Mld As New MLeader()
+        Mld.AddLeaderLine(Mld.AddLeader())
+        Mld.AddFirstVertex(0, New Point3d(200, 0, 0)) : Mld.AddLastVertex(0, New Point3d(210, 10, 0))
+        Mld.MText = New MText() With {.Contents = "IRON PIN"}
+        CadHost.HostCommands.AddToModelSpace(Mld)
         Dim Desc As String = Nothing
+        Dim Desc7 As String = Nothing
         Dim Msgs As List(Of String) = HostTest.WhenIdle(Of ParLegWriter)(
             Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New ParLegWriter),
             Sub(Frm)
@@ -190,10 +197,13 @@ Public Class ParTests
                 Frm.ActMod.PerformClick()
                 Frm.ActMod.PerformClick()
                 Desc = Frm.RtfBox.Text
+                Frm.ParLst.SelectedItem = "7"
+                Desc7 = Frm.RtfBox.Text
             End Sub)
         Assert.Empty(Msgs)
         Assert.Contains(Parcel12Legal, Desc)
         Assert.EndsWith(" Subject to easements of record.", Desc)
+        Assert.Contains("feet to a IRON PIN;", Desc7)
     End Sub
 
 

@@ -1047,10 +1047,10 @@ Next_Divide:
                     Dim OkayNw As Boolean = True
                     Dim OkayNe As Boolean = True
                     Dim OkaySe As Boolean = True
-                    If CelElvSw = _NulVal Or CmpElvSw = _NulVal Then OkaySw = False
-                    If CelElvNw = _NulVal Or CmpElvNw = _NulVal Then OkayNw = False
-                    If CelElvNe = _NulVal Or CmpElvNe = _NulVal Then OkayNe = False
-                    If CelElvSe = _NulVal Or CmpElvSe = _NulVal Then OkaySe = False
+                    If CelElvSw = _NulVal Or CmpElvSw = CmpGrd.NulVal Then OkaySw = False
+                    If CelElvNw = _NulVal Or CmpElvNw = CmpGrd.NulVal Then OkayNw = False
+                    If CelElvNe = _NulVal Or CmpElvNe = CmpGrd.NulVal Then OkayNe = False
+                    If CelElvSe = _NulVal Or CmpElvSe = CmpGrd.NulVal Then OkaySe = False
                     Dim DidTopSw As Boolean = False
                     Dim DidTopSe As Boolean = False
                     Dim DidBotSw As Boolean = False

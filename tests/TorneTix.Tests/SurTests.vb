@@ -543,6 +543,22 @@ Public Class SurTests
         Assert.Equal(0.0, CDbl(Res("Cut Volume:")), 6)
     End Sub
 
+    <Fact>
+    Public Sub GridVolumeLeavesOutTheComparedGridsEmptyNodes()
+        Dim BasNam As String = TempName("VolBas.asc")
+        IO.File.WriteAllLines(BasNam, {"ncols 2", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -32767", "10 10", "10 10"})
+        Dim CmpNam As String = TempName("VolCmp.asc")
+        IO.File.WriteAllLines(CmpNam, {"ncols 2", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "-9999 12", "12 12"})
+        Dim BasGrd As New GridSurface()
+        Dim CmpGrd As New GridSurface()
+        Assert.True(BasGrd.LoadFile(BasNam) AndAlso CmpGrd.LoadFile(CmpNam))
+        ' The compared grid's north west node is empty, so only the triangle of the other three counts: 2 above over 50.
+        Dim VolRes As Triangulation.VolResults = BasGrd.Volume(CmpGrd)
+        Assert.True(VolRes.ValRes)
+        Assert.Equal(100.0, VolRes.FilVol, 6)
+        Assert.Equal(0.0, VolRes.CutVol, 6)
+    End Sub
+
     ''' <summary>Opens the volumes form, sets its sources, calculates in feet and returns the result rows (label: value).</summary>
     Private Shared Function VolumeRows(setSources As Action(Of SurVolumes)) As Dictionary(Of String, String)
         Dim Res As New Dictionary(Of String, String)

@@ -1110,7 +1110,7 @@ Public Class TinFile
                     Next
                     TinIO.WriteLine("EDGES")
                     For EdgLop = 0 To _EdgLst.Count - 1
-                        TinIO.WriteLine(String.Format("{0} {1} {2} {3}", EdgLop + 1, _EdgLst(EdgLop).Id1 + 1, _EdgLst(EdgLop).Id2 + 1, GenBoolean.ToByte(_EdgLst(EdgLop).Int)))
+                        TinIO.WriteLine(String.Format("{0} {1} {2} {3}", EdgLop + 1, _EdgLst(EdgLop).Id1 + 1, _EdgLst(EdgLop).Id2 + 1, GenBoolean.ToByte(_EdgLst(EdgLop).Int) + 1))
                     Next
                     TinIO.WriteLine("TRIANGLES")
                     For TriLop = 0 To _TriLst.Count - 1

@@ -34,6 +34,8 @@ Public Class SurFileTests
         ' The same edges, by their ends, in the formats that carry them.
         Dim Edg = Function(Lst As List(Of Point3d), E As TinSupport.TinEdge) String.Join("|", {Lst(CInt(E.Id1)), Lst(CInt(E.Id2))}.Select(Function(P) P.ToString()).OrderBy(Function(S) S))
         If ext = ".net" OrElse ext = ".ttm" Then Assert.Equal(Org.GetEdges().Select(Function(E) Edg(Org.Points, E)).OrderBy(Function(S) S), Back.Edges.Select(Function(E) Edg(Back.Points, E)).OrderBy(Function(S) S))
+        ' The same inner edges, in the format that flags them (1 border, 2 inner).
+        If ext = ".net" Then Assert.Equal(Org.GetEdges().Where(Function(E) E.Int).Select(Function(E) Edg(Org.Points, E)).OrderBy(Function(S) S), Back.Edges.Where(Function(E) E.Int).Select(Function(E) Edg(Back.Points, E)).OrderBy(Function(S) S))
     End Sub
 
     <Theory>

@@ -118,7 +118,7 @@ Public Class SurGridCreate
                     DemGrd.ApplyTriangulation(ObjTin)
                 End If
 
-                DemGrd.Description = GrdDes.Text
+                If GenStrings.IsValid(GrdDes.Text) Then DemGrd.Description = GrdDes.Text
                 Dim SavFlg As Boolean = False
                 If SngExt.Checked Then
                     ' GrdOpt comes from the filter chosen in ExtSel_Click. It stays 0 when no file

@@ -515,7 +515,8 @@ Public Class CloudFile
                   ' Each branch consumes exactly recLen bytes so the next record starts aligned.
                   ' For type 1, length 28, that is the 20 core bytes plus 8 bytes of GPS time.
                   If recTyp = 1 AndAlso recLen = 28 Then
-                    datRec.I = binRdr.ReadUInt16
+                    ' Intensity is held as a Short: a 16-bit one above 32767 is held to 32767.
+                    datRec.I = Math.Min(binRdr.ReadUInt16, Short.MaxValue)
                     binRdr.ReadBytes(1) 'Flags
                     clsVal = binRdr.ReadByte 'Classification Value
                     Dim scnAng As Byte = binRdr.ReadByte 'Scanner Angle Range
@@ -524,7 +525,7 @@ Public Class CloudFile
                     Dim globTik As Double = binRdr.ReadDouble 'GPS Time
                     datRec.C = CloudSupport.ClassValue(clsVal)
                   ElseIf recTyp = 2 AndAlso recLen = 25 Then
-                    datRec.I = binRdr.ReadUInt16
+                    datRec.I = Math.Min(binRdr.ReadUInt16, Short.MaxValue)
                     binRdr.ReadBytes(1) 'Flags
                     clsVal = binRdr.ReadByte 'Classification Value
                     datRec.C = CloudSupport.ClassValue(clsVal)
@@ -538,7 +539,7 @@ Public Class CloudFile
                     datRec.G = CByte(colGrn \ colDiv) 'Green
                     datRec.B = CByte(colBlu \ colDiv) ' Blue
                   ElseIf recTyp = 2 AndAlso recLen = 26 Then
-                    datRec.I = binRdr.ReadUInt16
+                    datRec.I = Math.Min(binRdr.ReadUInt16, Short.MaxValue)
                     binRdr.ReadBytes(1) 'Flags
                     clsVal = binRdr.ReadByte 'Classification Value
                     datRec.C = CloudSupport.ClassValue(clsVal)
@@ -552,7 +553,7 @@ Public Class CloudFile
                     datRec.G = CByte(colGrn \ colDiv) 'Green
                     datRec.B = CByte(colBlu \ colDiv) ' Blue
                   ElseIf recTyp = 7 Then
-                    datRec.I = binRdr.ReadUInt16
+                    datRec.I = Math.Min(binRdr.ReadUInt16, Short.MaxValue)
                     binRdr.ReadBytes(2) 'Flags
                     clsVal = binRdr.ReadByte 'Classification Value
                     datRec.C = CloudSupport.ClassValue(clsVal)
@@ -1051,11 +1052,13 @@ Public Class CloudFile
           txtWrt.WriteLine("# .PCD v.7 - Point Cloud Data file format")
           txtWrt.WriteLine("VERSION .7")
           txtWrt.WriteLine("FIELDS x y z" & IIf(Me._HasCol, " rgb", ""))
-          txtWrt.WriteLine("SIZE 4 4 4 4")
-          txtWrt.WriteLine("TYPE F F F F")
-          txtWrt.WriteLine("COUNT 1 1 1 1")
-          txtWrt.WriteLine("WIDTH " & (Me._MaxEas - Me._MinEas))
-          txtWrt.WriteLine("HEIGHT " & (Me._MaxNor - Me._MinNor))
+          ' One size, type and count for each field; the packed rgb integer is unsigned. An unordered
+          ' cloud is one row: WIDTH is the point count and HEIGHT 1.
+          txtWrt.WriteLine("SIZE 4 4 4" & IIf(Me._HasCol, " 4", ""))
+          txtWrt.WriteLine("TYPE F F F" & IIf(Me._HasCol, " U", ""))
+          txtWrt.WriteLine("COUNT 1 1 1" & IIf(Me._HasCol, " 1", ""))
+          txtWrt.WriteLine("WIDTH " & Me._DatLst.Count)
+          txtWrt.WriteLine("HEIGHT 1")
           txtWrt.WriteLine("VIEWPOINT 0 0 0 1 0 0 0")
           txtWrt.WriteLine("POINTS " & Me._DatLst.Count)
           txtWrt.WriteLine("DATA ascii")

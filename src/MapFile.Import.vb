@@ -210,7 +210,7 @@ Partial Public Class MapFile
 			Case ".FLT"
 
 				Dim Buffer As String = File.ReadAllText(FilNam, System.Text.Encoding.ASCII)
-				Dim MapFl As New List(Of String)(Buffer.Split(vbCrLf))
+				Dim MapFl As New List(Of String)(Buffer.Split(vbLf))
 				If MapFl.Item(0).StartsWith("#") Then
 					MapFl.RemoveAt(0)
 				End If
@@ -222,7 +222,7 @@ Partial Public Class MapFile
 				Dim PntStr As New List(Of Point3d)
 				For i As Int32 = 0 To MapFl.Count - 1
 					Dim Cordnts As String = MapFl.Item(i).Trim
-					If (Cordnts = "END" Or IsNumeric(Cordnts.Substring(0, 1)) = False) AndAlso PntStr.Count > 0 Then
+					If (Cordnts = "END" Or Char.IsLetter(Cordnts, 0)) AndAlso PntStr.Count > 0 Then
 						Dim Plin3d As New Polyline3d(Poly3dType.SimplePoly, SupExtPntCollection.ToCollection(PntStr), False)
 						Plin3d.SetDatabaseDefaults()
 						Plin3d.LayerId = _CurLay
@@ -237,17 +237,17 @@ Partial Public Class MapFile
 						PntStr.Clear()
 					End If
 					If Cordnts <> "END" Then
-						If IsNumeric(Cordnts.Substring(0, 1)) = False Then
+						If Char.IsLetter(Cordnts, 0) Then
 							Cordnts = Cordnts.Substring(1)
 						End If
 						Dim Spl As New List(Of String)(Cordnts.Split(" "c))
 						Dim Pnt3d As New Point3d(ToDouble(Spl(0)), ToDouble(Spl(1)), ToDouble(Spl(2)))
 						PntStr.Add(Pnt3d)
-						If IsNumeric(Cordnts.Substring(0, 1)) = False Then
+						If Char.IsLetter(MapFl.Item(i).Trim, 0) Then
+							Descript = ""
 							If Spl.Count > 3 Then
-								Descript = ""
 								For j As Int32 = 3 To Spl.Count - 1
-									Descript += " " + Spl.Item(j) + " "
+									Descript += " " + Spl.Item(j)
 								Next
 								Descript = Descript.Trim
 							End If

@@ -508,8 +508,8 @@ Public Module Surfaces
 						If NamSrt.ContainsKey(ActNam) Then
 							'' this name is used more than once in the drawing
 							Dim DupNam As String = GenDateTime.DateTimeKey(Nothing)
-							MwkNam = MwkNam.Replace(ActNam, DupNam)
-							MwkEnt.Key = MwkNam
+							MwkNam = MwkNam.Replace("[" & ActNam & "]", "[" & DupNam & "]")
+							MwkDic.SetName(MwkEnt.Key, MwkNam)
 							ActNam = DupNam
 							NamDup = True
 						End If
@@ -1144,7 +1144,7 @@ Public Module Surfaces
 					If MwkEnt.Key.ToString.Equals(ActKey) Then
 						Dim SurKey As String = MwkEnt.Key.ToString
 						Dim SurOid As ObjectId = MwkEnt.Value
-                        Dim NewKey As String = SurKey.Replace(OldNam, NewNam)
+                        Dim NewKey As String = SurKey.Replace("[" & STRINGAPI.Extract(SurKey, "[", "]") & "]", "[" & NewNam & "]")
                         ' SetName keeps the same ObjectId under the new key; only the key text
                         ' changes.
                         MwkDic.SetName(SurKey, NewKey)

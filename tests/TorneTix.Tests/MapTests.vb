@@ -94,6 +94,14 @@ Public Class MapTests
             Shp.Open(IO.Path.Combine(DirNam, "Spots_P3.shp"))
             Assert.Equal({10.0, 11.0, 12.0, 10.0}, Shp.ReadPoints(0).Single().Select(Function(P) P.Z))
         End Using
+        ' A line of two parts with measures, as GDAL writes it: each part reads back its own measures.
+        Dim CsvFil As String = HostTest.TempFile("Two.csv", "WKT,KIND", """MULTILINESTRING ZM ((0 0 1 5,10 0 1 6),(20 0 1 7,30 5 1 8,40 0 1 9))"",Road")
+        SurFileTests.Gdal("ogr2ogr", "-f ""ESRI Shapefile"" -oo KEEP_GEOM_COLUMNS=NO """ & IO.Path.ChangeExtension(CsvFil, ".shp") & """ """ & CsvFil & """")
+        Using Shp As New ShapeFile
+            Shp.Open(IO.Path.ChangeExtension(CsvFil, ".shp"))
+            Assert.Equal(2, Shp.ReadPoints(0).Count)
+            Assert.Equal({"5 6", "7 8 9"}, Shp.Measures.Select(Function(M) String.Join(" ", M)))
+        End Using
     End Sub
 
     <Fact>
@@ -154,6 +162,22 @@ Public Class MapTests
         ImportFile(GmlFil)
         Using Trn = Db().TransactionManager.StartTransaction()
             Assert.Equal(New Point2d(500100, 4983000), Entities(Of Polyline)(Trn).Single().GetPoint2dAt(1))
+            Trn.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MapFilImpReadsTheBreaklinesOfAnFltWithTheirDescriptions()
+        HostTest.NewDrawing()
+        ' Each breakline starts at a line marked S; the first carries a description. The file ends its lines with CR LF, then with LF alone.
+        For Each NewLin As String In {vbCrLf, vbLf}
+            ImportFile(PrjTest.TempFile(".flt", String.Join(NewLin, "# Autodesk User Defined Breakline File", "S100 200 10 Ridge top", " -150 250 11", "S300 200 12", " 350 250 13", "")))
+        Next
+        Using Trn = Db().TransactionManager.StartTransaction()
+            Dim Lins = Entities(Of Polyline3d)(Trn)
+            Assert.Equal({"Ridge top", "", "Ridge top", ""}, Lins.Select(Function(P) String.Join(",", SupExtEntity.GetExtended(P, "DSMW_XDATA").Values)))
+            ' A vertex west of the origin stays on its breakline.
+            Assert.Equal(New Point3d(-150, 250, 11), Lins(0).EndPoint)
             Trn.Commit()
         End Using
     End Sub

@@ -100,8 +100,9 @@ Public Class PntFileTests
     <Fact>
     Public Sub PntFilTxtReadsChosenFieldsOfADelimitedFileAndSavesAPointFile()
         HostTest.NewDrawing()
-        Dim SrcNam As String = HostTest.TempFile("shots.csv", "East,North,Elev,Id,Code", "3000.5,5000.25,101.5,7,CURB", "3010,5010,102,8,IP")
+        Dim SrcNam As String = HostTest.TempFile("shots.csv", "East,North,Elev,Id,Code", "3000.5,5000.25,101.5,7,CURB", "3010,5010,102,8,IP,GATE")
         Dim OutNam As String = IO.Path.Combine(IO.Path.GetDirectoryName(SrcNam), "shots.txt")
+        Dim Notes As New List(Of String)
         Dim Msgs As List(Of String) = HostTest.WhileShown(Of TorneTix.PntFileText)(
             Sub() PntTest.Shown(New TorneTix.PntFileText),
             Sub(Frm)
@@ -112,9 +113,14 @@ Public Class PntFileTests
                 Frm.PntFld.Text = "4" : Frm.NorFld.Text = "2" : Frm.EasFld.Text = "1" : Frm.ElvFld.Text = "3" : Frm.DesFld.Text = "5"
                 Frm.Process.PerformClick()
                 HostFileDialog.FileDialogAnswered(Sub() Frm.Save.PerformClick(), OutNam)
+                ' A description field past the end of a shorter row gives that row no description.
+                Frm.DesFld.Text = "6"
+                Frm.Process.PerformClick()
+                For Each Row As Windows.Forms.DataGridViewRow In Frm.ResGrd.Rows : Notes.Add(CStr(Row.Cells(4).Value)) : Next
             End Sub)
         Assert.Empty(Msgs)
         Assert.Equal({"7,5000.25,3000.5,101.5,CURB", "8,5010,3010,102,IP"}, IO.File.ReadAllLines(OutNam))
+        Assert.Equal({"", "GATE"}, Notes)
     End Sub
 
     <Theory>
@@ -144,8 +150,9 @@ Public Class PntFileTests
     <Fact>
     Public Sub PntFilHarCollectsThePointsOfTheDrawingsAndPointFilesOfAFolderIntoACsv()
         PntTest.DrawingWith("1,100,200,10,IP", "2,110,210,11,TREE")
-        Dim TxtNam As String = HostTest.TempFile("more.txt", "5,500,600,50,MH")
+        Dim TxtNam As String = HostTest.TempFile("more.txt", "5,500,600,50,MH,NE")
         Dim Fol As String = IO.Path.GetDirectoryName(TxtNam)
+        TorneTix.PointSupport.PntFileWrite(IO.Path.Combine(Fol, "book.xlsx"), TorneTix.PointSupport.PntFileRead(HostTest.TempFile("book.txt", "6,600,700,60,LP")))
         IntelliCAD.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Database.SaveAs(IO.Path.Combine(Fol, "site.dwg"), Teigha.DatabaseServices.DwgVersion.Current)
         HostTest.NewDrawing()
         Dim OutNam As String = IO.Path.Combine(Fol, "harvest.csv")
@@ -156,6 +163,7 @@ Public Class PntFileTests
                 Frm.TopFol.Text = Fol
                 Frm.ExtLst.SetItemChecked(Frm.ExtLst.Items.IndexOf("CAD Drawings (*.dwg)"), True)
                 Frm.ExtLst.SetItemChecked(Frm.ExtLst.Items.IndexOf("ASCII Text File (*.txt)"), True)
+                Frm.ExtLst.SetItemChecked(Frm.ExtLst.Items.IndexOf("Microsoft Excel OpenXML Spreadsheet (*.xlsx)"), True)
                 Frm.TarCsv.Checked = True : Frm.TarRun.Checked = False
                 Frm.TarFil.Text = OutNam
                 Frm.Accept.PerformClick()
@@ -164,7 +172,8 @@ Public Class PntFileTests
         Dim Lins As String() = IO.File.ReadAllLines(OutNam)
         Assert.Equal("Point,Northing,Easting,Elevation,RawDescription,FullDescription,FILEPATH,FILENAME,FILECODE", Lins(0))
         Assert.Equal({"1,100,200,10,IP,IP,'" & Fol & "','site.dwg',''", "2,110,210,11,TREE,TREE,'" & Fol & "','site.dwg',''",
-                      "5,500,600,50,MH,MH,'" & Fol & "','more.txt',''"}, Lins.Skip(1).OrderBy(Function(L) L))
+                      "5,500,600,50,""MH,NE"",""MH,NE"",'" & Fol & "','more.txt',''",
+                      "6,600,700,60,LP,LP,'" & Fol & "','book.xlsx',''"}, Lins.Skip(1).OrderBy(Function(L) L))
     End Sub
 
     <Theory>

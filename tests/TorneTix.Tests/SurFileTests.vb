@@ -31,6 +31,11 @@ Public Class SurFileTests
         ' The same triangles, by their corners.
         Dim Tri = Function(Lst As List(Of Point3d), T As TinSupport.TinTriangle) String.Join("|", {Lst(CInt(T.Id1)), Lst(CInt(T.Id2)), Lst(CInt(T.Id3))}.Select(Function(P) P.ToString()).OrderBy(Function(S) S))
         Assert.Equal(Org.GetTriangleIds().Select(Function(T) Tri(Org.Points, T)).OrderBy(Function(S) S), Back.Triangles.Select(Function(T) Tri(Back.Points, T)).OrderBy(Function(S) S))
+        ' The same edges, by their ends, in the formats that carry them.
+        Dim Edg = Function(Lst As List(Of Point3d), E As TinSupport.TinEdge) String.Join("|", {Lst(CInt(E.Id1)), Lst(CInt(E.Id2))}.Select(Function(P) P.ToString()).OrderBy(Function(S) S))
+        If ext = ".net" OrElse ext = ".ttm" Then Assert.Equal(Org.GetEdges().Select(Function(E) Edg(Org.Points, E)).OrderBy(Function(S) S), Back.Edges.Select(Function(E) Edg(Back.Points, E)).OrderBy(Function(S) S))
+        ' The same inner edges, in the format that flags them (1 border, 2 inner).
+        If ext = ".net" Then Assert.Equal(Org.GetEdges().Where(Function(E) E.Int).Select(Function(E) Edg(Org.Points, E)).OrderBy(Function(S) S), Back.Edges.Where(Function(E) E.Int).Select(Function(E) Edg(Back.Points, E)).OrderBy(Function(S) S))
     End Sub
 
     <Theory>
@@ -138,6 +143,8 @@ Public Class SurFileTests
                 Cld.AddList(Pts)
                 Assert.True(Cld.Export(FilNam))
             End Using
+            ' A PCD header gives each field a size, a type and a count; WIDTH is the count of an unordered cloud, HEIGHT 1.
+            If ext = ".pcd" Then Assert.Equal({"FIELDS x y z", "SIZE 4 4 4", "TYPE F F F", "COUNT 1 1 1", "WIDTH " & count, "HEIGHT 1"}, IO.File.ReadAllLines(FilNam).Skip(2).Take(6))
             Using Back As New CloudFile
                 Back.Import(FilNam)
                 Assert.Equal(Pts.Select(Function(P) New Point3d(P.X, P.Y, P.Z).ToString()).OrderBy(Function(S) S), Back.Points.Select(Function(P) P.ToString()).OrderBy(Function(S) S))

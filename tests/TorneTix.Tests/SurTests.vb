@@ -32,6 +32,11 @@ Public Class SurTests
         Assert.True(Tin.LoadFile(FilNam))
         Assert.Equal(5, Tin.Points.Count)
         Assert.Equal(4, Tin.GetTriangleIds().Count)
+        ' Loaded again from a smaller surface's file, the TIN takes that file's extents.
+        Dim TsNam As String = TempName("SurTinMakSml.ts")
+        IO.File.WriteAllLines(TsNam, {"GOCAD TSurf 1", "VRTX 1 2 2 11", "VRTX 2 4 2 11", "VRTX 3 4 4 13", "TRGL 1 2 3", "END"})
+        Assert.True(Tin.LoadFile(TsNam))
+        Assert.Equal(New Extents3d(New Point3d(2, 2, 11), New Point3d(4, 4, 13)), Tin.Extents)
     End Sub
 
     <Fact>
@@ -417,6 +422,16 @@ Public Class SurTests
         Assert.Equal(1, Left)
         Assert.False(Surfaces.GetNameDict().ContainsKey("ManB"))
         Assert.Equal("SurfaceName ManG", LnkNam)
+        ' A grid named as the TIN but for case is listed by a new name, under which the drawing holds it.
+        Using Trn = HostTest.Db.TransactionManager.StartTransaction()
+            Surfaces.ImportGrid(GrdNam, "mana")
+            Dim DupNam As String = Surfaces.GetNameDict().Keys.Single(Function(K) K <> "ManA" AndAlso K <> "ManG")
+            Assert.Equal("GRD[" & DupNam & "]EMB", Surfaces.KeyName(DupNam))
+            ' A name that is a letter of the key's prefix renames just the name.
+            Assert.True(Surfaces.Rename("ManA", "T") AndAlso Surfaces.Rename("T", "Top"))
+            Assert.Equal("TIN[Top]EMB", Surfaces.KeyName("Top"))
+            Trn.Commit()
+        End Using
     End Sub
 
     <Fact>
@@ -444,7 +459,7 @@ Public Class SurTests
     <Fact>
     Public Sub SurMulPrcReadsALas14FileOfPointFormat7()
         HostTest.NewDrawing()
-        ' LAS 1.4, point format 7 in 36-byte records (x, y, z, intensity, two flag bytes, class, user data,
+        ' LAS 1.4, point format 7 in 36-byte records (x, y, z, a 16-bit intensity above 32767, two flag bytes, class, user data,
         ' scan angle, source id, GPS time, RGB), scale 1 and offset 0.
         Dim LasNam As String = TempName("MulSeven.las")
         Using W As New IO.BinaryWriter(IO.File.Create(LasNam))
@@ -453,7 +468,7 @@ Public Class SurTests
             For Each V As Double In {1, 1, 1, 0, 0, 0, 10, 0, 10, 0, 3, 1} : W.Write(V) : Next
             W.Write(New Byte(19) {}) : W.Write(4UL) : W.Write(New Byte(119) {})
             For Each P In {({0, 0, 1}), ({10, 0, 1}), ({10, 10, 3}), ({0, 10, 3})}
-                W.Write(P(0)) : W.Write(P(1)) : W.Write(P(2)) : W.Write(CUShort(50)) : W.Write(New Byte(1) {}) : W.Write(CByte(2)) : W.Write(New Byte(12) {})
+                W.Write(P(0)) : W.Write(P(1)) : W.Write(P(2)) : W.Write(CUShort(40000)) : W.Write(New Byte(1) {}) : W.Write(CByte(2)) : W.Write(New Byte(12) {})
                 W.Write({CUShort(65280), CUShort(0), CUShort(0)}.SelectMany(Function(C) BitConverter.GetBytes(C)).ToArray())
             Next
         End Using
@@ -526,6 +541,22 @@ Public Class SurTests
         ' Each triangle's net (its corners 2 below the grid, its apex 8 above) is booked whole.
         Assert.Equal(400.0 / 3, CDbl(Res("Fill Volume:")), 6)
         Assert.Equal(0.0, CDbl(Res("Cut Volume:")), 6)
+    End Sub
+
+    <Fact>
+    Public Sub GridVolumeLeavesOutTheComparedGridsEmptyNodes()
+        Dim BasNam As String = TempName("VolBas.asc")
+        IO.File.WriteAllLines(BasNam, {"ncols 2", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -32767", "10 10", "10 10"})
+        Dim CmpNam As String = TempName("VolCmp.asc")
+        IO.File.WriteAllLines(CmpNam, {"ncols 2", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 10", "NODATA_value -9999", "-9999 12", "12 12"})
+        Dim BasGrd As New GridSurface()
+        Dim CmpGrd As New GridSurface()
+        Assert.True(BasGrd.LoadFile(BasNam) AndAlso CmpGrd.LoadFile(CmpNam))
+        ' The compared grid's north west node is empty, so only the triangle of the other three counts: 2 above over 50.
+        Dim VolRes As Triangulation.VolResults = BasGrd.Volume(CmpGrd)
+        Assert.True(VolRes.ValRes)
+        Assert.Equal(100.0, VolRes.FilVol, 6)
+        Assert.Equal(0.0, VolRes.CutVol, 6)
     End Sub
 
     ''' <summary>Opens the volumes form, sets its sources, calculates in feet and returns the result rows (label: value).</summary>
@@ -611,15 +642,34 @@ Public Class SurTests
                 Frm.CelSiz.Text = "5"
                 Frm.AppBnd.Checked = False : Frm.AppBrk.Checked = False
                 Frm.SngDwg.Checked = True
-                Frm.SngNam.Text = "GrdMak"
+                Frm.SngNam.Text = "GrdMak" : Frm.GrdDes.Text = "Plane"
                 Frm.Accept.PerformClick()
             End Sub)
         Assert.Empty(Msgs)
         Assert.Equal("(9) Points Extracted", SrcTxt)
         Dim Grd As New GridSurface()
         Assert.True(Grd.LoadGrid("GRD[GrdMak]EMB"))
+        Assert.Equal("Plane", Grd.Description)
         ' The centre of the plane, by either method (the inverse distances there are symmetric).
         Assert.Equal(15.0, Grd.ElevationAt(New Point3d(5, 5, 0)), 6)
+        ' Per layer: the points on layer Topo make grid Topo, described by its layer and the text.
+        Using Trn = HostTest.Db.TransactionManager.StartTransaction()
+            SupExtDatabase.LayerAdd(SupExtDatabase.ActDbs, "Topo")
+            For Each Id In HostTest.ModelSpaceIds() : CType(Trn.GetObject(Id, OpenMode.ForWrite), Entity).Layer = "Topo" : Next
+            Trn.Commit()
+        End Using
+        Msgs = HostTest.WhileShown(Of SurGridCreate)(
+            Sub() IntelliCAD.ApplicationServices.Application.ShowModalDialog(New SurGridCreate()),
+            Sub(Frm)
+                Frm.TabCon.SelectedTab = Frm.MulPag
+                Frm.LayLst.SetItemChecked(Frm.LayLst.Items.IndexOf("Topo"), True)
+                Frm.MulDwg.Checked = True : Frm.GrdDes.Text = "Plane"
+                Frm.Accept.PerformClick()
+            End Sub)
+        Assert.Empty(Msgs)
+        Grd = New GridSurface()
+        Assert.True(Grd.LoadGrid("GRD[Topo]EMB"))
+        Assert.Equal("[Topo] Plane", Grd.Description)
     End Sub
 
     <Fact>
@@ -1524,6 +1574,13 @@ Public Class SurTests
         Next
         ' Without the breakline the middle lies in the valley; with it, on the ridge.
         Assert.Equal({5.0, 10.0}, Elv.Select(Function(E) Math.Round(E, 6)).ToArray())
+        ' Broken in memory after its edges were read, the TIN's edges are those of its four new triangles.
+        Dim Tin As New TinSurface()
+        Tin.SetPoints(New List(Of Point3d) From {New Point3d(0, 0, 10), New Point3d(10, -3, 5), New Point3d(20, 0, 10), New Point3d(10, 3, 5)})
+        Tin.Build(True)
+        Tin.ApplyBreakLines(Nothing)
+        Assert.Equal(4, Tin.GetTriangleIds().Count)
+        Assert.Equal(8, Tin.GetEdges().Count)
     End Sub
 
     <Fact>

@@ -250,6 +250,14 @@ Public Module HostTest
             Wrk = DirectCast(WrkFld.GetValue(Vfs), Threading.Thread)
         End While
         Application.DoEvents()
+        ' Mono draws thumbnails of the folder's pictures on a thread that, holding a lock, waits for this
+        ' thread; a new listing (another file type) takes that lock here first, and both wait for ever.
+        ' The thumbnails are stopped, and the one being drawn is let through.
+        Dim Thm As Object = View.GetType().GetField("thumbCreator", Flg).GetValue(View)
+        If Thm IsNot Nothing Then
+            Thm.GetType().GetField("stopped", Flg).SetValue(Thm, True)
+            For I As Integer = 1 To 10 : Threading.Thread.Sleep(10) : Application.DoEvents() : Next
+        End If
     End Sub
 
 #End Region
@@ -378,6 +386,7 @@ Public Module HostFileDialog
                     Else
                         ' The first file type listing the name's extension is picked, as a user picks it.
                         Dim Ext As String = "*" & IO.Path.GetExtension(names(Nxt).Split(""""c).Where(Function(N) N.Trim() <> "").First()).ToLowerInvariant()
+                        HostTest.FileDialogListed(Frm)
                         Dim Typ As ComboBox = Field(Of ComboBox)(Dlg, "fileTypeComboBox")
                         For I As Integer = 0 To Typ.Items.Count - 1
                             If Typ.Items(I).ToString().ToLowerInvariant().Contains(Ext) Then Typ.SelectedIndex = I : Exit For

@@ -222,7 +222,9 @@ Partial Public Class MapFile
 				Dim PntStr As New List(Of Point3d)
 				For i As Int32 = 0 To MapFl.Count - 1
 					Dim Cordnts As String = MapFl.Item(i).Trim
-					If (Cordnts = "END" Or Char.IsLetter(Cordnts, 0)) AndAlso PntStr.Count > 0 Then
+					' A line starting with a letter (the S marker) starts a breakline and may carry its description.
+					Dim Marker As Boolean = Char.IsLetter(Cordnts, 0)
+					If (Cordnts = "END" Or Marker) AndAlso PntStr.Count > 0 Then
 						Dim Plin3d As New Polyline3d(Poly3dType.SimplePoly, SupExtPntCollection.ToCollection(PntStr), False)
 						Plin3d.SetDatabaseDefaults()
 						Plin3d.LayerId = _CurLay
@@ -237,13 +239,13 @@ Partial Public Class MapFile
 						PntStr.Clear()
 					End If
 					If Cordnts <> "END" Then
-						If Char.IsLetter(Cordnts, 0) Then
+						If Marker Then
 							Cordnts = Cordnts.Substring(1)
 						End If
 						Dim Spl As New List(Of String)(Cordnts.Split(" "c))
 						Dim Pnt3d As New Point3d(ToDouble(Spl(0)), ToDouble(Spl(1)), ToDouble(Spl(2)))
 						PntStr.Add(Pnt3d)
-						If Char.IsLetter(MapFl.Item(i).Trim, 0) Then
+						If Marker Then
 							Descript = ""
 							If Spl.Count > 3 Then
 								For j As Int32 = 3 To Spl.Count - 1
